@@ -1,0 +1,28 @@
+Imports FENRIZA.SharedRemoting.Attributes
+Imports System.ComponentModel
+
+''' <summary>
+''' Collection with nothing beyond its base. Build it with the parameterized constructor so that
+''' the database and global objects reach the base class.
+''' </summary>
+<Description("(tblCaseAppealDate table has no MS_Description Extended Property) - Collection of cCaseAppealDate objects for tblCaseAppealDate Table")>
+Public Class cCaseAppealDates
+    Inherits cBaseCaseAppealDates
+
+#Region "Constructors"
+    ''' <summary>
+    ''' Default constructor, replaced by parameterized constructor because the global FENRIZADatabase object is passed
+    ''' </summary>
+    ''' 
+    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
+        MyBase.New(pDB, pGlobal)
+    End Sub
+
+    <Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")>
+    Public Sub New()
+        MyBase.New()
+    End Sub
+#End Region
+
+
+End Class

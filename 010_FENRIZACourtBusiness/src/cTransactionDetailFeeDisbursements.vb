@@ -1,0 +1,24 @@
+Imports System.ComponentModel
+Imports FENRIZA.SharedRemoting
+
+''' <summary>
+''' Custom methods, properties, extensions, etc.. for the cTransactionDetailFeeDisbursements (tblTransactionDetailFeeDisbursement) Collection Class.
+''' </summary>
+<Description("(tblTransactionDetailFeeDisbursement table has no MS_Description Extended Property) - Collection of cTransactionDetailFeeDisbursement objects for tblTransactionDetailFeeDisbursement Table")>
+Public Class cTransactionDetailFeeDisbursements
+	Inherits cBaseTransactionDetailFeeDisbursements
+
+	''' <summary>
+	''' Use this constructor and pass both the database and the global. The parameterless one
+	''' below is marked Obsolete and is not meant to be called directly.
+	''' </summary>
+	Public Sub New(pDB As FENRIZADataBase, pGlobal As cGlobal)
+		MyBase.New(pDB, pGlobal)
+	End Sub
+
+	<Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")>
+	Public Sub New()
+		MyBase.New()
+	End Sub
+
+End Class

@@ -1,0 +1,20 @@
+using System.ServiceModel;
+using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+
+namespace CalleLio.Courts.Services
+{
+    /// <summary>
+    /// The contract namespace and name, with document/literal XmlSerializer format, fix the
+    /// service's WSDL identity and message shape.
+    /// </summary>
+    [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "FilingReviewMDEPort")]
+    [XmlSerializerFormat( Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
+    public interface IFilingReviewMDE
+    {
+        [OperationContract]
+        ReviewFilingResponse ReviewFiling(ReviewFilingRequest reviewFilingRequest);
+
+        [OperationContract]
+        NotifyDocketingCompleteResponse NotifyDocketingComplete(NotifyDocketingCompleteRequest notifyDocketingCompleteRequest);
+    }
+}

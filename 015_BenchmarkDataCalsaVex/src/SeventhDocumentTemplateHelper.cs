@@ -1,0 +1,208 @@
+using System;
+using System.Ccis.ChannelAdapter.Search.Wrapper.ClientServices;
+using System.Collections.Generic;
+using System.Linq;
+
+using AutoMapper;
+using Benchmark.Core;
+using Clerk.CaseManagement.CCIS.Contracts;
+using FENRIZA.Court.Business;
+using Benchmark.Core.Attributes;
+using Benchmark.Data.CalsaVex.Model.DocumentTemplate;
+using Clerk.CaseManagement.CCIS.Contracts.Model;
+using Clerk.CaseManagement.CCIS.Contracts.Model.Reply;
+using Clerk.CaseManagement.CCIS.Contracts.Model.SearchCriteria;
+
+// ReSharper disable CheckNamespace
+
+namespace Benchmark.Data.CalsaVex
+{
+    /// <summary>
+    /// Builds case data for document templates by combining the case service with the local
+    /// template parser.
+    /// </summary>
+    public class SeventhDocumentTemplateHelper : baseSeventh, IDocumentTemplateHelper
+    {
+        private dalDocumentTemplateHelper _helper;
+
+        public SeventhDocumentTemplateHelper(IUser user, ConnectionInfo connection,
+            dalDocumentTemplateHelper helper, ICache cache, ISession session,ISetting settings) :
+            base(user, connection, cache, session, settings)
+        {
+            _helper = helper;
+        }
+
+        [IgnoreDALMethod]
+        public DocumentTemplateInformation AddPrompts(DocumentTemplateInformation fieldList,
+            DocumentTemplate template)
+        {
+            throw new NotImplementedException();
+        }
+
+        public void FilloutDocumentTemplateInformation(DocumentTemplate template,
+            DocumentTemplateInformation fieldList, int caseId)
+        {
+            var c = GetCase(caseId);
+
+            _helper.ParseObjectInfo(c, fieldList);
+        }
+
+        public void FilloutDocumentTemplateInformationEFile(DocumentTemplate template,
+            DocumentTemplateInformation fieldList, object efile)
+        {
+            _helper.ParseObjectInfo(efile, fieldList);
+        }
+
+        public void FilloutDocumentTemplatePrompt(int caseId, string field,
+            DocumentTemplateListPromptList result,
+            DocumentTemplateField templateField, IEnumerable<int> existingIdsList)
+        {
+            var c = GetCase(caseId);
+
+            _helper.ParseObject(c, field, result, templateField, existingIdsList);
+        }
+
+        /// <summary>
+        /// Loads the local case event, then overlays the parent event's courtroom, type, judge,
+        /// start time and result from the court event search, matching on the event id.
+        /// </summary>
+        public cCaseEvent LoadCaseEvent(cGlobal g, int caseEventId)
+        {
+            cCaseEvent result = new cCaseEvent(g.Database, g);
+            result.Load(caseEventId);
+            var parentevent = Service.ExecuteCourtEventSearch(Role, new CcisCourtEventCriteria()
+            {
+                EventTrackingId = result.EventID.ToString()
+            }).Result?.FirstOrDefault();
+            if (parentevent != null)
+            {
+                result.ParentEvent = new cEvent() {CourtRoom = new cLookup()};
+                // The first street line of the event location stands in as the courtroom
+                // description.
+                result.ParentEvent.CourtRoom.Description = parentevent.Location?.Street?.FirstOrDefault();
+                result.ParentEvent.EventType = new cEventType();
+                result.ParentEvent.EventType.EventTypeDescription = parentevent.Type.CodeDescription;
+                result.ParentEvent.Judge = new cPartyJudge(g.Database, g);
+                result.ParentEvent.Judge.Load(IntConvert(parentevent.PresidingOfficerSPN));
+                result.CaseStartDateTime = DateTimeConvert(parentevent.DateTime);
+                result.CourtResult = parentevent.Status.CodeDescription;
+            }
+            return result;
+        }
+
+        /// <summary>
+        /// When query is true, events, fees, transactions and citations are skipped, and charges
+        /// load only if charges is also true; parties always load.
+        /// </summary>
+        public DocCourtCase GetCase(int caseId, bool query = false, IBaseCcisCaseMaster bcase = null,
+            bool charges = false)
+        {
+            // Mapper.Initialize replaces the global AutoMapper setup on every call, so any other
+            // maps defined elsewhere are dropped when this runs.
+            Mapper.Initialize(x =>
+            {
+                x.CreateMap<CourtCase, DocCourtCase>()
+                    .ForMember(y => y.Judge, y => { y.Ignore(); });
+                x.CreateMap<Party, DocParty>();
+            });
+
+            IBaseCcisCaseMaster cMaster = null;
+            // The callback captures the raw case record the service used, which can be a full
+            // master or a search result item.
+            var cc = InteralService.Case.GetCaseInternal(caseId, x =>
+            {
+                cMaster = x;
+            }, bcase, true, false, true);
+
+            var result = AutoMapper.Mapper.Map<CourtCase, DocCourtCase>(cc);
+            result.GlobalClass = GetGlobalClass();
+
+            var master = cMaster as CcisCaseMaster;
+            var result1 = cMaster as CcisCaseResultItem;
+            if (master != null)
+            {
+                result.Judge = new DocParty()
+                {
+                    LastOrBusinessName = master.CurrentJudgeNames?.FirstOrDefault()
+                };
+            }
+
+            // A search result item overrides any judge set from a master, since this check runs
+            // second.
+            if (result1 != null)
+            {
+                // instead of trying to do an extra query
+                result.Judge = new DocParty()
+                {
+                    LastOrBusinessName = result1.JudgeName
+                };
+            }
+
+            result.CaseEvents = query ? null : InteralService.Case.GetCaseEvents(caseId);
+            result.CaseFees = query ? null : InteralService.Case.GetCaseFees(caseId);
+            result.CaseTransactions = query ? null : InteralService.Case.GetCaseTransactions(caseId);
+            result.CaseCharges = !query || (query && charges) ? InteralService.Case.GetCaseChargesInfo(caseId, true) : null;
+            result.Citations = query ? null : InteralService.Case.GetCitations(caseId);
+            result.CaseParties = InteralService.Case.CasePartiesInternal(caseId);
+            // Only the first defendant and the first plaintiff are used; either can be null when
+            // the case has no such party.
+            result.FirstDefendant = result.CaseParties.FirstOrDefault(x => x.Defendant);
+            // The defendant attorney is mapped only when a first defendant exists.
+            result.DefendantAttorney = result.FirstDefendant != null
+                ? Mapper.Map<DocParty>(result.FirstDefendant.AttParty)
+                : null;
+            result.FirstPlaintiff = result.CaseParties.FirstOrDefault(x => x.Plaintiff);
+
+            if (master != null)
+            {
+                // Display name and division name both take the first current division.
+                result.Division = new Division()
+                {
+                    DisplayName = master.CurrentDivisions?.FirstOrDefault(),
+                    DivisionName = master.CurrentDivisions?.FirstOrDefault()
+                };
+            }
+            return result;
+
+        }
+
+        /// <summary>
+        /// Global template data holds only the logged-in user's party, mapped to the template party
+        /// shape.
+        /// </summary>
+        private Model.DocumentTemplate.GC GetGlobalClass()
+        {
+            var p = this.ExternalService.Party.GetParty(this.User.PartyId, false);
+            var o = new Model.DocumentTemplate.GC();
+            o.LoggedInParty = Mapper.Map<DocParty>(p);
+            return o;
+        }
+
+        [IgnoreDALMethod]
+        public DocumentTemplateFields GetDocumentTemplateFieldsForInformation(
+            DocumentTemplateInformation fieldList)
+        {
+            throw new NotImplementedException();
+        }
+
+        [IgnoreDALMethod]
+        public void LoadPrompts(DocumentTemplate template, int caseId)
+        {
+            throw new NotImplementedException();
+        }
+
+        [IgnoreDALMethod]
+        public void UpdateFieldsToCase(int caseId, List<DocumentTemplateFieldAndValue> values)
+        {
+            throw new NotImplementedException();
+        }
+
+        [IgnoreDALMethod]
+        public void UpdateFieldsToObject(object c, List<DocumentTemplateFieldAndValue> values)
+        {
+            throw new NotImplementedException();
+        }
+
+        ICache IDAL.Cache => Cache;
+    }
+}

@@ -1,0 +1,33 @@
+namespace PioneerPaymentsLib
+{
+    public class CreatePendingPaymentResponse
+    {
+        public string RequestId { get; set; }
+
+        public string PaymentId { get; set; }
+
+        public string ReferenceNumber { get; set; }
+
+        public bool Success { get; set; }
+
+        public string Message { get; set; }
+
+        public string SwipeUrl { get; set; }
+
+        public string WebUrl { get; set; }
+
+        /// <summary>
+        /// Builds the failure result the API client returns in place of throwing, so callers check
+        /// Success rather than catching.
+        /// </summary>
+        public static CreatePendingPaymentResponse CreateErrorResponse(string requestId, string errorMessage)
+        {
+            return new CreatePendingPaymentResponse() {RequestId = requestId, Success = false, Message = errorMessage};
+        }
+
+        public static CreatePendingPaymentResponse CreateSuccessResponse(string requestId, string referenceNumber, string paymentId)
+        {
+            return new CreatePendingPaymentResponse() {RequestId = requestId, Success = true, ReferenceNumber = referenceNumber, PaymentId = paymentId};
+        }
+    }
+}

@@ -1,0 +1,7 @@
+namespace BenchmarkWeb.Models
+{
+    public class ActivationModel
+    {
+        public string Message { get; set; }
+    }
+}

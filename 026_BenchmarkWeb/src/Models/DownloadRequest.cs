@@ -1,0 +1,11 @@
+using System.ServiceModel;
+
+namespace BenchmarkWeb.Models
+{
+    [MessageContract]
+    public class DownloadRequest
+    {
+        [MessageBodyMember]
+        public string FileName;
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace Benchmark.Core
+{
+    public partial class Actions : BaseItemCollection<Action>
+    {
+
+	}
+}

@@ -1,0 +1,9 @@
+using System;
+using System.Runtime.Serialization;
+
+namespace Benchmark.Core
+{
+    [Serializable]
+	[CollectionDataContract]
+    public partial class CalendarQueues : BaseItemCollection<CalendarQueue> { }
+}

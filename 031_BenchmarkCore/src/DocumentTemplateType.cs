@@ -1,0 +1,12 @@
+namespace Benchmark.Core
+{
+	/// <summary>
+	/// The value 2 is unused; Application is 3, so stored values must stay as they are.
+	/// </summary>
+	public enum DocumentTemplateType
+	{
+		Case = 0,
+		EFile = 1,
+        Application = 3
+	}
+}

@@ -1,0 +1,13 @@
+using Benchmark.Core.Entities;
+
+namespace Benchmark.Core
+{
+	/// <summary>
+	/// Read access to court types and their presentations.
+	/// </summary>
+	public interface ICourtType : IDAL
+	{
+		CourtCaseCourtTypes GetCourtTypes();
+		CourtTypePresentations GetPresentations();
+	}
+}

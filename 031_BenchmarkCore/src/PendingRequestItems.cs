@@ -1,0 +1,15 @@
+using System;
+using System.Runtime.Serialization;
+using Benchmark.Common;
+
+namespace Benchmark.Core
+{
+    /// <summary>
+    /// Class containing PendingRequestItem collection.
+    /// </summary>
+    [CollectionDataContract]
+    [Serializable]
+    public class PendingRequestItems : BaseItemCollection<PendingRequestItem>
+    {
+    }
+}

@@ -1,0 +1,9 @@
+namespace CitationDataReader
+{
+    /// <summary>
+    /// Empty class with no members.
+    /// </summary>
+    public class MockPayment
+    {
+    }
+}
