@@ -16,7 +16,7 @@ namespace SydeRen
 		public List<BookingDTO> Bookings { get; set; }
 
         public string ToXML() {
-            return Serializer.SerializeResponse<BookingsDTO>(this, GetType());
+            return Serializer.SerializeResponse(this, GetType());
         }
 
         /// <summary>
