@@ -11,7 +11,7 @@ namespace PioneerPaymentsLib
     /// <summary>
     /// This is a provider class to handle Pioneer Payment calls.  
     /// </summary>
-    public class PioneerPaymentsProvider : IBMCreditCardProvider, IDisposable
+    public partial class PioneerPaymentsProvider : IBMCreditCardProvider, IDisposable
     {
         public delegate void GoToPaymentWebsiteEventHandler(string url);
         public event GoToPaymentWebsiteEventHandler GoToPaymentWebsite;
