@@ -220,20 +220,20 @@ namespace FENRIZA.AppServices.Threading
         public virtual void RaiseThreadAborted(ThreadQueueItem Thread)
         {
             if (OnThreadAborted != null)
-                OnThreadAborted(this, (new ThreadAbortedEventArgs()).Initialize(Thread));
+                OnThreadAborted(this, (ThreadAbortedEventArgs)(new ThreadAbortedEventArgs()).Initialize(Thread));
         }
         public event ThreadAborting OnThreadAborting;
         public virtual void RaiseThreadAborting(ThreadQueueItem Thread)
         {
             if (OnThreadAborting != null)
-                OnThreadAborting(this, (new ThreadAbortingEventArgs()).Initialize(Thread));
+                OnThreadAborting(this, (ThreadAbortingEventArgs)(new ThreadAbortingEventArgs()).Initialize(Thread));
 
         }
         public event ThreadComplete OnThreadComplete;
         public virtual void RaiseThreadComplete(ThreadQueueItem Thread)
         {
             if (OnThreadComplete != null)
-                OnThreadComplete(this, (new ThreadCompleteEventArgs()).Initialize(Thread));
+                OnThreadComplete(this, (ThreadCompleteEventArgs)(new ThreadCompleteEventArgs()).Initialize(Thread));
         }
         public event ThreadMessage OnThreadMessage;
         public virtual void RaiseThreadMessage(ThreadQueueItem Thread, string Message)
@@ -245,19 +245,19 @@ namespace FENRIZA.AppServices.Threading
         public virtual void RaiseThreadOverdue(ThreadQueueItem Thread)
         {
             if (OnThreadOverdue != null)
-                OnThreadOverdue(this, (new ThreadOverdueEventArgs()).Initialize(Thread));
+                OnThreadOverdue(this, (ThreadOverdueEventArgs)(new ThreadOverdueEventArgs()).Initialize(Thread));
         }
         public event ThreadStarting OnThreadStarting;
         public virtual void RaiseThreadStarting(ThreadQueueItem Thread)
         {
             if (OnThreadStarting != null)
-                OnThreadStarting(this, (new ThreadStartingEventArgs()).Initialize(Thread));
+                OnThreadStarting(this, (ThreadStartingEventArgs)(new ThreadStartingEventArgs()).Initialize(Thread));
         }
         public event ThreadWaiting OnThreadWaiting;
         public virtual void RaiseThreadWaiting(ThreadQueueItem Thread)
         {
             if (OnThreadWaiting != null)
-                OnThreadWaiting(this, (new ThreadWaitingEventArgs()).Initialize(Thread));
+                OnThreadWaiting(this, (ThreadWaitingEventArgs)(new ThreadWaitingEventArgs()).Initialize(Thread));
         }
 
         #endregion

@@ -11,7 +11,8 @@ namespace FENRIZA.AppServices.Threading
         Complete,
         Overdue,
         Running,
-        Waiting
+        Waiting,
+        Inactive = Aborted
     }
 
 }
