@@ -17,6 +17,8 @@ Public NotInheritable Class CourtFunctions
         Public Enum eGender
             M
             F
+            Male = M
+            Female = F
         End Enum
 
         Private Sub New()
@@ -502,7 +504,7 @@ Public NotInheritable Class CourtFunctions
                 value = Convert.ToInt64(roman.Substring(Convert.ToInt32(counter), 1))
                 If counter < rLen Then
                     ' find next char value
-                    If rLen = 1 Then
+                    If counter >= rLen - 1 Then
                         nextValue = 0
                     Else
                         nextValue = Convert.ToInt64(roman.Substring(Convert.ToInt32(counter) + 1, 1))
@@ -512,7 +514,7 @@ Public NotInheritable Class CourtFunctions
                     If rLen = 1 Then
                         nextValue = 0
                     Else
-                        If counter < (rLen - 1) Then
+                        If counter < (rLen - 2) Then
                             nextValue1 = Convert.ToInt64(roman.Substring(Convert.ToInt32(counter) + 2, 1))
                         Else
                             nextValue1 = 0
@@ -650,7 +652,7 @@ Public NotInheritable Class CourtFunctions
         ''' or -1 when a smaller letter before a larger one is not an accepted pair.
         ''' </summary>
         Private Shared Function GetTmpVal2(ByVal nChar As Long, ByVal nNextChar As Long, _
-                ByVal nNextChar1 As Long, ByVal tmpVal As Long, ByVal cnt As Long, ByVal intValue As Long) As Long
+                ByVal nNextChar1 As Long, ByVal tmpVal As Long, ByRef cnt As Long, ByVal intValue As Long) As Long
             ' And binds tighter than Or, so the condition is two alternatives. The first is a
             ' one-rank step whose smaller letter is not V or D. The second is a two-rank step
             ' whose larger letter is not L or D, where the letter after the pair is smaller and is
