@@ -49,9 +49,9 @@ namespace Niem.NiemCore.v20
           if (!string.IsNullOrEmpty(phoneNumber))
           {
             // Each non-empty string becomes a list, which is the shape the XML element lists use.
-            this.telephoneNumberFullID = Niem.NiemStringHelper<Niem.Proxy.xsd.v20.String>.ToList(phoneNumber);
+            this.telephoneNumberFullID = NiemStringHelper<Niem.Proxy.xsd.v20.String>.ToList(phoneNumber);
             if (!string.IsNullOrEmpty(extension))
-              this.telephoneSuffixID = Niem.NiemStringHelper<Niem.Proxy.xsd.v20.String>.ToList(extension);
+              this.telephoneSuffixID = NiemStringHelper<Niem.Proxy.xsd.v20.String>.ToList(extension);
           }
         }
 
@@ -71,8 +71,8 @@ namespace Niem.NiemCore.v20
         /// </summary>
         public void ToSimpleType(out string phoneNumber, out string extension)
         {
-          phoneNumber = Niem.NiemStringHelper<Niem.Proxy.xsd.v20.String>.FirstValue(telephoneNumberFullID);
-          extension = Niem.NiemStringHelper<Niem.Proxy.xsd.v20.String>.FirstValue(telephoneSuffixID);
+          phoneNumber = NiemStringHelper<Niem.Proxy.xsd.v20.String>.FirstValue(telephoneNumberFullID);
+          extension = NiemStringHelper<Niem.Proxy.xsd.v20.String>.FirstValue(telephoneSuffixID);
         }
 
         /// <summary>
