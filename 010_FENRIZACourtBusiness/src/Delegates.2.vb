@@ -4,7 +4,7 @@ Imports FENRIZA.Court.ModTypesDeclarations
 ''' Callback the interface supplies to show a CourtException, with the title and message type
 ''' chosen by the caller.
 ''' </summary>
-Public Delegate Sub ShowCourtException(ByVal title As String, ByVal msgType As ModTypesDeclarations.CourtException.MessageType, ByVal ex As ModTypesDeclarations.CourtException)
+Public Delegate Sub ShowCourtException(ByVal title As String, ByVal msgType As CourtException.MessageType, ByVal ex As CourtException)
 
 Public Delegate Sub SendVORNotification(ByVal VORnotify As VORNotification)
 

@@ -18,7 +18,7 @@ FENRIZATableInfo("tblCaseChargeSentence", "Stores information about the sentenci
              SingleClassName:="cCaseChargeSentence", CollectionClassName:="cCaseChargeSentences", HasGlobalPointer:=True)> _
 <Serializable()> _
 Public MustInherit Class cBaseCaseChargeSentences
-    Inherits FENRIZASharedRemoting.FENRIZABaseClassCollection(Of cCaseChargeSentence)
+    Inherits FENRIZA.SharedRemoting.FENRIZABaseClassCollection(Of cCaseChargeSentence)
 
 #Region " User Added Code "
 
@@ -45,7 +45,7 @@ Public MustInherit Class cBaseCaseChargeSentences
     ''' </summary>
     ''' <param name="pDB">The Database for the New Collection</param>
     ''' <remarks></remarks>
-    Public Sub New(ByVal pDB As FENRIZASharedRemoting.FENRIZADataBase, _
+    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, _
                         ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
         ' A null pGlobal, or one that is the shared instance, is not stored, so GlobalClass

@@ -23,8 +23,8 @@ Public MustInherit Class cBaseCaseFeeWaive
     ''' This stays Nothing unless the constructor was given a cGlobal other than GlobalsShared. It
     ''' is cleared again in Dispose.
     ''' </summary>
-    Protected _GlobalClass As FENRIZA.Court.cGlobal = Nothing
-    Public ReadOnly Property GlobalClass() As FENRIZA.Court.cGlobal
+    Protected _GlobalClass As FENRIZA.Court.Business.cGlobal = Nothing
+    Public ReadOnly Property GlobalClass() As FENRIZA.Court.Business.cGlobal
         Get
             ' A Nothing _GlobalClass means this record uses the shared globals. The getter never
             ' returns the field's Nothing, so callers always get a cGlobal.

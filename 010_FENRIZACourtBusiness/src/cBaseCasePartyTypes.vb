@@ -5,7 +5,7 @@ Imports System.ComponentModel
 ''' the concrete type.
 ''' </summary>
 <Serializable()>
-<FENRIZASharedRemoting.Attributes.FENRIZATableInfo("tblCasePartyType", "Stores CasePartyTypes allowed per CourtType.", , , , , "cCasePartyType", "cCasePartyTypes", True, True, False)>
+<FENRIZA.SharedRemoting.Attributes.FENRIZATableInfo("tblCasePartyType", "Stores CasePartyTypes allowed per CourtType.", , , , , "cCasePartyType", "cCasePartyTypes", True, True, False)>
 <Description("Collection of cCasePartyType objects for tblCasePartyType Table - Stores CasePartyTypes allowed per CourtType.")> _
 Public MustInherit Class cBaseCasePartyTypes
 			Inherits FENRIZA.SharedRemoting.FENRIZABaseClassCollection(Of FENRIZA.Court.Business.cCasePartyType)
@@ -46,7 +46,7 @@ Public MustInherit Class cBaseCasePartyTypes
       Init()
     End Sub
 
-<FENRIZASharedRemoting.Attributes.IndexInfoItem("PK_tblCasePartyType", "", True, True, True, "tblCasePartyType", "CasePartyTypeID")>
+<FENRIZA.SharedRemoting.Attributes.IndexInfoItem("PK_tblCasePartyType", "", True, True, True, "tblCasePartyType", "CasePartyTypeID")>
 <Description("Load a collection based on the PK_tblCasePartyType index on the CasePartyTypeID column (PRIMARY KEY)")> _
 		<Category("IndexBasedLoadBy")> _
 	Public Overridable Function LoadByCasePartyTypeID(ByVal pCasePartyTypeID As Int32) As Integer
@@ -60,7 +60,7 @@ Public MustInherit Class cBaseCasePartyTypes
 		SQLCmd.Dispose()
 	End Function
 
-<FENRIZASharedRemoting.Attributes.IndexInfoItem("IX_tblCasePartyType_CourtTypeID_CasePartyType", "", False, False, False, "tblCasePartyType", "CourtTypeID,CasePartyType")>
+<FENRIZA.SharedRemoting.Attributes.IndexInfoItem("IX_tblCasePartyType_CourtTypeID_CasePartyType", "", False, False, False, "tblCasePartyType", "CourtTypeID,CasePartyType")>
 <Description("Load a collection based on the IX_tblCasePartyType_CourtTypeID_CasePartyType index on the CourtTypeID,CasePartyType columns")> _
 		<Category("IndexBasedLoadBy")> _
 	Public Overridable Function LoadByCourtTypeIDCasePartyType(ByVal pCourtTypeID As Int32, ByVal pCasePartyType As String) As Integer
@@ -74,7 +74,7 @@ Public MustInherit Class cBaseCasePartyTypes
 		SQLCmd.Dispose()
 	End Function
 
-<FENRIZASharedRemoting.Attributes.IndexInfoItem("IX_tblCasePartyType_CasePartyType", "", False, False, False, "tblCasePartyType", "CasePartyType")>
+<FENRIZA.SharedRemoting.Attributes.IndexInfoItem("IX_tblCasePartyType_CasePartyType", "", False, False, False, "tblCasePartyType", "CasePartyType")>
 <Description("Load a collection based on the IX_tblCasePartyType_CasePartyType index on the CasePartyType column")> _
 		<Category("IndexBasedLoadBy")> _
 	Public Overridable Function LoadByCasePartyType(ByVal pCasePartyType As String) As Integer
@@ -108,7 +108,7 @@ Public MustInherit Class cBaseCasePartyTypes
 	End Function
 
 	<Description("Returns a Single cCaseType Item from tblCaseType (Stores case type information.  Not to be confused with Court Types!) based on the parent loaded from this Collection, Will be nothing if not loaded as a child!")> _
-		<FENRIZASharedRemoting.Attributes.ForeignKeyTable("tblCasePartyType", "CaseTypeID", "tblCasePartyType", "CaseTypeID", True, -1, "", "", "", "", True)> _
+		<FENRIZA.SharedRemoting.Attributes.ForeignKeyTable("tblCasePartyType", "CaseTypeID", "tblCasePartyType", "CaseTypeID", True, -1, "", "", "", "", True)> _
 		<Category("ForeignKeyParent")> _
 		<Browsable(False)> _
 		<Bindable(False)> _
@@ -124,7 +124,7 @@ Public MustInherit Class cBaseCasePartyTypes
 		End Property
 
 	<Description("Returns a Single cCourtType Item from tblCourtType (Stores court type information including case number format and case number sequence.  Ie, Felony, Misdemeanor, Traffic, etc.) based on the parent loaded from this Collection, Will be nothing if not loaded as a child!")> _
-		<FENRIZASharedRemoting.Attributes.ForeignKeyTable("tblCasePartyType", "CourtTypeID", "tblCasePartyType", "CourtTypeID", True, -1, "", "", "", "", True)> _
+		<FENRIZA.SharedRemoting.Attributes.ForeignKeyTable("tblCasePartyType", "CourtTypeID", "tblCasePartyType", "CourtTypeID", True, -1, "", "", "", "", True)> _
 		<Category("ForeignKeyParent")> _
 		<Browsable(False)> _
 		<Bindable(False)> _

@@ -205,7 +205,7 @@ Public MustInherit Class cBaseHoliday
             If _Holiday = pValue Then Exit Property
             ' The limit is checked before trimming. "Labor Day" with 247 trailing spaces is 256
             ' characters and throws, though the trimmed 9-character value would fit.
-            If pValue.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(pValue, 255, GetTableName, MethodBase.GetCurrentMethod().Name)
+            If pValue.Length > 255 Then Throw New MaxLengthExceededException(pValue, 255, GetTableName, MethodBase.GetCurrentMethod().Name)
             ' The change check and ValueChanged see the untrimmed value, while the trimmed one is
             ' stored. Setting "Labor Day " over "Labor Day" records a change and raises
             ' HolidayChanged, yet stores the same "Labor Day".

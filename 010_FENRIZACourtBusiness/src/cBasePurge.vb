@@ -28,7 +28,7 @@ Public MustInherit Class cBasePurge
 #End Region
 #Region "Class Property Declarations"
 
-    Public ReadOnly Property GlobalClass() As CourtFunctions.cGlobal
+    Public ReadOnly Property GlobalClass() As cGlobal
         Get
             ' A global object given to the constructor takes precedence here. Otherwise the
             ' shared globals are returned, looked up at the moment of the call.
@@ -39,13 +39,13 @@ Public MustInherit Class cBasePurge
             End If
         End Get
     End Property
-    Protected _GlobalClass As CourtFunctions.cGlobal = Nothing
+    Protected _GlobalClass As cGlobal = Nothing
 #End Region
 
 #Region "Constructors"
 
     ''' <summary>Default Constructor. </summary>
-    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As CourtFunctions.cGlobal)
+    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
         ' The shared globals are never stored in _GlobalClass. A record built with them
         ' follows whatever CourtDataLayer.GlobalsShared holds when GlobalClass is read.

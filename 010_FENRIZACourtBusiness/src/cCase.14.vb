@@ -17,7 +17,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 
 Partial Public Class cCase
   Inherits cBaseCase
-  Implements IPurgeItem, ElvaRo.IRightsSupport, FENRIZA.Interfaces.IImageParent, IImageClass
+  Implements IPurgeItem, ElvaRo.IRightsSupport, IImageParent, IImageClass
 
 #Region " "
 #End Region

@@ -10,10 +10,10 @@ Imports FENRIZA.FENRIZAFramework
 
 Partial Public Class cCase
     Inherits cBaseCase
-    Implements BMTagInterface.Interfaces.IImageParent,
+    Implements IImageParent,
                ElvaRo.IRightsSupport,
-               FENRIZA.Interfaces.IPurgeItem,
-               BMTagInterface.Interfaces.IImageClass
+               IPurgeItem,
+               IImageClass
 #Region "Custom Methods"
 
     Public Sub SetConfidential()

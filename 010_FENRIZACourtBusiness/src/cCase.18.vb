@@ -10,7 +10,7 @@ Imports ElvaRo
 
 Partial Public Class cCase
   Inherits cBaseCase
-  Implements FENRIZA.SharedRemoting.IPurgeItem
+  Implements IPurgeItem
   Implements ElvaRo.IRightsSupport
   Implements IImageClass
 

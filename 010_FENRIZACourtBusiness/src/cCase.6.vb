@@ -15,8 +15,8 @@ Partial Public Class cCase
     Inherits FENRIZA.Court.Business.cBaseCase
     Implements IImageParent
     Implements ElvaRo.IRightsSupport
-    Implements FENRIZA.SharedRemoting.IPurgeItem
-    Implements FENRIZA.CourtParty.IImageClass
+    Implements IPurgeItem
+    Implements IImageClass
 
     Public ReadOnly Property DefendantAttorneyName() As String
         Get
@@ -201,7 +201,7 @@ Partial Public Class cCase
             ' If the lookup finds no party, nothing changes and no event is raised. A found party
             ' replaces the party on the first defendant, and a new "DEF" case party is created
             ' when there is none.
-            Dim partyFromSvc As FENRIZA.CourtParty.cParty = GlobalClass.GetPartyFromSvcByDLNumber(value)
+            Dim partyFromSvc As cParty = GlobalClass.GetPartyFromSvcByDLNumber(value)
             If partyFromSvc IsNot Nothing Then
                 Dim oCaseParty As cCaseParty = Me.FirstDefendant
                 If oCaseParty Is Nothing Then oCaseParty = CaseParties.CreateNew("DEF")
@@ -221,7 +221,7 @@ Partial Public Class cCase
             ' event is raised only when a party is found.
             Me.BookingNumber = value
 
-            Dim partyFromSvc As FENRIZA.CourtParty.cParty = GlobalClass.GetPartyFromSvcByBookingNumber(value)
+            Dim partyFromSvc As cParty = GlobalClass.GetPartyFromSvcByBookingNumber(value)
             If partyFromSvc IsNot Nothing Then
                 Dim oCaseParty As cCaseParty = Me.FirstDefendant
                 If oCaseParty Is Nothing Then oCaseParty = CaseParties.CreateNew("DEF")
@@ -267,7 +267,7 @@ Partial Public Class cCase
         End Get
     End Property
 
-    Public ReadOnly Property Magistrate() As FENRIZA.CourtParty.cParty
+    Public ReadOnly Property Magistrate() As cParty
         Get
             ' The first case party with primary type "mag", compared case-insensitively, that has
             ' a loaded party is returned. Only when there is none does the sworn-by magistrate

@@ -11,7 +11,7 @@ Imports FENRIZA.Universal
 ''' <remarks></remarks>
 Partial Public Class cCase
     Inherits cBaseCase
-    Implements IImageParent, ElvaRo.IRightsSupport, IPurgeItem, FENRIZA.Court.BusinessStructures.IImageClass
+    Implements IImageParent, ElvaRo.IRightsSupport, IPurgeItem, IImageClass
 
 #Region " Declarations "
 

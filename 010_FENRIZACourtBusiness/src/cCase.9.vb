@@ -4,7 +4,7 @@ Imports FENRIZA.Interfaces
 Imports FENRIZA.Core
 
 Partial Public Class cCase
-    Inherits FENRIZA.Court.cBaseCase
+    Inherits cBaseCase
     Implements IImageParent
     Implements ElvaRo.IRightsSupport
     Implements IPurgeItem

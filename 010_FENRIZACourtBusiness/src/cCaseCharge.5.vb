@@ -3,7 +3,7 @@ Imports FENRIZA.CaseConstants
 
 Partial Public Class cCaseCharge
     Inherits cBaseCaseCharge
-    Implements FENRIZA.CoreLibrary.IMultiSelectChildren
+    Implements IMultiSelectChildren
 
 
 #Region " Property definitions "

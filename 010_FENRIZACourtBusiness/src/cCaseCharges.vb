@@ -4,8 +4,8 @@ Imports FENRIZA.SharedRemoting
 Imports FENRIZA.Court
 Imports System.Collections.ObjectModel
 Public Class cCaseCharges
-    Inherits FENRIZA.Court.cBaseCaseCharges
-    Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+    Inherits cBaseCaseCharges
+    Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
         MyBase.New(pDB, pGlobal)
     End Sub
 

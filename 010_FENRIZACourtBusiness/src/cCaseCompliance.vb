@@ -59,7 +59,7 @@ Public Class cCaseCompliance
     ''' Returns Nothing when ComplianceAction is empty or has no match in the "ComplianceAction"
     ''' lookup group.
     ''' </summary>
-    Public ReadOnly Property ComplianceActionLookup() As BusinessInterface.cLookup
+    Public ReadOnly Property ComplianceActionLookup() As cLookup
         Get
             Dim lu As cLookup = Nothing
             If Not String.IsNullOrEmpty(ComplianceAction) Then

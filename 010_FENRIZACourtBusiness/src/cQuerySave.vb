@@ -12,7 +12,7 @@ Imports CourtDataLayer
 <System.ComponentModel.Description("Stores Entered Values for  Queries (Primarily Form Reports) per base item - Individual Row Class for the tblQuerySave Table")> _
 Public Class cQuerySave
     Inherits cBaseQuerySave
-    Implements FENRIZA.eRecord.ISignatureObject
+    Implements ISignatureObject
 
     ''' <summary>
     ''' Holds the stored signature stream between PrePrint and PostPrint. It is only filled while an
@@ -178,7 +178,7 @@ Public Class cQuerySave
     ''' </summary>
     ''' <value></value>
     ''' <remarks></remarks>
-    Public Property ExpectedSignature() As String Implements eRecord.ISignatureObject.ExpectedSignature
+    Public Property ExpectedSignature() As String Implements ISignatureObject.ExpectedSignature
         Get
             ' Table names are compared ignoring case.
             If String.Compare(Me.SourceTableName, "tblCaseParty", True) = 0 Then
@@ -242,7 +242,7 @@ Public Class cQuerySave
     ''' <summary>
     ''' A Nothing image writes nothing, so any stored signature is left in place.
     ''' </summary>
-    Public Sub ImportSignature(ByVal pDrawingImage As Drawing.Image) Implements eRecord.ISignatureObject.ImportSignature
+    Public Sub ImportSignature(ByVal pDrawingImage As Drawing.Image) Implements ISignatureObject.ImportSignature
         'see bug 2326
         'convert Image to bitmap (because when you save a printing image as JPeg)
         'then draw it on the query form, you get a ton of imaging artifacts.
@@ -269,7 +269,7 @@ Public Class cQuerySave
     ''' Always reads from the start of the stream, so the stream must be seekable. Disposing the
     ''' BinaryReader also closes pStream, so callers cannot reuse the stream after this call.
     ''' </summary>
-    Public Sub ImportSignature(ByVal pStream As IO.Stream) Implements eRecord.ISignatureObject.ImportSignature
+    Public Sub ImportSignature(ByVal pStream As IO.Stream) Implements ISignatureObject.ImportSignature
         Try
 
             If pStream Is Nothing Then Exit Sub 'pStream is nothing usually because there is no signature in the queries and hence querysavevalue
@@ -302,7 +302,7 @@ Public Class cQuerySave
     ''' When empty, this defaults to the field's question on each read until a value is set. It need
     ''' not be saved with the row.
     ''' </summary>
-    Public Property SignatureDescription() As String Implements eRecord.ISignatureObject.SignatureDescription
+    Public Property SignatureDescription() As String Implements ISignatureObject.SignatureDescription
         Get
             If Me._SignatureDescription.Length = 0 Then
                 'the signature description should always be filled in when printed, 
@@ -318,7 +318,7 @@ Public Class cQuerySave
     ''' <summary>
     ''' Names the tblQuerySave column that all signature methods here read and write.
     ''' </summary>
-    Public ReadOnly Property SignatureField() As String Implements eRecord.ISignatureObject.SignatureField
+    Public ReadOnly Property SignatureField() As String Implements ISignatureObject.SignatureField
         Get
             Return "Signature"
         End Get

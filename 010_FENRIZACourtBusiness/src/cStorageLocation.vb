@@ -12,7 +12,7 @@ Public Class cStorageLocation
     Private _specialCheckoutRights As cStorageSpecialCheckoutRights = Nothing
 
 #Region "initializtion"
-    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
         MyBase.New(pDB, pGlobal)
     End Sub
     <Obsolete("DO NOT USE This CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")>

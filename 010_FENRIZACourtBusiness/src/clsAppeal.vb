@@ -6,7 +6,7 @@ Imports CalroVik
 <System.ComponentModel.Description("(tblAppeal table has no MS_Description Extended Property) - Collection of cAppeal objects for tblAppeal Table")> _
 Public Class cAppeals
 	Inherits cBaseAppeals
-	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
 		MyBase.New(pDB, pGlobal)
 	End Sub
 <Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _
@@ -22,7 +22,7 @@ Public Class cAppeal
 	Inherits cBaseAppeal
 	Private _TheRecord As cRecord = Nothing
 	Private _appealTypeLookup As cLookup = Nothing
-	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
 		MyBase.New(pDB, pGlobal)
 	End Sub
 
@@ -220,7 +220,7 @@ End Class
 <System.ComponentModel.Description("(tblAppealCase table has no MS_Description Extended Property) - Collection of cAppealCase objects for tblAppealCase Table")> _
 Public Class cAppealCases
 	Inherits cBaseAppealCases
-	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
 		MyBase.New(pDB, pGlobal)
   End Sub
 	<Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _
@@ -263,7 +263,7 @@ End Class
 <System.ComponentModel.Description("(tblAppealCase table has no MS_Description Extended Property) - Individual Row Class for the tblAppealCase Table")> _
 Public Class cAppealCase
 	Inherits cBaseAppealCase
-	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
 		MyBase.New(pDB, pGlobal)
   End Sub
   <Obsolete("DO NOT USE This CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _
@@ -277,7 +277,7 @@ End Class
 <System.ComponentModel.Description("(tblAppealParty table has no MS_Description Extended Property) - Collection of cAppealParty objects for tblAppealParty Table")> _
 Public Class cAppealPartys
 	Inherits cBaseAppealPartys
-	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
 		MyBase.New(pDB, pGlobal)
 	End Sub
 	<Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _
@@ -328,7 +328,7 @@ Public Class cAppealParty
 	Inherits cBaseAppealParty
 	Private _Party As cParty = Nothing
 
-	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.cGlobal)
+	Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
 		MyBase.New(pDB, pGlobal)
   End Sub
   <Obsolete("DO NOT USE This CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _
@@ -402,7 +402,7 @@ End Class
 <System.ComponentModel.Description("Holds information about the record entries in an appeal record. - Collection of cAppealRecordEntry objects for tblAppealRecordEntry Table")> _
 Public Class cAppealRecordEntries
 	Inherits cBaseAppealRecordEntries
-  Public Sub New(pDB As FENRIZA.SharedRemoting.FENRIZADataBase, pGlobal As FENRIZA.Court.cGlobal)
+  Public Sub New(pDB As FENRIZA.SharedRemoting.FENRIZADataBase, pGlobal As FENRIZA.Court.Business.cGlobal)
     MyBase.New(pDB, pGlobal)
   End Sub
   <Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _

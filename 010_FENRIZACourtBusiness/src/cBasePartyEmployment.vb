@@ -1,0 +1,116 @@
+Imports FENRIZA.SharedRemoting
+Imports FENRIZA.SharedRemoting.Attributes
+Imports System.ComponentModel
+Imports ElvaRo
+''' <summary>
+''' Base row class for tblPartyEmployment: one field per column that cPartyEmployment and its callers use, with a change
+''' event per field. The FENRIZATableInfo and DBColumn attributes give FENRIZABaseClassItem the table and
+''' column names it builds its SELECT, INSERT, UPDATE and DELETE statements from.
+''' </summary>
+<Serializable()> _
+<FENRIZATableInfo("tblPartyEmployment", _
+              "tblPartyEmployment", _
+              FENRIZATableInfo.eClassType.Normal, _
+              FENRIZATableInfo.eCollectionOrItem.Item, _
+              ExcludeAudit:=False, _
+              ExcludeModify:=False, _
+              SingleClassName:="cPartyEmployment", _
+              CollectionClassName:="cPartyEmployments", _
+              IsAdminClass:=False, _
+              HasGlobalPointer:=True, _
+              IsSettingsClass:=False)> _
+<DescriptionAttribute("Individual Row Class for the tblPartyEmployment Table")> _
+Public MustInherit Class cBasePartyEmployment
+    Inherits FENRIZABaseClassItem
+
+    Protected _GlobalClass As cGlobal = Nothing
+    Protected _PartyEmploymentID As Integer = 0
+
+    ''' <summary>
+    ''' Gets the cGlobal reference on this instance or the shared one.
+    ''' </summary>
+    Public ReadOnly Property GlobalClass() As cGlobal
+        Get
+            If _GlobalClass IsNot Nothing Then
+                Return _GlobalClass
+            Else
+                Return GlobalsShared
+            End If
+        End Get
+    End Property
+
+#Region " New and Initializers "
+
+    Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As cGlobal)
+        MyBase.New(pDB)
+        If pGlobal IsNot Nothing AndAlso pGlobal IsNot GlobalsShared Then
+            _GlobalClass = pGlobal
+        End If
+        If pDB IsNot DataBaseShared AndAlso pDB IsNot Nothing Then
+            _DB_ = pDB
+        End If
+        Me.Init()
+    End Sub
+
+    Public Sub New()
+        MyBase.New()
+        Me.Init()
+    End Sub
+
+#End Region
+
+#Region " Parent Collection Property "
+
+    <System.ComponentModel.Bindable(False)> _
+    <System.ComponentModel.BrowsableAttribute(False)> _
+    <DescriptionAttribute("Parent Type Collection, if Available")> _
+    Public Overridable ReadOnly Property ParentPartyEmployments() As cPartyEmployments
+        Get
+            Return CType(Me.ParentCollection, cPartyEmployments)
+        End Get
+    End Property
+
+#End Region
+
+#Region " Properties "
+
+    ''' <summary>
+    ''' Gets or sets the ID value for the underlying database record
+    ''' </summary>
+    Public Overrides Property ID() As Integer
+        Get
+            Return _PartyEmploymentID
+        End Get
+        Set(ByVal Value As Integer)
+            _PartyEmploymentID = Value
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyEmploymentID" field changes.</summary>
+    Public Event PartyEmploymentIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=True, Description:="PartyEmploymentID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyEmploymentID")> _
+    Public Overridable Property PartyEmploymentID() As Integer
+        Get
+            Return _PartyEmploymentID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyEmploymentID <> Value Then
+                Me.ValueChanged("PartyEmploymentID", _PartyEmploymentID, Value)
+                _PartyEmploymentID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyEmploymentIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+#End Region
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+        _GlobalClass = Nothing
+    End Sub
+
+End Class

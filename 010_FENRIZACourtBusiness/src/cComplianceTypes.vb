@@ -1,0 +1,18 @@
+Imports FENRIZA.SharedRemoting
+
+''' <summary>
+''' Collection of cComplianceType objects for tblComplianceType. The table class cBaseComplianceTypes holds the loaders.
+''' </summary>
+Public Class cComplianceTypes
+	Inherits cBaseComplianceTypes
+
+	Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As cGlobal)
+		MyBase.New(pDB, pGlobal)
+	End Sub
+
+	<Obsolete("DO NOT USE THIS CONSTRUCTOR DIRECTLY, doing so will cause it to fail on the web, use the parameterized one with New(_DB_,_GlobalClass) instead")> _
+	Public Sub New()
+		MyBase.New()
+	End Sub
+
+End Class
