@@ -9,6 +9,7 @@ using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Net;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Text.RegularExpressions;
 using System.Threading;
@@ -32,17 +33,28 @@ namespace PaymentGateway
 
         public int Port { get; }
 
-        /// <summary>http://127.0.0.1:port/ (with the trailing slash).</summary>
-        public string BaseUrl => "http://127.0.0.1:" + Port + "/";
+        /// <summary>True when the listener speaks HTTPS (for clients that demand transport security).</summary>
+        public bool Https { get; }
 
-        public GatewayStandIn(int port)
+        /// <summary>http(s)://127.0.0.1:port/ (with the trailing slash).</summary>
+        public string BaseUrl => (Https ? "https" : "http") + "://127.0.0.1:" + Port + "/";
+
+        /// <summary>
+        /// The stand-in's own self-signed certificate for 127.0.0.1 (StandInCert/standin.cer); no
+        /// client trusts it unless its caller says so.
+        /// </summary>
+        public static X509Certificate2 Certificate => new X509Certificate2(ReadResource("standin.cer"));
+
+        public GatewayStandIn(int port, bool https = false)
         {
             Port = port;
+            Https = https;
             _listener.Prefixes.Add(BaseUrl);
         }
 
         public GatewayStandIn Start()
         {
+            if (Https) InstallCertificate();
             _listener.Start();
             _thread = new Thread(Loop) { IsBackground = true, Name = "PaymentGatewayStandIn" };
             _thread.Start();
@@ -57,6 +69,28 @@ namespace PaymentGateway
             int port = ((IPEndPoint)l.LocalEndpoint).Port;
             l.Stop();
             return port;
+        }
+
+        /// <summary>
+        /// Mono's HttpListener takes the certificate of an HTTPS port from
+        /// ~/.config/.mono/httplistener/PORT.cer and PORT.pvk.
+        /// </summary>
+        private void InstallCertificate()
+        {
+            string dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono", "httplistener");
+            Directory.CreateDirectory(dir);
+            File.WriteAllBytes(Path.Combine(dir, Port + ".cer"), ReadResource("standin.cer"));
+            File.WriteAllBytes(Path.Combine(dir, Port + ".pvk"), ReadResource("standin.pvk"));
+        }
+
+        private static byte[] ReadResource(string name)
+        {
+            using (Stream s = typeof(GatewayStandIn).Assembly.GetManifestResourceStream("PaymentGateway.StandInCert." + name))
+            using (var ms = new MemoryStream())
+            {
+                s.CopyTo(ms);
+                return ms.ToArray();
+            }
         }
 
         private void Loop()
@@ -225,6 +259,11 @@ namespace PaymentGateway
         public void Dispose()
         {
             try { _listener.Stop(); _listener.Close(); } catch { }
+            if (Https)
+            {
+                string dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono", "httplistener");
+                try { File.Delete(Path.Combine(dir, Port + ".cer")); File.Delete(Path.Combine(dir, Port + ".pvk")); } catch { }
+            }
         }
     }
 }
