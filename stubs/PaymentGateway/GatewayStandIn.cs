@@ -162,13 +162,14 @@ namespace PaymentGateway
                     "<ChargeResponse><Approved>false</Approved><ResponseCode>DECLINED</ResponseCode>" +
                     "<AuthorizationCode></AuthorizationCode><Message>" + DeclineMessage + "</Message></ChargeResponse>");
 
+            // CitePay (stubs/CitePay).
+            if (trimmed.StartsWith("<CitePayFeeRequest"))
+                return Xml("citepay-fee", "<CitePayFee><Amount>0.00</Amount></CitePayFee>");
+            if (trimmed.StartsWith("<CitePayPaymentRequest"))
+                return Xml("citepay-payment", "<CitePayResponse><Approved>false</Approved><AuthorizationCode></AuthorizationCode><Message>" + DeclineMessage + "</Message></CitePayResponse>");
+
             string p = path.TrimEnd('/').ToLowerInvariant();
 
-            // CitePay.
-            if (p.EndsWith("/citepay/fee"))
-                return Xml("citepay-fee", "<CitePayFee><Amount>0.00</Amount></CitePayFee>");
-            if (p.EndsWith("/citepay/payment"))
-                return Xml("citepay-payment", "<CitePayResponse><Approved>false</Approved><AuthorizationCode></AuthorizationCode><Message>" + DeclineMessage + "</Message></CitePayResponse>");
 
             // DalnoLia REST API: envelope { Item, Success, FailureInformation }.
             if (p.EndsWith("/payment/step3/servicefee"))
