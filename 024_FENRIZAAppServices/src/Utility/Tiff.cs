@@ -487,6 +487,8 @@ namespace FENRIZA.AppServices.Utility
             try
             {
                 Bitmap bm1Bit = new Bitmap(p24BitBitmap.Width, p24BitBitmap.Height, PixelFormat.Format1bppIndexed);
+                // The page keeps its resolution, as in Convert32bppTo1bpp (libgdiplus loads bilevel TIFF pages as 24bpp).
+                bm1Bit.SetResolution(p24BitBitmap.HorizontalResolution, p24BitBitmap.VerticalResolution);
                 BitmapData destData = bm1Bit.LockBits(new Rectangle(0, 0, bm1Bit.Width, bm1Bit.Height), ImageLockMode.ReadWrite, PixelFormat.Format1bppIndexed);
                 BitmapData srcData = p24BitBitmap.LockBits(new Rectangle(0, 0, bm1Bit.Width, bm1Bit.Height), ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb);
                 byte* destPtr = GetBytePtrFromBitmap(destData);
