@@ -4,8 +4,6 @@
 ''' Stores the charge (statute) information and sentencing for the charge for a case. - Individual Row Class for the tblCaseCharge Table
 ''' </summary>
 ''' <remarks>Stores the charge (statute) information and sentencing for the charge for a case.</remarks>
-<Serializable> <SharedRemoting.Attributes.FENRIZATableInfo("tblCaseCharge", "Stores the charge (statute) information and sentencing for the charge for a case.", SharedRemoting.Attributes.FENRIZATableInfo.eClassType.DataTableFullFeat, SharedRemoting.Attributes.FENRIZATableInfo.eCollectionOrItem.ItemClass, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCaseCharge", CollectionClassName:="cCaseCharges", IsAdminClass:=False, HasGlobalPointer:=True, IsSettingsClass:=False)> _
-<ComponentModel.Category("Foreign Parents")> <ComponentModel.Description("Stores the charge (statute) information and sentencing for the charge for a case. - Individual Row Class for the tblCaseCharge Table")> _
 Partial Public MustInherit Class cBaseCaseCharge
 
     Inherits SharedRemoting.FENRIZABaseClassItem

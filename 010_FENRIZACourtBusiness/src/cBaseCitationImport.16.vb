@@ -10,7 +10,6 @@ Partial Public MustInherit Class cBaseCitationImport
   ''' Raised only after the trimmed value is stored, and skipped while _bSuppressDirty is set;
   ''' ValueChanged still runs in that case.
   ''' </summary>
-  Public Shadows Event Trooper2IDChanged As EventHandler
   ''' <summary>
   ''' The setter checks the 50-character limit before trimming, so surrounding spaces count toward
   ''' it. ValueChanged gets the untrimmed value, while the field keeps the trimmed one.
@@ -44,7 +43,6 @@ Partial Public MustInherit Class cBaseCitationImport
   End Property
 
 
-  Public Shadows Event Trooper2UnitChanged As EventHandler
   ''' <summary>
   ''' Same rules as Trooper2ID: the 50-character limit applies before trimming, ValueChanged sees
   ''' the untrimmed value, and the stored value is trimmed.
@@ -77,7 +75,6 @@ Partial Public MustInherit Class cBaseCitationImport
     End Set
   End Property
 
-  Public Shadows Event WorkersPresentChanged As EventHandler
   ''' <summary>
   ''' The column default ((0)) means false. Unlike the string properties, the setter does no length
   ''' check.
@@ -108,7 +105,6 @@ Partial Public MustInherit Class cBaseCitationImport
   End Property
 
 
-  Public Shadows Event AdditionalDefendantsChanged As EventHandler
   ''' <summary>
   ''' The 1500-character limit is checked before trimming, so a padded value throws even if it would
   ''' fit once trimmed.
@@ -142,7 +138,6 @@ Partial Public MustInherit Class cBaseCitationImport
   End Property
 
 
-  Public Shadows Event DueDateChanged As EventHandler
   ''' <summary>
   ''' Until assigned, the field holds the default Date value. Assigning an equal date changes
   ''' nothing and raises no event.

@@ -246,20 +246,6 @@ Partial Public MustInherit Class cBaseCitationImport
 
 
 #Region " Public Event Declarations "
-    Public Event OfficerDeliveryVerificationChanged As EventHandler
-    Public Event CitationTifImageFilePathChanged As EventHandler
-    Public Event MultipleChargesChanged As EventHandler
-    Public Event ArrestingCaseNumberChanged As EventHandler
-    Public Event ConstructionZoneChanged As EventHandler
-    Public Event SchoolZoneChanged As EventHandler
-    Public Event CitationOtherImageFilePathChanged As EventHandler
-    Public Event VehicleModelChanged As EventHandler
-    Public Event ComplaintNumberChanged As EventHandler
-    Public Event Trooper2RankChanged As EventHandler
-    Public Event Officer2FirstNameChanged As EventHandler
-    Public Event Officer2MiddleNameChanged As EventHandler
-    Public Event Officer2LastNameChanged As EventHandler
-    Public Event Officer2BadgeNumberChanged As EventHandler
 #End Region
 
 

@@ -473,13 +473,9 @@ Partial Public Class cCase
     ' pushed to the dataGrid on the court action tab on background completition
     Public _judgeIDFromLoad As Integer = 0
 
-    Public MemoryCaseCitationNumber As String = String.Empty
 
     Public _icpselected As Boolean = False
     Public _recusalText As String = String.Empty
-    Public MemoryCourtType As cCourtType = Nothing
-    Public MemoryFirstPlaintiffName As String = String.Empty
-    Public MemoryFirstDefendantName As String = String.Empty
 
     Public _courtAndCaseTypeFeesSet As Boolean = False
 
@@ -506,29 +502,15 @@ Partial Public Class cCase
 
     Private _aliasNames As String = String.Empty
 
-    Public EmailRecipients As String = String.Empty
-    Public EmailSubject As String = String.Empty
-    Public EmailAttachmentCount As String = String.Empty
-    Public EmailDocketDescriptions As String = String.Empty
 
 #End Region
 
 #Region "Consolidation"
-    Public ICPEventID As Integer = 0
-    Public ConsolidationCasePartyIDS As New List(Of Integer)
-    Public ConsolidationCaseDocketIDs As New List(Of Integer)
-    Public ConsolidationCaseChargeIDs As New List(Of Integer)
-    Public ConsolidationCaseBondIDs As New List(Of Integer)
-    Public ConsolidationCaseProcessActionIDs As New List(Of Integer)
 
-    Public ConsolidationCaseCasePartyTypeMapping As New SortedList(Of Integer, String)
 
-    Public ConsolidationDocketDateToUse As cCase.ConsolidationDocketdate = cCase.ConsolidationDocketdate.Original
-    Public Consolidating As Boolean = False
 #End Region
 
 #Region "Codefendant"
-    Public CodefendantBaseCaseID As Integer = 0
 
 #End Region
 

@@ -163,11 +163,8 @@ Partial Public Class cCase
 
 #End Region
 
-    Public Property ReopeningCase() As Boolean
 
-    Public Property SettingClosedCaseBackToOpen() As Boolean
 
-    Public Property SilentSchoolElect As Boolean
 
     Private _Appeals As cAppeals
 

@@ -153,7 +153,6 @@ Partial Public Class cCaseCharge
     Public Event BDISchoolSelectedChanged As EventHandler
     Public Event VictimImpactPanelSelectedChanged As EventHandler
     Public Event RequiredByChanged As EventHandler
-    Private Property PreviousInitialStatuteID As Integer
     Private _temporary As Boolean = False
 
     Private _recalculating As Boolean = False

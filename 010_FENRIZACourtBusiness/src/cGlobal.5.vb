@@ -68,13 +68,6 @@ Partial Public Class cGlobal
 
 #Region " Other Global Collections "
 
-    Public ReadOnly Property PartyTypes As cLookups
-        Get
-            ' Party types do not have a separate list. They are the Lookups entries for
-            ' kLT.PartyType, so any change to that lookup changes this property too.
-            Return Lookups(kLT.PartyType)
-        End Get
-    End Property
 
 #End Region
 

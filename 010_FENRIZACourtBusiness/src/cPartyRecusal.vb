@@ -1,12 +1,6 @@
 Partial Public Class cPartyRecusal
   Inherits cBasePartyRecusal
 
-  Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
-    MyBase.New(pDB, pGlobal)
-  End Sub
-
-  Public Sub New()
-  End Sub
 
   ''' <summary>
   ''' Display name built from the name parts. For Smith, John and Paul with pMiddleInitialOnly True,
