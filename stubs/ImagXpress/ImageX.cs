@@ -16,7 +16,10 @@ namespace Accusoft.ImagXpressSdk
 
     public enum Compression
     {
-        G4
+        /// <summary>CCITT group 4, 1 bit per pixel.</summary>
+        G4,
+        /// <summary>Keep the pixels as they are (written as a TIFF by System.Drawing, colour and grey kept).</summary>
+        Same
     }
 
     /// <summary>TIFF settings of a save.</summary>
@@ -90,6 +93,14 @@ namespace Accusoft.ImagXpressSdk
         {
             if (_bitmap == null) throw new ObjectDisposedException(nameof(ImageX));
             if (options == null) throw new ArgumentNullException(nameof(options));
+            if (options.Tiff.Compression == Compression.Same)
+            {
+                using (var ms = new MemoryStream())
+                {
+                    _bitmap.Save(ms, ImageFormat.Tiff);
+                    return ms.ToArray();
+                }
+            }
             int stride;
             byte[] bits = ToOneBit(_bitmap, out stride);
             return LibTiff.WriteG4(bits, stride, _bitmap.Width, _bitmap.Height, _bitmap.HorizontalResolution, _bitmap.VerticalResolution);

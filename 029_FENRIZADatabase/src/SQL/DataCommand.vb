@@ -405,7 +405,7 @@ Namespace SQL
                 While (Reader.Read())
 
                     'Create object
-                    Dim o As Object = Activator.CreateInstance(type, New Object(0) {})
+                    Dim o As Object = Activator.CreateInstance(type, New Object() {})
 
                     'Load fields
                     Dim i As Integer = 0

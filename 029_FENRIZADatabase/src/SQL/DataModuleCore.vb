@@ -91,7 +91,7 @@ Namespace SQL
 
             ' Passes no transaction, whereas NewSqlCommand passes the DataConnection's current
             ' one.
-            Return (New Global.FENRIZA.Database.DataCommand(procedureName, Me.m_connection.Connection, Enums.DatabaseType.SqlServer))
+            Return ApplyTimeout(New Global.FENRIZA.Database.DataCommand(procedureName, Me.m_connection.Connection, Enums.DatabaseType.SqlServer))
         End Function
 
         ''' <summary>
@@ -101,7 +101,7 @@ Namespace SQL
         Protected Function NewSqlCommand(sql As String) As Global.FENRIZA.Database.DataCommand Implements IDataModuleCore.NewSqlCommand
 
             ' Uses the transaction the DataConnection holds at the moment of this call.
-            Return (New Global.FENRIZA.Database.DataCommand(sql, Me.m_connection.Connection, Me.m_connection.Transaction, System.Data.CommandType.Text, Enums.DatabaseType.SqlServer))
+            Return ApplyTimeout(New Global.FENRIZA.Database.DataCommand(sql, Me.m_connection.Connection, Me.m_connection.Transaction, System.Data.CommandType.Text, Enums.DatabaseType.SqlServer))
         End Function
 
 #End Region
