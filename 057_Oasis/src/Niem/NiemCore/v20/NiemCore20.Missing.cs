@@ -17,7 +17,7 @@ namespace Niem.NiemCore.v20 {
         
         private System.Collections.Generic.List<StatusType> activityStatusField;
         
-        private System.Collections.Generic.List<DateType> activityDateField;
+        private System.Collections.Generic.List<object> activityDateRepresentationsField;
         
         public ActivityType() {
         }
@@ -74,15 +74,43 @@ namespace Niem.NiemCore.v20 {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ActivityDate", IsNullable=true, Order=4)]
-        public System.Collections.Generic.List<DateType> ActivityDate {
+        [System.Xml.Serialization.XmlElementAttribute("ActivityDate", typeof(DateType), Order=4)]
+        [System.Xml.Serialization.XmlElementAttribute("ActivityDateRange", typeof(DateRangeType), Order=4)]
+        public System.Collections.Generic.List<object> ActivityDateRepresentations {
             get {
-                return this.activityDateField;
+                return this.activityDateRepresentationsField;
             }
             set {
-                if ((object.ReferenceEquals(this.activityDateField, value) != true)) {
-                    this.activityDateField = value;
-                    this.RaisePropertyChanged("ActivityDate");
+                if ((object.ReferenceEquals(this.activityDateRepresentationsField, value) != true)) {
+                    this.activityDateRepresentationsField = value;
+                    this.RaisePropertyChanged("ActivityDateRepresentations");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/niem-core/2.0", TypeName="IncidentType")]
+    [System.Xml.Serialization.XmlRootAttribute("Incident", Namespace="http://niem.gov/niem/niem-core/2.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Niem.Domains.Jxdm.v40.ViolationType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Niem.Domains.Jxdm.v40.DrivingIncidentType))]
+    public class IncidentType : ActivityType {
+        
+        private System.Collections.Generic.List<LocationType> incidentLocationField;
+        
+        public IncidentType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("IncidentLocation", IsNullable=true, Order=0)]
+        public System.Collections.Generic.List<LocationType> IncidentLocation {
+            get {
+                return this.incidentLocationField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.incidentLocationField, value) != true)) {
+                    this.incidentLocationField = value;
+                    this.RaisePropertyChanged("IncidentLocation");
                 }
             }
         }

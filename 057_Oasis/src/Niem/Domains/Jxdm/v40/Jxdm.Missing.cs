@@ -50,9 +50,9 @@ namespace Niem.Domains.Jxdm.v40 {
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(CaseOfficialType))]
     public class JudicialOfficialType : ComplexObjectType {
         
-        private ReferenceType roleOfPersonReferenceField;
+        private System.Collections.Generic.List<ReferenceType> roleOfPersonReferenceField;
         
-        private System.Collections.Generic.List<IdentificationType> judicialOfficialBarIdentificationField;
+        private System.Collections.Generic.List<JudicialOfficialBarMembershipType> judicialOfficialBarMembershipField;
         
         private System.Collections.Generic.List<TextType> judicialOfficialCategoryTextField;
         
@@ -60,7 +60,7 @@ namespace Niem.Domains.Jxdm.v40 {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("RoleOfPersonReference", Namespace="http://niem.gov/niem/niem-core/2.0", Order=0)]
-        public ReferenceType RoleOfPersonReference {
+        public System.Collections.Generic.List<ReferenceType> RoleOfPersonReference {
             get {
                 return this.roleOfPersonReferenceField;
             }
@@ -72,15 +72,15 @@ namespace Niem.Domains.Jxdm.v40 {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("JudicialOfficialBarIdentification", IsNullable=true, Order=1)]
-        public System.Collections.Generic.List<IdentificationType> JudicialOfficialBarIdentification {
+        [System.Xml.Serialization.XmlElementAttribute("JudicialOfficialBarMembership", IsNullable=true, Order=1)]
+        public System.Collections.Generic.List<JudicialOfficialBarMembershipType> JudicialOfficialBarMembership {
             get {
-                return this.judicialOfficialBarIdentificationField;
+                return this.judicialOfficialBarMembershipField;
             }
             set {
-                if ((object.ReferenceEquals(this.judicialOfficialBarIdentificationField, value) != true)) {
-                    this.judicialOfficialBarIdentificationField = value;
-                    this.RaisePropertyChanged("JudicialOfficialBarIdentification");
+                if ((object.ReferenceEquals(this.judicialOfficialBarMembershipField, value) != true)) {
+                    this.judicialOfficialBarMembershipField = value;
+                    this.RaisePropertyChanged("JudicialOfficialBarMembership");
                 }
             }
         }
@@ -101,16 +101,71 @@ namespace Niem.Domains.Jxdm.v40 {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="JudicialOfficialBarMembershipType")]
+    [System.Xml.Serialization.XmlRootAttribute("JudicialOfficialBarMembership", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    public class JudicialOfficialBarMembershipType : ComplexObjectType {
+        
+        private System.Collections.Generic.List<IdentificationType> judicialOfficialBarIdentificationField;
+        
+        private System.Collections.Generic.List<TextType> judicialOfficialBarStatusTextField;
+        
+        public JudicialOfficialBarMembershipType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("JudicialOfficialBarIdentification", IsNullable=true, Order=0)]
+        public System.Collections.Generic.List<IdentificationType> JudicialOfficialBarIdentification {
+            get {
+                return this.judicialOfficialBarIdentificationField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.judicialOfficialBarIdentificationField, value) != true)) {
+                    this.judicialOfficialBarIdentificationField = value;
+                    this.RaisePropertyChanged("JudicialOfficialBarIdentification");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("JudicialOfficialBarStatusText", IsNullable=true, Order=1)]
+        public System.Collections.Generic.List<TextType> JudicialOfficialBarStatusText {
+            get {
+                return this.judicialOfficialBarStatusTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.judicialOfficialBarStatusTextField, value) != true)) {
+                    this.judicialOfficialBarStatusTextField = value;
+                    this.RaisePropertyChanged("JudicialOfficialBarStatusText");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="CaseOfficialType")]
     [System.Xml.Serialization.XmlRootAttribute("CaseOfficial", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
     public class CaseOfficialType : JudicialOfficialType {
+        
+        private System.Collections.Generic.List<TextType> caseOfficialRoleTextField;
         
         private System.Collections.Generic.List<IdentificationType> caseOfficialCaseIdentificationField;
         
         public CaseOfficialType() {
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseOfficialCaseIdentification", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CaseOfficialRoleText", IsNullable=true, Order=0)]
+        public System.Collections.Generic.List<TextType> CaseOfficialRoleText {
+            get {
+                return this.caseOfficialRoleTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.caseOfficialRoleTextField, value) != true)) {
+                    this.caseOfficialRoleTextField = value;
+                    this.RaisePropertyChanged("CaseOfficialRoleText");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CaseOfficialCaseIdentification", IsNullable=true, Order=1)]
         public System.Collections.Generic.List<IdentificationType> CaseOfficialCaseIdentification {
             get {
                 return this.caseOfficialCaseIdentificationField;
@@ -132,11 +187,15 @@ namespace Niem.Domains.Jxdm.v40 {
         
         private System.Collections.Generic.List<IdentificationType> chargeIdentificationField;
         
+        private System.Collections.Generic.List<IdentificationType> chargeSequenceIDField;
+        
         private System.Collections.Generic.List<TextType> chargeDescriptionTextField;
         
         private System.Collections.Generic.List<SeverityLevelType> chargeSeverityLevelField;
         
         private System.Collections.Generic.List<StatuteType> chargeStatuteField;
+        
+        private OffenseType chargeOffenseField;
         
         public ChargeType() {
         }
@@ -154,7 +213,20 @@ namespace Niem.Domains.Jxdm.v40 {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ChargeDescriptionText", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("ChargeSequenceID", IsNullable=true, Order=1)]
+        public System.Collections.Generic.List<IdentificationType> ChargeSequenceID {
+            get {
+                return this.chargeSequenceIDField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.chargeSequenceIDField, value) != true)) {
+                    this.chargeSequenceIDField = value;
+                    this.RaisePropertyChanged("ChargeSequenceID");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("ChargeDescriptionText", IsNullable=true, Order=2)]
         public System.Collections.Generic.List<TextType> ChargeDescriptionText {
             get {
                 return this.chargeDescriptionTextField;
@@ -167,7 +239,7 @@ namespace Niem.Domains.Jxdm.v40 {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ChargeSeverityLevel", IsNullable=true, Order=2)]
+        [System.Xml.Serialization.XmlElementAttribute("ChargeSeverityLevel", IsNullable=true, Order=3)]
         public System.Collections.Generic.List<SeverityLevelType> ChargeSeverityLevel {
             get {
                 return this.chargeSeverityLevelField;
@@ -180,7 +252,7 @@ namespace Niem.Domains.Jxdm.v40 {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ChargeStatute", IsNullable=true, Order=3)]
+        [System.Xml.Serialization.XmlElementAttribute("ChargeStatute", IsNullable=true, Order=4)]
         public System.Collections.Generic.List<StatuteType> ChargeStatute {
             get {
                 return this.chargeStatuteField;
@@ -191,6 +263,29 @@ namespace Niem.Domains.Jxdm.v40 {
                     this.RaisePropertyChanged("ChargeStatute");
                 }
             }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("ChargeOffense", Order=5)]
+        public OffenseType ChargeOffense {
+            get {
+                return this.chargeOffenseField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.chargeOffenseField, value) != true)) {
+                    this.chargeOffenseField = value;
+                    this.RaisePropertyChanged("ChargeOffense");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="OffenseType")]
+    [System.Xml.Serialization.XmlRootAttribute("Offense", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    public class OffenseType : ActivityType {
+        
+        public OffenseType() {
         }
     }
     
@@ -204,6 +299,8 @@ namespace Niem.Domains.Jxdm.v40 {
         private System.Collections.Generic.List<CourtType> courtOrderIssuingCourtField;
         
         private System.Collections.Generic.List<DateType> courtOrderIssuingDateField;
+        
+        private System.Collections.Generic.List<StatusType> courtOrderStatusField;
         
         public CourtOrderType() {
         }
@@ -230,6 +327,19 @@ namespace Niem.Domains.Jxdm.v40 {
                 if ((object.ReferenceEquals(this.courtOrderIssuingDateField, value) != true)) {
                     this.courtOrderIssuingDateField = value;
                     this.RaisePropertyChanged("CourtOrderIssuingDate");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CourtOrderStatus", IsNullable=true, Order=2)]
+        public System.Collections.Generic.List<StatusType> CourtOrderStatus {
+            get {
+                return this.courtOrderStatusField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.courtOrderStatusField, value) != true)) {
+                    this.courtOrderStatusField = value;
+                    this.RaisePropertyChanged("CourtOrderStatus");
                 }
             }
         }
@@ -272,6 +382,147 @@ namespace Niem.Domains.Jxdm.v40 {
                     this.RaisePropertyChanged("AppellateCaseOriginalCourt");
                 }
             }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="ViolationType")]
+    [System.Xml.Serialization.XmlRootAttribute("Violation", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    public class ViolationType : Niem.NiemCore.v20.IncidentType {
+        
+        public ViolationType() {
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="DrivingIncidentType")]
+    [System.Xml.Serialization.XmlRootAttribute("DrivingIncident", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Oasis.PelsaVex.CourtFiling.v40.Citation.DrivingIncidentType))]
+    public class DrivingIncidentType : Niem.NiemCore.v20.IncidentType {
+        
+        private System.Collections.Generic.List<SpeedMeasureType> drivingIncidentLegalSpeedRateField;
+        
+        private System.Collections.Generic.List<SpeedMeasureType> drivingIncidentRecordedSpeedRateField;
+        
+        public DrivingIncidentType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("DrivingIncidentLegalSpeedRate", IsNullable=true, Order=0)]
+        public System.Collections.Generic.List<SpeedMeasureType> DrivingIncidentLegalSpeedRate {
+            get {
+                return this.drivingIncidentLegalSpeedRateField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.drivingIncidentLegalSpeedRateField, value) != true)) {
+                    this.drivingIncidentLegalSpeedRateField = value;
+                    this.RaisePropertyChanged("DrivingIncidentLegalSpeedRate");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("DrivingIncidentRecordedSpeedRate", IsNullable=true, Order=1)]
+        public System.Collections.Generic.List<SpeedMeasureType> DrivingIncidentRecordedSpeedRate {
+            get {
+                return this.drivingIncidentRecordedSpeedRateField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.drivingIncidentRecordedSpeedRateField, value) != true)) {
+                    this.drivingIncidentRecordedSpeedRateField = value;
+                    this.RaisePropertyChanged("DrivingIncidentRecordedSpeedRate");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="CitationType")]
+    [System.Xml.Serialization.XmlRootAttribute("Citation", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    public class CitationType : ActivityType {
+        
+        private System.Collections.Generic.List<ViolationType> citationViolationField;
+        
+        public CitationType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CitationViolation", IsNullable=true, Order=0)]
+        public System.Collections.Generic.List<ViolationType> CitationViolation {
+            get {
+                return this.citationViolationField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.citationViolationField, value) != true)) {
+                    this.citationViolationField = value;
+                    this.RaisePropertyChanged("CitationViolation");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="ArrestType")]
+    [System.Xml.Serialization.XmlRootAttribute("Arrest", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    public class ArrestType : ActivityType {
+        
+        private System.Collections.Generic.List<OrganizationType> arrestAgencyField;
+        
+        private System.Collections.Generic.List<BookingType> bookingField;
+        
+        private System.Collections.Generic.List<WarrantType> arrestWarrantField;
+        
+        public ArrestType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("ArrestAgency", IsNullable=true, Order=0)]
+        public System.Collections.Generic.List<OrganizationType> ArrestAgency {
+            get {
+                return this.arrestAgencyField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.arrestAgencyField, value) != true)) {
+                    this.arrestAgencyField = value;
+                    this.RaisePropertyChanged("ArrestAgency");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("Booking", IsNullable=true, Order=1)]
+        public System.Collections.Generic.List<BookingType> Booking {
+            get {
+                return this.bookingField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.bookingField, value) != true)) {
+                    this.bookingField = value;
+                    this.RaisePropertyChanged("Booking");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("ArrestWarrant", IsNullable=true, Order=2)]
+        public System.Collections.Generic.List<WarrantType> ArrestWarrant {
+            get {
+                return this.arrestWarrantField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.arrestWarrantField, value) != true)) {
+                    this.arrestWarrantField = value;
+                    this.RaisePropertyChanged("ArrestWarrant");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="BookingType")]
+    [System.Xml.Serialization.XmlRootAttribute("Booking", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
+    public class BookingType : ActivityType {
+        
+        public BookingType() {
         }
     }
 }

@@ -11,6 +11,12 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Criminal {
         
         private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
+        private Niem.Domains.Jxdm.v40.ArrestType caseArrestField;
+        
+        private System.Collections.Generic.List<ChargeType> caseChargeField;
+        
+        private Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseAugmentationType citationCaseAugmentationField;
+        
         public CriminalCaseType() {
         }
         
@@ -38,6 +44,55 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Criminal {
                     this.RaisePropertyChanged("EcfCaseAugmentation");
                 }
             }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CaseArrest", Order=2)]
+        public Niem.Domains.Jxdm.v40.ArrestType CaseArrest {
+            get {
+                return this.caseArrestField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.caseArrestField, value) != true)) {
+                    this.caseArrestField = value;
+                    this.RaisePropertyChanged("CaseArrest");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CaseCharge", Order=3)]
+        public System.Collections.Generic.List<ChargeType> CaseCharge {
+            get {
+                return this.caseChargeField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.caseChargeField, value) != true)) {
+                    this.caseChargeField = value;
+                    this.RaisePropertyChanged("CaseCharge");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CitationCaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", Order=4)]
+        public Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseAugmentationType CitationCaseAugmentation {
+            get {
+                return this.citationCaseAugmentationField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.citationCaseAugmentationField, value) != true)) {
+                    this.citationCaseAugmentationField = value;
+                    this.RaisePropertyChanged("CitationCaseAugmentation");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", TypeName="ChargeType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseCharge", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=false)]
+    public class ChargeType : Niem.Domains.Jxdm.v40.ChargeType {
+        
+        public ChargeType() {
         }
     }
 }
@@ -168,6 +223,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
         
         private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
+        private CitationCaseAugmentationType citationCaseAugmentationField;
+        
         public CitationCaseType() {
         }
         
@@ -196,9 +253,143 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
                 }
             }
         }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CitationCaseAugmentation", Order=2)]
+        public CitationCaseAugmentationType CitationCaseAugmentation {
+            get {
+                return this.citationCaseAugmentationField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.citationCaseAugmentationField, value) != true)) {
+                    this.citationCaseAugmentationField = value;
+                    this.RaisePropertyChanged("CitationCaseAugmentation");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", TypeName="CitationCaseAugmentationType")]
+    [System.Xml.Serialization.XmlRootAttribute("CitationCaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
+    public class CitationCaseAugmentationType : Niem.Structures.v20.AugmentationType {
+        
+        private Niem.Domains.Jxdm.v40.CitationType citationField;
+        
+        private SubjectType citationSubjectField;
+        
+        private Niem.NiemCore.v20.IncidentType incidentField;
+        
+        public CitationCaseAugmentationType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("Citation", Namespace="http://niem.gov/niem/domains/jxdm/4.0", Order=0)]
+        public Niem.Domains.Jxdm.v40.CitationType Citation {
+            get {
+                return this.citationField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.citationField, value) != true)) {
+                    this.citationField = value;
+                    this.RaisePropertyChanged("Citation");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("CitationSubject", Order=1)]
+        public SubjectType CitationSubject {
+            get {
+                return this.citationSubjectField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.citationSubjectField, value) != true)) {
+                    this.citationSubjectField = value;
+                    this.RaisePropertyChanged("CitationSubject");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("Incident", typeof(Niem.NiemCore.v20.IncidentType), Namespace="http://niem.gov/niem/niem-core/2.0", Order=2)]
+        [System.Xml.Serialization.XmlElementAttribute("DrivingIncident", typeof(DrivingIncidentType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", Order=2)]
+        public Niem.NiemCore.v20.IncidentType Incident {
+            get {
+                return this.incidentField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.incidentField, value) != true)) {
+                    this.incidentField = value;
+                    this.RaisePropertyChanged("Incident");
+                }
+            }
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", TypeName="DrivingIncidentType")]
+    [System.Xml.Serialization.XmlRootAttribute("DrivingIncident", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
+    public class DrivingIncidentType : Niem.Domains.Jxdm.v40.DrivingIncidentType {
+        
+        public DrivingIncidentType() {
+        }
     }
 }
 namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="AliasType")]
+    [System.Xml.Serialization.XmlRootAttribute("Alias", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    public class AliasType : Niem.Structures.v20.ComplexObjectType {
+        
+        private Niem.NiemCore.v20.TextType aliasAlternateNameField;
+        
+        private System.Collections.Generic.List<Niem.NiemCore.v20.TextType> aliasAlternateNameTypeCodeField;
+        
+        private System.Collections.Generic.List<Niem.Structures.v20.ReferenceType> entityReferenceField;
+        
+        public AliasType() {
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("AliasAlternateName", Order=0)]
+        public Niem.NiemCore.v20.TextType AliasAlternateName {
+            get {
+                return this.aliasAlternateNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.aliasAlternateNameField, value) != true)) {
+                    this.aliasAlternateNameField = value;
+                    this.RaisePropertyChanged("AliasAlternateName");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("AliasAlternateNameTypeCode", Order=1)]
+        public System.Collections.Generic.List<Niem.NiemCore.v20.TextType> AliasAlternateNameTypeCode {
+            get {
+                return this.aliasAlternateNameTypeCodeField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.aliasAlternateNameTypeCodeField, value) != true)) {
+                    this.aliasAlternateNameTypeCodeField = value;
+                    this.RaisePropertyChanged("AliasAlternateNameTypeCode");
+                }
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("EntityReference", Namespace="http://niem.gov/niem/niem-core/2.0", Order=2)]
+        public System.Collections.Generic.List<Niem.Structures.v20.ReferenceType> EntityReference {
+            get {
+                return this.entityReferenceField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.entityReferenceField, value) != true)) {
+                    this.entityReferenceField = value;
+                    this.RaisePropertyChanged("EntityReference");
+                }
+            }
+        }
+    }
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]

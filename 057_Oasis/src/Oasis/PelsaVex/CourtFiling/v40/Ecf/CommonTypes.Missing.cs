@@ -19,6 +19,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         
         private System.Collections.Generic.List<EntityType> caseOtherEntityAttorneyField;
         
+        private System.Collections.Generic.List<AliasType> aliasField;
+        
         public CaseAugmentationType() {
         }
         
@@ -86,6 +88,19 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
                 }
             }
         }
+        
+        [System.Xml.Serialization.XmlElementAttribute("Alias", Order=5)]
+        public System.Collections.Generic.List<AliasType> Alias {
+            get {
+                return this.aliasField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.aliasField, value) != true)) {
+                    this.aliasField = value;
+                    this.RaisePropertyChanged("Alias");
+                }
+            }
+        }
     }
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
@@ -135,6 +150,13 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
                     this.RaisePropertyChanged("PersonAugmentation");
                 }
             }
+        }
+        
+        /// <summary>
+        /// A person from plain fields (see the NIEM person's constructor of the same shape).
+        /// </summary>
+        public PersonType(string id, string prefix, string givenName, string middleName, string surName, string suffix, string eportalUserId)
+            : base(id, prefix, givenName, middleName, surName, suffix, eportalUserId) {
         }
     }
     
@@ -273,6 +295,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
     }
 }
+
 namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     /// <summary>

@@ -122,18 +122,61 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         
         /// <summary>
         /// The initiating parties (plaintiffs, petitioners) of the case; an empty list when it names none.
+        /// With resolveReferences, a party given as a reference (s:ref) is replaced by the case
+        /// participant it points at (see ResolveParties).
         /// </summary>
-        public static List<EntityType> GetCaseInitiatingParties(object filingCase) {
+        public static List<EntityType> GetCaseInitiatingParties(object filingCase, bool resolveReferences, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
             Niem.Domains.Jxdm.v40.CaseAugmentationType augmentation = GetCaseAugmentation(filingCase);
-            return (augmentation == null || augmentation.CaseInitiatingParty == null) ? new List<EntityType>() : augmentation.CaseInitiatingParty;
+            List<EntityType> parties = (augmentation == null) ? null : augmentation.CaseInitiatingParty;
+            return ResolveParties(parties, resolveReferences, filingCase, coreFilingMessage);
         }
         
         /// <summary>
         /// The respondent parties (defendants) of the case; an empty list when it names none.
+        /// With resolveReferences, a party given as a reference (s:ref) is replaced by the case
+        /// participant it points at (see ResolveParties).
         /// </summary>
-        public static List<EntityType> GetCaseRespondantParties(object filingCase) {
+        public static List<EntityType> GetCaseRespondantParties(object filingCase, bool resolveReferences, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
             Niem.Domains.Jxdm.v40.CaseAugmentationType augmentation = GetCaseAugmentation(filingCase);
-            return (augmentation == null || augmentation.CaseRespondentParty == null) ? new List<EntityType>() : augmentation.CaseRespondentParty;
+            List<EntityType> parties = (augmentation == null) ? null : augmentation.CaseRespondentParty;
+            return ResolveParties(parties, resolveReferences, filingCase, coreFilingMessage);
+        }
+        
+        /// <summary>
+        /// Copies the party list. With resolveReferences, each party whose representation is a
+        /// person or organization reference is replaced by the case participant whose person or
+        /// organization carries that s:id: first among the participants of the case itself, then
+        /// among those of the filing message's case. A reference that matches no participant is kept.
+        /// </summary>
+        private static List<EntityType> ResolveParties(List<EntityType> parties, bool resolveReferences, object filingCase, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
+            List<EntityType> result = new List<EntityType>();
+            if (parties == null) {
+                return result;
+            }
+            foreach (EntityType party in parties) {
+                EntityType resolved = party;
+                Niem.Structures.v20.ReferenceType reference = (party == null) ? null : party.EntityRepresentation as Niem.Structures.v20.ReferenceType;
+                if (resolveReferences && reference != null && !string.IsNullOrEmpty(reference.Ref)) {
+                    resolved = FindParticipant(GetEcfCaseAugmentation(filingCase), reference.Ref)
+                        ?? ((coreFilingMessage == null) ? null : FindParticipant(GetEcfCaseAugmentation(coreFilingMessage.Case), reference.Ref))
+                        ?? party;
+                }
+                result.Add(resolved);
+            }
+            return result;
+        }
+        
+        private static EntityType FindParticipant(CaseAugmentationType augmentation, string id) {
+            if (augmentation == null || augmentation.CaseParticipant == null) {
+                return null;
+            }
+            foreach (CaseParticipantType participant in augmentation.CaseParticipant) {
+                Niem.Structures.v20.ComplexObjectType representation = (participant == null) ? null : participant.EntityRepresentation as Niem.Structures.v20.ComplexObjectType;
+                if (representation != null && representation.Id == id) {
+                    return participant;
+                }
+            }
+            return null;
         }
         
         /// <summary>
@@ -146,6 +189,35 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
             }
             DocumentType document = FindDocument(coreFilingMessage.FilingLeadDocument, documentId) ?? FindDocument(coreFilingMessage.FilingConnectedDocument, documentId);
             return (document == null) ? null : document.DocumentImage;
+        }
+        
+        /// <summary>
+        /// The case-type selection that stands for a case object's type (NiemCase for a plain NIEM case,
+        /// Unknown for null or anything else).
+        /// </summary>
+        internal static CaseTypeSelectionType SelectionOf(object filingCase) {
+            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType) {
+                return CaseTypeSelectionType.CitationCase;
+            }
+            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType) {
+                return CaseTypeSelectionType.CivilCase;
+            }
+            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType) {
+                return CaseTypeSelectionType.CriminalCase;
+            }
+            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType) {
+                return CaseTypeSelectionType.DomesticCase;
+            }
+            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType) {
+                return CaseTypeSelectionType.JuvenileCase;
+            }
+            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType || filingCase is Niem.Domains.Jxdm.v40.AppellateCaseType) {
+                return CaseTypeSelectionType.Appellate;
+            }
+            if (filingCase is CaseType) {
+                return CaseTypeSelectionType.NiemCase;
+            }
+            return CaseTypeSelectionType.Unknown;
         }
         
         private static DocumentType FindDocument(List<DocumentType> documents, string documentId) {
