@@ -1,0 +1,30 @@
+using System;
+using FENRIZA.AppServices.Utility;
+using Xunit;
+
+namespace FENRIZA.AppServices.Tests
+{
+    public class UtilityTests
+    {
+        [Fact]
+        public void Numbers_convert_between_roman_words_and_digits()
+        {
+            Assert.Equal(-1, Numbers.RomanToNumber("IIII"));
+            Assert.Equal("MCMXCIV", Numbers.NumberToRoman(1994).ToUpper());
+            Assert.Equal("25000", Numbers.ConvertLiteralToNumber("TWENTY FIVE THOUSAND"));
+            Assert.Equal("ONE THOUSAND TWO HUNDRED THIRTY FOUR", Numbers.ConvertNumberToString("1234"));
+            Assert.True(Numbers.IsOrdinal("21ST"));
+        }
+
+        [Fact]
+        public void Dates_and_strings_helpers()
+        {
+            DateTime end = new DateTime(2024, 1, 1);
+            Assert.Equal(3.0, Dates.DateDiff("d", end.AddDays(3), end));
+            Assert.Equal(90.0, Dates.DateDiff("M", end.AddHours(1.5), end));
+            Assert.Equal(2.0, Dates.DateDiff("yyyy", end.AddDays(730), end));
+            Assert.Equal("2024-CR-0042", Strings.GetValue("<case> 2024-CR-0042 </case>", "<case>", "</case>"));
+            Assert.Equal("", Strings.GetValue("no markers", "<case>", "</case>"));
+        }
+    }
+}
