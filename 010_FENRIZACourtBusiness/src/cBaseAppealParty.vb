@@ -25,6 +25,9 @@ Public MustInherit Class cBaseAppealParty
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _AppealPartyID As Integer = 0
+    Protected _AppealID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _PartyType As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,66 @@ Public MustInherit Class cBaseAppealParty
                 _AppealPartyID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent AppealPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "AppealID" field changes.</summary>
+    Public Event AppealIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="AppealID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="AppealID")> _
+    Public Overridable Property AppealID() As Integer
+        Get
+            Return _AppealID
+        End Get
+        Set(ByVal Value As Integer)
+            If _AppealID <> Value Then
+                Me.ValueChanged("AppealID", _AppealID, Value)
+                _AppealID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent AppealIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyType" field changes.</summary>
+    Public Event PartyTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="PartyType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="PartyType")> _
+    Public Overridable Property PartyType() As String
+        Get
+            Return _PartyType
+        End Get
+        Set(ByVal Value As String)
+            If _PartyType <> Value Then
+                Me.ValueChanged("PartyType", _PartyType, Value)
+                _PartyType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyTypeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -18,7 +18,7 @@ Public MustInherit Class cBaseBondTypeForfeitureRealizationSchedule
     Inherits SharedRemoting.FENRIZABaseClassItem
 
 #Region " CONSTRUCTORS "
-    Overloads Sub New(ByVal pDB As SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
+    Sub New(ByVal pDB As SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
 
         ' Init runs before the global and database objects below are stored, so nothing Init does

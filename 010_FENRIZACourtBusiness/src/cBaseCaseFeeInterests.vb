@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports FENRIZA.SharedRemoting
-Imports FENRIZA.SharedRemoting.FENRIZABaseClassCollection
 Imports FENRIZA.SharedRemoting.Attributes
 ''' <summary>
 ''' Collection of cCaseFeeInterest objects for tblCaseFeeInterest Table - Stores information about sources of interest for a casefee.

@@ -25,6 +25,12 @@ Public MustInherit Class cBaseCaseParty
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _CasePartyID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _CaseID As Integer = 0
+    Protected _CasePartyType As String = String.Empty
+    Protected _ExaminingDoctorPartyID As Integer = 0
+    Protected _ExaminingPsychiatristPartyID As Integer = 0
+    Protected _ExaminingNeutralPartyPartyID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -106,10 +112,226 @@ Public MustInherit Class cBaseCaseParty
         End Set
     End Property
 
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseID" field changes.</summary>
+    Public Event CaseIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseID")> _
+    Public Overridable Property CaseID() As Integer
+        Get
+            Return _CaseID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseID <> Value Then
+                Me.ValueChanged("CaseID", _CaseID, Value)
+                _CaseID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CasePartyType" field changes.</summary>
+    Public Event CasePartyTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="CasePartyType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="CasePartyType")> _
+    Public Overridable Property CasePartyType() As String
+        Get
+            Return _CasePartyType
+        End Get
+        Set(ByVal Value As String)
+            If _CasePartyType <> Value Then
+                Me.ValueChanged("CasePartyType", _CasePartyType, Value)
+                _CasePartyType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CasePartyTypeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ExaminingDoctorPartyID" field changes.</summary>
+    Public Event ExaminingDoctorPartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ExaminingDoctorPartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ExaminingDoctorPartyID")> _
+    Public Overridable Property ExaminingDoctorPartyID() As Integer
+        Get
+            Return _ExaminingDoctorPartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ExaminingDoctorPartyID <> Value Then
+                Me.ValueChanged("ExaminingDoctorPartyID", _ExaminingDoctorPartyID, Value)
+                _ExaminingDoctorPartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ExaminingDoctorPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ExaminingPsychiatristPartyID" field changes.</summary>
+    Public Event ExaminingPsychiatristPartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ExaminingPsychiatristPartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ExaminingPsychiatristPartyID")> _
+    Public Overridable Property ExaminingPsychiatristPartyID() As Integer
+        Get
+            Return _ExaminingPsychiatristPartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ExaminingPsychiatristPartyID <> Value Then
+                Me.ValueChanged("ExaminingPsychiatristPartyID", _ExaminingPsychiatristPartyID, Value)
+                _ExaminingPsychiatristPartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ExaminingPsychiatristPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ExaminingNeutralPartyPartyID" field changes.</summary>
+    Public Event ExaminingNeutralPartyPartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ExaminingNeutralPartyPartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ExaminingNeutralPartyPartyID")> _
+    Public Overridable Property ExaminingNeutralPartyPartyID() As Integer
+        Get
+            Return _ExaminingNeutralPartyPartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ExaminingNeutralPartyPartyID <> Value Then
+                Me.ValueChanged("ExaminingNeutralPartyPartyID", _ExaminingNeutralPartyPartyID, Value)
+                _ExaminingNeutralPartyPartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ExaminingNeutralPartyPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+#End Region
+
+#Region " Foreign Key Child Collections "
+
+    Protected _FKT_CasePartyAlerts As cCasePartyAlerts = Nothing
+
+    <ForeignKeyTable("tblCasePartyAlert", "CasePartyID", "tblCaseParty", "CasePartyID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CasePartyID is this row's CasePartyID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CasePartyAlerts() As cCasePartyAlerts
+        Get
+            If _FKT_CasePartyAlerts Is Nothing Then
+                _FKT_CasePartyAlerts = New cCasePartyAlerts(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CasePartyAlerts.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyAlerts.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
+                    _FKT_CasePartyAlerts.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CasePartyAlerts.ParentItem = Me
+                InitChildClass(_FKT_CasePartyAlerts)
+            End If
+            Return _FKT_CasePartyAlerts
+        End Get
+    End Property
+
+    Protected _FKT_CasePartyAddresses As cCasePartyAddresses = Nothing
+
+    <ForeignKeyTable("tblCasePartyAddress", "CasePartyID", "tblCaseParty", "CasePartyID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CasePartyID is this row's CasePartyID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CasePartyAddresses() As cCasePartyAddresses
+        Get
+            If _FKT_CasePartyAddresses Is Nothing Then
+                _FKT_CasePartyAddresses = New cCasePartyAddresses(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CasePartyAddresses.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyAddresses.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
+                    _FKT_CasePartyAddresses.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CasePartyAddresses.ParentItem = Me
+                InitChildClass(_FKT_CasePartyAddresses)
+            End If
+            Return _FKT_CasePartyAddresses
+        End Get
+    End Property
+
+    Protected _FKT_CasePartyRelationshipsByCasePartyID As cCasePartyRelationships = Nothing
+
+    <ForeignKeyTable("tblCasePartyRelationship", "CasePartyID", "tblCaseParty", "CasePartyID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CasePartyID is this row's CasePartyID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CasePartyRelationshipsByCasePartyID() As cCasePartyRelationships
+        Get
+            If _FKT_CasePartyRelationshipsByCasePartyID Is Nothing Then
+                _FKT_CasePartyRelationshipsByCasePartyID = New cCasePartyRelationships(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CasePartyRelationshipsByCasePartyID.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyRelationshipsByCasePartyID.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
+                    _FKT_CasePartyRelationshipsByCasePartyID.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CasePartyRelationshipsByCasePartyID.ParentItem = Me
+                InitChildClass(_FKT_CasePartyRelationshipsByCasePartyID)
+            End If
+            Return _FKT_CasePartyRelationshipsByCasePartyID
+        End Get
+    End Property
+
+    Protected _FKT_CasePartyRelationshipsByRelatedCasePartyID As cCasePartyRelationships = Nothing
+
+    <ForeignKeyTable("tblCasePartyRelationship", "RelatedCasePartyID", "tblCaseParty", "CasePartyID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose RelatedCasePartyID is this row's CasePartyID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CasePartyRelationshipsByRelatedCasePartyID() As cCasePartyRelationships
+        Get
+            If _FKT_CasePartyRelationshipsByRelatedCasePartyID Is Nothing Then
+                _FKT_CasePartyRelationshipsByRelatedCasePartyID = New cCasePartyRelationships(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CasePartyRelationshipsByRelatedCasePartyID.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyRelationshipsByRelatedCasePartyID.GetTableName() + " WITH (NOLOCK) WHERE RelatedCasePartyID = @RelatedCasePartyID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@RelatedCasePartyID", _CasePartyID))
+                    _FKT_CasePartyRelationshipsByRelatedCasePartyID.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CasePartyRelationshipsByRelatedCasePartyID.ParentItem = Me
+                InitChildClass(_FKT_CasePartyRelationshipsByRelatedCasePartyID)
+            End If
+            Return _FKT_CasePartyRelationshipsByRelatedCasePartyID
+        End Get
+    End Property
+
 #End Region
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         MyBase.Dispose(disposing)
+        _FKT_CasePartyAlerts = Nothing
+        _FKT_CasePartyAddresses = Nothing
+        _FKT_CasePartyRelationshipsByCasePartyID = Nothing
+        _FKT_CasePartyRelationshipsByRelatedCasePartyID = Nothing
         _GlobalClass = Nothing
     End Sub
 

@@ -27,7 +27,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 ''' </summary>
 <Serializable()> _
 <FENRIZATableInfo("tblCaseReopenCaseCharge", "Information linking Case Charges to specific reopen instances", FENRIZATableInfo.eClassType.TableClass, FENRIZATableInfo.eCollectionOrItem.Collection, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCaseReopenCaseCharge", CollectionClassName:="cCaseReopenCaseCharges", HasGlobalPointer:=True, IsAdminClass:=False, IsSettingsClass:=False)> _
-<System.ComponentModel.Description("Collection of cCaseReopenCaseCharge objects for tblCaseReopenCaseCharge Table - Information linking Case Charges to specific reopen instances")> Partial MustInherit Class cBaseCaseReopenCaseCharges
+<System.ComponentModel.Description("Collection of cCaseReopenCaseCharge objects for tblCaseReopenCaseCharge Table - Information linking Case Charges to specific reopen instances")> Partial Public MustInherit Class cBaseCaseReopenCaseCharges
 	Inherits FENRIZABaseClassCollection(Of cCaseReopenCaseCharge)
 
 	''' <summary>
@@ -249,7 +249,7 @@ End Class
 <FENRIZATableInfo("tblCaseReopenCaseCharge", "Information linking Case Charges to specific reopen instances", FENRIZATableInfo.eClassType.TableClass, FENRIZATableInfo.eCollectionOrItem.Item, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCaseReopenCaseCharge", CollectionClassName:="cCaseReopenCaseCharges", IsAdminClass:=False, HasGlobalPointer:=True, IsSettingsClass:=False)>
 <Category("Foreign Parents")>
 <System.ComponentModel.Description("Information linking Case Charges to specific reopen instances - Individual Row Class for the tblCaseReopenCaseCharge Table")>
-Partial MustInherit Class cBaseCaseReopenCaseCharge
+Partial Public MustInherit Class cBaseCaseReopenCaseCharge
 	Inherits FENRIZABaseClassItem
 
 	''' <summary>

@@ -480,21 +480,21 @@ Inherits FENRIZABaseClassItem
 
 	Private _FKT_BondTypeBondStatuses As cBondTypeBondStatuses = Nothing
 
-	Private _FKT_CasePartyTypes As cFKT_CasePartyTypes = Nothing
+	Private _FKT_CasePartyTypes As cCasePartyTypes = Nothing
 
-	Private _FKT_CaseTypes As cFKT_CaseTypes = Nothing
+	Private _FKT_CaseTypes As cCaseTypes = Nothing
 
 	Private _FKT_CourtTypeCourtResults As cCourtTypeCourtResults = Nothing
 
 	Private _FKT_CourtTypeDivisions As cCourtTypeDivisions = Nothing
 
-	Private _FKT_CourtTypeEventTypes As cFKT_CourtTypeEventTypes = Nothing
+	Private _FKT_CourtTypeEventTypes As cCourtTypeEventTypes = Nothing
 
 	Private _FKT_CourtTypeFees As cCourtTypeFees = Nothing
 
-	Private _FKT_CourtTypePresentations As cFKT_CourtTypePresentations = Nothing
+	Private _FKT_CourtTypePresentations As cCourtTypePresentations = Nothing
 
-	Private _FKT_CourtTypeQueries As cFKT_CourtTypeQueries = Nothing
+	Private _FKT_CourtTypeQueries As cCourtTypeQueries = Nothing
 
 	Private _FKT_CourtTypeStatutes As cCourtTypeStatutes = Nothing
 

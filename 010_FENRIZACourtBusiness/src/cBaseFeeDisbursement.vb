@@ -25,6 +25,9 @@ Public MustInherit Class cBaseFeeDisbursement
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _FeeDisbursementID As Integer = 0
+    Protected _FeeID As Integer = 0
+    Protected _MasterGLID As Integer = 0
+    Protected _EndEffectiveDate As Date = Date.MinValue
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,66 @@ Public MustInherit Class cBaseFeeDisbursement
                 _FeeDisbursementID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent FeeDisbursementIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "FeeID" field changes.</summary>
+    Public Event FeeIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="FeeID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="FeeID")> _
+    Public Overridable Property FeeID() As Integer
+        Get
+            Return _FeeID
+        End Get
+        Set(ByVal Value As Integer)
+            If _FeeID <> Value Then
+                Me.ValueChanged("FeeID", _FeeID, Value)
+                _FeeID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent FeeIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "MasterGLID" field changes.</summary>
+    Public Event MasterGLIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="MasterGLID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="MasterGLID")> _
+    Public Overridable Property MasterGLID() As Integer
+        Get
+            Return _MasterGLID
+        End Get
+        Set(ByVal Value As Integer)
+            If _MasterGLID <> Value Then
+                Me.ValueChanged("MasterGLID", _MasterGLID, Value)
+                _MasterGLID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent MasterGLIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "EndEffectiveDate" field changes.</summary>
+    Public Event EndEffectiveDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="EndEffectiveDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="EndEffectiveDate")> _
+    Public Overridable Property EndEffectiveDate() As Date
+        Get
+            Return _EndEffectiveDate
+        End Get
+        Set(ByVal Value As Date)
+            If _EndEffectiveDate <> Value Then
+                Me.ValueChanged("EndEffectiveDate", _EndEffectiveDate, Value)
+                _EndEffectiveDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent EndEffectiveDateChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -10,7 +10,6 @@ Option Infer Off
 
 Imports FENRIZA
 Imports FENRIZA.SharedRemoting
-Imports FENRIZA.SharedRemoting.FENRIZABaseClassCollection
 Imports FENRIZA.SharedRemoting.FENRIZADataBase
 Imports FENRIZA.SharedRemoting.Attributes
 Imports System.Data.Common

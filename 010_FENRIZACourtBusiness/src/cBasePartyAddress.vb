@@ -25,6 +25,9 @@ Public MustInherit Class cBasePartyAddress
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PartyAddressID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _ModifyByUserID As Integer = 0
+    Protected _ModifyDate As Date = Date.MinValue
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,66 @@ Public MustInherit Class cBasePartyAddress
                 _PartyAddressID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyAddressIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ModifyByUserID" field changes.</summary>
+    Public Event ModifyByUserIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ModifyByUserID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ModifyByUserID")> _
+    Public Overridable Property ModifyByUserID() As Integer
+        Get
+            Return _ModifyByUserID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ModifyByUserID <> Value Then
+                Me.ValueChanged("ModifyByUserID", _ModifyByUserID, Value)
+                _ModifyByUserID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ModifyByUserIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ModifyDate" field changes.</summary>
+    Public Event ModifyDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="ModifyDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="ModifyDate")> _
+    Public Overridable Property ModifyDate() As Date
+        Get
+            Return _ModifyDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ModifyDate <> Value Then
+                Me.ValueChanged("ModifyDate", _ModifyDate, Value)
+                _ModifyDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ModifyDateChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

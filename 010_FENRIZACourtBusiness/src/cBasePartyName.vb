@@ -25,6 +25,12 @@ Public MustInherit Class cBasePartyName
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PartyNameID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _FirstName As String = String.Empty
+    Protected _MiddleName As String = String.Empty
+    Protected _LastOrBusinessName As String = String.Empty
+    Protected _ModifyByUserID As Integer = 0
+    Protected _ModifyDate As Date = Date.MinValue
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +107,126 @@ Public MustInherit Class cBasePartyName
                 _PartyNameID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyNameIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "FirstName" field changes.</summary>
+    Public Event FirstNameChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="FirstName", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="FirstName")> _
+    Public Overridable Property FirstName() As String
+        Get
+            Return _FirstName
+        End Get
+        Set(ByVal Value As String)
+            If _FirstName <> Value Then
+                Me.ValueChanged("FirstName", _FirstName, Value)
+                _FirstName = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent FirstNameChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "MiddleName" field changes.</summary>
+    Public Event MiddleNameChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="MiddleName", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="MiddleName")> _
+    Public Overridable Property MiddleName() As String
+        Get
+            Return _MiddleName
+        End Get
+        Set(ByVal Value As String)
+            If _MiddleName <> Value Then
+                Me.ValueChanged("MiddleName", _MiddleName, Value)
+                _MiddleName = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent MiddleNameChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "LastOrBusinessName" field changes.</summary>
+    Public Event LastOrBusinessNameChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="LastOrBusinessName", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="LastOrBusinessName")> _
+    Public Overridable Property LastOrBusinessName() As String
+        Get
+            Return _LastOrBusinessName
+        End Get
+        Set(ByVal Value As String)
+            If _LastOrBusinessName <> Value Then
+                Me.ValueChanged("LastOrBusinessName", _LastOrBusinessName, Value)
+                _LastOrBusinessName = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent LastOrBusinessNameChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ModifyByUserID" field changes.</summary>
+    Public Event ModifyByUserIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ModifyByUserID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ModifyByUserID")> _
+    Public Overridable Property ModifyByUserID() As Integer
+        Get
+            Return _ModifyByUserID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ModifyByUserID <> Value Then
+                Me.ValueChanged("ModifyByUserID", _ModifyByUserID, Value)
+                _ModifyByUserID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ModifyByUserIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ModifyDate" field changes.</summary>
+    Public Event ModifyDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="ModifyDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="ModifyDate")> _
+    Public Overridable Property ModifyDate() As Date
+        Get
+            Return _ModifyDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ModifyDate <> Value Then
+                Me.ValueChanged("ModifyDate", _ModifyDate, Value)
+                _ModifyDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ModifyDateChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

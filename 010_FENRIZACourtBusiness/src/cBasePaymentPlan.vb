@@ -25,6 +25,7 @@ Public MustInherit Class cBasePaymentPlan
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PaymentPlanID As Integer = 0
+    Protected _SentToCollections As Boolean = False
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -106,10 +107,57 @@ Public MustInherit Class cBasePaymentPlan
         End Set
     End Property
 
+    ''' <summary>Event fired when the value in the "SentToCollections" field changes.</summary>
+    Public Event SentToCollectionsChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Boolean, PrimaryKey:=False, Description:="SentToCollections", MaxLength:=1, DefaultValue:="", NativeType:="bit", OBTS:=False, ColumnName:="SentToCollections")> _
+    Public Overridable Property SentToCollections() As Boolean
+        Get
+            Return _SentToCollections
+        End Get
+        Set(ByVal Value As Boolean)
+            If _SentToCollections <> Value Then
+                Me.ValueChanged("SentToCollections", _SentToCollections, Value)
+                _SentToCollections = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent SentToCollectionsChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+#End Region
+
+#Region " Foreign Key Child Collections "
+
+    Protected _FKT_Transactions As cTransactions = Nothing
+
+    <ForeignKeyTable("tblTransaction", "PaymentPlanID", "tblPaymentPlan", "PaymentPlanID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose PaymentPlanID is this row's PaymentPlanID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property Transactions() As cTransactions
+        Get
+            If _FKT_Transactions Is Nothing Then
+                _FKT_Transactions = New cTransactions(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_Transactions.GetCSVListofDBFields() + " FROM " + _FKT_Transactions.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
+                    _FKT_Transactions.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_Transactions.ParentItem = Me
+                InitChildClass(_FKT_Transactions)
+            End If
+            Return _FKT_Transactions
+        End Get
+    End Property
+
 #End Region
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         MyBase.Dispose(disposing)
+        _FKT_Transactions = Nothing
         _GlobalClass = Nothing
     End Sub
 

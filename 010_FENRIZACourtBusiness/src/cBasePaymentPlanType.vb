@@ -12,7 +12,7 @@ Imports ElvaRo
 ''' </summary> 
 ''' ----------------------------------------------------------------------------- 
 <Serializable(), FENRIZATableInfo("tblPaymentPlanType","(tblPaymentPlanType table has no MS_Description Extended Property)", FENRIZATableInfo.eClassType.Item, FENRIZATableInfo.eCollectionOrItem.Item, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cPaymentPlanType", CollectionClassName:="cPaymentPlanTypes", IsAdminClass:=False, HasGlobalPointer:=True, IsSettingsClass:=False), CategoryAttribute("Foreign Parents"), DescriptionAttribute("(tblPaymentPlanType table has no MS_Description Extended Property) - Individual Row Class for the tblPaymentPlanType Table")> _
-MustInherit Class cBasePaymentPlanType
+Public MustInherit Class cBasePaymentPlanType
 	Inherits FENRIZABaseClassItem
 
 #Region "Private Variables" 

@@ -24,7 +24,10 @@ Public MustInherit Class cBaseRestitutionDetail
     Inherits FENRIZABaseClassItem
 
     Protected _GlobalClass As cGlobal = Nothing
+    Public Const S_CLASS_NAME As String = "cRestitutionDetail"
     Protected _RestitutionDetailID As Integer = 0
+    Protected _RestitutionID As Integer = 0
+    Protected _PartyID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,46 @@ Public MustInherit Class cBaseRestitutionDetail
                 _RestitutionDetailID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent RestitutionDetailIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RestitutionID" field changes.</summary>
+    Public Event RestitutionIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="RestitutionID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="RestitutionID")> _
+    Public Overridable Property RestitutionID() As Integer
+        Get
+            Return _RestitutionID
+        End Get
+        Set(ByVal Value As Integer)
+            If _RestitutionID <> Value Then
+                Me.ValueChanged("RestitutionID", _RestitutionID, Value)
+                _RestitutionID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RestitutionIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set
