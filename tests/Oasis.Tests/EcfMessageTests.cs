@@ -74,7 +74,7 @@ namespace Oasis.Tests
                 }
             };
             var content = Encoding.ASCII.GetBytes("%PDF-1.4 complaint");
-            var request = new RecordFilingRequestMessageType
+            var message = new RecordFilingRequestMessageType
             {
                 SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                 CoreFilingMessage = new CoreFilingMessageType
@@ -83,11 +83,11 @@ namespace Oasis.Tests
                     FilingLeadDocument = new List<EcfDocumentType> { new EcfDocumentType("application/pdf", content, "complaint.pdf", 1, "DOC00001", 1, "ATT1", "COMP", "Complaint", null) }
                 }
             };
-            request.FilingId = 4711;
+            message.FilingId = 4711;
 
-            string xml = Serialize(request);
+            string xml = Serialize(new RecordFilingRequest(message));
             Assert.Contains("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", xml);
-            var back = Deserialize<RecordFilingRequestMessageType>(xml);
+            var back = Deserialize<RecordFilingRequest>(xml).RecordFilingRequestMessage;
 
             Assert.Equal(4711, back.FilingId);
             var core = back.CoreFilingMessage;
