@@ -1011,7 +1011,7 @@ Public MustInherit Class FENRIZABaseClassItem
     Dim properties As PropertyDescriptor() = New PropertyDescriptor(oDBODesc.Count) {}
 
     For Each pd As PropertyDescriptor In oDBODesc
-      If Not IsNothing(pd.Attributes(GetType(DBColumn))) Then
+      If Not IsNothing(pd.Attributes(GetType(Attributes.DBColumn))) Then
         oProperties.Add(pd)
       End If
     Next
@@ -1835,7 +1835,7 @@ Public MustInherit Class FENRIZABaseClassItem
 
     Dim oProperties As ArrayList = Me.DBColumnProperties
     For Each pd As PropertyDescriptor In oProperties
-      Dim DBOAttrib As DBColumn = CType(pd.Attributes(GetType(DBColumn)), DBColumn)
+      Dim DBOAttrib As Attributes.DBColumn = CType(pd.Attributes(GetType(Attributes.DBColumn)), Attributes.DBColumn)
       ' The ID column is included only when piID > 0, and then carries piID instead of the item's
       ' ID.
       If (pd.Name <> Me.IDFieldName OrElse piID > 0) Then
@@ -1880,7 +1880,7 @@ Public MustInherit Class FENRIZABaseClassItem
 
     Dim oProperties As ArrayList = Me.DBColumnProperties
     For Each pd As PropertyDescriptor In oProperties
-      Dim DBOAttrib As DBColumn = CType(pd.Attributes(GetType(DBColumn)), DBColumn)
+      Dim DBOAttrib As Attributes.DBColumn = CType(pd.Attributes(GetType(Attributes.DBColumn)), Attributes.DBColumn)
       If Not String.Equals(pd.Name, Me.IDFieldName, StringComparison.CurrentCultureIgnoreCase) OrElse piID > 0 Then
 
         'This If-Then-Else deals with the addition of commas.

@@ -16,7 +16,7 @@ Imports ElvaRo
 Imports System.Threading
 Imports System.Linq
 Imports System.Collections.Generic
-Imports FENRIZA.Shared.Dapper
+Imports Dapper
 
 ''' <summary>
 ''' Platonically secure variant of DataFactory to prevent
@@ -682,10 +682,10 @@ Imports FENRIZA.Shared.Dapper
     If psString.StartsWith("*E*") Then
       Dim lsAssemblyName As String = GetCallingAssemblyName()
       If lsAssemblyName = cDratarelExcise Or lsAssemblyName = cBenchDratarelExcise Then
-        _ConnectionString = FENRIZA.Shared.Utilities.Encryption64.Decrypt_DratarelExcise(psString.Substring(3, psString.Length - 3))
+        _ConnectionString = ElvaRo.Encryption.Decrypt_DratarelExcise(psString.Substring(3, psString.Length - 3))
       End If
       If lsAssemblyName = cBenchMark Then
-        _ConnectionString = FENRIZA.Shared.Utilities.Encryption64.Decrypt(psString.Substring(3, psString.Length - 3))
+        _ConnectionString = ElvaRo.Encryption.Decrypt(psString.Substring(3, psString.Length - 3))
       End If
     Else
       _ConnectionString = psString
@@ -1187,7 +1187,7 @@ Imports FENRIZA.Shared.Dapper
   Public Function ExecuteQueryOfEnumerable(Of R)(ByVal queryText As String, ByVal parameter As Object) As IEnumerable(Of R)
     Dim loDbConnection As System.Data.IDbConnection = GetConnection()
     ' Dapper maps each result column to the member of R with the same name.
-    Return FENRIZA.Shared.Dapper.SqlMapper.Query(Of R)(loDbConnection, queryText, parameter)
+    Return Global.Dapper.SqlMapper.Query(Of R)(loDbConnection, queryText, parameter)
   End Function
 
   Public Function ExecuteProcedure(ByVal procedureName As String, ByVal ParamArray parameters As KeyValuePair(Of String, Object)()) As DbDataReader

@@ -11,7 +11,7 @@ Imports FENRIZA.ElvaRo
     Private _FilterField As String
     Private _FilterValue As String
     Private _CaseInsensitive As Boolean = True
-    Private _CompareType As ComparisonTypes = ComparisonTypes.Equal
+    Private _CompareType As ComparisonTypes = ComparisonTypes.Equals
 
     Public Event PropertyChanged(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
@@ -92,7 +92,7 @@ Imports FENRIZA.ElvaRo
             fValue = Convert.ChangeType(filterValue, filterValue.GetType)
         End If
         ' Both branches use this rule's comparison kind and case switch.
-        DoCompare = [Shared].DoCompare(iValue, fValue, Me.ComparisonType, Me.CaseInsensitive)
+        DoCompare = ElvaRo.Shared.DoCompare(iValue, fValue, Me.ComparisonType, Me.CaseInsensitive)
     End Function
 
 End Class

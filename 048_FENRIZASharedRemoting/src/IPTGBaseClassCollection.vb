@@ -38,6 +38,7 @@ Public Interface IPTGBaseClassCollection
 	Sub Add(ByVal pItem As Object)
 	Function Contains(ByVal pId As Integer) As Boolean
 	Function Load() As Integer
+	ReadOnly Property InnerList() As IList
 	''' <summary>
 	''' The interface does not inherit IDisposable, so a Using block will not accept a variable
 	''' of this type; call Dispose explicitly.

@@ -1,5 +1,5 @@
 Imports System.Text
-Imports FENRIZADataBase
+Imports FENRIZA.SharedRemoting.FENRIZADataBase
 
 Public Class InsertGenerate
 

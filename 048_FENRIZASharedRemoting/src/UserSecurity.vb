@@ -94,22 +94,22 @@ Public Class UserSecurity
 
 
         Dim ldrRead As DataRow = ldt.Rows.Add()
-        ldrRead("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.ReadOnly
+        ldrRead("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.ViewOnly
         ldrRead("AccessDescription") = "Read Only"
 
 
         Dim ldrAddUpdateRead As DataRow = ldt.Rows.Add()
-        ldrAddUpdateRead("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.UpdateRead
+        ldrAddUpdateRead("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.View_Update
         ldrAddUpdateRead("AccessDescription") = "Update/Read"
 
 
         Dim ldrAddUpdateReadDelete As DataRow = ldt.Rows.Add()
-        ldrAddUpdateReadDelete("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.AddUpdateRead
+        ldrAddUpdateReadDelete("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.View_Update_Add
         ldrAddUpdateReadDelete("AccessDescription") = "Add/Update/Read"
 
 
         Dim ldrFull As DataRow = ldt.Rows.Add()
-        ldrFull("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.Full
+        ldrFull("AccessValue") = ElvaRo.FENRIZARight.PermissionEnum.View_Update_Add_Delete
         ldrFull("AccessDescription") = "Delete/Add/Update/Read"
 
         Return ldt
