@@ -223,9 +223,9 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         
         private IdentificationType serviceRecipientIDField;
         
-        private Niem.Proxy.xsd.v20.AnyURI receivingMDELocationIDField;
+        private IdentificationType receivingMDELocationIDField;
         
-        private Niem.Proxy.xsd.v20.AnyURI receivingMDEProfileCodeField;
+        private string receivingMDEProfileCodeField;
         
         public ElectronicServiceInformationType() {
         }
@@ -244,7 +244,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("ReceivingMDELocationID", Order=1)]
-        public Niem.Proxy.xsd.v20.AnyURI ReceivingMDELocationID {
+        public IdentificationType ReceivingMDELocationID {
             get {
                 return this.receivingMDELocationIDField;
             }
@@ -256,8 +256,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ReceivingMDEProfileCode", Order=2)]
-        public Niem.Proxy.xsd.v20.AnyURI ReceivingMDEProfileCode {
+        [System.Xml.Serialization.XmlElementAttribute("ReceivingMDEProfileCode", DataType="normalizedString", Order=2)]
+        public string ReceivingMDEProfileCode {
             get {
                 return this.receivingMDEProfileCodeField;
             }
@@ -276,22 +276,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     [System.Xml.Serialization.XmlRootAttribute("Insurance", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class InsuranceType : Niem.NiemCore.v20.InsuranceType {
         
-        private Niem.Proxy.xsd.v20.Boolean insuranceActiveIndicatorField;
-        
         public InsuranceType() {
-        }
-        
-        [System.Xml.Serialization.XmlElementAttribute("InsuranceActiveIndicator", Order=0)]
-        public Niem.Proxy.xsd.v20.Boolean InsuranceActiveIndicator {
-            get {
-                return this.insuranceActiveIndicatorField;
-            }
-            set {
-                if ((object.ReferenceEquals(this.insuranceActiveIndicatorField, value) != true)) {
-                    this.insuranceActiveIndicatorField = value;
-                    this.RaisePropertyChanged("InsuranceActiveIndicator");
-                }
-            }
         }
     }
 }
