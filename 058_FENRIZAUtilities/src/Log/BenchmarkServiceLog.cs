@@ -2,15 +2,15 @@ using System.Data.OleDb;
 using System.Data.OracleClient;
 using System.Data.SqlClient;
 using System.Web;
-using Oasis.PelsaVex.CourtFiling.v40.CourtFilingService;
+//using Oasis.PelsaVex.CourtFiling.v40.CourtFilingService;
 using FENRIZA.Utilities;
 using FENRIZA.Utilities.Misc;
 using FENRIZA.Shared;
 
-using FENRIZA.WebServices.Hosts.CourtService.SO.CallResult;
-using FENRIZA.WebServices.Hosts.CourtService.SO.GetSubmissionStatus;
-using FENRIZA.WebServices.Hosts.CourtService.SO.Messages;
-using FENRIZA.WebServices.Hosts.CourtService.SO.ReviewFilingCall;
+//using FENRIZA.WebServices.Hosts.CourtService.SO.CallResult;
+//using FENRIZA.WebServices.Hosts.CourtService.SO.GetSubmissionStatus;
+//using FENRIZA.WebServices.Hosts.CourtService.SO.Messages;
+//using FENRIZA.WebServices.Hosts.CourtService.SO.ReviewFilingCall;
 
 namespace FENRIZA.Utilities.Log
 {

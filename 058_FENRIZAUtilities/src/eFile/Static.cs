@@ -7,6 +7,7 @@ namespace FENRIZA.Utilities.eFile
     using Niem.NiemCore.v20;
     using Oasis.PelsaVex.CourtFiling.v40.Ecf;
     using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+    using DocumentType = Niem.NiemCore.v20.DocumentType;
 
     public partial class Static
     {

@@ -1,0 +1,73 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Web;
+using FENRIZA.Utilities.Misc;
+using Xunit;
+
+namespace FENRIZA.Utilities.Tests
+{
+#pragma warning disable 618
+    public class BinaryResourceHandlerTests
+    {
+        // Runs the handler as the web host would: the host flushes the buffered response when
+        // the handler returns.
+        private static void Run(FakeWorkerRequest wr)
+        {
+            var context = FakeWorkerRequest.Context(wr);
+            new BinaryResourceHandler().ProcessRequest(context);
+            context.Response.Flush();
+        }
+
+        private static string TempFile(byte[] content)
+        {
+            var path = Path.Combine(Path.GetTempPath(), "058-blob-" + Guid.NewGuid().ToString("N") + ".wav");
+            File.WriteAllBytes(path, content);
+            return path;
+        }
+
+        [Fact]
+        public void ProcessRequest_StreamsAFileWithTheContentTypeAsked()
+        {
+            var content = new byte[70000];
+            new Random(58).NextBytes(content);
+            var path = TempFile(content);
+            try
+            {
+                var wr = new FakeWorkerRequest("Path=" + HttpUtility.UrlEncode(path) + "&ContentType=wav&Browser=ie");
+                Run(wr);
+
+                Assert.Equal(content, wr.BodyBytes);
+                Assert.StartsWith("audio/x-wav", wr.ResponseHeaders["Content-Type"]);
+            }
+            finally { File.Delete(path); }
+        }
+
+        [Fact]
+        public void ProcessRequest_RangeHeaderSendsPartialContent()
+        {
+            var content = new byte[100];
+            for (var i = 0; i < content.Length; i++) content[i] = (byte)i;
+            var path = TempFile(content);
+            try
+            {
+                var wr = new FakeWorkerRequest("Path=" + HttpUtility.UrlEncode(path) + "&ContentType=pdf",
+                    new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase) { { "Range", "bytes=10-19" } });
+                Run(wr);
+
+                Assert.Equal(206, wr.Status);
+                Assert.Equal("bytes 10-19/100", wr.ResponseHeaders["Content-Range"]);
+                Assert.Equal(new byte[] { 10, 11, 12, 13, 14, 15, 16, 17, 18, 19 }, wr.BodyBytes);
+            }
+            finally { File.Delete(path); }
+        }
+
+        [Fact]
+        public void ProcessRequest_WithoutSecureOrContentTypeParametersThrows()
+        {
+            var wr = new FakeWorkerRequest("Path=x");
+            Assert.Throws<ArgumentException>(() => new BinaryResourceHandler().ProcessRequest(FakeWorkerRequest.Context(wr)));
+        }
+    }
+#pragma warning restore 618
+}
