@@ -8,6 +8,7 @@ namespace Niem.NiemCore.v20 {
     [System.Xml.Serialization.XmlInclude(typeof(ReferenceType))]
     [System.Xml.Serialization.XmlInclude(typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType))]
     [System.Xml.Serialization.XmlInclude(typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType))]
+    [System.Xml.Serialization.XmlInclude(typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType))]
     public partial class EntityType : ComplexObjectType {
         
         private object entityRepresentation;
