@@ -1,0 +1,18 @@
+namespace FENRIZA.Domain.Core
+{
+    /// <summary>
+    /// A unit of work: the changes made through its repositories are saved together.
+    /// Written from its callers (002 services, 007 BenchmarkMainModuleUnitOfWork).
+    /// </summary>
+    public interface IUnitOfWork
+    {
+        /// <summary>Saves every pending change and refreshes the tracked items.</summary>
+        void CommitAndRefreshChanges();
+
+        /// <summary>Saves every pending change.</summary>
+        void Commit();
+
+        /// <summary>Throws away the pending changes, taking the stored values again.</summary>
+        void RollbackChanges();
+    }
+}
