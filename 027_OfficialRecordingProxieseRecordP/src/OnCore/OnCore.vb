@@ -47,14 +47,15 @@ Namespace OnCore
     ''' <summary>
     ''' The handler receives the outcome of the background verify call.
     ''' </summary>
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
-    Public Delegate Sub Verify_TransactionCompletedEventHandler(ByVal sender As Object, ByVal e As Verify_TransactionCompletedEventArgs)
+    ' The three handlers below are declared once, in Reference.2.vb (the other piece of this proxy).
+    '     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
+    '     Public Delegate Sub Verify_TransactionCompletedEventHandler(ByVal sender As Object, ByVal e As Verify_TransactionCompletedEventArgs)
     
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
-    Public Delegate Sub Update_WSErecordCompletedEventHandler(ByVal sender As Object, ByVal e As Update_WSErecordCompletedEventArgs)
+    '     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
+    '     Public Delegate Sub Update_WSErecordCompletedEventHandler(ByVal sender As Object, ByVal e As Update_WSErecordCompletedEventArgs)
     
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
-    Public Delegate Sub Update_Agent_CertificateCompletedEventHandler(ByVal sender As Object, ByVal e As Update_Agent_CertificateCompletedEventArgs)
+    '     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
+    '     Public Delegate Sub Update_Agent_CertificateCompletedEventHandler(ByVal sender As Object, ByVal e As Update_Agent_CertificateCompletedEventArgs)
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
     Public Delegate Sub VersionCompletedEventHandler(ByVal sender As Object, ByVal e As VersionCompletedEventArgs)

@@ -156,7 +156,7 @@ Namespace ACS
             Dim requestString As String = String.Format("<PACKET_FROM>{0}</PACKET_FROM><PACKET_ID>{1}</PACKET_ID>", Username, referenceNumber.ToString)
 
             Try
-                Using service As New eRecord.Proxies.NewVisions.erecord_response_service(URL)
+                Using service As New Proxies.NewVisions.erecord_response_service(URL)
                     Response = service.erecord_response(requestString)
 
                     If Response.Length > 0 AndAlso Response.Trim.ToLower.StartsWith("<?xml") Then
@@ -237,7 +237,7 @@ Namespace ACS
             requestString = String.Format("<XML_FORMAT>{0}</XML_FORMAT><PACKET_FROM>{0}</PACKET_FROM><PACKET_ID>{1}</PACKET_ID>", Username, Guid)
 
             Try
-                Using service As New eRecord.Proxies.NewVisions.erecord_request_service(sUrl)
+                Using service As New Proxies.NewVisions.erecord_request_service(sUrl)
                     ' Single-page images are merged into one multi-page file before sending, and
                     ' the service reply is stored in Status.
                     Status = service.erecord_request(requestString, SinglePagesToMultiPageDocument(document))

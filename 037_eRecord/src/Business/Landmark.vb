@@ -410,7 +410,7 @@ Namespace Business
             Dim documentInfoNode As XmlNode = packageDoc.ChildNodes(packageDoc.ChildNodes.Count - 3)
             ' Only the first PRIA_DOCUMENT and its first RECORDING_ENDORSEMENT are read. Any
             ' others are ignored.
-            Dim recordingEndorsement As Pria.RECORDING_ENDORSEMENT = Business.Transaction.ToClass_Version_1_2(documentInfoNode.OuterXml).PRIA_DOCUMENT(0).RECORDING_ENDORSEMENT(0)
+            Dim recordingEndorsement As Pria.RECORDING_ENDORSEMENT = Transaction.ToClass_Version_1_2(documentInfoNode.OuterXml).PRIA_DOCUMENT(0).RECORDING_ENDORSEMENT(0)
             Dim pageNumber As Int32
             Dim recordDate As DateTime
             Dim countyName As String = String.Empty
@@ -490,7 +490,7 @@ Namespace Business
             Dim paymentNode As XmlNode = packageDoc.ChildNodes.Item(packageDoc.ChildNodes.Count - 2)
             Dim transactionInfoNode As XmlNode = packageDoc.ChildNodes(packageDoc.ChildNodes.Count - 1)
 
-            Dim recordingEndorsement As Pria.RECORDING_ENDORSEMENT = Business.Transaction.ToClass_Version_1_2(documentInfoNode.OuterXml).PRIA_DOCUMENT(0).RECORDING_ENDORSEMENT(0)
+            Dim recordingEndorsement As Pria.RECORDING_ENDORSEMENT = Transaction.ToClass_Version_1_2(documentInfoNode.OuterXml).PRIA_DOCUMENT(0).RECORDING_ENDORSEMENT(0)
             Dim pageNumber As Int32
             Dim recordDate As DateTime
             Dim countyName As String = String.Empty

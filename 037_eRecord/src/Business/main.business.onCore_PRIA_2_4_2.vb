@@ -16,7 +16,7 @@ Public Class OnCore_PRIA_2_4_2
     Private _wait As Boolean = True
     Private _transactionNumber As Int32
     Private _signed As Boolean
-    Private _status As eRecord.Proxies.OnCore.enTransactionStatus = eRecord.Proxies.OnCore.enTransactionStatus.NotRecorded
+    Private _status As Proxies.OnCore.enTransactionStatus = Proxies.OnCore.enTransactionStatus.NotRecorded
     Private _priaVersion As String = Nothing
 #End Region
 
@@ -584,7 +584,7 @@ Public Class OnCore_PRIA_2_4_2
 
                 proxy.Submit_PRIA_Package(node, Username, Password, _wait, _transactionNumber, _signed, _status, MyBase.Errors)
                 ' GetName returns Nothing for a value that is not defined in enTransactionStatus.
-                MyBase.Status = [Enum].GetName(GetType(eRecord.Proxies.OnCore.enTransactionStatus), _status)
+                MyBase.Status = [Enum].GetName(GetType(Proxies.OnCore.enTransactionStatus), _status)
                 MyBase.Reference = _transactionNumber.ToString()
             End Using
             If _status = Proxies.OnCore.enTransactionStatus.Recorded Then

@@ -78,6 +78,7 @@ Public Enum typeStatusEnum
     ACCEPTED
     ERRORS
     REJECTED
+    RECORDED
 End Enum
 
 End Namespace

@@ -1,4 +1,4 @@
-Namespace Proxies.NewVisions
+Namespace NewVisions
 
 ''' <summary>
 ''' Request and response calls complete separately, each with its own event-args type.

@@ -9,7 +9,7 @@ Imports System.Web.Services.Protocols
 Imports System.Xml
 Imports System.Xml.Serialization
 
-Namespace Proxies.NewVisions
+Namespace NewVisions
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _

@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Namespace Proxies.Norrenia
+Namespace Norrenia
     
     ''' <summary>
     ''' Carries the outcome of an asynchronous GetMachineName call to the completion handler. Check

@@ -1,4 +1,4 @@
-Namespace Proxies.Norrenia_Aumentum
+Namespace Norrenia_Aumentum
 
 ''' <summary>
 ''' These delegate names match those in eRecord.Proxies.Norrenia, but they are separate types bound

@@ -7,7 +7,7 @@ Imports System.Diagnostics
 Imports System.Web.Services
 Imports System.Web.Services.Protocols
 
-Namespace Proxies.OnCore_PRIA_2_4_2
+Namespace OnCore_PRIA_2_4_2
     
     ''' <summary>
     ''' SOAP client for the PRIA 2.4.2 endpoint. Default credentials are switched on only for a

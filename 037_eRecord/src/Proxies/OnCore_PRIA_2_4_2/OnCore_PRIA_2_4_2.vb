@@ -1,4 +1,4 @@
-Namespace Proxies.OnCore_PRIA_2_4_2
+Namespace OnCore_PRIA_2_4_2
 
 #Region "  web service and schema marked as protected" '*******************************************************************
 <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.17929")>

@@ -3,7 +3,7 @@ Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
-Namespace Proxies.OnCore_PRIA_2_4_2
+Namespace OnCore_PRIA_2_4_2
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.17929"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _

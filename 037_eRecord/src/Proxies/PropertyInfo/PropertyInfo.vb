@@ -1,4 +1,4 @@
-Namespace Proxies.PropertyInfo
+Namespace PropertyInfo
 
 #Region "  web service and schema marked as protected" '*******************************************************************
 ''' <summary>

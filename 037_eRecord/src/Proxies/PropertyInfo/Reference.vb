@@ -4,7 +4,7 @@ Imports System.ServiceModel
 Imports System.ServiceModel.Channels
 
 
-Namespace Proxies.PropertyInfo
+Namespace PropertyInfo
     
     ''' <summary>
     ''' This message contract is unwrapped, so Body is written directly as the SOAP body element.
@@ -258,7 +258,7 @@ Namespace Proxies.PropertyInfo
 End Namespace
 
 
-Namespace Proxies.Acclaim
+Namespace Acclaim
     
     ''' <summary>
     ''' This is the request body for SubmitPriaPackage. The DataContract Name and Namespace set the
