@@ -3,7 +3,6 @@ Imports FENRIZA.SharedRemoting
 Imports FENRIZA.SharedRemoting.Attributes
 
 Partial Public Class cRecurrences
-	Inherits FENRIZABaseClassCollection
 
 	''' <summary>
 	''' Matches by reference, not by Equals, so an equal but separate cRecurrence instance is not
