@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Data.SqlClient;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 using System.Data;
 using System.Runtime.Serialization;
 using System.Xml.Linq;

@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Runtime.Serialization;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 
 namespace Benchmark.Core
 {

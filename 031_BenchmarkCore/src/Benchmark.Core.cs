@@ -1,4 +1,4 @@
-using CourtDataLayer;
+// using CourtDataLayer; (CourtDataLayer is a class of FENRIZA.Court.Business, not a namespace)
 using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
@@ -402,7 +402,15 @@ namespace Benchmark.Core
     public enum Options
     {
         Benchmark_Data,
-        Benchmark_Data_CalsaVex
+        Benchmark_Data_CalsaVex,
+        None,
+        BENCHMARK,
+        SEVENTH,
+        Render,
+        NoContentFound,
+        Delete,
+        Search,
+        SearchForPartyRightAfterLogin
     }
 
     /// <summary>

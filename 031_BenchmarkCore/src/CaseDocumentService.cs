@@ -1,6 +1,6 @@
 using System;
 using System.Data.SqlClient;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 using System.Runtime.Serialization;
 
 namespace Benchmark.Core

@@ -1,6 +1,6 @@
-using Axis.Database;
-using Axis.Database.DataController;
-using Axis.Database.DataController.Sql;
+// using Axis.Database; (declared nowhere in the suite)
+// using Axis.Database.DataController; (declared nowhere in the suite)
+// using Axis.Database.DataController.Sql; (declared nowhere in the suite)
 using System.Xml.Serialization;
 using Glimpse.Ado.AlternateType;
 

@@ -1,5 +1,5 @@
 using System;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 using System.Runtime.Serialization;
 
 namespace Benchmark.Core

@@ -1,6 +1,6 @@
 using System;
 using System.Runtime.Serialization;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 using System.Data.SqlClient;
 
 namespace Benchmark.Core

@@ -1,5 +1,5 @@
 using System.Runtime.Serialization;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 
 namespace Benchmark.Core
 {

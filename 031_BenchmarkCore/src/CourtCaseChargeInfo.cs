@@ -2,7 +2,7 @@ using System;
 using System.ComponentModel.DataAnnotations;  // For metadata classes
 using System.Runtime.Serialization;
 using ElvaRo;
-using PTGCSLib.DataLayer;
+// using PTGCSLib.DataLayer; (declared nowhere in the suite)
 
 namespace Benchmark.Core {
     /// <summary>

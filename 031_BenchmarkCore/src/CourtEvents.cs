@@ -1,10 +1,10 @@
 using System;
 using System.Collections.Generic;
 
-using Axis.Database;
-using Axis.Database.DataController;
-using Axis.Database.DataController.Sql;
-using super = Axis.Database.BaseItemCollection<Benchmark.Core.CourtEvent>;
+// using Axis.Database; (declared nowhere in the suite)
+// using Axis.Database.DataController; (declared nowhere in the suite)
+// using Axis.Database.DataController.Sql; (declared nowhere in the suite)
+// using super = Axis.Database.BaseItemCollection<Benchmark.Core.CourtEvent>; (declared nowhere in the suite)
 using System.Runtime.Serialization;
 
 namespace Benchmark.Core

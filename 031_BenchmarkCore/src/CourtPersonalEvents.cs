@@ -1,7 +1,7 @@
 using System;
 using System.Runtime.Serialization;
 
-using Axis.Database;
+// using Axis.Database; (declared nowhere in the suite)
 
 namespace Benchmark.Core
 {

@@ -2,9 +2,9 @@ using System;
 using System.Collections.Generic;
 using System.Runtime.Serialization;
 
-using Axis.Database;
-using Axis.Database.DataController;
-using Axis.Database.DataController.Sql;
+// using Axis.Database; (declared nowhere in the suite)
+// using Axis.Database.DataController; (declared nowhere in the suite)
+// using Axis.Database.DataController.Sql; (declared nowhere in the suite)
 using System.Security.Principal;
 namespace Benchmark.Core
 {

@@ -1,7 +1,7 @@
 using System;
-using Axis.Database;
-using Axis.Database.DataController;
-using Axis.Database.DataController.Sql;
+// using Axis.Database; (declared nowhere in the suite)
+// using Axis.Database.DataController; (declared nowhere in the suite)
+// using Axis.Database.DataController.Sql; (declared nowhere in the suite)
 using System.Runtime.Serialization;
 namespace Benchmark.Core
 {

@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 using System.Runtime.Serialization;
 
 namespace Benchmark.Core

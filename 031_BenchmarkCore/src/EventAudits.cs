@@ -1,6 +1,6 @@
 using System;
 using System.Runtime.Serialization;
-using Benchmark.Common;
+// using Benchmark.Common; (declared nowhere in the suite)
 
 namespace Benchmark.Core
 {

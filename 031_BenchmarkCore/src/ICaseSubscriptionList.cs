@@ -7,7 +7,7 @@ namespace Benchmark.Core
 	/// </summary>
 	public interface ICaseSubscriptionList : IDAL
 	{
-		SearchResults.CaseSearchResults GetCaseSubscriptionListForUser(int partyId);
+		CaseSearchResults GetCaseSubscriptionListForUser(int partyId);
 		void UnsubscribeForUser(int caseId, int partyId);
 		SearchCases CaseUnsubscribeListForUser(int partyId);
 	}

@@ -1,4 +1,4 @@
-using Benchmark.Com.Classes;
+// using Benchmark.Com.Classes; (declared nowhere in the suite)
 using System.Runtime.Serialization;
 using Newtonsoft.Json;
 using System;

@@ -3,7 +3,7 @@ using System.Runtime.Serialization;
 using System.Collections.Generic;
 using System.Web;
 using System.Linq;
-using Benchmark.Com.Classes;
+// using Benchmark.Com.Classes; (declared nowhere in the suite)
 namespace Benchmark.Core
 {
     /// <summary>
@@ -69,6 +69,12 @@ namespace Benchmark.Core
         /// <value>The divisions.</value>
         [DataMember]
         public Divisions Divisions { get; set; }
+
+        /// <summary>
+        /// Gets or sets the web roles of the user.
+        /// </summary>
+        [DataMember]
+        public WebRoles WebRoles { get; set; }
 
         /// <summary>
         /// Gets or sets the statutes.

@@ -1,5 +1,5 @@
 using Benchmark.Core.Model;
-using FENRIZA.Shared.FastMember;
+using FastMember;
 using System;
 using System.Runtime.Serialization;
 using System.Linq;

@@ -4,9 +4,7 @@ using System.Runtime.Serialization;
 
 namespace Benchmark.Core.Entities
 {
-    [Serializable]
-    [CollectionDataContract]
-    public class CourtTypeApplicationGroups : BaseItemCollection<CourtTypeApplicationGroup>
+    public partial class CourtTypeApplicationGroups : BaseItemCollection<CourtTypeApplicationGroup>
     {
         public CourtTypeApplicationGroup Find(int? courtTypeID, int? caseTypeID)
         {

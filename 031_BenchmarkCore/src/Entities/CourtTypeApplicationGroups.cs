@@ -8,7 +8,7 @@ namespace Benchmark.Core.Entities
     /// </summary>
     [CollectionDataContract]
     [Serializable]
-    public class CourtTypeApplicationGroups : BaseItemCollection<CourtTypeApplicationGroup>
+    public partial class CourtTypeApplicationGroups : BaseItemCollection<CourtTypeApplicationGroup>
     {
         
     }

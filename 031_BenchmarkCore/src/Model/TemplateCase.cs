@@ -5,10 +5,10 @@ using System.Web;
 
 using FENRIZA.Court.Business;
 using FENRIZA.Court;
-using FENRIZA.Court.ExtensionMethods;
+// using FENRIZA.Court.ExtensionMethods; (declared nowhere in the suite)
 using FENRIZA.SharedRemoting;
 using Benchmark.Core.Entities;
-using Benchmark.Core.Extensions;
+// using Benchmark.Core.Extensions; (declared nowhere in the suite)
 using Newtonsoft.Json.Linq;
 using Newtonsoft.Json;
 using System.Data.SqlClient;

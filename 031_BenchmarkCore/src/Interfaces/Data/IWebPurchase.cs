@@ -1,5 +1,5 @@
 using Benchmark.Core.Entities;
-using CourtDataLayer;
+// using CourtDataLayer; (CourtDataLayer is a class of FENRIZA.Court.Business, not a namespace)
 
 namespace Benchmark.Core.Interfaces.Data
 {
