@@ -26,6 +26,8 @@ Public NotInheritable Class FakeSqlServer
 
   Public Property IdentityValue As Integer = 42
   Public Property RowsAffected As Integer = 1
+  ''' <summary>Statements whose text contains this fragment fail with a SQL error.</summary>
+  Public Property FailOn As String = Nothing
 
   Public Sub New()
     _listener = New TcpListener(IPAddress.Loopback, 0)
@@ -100,7 +102,7 @@ Public NotInheritable Class FakeSqlServer
             Case &H10 : Send(stream, LoginResponse())
             Case &H1 : Send(stream, Respond(ReadBatch(payload), False))
             Case &H3 : Send(stream, Respond(ReadRpc(payload), True))
-            Case &HE : Send(stream, Done(&HFD, 0, 0))
+            Case &HE : Send(stream, Transaction(payload))
             Case Else : Send(stream, Done(&HFD, 0, 0))
           End Select
         End While
@@ -265,6 +267,12 @@ Public NotInheritable Class FakeSqlServer
     For Each prefix As String In {"SET NOCOUNT ON;", "SET NOCOUNT OFF;"}
       If bare.StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then bare = bare.Substring(prefix.Length).Trim()
     Next
+    If FailOn IsNot Nothing AndAlso bare.IndexOf(FailOn, StringComparison.OrdinalIgnoreCase) >= 0 Then
+      WriteError(ms, "Fake failure for " & FailOn)
+      Dim e As Byte() = Done(If(isRpc, CByte(&HFE), CByte(&HFD)), &H2, 0)
+      ms.Write(e, 0, e.Length)
+      Return ms.ToArray()
+    End If
     Dim resultRows As Integer = -1
     Dim t As DataTable = Nothing
     SyncLock _results
@@ -303,6 +311,43 @@ Public NotInheritable Class FakeSqlServer
     End If
     Return ms.ToArray()
   End Function
+
+  ''' <summary>TM requests: begin (5), commit (7) and rollback (8) answer with the matching ENVCHANGE.</summary>
+  Private Function Transaction(ByVal payload As Byte()) As Byte()
+    Dim headersLength As Integer = BitConverter.ToInt32(payload, 0)
+    Dim request As UShort = BitConverter.ToUInt16(payload, headersLength)
+    Dim ms As New MemoryStream()
+    Dim w As New BinaryWriter(ms)
+    Dim descriptor As Byte() = {1, 0, 0, 0, 0, 0, 0, 0}
+    Select Case request
+      Case 5
+        Record(New SqlCall With {.Text = "BEGIN TRAN"})
+        w.Write(CByte(&HE3)) : w.Write(CUShort(1 + 1 + 8 + 1)) : w.Write(CByte(8)) : w.Write(CByte(8)) : w.Write(descriptor) : w.Write(CByte(0))
+      Case 7, 8
+        Record(New SqlCall With {.Text = If(request = 7, "COMMIT TRAN", "ROLLBACK TRAN")})
+        w.Write(CByte(&HE3)) : w.Write(CUShort(1 + 1 + 1 + 8)) : w.Write(CByte(If(request = 7, 9, 10))) : w.Write(CByte(0)) : w.Write(CByte(8)) : w.Write(descriptor)
+    End Select
+    w.Flush()
+    Dim d As Byte() = Done(&HFD, 0, 0)
+    ms.Write(d, 0, d.Length)
+    Return ms.ToArray()
+  End Function
+
+  Private Shared Sub WriteError(ByVal ms As MemoryStream, ByVal message As String)
+    Dim text As Byte() = Encoding.Unicode.GetBytes(message)
+    Dim server As Byte() = Encoding.Unicode.GetBytes("FakeSQL")
+    Dim w As New BinaryWriter(ms)
+    w.Write(CByte(&HAA))
+    w.Write(CUShort(4 + 1 + 1 + 2 + text.Length + 1 + server.Length + 1 + 4))
+    w.Write(50000)
+    w.Write(CByte(1))
+    w.Write(CByte(16))
+    w.Write(CUShort(message.Length)) : w.Write(text)
+    w.Write(CByte(7)) : w.Write(server)
+    w.Write(CByte(0))
+    w.Write(1)
+    w.Flush()
+  End Sub
 
   Private Shared Function Done(ByVal token As Byte, ByVal status As UShort, ByVal rowCount As Long) As Byte()
     Dim ms As New MemoryStream()
