@@ -1,5 +1,4 @@
 using System;
-using Benchmark.Domain.Seedwork;
 using System.Linq.Expressions;
 using FENRIZA.Domain.Core.Specification;
 

@@ -8,7 +8,6 @@ using System.Runtime.CompilerServices;
 using System.Runtime.Serialization;
 using FENRIZA.Utilities;
 using Oasis.PelsaVex.CourtFiling.v40;
-using ElvaRo;
 using FENRIZA.Domain.Core.Entities;
 
 

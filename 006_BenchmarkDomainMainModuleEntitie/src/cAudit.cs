@@ -12,10 +12,7 @@ namespace Benchmark.Domain.MainModule.Entities
     using FENRIZA.Domain.Core;
     using FENRIZA.Domain.Core.Entities;
 
-    using FENRIZA.HouseBillDistribution;
     using Benchmark.Domain.MainModule.Entities;
-    using Benchmark.Domain.MainModule.Core;
-    using FENRIZA.Enterprise.DataHelpers;
 
     #endregion
 

@@ -8,7 +8,6 @@ namespace Benchmark.Domain.MainModule.Entities
     using System.Runtime.Serialization;
     using System.CodeDom.Compiler;
     using FENRIZA.Domain.Core.Entities;
-    using ElvaRo.Extensions;
     
     [GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [ExcludeFromCodeCoverage]

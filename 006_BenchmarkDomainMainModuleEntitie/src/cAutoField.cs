@@ -1,8 +1,6 @@
 using System;
 using System.Runtime.Serialization;
 using System.Xml.Serialization;
-using Benchmark.Domain.Seedwork;
-using FENRIZA.Core;
 
 
 namespace Benchmark.Domain.MainModule.Entities

@@ -11,7 +11,6 @@ using Benchmark.Domain.MainModule;
 using System.ComponentModel;
 using System.Diagnostics.CodeAnalysis;
 using System.CodeDom.Compiler;
-using OfficialRecording.Pria;
 
 namespace Benchmark.Domain.MainModule.Entities
 {

@@ -14,7 +14,7 @@ namespace Benchmark.Domain.MainModule.Entities
     [KnownType(typeof(cCaseBond))]
     [KnownType(typeof(cCaseBondActionTakenTransaction))]
     [GeneratedCodeAttribute("STE-EF", ".NET 4.0"), ExcludeFromCodeCoverageAttribute()]
-    public class cCaseBondActionTaken : FENRIZA.Utilities.Publisher, FENRIZA.Domain.Core.Entities.IObjectWithChangeTracker, INotifyPropertyChanged
+    public class cCaseBondActionTaken : Publisher, FENRIZA.Domain.Core.Entities.IObjectWithChangeTracker, INotifyPropertyChanged
     {
         #region Primitive Properties
         private g _globalClass;

@@ -3,10 +3,8 @@ namespace Benchmark.Domain.MainModule.Entities
     using System;
     using System.CodeDom.Compiler;
     using System.Runtime.Serialization;
-    using FENRIZA.Domain.Core.Collections;
     using FENRIZA.Domain.Core.Entities;
     using System.Diagnostics.CodeAnalysis;
-    using Benchmark.Domain.Core.Entities;
     using System.Collections.Generic;
     
     

@@ -12,8 +12,8 @@ namespace Benchmark.Domain.MainModule.Entities
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [global::System.Runtime.Serialization.DataContractAttribute(IsReference=true), global::System.Runtime.Serialization.KnownTypeAttribute(typeof(cCase)), global::System.Runtime.Serialization.KnownTypeAttribute(typeof(cStatute)), global::System.Runtime.Serialization.KnownTypeAttribute(typeof(cPartyImage)), global::System.Runtime.Serialization.KnownTypeAttribute(typeof(cParty))]
     public class cCaseCharge : Publisher,
-                                       IObjectWithChangeTracker, global::System.ComponentModel.INotifyPropertyChanged, IPublisher {CAESAR.Utilities.g _globalClass;
-    public global::CAESAR.Utilities.g GlobalClass
+                                       IObjectWithChangeTracker, global::System.ComponentModel.INotifyPropertyChanged, IPublisher {g _globalClass;
+    public g GlobalClass
     {
         get { return _globalClass; }
         set { _globalClass = value; }

@@ -10,10 +10,6 @@ namespace Benchmark.Domain.MainModule.Entities
     using System.ServiceModel;
     using FENRIZA.Utilities;
     using FENRIZA.Domain.Core.Entities;
-    using ElvaRo;
-    using FENRIZA.Utilities.Structures;
-    using FENRIZA.Interfaces;
-    using FENRIZA.ConfirmGov;
     using System.Security;
     using System.Security.Cryptography;   
     [DataContract(IsReference = true)]

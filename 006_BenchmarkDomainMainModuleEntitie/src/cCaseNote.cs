@@ -8,9 +8,9 @@ namespace Benchmark.Domain.MainModule.Entities
     [System.Runtime.Serialization.KnownTypeAttribute(typeof(Benchmark.Domain.MainModule.Entities.cCaseDocket))]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [System.Diagnostics.CodeAnalysis.ExcludeFromCodeCoverageAttribute()]
-    public class cCaseNote : FENRIZA.Domain.Core.Publisher, FENRIZA.Domain.Core.Entities.IObjectWithChangeTracker, System.ComponentModel.INotifyPropertyChanged, FENRIZA.Domain.Core.IPublisher
+    public class cCaseNote : Publisher, FENRIZA.Domain.Core.Entities.IObjectWithChangeTracker, System.ComponentModel.INotifyPropertyChanged, IPublisher
     {
-        private FENRIZA.Utilities.g _globalClass;
+        private g _globalClass;
         private int _caseNoteID;
         private Nullable<int> _caseID;
         private Nullable<int> _caseDocketID;
@@ -23,7 +23,7 @@ namespace Benchmark.Domain.MainModule.Entities
         private Nullable<System.DateTime> _modifyDate;
         private Benchmark.Domain.MainModule.Entities.cCase _courtCase;
         private Benchmark.Domain.MainModule.Entities.cCaseDocket _caseDocket;
-        public FENRIZA.Utilities.g GlobalClass
+        public g GlobalClass
         {
             get
             {

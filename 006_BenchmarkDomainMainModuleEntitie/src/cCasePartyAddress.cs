@@ -7,11 +7,6 @@ using System.Linq;
 using System.Runtime.Serialization;
 using FENRIZA.Domain.Core.Entities;
 using FENRIZA.Utilities;
-using Benchmark.Domain.MainModule.Enums;
-using Benchmark.Domain.MainModule.Interfaces;
-using Benchmark.Utilities;
-using Benchmark.Domain.Core.Validation;
-using Benchmark.Domain.Core;
 
 namespace Benchmark.Domain.MainModule.Entities
 {

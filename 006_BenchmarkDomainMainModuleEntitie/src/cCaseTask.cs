@@ -7,13 +7,8 @@ using System.ServiceModel;
 using System.Linq.Expressions;
 using System.Security.Cryptography;
 using FENRIZA.Utilities;
-using ElvaRo;
 using FENRIZA.Domain;
-using FENRIZA.Core;
-using FENRIZA.Core.Validation;
-using FENRIZA.Core.Extensions;
 using Benchmark.Domain.MainModule.Entities;
-using Benchmark.Domain.StoredProcedures;
 using System.CodeDom.Compiler;
 using System.Diagnostics.CodeAnalysis;
 using FENRIZA.Domain.Core.Entities;
@@ -346,7 +341,7 @@ namespace Benchmark.Domain.MainModule.Entities
         [DataMember]
         public DateTime? CreateDate
         {
-            get { return _createDate.IsNull() ? DateTime.Now : _createDate; }
+            get { return !_createDate.HasValue ? DateTime.Now : _createDate; }
             set
             {
                 if (_createDate != value)
@@ -378,7 +373,7 @@ namespace Benchmark.Domain.MainModule.Entities
         [DataMember]
         public DateTime? ModifyDate
         {
-            get { return _modifyDate.IsNull() ? DateTime.Now : _modifyDate; }
+            get { return !_modifyDate.HasValue ? DateTime.Now : _modifyDate; }
             set
             {
                 if (_modifyDate != value)

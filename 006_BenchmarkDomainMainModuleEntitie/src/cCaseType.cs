@@ -5,8 +5,6 @@ using System.ComponentModel;
 using System.Linq;
 using System.Runtime.Serialization;
 using FENRIZA.Domain.Core.Entities;
-using Benchmark.Utilities;
-using Benchmark.Domain.MainModule.Entities.Workflow;
 
 
 namespace Benchmark.Domain.MainModule.Entities

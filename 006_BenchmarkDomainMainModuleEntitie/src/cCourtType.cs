@@ -5,7 +5,6 @@ using System.Runtime.Serialization;
 using FENRIZA.Domain.Core.Entities;
 using Benchmark.Domain.MainModule.Entities;
 using FENRIZA.Utilities;
-using ElvaRo;
 
 namespace Benchmark.Domain.MainModule.Entities
 {

@@ -12,9 +12,7 @@ using System.Security.Cryptography.X509Certificates;
 using System.Xml.Serialization;
 using System.Xml.Schema;
 using FENRIZA.Domain.Core.Entities;
-using FENRIZA.Domain.Core.ServiceContract;
 using FENRIZA.Utilities;
-using Benchmark.Domain.MainModule.Services;
 
 namespace Benchmark.Domain.MainModule.Entities
 {

@@ -8,7 +8,6 @@ using System.Runtime.Serialization;
 using System.Collections.Specialized;
 using System.CodeDom.Compiler;
 using System.Diagnostics.CodeAnalysis;
-using FENRIZA.Logging;
 
 namespace Benchmark.Domain.MainModule.Entities
 {

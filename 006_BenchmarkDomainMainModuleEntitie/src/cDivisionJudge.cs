@@ -11,12 +11,12 @@ namespace Benchmark.Domain.MainModule.Entities
     [KnownType(typeof(cParty))]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [global::System.Diagnostics.CodeAnalysis.ExcludeFromCodeCoverageAttribute()]
-    public class cDivisionJudge : FENRIZA.Domain.Core.Entities.Publisher, FENRIZA.Domain.Core.Entities.IObjectWithChangeTracker, System.ComponentModel.INotifyPropertyChanged, FENRIZA.Domain.Core.Entities.IPublisher
+    public class cDivisionJudge : Publisher, FENRIZA.Domain.Core.Entities.IObjectWithChangeTracker, System.ComponentModel.INotifyPropertyChanged, IPublisher
     {
         #region Primitive Properties
     
-        globalClass _globalClass;
-        public globalClass GlobalClass
+        g _globalClass;
+        public g GlobalClass
         {
             get { return _globalClass; }
             set

@@ -1,6 +1,7 @@
 namespace Benchmark.Domain.MainModule.Entities
 {
     using System;
+    using FENRIZA.Domain.Core.Entities;
     using System.Runtime.Serialization;
     using System.ComponentModel;
     using System.Diagnostics.CodeAnalysis;

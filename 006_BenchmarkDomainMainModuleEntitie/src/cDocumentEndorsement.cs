@@ -5,7 +5,6 @@ namespace Benchmark.Domain.MainModule.Entities
     using System.Collections.Generic;
     using System.ComponentModel;
     using System.Diagnostics.CodeAnalysis;
-    using Benchmark.Domain.MainModule.Abstract;
     using System.Linq;
     using System.Runtime.Serialization;
     using System.Runtime.Serialization.Formatters.Binary;

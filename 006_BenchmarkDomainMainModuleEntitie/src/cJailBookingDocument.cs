@@ -6,7 +6,6 @@ using System.Runtime.Serialization;
 using System.ComponentModel;
 using System.Diagnostics.CodeAnalysis;
 using FENRIZA.Domain.Core.Entities;
-using FENRIZA.Domain.Core.Interfaces;
 using Benchmark.Domain.MainModule.Entities;
 
 namespace Benchmark.Domain.MainModule.Entities

@@ -15,11 +15,11 @@ namespace Benchmark.Domain.MainModule.Entities
     [KnownType(typeof(cJailBooking))]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [System.Diagnostics.CodeAnalysis.ExcludeFromCodeCoverage()]
-    public class cJailBookingPartyImage: Publisher, IObjectWithChangeTracker, INotifyPropertyChanged, FENRIZA.Domain.Core.IPublisher
+    public class cJailBookingPartyImage: Publisher, IObjectWithChangeTracker, INotifyPropertyChanged, IPublisher
     {
 
         private g _globalClass;
-        public FENRIZA.Utilities.g GlobalClass
+        public g GlobalClass
         {
             get { return _globalClass; }
             set { _globalClass = value; }

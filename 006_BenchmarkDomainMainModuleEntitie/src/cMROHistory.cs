@@ -1,6 +1,5 @@
 using System;
 using System.Collections;
-using Benchmark.Domain.Seedwork;
 using System.Runtime.Serialization;
 using System.Xml.Serialization;
 using System.Drawing;

@@ -10,9 +10,6 @@ namespace Benchmark.Domain.MainModule.Entities
     using System.Runtime.CompilerServices;
     using FENRIZA.Domain.Core.Entities;
     using FENRIZA.Domain.Core;
-    using Benchmark.Domain.MainModule.Enums;
-    using Benchmark.Domain.MainModule.Interface;
-    using Benchmark.Domain.MainModule.Classes;
 ///<summary>
 /// No Metadata Documentation available.
 ///</summary>

@@ -14,7 +14,7 @@ namespace Benchmark.Domain.MainModule.Entities
     [KnownType(typeof(cPartyAttribute))]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [System.Diagnostics.CodeAnalysis.ExcludeFromCodeCoverage()]
-    public class cPartyName : Publisher, IObjectWithChangeTracker, INotifyPropertyChanged, FENRIZA.Domain.Core.Entities.IPublisher
+    public class cPartyName : Publisher, IObjectWithChangeTracker, INotifyPropertyChanged, IPublisher
     {
         g _globalClass;
         

@@ -12,7 +12,7 @@ namespace Benchmark.Domain.MainModule.Entities
     [KnownType(typeof(cParty))]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
     [System.Diagnostics.CodeAnalysis.ExcludeFromCodeCoverageAttribute()]
-    public class cPartyPhone : Publisher, IObjectWithChangeTracker, INotifyPropertyChanged, FENRIZA.Domain.Core.Entities.IPublisher
+    public class cPartyPhone : Publisher, IObjectWithChangeTracker, INotifyPropertyChanged, IPublisher
     {
         g _globalClass;
     

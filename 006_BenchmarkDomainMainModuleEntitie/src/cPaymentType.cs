@@ -9,8 +9,6 @@ namespace Benchmark.Domain.MainModule.Entities
     using System.Diagnostics.CodeAnalysis;
     using System.Collections.Specialized;
     using FENRIZA.Domain.Core.Entities;
-    using FENRIZA.Domain.Core.Entities.Editing;
-    using FENRIZA.Domain.Core.Entities.Services;
 
     // PaymentType
     [DataContract(IsReference=true)]

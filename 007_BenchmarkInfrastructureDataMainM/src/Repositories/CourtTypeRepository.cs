@@ -7,7 +7,6 @@ using System.Linq;
 using System.Linq.Expressions;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.CourtTypes;
-using Benchmark.Infrastructure.Data.MainModule.Properties;
 using Benchmark.Infrastructure.Data.MainModule.Resources;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Domain.Core;

@@ -1,6 +1,5 @@
 using Benchmark.Domain.MainModule.DocumentEndorsements;
 using Benchmark.Domain.MainModule.Entities;
-using Benchmark.Infrastructure.Data.MainModule.ModelConfiguration.Configuration;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Infrastructure.CrossCutting.Logging;
 using FENRIZA.Infrastructure.Data.Core;

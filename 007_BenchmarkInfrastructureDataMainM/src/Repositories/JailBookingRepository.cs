@@ -1,6 +1,5 @@
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.JailBookings;
-using Benchmark.Infrastructure.Data.MainModule.ModelConfiguration.Configuration;
 using Benchmark.Infrastructure.Data.MainModule.Resources;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Infrastructure.CrossCutting.Logging;

@@ -3,7 +3,6 @@ using System.Globalization;
 using System.Linq;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Lookups;
-using Benchmark.Infrastructure.Data.MainModule.ModelConfiguration.Configuration;
 using Benchmark.Infrastructure.Data.MainModule.Resources;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Domain.Core;

@@ -1,6 +1,5 @@
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Parties;
-using Benchmark.Infrastructure.Data.MainModule.ModelConfiguration.Configuration;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Infrastructure.CrossCutting.Logging;
 using FENRIZA.Infrastructure.Data.Core;

@@ -3,12 +3,10 @@ using System.Globalization;
 using System.Linq;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Parties;
-using Benchmark.Infrastructure.Data.MainModule.ModelConfiguration.Configuration;
 using Benchmark.Infrastructure.Data.MainModule.Resources;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Infrastructure.CrossCutting.Logging;
 using FENRIZA.Infrastructure.Data.Core;
-using Benchmark.Domain.MainModule.Resources;
 
 namespace Benchmark.Infrastructure.Data.MainModule.Repositories
 {

@@ -8,7 +8,6 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories {
     using System.Globalization;
     using System.Linq;
     using FENRIZA.Infrastructure.CrossCutting.Logging;
-    using FENRIZA.Infrastructure.CrossCutting.Logging.Elements;
     using FENRIZA.Infrastructure.Data.Core;
     using FENRIZA.Utilities;
     #endregion

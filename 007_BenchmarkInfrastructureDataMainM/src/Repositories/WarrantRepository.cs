@@ -141,5 +141,23 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
 
             throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture, Messages.exception_InvalidStoreContext, GetType().Name));
         }
+
+        /// <summary>
+        /// The process actions of the case that are still in force: not executed yet and not
+        /// past their end date.
+        /// </summary>
+        public IQueryable<cCaseProcessAction> GetActiveProcessActionsByCaseID(int id)
+        {
+            var vStore = UnitOfWork as IMainModuleUnitOfWork;
+            if (vStore != null)
+            {
+                DateTime now = DateTime.Now;
+                return vStore.CaseProcessActions.Where(x => x.CaseID == id
+                    && x.ExecuteDate == null
+                    && (x.EndEffectiveDate == null || x.EndEffectiveDate > now));
+            }
+
+            throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture, Messages.exception_InvalidStoreContext, GetType().Name));
+        }
     }
 }

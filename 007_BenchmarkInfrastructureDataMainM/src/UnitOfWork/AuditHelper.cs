@@ -7,8 +7,7 @@ using Benchmark.Domain.MainModule.Entities;
 using System.Runtime.Serialization;
 using System.Reflection;
 using System.Xml.Linq;
-using FENRIZA.Utilities.Serialization;
-using FENRIZA.Shared.FastMember;
+using FastMember;
 
 namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork
 {

@@ -13,9 +13,25 @@ namespace FENRIZA.Domain.Core.Entities
     // context can apply the changes after the entity travelled through WCF.
 
     /// <summary>Something that tracks its own changes.</summary>
+    /// <remarks>
+    /// Besides its tracker, every tracked record carries who created and last changed it and
+    /// when, and the table and id of its parent record (what the audit trail writes).
+    /// </remarks>
     public interface IObjectWithChangeTracker
     {
         ObjectChangeTracker ChangeTracker { get; }
+
+        int? CreateByUserID { get; set; }
+
+        DateTime? CreateDate { get; set; }
+
+        int? ModifyByUserID { get; set; }
+
+        DateTime? ModifyDate { get; set; }
+
+        string ParentTableName { get; set; }
+
+        int? ParentTableID { get; set; }
     }
 
     /// <summary>A complex type that tells its owner before one of its properties changes.</summary>

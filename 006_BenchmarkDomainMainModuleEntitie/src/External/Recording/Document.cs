@@ -2,7 +2,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
 {
     using System;
     using System.Collections.Generic;
-    using OfficialRecording.Pria.eRecord.Pria;
+    using eRecord.Pria;
 
     /// <summary>
     /// Builds one recording document: grantors, grantees, the prepared-by and return-to parties,
@@ -16,7 +16,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
         private DateTime _executionDate = DateTime.Now;
         private string _countyName = string.Empty;
         private string _state = string.Empty;
-        private const PRIA_DOCUMENT_Type _type = PRIA_DOCUMENT_Type.OTHER;
+        private const PRIA_DOCUMENT_Type _type = PRIA_DOCUMENT_Type.Other;
         private string _priaVersion = "1.2";
         private string _code = string.Empty;
 
@@ -198,7 +198,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
         {
             get
             {
-                return Enum.GetName(typeof(PRIA_DOCUMENT_Type), PRIA_DOCUMENT_Type.OTHER);
+                return Enum.GetName(typeof(PRIA_DOCUMENT_Type), PRIA_DOCUMENT_Type.Other);
             }
         }
         public string PriaVersion
