@@ -4,4 +4,5 @@
 Public Enum BaseItemType
 	Item
 	Collection
+	cCase
 End Enum
