@@ -221,13 +221,13 @@ Namespace Business
 					volumePage = ._VOLUME_PAGE(0)._Number
 				End If
 
-				paymentType = payment.Attributes.Item("PaymentType").InnerText
+				paymentType = payment.Attributes.ItemOf("PaymentType").InnerText
 				' A missing attribute here throws NullReferenceException.
-				transactionID = transactionNode.Attributes.Item("_ClerksTransactionID").InnerText
-				receiptNumber = transactionNode.Attributes.Item("_ClerksReceiptNumber").InnerText
+				transactionID = transactionNode.Attributes.ItemOf("_ClerksTransactionID").InnerText
+				receiptNumber = transactionNode.Attributes.ItemOf("_ClerksReceiptNumber").InnerText
 				' Convert.ToDecimal uses the current culture, so "12.50" gives 12.50 only where
 				' the period is the decimal separator.
-				totalFees = Convert.ToDecimal(transactionNode.Attributes.Item("_TotalFees").InnerText)
+				totalFees = Convert.ToDecimal(transactionNode.Attributes.ItemOf("_TotalFees").InnerText)
 
 				' Embedded files are taken from the first child of the PRIA node, and the element
 				' name is matched case-insensitively.

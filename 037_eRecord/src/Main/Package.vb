@@ -151,11 +151,14 @@ Namespace Main
 
         ''' <summary>The first document as a PRIA 2.4.2 PRIA_DOCUMENT for OnCore's 2.4.2 service.</summary>
         Public Function ToClass_Version_2_4_2_OnCore() As Pria242.PRIA_DOCUMENT_Type
-            Dim doc As Document = FirstDocument()
+            Return ToClass_Version_2_4_2_OnCore(FirstDocument())
+        End Function
+
+        Private Function ToClass_Version_2_4_2_OnCore(ByVal doc As Document) As Pria242.PRIA_DOCUMENT_Type
             Dim priaDoc As New Pria242.PRIA_DOCUMENT_Type
             priaDoc._Code = doc.Code
             priaDoc._PRIAVersion = "2.4.2"
-            priaDoc.PRIAVersionIdentifier = "2.4.2"
+            priaDoc.PRIAVersionIdentifier = "2.4.1"
             priaDoc.RecordableDocumentTypeOtherDescription = doc.Code
             priaDoc.GRANTOR = doc.Grantors.Select(Function(n) New Pria242.PRIA_GRANTOR_Type With {._FirstName = n.FirstName, ._MiddleName = n.MiddleName, ._LastName = n.LastName, ._UnparsedName = n.UnparsedName, .NonPersonEntityIndicator = n.NonPersonEntityIndicator}).ToArray
             priaDoc.GRANTEE = doc.Grantees.Select(Function(n) New Pria242.PRIA_GRANTEE_Type With {._FirstName = n.FirstName, ._MiddleName = n.MiddleName, ._LastName = n.LastName, ._UnparsedName = n.UnparsedName, .NonPersonEntityIndicator = n.NonPersonEntityIndicator}).ToArray
@@ -174,7 +177,25 @@ Namespace Main
         ''' NewVision's PRIA 2.0 request; NewVision replaces [USERNAME] and [PACKETID] before sending.
         ''' </summary>
         Public Function Create20NewVisionPackage() As String
-            Return WritePria20Request("[USERNAME]", String.Empty, "[PACKETID]", String.Empty, String.Empty, Nothing)
+            Dim request As New Pria242.PRIA_REQUEST_GROUP_Type With {.PRIAVersionIdentifier = "2.0"}
+            request.SUBMITTING_PARTY = {New Pria242.PRIA_SUBMITTING_PARTY_Type With {.LoginAccountIdentifier = "[USERNAME]"}}
+            Dim priaRequest As New Pria242.PRIA_REQUEST_Type With {._Type = Pria242.PRIA_PRIARequestType_Enumerated.RecordDocuments, ._TypeSpecified = True,
+                .RECORDING_TRANSACTION_IDENTIFIER = New Pria242.PRIA_RECORDING_TRANSACTION_IDENTIFIER_Type With {._Value = "[PACKETID]"}}
+            Dim documents As New List(Of Pria242.PRIA_DOCUMENT_Type)
+            For i As Integer = 0 To _documents.Count - 1
+                documents.Add(ToClass_Version_2_4_2_OnCore(_documents(i)))
+            Next
+            priaRequest.PACKAGE = {New Pria242.PRIA_PACKAGE_Type With {.PRIA_DOCUMENT = documents.ToArray}}
+            request.REQUEST = {New Pria242.REQUEST_Type With {.PRIA_REQUEST = {priaRequest}}}
+
+            Dim builder As New StringBuilder
+            Using w As XmlWriter = XmlWriter.Create(builder, New XmlWriterSettings With {.OmitXmlDeclaration = True})
+                Dim ns As New XmlSerializerNamespaces
+                ns.Add("", "http://www.pria.us")
+                Dim serializer As New XmlSerializer(GetType(Pria242.PRIA_REQUEST_GROUP_Type))
+                serializer.Serialize(w, request, ns)
+            End Using
+            Return builder.ToString
         End Function
 
         ''' <summary>PropertyInfo's PRIA 2.0 submission request.</summary>

@@ -3,41 +3,41 @@
 ' members the code uses.
 Namespace Pria24
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="MISMO_ELECTRONIC_SIGNATURE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class MISMO_ELECTRONIC_SIGNATURE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_AliasTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_AliasTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_BILL_TO_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_BILL_TO_PARTY_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _UnparsedName As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_CONTACT_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_CONTACT_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ConsiderationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ConsiderationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ContactPointRoleTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ContactPointRoleTypeEnumerated
         Work
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ContactPointTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ContactPointTypeEnumerated
         Phone
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_GRANTEE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_GRANTEE_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _FirstName As String
@@ -51,77 +51,77 @@ Namespace Pria24
         Public Property NonPersonEntityIndicator As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_MORTGAGE_CONSIDERATION_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_MORTGAGE_CONSIDERATION_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_MaritalStatusTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_MaritalStatusTypeEnumerated
         NotProvided
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NON_PERSON_ENTITY_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NON_PERSON_ENTITY_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NOTARY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NOTARY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NotaryCertificateSignerIdentificationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_NotaryCertificateSignerIdentificationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PARCEL_IDENTIFICATION_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PARCEL_IDENTIFICATION_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PARTIES_PREPARED_BY_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PARTIES_PREPARED_BY_PARTY_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _UnparsedName As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PLATTED_LAND_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PLATTED_LAND_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PREFERRED_RESPONSE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PREFERRED_RESPONSE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PROPERTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PROPERTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PropertyLegalDescriptionTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_PropertyLegalDescriptionTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDABLE_DOCUMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDABLE_DOCUMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ENDORSEMENT_FEES_RECORDING_FEE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ENDORSEMENT_FEES_RECORDING_FEE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ENDORSEMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ENDORSEMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RecordableDocumentTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_RecordableDocumentTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_UNPLATTED_LAND_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_UNPLATTED_LAND_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_WITNESS_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_WITNESS_Type
     End Class
 

@@ -3,7 +3,7 @@
 ' members the code uses.
 Namespace Pria242
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_CONTACT_POINT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_CONTACT_POINT_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _PreferenceIndicator As String
@@ -13,51 +13,51 @@ Namespace Pria242
         Public Property _Type As PRIA_ContactPointTypeEnumerated
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ContactPointRoleTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ContactPointRoleTypeEnumerated
         Work
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ContactPointTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ContactPointTypeEnumerated
         Phone
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PaymentMethodType_Enumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_PaymentMethodType_Enumerated
         OnAccount
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RecordingTransactionIdentifierType_Enumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_RecordingTransactionIdentifierType_Enumerated
         Recorder
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="MISMO_DOCUMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class MISMO_DOCUMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="MISMO_ELECTRONIC_SIGNATURE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class MISMO_ELECTRONIC_SIGNATURE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_AliasTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_AliasTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_CONTACT_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_CONTACT_DETAIL_Type
         <System.Xml.Serialization.XmlElementAttribute("CONTACT_POINT")>
         Public Property CONTACT_POINT As PRIA_CONTACT_POINT_Type()
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ConsiderationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ConsiderationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_EXECUTION_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_EXECUTION_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _Date As String
@@ -67,7 +67,7 @@ Namespace Pria242
         Public Property _State As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_GRANTEE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_GRANTEE_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _FirstName As String
@@ -81,7 +81,7 @@ Namespace Pria242
         Public Property NonPersonEntityIndicator As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_GRANTOR_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_GRANTOR_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _FirstName As String
@@ -95,28 +95,28 @@ Namespace Pria242
         Public Property NonPersonEntityIndicator As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_MORTGAGE_CONSIDERATION_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_MORTGAGE_CONSIDERATION_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NON_PERSON_ENTITY_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NON_PERSON_ENTITY_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NOTARY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NOTARY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NotaryCertificateSignerIdentificationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_NotaryCertificateSignerIdentificationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PARTIES_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PARTIES_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PAYMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PAYMENT_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _MethodType As PRIA_PaymentMethodType_Enumerated
@@ -130,38 +130,38 @@ Namespace Pria242
         Public Property _SequenceIdentifier As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PREFERRED_RESPONSE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PREFERRED_RESPONSE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PRIARequestType_Enumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_PRIARequestType_Enumerated
         RecordDocuments
         StatusUpdate
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PROPERTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PROPERTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECEIVING_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECEIVING_PARTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDABLE_DOCUMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDABLE_DOCUMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ENDORSEMENT_EXEMPTIONS_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ENDORSEMENT_EXEMPTIONS_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ENDORSEMENT_FEES_RECORDING_FEE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ENDORSEMENT_FEES_RECORDING_FEE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_TRANSACTION_IDENTIFIER_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_TRANSACTION_IDENTIFIER_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _Type As PRIA_RecordingTransactionIdentifierType_Enumerated
@@ -171,12 +171,12 @@ Namespace Pria242
         Public Property _Value As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RecordableDocumentTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_RecordableDocumentTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RecordingEndorsementVolumeTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_RecordingEndorsementVolumeTypeEnumerated
         Other
     End Enum

@@ -3,81 +3,81 @@
 ' members the code uses.
 Namespace Pria242.Response
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RecordingTransactionIdentifierType_Enumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_RecordingTransactionIdentifierType_Enumerated
         Recorder
         PackageID
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="MISMO_DOCUMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class MISMO_DOCUMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_BILL_TO_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_BILL_TO_PARTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_CONTACT_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_CONTACT_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ConsiderationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ConsiderationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_GRANTEE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_GRANTEE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_GRANTOR_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_GRANTOR_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NON_PERSON_ENTITY_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NON_PERSON_ENTITY_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NOTARY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NOTARY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NotaryCertificateSignerIdentificationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_NotaryCertificateSignerIdentificationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PARTIES_PREPARED_BY_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PARTIES_PREPARED_BY_PARTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PAYMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PAYMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PREFERRED_RESPONSE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PREFERRED_RESPONSE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PRIAResponseType_Enumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_PRIAResponseType_Enumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PROPERTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PROPERTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ParcelIdentificationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ParcelIdentificationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDABLE_DOCUMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDABLE_DOCUMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ERROR_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ERROR_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _Type As String
@@ -95,7 +95,7 @@ Namespace Pria242.Response
         Public Property ErrorXPath As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_TRANSACTION_IDENTIFIER_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_TRANSACTION_IDENTIFIER_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _Type As PRIA_RecordingTransactionIdentifierType_Enumerated
@@ -105,20 +105,20 @@ Namespace Pria242.Response
         Public Property _Value As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RESPONDING_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RESPONDING_PARTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RecordableDocumentTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_RecordableDocumentTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_WITNESS_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_WITNESS_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="RESPONSE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class RESPONSE_Type
         <System.Xml.Serialization.XmlElementAttribute("STATUS")>
         Public Property STATUS As PRIA_STATUS_Type()

@@ -3,7 +3,7 @@
 ' members the code uses.
 Namespace Pria242.Response_OnCore
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PACKAGE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PACKAGE_Type
         <System.Xml.Serialization.XmlElementAttribute("PRIA_DOCUMENT")>
         Public Property PRIA_DOCUMENT As PRIA_DOCUMENT_Type()
@@ -15,14 +15,14 @@ Namespace Pria242.Response_OnCore
         Public Property RESPONSE As RESPONSE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="RESPONSE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class RESPONSE_Type
         <System.Xml.Serialization.XmlElementAttribute("STATUS")>
         Public Property STATUS As PRIA_STATUS_Type()
         Public Property RESPONSE_DATA As RESPONSE_DATA
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_STATUS_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_STATUS_Type
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _Condition As String
@@ -30,64 +30,64 @@ Namespace Pria242.Response_OnCore
         Public Property _Description As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_AliasTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_AliasTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_BILL_TO_PARTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_BILL_TO_PARTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_CONTACT_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_CONTACT_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_ConsiderationTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_ConsiderationTypeEnumerated
         Other
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_EXECUTION_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_EXECUTION_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_MORTGAGE_CONSIDERATION_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_MORTGAGE_CONSIDERATION_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_MaritalStatusTypeEnumerated")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Public Enum PRIA_MaritalStatusTypeEnumerated
         NotProvided
     End Enum
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NON_PERSON_ENTITY_DETAIL_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NON_PERSON_ENTITY_DETAIL_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_NOTARY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_NOTARY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PREFERRED_RESPONSE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PREFERRED_RESPONSE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_PROPERTY_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_PROPERTY_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDABLE_DOCUMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDABLE_DOCUMENT_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ENDORSEMENT_FEES_RECORDING_FEE_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ENDORSEMENT_FEES_RECORDING_FEE_Type
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_RECORDING_ENDORSEMENT_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_RECORDING_ENDORSEMENT_Type
-        <System.Xml.Serialization.XmlElementAttribute("_VOLUME_PAGE")>
+        <System.Xml.Serialization.XmlElementAttribute("VOLUME_PAGE")>
         Public Property _VOLUME_PAGE As PRIA_VOLUME_PAGE_Type()
         <System.Xml.Serialization.XmlAttributeAttribute()>
         Public Property _PagesCount As String
@@ -105,7 +105,7 @@ Namespace Pria242.Response_OnCore
         Public Property _Volume As String
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(TypeName:="PRIA_WITNESS_Type")>
+    <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)>
     Partial Public Class PRIA_WITNESS_Type
     End Class
 
