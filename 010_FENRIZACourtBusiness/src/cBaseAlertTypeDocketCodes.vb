@@ -60,6 +60,7 @@ Public MustInherit Class cBaseAlertTypeDocketCodes
 
 #End Region
 
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByAlertTypeDocketCodeID(ByVal pAlertTypeDocketCodeID As Integer) As cAlertTypeDocketCode
@@ -70,6 +71,7 @@ Public MustInherit Class cBaseAlertTypeDocketCodes
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+
 		_GlobalClass = Nothing
 	End Sub
 

@@ -24,7 +24,7 @@ Public MustInherit Class cBaseAppealCases : Inherits SharedRemoting.FENRIZABaseC
 			' Nothing here means "use the shared globals". The shared instance is read on each
 			' call, never cached.
 			If _GlobalClass Is Nothing Then
-				Return Global.CourtDataLayer.GlobalsShared
+				Return CourtDataLayer.GlobalsShared
 			Else
 				Return _GlobalClass
 			End If
@@ -34,13 +34,13 @@ Public MustInherit Class cBaseAppealCases : Inherits SharedRemoting.FENRIZABaseC
 		MyBase.New(pDB)
 		' Only a caller-specific cGlobal is stored. Passing Nothing or the shared instance leaves
 		' the field empty, so GlobalClass keeps resolving to the current shared globals.
-		If (pGlobal IsNot Nothing) AndAlso (Not pGlobal Is Global.CourtDataLayer.GlobalsShared) Then
+		If (pGlobal IsNot Nothing) AndAlso (Not pGlobal Is CourtDataLayer.GlobalsShared) Then
 			_GlobalClass = pGlobal
 		End If
 		' The base constructor has already received pDB. _DB_ is overridden only for a non-null
 		' database that is not the shared one, so Nothing or the shared database keeps the default
 		' connection.
-		If (Not pDB Is Global.CourtDataLayer.DataBaseShared) AndAlso (pDB Is Nothing = False) Then
+		If (Not pDB Is CourtDataLayer.DataBaseShared) AndAlso (pDB Is Nothing = False) Then
 			_DB_ = pDB
 		End If
 		' Init runs after the global and database fields are set, so it already sees this
@@ -183,7 +183,7 @@ Public MustInherit Class cBaseAppealCase : Inherits SharedRemoting.FENRIZABaseCl
 	Public ReadOnly Property GlobalClass As cGlobal
 		Get
 			If _GlobalClass Is Nothing Then
-				Return Global.CourtDataLayer.GlobalsShared
+				Return CourtDataLayer.GlobalsShared
 			Else
 				Return _GlobalClass
 			End If
@@ -191,10 +191,10 @@ Public MustInherit Class cBaseAppealCase : Inherits SharedRemoting.FENRIZABaseCl
 	End Property
 	Public Sub New(ByVal pDB As SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
 		MyBase.New(pDB)
-		If (pGlobal IsNot Nothing) AndAlso (Not pGlobal Is Global.CourtDataLayer.GlobalsShared) Then
+		If (pGlobal IsNot Nothing) AndAlso (Not pGlobal Is CourtDataLayer.GlobalsShared) Then
 			_GlobalClass = pGlobal
 		End If
-		If (Not pDB Is Global.CourtDataLayer.DataBaseShared) AndAlso (pDB Is Nothing = False) Then
+		If (Not pDB Is CourtDataLayer.DataBaseShared) AndAlso (pDB Is Nothing = False) Then
 			_DB_ = pDB
 		End If
 		Init()

@@ -60,6 +60,24 @@ Public MustInherit Class cBaseAppealPartys
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_Appeal As cAppeal = Nothing
+
+	<Description("Returns the single cAppeal this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentAppeal() As cAppeal
+		Get
+			Return Me._FKP_Appeal
+		End Get
+		Set(pValue As cAppeal)
+			Me._FKP_Appeal = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByAppealPartyID(ByVal pAppealPartyID As Integer) As cAppealParty
@@ -70,6 +88,8 @@ Public MustInherit Class cBaseAppealPartys
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_Appeal = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

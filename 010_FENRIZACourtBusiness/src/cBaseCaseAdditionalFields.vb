@@ -26,7 +26,7 @@ Public MustInherit Class cBaseCaseAdditionalFields
             If _GlobalClass IsNot Nothing Then
                 Return _GlobalClass
             Else
-                Return FENRIZA.Court.Business.GlobalsShared
+                Return CourtDataLayer.GlobalsShared
             End If
         End Get
     End Property

@@ -23,7 +23,7 @@ Public MustInherit Class cBaseCaseAppeals
       ' With no own global, this falls back to the shared one, so callers never get Nothing from
       ' here just because none was passed in.
       If _GlobalClass Is Nothing Then
-        Return Business.GlobalsShared
+        Return CourtDataLayer.GlobalsShared
       Else
         Return _GlobalClass
       End If
@@ -37,12 +37,12 @@ Public MustInherit Class cBaseCaseAppeals
     ' Only a global that differs from the shared one is stored. Leaving the shared one unstored
     ' keeps the getter reading Business.GlobalsShared live, so a later replacement of that
     ' shared instance is still seen.
-    If pGlobal IsNot Nothing AndAlso pGlobal IsNot Business.GlobalsShared Then
+    If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then
       _GlobalClass = pGlobal
     End If
     ' When pDB is Nothing or the shared database, _DB_ keeps whatever MyBase.New(pDB) left in
     ' it.
-    If pDB IsNot Business.DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
+    If pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
     ' Init runs last, after the global and database are settled, so it can rely on both.
     Init()
   End Sub

@@ -60,6 +60,24 @@ Public MustInherit Class cBaseCaseChargeProbationDosages
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_CaseCharge As cCaseCharge = Nothing
+
+	<Description("Returns the single cCaseCharge this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCaseCharge() As cCaseCharge
+		Get
+			Return Me._FKP_CaseCharge
+		End Get
+		Set(pValue As cCaseCharge)
+			Me._FKP_CaseCharge = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByCaseChargeProbationDosageID(ByVal pCaseChargeProbationDosageID As Integer) As cCaseChargeProbationDosage
@@ -70,6 +88,8 @@ Public MustInherit Class cBaseCaseChargeProbationDosages
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_CaseCharge = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

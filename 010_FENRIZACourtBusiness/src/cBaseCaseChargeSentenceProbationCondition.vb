@@ -25,6 +25,8 @@ Public MustInherit Class cBaseCaseChargeSentenceProbationCondition
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _CaseChargeSentenceProbationConditionID As Integer = 0
+    Protected _CaseChargeSentenceID As Integer = 0
+    Protected _ProbationConditionCode As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +103,46 @@ Public MustInherit Class cBaseCaseChargeSentenceProbationCondition
                 _CaseChargeSentenceProbationConditionID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent CaseChargeSentenceProbationConditionIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseChargeSentenceID" field changes.</summary>
+    Public Event CaseChargeSentenceIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseChargeSentenceID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseChargeSentenceID")> _
+    Public Overridable Property CaseChargeSentenceID() As Integer
+        Get
+            Return _CaseChargeSentenceID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseChargeSentenceID <> Value Then
+                Me.ValueChanged("CaseChargeSentenceID", _CaseChargeSentenceID, Value)
+                _CaseChargeSentenceID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseChargeSentenceIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ProbationConditionCode" field changes.</summary>
+    Public Event ProbationConditionCodeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="ProbationConditionCode", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="ProbationConditionCode")> _
+    Public Overridable Property ProbationConditionCode() As String
+        Get
+            Return _ProbationConditionCode
+        End Get
+        Set(ByVal Value As String)
+            If _ProbationConditionCode <> Value Then
+                Me.ValueChanged("ProbationConditionCode", _ProbationConditionCode, Value)
+                _ProbationConditionCode = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ProbationConditionCodeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -25,6 +25,10 @@ Public MustInherit Class cBaseCaseDocumentService
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _CaseDocumentServiceID As Integer = 0
+    Protected _CaseEmailDocumentID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _ServiceEmailSentDate As Date = Date.MinValue
+    Protected _ToEmailAddress As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +105,86 @@ Public MustInherit Class cBaseCaseDocumentService
                 _CaseDocumentServiceID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent CaseDocumentServiceIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseEmailDocumentID" field changes.</summary>
+    Public Event CaseEmailDocumentIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseEmailDocumentID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseEmailDocumentID")> _
+    Public Overridable Property CaseEmailDocumentID() As Integer
+        Get
+            Return _CaseEmailDocumentID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseEmailDocumentID <> Value Then
+                Me.ValueChanged("CaseEmailDocumentID", _CaseEmailDocumentID, Value)
+                _CaseEmailDocumentID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseEmailDocumentIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ServiceEmailSentDate" field changes.</summary>
+    Public Event ServiceEmailSentDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="ServiceEmailSentDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="ServiceEmailSentDate")> _
+    Public Overridable Property ServiceEmailSentDate() As Date
+        Get
+            Return _ServiceEmailSentDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ServiceEmailSentDate <> Value Then
+                Me.ValueChanged("ServiceEmailSentDate", _ServiceEmailSentDate, Value)
+                _ServiceEmailSentDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ServiceEmailSentDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ToEmailAddress" field changes.</summary>
+    Public Event ToEmailAddressChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="ToEmailAddress", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="ToEmailAddress")> _
+    Public Overridable Property ToEmailAddress() As String
+        Get
+            Return _ToEmailAddress
+        End Get
+        Set(ByVal Value As String)
+            If _ToEmailAddress <> Value Then
+                Me.ValueChanged("ToEmailAddress", _ToEmailAddress, Value)
+                _ToEmailAddress = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ToEmailAddressChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

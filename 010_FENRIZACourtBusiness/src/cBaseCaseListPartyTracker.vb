@@ -25,6 +25,8 @@ Public MustInherit Class cBaseCaseListPartyTracker
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _CaseListPartyTrackerID As Integer = 0
+    Protected _CaseID As Integer = 0
+    Protected _PartyID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +103,46 @@ Public MustInherit Class cBaseCaseListPartyTracker
                 _CaseListPartyTrackerID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent CaseListPartyTrackerIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseID" field changes.</summary>
+    Public Event CaseIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseID")> _
+    Public Overridable Property CaseID() As Integer
+        Get
+            Return _CaseID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseID <> Value Then
+                Me.ValueChanged("CaseID", _CaseID, Value)
+                _CaseID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

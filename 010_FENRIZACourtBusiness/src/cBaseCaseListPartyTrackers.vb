@@ -60,6 +60,37 @@ Public MustInherit Class cBaseCaseListPartyTrackers
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_Case As cCase = Nothing
+
+	<Description("Returns the single cCase this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCase() As cCase
+		Get
+			Return Me._FKP_Case
+		End Get
+		Set(pValue As cCase)
+			Me._FKP_Case = pValue
+		End Set
+	End Property
+
+	Protected _FKP_Party As cParty = Nothing
+
+	<Description("Returns the single cParty this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentParty() As cParty
+		Get
+			Return Me._FKP_Party
+		End Get
+		Set(pValue As cParty)
+			Me._FKP_Party = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByCaseListPartyTrackerID(ByVal pCaseListPartyTrackerID As Integer) As cCaseListPartyTracker
@@ -70,6 +101,9 @@ Public MustInherit Class cBaseCaseListPartyTrackers
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_Case = Nothing
+		_FKP_Party = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

@@ -60,6 +60,37 @@ Public MustInherit Class cBaseCaseNoteParties
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_CaseNote As cCaseNote = Nothing
+
+	<Description("Returns the single cCaseNote this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCaseNote() As cCaseNote
+		Get
+			Return Me._FKP_CaseNote
+		End Get
+		Set(pValue As cCaseNote)
+			Me._FKP_CaseNote = pValue
+		End Set
+	End Property
+
+	Protected _FKP_Party As cParty = Nothing
+
+	<Description("Returns the single cParty this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentParty() As cParty
+		Get
+			Return Me._FKP_Party
+		End Get
+		Set(pValue As cParty)
+			Me._FKP_Party = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByCaseNotePartyID(ByVal pCaseNotePartyID As Integer) As cCaseNoteParty
@@ -70,6 +101,9 @@ Public MustInherit Class cBaseCaseNoteParties
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_CaseNote = Nothing
+		_FKP_Party = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

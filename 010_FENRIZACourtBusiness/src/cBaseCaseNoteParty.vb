@@ -25,6 +25,8 @@ Public MustInherit Class cBaseCaseNoteParty
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _CaseNotePartyID As Integer = 0
+    Protected _CaseNoteID As Integer = 0
+    Protected _PartyID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +103,46 @@ Public MustInherit Class cBaseCaseNoteParty
                 _CaseNotePartyID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent CaseNotePartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseNoteID" field changes.</summary>
+    Public Event CaseNoteIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseNoteID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseNoteID")> _
+    Public Overridable Property CaseNoteID() As Integer
+        Get
+            Return _CaseNoteID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseNoteID <> Value Then
+                Me.ValueChanged("CaseNoteID", _CaseNoteID, Value)
+                _CaseNoteID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseNoteIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

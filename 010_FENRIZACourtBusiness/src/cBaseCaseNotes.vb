@@ -41,7 +41,7 @@ Public MustInherit Class cBaseCaseNotes
             If _GlobalClass IsNot Nothing Then
                 Return _GlobalClass
             Else
-                Return Global.CourtDataLayer.GlobalsShared
+                Return CourtDataLayer.GlobalsShared
             End If
         End Get
     End Property
@@ -58,10 +58,10 @@ Public MustInherit Class cBaseCaseNotes
         MyBase.New(pDB)
         ' Only a global distinct from the shared one is kept, so passing Nothing or the shared
         ' global leaves _GlobalClass empty and GlobalClass falls back to the shared instance.
-        If Not (pGlobal Is Nothing OrElse pGlobal Is Global.CourtDataLayer.GlobalsShared) Then _GlobalClass = pGlobal
+        If Not (pGlobal Is Nothing OrElse pGlobal Is CourtDataLayer.GlobalsShared) Then _GlobalClass = pGlobal
         ' The database field is set only when pDB is neither Nothing nor the shared database.
         ' Otherwise whatever the base constructor set up stays in place.
-        If Not pDB Is Global.CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
+        If Not pDB Is CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
         'Use Database specified
         Init()
     End Sub

@@ -60,6 +60,24 @@ Public MustInherit Class cBaseCaseNotifications
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_Case As cCase = Nothing
+
+	<Description("Returns the single cCase this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCase() As cCase
+		Get
+			Return Me._FKP_Case
+		End Get
+		Set(pValue As cCase)
+			Me._FKP_Case = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByCaseNotificationID(ByVal pCaseNotificationID As Integer) As cCaseNotification
@@ -70,6 +88,8 @@ Public MustInherit Class cBaseCaseNotifications
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_Case = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

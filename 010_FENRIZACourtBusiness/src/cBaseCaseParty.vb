@@ -31,6 +31,20 @@ Public MustInherit Class cBaseCaseParty
     Protected _ExaminingDoctorPartyID As Integer = 0
     Protected _ExaminingPsychiatristPartyID As Integer = 0
     Protected _ExaminingNeutralPartyPartyID As Integer = 0
+    Protected _CasePartyStatus As String = String.Empty
+    Protected _CasePartySubType As String = String.Empty
+    Protected _CasePartyTypeID As Integer = 0
+    Protected _CreateByUserID As Integer = 0
+    Protected _CreateDate As Date = Date.MinValue
+    Protected _DeactivateDate As Date = Date.MinValue
+    Protected _DisplayPartyNameID As Integer = 0
+    Protected _DispositionCode As String = String.Empty
+    Protected _DispositionDate As Date = Date.MinValue
+    Protected _DispositionJudgeID As Integer = 0
+    Protected _OriginalPartyID As Integer = 0
+    Protected _ParentCasePartyID As Integer = 0
+    Protected _PartySecurity As Int16 = 0
+    Protected _PartySequence As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -232,6 +246,286 @@ Public MustInherit Class cBaseCaseParty
         End Set
     End Property
 
+    ''' <summary>Event fired when the value in the "CasePartyStatus" field changes.</summary>
+    Public Event CasePartyStatusChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="CasePartyStatus", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="CasePartyStatus")> _
+    Public Overridable Property CasePartyStatus() As String
+        Get
+            Return _CasePartyStatus
+        End Get
+        Set(ByVal Value As String)
+            If _CasePartyStatus <> Value Then
+                Me.ValueChanged("CasePartyStatus", _CasePartyStatus, Value)
+                _CasePartyStatus = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CasePartyStatusChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CasePartySubType" field changes.</summary>
+    Public Event CasePartySubTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="CasePartySubType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="CasePartySubType")> _
+    Public Overridable Property CasePartySubType() As String
+        Get
+            Return _CasePartySubType
+        End Get
+        Set(ByVal Value As String)
+            If _CasePartySubType <> Value Then
+                Me.ValueChanged("CasePartySubType", _CasePartySubType, Value)
+                _CasePartySubType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CasePartySubTypeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CasePartyTypeID" field changes.</summary>
+    Public Event CasePartyTypeIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CasePartyTypeID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CasePartyTypeID")> _
+    Public Overridable Property CasePartyTypeID() As Integer
+        Get
+            Return _CasePartyTypeID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CasePartyTypeID <> Value Then
+                Me.ValueChanged("CasePartyTypeID", _CasePartyTypeID, Value)
+                _CasePartyTypeID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CasePartyTypeIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CreateByUserID" field changes.</summary>
+    Public Event CreateByUserIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CreateByUserID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CreateByUserID")> _
+    Public Overridable Property CreateByUserID() As Integer
+        Get
+            Return _CreateByUserID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CreateByUserID <> Value Then
+                Me.ValueChanged("CreateByUserID", _CreateByUserID, Value)
+                _CreateByUserID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CreateByUserIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CreateDate" field changes.</summary>
+    Public Event CreateDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="CreateDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="CreateDate")> _
+    Public Overridable Property CreateDate() As Date
+        Get
+            Return _CreateDate
+        End Get
+        Set(ByVal Value As Date)
+            If _CreateDate <> Value Then
+                Me.ValueChanged("CreateDate", _CreateDate, Value)
+                _CreateDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CreateDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DeactivateDate" field changes.</summary>
+    Public Event DeactivateDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DeactivateDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DeactivateDate")> _
+    Public Overridable Property DeactivateDate() As Date
+        Get
+            Return _DeactivateDate
+        End Get
+        Set(ByVal Value As Date)
+            If _DeactivateDate <> Value Then
+                Me.ValueChanged("DeactivateDate", _DeactivateDate, Value)
+                _DeactivateDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DeactivateDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DisplayPartyNameID" field changes.</summary>
+    Public Event DisplayPartyNameIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="DisplayPartyNameID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="DisplayPartyNameID")> _
+    Public Overridable Property DisplayPartyNameID() As Integer
+        Get
+            Return _DisplayPartyNameID
+        End Get
+        Set(ByVal Value As Integer)
+            If _DisplayPartyNameID <> Value Then
+                Me.ValueChanged("DisplayPartyNameID", _DisplayPartyNameID, Value)
+                _DisplayPartyNameID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DisplayPartyNameIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DispositionCode" field changes.</summary>
+    Public Event DispositionCodeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="DispositionCode", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="DispositionCode")> _
+    Public Overridable Property DispositionCode() As String
+        Get
+            Return _DispositionCode
+        End Get
+        Set(ByVal Value As String)
+            If _DispositionCode <> Value Then
+                Me.ValueChanged("DispositionCode", _DispositionCode, Value)
+                _DispositionCode = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DispositionCodeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DispositionDate" field changes.</summary>
+    Public Event DispositionDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DispositionDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DispositionDate")> _
+    Public Overridable Property DispositionDate() As Date
+        Get
+            Return _DispositionDate
+        End Get
+        Set(ByVal Value As Date)
+            If _DispositionDate <> Value Then
+                Me.ValueChanged("DispositionDate", _DispositionDate, Value)
+                _DispositionDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DispositionDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DispositionJudgeID" field changes.</summary>
+    Public Event DispositionJudgeIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="DispositionJudgeID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="DispositionJudgeID")> _
+    Public Overridable Property DispositionJudgeID() As Integer
+        Get
+            Return _DispositionJudgeID
+        End Get
+        Set(ByVal Value As Integer)
+            If _DispositionJudgeID <> Value Then
+                Me.ValueChanged("DispositionJudgeID", _DispositionJudgeID, Value)
+                _DispositionJudgeID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DispositionJudgeIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "OriginalPartyID" field changes.</summary>
+    Public Event OriginalPartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="OriginalPartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="OriginalPartyID")> _
+    Public Overridable Property OriginalPartyID() As Integer
+        Get
+            Return _OriginalPartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _OriginalPartyID <> Value Then
+                Me.ValueChanged("OriginalPartyID", _OriginalPartyID, Value)
+                _OriginalPartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent OriginalPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ParentCasePartyID" field changes.</summary>
+    Public Event ParentCasePartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ParentCasePartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ParentCasePartyID")> _
+    Public Overridable Property ParentCasePartyID() As Integer
+        Get
+            Return _ParentCasePartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ParentCasePartyID <> Value Then
+                Me.ValueChanged("ParentCasePartyID", _ParentCasePartyID, Value)
+                _ParentCasePartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ParentCasePartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartySecurity" field changes.</summary>
+    Public Event PartySecurityChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int16, PrimaryKey:=False, Description:="PartySecurity", MaxLength:=2, DefaultValue:="", NativeType:="smallint", OBTS:=False, ColumnName:="PartySecurity")> _
+    Public Overridable Property PartySecurity() As Int16
+        Get
+            Return _PartySecurity
+        End Get
+        Set(ByVal Value As Int16)
+            If _PartySecurity <> Value Then
+                Me.ValueChanged("PartySecurity", _PartySecurity, Value)
+                _PartySecurity = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartySecurityChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartySequence" field changes.</summary>
+    Public Event PartySequenceChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartySequence", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartySequence")> _
+    Public Overridable Property PartySequence() As Integer
+        Get
+            Return _PartySequence
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartySequence <> Value Then
+                Me.ValueChanged("PartySequence", _PartySequence, Value)
+                _PartySequence = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartySequenceChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
 #End Region
 
 #Region " Foreign Key Child Collections "
@@ -324,6 +618,28 @@ Public MustInherit Class cBaseCaseParty
         End Get
     End Property
 
+    Protected _FKT_CasePartyEmailAddresss As cCasePartyEmailAddresss = Nothing
+
+    <ForeignKeyTable("tblCasePartyEmailAddress", "CasePartyID", "tblCaseParty", "CasePartyID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CasePartyID is this row's CasePartyID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CasePartyEmailAddresss() As cCasePartyEmailAddresss
+        Get
+            If _FKT_CasePartyEmailAddresss Is Nothing Then
+                _FKT_CasePartyEmailAddresss = New cCasePartyEmailAddresss(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CasePartyEmailAddresss.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyEmailAddresss.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
+                    _FKT_CasePartyEmailAddresss.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CasePartyEmailAddresss.ParentItem = Me
+                InitChildClass(_FKT_CasePartyEmailAddresss)
+            End If
+            Return _FKT_CasePartyEmailAddresss
+        End Get
+    End Property
+
 #End Region
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -332,6 +648,7 @@ Public MustInherit Class cBaseCaseParty
         _FKT_CasePartyAddresses = Nothing
         _FKT_CasePartyRelationshipsByCasePartyID = Nothing
         _FKT_CasePartyRelationshipsByRelatedCasePartyID = Nothing
+        _FKT_CasePartyEmailAddresss = Nothing
         _GlobalClass = Nothing
     End Sub
 

@@ -60,6 +60,37 @@ Public MustInherit Class cBaseCasePartyEmailAddresss
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_PartyEMail As cPartyEMail = Nothing
+
+	<Description("Returns the single cPartyEMail this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentPartyEMail() As cPartyEMail
+		Get
+			Return Me._FKP_PartyEMail
+		End Get
+		Set(pValue As cPartyEMail)
+			Me._FKP_PartyEMail = pValue
+		End Set
+	End Property
+
+	Protected _FKP_CaseParty As cCaseParty = Nothing
+
+	<Description("Returns the single cCaseParty this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCaseParty() As cCaseParty
+		Get
+			Return Me._FKP_CaseParty
+		End Get
+		Set(pValue As cCaseParty)
+			Me._FKP_CaseParty = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByCasePartyEmailAddressID(ByVal pCasePartyEmailAddressID As Integer) As cCasePartyEmailAddress
@@ -70,6 +101,9 @@ Public MustInherit Class cBaseCasePartyEmailAddresss
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_PartyEMail = Nothing
+		_FKP_CaseParty = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

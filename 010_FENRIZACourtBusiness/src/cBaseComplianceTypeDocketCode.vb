@@ -25,6 +25,9 @@ Public MustInherit Class cBaseComplianceTypeDocketCode
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _ComplianceTypeDocketCodeID As Integer = 0
+    Protected _CompleteComplianceOnDocketCreated As Boolean = False
+    Protected _ComplianceTypeID As Integer = 0
+    Protected _DocketCodeID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,66 @@ Public MustInherit Class cBaseComplianceTypeDocketCode
                 _ComplianceTypeDocketCodeID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent ComplianceTypeDocketCodeIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CompleteComplianceOnDocketCreated" field changes.</summary>
+    Public Event CompleteComplianceOnDocketCreatedChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Boolean, PrimaryKey:=False, Description:="CompleteComplianceOnDocketCreated", MaxLength:=1, DefaultValue:="", NativeType:="bit", OBTS:=False, ColumnName:="CompleteComplianceOnDocketCreated")> _
+    Public Overridable Property CompleteComplianceOnDocketCreated() As Boolean
+        Get
+            Return _CompleteComplianceOnDocketCreated
+        End Get
+        Set(ByVal Value As Boolean)
+            If _CompleteComplianceOnDocketCreated <> Value Then
+                Me.ValueChanged("CompleteComplianceOnDocketCreated", _CompleteComplianceOnDocketCreated, Value)
+                _CompleteComplianceOnDocketCreated = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CompleteComplianceOnDocketCreatedChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ComplianceTypeID" field changes.</summary>
+    Public Event ComplianceTypeIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="ComplianceTypeID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="ComplianceTypeID")> _
+    Public Overridable Property ComplianceTypeID() As Integer
+        Get
+            Return _ComplianceTypeID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ComplianceTypeID <> Value Then
+                Me.ValueChanged("ComplianceTypeID", _ComplianceTypeID, Value)
+                _ComplianceTypeID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ComplianceTypeIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DocketCodeID" field changes.</summary>
+    Public Event DocketCodeIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="DocketCodeID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="DocketCodeID")> _
+    Public Overridable Property DocketCodeID() As Integer
+        Get
+            Return _DocketCodeID
+        End Get
+        Set(ByVal Value As Integer)
+            If _DocketCodeID <> Value Then
+                Me.ValueChanged("DocketCodeID", _DocketCodeID, Value)
+                _DocketCodeID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DocketCodeIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -60,6 +60,7 @@ Public MustInherit Class cBaseComplianceTypeDocketCodes
 
 #End Region
 
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByComplianceTypeDocketCodeID(ByVal pComplianceTypeDocketCodeID As Integer) As cComplianceTypeDocketCode
@@ -70,6 +71,7 @@ Public MustInherit Class cBaseComplianceTypeDocketCodes
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+
 		_GlobalClass = Nothing
 	End Sub
 

@@ -1042,7 +1042,7 @@ Imports ElvaRo
           ' WITH (NOLOCK) reads without taking shared locks, so the result can include rows from
           ' transactions that are not yet committed.
           Dim sSQL As String = "SELECT " & _FKT_AgencyJurisdictions.GetCSVListofDBFields & " FROM " & _FKT_AgencyJurisdictions.GetTableName & " WITH (NOLOCK) WHERE CourtID = @CourtID"
-          With _DB.GetCommand(sSQL)
+          With CObj(_DB.GetCommand(sSQL))
             ' The parameter name must match @CourtID in the SQL text. Me.CourtID and Me.ID read
             ' the same field.
             .Parameters.Add(_DB.Param("@CourtID", Me.CourtID))

@@ -29,7 +29,7 @@ Public MustInherit Class cBaseCourtTypeQueries
 		Get
 			' Falls back to the shared globals when no separate instance was given to the
 			' constructor.
-			If _GlobalClass IsNot Nothing Then Return _GlobalClass Else Return Global.CourtDataLayer.GlobalsShared
+			If _GlobalClass IsNot Nothing Then Return _GlobalClass Else Return CourtDataLayer.GlobalsShared
 		End Get
 	End Property
 
@@ -39,10 +39,10 @@ Public MustInherit Class cBaseCourtTypeQueries
 		' pGlobal is stored only when it differs from the shared globals. Otherwise
 		' _GlobalClass stays Nothing, and GlobalClass returns the shared instance, so later
 		' changes to that shared instance are still picked up.
-		If pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
+		If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
 		' _DB_ is overwritten only for a database other than the shared one. Passing Nothing
 		' or the shared database leaves whatever MyBase.New(pDB) set.
-		If pDB IsNot Global.CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
+		If pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
 
 		Init()
 	End Sub
@@ -221,7 +221,7 @@ Public MustInherit Class cBaseCourtTypeQuery
 		Get
 			' Same fallback as in the collection class: a Nothing or shared pGlobal leaves the
 			' shared globals in use.
-			If _GlobalClass IsNot Nothing Then Return _GlobalClass Else Return Global.CourtDataLayer.GlobalsShared
+			If _GlobalClass IsNot Nothing Then Return _GlobalClass Else Return CourtDataLayer.GlobalsShared
 		End Get
 	End Property
 
@@ -229,8 +229,8 @@ Public MustInherit Class cBaseCourtTypeQuery
 		MyBase.New(pDB)
 
 		' Assign the Global object - to the local object for easy access
-		If pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
-		If pDB IsNot Global.CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
+		If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
+		If pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
 
 		Init()
 	End Sub

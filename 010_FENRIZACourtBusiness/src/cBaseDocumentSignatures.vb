@@ -60,6 +60,24 @@ Public MustInherit Class cBaseDocumentSignatures
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_Document As cDocument = Nothing
+
+	<Description("Returns the single cDocument this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentDocument() As cDocument
+		Get
+			Return Me._FKP_Document
+		End Get
+		Set(pValue As cDocument)
+			Me._FKP_Document = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByDocumentSignatureID(ByVal pDocumentSignatureID As Integer) As cDocumentSignature
@@ -70,6 +88,8 @@ Public MustInherit Class cBaseDocumentSignatures
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_Document = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

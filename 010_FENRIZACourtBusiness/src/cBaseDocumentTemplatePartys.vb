@@ -60,6 +60,37 @@ Public MustInherit Class cBaseDocumentTemplatePartys
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_DocumentTemplate As cDocumentTemplate = Nothing
+
+	<Description("Returns the single cDocumentTemplate this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentDocumentTemplate() As cDocumentTemplate
+		Get
+			Return Me._FKP_DocumentTemplate
+		End Get
+		Set(pValue As cDocumentTemplate)
+			Me._FKP_DocumentTemplate = pValue
+		End Set
+	End Property
+
+	Protected _FKP_Party As cParty = Nothing
+
+	<Description("Returns the single cParty this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentParty() As cParty
+		Get
+			Return Me._FKP_Party
+		End Get
+		Set(pValue As cParty)
+			Me._FKP_Party = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByDocumentTemplatePartyID(ByVal pDocumentTemplatePartyID As Integer) As cDocumentTemplateParty
@@ -70,6 +101,9 @@ Public MustInherit Class cBaseDocumentTemplatePartys
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_DocumentTemplate = Nothing
+		_FKP_Party = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

@@ -60,6 +60,7 @@ Public MustInherit Class cBaseDocumentTemplatePrompts
 
 #End Region
 
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByDocumentTemplatePromptID(ByVal pDocumentTemplatePromptID As Integer) As cDocumentTemplatePrompt
@@ -70,6 +71,7 @@ Public MustInherit Class cBaseDocumentTemplatePrompts
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+
 		_GlobalClass = Nothing
 	End Sub
 

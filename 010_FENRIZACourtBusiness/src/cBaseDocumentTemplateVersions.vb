@@ -26,7 +26,7 @@ Public MustInherit Class cBaseDocumentTemplateVersions
      Public ReadOnly Property GlobalClass() As cGlobal
         Get
             If _GlobalClass Is Nothing Then
-                Return FENRIZA.Court.CourtDataLayer.GlobalsShared
+                Return CourtDataLayer.GlobalsShared
             Else
                 Return _GlobalClass
             End If
@@ -39,8 +39,8 @@ Public MustInherit Class cBaseDocumentTemplateVersions
     ''' </summary>
     Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
-        If pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.FENRIZA.Court.CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
-        If Not pDB Is FENRIZA.Court.CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
+        If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
+        If Not pDB Is CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
         Init()
     End Sub
 

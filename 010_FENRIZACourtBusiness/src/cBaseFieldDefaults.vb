@@ -32,7 +32,7 @@ Public MustInherit Class cBaseFieldDefaults
             If _GlobalClass IsNot Nothing Then Return _GlobalClass
             'Simply returns our SHARED global classes.
             '***Classes calling this property should HANDLE that this might be returning nothing.
-            Return Global.CourtDataLayer.GlobalsShared
+            Return CourtDataLayer.GlobalsShared
         End Get
     End Property
 
@@ -47,8 +47,8 @@ Public MustInherit Class cBaseFieldDefaults
     Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
         'global will be nothing by default if i set it
-        If pGlobal IsNot Nothing AndAlso Not pGlobal Is Global.CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
-        If pDB IsNot Global.CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then
+        If pGlobal IsNot Nothing AndAlso Not pGlobal Is CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
+        If pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then
             'since i should never be creating a new DB pointer just to get to the Global class I shouldn't have to use Global._GlobalDB|
             _DB_ = pDB
         End If

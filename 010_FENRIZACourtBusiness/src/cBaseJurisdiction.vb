@@ -25,6 +25,9 @@ Public MustInherit Class cBaseJurisdiction
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _JurisdictionID As Integer = 0
+    Protected _JurisdictionCode As String = String.Empty
+    Protected _JurisdictionName As String = String.Empty
+    Protected _UserCode As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,66 @@ Public MustInherit Class cBaseJurisdiction
                 _JurisdictionID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent JurisdictionIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "JurisdictionCode" field changes.</summary>
+    Public Event JurisdictionCodeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="JurisdictionCode", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="JurisdictionCode")> _
+    Public Overridable Property JurisdictionCode() As String
+        Get
+            Return _JurisdictionCode
+        End Get
+        Set(ByVal Value As String)
+            If _JurisdictionCode <> Value Then
+                Me.ValueChanged("JurisdictionCode", _JurisdictionCode, Value)
+                _JurisdictionCode = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent JurisdictionCodeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "JurisdictionName" field changes.</summary>
+    Public Event JurisdictionNameChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="JurisdictionName", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="JurisdictionName")> _
+    Public Overridable Property JurisdictionName() As String
+        Get
+            Return _JurisdictionName
+        End Get
+        Set(ByVal Value As String)
+            If _JurisdictionName <> Value Then
+                Me.ValueChanged("JurisdictionName", _JurisdictionName, Value)
+                _JurisdictionName = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent JurisdictionNameChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "UserCode" field changes.</summary>
+    Public Event UserCodeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="UserCode", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="UserCode")> _
+    Public Overridable Property UserCode() As String
+        Get
+            Return _UserCode
+        End Get
+        Set(ByVal Value As String)
+            If _UserCode <> Value Then
+                Me.ValueChanged("UserCode", _UserCode, Value)
+                _UserCode = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent UserCodeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -60,6 +60,50 @@ Public MustInherit Class cBasePartyImages
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_Case As cCase = Nothing
+
+	<Description("Returns the single cCase this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCase() As cCase
+		Get
+			Return Me._FKP_Case
+		End Get
+		Set(pValue As cCase)
+			Me._FKP_Case = pValue
+		End Set
+	End Property
+
+	Protected _FKP_CaseCharge As cCaseCharge = Nothing
+
+	<Description("Returns the single cCaseCharge this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentCaseCharge() As cCaseCharge
+		Get
+			Return Me._FKP_CaseCharge
+		End Get
+		Set(pValue As cCaseCharge)
+			Me._FKP_CaseCharge = pValue
+		End Set
+	End Property
+
+	Protected _FKP_Party As cParty = Nothing
+
+	<Description("Returns the single cParty this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentParty() As cParty
+		Get
+			Return Me._FKP_Party
+		End Get
+		Set(pValue As cParty)
+			Me._FKP_Party = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByPartyImageID(ByVal pPartyImageID As Integer) As cPartyImage
@@ -70,6 +114,10 @@ Public MustInherit Class cBasePartyImages
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_Case = Nothing
+		_FKP_CaseCharge = Nothing
+		_FKP_Party = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

@@ -25,6 +25,9 @@ Public MustInherit Class cBasePartyMarriage
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PartyMarriageID As Integer = 0
+    Protected _MarriageDate As Date = Date.MinValue
+    Protected _PartyID As Integer = 0
+    Protected _SpouseName As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +104,66 @@ Public MustInherit Class cBasePartyMarriage
                 _PartyMarriageID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyMarriageIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "MarriageDate" field changes.</summary>
+    Public Event MarriageDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="MarriageDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="MarriageDate")> _
+    Public Overridable Property MarriageDate() As Date
+        Get
+            Return _MarriageDate
+        End Get
+        Set(ByVal Value As Date)
+            If _MarriageDate <> Value Then
+                Me.ValueChanged("MarriageDate", _MarriageDate, Value)
+                _MarriageDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent MarriageDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "SpouseName" field changes.</summary>
+    Public Event SpouseNameChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="SpouseName", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="SpouseName")> _
+    Public Overridable Property SpouseName() As String
+        Get
+            Return _SpouseName
+        End Get
+        Set(ByVal Value As String)
+            If _SpouseName <> Value Then
+                Me.ValueChanged("SpouseName", _SpouseName, Value)
+                _SpouseName = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent SpouseNameChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

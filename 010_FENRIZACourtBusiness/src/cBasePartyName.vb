@@ -31,6 +31,8 @@ Public MustInherit Class cBasePartyName
     Protected _LastOrBusinessName As String = String.Empty
     Protected _ModifyByUserID As Integer = 0
     Protected _ModifyDate As Date = Date.MinValue
+    Protected _PartyNameType As String = String.Empty
+    Protected _SuffixName As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -227,6 +229,46 @@ Public MustInherit Class cBasePartyName
                 _ModifyDate = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent ModifyDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyNameType" field changes.</summary>
+    Public Event PartyNameTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="PartyNameType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="PartyNameType")> _
+    Public Overridable Property PartyNameType() As String
+        Get
+            Return _PartyNameType
+        End Get
+        Set(ByVal Value As String)
+            If _PartyNameType <> Value Then
+                Me.ValueChanged("PartyNameType", _PartyNameType, Value)
+                _PartyNameType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyNameTypeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "SuffixName" field changes.</summary>
+    Public Event SuffixNameChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="SuffixName", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="SuffixName")> _
+    Public Overridable Property SuffixName() As String
+        Get
+            Return _SuffixName
+        End Get
+        Set(ByVal Value As String)
+            If _SuffixName <> Value Then
+                Me.ValueChanged("SuffixName", _SuffixName, Value)
+                _SuffixName = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent SuffixNameChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -25,6 +25,10 @@ Public MustInherit Class cBasePartyNotification
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PartyNotificationID As Integer = 0
+    Protected _CaseID As Integer = 0
+    Protected _NotificationMessage As String = String.Empty
+    Protected _NotificationTitle As String = String.Empty
+    Protected _PartyID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +105,86 @@ Public MustInherit Class cBasePartyNotification
                 _PartyNotificationID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyNotificationIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseID" field changes.</summary>
+    Public Event CaseIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseID")> _
+    Public Overridable Property CaseID() As Integer
+        Get
+            Return _CaseID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseID <> Value Then
+                Me.ValueChanged("CaseID", _CaseID, Value)
+                _CaseID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "NotificationMessage" field changes.</summary>
+    Public Event NotificationMessageChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="NotificationMessage", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="NotificationMessage")> _
+    Public Overridable Property NotificationMessage() As String
+        Get
+            Return _NotificationMessage
+        End Get
+        Set(ByVal Value As String)
+            If _NotificationMessage <> Value Then
+                Me.ValueChanged("NotificationMessage", _NotificationMessage, Value)
+                _NotificationMessage = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent NotificationMessageChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "NotificationTitle" field changes.</summary>
+    Public Event NotificationTitleChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="NotificationTitle", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="NotificationTitle")> _
+    Public Overridable Property NotificationTitle() As String
+        Get
+            Return _NotificationTitle
+        End Get
+        Set(ByVal Value As String)
+            If _NotificationTitle <> Value Then
+                Me.ValueChanged("NotificationTitle", _NotificationTitle, Value)
+                _NotificationTitle = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent NotificationTitleChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -58,7 +58,7 @@ Public MustInherit Class cBasePartyPasswordHistorys
 	Public ReadOnly Property GlobalClass() As cGlobal
 		Get
 			If _GlobalClass Is Nothing Then
-				Return Global.CourtDataLayer.GlobalsShared() 'returns the shared instance
+				Return CourtDataLayer.GlobalsShared() 'returns the shared instance
 			Else
 				Return _GlobalClass 'returns it's own instance
 			End If
@@ -72,10 +72,10 @@ Public MustInherit Class cBasePartyPasswordHistorys
 		MyBase.New(pDB)
 		' Same rule as the item class: only a non-shared global object is kept, and
 		' GlobalClass falls back to the shared one.
-		If Not pGlobal Is Nothing AndAlso Not pGlobal Is Global.CourtDataLayer.GlobalsShared Then
+		If Not pGlobal Is Nothing AndAlso Not pGlobal Is CourtDataLayer.GlobalsShared Then
 			_GlobalClass = pGlobal 'only set it if not null and a different instance than the shared one.
 		End If
-		If Not pDB Is Global.CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB 'only set it if not null and a different db than the shared one.
+		If Not pDB Is CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB 'only set it if not null and a different db than the shared one.
 
 		Init()
 	End Sub

@@ -25,6 +25,10 @@ Public MustInherit Class cBasePartyRelationship
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PartyRelationshipID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _RelatedPartyID As Integer = 0
+    Protected _RelationshipComment As String = String.Empty
+    Protected _RelationshipType As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +105,86 @@ Public MustInherit Class cBasePartyRelationship
                 _PartyRelationshipID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyRelationshipIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RelatedPartyID" field changes.</summary>
+    Public Event RelatedPartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="RelatedPartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="RelatedPartyID")> _
+    Public Overridable Property RelatedPartyID() As Integer
+        Get
+            Return _RelatedPartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _RelatedPartyID <> Value Then
+                Me.ValueChanged("RelatedPartyID", _RelatedPartyID, Value)
+                _RelatedPartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RelatedPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RelationshipComment" field changes.</summary>
+    Public Event RelationshipCommentChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="RelationshipComment", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="RelationshipComment")> _
+    Public Overridable Property RelationshipComment() As String
+        Get
+            Return _RelationshipComment
+        End Get
+        Set(ByVal Value As String)
+            If _RelationshipComment <> Value Then
+                Me.ValueChanged("RelationshipComment", _RelationshipComment, Value)
+                _RelationshipComment = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RelationshipCommentChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RelationshipType" field changes.</summary>
+    Public Event RelationshipTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="RelationshipType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="RelationshipType")> _
+    Public Overridable Property RelationshipType() As String
+        Get
+            Return _RelationshipType
+        End Get
+        Set(ByVal Value As String)
+            If _RelationshipType <> Value Then
+                Me.ValueChanged("RelationshipType", _RelationshipType, Value)
+                _RelationshipType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RelationshipTypeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

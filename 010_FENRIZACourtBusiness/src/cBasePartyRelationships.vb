@@ -60,6 +60,24 @@ Public MustInherit Class cBasePartyRelationships
 
 #End Region
 
+
+#Region "Foreign Key Parent Properties"
+
+	Protected _FKP_Party As cParty = Nothing
+
+	<Description("Returns the single cParty this collection was loaded under; Nothing when it was not loaded as a child."), _
+	 Browsable(False), Bindable(False), ListBindable(False), Category("ForeignKeyParent")> _
+	Public Overridable Property ParentParty() As cParty
+		Get
+			Return Me._FKP_Party
+		End Get
+		Set(pValue As cParty)
+			Me._FKP_Party = pValue
+		End Set
+	End Property
+
+#End Region
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByPartyRelationshipID(ByVal pPartyRelationshipID As Integer) As cPartyRelationship
@@ -70,6 +88,8 @@ Public MustInherit Class cBasePartyRelationships
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+		_FKP_Party = Nothing
+
 		_GlobalClass = Nothing
 	End Sub
 

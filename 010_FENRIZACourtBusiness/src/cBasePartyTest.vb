@@ -25,6 +25,11 @@ Public MustInherit Class cBasePartyTest
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PartyTestID As Integer = 0
+    Protected _PartyID As Integer = 0
+    Protected _RequestedByPartyID As Integer = 0
+    Protected _Result As String = String.Empty
+    Protected _TestDate As Date = Date.MinValue
+    Protected _TestType As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +106,106 @@ Public MustInherit Class cBasePartyTest
                 _PartyTestID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyTestIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RequestedByPartyID" field changes.</summary>
+    Public Event RequestedByPartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="RequestedByPartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="RequestedByPartyID")> _
+    Public Overridable Property RequestedByPartyID() As Integer
+        Get
+            Return _RequestedByPartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _RequestedByPartyID <> Value Then
+                Me.ValueChanged("RequestedByPartyID", _RequestedByPartyID, Value)
+                _RequestedByPartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RequestedByPartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "Result" field changes.</summary>
+    Public Event ResultChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="Result", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="Result")> _
+    Public Overridable Property Result() As String
+        Get
+            Return _Result
+        End Get
+        Set(ByVal Value As String)
+            If _Result <> Value Then
+                Me.ValueChanged("Result", _Result, Value)
+                _Result = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ResultChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "TestDate" field changes.</summary>
+    Public Event TestDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="TestDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="TestDate")> _
+    Public Overridable Property TestDate() As Date
+        Get
+            Return _TestDate
+        End Get
+        Set(ByVal Value As Date)
+            If _TestDate <> Value Then
+                Me.ValueChanged("TestDate", _TestDate, Value)
+                _TestDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent TestDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "TestType" field changes.</summary>
+    Public Event TestTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="TestType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="TestType")> _
+    Public Overridable Property TestType() As String
+        Get
+            Return _TestType
+        End Get
+        Set(ByVal Value As String)
+            If _TestType <> Value Then
+                Me.ValueChanged("TestType", _TestType, Value)
+                _TestType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent TestTypeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

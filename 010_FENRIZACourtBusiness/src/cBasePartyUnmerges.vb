@@ -60,6 +60,7 @@ Public MustInherit Class cBasePartyUnmerges
 
 #End Region
 
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByPartyUnMergeID(ByVal pPartyUnMergeID As Integer) As cPartyUnMerge
@@ -70,6 +71,7 @@ Public MustInherit Class cBasePartyUnmerges
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+
 		_GlobalClass = Nothing
 	End Sub
 

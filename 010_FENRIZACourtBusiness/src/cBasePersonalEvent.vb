@@ -25,6 +25,11 @@ Public MustInherit Class cBasePersonalEvent
 
     Protected _GlobalClass As cGlobal = Nothing
     Protected _PersonalEventID As Integer = 0
+    Protected _DateTimeOf As Date = Date.MinValue
+    Protected _EndDateTime As Date = Date.MinValue
+    Protected _EndDateTimeOf As Date = Date.MinValue
+    Protected _PartyID As Integer = 0
+    Protected _StartDateTime As Date = Date.MinValue
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -101,6 +106,106 @@ Public MustInherit Class cBasePersonalEvent
                 _PersonalEventID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PersonalEventIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DateTimeOf" field changes.</summary>
+    Public Event DateTimeOfChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DateTimeOf", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DateTimeOf")> _
+    Public Overridable Property DateTimeOf() As Date
+        Get
+            Return _DateTimeOf
+        End Get
+        Set(ByVal Value As Date)
+            If _DateTimeOf <> Value Then
+                Me.ValueChanged("DateTimeOf", _DateTimeOf, Value)
+                _DateTimeOf = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DateTimeOfChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "EndDateTime" field changes.</summary>
+    Public Event EndDateTimeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="EndDateTime", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="EndDateTime")> _
+    Public Overridable Property EndDateTime() As Date
+        Get
+            Return _EndDateTime
+        End Get
+        Set(ByVal Value As Date)
+            If _EndDateTime <> Value Then
+                Me.ValueChanged("EndDateTime", _EndDateTime, Value)
+                _EndDateTime = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent EndDateTimeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "EndDateTimeOf" field changes.</summary>
+    Public Event EndDateTimeOfChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="EndDateTimeOf", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="EndDateTimeOf")> _
+    Public Overridable Property EndDateTimeOf() As Date
+        Get
+            Return _EndDateTimeOf
+        End Get
+        Set(ByVal Value As Date)
+            If _EndDateTimeOf <> Value Then
+                Me.ValueChanged("EndDateTimeOf", _EndDateTimeOf, Value)
+                _EndDateTimeOf = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent EndDateTimeOfChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "StartDateTime" field changes.</summary>
+    Public Event StartDateTimeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="StartDateTime", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="StartDateTime")> _
+    Public Overridable Property StartDateTime() As Date
+        Get
+            Return _StartDateTime
+        End Get
+        Set(ByVal Value As Date)
+            If _StartDateTime <> Value Then
+                Me.ValueChanged("StartDateTime", _StartDateTime, Value)
+                _StartDateTime = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent StartDateTimeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -38,11 +38,11 @@ FENRIZATableInfo("tblProduct", "Stores product information.  When a customer buy
     Public Sub New(ByVal pDB As SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
         MyBase.New(pDB)
         'Verify and Assign Global.
-        If pGlobal IsNot Nothing AndAlso pGlobal IsNot Business.GlobalsShared Then
+        If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then
             _GlobalClass = pGlobal
         End If
         ' Tie into TSQL Utility, Verify the Assignment is Correct.
-        If Me.DBUtility IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
+        If DataBaseShared IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
         ' Init runs last, after the global and database are assigned. It is overridable, so
         ' cProduct.Init runs here, before cProduct's own field initializers.
         Init() 'Init Data.

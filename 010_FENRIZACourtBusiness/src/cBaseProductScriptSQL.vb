@@ -29,11 +29,11 @@ Partial Public Class cBaseProducts
     Public Sub New(ByVal pDB As SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
         MyBase.New(pDB)
         'Verify and Assign Global.
-        If pGlobal IsNot Nothing AndAlso pGlobal IsNot Business.GlobalsShared Then
+        If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then
             _GlobalClass = pGlobal
         End If
         ' Tie into TSQL Utility, Verify the Assignment is Correct.
-        If Me.DBUtility IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
+        If DataBaseShared IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
         ' Init runs after the global and database are assigned, so both are already set when
         ' it runs.
         Init() 'Init Data.

@@ -38,7 +38,7 @@ Public MustInherit Class cBaseRecordingDocumentType
     Public Sub New(ByVal pDB As SharedRemoting.FENRIZADataBase, ByVal pGlobal As FENRIZA.Court.Business.cGlobal)
         MyBase.New(pDB)
         'Verify and Assign Global.
-        If pGlobal IsNot Nothing AndAlso pGlobal IsNot Business.GlobalsShared Then
+        If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then
             _GlobalClass = pGlobal
         End If
         ' Tie into TSQL Utility, Verify the Assignment is Correct.

@@ -60,6 +60,7 @@ Public MustInherit Class cBaseRemoteSignatures
 
 #End Region
 
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByRemoteSignatureID(ByVal pRemoteSignatureID As Integer) As cRemoteSignature
@@ -70,6 +71,7 @@ Public MustInherit Class cBaseRemoteSignatures
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+
 		_GlobalClass = Nothing
 	End Sub
 

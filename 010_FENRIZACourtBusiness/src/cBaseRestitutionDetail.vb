@@ -28,6 +28,11 @@ Public MustInherit Class cBaseRestitutionDetail
     Protected _RestitutionDetailID As Integer = 0
     Protected _RestitutionID As Integer = 0
     Protected _PartyID As Integer = 0
+    Protected _AmountOutstanding As Decimal = 0D
+    Protected _AmountPaid As Integer = 0
+    Protected _PaymentPriority As Integer = 0
+    Protected _RestitutionAmount As Decimal = 0D
+    Protected _RestitutionType As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -144,6 +149,106 @@ Public MustInherit Class cBaseRestitutionDetail
                 _PartyID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "AmountOutstanding" field changes.</summary>
+    Public Event AmountOutstandingChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Currency, PrimaryKey:=False, Description:="AmountOutstanding", MaxLength:=8, DefaultValue:="", NativeType:="money", OBTS:=False, ColumnName:="AmountOutstanding")> _
+    Public Overridable Property AmountOutstanding() As Decimal
+        Get
+            Return _AmountOutstanding
+        End Get
+        Set(ByVal Value As Decimal)
+            If _AmountOutstanding <> Value Then
+                Me.ValueChanged("AmountOutstanding", _AmountOutstanding, Value)
+                _AmountOutstanding = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent AmountOutstandingChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "AmountPaid" field changes.</summary>
+    Public Event AmountPaidChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="AmountPaid", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="AmountPaid")> _
+    Public Overridable Property AmountPaid() As Integer
+        Get
+            Return _AmountPaid
+        End Get
+        Set(ByVal Value As Integer)
+            If _AmountPaid <> Value Then
+                Me.ValueChanged("AmountPaid", _AmountPaid, Value)
+                _AmountPaid = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent AmountPaidChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PaymentPriority" field changes.</summary>
+    Public Event PaymentPriorityChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PaymentPriority", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PaymentPriority")> _
+    Public Overridable Property PaymentPriority() As Integer
+        Get
+            Return _PaymentPriority
+        End Get
+        Set(ByVal Value As Integer)
+            If _PaymentPriority <> Value Then
+                Me.ValueChanged("PaymentPriority", _PaymentPriority, Value)
+                _PaymentPriority = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PaymentPriorityChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RestitutionAmount" field changes.</summary>
+    Public Event RestitutionAmountChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Currency, PrimaryKey:=False, Description:="RestitutionAmount", MaxLength:=8, DefaultValue:="", NativeType:="money", OBTS:=False, ColumnName:="RestitutionAmount")> _
+    Public Overridable Property RestitutionAmount() As Decimal
+        Get
+            Return _RestitutionAmount
+        End Get
+        Set(ByVal Value As Decimal)
+            If _RestitutionAmount <> Value Then
+                Me.ValueChanged("RestitutionAmount", _RestitutionAmount, Value)
+                _RestitutionAmount = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RestitutionAmountChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "RestitutionType" field changes.</summary>
+    Public Event RestitutionTypeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="RestitutionType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="RestitutionType")> _
+    Public Overridable Property RestitutionType() As String
+        Get
+            Return _RestitutionType
+        End Get
+        Set(ByVal Value As String)
+            If _RestitutionType <> Value Then
+                Me.ValueChanged("RestitutionType", _RestitutionType, Value)
+                _RestitutionType = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent RestitutionTypeChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

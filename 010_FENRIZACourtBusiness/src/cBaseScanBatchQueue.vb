@@ -41,13 +41,13 @@ Imports System.ComponentModel
   ''' </summary>
   Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
     MyBase.New(pDB)
-    If Not pGlobal Is Nothing AndAlso Not pGlobal Is Global.FENRIZA.Court.Business.GlobalsShared Then
+    If Not pGlobal Is Nothing AndAlso Not pGlobal Is CourtDataLayer.GlobalsShared Then
       _GlobalClass = pGlobal
     End If
 
     ' _DB_ is assigned only for a database other than DataBaseShared. For Nothing or the shared
     ' one it is left as MyBase.New(pDB) set it.
-    If pDB IsNot Global.FENRIZA.Court.Business.DataBaseShared AndAlso pDB IsNot Nothing Then
+    If pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing Then
       _DB_ = pDB
     End If
     ' Init runs after the instance context and database are stored, so it sees them already set.

@@ -449,7 +449,7 @@ Partial Public MustInherit Class cBaseSettings
         Dim b As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SettingKey = @SettingKey"
         Dim c As System.Data.Common.DbCommand = Me._DB.GetCommand(b)
         c.Parameters.Add(Me._DB.Param("@SettingKey", pSettingKey))
-        Dim d As Integer = Load(c)
+        Dim d As Integer = MyBase.Load(c)
         ' Disposed only after Load has run the command; moving this earlier would hand Load a
         ' disposed command.
         c.Dispose()
@@ -465,7 +465,7 @@ Partial Public MustInherit Class cBaseSettings
         Dim b As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SettingID = @SettingID"
         Dim c As System.Data.Common.DbCommand = Me._DB.GetCommand(b)
         c.Parameters.Add(Me._DB.Param("@SettingID", pSettingID))
-        Dim d As Integer = Load(c)
+        Dim d As Integer = MyBase.Load(c)
         c.Dispose()
         Return d
     End Function

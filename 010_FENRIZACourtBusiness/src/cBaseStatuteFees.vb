@@ -39,7 +39,7 @@ Public MustInherit Class cBaseStatuteFees
 		MyBase.New(pDB)
 		' A shared global is not stored, which leaves _GlobalClass as Nothing. The property
 		' then returns GlobalsShared, so the result is the same either way.
-		If pGlobal IsNot Nothing AndAlso pGlobal IsNot FENRIZA.Court.CourtDataLayer.GlobalsShared Then
+		If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then
 			_GlobalClass = pGlobal
 		End If
 

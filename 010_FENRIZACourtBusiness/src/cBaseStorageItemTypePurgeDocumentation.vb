@@ -25,7 +25,7 @@ Public MustInherit Class cBaseStorageItemTypePurgeDocumentation
             If (Not _GlobalClass Is Nothing) Then
                 Return _GlobalClass
             Else
-                Return Global.CourtDataLayer.GlobalsShared
+                Return CourtDataLayer.GlobalsShared
             End If
         End Get
     End Property
@@ -37,12 +37,12 @@ Public MustInherit Class cBaseStorageItemTypePurgeDocumentation
 
         ' The shared globals are never stored in _GlobalClass. Passing them or Nothing leaves the
         ' fallback in GlobalClass to supply them.
-        If (pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.CourtDataLayer.GlobalsShared) Then
+        If (pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared) Then
             _GlobalClass = pGlobal
         End If
         ' _DB_ is written here only for a database that is not Nothing and not the shared one.
         ' Otherwise _DB_ keeps whatever the base constructor left.
-        If (pDB IsNot Global.CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing) Then
+        If (pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing) Then
             _DB_ = pDB
         End If
         ' Init runs after the globals and database are set, so an override of Init can rely on

@@ -20,7 +20,7 @@ Public MustInherit Class cBaseStorageLocations
             If (Not _GlobalClass Is Nothing) Then
                 Return _GlobalClass
             Else
-                Return Global.CourtDataLayer.GlobalsShared
+                Return CourtDataLayer.GlobalsShared
             End If
         End Get
     End Property
@@ -30,10 +30,10 @@ Public MustInherit Class cBaseStorageLocations
     Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
 
-        If (pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.CourtDataLayer.GlobalsShared) Then
+        If (pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared) Then
             _GlobalClass = pGlobal
         End If
-        If (pDB IsNot Global.CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing) Then
+        If (pDB IsNot CourtDataLayer.DataBaseShared AndAlso pDB IsNot Nothing) Then
             _DB_ = pDB
         End If
         Init()

@@ -438,7 +438,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             _TransactionID = Value
             ' Events fire only while _bSuppressDirty is False. ValueChanged above is called either
             ' way, so suppression silences listeners but not that call.
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent TransactionIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -458,7 +458,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _AgentID = Value Then
             ValueChanged("AgentID", _AgentID, Value)
             _AgentID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent AgentIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -478,7 +478,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _EscrowAccountID = Value Then
             ValueChanged("EscrowAccountID", _EscrowAccountID, Value)
             _EscrowAccountID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent EscrowAccountIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -507,7 +507,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 100 Then Throw New MaxLengthExceededException(Value, 100, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("TransactionName", _TransactionName, Value)
             _TransactionName = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent TransactionNameChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -530,7 +530,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Address1", _Address1, Value)
             _Address1 = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent Address1Changed(Me, EventArgs.Empty)
             End If
          End If
@@ -551,7 +551,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Address2", _Address2, Value)
             _Address2 = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent Address2Changed(Me, EventArgs.Empty)
             End If
          End If
@@ -574,7 +574,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("City", _City, Value)
             _City = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent CityChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -595,7 +595,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("State", _State, Value)
             _State = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent StateChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -616,7 +616,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Zip", _Zip, Value)
             _Zip = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent ZipChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -637,7 +637,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Phone", _Phone, Value)
             _Phone = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent PhoneChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -657,7 +657,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _OBOCasePartyID = Value Then
             ValueChanged("OBOCasePartyID", _OBOCasePartyID, Value)
             _OBOCasePartyID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent OBOCasePartyIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -679,7 +679,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _RefundAmount <> Value Then
             ValueChanged("RefundAmount", _RefundAmount, Value)
             _RefundAmount = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent RefundAmountChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -701,7 +701,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _ReceiptNumber = Value Then
             ValueChanged("ReceiptNumber", _ReceiptNumber, Value)
             _ReceiptNumber = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent ReceiptNumberChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -724,7 +724,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Password", _Password, Value)
             _Password = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent PasswordChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -744,7 +744,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _PaymentPlanID = Value Then
             ValueChanged("PaymentPlanID", _PaymentPlanID, Value)
             _PaymentPlanID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent PaymentPlanIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -764,7 +764,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _CashierByUserID = Value Then
             ValueChanged("CashierByUserID", _CashierByUserID, Value)
             _CashierByUserID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent CashierByUserIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -787,7 +787,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _CashierDate <> Value Then
             ValueChanged("CashierDate", _CashierDate, Value)
             _CashierDate = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent CashierDateChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -807,7 +807,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _VoidByUserID = Value Then
             ValueChanged("VoidByUserID", _VoidByUserID, Value)
             _VoidByUserID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent VoidByUserIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -829,7 +829,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _VoidDate <> Value Then
             ValueChanged("VoidDate", _VoidDate, Value)
             _VoidDate = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent VoidDateChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -852,7 +852,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 20 Then Throw New MaxLengthExceededException(Value, 20, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Status", _Status, Value)
             _Status = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent StatusChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -873,7 +873,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("PaymentLocation", _PaymentLocation, Value)
             _PaymentLocation = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent PaymentLocationChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -894,7 +894,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("RefundReason", _RefundReason, Value)
             _RefundReason = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent RefundReasonChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -917,7 +917,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _Comment <> Value Then
             ValueChanged("Comment", _Comment, Value)
             _Comment = Value.Trim
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent CommentChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -937,7 +937,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _ReversedByTransactionID = Value Then
             ValueChanged("ReversedByTransactionID", _ReversedByTransactionID, Value)
             _ReversedByTransactionID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent ReversedByTransactionIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -957,7 +957,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _ReverseOfTransactionID = Value Then
             ValueChanged("ReverseOfTransactionID", _ReverseOfTransactionID, Value)
             _ReverseOfTransactionID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent ReverseOfTransactionIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -979,7 +979,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _LockDate <> Value Then
             ValueChanged("LockDate", _LockDate, Value)
             _LockDate = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent LockDateChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -999,7 +999,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _LockByUserID = Value Then
             ValueChanged("LockByUserID", _LockByUserID, Value)
             _LockByUserID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent LockByUserIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -1019,7 +1019,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _CreateByUserID = Value Then
             ValueChanged("CreateByUserID", _CreateByUserID, Value)
             _CreateByUserID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent CreateByUserIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -1039,7 +1039,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _CreateDate <> Value Then
             ValueChanged("CreateDate", _CreateDate, Value)
             _CreateDate = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent CreateDateChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -1059,7 +1059,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _ModifyByUserID = Value Then
             ValueChanged("ModifyByUserID", _ModifyByUserID, Value)
             _ModifyByUserID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent ModifyByUserIDChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -1079,7 +1079,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If _ModifyDate <> Value Then
             ValueChanged("ModifyDate", _ModifyDate, Value)
             _ModifyDate = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent ModifyDateChanged(Me, EventArgs.Empty)
             End If
          End If
@@ -1099,7 +1099,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
          If Not _SplitFromTransactionID = Value Then
             ValueChanged("SplitFromTransactionID", _SplitFromTransactionID, Value)
             _SplitFromTransactionID = Value
-            If _bSuppressDirty Is False Then
+            If _bSuppressDirty = False Then
                RaiseEvent SplitFromTransactionIDChanged(Me, EventArgs.Empty)
             End If
          End If

@@ -44,7 +44,7 @@ Public MustInherit Class cBaseTransactionCases
 
         'Only set these values IF we really have something to set them to
         'otherwise they are already set to GlobalShared and DataBaseShared
-        If pGlobal IsNot Nothing AndAlso Not pGlobal Is GlobalShared Then _GlobalClass = pGlobal
+        If pGlobal IsNot Nothing AndAlso Not pGlobal Is GlobalsShared Then _GlobalClass = pGlobal
         ' Passing Nothing or the shared object leaves the field at its default. So a collection
         ' built either way behaves the same as one built with the parameterless constructor.
         If pDB IsNot Nothing AndAlso Not pDB Is DataBaseShared Then _DB_ = pDB

@@ -60,6 +60,7 @@ Public MustInherit Class cBaseWorkQueueTypes
 
 #End Region
 
+
 #Region "GetBy Unique Index Functions"
 
 	Public Overridable Function GetByWorkQueueTypeID(ByVal pWorkQueueTypeID As Integer) As cWorkQueueType
@@ -70,6 +71,7 @@ Public MustInherit Class cBaseWorkQueueTypes
 
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		MyBase.Dispose(disposing)
+
 		_GlobalClass = Nothing
 	End Sub
 

@@ -35,7 +35,7 @@ Public MustInherit Class cBaseCheckApproval
 	Public ReadOnly Property GlobalClass() As cGlobal
 		Get
 			If _GlobalClass Is Nothing Then
-				Return Global.CourtDataLayer.GlobalsShared() 'returns the shared instance
+				Return CourtDataLayer.GlobalsShared() 'returns the shared instance
 			Else
 				Return _GlobalClass 'returns it's own instance
 			End If
@@ -50,12 +50,12 @@ Public MustInherit Class cBaseCheckApproval
 		' The shared instance is never stored in the field. Dispose clearing _GlobalClass
 		' therefore only drops a private instance, and GlobalClass still resolves to the
 		' shared one.
-		If Not pGlobal Is Nothing AndAlso Not pGlobal Is Global.CourtDataLayer.GlobalsShared Then
+		If Not pGlobal Is Nothing AndAlso Not pGlobal Is CourtDataLayer.GlobalsShared Then
 			_GlobalClass = pGlobal 'only set it if not null and a different instance than the shared one.
 		End If
 		' _DB_ is only replaced for a non-shared database. For Nothing or the shared one,
 		' whatever the base constructor set is kept.
-		If Not pDB Is Global.CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB 'only set it if not null and a different db than the shared one.
+		If Not pDB Is CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB 'only set it if not null and a different db than the shared one.
 
 		' Init runs after the fields above are assigned, so the overridden Init can rely on
 		' them.

@@ -32,7 +32,7 @@ Public MustInherit Class cBaseDocumentTemplatePromptLinks
   Public ReadOnly Property GlobalClass() As cGlobal
      Get
         If _GlobalClass Is Nothing Then
-           Return FENRIZA.Court.CourtDataLayer.GlobalsShared
+           Return CourtDataLayer.GlobalsShared
         Else
            Return _GlobalClass
         End If
@@ -46,8 +46,8 @@ Public MustInherit Class cBaseDocumentTemplatePromptLinks
     ''' </summary>
     Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
      MyBase.New(pDB)
-     If pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.FENRIZA.Court.CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
-     If Not pDB Is FENRIZA.Court.CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
+     If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
+     If Not pDB Is CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
         ' Init runs last so it sees the pointers stored above.
         Init()
     End Sub
@@ -165,7 +165,7 @@ Public MustInherit Class cBaseDocumentTemplatePromptLink
   Public ReadOnly Property GlobalClass() As cGlobal
      Get
         If _GlobalClass Is Nothing Then
-           Return FENRIZA.Court.CourtDataLayer.GlobalsShared
+           Return CourtDataLayer.GlobalsShared
         Else
            Return _GlobalClass
         End If
@@ -178,8 +178,8 @@ Public MustInherit Class cBaseDocumentTemplatePromptLink
     ''' </summary>
     Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
-     If pGlobal IsNot Nothing AndAlso pGlobal IsNot Global.FENRIZA.Court.CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
-        If Not pDB Is FENRIZA.Court.CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
+     If pGlobal IsNot Nothing AndAlso pGlobal IsNot CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
+        If Not pDB Is CourtDataLayer.DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
         Init()
     End Sub
 
