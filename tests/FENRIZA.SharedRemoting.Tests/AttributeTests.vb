@@ -24,6 +24,8 @@ Public Class AttributeTests
     Assert.Equal("Slot time", slot.Description)
     Assert.Equal("(' ')", slot.DefaultValue)
     Assert.Equal("nchar", slot.NativeType)
+    ' A property without the attribute gives Nothing, which is how the mapping tells columns and links apart.
+    Assert.Null(props("SlotTime").Attributes(GetType(ForeignKeyTable)))
   End Sub
 
 End Class

@@ -321,6 +321,11 @@ Namespace Attributes
       Next
     End Sub
 
+    ''' <summary>For the all-named form (gcTableName:=..., Description:=...).</summary>
+    Public Sub New()
+      MyBase.New()
+    End Sub
+
     ''' <summary>Name of the database table (tblXxx).</summary>
     Public ReadOnly Property TableName() As String
       Get
@@ -328,10 +333,23 @@ Namespace Attributes
       End Get
     End Property
 
-    Public ReadOnly Property Description() As String
+    ''' <summary>TableName, under the name of the all-named form.</summary>
+    Public Property gcTableName() As String
+      Get
+        Return _TableName
+      End Get
+      Set(ByVal value As String)
+        _TableName = If(value, String.Empty)
+      End Set
+    End Property
+
+    Public Property Description() As String
       Get
         Return _Description
       End Get
+      Set(ByVal value As String)
+        _Description = If(value, String.Empty)
+      End Set
     End Property
 
     Public Property ClassType() As eClassType
@@ -344,6 +362,16 @@ Namespace Attributes
     End Property
 
     Public Property CollectionOrItem() As eCollectionOrItem
+      Get
+        Return _CollectionOrItem
+      End Get
+      Set(ByVal value As eCollectionOrItem)
+        _CollectionOrItem = value
+      End Set
+    End Property
+
+    ''' <summary>CollectionOrItem, under the other name some classes use.</summary>
+    Public Property CollectionOrItemClass() As eCollectionOrItem
       Get
         Return _CollectionOrItem
       End Get
@@ -429,6 +457,10 @@ Namespace Attributes
   <AttributeUsage(AttributeTargets.Class, AllowMultiple:=False, Inherited:=True)> _
   Public NotInheritable Class FENRIZATableInfoAttribute
     Inherits FENRIZATableInfo
+
+    Public Sub New()
+      MyBase.New()
+    End Sub
 
     Public Sub New(ByVal psTableName As String, ByVal psDescription As String, _
                    Optional ByVal pClassType As eClassType = eClassType.Normal, _
