@@ -349,7 +349,36 @@ namespace Benchmark.Core
         CaseNumberWarrant,
         DriverLicenseNumber,
         All,
-        PIN
+        PIN,
+        BookingNumberSearch,
+        OBTSNumberSearch,
+        CitationSearch,
+        VehicleTag,
+        OpenCases,
+        DesignatedPartySearch,
+        PartyName,
+        PartyId,
+        SingleParameter,
+        CaseNumberSearch,
+        SAOCaseNumberSearch,
+        ArrestingAgencyCaseNumberSearch,
+        WarrantCaseNumberSearch,
+        CaseNumberLike,
+        CitationNumberLike,
+        BookingNumberLike,
+        SearchBySPN,
+        spn,
+        newcases,
+        CaseName,
+        CaseBarNumber,
+        CaseBookingNumber,
+        CaseArrestingAgencyCaseNumber,
+        CaseStateAttorneyCaseNumber,
+        CaseCitationNumber,
+        CaseVehicleTagNumber,
+        CaseDLNumber,
+        CaseOBTSNumber,
+        CaseJudge
     }
 
     /// <summary>
@@ -419,7 +448,10 @@ namespace Benchmark.Core
     public enum RecurrenceSubType
     {
         day,
-        the
+        the,
+        // The names 016's recurrence rules use for the same values.
+        DayNumber = day,
+        DayType = the
     }
 
     public enum RecurrenceType
@@ -435,7 +467,9 @@ namespace Benchmark.Core
     public enum RecurrenceEndType
     {
         number,
-        day
+        day,
+        Occurences = number,
+        Date = day
     }
 
     /// <summary>
@@ -453,7 +487,10 @@ namespace Benchmark.Core
         Saturday,
         day,
         weekday,
-        weekend_day
+        weekend_day,
+        Day = day,
+        Weekday = weekday,
+        Weekend = weekend_day
     }
 
     /// <summary>
@@ -466,7 +503,8 @@ namespace Benchmark.Core
         second=2,
         third=3,
         fourth=4,
-        last=5
+        last=5,
+        Last = last
     }
     /// <summary>
     /// Starts at one, so an unset value of zero matches neither member.

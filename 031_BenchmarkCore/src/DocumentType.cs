@@ -6,6 +6,12 @@ namespace Benchmark.Core
     public enum DocumentType
     {
         word = 0,
-        pdf = 1
+        pdf = 1,
+        // The names the suite's callers use for the same two values.
+        Word = word,
+        Document = word,
+        DOCX = word,
+        Pdf = pdf,
+        PDF = pdf
     }
 }

@@ -19,7 +19,9 @@ namespace Benchmark.Core.Entities
         Date,
         Number,
         Checkbox,
-        Dropdown
+        Dropdown,
+        CheckBox = Checkbox,
+        DropDown = Dropdown
     }
 
     /// <summary>
