@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.Data.SqlClient;
+using System.Linq;
 using Benchmark.Core.Database;
 using Glimpse.Ado.AlternateType;
 using Xunit;
@@ -46,6 +47,41 @@ namespace Benchmark.Core.Tests
                 cmd.Parameters["NewId"].Value = 41;
                 Assert.Equal(41, cmd.Output.GetOutInt32("@NewId"));
                 Assert.Equal(0, cmd.Output.GetOutInt32("@Missing"));
+            }
+        }
+
+        [Fact]
+        public void ReaderRowsBecomeEntitiesByColumnName()
+        {
+            var table = new DataTable();
+            table.Columns.Add("DivisionID", typeof(int));
+            table.Columns.Add("DivisionName", typeof(string));
+            table.Rows.Add(1, "Civil");
+            table.Rows.Add(2, DBNull.Value);
+
+            Divisions divisions;
+            using (var reader = table.CreateDataReader())
+                divisions = reader.ReaderToCoreObjectCollection<Divisions, Division>();
+
+            Assert.Equal(new[] { 1, 2 }, divisions.Select(x => x.DivisionId));
+            Assert.Equal("Civil", divisions[0].DivisionName);
+            Assert.Null(divisions[1].DivisionName);
+        }
+
+        [Fact]
+        public void ReaderWithoutRowsGivesANewEntityAndNullColumnsGiveEmptyText()
+        {
+            var table = new DataTable();
+            table.Columns.Add("DivisionName", typeof(string));
+            using (var reader = table.CreateDataReader())
+                Assert.Equal(0, reader.ReaderToCoreObject<Division>().DivisionId);
+
+            table.Rows.Add(DBNull.Value);
+            using (var reader = table.CreateDataReader())
+            {
+                reader.Read();
+                Assert.Equal("", reader.ReadString("DivisionName"));
+                Assert.Null(reader.ReadString("Missing"));
             }
         }
 
