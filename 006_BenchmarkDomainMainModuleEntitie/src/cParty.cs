@@ -970,7 +970,7 @@ namespace Benchmark.Domain.MainModule.Entities
         private Nullable<int> _userLoginCount;
     
         [DataMember()]
-        public Nullable<int> UserGUID
+        public Nullable<Guid> UserGUID
         {
             get
             {
@@ -987,7 +987,7 @@ namespace Benchmark.Domain.MainModule.Entities
                 }
             }
         }
-        private Nullable<int> _userGUID;
+        private Nullable<Guid> _userGUID;
     
         [DataMember()]
         public Nullable<global::System.DateTime> UserLastLogin

@@ -17,7 +17,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text;
 
-using SydeRen = SydeRen;
 
 namespace Benchmark.Application.MainModule.BondManagement
 {
@@ -135,7 +134,7 @@ namespace Benchmark.Application.MainModule.BondManagement
         /// </summary>
         private void log(string message, string svcAction = null, string actionParameters = null)
         {
-            log(EntryType.Info, message, null, svcAction, actionParameters);
+            log(EntryType.INFO, message, null, svcAction, actionParameters);
         }
 
         /// <summary>
@@ -147,11 +146,11 @@ namespace Benchmark.Application.MainModule.BondManagement
         {
             switch (t)
             {
-                case EntryType.Debug:
+                case EntryType.DEBUG:
                     _logService.Logger().Debug(message);
                     break;
 
-                case EntryType.Error:
+                case EntryType.ERROR:
                     if (ex != null)
                     {
                         _logService.Logger().Error(message, ex);
@@ -162,7 +161,7 @@ namespace Benchmark.Application.MainModule.BondManagement
                     }
                     break;
 
-                case EntryType.Fatal:
+                case EntryType.FATAL:
                     if (ex != null)
                     {
                         _logService.Logger().Fatal(message, ex);
@@ -173,11 +172,11 @@ namespace Benchmark.Application.MainModule.BondManagement
                     }
                     break;
 
-                case EntryType.Info:
+                case EntryType.INFO:
                     _logService.Logger().Info(message);
                     break;
 
-                case EntryType.Warning:
+                case EntryType.WARNING:
                     _logService.Logger().Warn(message);
                     break;
 
@@ -199,7 +198,7 @@ namespace Benchmark.Application.MainModule.BondManagement
             {
                 log = true;
             }
-            if (!log && t == EntryType.Error && string.Compare(logType, "error", true) == 0)
+            if (!log && t == EntryType.ERROR && string.Compare(logType, "error", true) == 0)
             {
                 log = true;
             }
@@ -218,7 +217,7 @@ namespace Benchmark.Application.MainModule.BondManagement
                 {
                     svcLog.ServiceAction = svcAction;
                 }
-                if (t == EntryType.Error && ex != null)
+                if (t == EntryType.ERROR && ex != null)
                 {
                     svcLog.ErrorInfo = ex.ToString();
                 }
@@ -343,7 +342,7 @@ namespace Benchmark.Application.MainModule.BondManagement
             }
             catch (Exception ex)
             {
-                log(EntryType.Error, "", ex, "AddBond");
+                log(EntryType.ERROR, "", ex, "AddBond");
                 result = false;
             }
 

@@ -49,7 +49,7 @@ namespace Benchmark.Application.MainModule.CourtCaseManagement
 
         void AddCitation(cCase courtCase, Citation eCitation);
 
-        void AddCaseProcessAction(cCase courtCase, Warrant warrant);
+        void AddCaseProcessAction(cCase courtCase, FENRIZA.Utilities.eFile.Warrant warrant);
 
         void AddCaseProcessActionCaseCharge(cCaseProcessAction caseProcessAction, cCaseCharge caseCharge);
 
@@ -111,7 +111,7 @@ namespace Benchmark.Application.MainModule.CourtCaseManagement
         /// Builds a pending case from warrant e-filing data with the first defendant and the name
         /// ID at arrest.
         /// </summary>
-        cCase CreateNewPendingWarrantCase(DateTime caseOpenDate, eFile eFile, cParty firstDefendant, Warrant warrant, int nameIdAtArrest);
+        cCase CreateNewPendingWarrantCase(DateTime caseOpenDate, eFile eFile, cParty firstDefendant, FENRIZA.Utilities.eFile.Warrant warrant, int nameIdAtArrest);
 
         /// <summary>
         /// Returns an int for the created note.

@@ -7,7 +7,6 @@ using System.Data;
 using System.Web.Services;
 using FENRIZA.Domain.Core;
 using ElvaRo;
-using PTGCSLib;
 using FENRIZA.Utilities;
 using FENRIZA.Utilities.Reflection;
 using log4net;
@@ -135,12 +134,21 @@ namespace Benchmark.Application.MainModule.DocketManagement
         #region Public Methods
         public void Subscribe(Publisher item, IUnitOfWork unitOfWork)
         {
-
+            // The item's property changes are recorded from now on, for AutoDocket/AutoTask.
+            if (item != null && !_publishers.Any(p => p.Publisher == item))
+            {
+                _publishers.Add(new ObjectPublisher(item, unitOfWork));
+                item.ValueChanged += item_ValueChanged;
+            }
         }
 
         public void Unsubscribe(Publisher item, IUnitOfWork unitOfWork)
         {
-
+            if (item != null)
+            {
+                item.ValueChanged -= item_ValueChanged;
+                _publishers.RemoveAll(p => p.Publisher == item);
+            }
         }
         #endregion
         #region Private Support Methods

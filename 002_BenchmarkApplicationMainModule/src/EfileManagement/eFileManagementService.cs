@@ -10,7 +10,7 @@ using System;
 
 namespace Benchmark.Application.MainModule.EfileManagement
 {
-   public class EfileManagementService: IEfileManagementService
+   public partial class EfileManagementService: IEfileManagementService
    {
       private ICourtCaseManagementService _caseManagementService;
       private IPartyManagementService _partyManagementService;

@@ -42,8 +42,8 @@ namespace Benchmark.Application.MainModule.PartyManagement
         cParty CreateParty(string lastOrBusinessName, string firstName, string middleName, string suffixName,
             string address1, string address2, string city, string state, string zipCode, string phoneNumber, string emailAddress,
             string taxIdentificationNumber, string driversLicenseNumber, string height, string weight, string gender, string race,
-            string hairColor, string eyeColor, string dateOfBirth, string fdleNumber, string docNumber, string fbiNumber, string inmate, string badgeNumber, string languageCode, string dlState,
-            string dlYear, string ethnicity, string dlClass, string phoneType, string country);
+            string hairColor, string eyeColor, string dateOfBirth, string fdleNumber = "", string docNumber = "", string fbiNumber = "", string inmate = "", string badgeNumber = "", string languageCode = "", string dlState = "",
+            string dlYear = "", string ethnicity = "", string dlClass = "", string phoneType = "", string country = "");
 
         /// <summary>
         /// One overload takes person name parts and the other a business name.

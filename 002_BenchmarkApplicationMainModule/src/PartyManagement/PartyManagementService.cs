@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using System.Data.Entity;
 using System.Linq;
 using System.IO;
 using System.Xml;
@@ -20,7 +19,7 @@ using FENRIZA.Domain.Core;
 using FENRIZA.Domain.Core.Specification;
 using FENRIZA.Utilities.Encryption;
 using FENRIZA.Utilities.eFile;
-using FENRIZA.Shared.FastMember;
+using FastMember;
 
 using Newtonsoft.Json;
 
@@ -117,7 +116,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
         
         void log(string message)
         {
-            log(EntryType.Information, message, null);
+            log(EntryType.INFO, message, null);
         }
 
         /// <summary>
@@ -128,25 +127,25 @@ namespace Benchmark.Application.MainModule.PartyManagement
         {
             switch (t)
             {
-                case EntryType.Debug:
+                case EntryType.DEBUG:
                         LogService.Logger().Debug(message);
                     break;
-                case EntryType.Error:
+                case EntryType.ERROR:
                     if (ex != null)
                         LogService.Logger().Error(message, ex);
                     else
                         LogService.Logger().Error(message);
                     break;
-                case EntryType.Fatal:
+                case EntryType.FATAL:
                     if (ex != null)
                         LogService.Logger().Fatal(message, ex);
                     else
                         LogService.Logger().Fatal(message);
                     break;
-                case EntryType.Information:
+                case EntryType.INFO:
                     LogService.Logger().Info(message);
                     break;
-                case EntryType.Warning:
+                case EntryType.WARNING:
                     LogService.Logger().Warn(message);
                     break;
                 default:
@@ -457,8 +456,8 @@ namespace Benchmark.Application.MainModule.PartyManagement
                                   string address1, string address2, string city, string state, string zipCode,
                                   string phoneNumber, string emailAddress, string taxIdentificationNumber, string driversLicenseNumber, string height,
                                   string weight, string gender, string race, string hairColor, string eyeColor, string dateOfBirth,
-                                  string fdleNumber, string docNumber, string fbiNumber, string inmate, string badgeNumber, string languageCode,
-                                  string dlState, string dlYear, string ethnicity, string dlClass, string phoneType, string country)
+                                  string fdleNumber = "", string docNumber = "", string fbiNumber = "", string inmate = "", string badgeNumber = "", string languageCode = "",
+                                  string dlState = "", string dlYear = "", string ethnicity = "", string dlClass = "", string phoneType = "", string country = "")
         {
             IUnitOfWork uow = _partyRepository.UnitOfWork;
 
@@ -670,9 +669,9 @@ namespace Benchmark.Application.MainModule.PartyManagement
             if (party == null)
             {
                 if (partyType == "OFF")
-                    log(EntryType.Information, "Officer not Found by Badge Number.");
+                    log(EntryType.INFO, "Officer not Found by Badge Number.");
 
-                log(EntryType.Information, "Creating Party...");
+                log(EntryType.INFO, "Creating Party...");
                 party = CreateParty(person.SurName, person.GivenName, person.MiddleName, person.Suffix, person.Address1, person.Address2, person.City, person.State, person.ZipCode, person.PhoneNumber, person.EmailAddress, person.TaxIdentification, person.DriversLicenseNumber, person.Height, person.Weight, person.Gender, person.Race, person.HairColor, person.EyeColor, (!person.DateOfBirth.HasValue ? string.Empty : person.DateOfBirth.ToString()), person.FDLE, person.DOC, person.FBI, person.Inmate, person.BadgeNumber, person.LanguageCode, person.DriverLicenseState, person.DriverLicenseExpirationYear, person.Ethnicity, person.DriverLicenseClass, person.PhoneType, person.Country);
 
                 // PrimaryPartyType is set after CreateParty has committed, so it is saved only by

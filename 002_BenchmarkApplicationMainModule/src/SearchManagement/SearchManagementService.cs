@@ -1,11 +1,9 @@
-using PTGCSLib.Core;
 using System;
 using System.Linq;
 using Benchmark.Application.Logging;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Parties;
 using Benchmark.Domain.MainModule.Search;
-using Benchmark.Application.MainModule.CaseManagement;
 using Benchmark.Application.MainModule.CourtCaseManagement;
 
 namespace Benchmark.Application.MainModule.SearchManagement

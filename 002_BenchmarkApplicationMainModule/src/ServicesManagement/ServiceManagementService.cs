@@ -1,5 +1,4 @@
 using System;
-using PTGCSLib.Core;
 using System.Linq;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Services;

@@ -1,10 +1,8 @@
 using System;
 using System.Linq;
-using PTGCSLib.Core;
 using Benchmark.Application.Logging;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Statutes;
-using Benchmark.Application.MainModule.CaseManagement;
 
 namespace Benchmark.Application.MainModule.StatuteManagement
 {
@@ -48,6 +46,21 @@ namespace Benchmark.Application.MainModule.StatuteManagement
             }
             // Null is a normal result here and callers must handle it.
             return statute;
+        }
+
+        public IQueryable<cStatute> GetByStatuteNumber(string statuteNumber)
+        {
+            return _statuteRepository.GetByStatuteNumber(new StatuteNumberSpecification(statuteNumber));
+        }
+
+        public IQueryable<cStatute> GetByChapterSectionSubSection(string chapter, string section, string subsection)
+        {
+            return _statuteRepository.GetBySpecification(new StatuteChapterSectionSpecification(chapter, section, subsection));
+        }
+
+        public IQueryable<cStatute> GetByOrdinanceNumber(string ordinanceNumber)
+        {
+            return _statuteRepository.GetBySpecification(new StatuteOrdinanceNumberSpecification(ordinanceNumber));
         }
 	}
 }

@@ -75,7 +75,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
         /// <summary>
         /// Builds a case from new warrant e-filing data and returns it.
         /// </summary>
-        cCase ProcessNewWarrantData(Warrant warrant, eFile eFile, cParty firstDefendant, int nameIdAtArrest);
+        cCase ProcessNewWarrantData(FENRIZA.Utilities.eFile.Warrant warrant, eFile eFile, cParty firstDefendant, int nameIdAtArrest);
 
         cCaseDocket GetCurrentWarrantStatusDocket(cCaseProcessAction cpa, cCase tCase);
     }

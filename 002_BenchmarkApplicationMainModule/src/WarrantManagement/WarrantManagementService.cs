@@ -155,7 +155,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
         #region "Service Logging"
         private void log(string message, string svcAction = null, string actionParameters = null)
         {
-            log(EntryType.Information, message, null, svcAction, actionParameters);
+            log(EntryType.INFO, message, null, svcAction, actionParameters);
         }
 
         private void log(EntryType t, string message, Exception ex = null, string svcAction = null, string actionParameters = null)
@@ -171,7 +171,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
             }
 
             //If not already set to log everything, check for logging errors only
-            if (!bLog && t == EntryType.Error && string.Compare(settingValue, "error", true) == 0)
+            if (!bLog && t == EntryType.ERROR && string.Compare(settingValue, "error", true) == 0)
             {
                 bLog = true;
             }
@@ -188,7 +188,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                 {
                     log.ServiceAction = svcAction;
                 }
-                if (t == EntryType.Error && ex != null)
+                if (t == EntryType.ERROR && ex != null)
                 {
                     log.ErrorInfo = ex.ToString();
                 }
@@ -350,11 +350,11 @@ namespace Benchmark.Application.MainModule.WarrantManagement
 
             // The original image is preferred over the current one; a document with neither yields
             // null and contributes no pages.
-            if (_imageManagementService.HasImage(documentId, prefer_original: true))
+            if (_imageManagementService.HasImage(documentId, original: true))
             {
                 imageBytes = _imageManagementService.GetOriginalImage(documentId);
             }
-            else if (_imageManagementService.HasImage(documentId, prefer_original: false))
+            else if (_imageManagementService.HasImage(documentId, original: false))
             {
                 imageBytes = _imageManagementService.GetCurrentImage(documentId);
             }
@@ -846,7 +846,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                 {
                     try
                     {
-                        using (FileStream fs = new FileStream(Path.Combine(warrantsF, DateTime.Now.Ticks.ToString() + "WARRANT.xml"), FileMode.Create, FileAccess.Write))
+                        using (FileStream fs = new FileStream(Path.Combine(warrantsF, DateTime.Now.Ticks.ToString() + "WARRANT.xml"), System.IO.FileMode.Create, FileAccess.Write))
                         {
                             XmlSerializer wSetS = new XmlSerializer(typeof(Benchmark.Domain.MainModule.Entities.WarrantSet));
                             wSetS.Serialize(fs, wSet);
@@ -1368,7 +1368,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
             }
             catch (Exception ex)
             {
-                log(EntryType.Error, ex.ToString(), ex);
+                log(EntryType.ERROR, ex.ToString(), ex);
                 // wReq is null only if saving the request itself failed, in which case only the
                 // log entry remains.
                 if (wReq != null)
@@ -1620,7 +1620,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
         /// <param name="warrant">warrant reference</param>
         public cCase ProcessNewWarrantData(FENRIZA.Utilities.eFile.Warrant warrant, eFile eFile, cParty firstDefendant, int nameIdAtArrest)
         {
-            log(EntryType.Warning, "No match found for warrant number: " + warrant.WarrantNumber + ".");
+            log(EntryType.WARNING, "No match found for warrant number: " + warrant.WarrantNumber + ".");
 
             log("Creating pending case from warrant data for manual handling...");
 

@@ -79,7 +79,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
             System.Xml.Serialization.XmlSerializer xmlSer = null;
 
-            OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type result = new OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type();
+            eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type result = new eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type();
             xmlSer = new System.Xml.Serialization.XmlSerializer(result.GetType());
 
             // The reply is re-encoded as ASCII before parsing, so any non-ASCII character in the
@@ -93,7 +93,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                         // A failed parse is swallowed and leaves the empty group object, so the
                         // later reads of RESPONSE and STATUS can then throw a
                         // NullReferenceException.
-                        result = (OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)xmlSer.Deserialize(sr);
+                        result = (eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)xmlSer.Deserialize(sr);
                     }
                     catch (Exception)
                     {
@@ -108,7 +108,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             // reply has no PRIA_RESPONSE element.
             string str = doc.GetElementsByTagName("PRIA_RESPONSE").Item(0).OuterXml;
 
-            OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_Type resData = new OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_Type();
+            eRecord.Pria242.Response.PRIA_RESPONSE_Type resData = new eRecord.Pria242.Response.PRIA_RESPONSE_Type();
             XmlSerializer xmlSer2 = new XmlSerializer(resData.GetType(), new XmlRootAttribute("PRIA_RESPONSE"));
             using (MemoryStream reader = new MemoryStream(Encoding.ASCII.GetBytes(str)))
             {
@@ -116,7 +116,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                 {
                     try
                     {
-                        resData = (OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_Type)xmlSer2.Deserialize(sr);
+                        resData = (eRecord.Pria242.Response.PRIA_RESPONSE_Type)xmlSer2.Deserialize(sr);
                     }
                     catch (Exception)
                     {
@@ -159,7 +159,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             if (result.RESPONSE.RESPONSE_DATA != null)
             {
                 var ident = result.RESPONSE.RESPONSE_DATA.RECORDING_TRANSACTION_IDENTIFIER;
-                if (ident._Type == OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RecordingTransactionIdentifierType_Enumerated.PackageID)
+                if (ident._Type == eRecord.Pria242.Response.PRIA_RecordingTransactionIdentifierType_Enumerated.PackageID)
                 {
                     // Only a PackageID identifier is stored; Convert.ToInt32 throws if the value
                     // is not an integer or exceeds the Int32 range.
@@ -205,7 +205,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             }
             System.Xml.Serialization.XmlSerializer xmlSer = null;
 
-            OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type result = new OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type();
+            eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type result = new eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type();
             xmlSer = new System.Xml.Serialization.XmlSerializer(result.GetType());
 
             using (MemoryStream reader = new MemoryStream(System.Text.Encoding.ASCII.GetBytes(response.PriaPackage)))
@@ -214,7 +214,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                 {
                     try
                     {
-                        result = (OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)xmlSer.Deserialize(sr);
+                        result = (eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)xmlSer.Deserialize(sr);
                     }
                     catch (Exception)
                     {
@@ -226,7 +226,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             doc.LoadXml(response.PriaPackage);
             string str = doc.GetElementsByTagName("PRIA_RESPONSE").Item(0).OuterXml;
 
-            OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_Type resData = new OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_Type();
+            eRecord.Pria242.Response.PRIA_RESPONSE_Type resData = new eRecord.Pria242.Response.PRIA_RESPONSE_Type();
             XmlSerializer xmlSer2 = new XmlSerializer(resData.GetType(), new XmlRootAttribute("PRIA_RESPONSE"));
             using (MemoryStream reader = new MemoryStream(Encoding.ASCII.GetBytes(str)))
             {
@@ -234,7 +234,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                 {
                     try
                     {
-                        resData = (OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_Type)xmlSer2.Deserialize(sr);
+                        resData = (eRecord.Pria242.Response.PRIA_RESPONSE_Type)xmlSer2.Deserialize(sr);
                     }
                     catch (Exception)
                     {
@@ -275,7 +275,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             if (result.RESPONSE.RESPONSE_DATA != null)
             {
                 var ident = result.RESPONSE.RESPONSE_DATA.RECORDING_TRANSACTION_IDENTIFIER;
-                if (ident._Type == OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RecordingTransactionIdentifierType_Enumerated.PackageID)
+                if (ident._Type == eRecord.Pria242.Response.PRIA_RecordingTransactionIdentifierType_Enumerated.PackageID)
                 {
                     item.TransactionID = Convert.ToInt32(ident._Value);
                 }
@@ -308,7 +308,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
             RecordingEndorsement endorsement = null;
 
-            OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RECORDING_ENDORSEMENT_Type recordingEndorsement = ((OfficialRecording.Pria.eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)package).RESPONSE.RESPONSE_DATA.PACKAGE.PRIA_DOCUMENT[0].RECORDING_ENDORSEMENT;
+            eRecord.Pria242.Response.PRIA_RECORDING_ENDORSEMENT_Type recordingEndorsement = ((eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)package).RESPONSE.RESPONSE_DATA.PACKAGE.PRIA_DOCUMENT[0].RECORDING_ENDORSEMENT;
 
 
             int pagecount = 0;

@@ -7,7 +7,7 @@ using System.Xml;
 using System.Xml.Serialization;
 
 using OfficialRecording.Proxies.eRecord.Proxies.Norrenia;
-using OfficialRecording.Pria.eRecord.PriaNorrenia;
+using eRecord.PriaNorrenia;
 
 using Benchmark.Domain.MainModule.Entities.External.Recording;
 using Benchmark.Domain.MainModule.Entities;
@@ -164,14 +164,14 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
                     if (packages.BatchEntry.Length > 0)
                     {
-                        if (packages.BatchEntry[0].BatchDocs[0].DocStatus == typeStatusEnum.Accepted)
+                        if (packages.BatchEntry[0].BatchDocs[0].DocStatus == typeStatusEnum.ACCEPTED)
                         {
                             // Save Package
                             result = true;
 
                             CreateEndorsement(packages.BatchEntry[0], xml64);
                         }
-                        else if ((packages.BatchEntry[0].BatchDocs[0].DocStatus == typeStatusEnum.Rejected || packages.BatchEntry[0].BatchDocs[0].DocStatus == typeStatusEnum.ReRoute
+                        else if ((packages.BatchEntry[0].BatchDocs[0].DocStatus == typeStatusEnum.REJECTED || packages.BatchEntry[0].BatchDocs[0].DocStatus == typeStatusEnum.ReRoute
                             || status == "E") && packages.BatchEntry[0].BatchErrors.Length > 0)
                         {
                             foreach (typeErrorInfo e in packages.BatchEntry[0].BatchErrors)
@@ -198,10 +198,10 @@ namespace Benchmark.Application.MainModule.eRecordManagement
         public void CreateEndorsement(object package, String xml)
         {
             RecordingEndorsement endorsement = null;
-            OfficialRecording.Pria.eRecord.PriaNorrenia.typeBatchEntry typed = (typeBatchEntry)package;
-            OfficialRecording.Pria.eRecord.PriaNorrenia.DOCUMENT d = typed.BatchDocs[0];
-            OfficialRecording.Pria.eRecord.PriaNorrenia.RECORDED_DOCUMENT doc = d.RECORDED_DOCUMENT[0];
-            OfficialRecording.Pria.eRecord.PriaNorrenia.RECORDING_ENDORSEMENT endorse = d.RECORDING_ENDORSEMENT[0];
+            eRecord.PriaNorrenia.typeBatchEntry typed = (typeBatchEntry)package;
+            eRecord.PriaNorrenia.DOCUMENT d = typed.BatchDocs[0];
+            eRecord.PriaNorrenia.RECORDED_DOCUMENT doc = d.RECORDED_DOCUMENT[0];
+            eRecord.PriaNorrenia.RECORDING_ENDORSEMENT endorse = d.RECORDING_ENDORSEMENT[0];
 
             XmlDocument xDoc = new XmlDocument();
             xDoc.XmlResolver = null;
@@ -239,10 +239,10 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             if (endorse._RecordedState != null)
                 sStateRecorded = endorse._RecordedState;
 
-            if (doc._BookType == OfficialRecording.Pria.eRecord.PriaNorrenia.RECORDED_DOCUMENT_BookType.OR)
+            if (doc._BookType == eRecord.PriaNorrenia.RECORDED_DOCUMENT_BookType.OR)
                 sBookType = "OR";
             else
-                sBookType = Enum.GetName(typeof(OfficialRecording.Pria.eRecord.PriaNorrenia.RECORDED_DOCUMENT_BookType), doc._BookType);
+                sBookType = Enum.GetName(typeof(eRecord.PriaNorrenia.RECORDED_DOCUMENT_BookType), doc._BookType);
 
             sBookNumber = doc._BookNumber;
             sPageNumber = doc._PageNumber;
@@ -268,7 +268,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                 dRecordingFees = 0.00M;
 
             File image = null;
-            eFileType eType = eFileType.TIFF;
+            eFileType eType = eFileType.Tiff;
 
             String sDocID = String.Empty;
 

@@ -1,7 +1,7 @@
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Entities.External.Recording;
 using OfficialRecording.Proxies.eRecord.Proxies.OnCore;
-using OfficialRecording.Pria.eRecord.Pria;
+using eRecord.Pria;
 using System;
 using System.Xml;
 using System.IO;
@@ -221,9 +221,9 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             Endorsement.RawData = xml;
         }
 
-        private OfficialRecording.Pria.eRecord.Pria.DOCUMENT_RECORDATION ToClass_Version_1_2(string xml)
+        private eRecord.Pria.DOCUMENT_RECORDATION ToClass_Version_1_2(string xml)
         {
-            OfficialRecording.Pria.eRecord.Pria.DOCUMENT_RECORDATION ret = new OfficialRecording.Pria.eRecord.Pria.DOCUMENT_RECORDATION();
+            eRecord.Pria.DOCUMENT_RECORDATION ret = new eRecord.Pria.DOCUMENT_RECORDATION();
             // Default namespace must match the returned document, otherwise deserialization fails.
             XmlSerializer ser = new XmlSerializer(ret.GetType(), "http://pria.org");
             // Encoded as ASCII, so any non-ASCII character in the XML becomes '?' before
@@ -231,7 +231,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             using (var stream = new MemoryStream(Encoding.ASCII.GetBytes(xml)))
             using (StreamReader reader = new StreamReader(stream))
             {
-                ret = (OfficialRecording.Pria.eRecord.Pria.DOCUMENT_RECORDATION)ser.Deserialize(reader);
+                ret = (eRecord.Pria.DOCUMENT_RECORDATION)ser.Deserialize(reader);
             }
             return ret;
         }

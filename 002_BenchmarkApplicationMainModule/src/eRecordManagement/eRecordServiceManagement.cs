@@ -297,7 +297,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             cDocument[] images = _documentRepository.DocumentsForErecord(e.eRecordID).ToArray();
             
             // This routine assumes we're recording in Georgia.
-            eFileType eType = eFileType.TIFF;
+            eFileType eType = eFileType.Tiff;
 
             File image = null;
             String path = String.Empty;
@@ -433,7 +433,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             Boolean bImageInDB = (Boolean)_settingRepository.AsBoolean(new SettingsSpecification("Documents", "StoreImagesInDB"));
 
             // This routine assumes we're recording in Georgia.
-            eFileType eType = eFileType.TIFF;
+            eFileType eType = eFileType.Tiff;
 
             File image = null;
             String path = String.Empty;
@@ -448,7 +448,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
             for (Int32 x = 0; x < EndorsedImages.Count; x++)
             {
-                image = new File(EndorsedImages[x], eFileType.TIFF);
+                image = new File(EndorsedImages[x], eFileType.Tiff);
 
                 if (!bImageInDB)
                 {
@@ -545,15 +545,15 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 			switch(type.ToLower())
 			{
 				case "image/tiff":
-					return eFileType.TIFF;
+					return eFileType.Tiff;
 				case "application/pdf":
-					return eFileType.AdobeAcrobatPDF;
+					return eFileType.PDF;
 				case "application/msword":
-					return eFileType.MicrosoftWordDoc;
+					return eFileType.Word;
                 case "image/bmp":
-                    return eFileType.BMP;
+                    return eFileType.Bitmap;
                 default:
-                    return eFileType.TIFF;
+                    return eFileType.Tiff;
 			}
 		}
 
@@ -567,19 +567,19 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
             switch (eType)
             {
-                case eFileType.BMP:
+                case eFileType.Bitmap:
                     sExtension = ".bmp";
                     break;
-                case eFileType.HTML:
+                case eFileType.Html:
                     sExtension = ".html";
                     break;
-                case eFileType.AdobeAcrobatPDF:
+                case eFileType.PDF:
                     sExtension = ".pdf";
                     break;
-                case eFileType.TIFF:
+                case eFileType.Tiff:
                     sExtension = ".tif";
                     break;
-                case eFileType.MicrosoftWordDoc:
+                case eFileType.Word:
                     sExtension = ".doc";
                     break;
             }

@@ -39,6 +39,12 @@ namespace Benchmark.Domain.MainModule.Statutes
         /// <returns>Statutes returned by the specification</returns>
         IQueryable<cStatute> GetByStatuteNumber(StatuteNumberSpecification specification);
 
+        /// <summary>
+        /// Gets the statutes that satisfy any statute specification (chapter and section,
+        /// ordinance number, ...).
+        /// </summary>
+        IQueryable<cStatute> GetBySpecification(FENRIZA.Domain.Core.Specification.ISpecification<cStatute> specification);
+
 		/// <summary>
 		/// Returns a sorted enumerable containing the merits sorted by customized rankings defined by business rules.
 		/// </summary>

@@ -189,6 +189,21 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories {
             throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture, Messages.exception_InvalidStoreContext, GetType().Name));
         }
 
+        /// <summary>
+        /// A data access method that executes any statute specification against the data source.
+        /// </summary>
+        public IQueryable<cStatute> GetBySpecification (FENRIZA.Domain.Core.Specification.ISpecification<cStatute> specification) {
+            if (specification == null)
+                throw new ArgumentNullException("specification");
+
+            var context = UnitOfWork as IMainModuleUnitOfWork;
+
+            if (context != null)
+                return context.Statutes.Where(specification.SatisfiedBy());
+
+            throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture, Messages.exception_InvalidStoreContext, GetType().Name));
+        }
+
         #endregion // Specification Pattern functionality.
 
         #endregion // IStatuteRepository Members
