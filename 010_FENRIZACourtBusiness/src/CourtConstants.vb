@@ -149,6 +149,43 @@ Namespace Global.CourtConstants
 
 #End Region
 
+#Region " Scheduling, payment plans and TCATS "
+
+	''' <summary>
+	''' tblEventType auto-schedule code: 0 = No, 1 = Yes, any judge, 2 = Yes, only with judge on the
+	''' case; scheduling with the judges assigned to the event type follows.
+	''' </summary>
+	Public Enum AutoScheduleCaseEventType As Short
+		NoAutoSchedule = 0
+		AutoScheduleFirstAvailable = 1
+		AutoScheduleCaseJudge = 2
+		AutoScheduleAssignedJudges = 3
+	End Enum
+
+	''' <summary>
+	''' tblPaymentPlanStatus.PaymentPlanStatusSpecialUseCode: ACTIVE = 0, DEFAULTED = 1,
+	''' REINSTATED = 2, DELETED = 3, INACTIVE = 4; the vacated status follows.
+	''' </summary>
+	Public Enum PaymentPlanStatusSpecialUseCodes As Short
+		Active = 0
+		Defaulted = 1
+		Reinstated = 2
+		Deleted = 3
+		Inactive = 4
+		Vacated = 5
+	End Enum
+
+	''' <summary>
+	''' tblFieldDefault.SendToTCATS: whether a change of the field marks the citation for TCATS.
+	''' </summary>
+	Public Enum eSendToTCATS As Short
+		NoAction = 0
+		YesAutomaticallyIfHasValue = 1
+		YesManually = 2
+	End Enum
+
+#End Region
+
 #Region " Table and column names "
 
 	''' <summary>

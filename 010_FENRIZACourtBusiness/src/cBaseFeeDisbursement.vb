@@ -62,6 +62,8 @@ Public MustInherit Class cBaseFeeDisbursement
     Protected _ProratedFeeBaseAmount As Decimal = 0D
     Protected _StartEffectiveDate As Date = Date.MinValue
     Protected _TransferMasterGLID As Integer = 0
+    Protected _CountAtFeeBaseAmount As Decimal = 0D
+    Protected _FeeAdditionalAmount As Decimal = 0D
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -518,6 +520,46 @@ Public MustInherit Class cBaseFeeDisbursement
                 _TransferMasterGLID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent TransferMasterGLIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CountAtFeeBaseAmount" field changes.</summary>
+    Public Event CountAtFeeBaseAmountChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Currency, PrimaryKey:=False, Description:="CountAtFeeBaseAmount", MaxLength:=8, DefaultValue:="", NativeType:="money", OBTS:=False, ColumnName:="CountAtFeeBaseAmount")> _
+    Public Overridable Property CountAtFeeBaseAmount() As Decimal
+        Get
+            Return _CountAtFeeBaseAmount
+        End Get
+        Set(ByVal Value As Decimal)
+            If _CountAtFeeBaseAmount <> Value Then
+                Me.ValueChanged("CountAtFeeBaseAmount", _CountAtFeeBaseAmount, Value)
+                _CountAtFeeBaseAmount = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CountAtFeeBaseAmountChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "FeeAdditionalAmount" field changes.</summary>
+    Public Event FeeAdditionalAmountChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Currency, PrimaryKey:=False, Description:="FeeAdditionalAmount", MaxLength:=8, DefaultValue:="", NativeType:="money", OBTS:=False, ColumnName:="FeeAdditionalAmount")> _
+    Public Overridable Property FeeAdditionalAmount() As Decimal
+        Get
+            Return _FeeAdditionalAmount
+        End Get
+        Set(ByVal Value As Decimal)
+            If _FeeAdditionalAmount <> Value Then
+                Me.ValueChanged("FeeAdditionalAmount", _FeeAdditionalAmount, Value)
+                _FeeAdditionalAmount = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent FeeAdditionalAmountChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

@@ -15,4 +15,16 @@ Public Class cComplianceTypes
 		MyBase.New()
 	End Sub
 
+	''' <summary>
+	''' The compliance type with the given ComplianceTypeCode (compared without case and surrounding
+	''' spaces); Nothing when none is loaded.
+	''' </summary>
+	Public Function GetByComplianceTypeCode(ByVal pComplianceTypeCode As String) As cComplianceType
+		If pComplianceTypeCode Is Nothing Then Return Nothing
+		For Each ct As cComplianceType In Me
+			If ct.ComplianceTypeCode IsNot Nothing AndAlso String.Compare(ct.ComplianceTypeCode.Trim, pComplianceTypeCode.Trim, True) = 0 Then Return ct
+		Next
+		Return Nothing
+	End Function
+
 End Class
