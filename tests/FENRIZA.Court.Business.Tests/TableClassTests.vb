@@ -1,0 +1,73 @@
+Imports FENRIZA.SharedRemoting
+Imports FENRIZA.Court.Business
+
+''' <summary>
+''' A court table class (cDivision over tblDivision) saving and deleting through FENRIZADataBase
+''' and SqlClient against the FakeSqlServer on 127.0.0.1, which records the SQL it receives.
+''' </summary>
+Public Class TableClassTests
+  Implements IDisposable
+
+  Private ReadOnly _srv As New FakeSqlServer()
+  Private ReadOnly _db As FENRIZADataBase
+
+  Public Sub New()
+    _db = New FENRIZADataBase(_srv.ConnectionString, FENRIZADataBase.PTGDBPlatform.dbPlatformMSSQL)
+    _db.CurrentUser.PartyID = 9
+    Dim t As New DataTable()
+    For Each col In {"DivisionID", "CountyBranchID", "AssignJudgeMethod", "CreateByUserID", "ModifyByUserID", "CourtID"}
+      t.Columns.Add(col, GetType(Integer))
+    Next
+    t.Columns.Add("DivisionCode", GetType(String))
+    t.Columns.Add("DivisionName", GetType(String))
+    t.Columns.Add("CaseLoadPercent", GetType(Decimal))
+    t.Columns.Add("CreateDate", GetType(Date))
+    t.Columns.Add("ModifyDate", GetType(Date))
+    t.Rows.Add(3, 0, 2, 1, 1, 1, "CIV", "Civil", 0.5D, New Date(2020, 1, 2), New Date(2020, 1, 2))
+    _srv.AddResult("FROM tblDivision", t)
+  End Sub
+
+  Private Function CallStarting(ByVal text As String) As FakeSqlServer.SqlCall
+    Return _srv.Calls.First(Function(c) c.Text.Contains(text))
+  End Function
+
+  <Fact>
+  Public Sub ANewDivisionIsInsertedAChangedOneUpdatedAndADeletedOneRemoved()
+    Dim d As New cDivision(_db, Nothing)
+    d.DivisionCode = "FAM"
+    d.DivisionName = "Family"
+    Assert.True(d.Save() > 0)
+    Dim insert = CallStarting("INSERT INTO tblDivision")
+    Assert.Contains("DivisionCode", insert.Text)
+    Assert.DoesNotContain("DivisionID", insert.Text)
+    Assert.Equal("FAM", insert.Values("@DivisionCode"))
+    Assert.Equal(42, d.DivisionID)
+
+    Dim loaded As New cDivision(_db, Nothing)
+    Assert.Equal(1, loaded.Load(3))
+    _srv.ClearCalls()
+    loaded.DivisionName = "Civil Division"
+    Assert.Equal(1, loaded.Save())
+    Dim update = CallStarting("UPDATE tblDivision SET")
+    Assert.Contains("DivisionName = @DivisionName", update.Text)
+    Assert.EndsWith("WHERE DivisionID = @DivisionID", update.Text)
+    Assert.Equal("Civil Division", update.Values("@DivisionName"))
+
+    loaded.Delete(True)
+    Assert.Equal("DELETE FROM tblDivision WHERE DivisionID = @ID", CallStarting("DELETE FROM").Text)
+    Assert.Equal(3, CallStarting("DELETE FROM").Values("@ID"))
+  End Sub
+
+  <Fact>
+  Public Sub ACodeLongerThanItsColumnIsRefused()
+    Dim d As New cDivision(_db, Nothing)
+    Assert.Throws(Of ElvaRo.MaxLengthExceededException)(Sub() d.DivisionCode = New String("X"c, 51))
+    Assert.Equal("", d.DivisionCode)
+  End Sub
+
+  Public Sub Dispose() Implements IDisposable.Dispose
+    _db.Dispose()
+    _srv.Dispose()
+  End Sub
+
+End Class
