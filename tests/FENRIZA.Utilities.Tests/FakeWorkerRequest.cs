@@ -14,23 +14,25 @@ namespace FENRIZA.Utilities.Tests
     {
         private readonly string query;
         private readonly Dictionary<string, string> requestHeaders;
+        private readonly int port;
         public readonly MemoryStream Body = new MemoryStream();
         public readonly Dictionary<string, string> ResponseHeaders = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
         public int Status = 200;
 
         static FakeWorkerRequest()
         {
-            // Once an HttpContext exists, Mono's System.Web reads configuration as a web site
-            // does: from web.config in the application folder. The test output folder is that
-            // folder (it holds the test's web.config).
+            // With a current request, System.Web maps paths against the application's folder and
+            // virtual path, which a test host does not set: the test output folder stands in.
             AppDomain.CurrentDomain.SetData(".appPath", AppDomain.CurrentDomain.BaseDirectory);
             AppDomain.CurrentDomain.SetData(".appVPath", "/");
         }
 
-        public FakeWorkerRequest(string query, Dictionary<string, string> headers = null)
+        public FakeWorkerRequest(string query, Dictionary<string, string> headers = null, int port = 80)
         {
             this.query = query;
+            this.port = port;
             requestHeaders = headers ?? new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+            if (!requestHeaders.ContainsKey("Host")) requestHeaders["Host"] = "127.0.0.1:" + port;
         }
 
         /// <summary>A context for the request, made the current one as the web host does.</summary>
@@ -41,12 +43,6 @@ namespace FENRIZA.Utilities.Tests
             return context;
         }
 
-        public override string MapPath(string virtualPath)
-        {
-            var relative = (virtualPath ?? "/").TrimStart('~').TrimStart('/').Replace('/', Path.DirectorySeparatorChar);
-            return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, relative);
-        }
-
         public byte[] BodyBytes { get { return Body.ToArray(); } }
         public string BodyText { get { return Encoding.UTF8.GetString(Body.ToArray()); } }
 
@@ -54,15 +50,16 @@ namespace FENRIZA.Utilities.Tests
         public override string GetQueryString() { return query; }
         public override string GetRawUrl() { return "/handler.ashx?" + query; }
         public override string GetHttpVerbName() { return "GET"; }
-        public override string GetHttpVersion() { return "HTTP/1.1"; }
+        public override string GetHttpVersion() { return "HTTP/1.0"; }
         public override string GetRemoteAddress() { return "127.0.0.1"; }
         public override int GetRemotePort() { return 40000; }
         public override string GetLocalAddress() { return "127.0.0.1"; }
-        public override int GetLocalPort() { return 80; }
-        public override string GetServerName() { return "localhost"; }
+        public override int GetLocalPort() { return port; }
+        public override string GetServerName() { return "127.0.0.1"; }
         public override string GetAppPath() { return "/"; }
         public override string GetFilePath() { return "/handler.ashx"; }
         public override string GetAppPathTranslated() { return AppDomain.CurrentDomain.BaseDirectory; }
+        public override string MapPath(string virtualPath) { return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, (virtualPath ?? "").TrimStart('~', '/')); }
 
         public override string GetKnownRequestHeader(int index)
         {
