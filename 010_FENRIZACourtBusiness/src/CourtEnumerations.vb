@@ -55,6 +55,20 @@ Public Enum enumAssignJudgeMethod As Short
 	GetJudgeByCustomMethod = 7
 End Enum
 
+''' <summary>
+''' The same AssignJudgeMethod codes under their column meaning; Random is the counter-based spread
+''' of enumAssignJudgeMethod.GetJudgeByCounter.
+''' </summary>
+Public Enum AssignJudgeMethod As Short
+	Manual = 0
+	FirstScheduledEvent = 1
+	CaseLoadPercentage = 2
+	EvenOddCaseNumber = 3
+	PlaintiffLastName = 4
+	DefendantLastName = 5
+	Random = 6
+End Enum
+
 Public Enum enumAutoScheduledAttorneyAssignment
 	None
 	AssignToStatuteForCharge

@@ -26,6 +26,7 @@ Public MustInherit Class cBaseCaseCure
     Protected _GlobalClass As cGlobal = Nothing
     Protected _CaseCureID As Integer = 0
     Protected _PartyID As Integer = 0
+    Protected _CaseID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -122,6 +123,26 @@ Public MustInherit Class cBaseCaseCure
                 _PartyID = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CaseID" field changes.</summary>
+    Public Event CaseIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="CaseID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseID")> _
+    Public Overridable Property CaseID() As Integer
+        Get
+            Return _CaseID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CaseID <> Value Then
+                Me.ValueChanged("CaseID", _CaseID, Value)
+                _CaseID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CaseIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

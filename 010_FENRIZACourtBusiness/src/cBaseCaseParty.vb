@@ -45,6 +45,14 @@ Public MustInherit Class cBaseCaseParty
     Protected _ParentCasePartyID As Integer = 0
     Protected _PartySecurity As Int16 = 0
     Protected _PartySequence As Integer = 0
+    Protected _VotingPrivilegesRevokedDate As Date = Date.MinValue
+    Protected _VotingPrivilegesRestoredDate As Date = Date.MinValue
+    Protected _ExaminingPsychiatristAssignedDate As Date = Date.MinValue
+    Protected _ExaminingNuetralPartyAssignedDate As Date = Date.MinValue
+    Protected _ExaminingDoctorAssignedDate As Date = Date.MinValue
+    Protected _DrivingPrivilegesRevokedDate As Date = Date.MinValue
+    Protected _DrivingPrivilegesRestoredDate As Date = Date.MinValue
+    Protected _PartyAlertCode As String = String.Empty
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -526,6 +534,166 @@ Public MustInherit Class cBaseCaseParty
         End Set
     End Property
 
+    ''' <summary>Event fired when the value in the "VotingPrivilegesRevokedDate" field changes.</summary>
+    Public Event VotingPrivilegesRevokedDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="VotingPrivilegesRevokedDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="VotingPrivilegesRevokedDate")> _
+    Public Overridable Property VotingPrivilegesRevokedDate() As Date
+        Get
+            Return _VotingPrivilegesRevokedDate
+        End Get
+        Set(ByVal Value As Date)
+            If _VotingPrivilegesRevokedDate <> Value Then
+                Me.ValueChanged("VotingPrivilegesRevokedDate", _VotingPrivilegesRevokedDate, Value)
+                _VotingPrivilegesRevokedDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent VotingPrivilegesRevokedDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "VotingPrivilegesRestoredDate" field changes.</summary>
+    Public Event VotingPrivilegesRestoredDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="VotingPrivilegesRestoredDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="VotingPrivilegesRestoredDate")> _
+    Public Overridable Property VotingPrivilegesRestoredDate() As Date
+        Get
+            Return _VotingPrivilegesRestoredDate
+        End Get
+        Set(ByVal Value As Date)
+            If _VotingPrivilegesRestoredDate <> Value Then
+                Me.ValueChanged("VotingPrivilegesRestoredDate", _VotingPrivilegesRestoredDate, Value)
+                _VotingPrivilegesRestoredDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent VotingPrivilegesRestoredDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ExaminingPsychiatristAssignedDate" field changes.</summary>
+    Public Event ExaminingPsychiatristAssignedDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="ExaminingPsychiatristAssignedDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="ExaminingPsychiatristAssignedDate")> _
+    Public Overridable Property ExaminingPsychiatristAssignedDate() As Date
+        Get
+            Return _ExaminingPsychiatristAssignedDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ExaminingPsychiatristAssignedDate <> Value Then
+                Me.ValueChanged("ExaminingPsychiatristAssignedDate", _ExaminingPsychiatristAssignedDate, Value)
+                _ExaminingPsychiatristAssignedDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ExaminingPsychiatristAssignedDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ExaminingNuetralPartyAssignedDate" field changes.</summary>
+    Public Event ExaminingNuetralPartyAssignedDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="ExaminingNuetralPartyAssignedDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="ExaminingNuetralPartyAssignedDate")> _
+    Public Overridable Property ExaminingNuetralPartyAssignedDate() As Date
+        Get
+            Return _ExaminingNuetralPartyAssignedDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ExaminingNuetralPartyAssignedDate <> Value Then
+                Me.ValueChanged("ExaminingNuetralPartyAssignedDate", _ExaminingNuetralPartyAssignedDate, Value)
+                _ExaminingNuetralPartyAssignedDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ExaminingNuetralPartyAssignedDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ExaminingDoctorAssignedDate" field changes.</summary>
+    Public Event ExaminingDoctorAssignedDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="ExaminingDoctorAssignedDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="ExaminingDoctorAssignedDate")> _
+    Public Overridable Property ExaminingDoctorAssignedDate() As Date
+        Get
+            Return _ExaminingDoctorAssignedDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ExaminingDoctorAssignedDate <> Value Then
+                Me.ValueChanged("ExaminingDoctorAssignedDate", _ExaminingDoctorAssignedDate, Value)
+                _ExaminingDoctorAssignedDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ExaminingDoctorAssignedDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DrivingPrivilegesRevokedDate" field changes.</summary>
+    Public Event DrivingPrivilegesRevokedDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DrivingPrivilegesRevokedDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DrivingPrivilegesRevokedDate")> _
+    Public Overridable Property DrivingPrivilegesRevokedDate() As Date
+        Get
+            Return _DrivingPrivilegesRevokedDate
+        End Get
+        Set(ByVal Value As Date)
+            If _DrivingPrivilegesRevokedDate <> Value Then
+                Me.ValueChanged("DrivingPrivilegesRevokedDate", _DrivingPrivilegesRevokedDate, Value)
+                _DrivingPrivilegesRevokedDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DrivingPrivilegesRevokedDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "DrivingPrivilegesRestoredDate" field changes.</summary>
+    Public Event DrivingPrivilegesRestoredDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DrivingPrivilegesRestoredDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DrivingPrivilegesRestoredDate")> _
+    Public Overridable Property DrivingPrivilegesRestoredDate() As Date
+        Get
+            Return _DrivingPrivilegesRestoredDate
+        End Get
+        Set(ByVal Value As Date)
+            If _DrivingPrivilegesRestoredDate <> Value Then
+                Me.ValueChanged("DrivingPrivilegesRestoredDate", _DrivingPrivilegesRestoredDate, Value)
+                _DrivingPrivilegesRestoredDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent DrivingPrivilegesRestoredDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyAlertCode" field changes.</summary>
+    Public Event PartyAlertCodeChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="PartyAlertCode", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="PartyAlertCode")> _
+    Public Overridable Property PartyAlertCode() As String
+        Get
+            Return _PartyAlertCode
+        End Get
+        Set(ByVal Value As String)
+            If _PartyAlertCode <> Value Then
+                Me.ValueChanged("PartyAlertCode", _PartyAlertCode, Value)
+                _PartyAlertCode = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyAlertCodeChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
 #End Region
 
 #Region " Foreign Key Child Collections "
@@ -640,6 +808,28 @@ Public MustInherit Class cBaseCaseParty
         End Get
     End Property
 
+    Protected _FKT_CasePartyAttributes As cCasePartyAttributes = Nothing
+
+    <ForeignKeyTable("tblCasePartyAttribute", "CasePartyID", "tblCaseParty", "CasePartyID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CasePartyID is this row's CasePartyID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CasePartyAttributes() As cCasePartyAttributes
+        Get
+            If _FKT_CasePartyAttributes Is Nothing Then
+                _FKT_CasePartyAttributes = New cCasePartyAttributes(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CasePartyAttributes.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyAttributes.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
+                    _FKT_CasePartyAttributes.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CasePartyAttributes.ParentItem = Me
+                InitChildClass(_FKT_CasePartyAttributes)
+            End If
+            Return _FKT_CasePartyAttributes
+        End Get
+    End Property
+
 #End Region
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -649,6 +839,7 @@ Public MustInherit Class cBaseCaseParty
         _FKT_CasePartyRelationshipsByCasePartyID = Nothing
         _FKT_CasePartyRelationshipsByRelatedCasePartyID = Nothing
         _FKT_CasePartyEmailAddresss = Nothing
+        _FKT_CasePartyAttributes = Nothing
         _GlobalClass = Nothing
     End Sub
 

@@ -33,6 +33,12 @@ Public MustInherit Class cBaseCaseRedemption
     Protected _PublicTrusteeFees As Decimal = 0D
     Protected _RedemptionEndDate As Date = Date.MinValue
     Protected _RedemptionPaymentReceivedDate As Date = Date.MinValue
+    Protected _PartyID As Integer = 0
+    Protected _InterestDays As Integer = 0
+    Protected _AccruedInterestAmount As Decimal = 0D
+    Protected _PurchaseAmount As Decimal = 0D
+    Protected _FinalizeDate As Date = Date.MinValue
+    Protected _FinalizeByUserID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -274,10 +280,180 @@ Public MustInherit Class cBaseCaseRedemption
         End Set
     End Property
 
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "InterestDays" field changes.</summary>
+    Public Event InterestDaysChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="InterestDays", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="InterestDays")> _
+    Public Overridable Property InterestDays() As Integer
+        Get
+            Return _InterestDays
+        End Get
+        Set(ByVal Value As Integer)
+            If _InterestDays <> Value Then
+                Me.ValueChanged("InterestDays", _InterestDays, Value)
+                _InterestDays = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent InterestDaysChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "AccruedInterestAmount" field changes.</summary>
+    Public Event AccruedInterestAmountChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Currency, PrimaryKey:=False, Description:="AccruedInterestAmount", MaxLength:=8, DefaultValue:="", NativeType:="money", OBTS:=False, ColumnName:="AccruedInterestAmount")> _
+    Public Overridable Property AccruedInterestAmount() As Decimal
+        Get
+            Return _AccruedInterestAmount
+        End Get
+        Set(ByVal Value As Decimal)
+            If _AccruedInterestAmount <> Value Then
+                Me.ValueChanged("AccruedInterestAmount", _AccruedInterestAmount, Value)
+                _AccruedInterestAmount = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent AccruedInterestAmountChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PurchaseAmount" field changes.</summary>
+    Public Event PurchaseAmountChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Currency, PrimaryKey:=False, Description:="PurchaseAmount", MaxLength:=8, DefaultValue:="", NativeType:="money", OBTS:=False, ColumnName:="PurchaseAmount")> _
+    Public Overridable Property PurchaseAmount() As Decimal
+        Get
+            Return _PurchaseAmount
+        End Get
+        Set(ByVal Value As Decimal)
+            If _PurchaseAmount <> Value Then
+                Me.ValueChanged("PurchaseAmount", _PurchaseAmount, Value)
+                _PurchaseAmount = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PurchaseAmountChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "FinalizeDate" field changes.</summary>
+    Public Event FinalizeDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="FinalizeDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="FinalizeDate")> _
+    Public Overridable Property FinalizeDate() As Date
+        Get
+            Return _FinalizeDate
+        End Get
+        Set(ByVal Value As Date)
+            If _FinalizeDate <> Value Then
+                Me.ValueChanged("FinalizeDate", _FinalizeDate, Value)
+                _FinalizeDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent FinalizeDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "FinalizeByUserID" field changes.</summary>
+    Public Event FinalizeByUserIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="FinalizeByUserID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="FinalizeByUserID")> _
+    Public Overridable Property FinalizeByUserID() As Integer
+        Get
+            Return _FinalizeByUserID
+        End Get
+        Set(ByVal Value As Integer)
+            If _FinalizeByUserID <> Value Then
+                Me.ValueChanged("FinalizeByUserID", _FinalizeByUserID, Value)
+                _FinalizeByUserID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent FinalizeByUserIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+#End Region
+
+#Region " Foreign Key Child Collections "
+
+    Protected _FKT_CaseRecordings As cCaseRecordings = Nothing
+
+    <ForeignKeyTable("tblCaseRecording", "CaseRedemptionID", "tblCaseRedemption", "CaseRedemptionID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CaseRedemptionID is this row's CaseRedemptionID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CaseRecordings() As cCaseRecordings
+        Get
+            If _FKT_CaseRecordings Is Nothing Then
+                _FKT_CaseRecordings = New cCaseRecordings(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CaseRecordings.GetCSVListofDBFields() + " FROM " + _FKT_CaseRecordings.GetTableName() + " WITH (NOLOCK) WHERE CaseRedemptionID = @CaseRedemptionID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CaseRedemptionID", _CaseRedemptionID))
+                    _FKT_CaseRecordings.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CaseRecordings.ParentItem = Me
+                InitChildClass(_FKT_CaseRecordings)
+            End If
+            Return _FKT_CaseRecordings
+        End Get
+    End Property
+
+    Protected _FKT_CaseRedemptionHolderFees As cCaseRedemptionHolderFees = Nothing
+
+    <ForeignKeyTable("tblCaseRedemptionHolderFee", "CaseRedemptionID", "tblCaseRedemption", "CaseRedemptionID", CascadeSave:=True), _
+     DescriptionAttribute("Returns the rows whose CaseRedemptionID is this row's CaseRedemptionID"), CategoryAttribute("ForeignKeyChildProperty")> _
+    Public Overridable ReadOnly Property CaseRedemptionHolderFees() As cCaseRedemptionHolderFees
+        Get
+            If _FKT_CaseRedemptionHolderFees Is Nothing Then
+                _FKT_CaseRedemptionHolderFees = New cCaseRedemptionHolderFees(_DB_, _GlobalClass)
+                If Me.ID > 0 Then
+                    Dim strCommandText As String = "SELECT " + _FKT_CaseRedemptionHolderFees.GetCSVListofDBFields() + " FROM " + _FKT_CaseRedemptionHolderFees.GetTableName() + " WITH (NOLOCK) WHERE CaseRedemptionID = @CaseRedemptionID"
+                    Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
+                    dbCmd.Parameters.Add(MyBase._DB.Param("@CaseRedemptionID", _CaseRedemptionID))
+                    _FKT_CaseRedemptionHolderFees.Load(dbCmd)
+                    dbCmd.Dispose()
+                End If
+                _FKT_CaseRedemptionHolderFees.ParentItem = Me
+                InitChildClass(_FKT_CaseRedemptionHolderFees)
+            End If
+            Return _FKT_CaseRedemptionHolderFees
+        End Get
+    End Property
+
 #End Region
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         MyBase.Dispose(disposing)
+        _FKT_CaseRecordings = Nothing
+        _FKT_CaseRedemptionHolderFees = Nothing
         _GlobalClass = Nothing
     End Sub
 

@@ -75,6 +75,7 @@ Public MustInherit Class cBaseJailBooking
     Protected _WorkPhone As String = String.Empty
     Protected _ZipCode As String = String.Empty
     Protected _prefixName As String = String.Empty
+    Protected _AcceptedDate As Date = Date.MinValue
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -1151,6 +1152,26 @@ Public MustInherit Class cBaseJailBooking
                 _prefixName = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent prefixNameChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "AcceptedDate" field changes.</summary>
+    Public Event AcceptedDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="AcceptedDate", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="AcceptedDate")> _
+    Public Overridable Property AcceptedDate() As Date
+        Get
+            Return _AcceptedDate
+        End Get
+        Set(ByVal Value As Date)
+            If _AcceptedDate <> Value Then
+                Me.ValueChanged("AcceptedDate", _AcceptedDate, Value)
+                _AcceptedDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent AcceptedDateChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

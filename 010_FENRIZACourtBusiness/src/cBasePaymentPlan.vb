@@ -40,6 +40,7 @@ Public MustInherit Class cBasePaymentPlan
     Protected _Status As String = String.Empty
     Protected _TermAmount As Decimal = 0D
     Protected _TotalAmount As Decimal = 0D
+    Protected _PartyID As Integer = 0
 
     ''' <summary>
     ''' Gets the cGlobal reference on this instance or the shared one.
@@ -416,6 +417,26 @@ Public MustInherit Class cBasePaymentPlan
                 _TotalAmount = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent TotalAmountChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "PartyID" field changes.</summary>
+    Public Event PartyIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="PartyID", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="PartyID")> _
+    Public Overridable Property PartyID() As Integer
+        Get
+            Return _PartyID
+        End Get
+        Set(ByVal Value As Integer)
+            If _PartyID <> Value Then
+                Me.ValueChanged("PartyID", _PartyID, Value)
+                _PartyID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set
