@@ -17,6 +17,7 @@ using System.Configuration;
 
 using System.IO;
 using System.Xml.Serialization;
+using Warrant = Benchmark.Domain.MainModule.Entities.Warrant;
 using Benchmark.Application.MainModule.WarrantManagement;
 using SydeRen;
 using Benchmark.Application.MainModule.BondManagement;
@@ -488,15 +489,15 @@ namespace Benchmark.DistributedServices.MainModule
                     // _U.
                     if (string.Compare(warrant.Gender, "F", true) == 0)
                     {
-                        gender.Value = Niem.fbi.v20.SEXCodeSimpleType._F;
+                        gender.Value = Niem.fbi.v20.SEXCodeSimpleType.F;
                     }
                     else if (string.Compare(warrant.Gender, "M", true) == 0)
                     {
-                        gender.Value = Niem.fbi.v20.SEXCodeSimpleType._M;
+                        gender.Value = Niem.fbi.v20.SEXCodeSimpleType.M;
                     }
                     else
                     {
-                        gender.Value = Niem.fbi.v20.SEXCodeSimpleType._U;
+                        gender.Value = Niem.fbi.v20.SEXCodeSimpleType.U;
                     }
                     wt1.EntityPerson.PersonSexCode.Add(gender);
                 }
@@ -578,7 +579,7 @@ namespace Benchmark.DistributedServices.MainModule
                     hm.LengthUnitCode = new Niem.UneceRec20Misc.v20.LengthCodeType();
                     // The height text is sent as it is, labelled as centimetres. No unit
                     // conversion is done here.
-                    hm.LengthUnitCode.Value = Niem.UneceRec20Misc.v20.LengthCodeSimpleType._CMT;
+                    hm.LengthUnitCode.Value = Niem.UneceRec20Misc.v20.LengthCodeSimpleType.CMT;
                     wt1.EntityPerson.PersonHeightMeasure.Add(hm);
                 }
 
@@ -591,7 +592,7 @@ namespace Benchmark.DistributedServices.MainModule
                     wm.WeightUnitCode = new Niem.UneceRec20Misc.v20.MassCodeType();
                     // The weight text is sent as it is, labelled as kilograms. No unit conversion
                     // is done here.
-                    wm.WeightUnitCode.Value = Niem.UneceRec20Misc.v20.MassCodeSimpleType._KGM;
+                    wm.WeightUnitCode.Value = Niem.UneceRec20Misc.v20.MassCodeSimpleType.KGM;
                     wt1.EntityPerson.PersonWeightMeasure.Add(wm);
                 }
 
@@ -608,7 +609,7 @@ namespace Benchmark.DistributedServices.MainModule
                 {
                     wt1.EntityPerson.PersonRace = new List<object>();
                     Niem.fbi.v20.RACCodeType race = new Niem.fbi.v20.RACCodeType();
-                    Niem.fbi.v20.RACCodeSimpleType race2 = Niem.fbi.v20.RACCodeSimpleType._U;
+                    Niem.fbi.v20.RACCodeSimpleType race2 = Niem.fbi.v20.RACCodeSimpleType.U;
                     // Only the first character is parsed. Race is known to be non-empty here, so
                     // Substring(0, 1) is within range.
                     Enum.TryParse(warrant.Race.Substring(0, 1), out race2);

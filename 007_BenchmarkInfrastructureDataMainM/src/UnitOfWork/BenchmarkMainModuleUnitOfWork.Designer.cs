@@ -16,7 +16,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork {
     /// No Metadata Documentation available.
     /// </summary>
     [global::System.Diagnostics.DebuggerNonUserCode()]
-    public class BenchmarkMainModuleUnitOfWork : ObjectContext, IMainModuleUnitOfWork {
+    public partial class BenchmarkMainModuleUnitOfWork : ObjectContext, IMainModuleUnitOfWork {
 
         public const string ConnectionString = "name=BenchmarkMainModuleUnitOfWork";
         public const string ContainerName = "BenchmarkMainModuleUnitOfWork";

@@ -163,5 +163,13 @@ namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork
         IObjectSet<cCaseNote> CaseNotes { get; }
         IObjectSet<cPartyAttribute> PartyAttributes { get; }
         IObjectSet<cCourtTypeProcessActionType> CourtTypeProcessActionTypes { get; }
+        /// <summary>
+        /// Case searches (stored procedures): the party's id and rights limit what is found;
+        /// courtTypes is a comma-separated list of court type ids.
+        /// </summary>
+        ObjectResult<SearchView> CasesForCaseNumberSearch(int? partyID, string caseNumber, bool? viewCaseMarkedHiddenFromWeb, bool? webSearchJuvenile, bool? excludeFromSearchResultsOnWeb, bool? casePartyAccess, int? showAkaNames, int? yearOfBirth, System.DateTime? openDateFrom, System.DateTime? openDateTo, System.DateTime? closeDateFrom, System.DateTime? closeDateTo, string courtTypes, bool? showAllPartyTypes, bool? showAttorneys, bool? showJudges, bool? showPlaintiffs, bool? showDefendants, int? divisionId);
+        ObjectResult<SearchView> CasesForNameSearch(int? partyID, string lastOrBusinessName, string firstName, string middleName, bool? viewCaseMarkedHiddenFromWeb, bool? webSearchJuvenile, bool? excludeFromSearchResultsOnWeb, bool? casePartyAccess, int? showAkaNames, int? yearOfBirth, System.DateTime? openDateFrom, System.DateTime? openDateTo, System.DateTime? closeDateFrom, System.DateTime? closeDateTo, string courtTypes, bool? showAllPartyTypes, bool? showAttorneys, bool? showJudges, bool? showPlaintiffs, bool? showDefendants, int? divisionId);
+        ObjectResult<SearchView> CasesForBookingNumberSearch(int? partyID, string bookingNumber, bool? viewCaseMarkedHiddenFromWeb, bool? webSearchJuvenile, bool? excludeFromSearchResultsOnWeb, bool? casePartyAccess, int? showAkaNames, int? yearOfBirth, System.DateTime? openDateFrom, System.DateTime? openDateTo, System.DateTime? closeDateFrom, System.DateTime? closeDateTo, string courtTypes, bool? showAllPartyTypes, bool? showAttorneys, bool? showJudges, bool? showPlaintiffs, bool? showDefendants);
+        ObjectResult<SearchView> CasesForCitationNumberSearch(int? partyID, string citationNumber, bool? viewCaseMarkedHiddenFromWeb, bool? webSearchJuvenile, bool? excludeFromSearchResultsOnWeb, bool? casePartyAccess, int? showAkaNames, int? yearOfBirth, System.DateTime? openDateFrom, System.DateTime? openDateTo, System.DateTime? closeDateFrom, System.DateTime? closeDateTo, string courtTypes, bool? showAllPartyTypes, bool? showAttorneys, bool? showJudges, bool? showPlaintiffs, bool? showDefendants);
     }
 }
