@@ -261,7 +261,7 @@ Partial Public Class cGlobal
         End Set
     End Property
 
-    Public Sub LogMessage(psMessage As String, pEx As Exception, Optional pErrorType As System.Diagnostics.TraceEventType = TraceEventType.Error, Optional pShownToUser As Boolean = False)
+    Public Sub LogMessage(psMessage As String, Optional pEx As Exception = Nothing, Optional pErrorType As System.Diagnostics.TraceEventType = TraceEventType.Error, Optional pShownToUser As Boolean = False)
         ' When no delegate is assigned, messages are dropped without error.
         If delegateLogMessage IsNot Nothing Then delegateLogMessage.Invoke(psMessage, pEx, pErrorType, pShownToUser)
     End Sub

@@ -146,6 +146,15 @@ Partial Public Class cGlobal
         Return CType(_OpenCases(caseID), OpenCaseInfo).CaseObject
     End Function
 
+    ''' <summary>Opens the case with this ID: the open instance (its count raised) or, when the case is not
+    ''' open yet, the case loaded from the database. Nothing when no case has the ID.</summary>
+    Public Function OpenGlobalCase(ByVal caseID As Integer) As cCase
+        Dim openCase As cCase = GetGlobalCase(caseID)
+        If openCase Is Nothing Then openCase = LoadCaseByID(caseID)
+        If openCase Is Nothing Then Return Nothing
+        Return OpenGlobalCase(openCase)
+    End Function
+
     ''' <summary>One row per open case: CaseID, Count (references), CaseNumber, UniformCaseNumber,
     ''' CourtTypeCode and LastModified.</summary>
     Public Function GetOpenCasesTable() As DataTable
