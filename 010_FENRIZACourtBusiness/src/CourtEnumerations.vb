@@ -158,6 +158,12 @@ Public Enum eSpecialFeeUseType As Short
 	Garnishment = FeeSpecialUse.GARNISHMENT
 End Enum
 
+''' <summary>How a fee's payments are spread over the case's charges.</summary>
+Public Enum eDisbursementOption As Short
+	Normal = 0
+	AllToFirstChargeOnly = 1
+End Enum
+
 Public Enum eMiscFeeType As Short
 	Bond
 	ForfeitureNNotificationRealization
@@ -176,6 +182,18 @@ Public Enum enumPaymentPlanWaiveOrder As Short
 End Enum
 
 #End Region
+
+''' <summary>
+''' tblCaseParty.PartySecurity, with the codes of CourtConstants.CaseSecurity: 0 = not secured,
+''' 1 = Sealed, 2 = Expunged, 4 = Confidential.
+''' </summary>
+Public Enum SecurityLevels As Short
+	notSecured = 0
+	Sealed = 1
+	Expunged = 2
+	HideFromWeb = 3
+	Confidential = 4
+End Enum
 
 #Region " Bonds and sentences "
 

@@ -56,7 +56,7 @@ Partial Public MustInherit Class cBaseCase
     ''' <summary>
     ''' Stored at Global Level instead of locally
     ''' </summary>
-    Private _GlobalClass As cGlobal = Nothing
+    Protected _GlobalClass As cGlobal = Nothing
     ''' <summary>
     ''' Stored at Global Level instead of locally
     ''' </summary>

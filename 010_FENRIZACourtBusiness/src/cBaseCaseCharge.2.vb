@@ -12,7 +12,7 @@ Partial Public MustInherit Class cBaseCaseCharge
     ''' Global Class for this class
     ''' </summary>
     ''' <remarks></remarks>
-    Private _GlobalClass As cGlobal = Nothing
+    Protected _GlobalClass As cGlobal = Nothing
     ''' <summary>
     ''' Never returns Nothing just because this row holds no pointer of its own. The stored
     ''' instance wins, and otherwise GlobalsShared is read at the moment of the call, not at

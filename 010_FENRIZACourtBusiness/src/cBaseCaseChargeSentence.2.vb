@@ -10,7 +10,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
     ''' If not this private variable should be Nothing and functionality should default to the Shared class
     ''' </summary>
     ''' <remarks></remarks>
-    Private _GlobalClass As cGlobal = Nothing
+    Protected _GlobalClass As cGlobal = Nothing
     Public ReadOnly Property GlobalClass() As cGlobal
         Get
             ' The shared instance is looked up again on every call rather than cached. Code

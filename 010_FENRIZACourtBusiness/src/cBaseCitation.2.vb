@@ -1,7 +1,7 @@
 Partial Public MustInherit Class cBaseCitation
 	Inherits FENRIZA.SharedRemoting.FENRIZABaseClassItem
 	'------------- STANDARD GLOBAL REFERENCE PLACEHOLDER --------------
-	Private _GlobalClass As cGlobal = Nothing
+	Protected _GlobalClass As cGlobal = Nothing
 	Public ReadOnly Property GlobalClass() As cGlobal
 		Get
 			' A PER-INSTANCE GLOBAL WINS. INSTANCES BUILT WITHOUT ONE, INCLUDING THOSE FROM

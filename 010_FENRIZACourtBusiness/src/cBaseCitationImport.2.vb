@@ -9,7 +9,7 @@ Partial Public MustInherit Class cBaseCitationImport
     ''' Stays Nothing unless the constructor receives a globals object other than the shared
     ''' one.
     ''' </summary>
-    Private _GlobalClass As cGlobal = Nothing
+    Protected _GlobalClass As cGlobal = Nothing
 #Region "Common Routines"
 
     Public ReadOnly Property GlobalClass As cGlobal

@@ -163,7 +163,7 @@ Inherits FENRIZABaseClassItem
 	''' This holds a cGlobal only when the constructor received one that is not GlobalsShared. In
 	''' every other case it is Nothing.
 	''' </summary>
-	Private _GlobalClass As cGlobal = Nothing
+	Protected _GlobalClass As cGlobal = Nothing
 
 	''' <summary>The primary key for the table.	Allowed DataTypes:"Int" </summary>
 	Private _CourtTypeID As integer = 0

@@ -60,7 +60,7 @@ Partial Public MustInherit Class cBaseParty
     ''' <summary>
     ''' Stays Nothing unless the first constructor receives a global other than GlobalsShared.
     ''' </summary>
-    Private _GlobalClass As cGlobal = Nothing
+    Protected _GlobalClass As cGlobal = Nothing
 #End Region
 
 #Region " Parent Class "

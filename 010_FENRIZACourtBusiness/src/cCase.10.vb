@@ -96,7 +96,7 @@ Partial Public Class cCase
                 ' Bonds at Filed status or later are detached from the case rather than
                 ' deleted. Their posting docket is taken out of CaseDockets and detached too,
                 ' so it outlives the case. All other bonds are deleted.
-                If cb.CurrentBondStatus.EnumBondStatus >= enumBondStatus.Filed Then
+                If cb.CurrentBondStatus.EnumBondStatus >= enumBondStatus.POSTED Then
                     cb.CaseChargeID = 0
                     cb.CaseID = 0
 

@@ -128,7 +128,7 @@ Public Class cCourtType
         ' Fees clears both Fees and NewCaseFees.
         RemoveHandler Me.GlobalClass.Fees.Disposed, AddressOf Me.FeesDisposed
         AddHandler Me.GlobalClass.Fees.Disposed, AddressOf Me.FeesDisposed
-        For Each liCType As cCourtTypeFee In Me.CourtTypeFees
+        For Each liCType As FENRIZA.Court.Business.cCourtTypeFee In Me.CourtTypeFees
           If liCType.Active Then
             Dim lifee As cFee
             lifee = GlobalClass.Fees(liCType.FeeID)
@@ -146,7 +146,7 @@ Public Class cCourtType
 
         RemoveHandler Me.GlobalClass.Fees.Disposed, AddressOf Me.FeesDisposed
         AddHandler Me.GlobalClass.Fees.Disposed, AddressOf Me.FeesDisposed
-        For Each liCType As cCourtTypeFee In Me.CourtTypeFees
+        For Each liCType As FENRIZA.Court.Business.cCourtTypeFee In Me.CourtTypeFees
           ' Rows are selected by AddToNewCase alone; Active is not consulted, so this list can
           ' differ from Fees.
           If liCType.AddToNewCase Then
