@@ -7,7 +7,7 @@ Public Interface IImageClass
     ''' <summary>
     ''' Default property: obj(n) selects a document sequence, and obj() uses sequence 0.
     ''' </summary>
-    Default ReadOnly Property Documents(Optional piDocumentSequence As Integer = 0) As cDocuments
+    ReadOnly Property Documents(Optional piDocumentSequence As Integer = 0) As cDocuments
     Property DocumentCount() As Integer
     ReadOnly Property ClassGetTableName() As String
     ReadOnly Property ClassID() As Integer

@@ -9,6 +9,7 @@ Public Interface ISubPartyCollectionClass
 	''' <returns></returns>
 	''' <remarks>Going with "Mineral Owner","Joint Owner","Contact - (item type)" e.g. "Contact - Contractor"</remarks>
 	ReadOnly Property AssociatedPartyType() As String
+	Function Load() As Integer
 End Interface
 
 ''' <summary>

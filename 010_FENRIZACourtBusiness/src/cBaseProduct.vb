@@ -21,12 +21,17 @@ FENRIZATableInfo("tblProduct", "Stores product information.  When a customer buy
     Protected _GlobalClass As FENRIZA.Court.Business.cGlobal = Nothing
 
     <Category("Global Pointer"), Description("Global Pointer.")> _
-    Public ReadOnly Property GlobalClass() As FENRIZA.Court.Business.cGlobal Implements FENRIZA.SharedRemoting.IHaveFENRIZAClassGlobalPointer.GlobalClass
+    Public ReadOnly Property GlobalClass() As FENRIZA.Court.Business.cGlobal
         Get
             ' Falls back to GlobalsShared whenever no separate global was stored, including
             ' after Dispose clears the field.
             If _GlobalClass IsNot Nothing Then Return _GlobalClass
             Return GlobalsShared 'Use Global Stored Shared Pointer.
+        End Get
+    End Property
+    Private ReadOnly Property IHaveFENRIZAClassGlobalPointer_GlobalClass() As Object Implements FENRIZA.SharedRemoting.IHaveFENRIZAClassGlobalPointer.GlobalClass
+        Get
+            Return GlobalClass
         End Get
     End Property
 
@@ -42,7 +47,7 @@ FENRIZATableInfo("tblProduct", "Stores product information.  When a customer buy
             _GlobalClass = pGlobal
         End If
         ' Tie into TSQL Utility, Verify the Assignment is Correct.
-        If DataBaseShared IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
+        If Me.DBUtility IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
         ' Init runs last, after the global and database are assigned. It is overridable, so
         ' cProduct.Init runs here, before cProduct's own field initializers.
         Init() 'Init Data.

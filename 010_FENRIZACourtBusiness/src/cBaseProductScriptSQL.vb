@@ -18,10 +18,15 @@ Partial Public Class cBaseProducts
     ''' </summary>
     Protected _GlobalClass As FENRIZA.Court.Business.cGlobal = Nothing 'Global_Pointer
     <Category("Global Pointer"), Description("Global Pointer.")> _
-    Public ReadOnly Property GlobalClass() As FENRIZA.Court.Business.cGlobal Implements FENRIZA.SharedRemoting.IHaveFENRIZAClassGlobalPointer.GlobalClass
+    Public ReadOnly Property GlobalClass() As FENRIZA.Court.Business.cGlobal
         Get
             If _GlobalClass IsNot Nothing Then Return _GlobalClass
             Return GlobalsShared 'Use Global Stored Shared Pointer.
+        End Get
+    End Property
+    Private ReadOnly Property IHaveFENRIZAClassGlobalPointer_GlobalClass() As Object Implements FENRIZA.SharedRemoting.IHaveFENRIZAClassGlobalPointer.GlobalClass
+        Get
+            Return GlobalClass
         End Get
     End Property
 #End Region
@@ -33,7 +38,7 @@ Partial Public Class cBaseProducts
             _GlobalClass = pGlobal
         End If
         ' Tie into TSQL Utility, Verify the Assignment is Correct.
-        If DataBaseShared IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
+        If Me.DBUtility IsNot pDB AndAlso pDB IsNot Nothing Then _DB_ = pDB
         ' Init runs after the global and database are assigned, so both are already set when
         ' it runs.
         Init() 'Init Data.

@@ -526,7 +526,7 @@ Partial Public Class cCase
                 Dim s As List(Of String) = (From x1 In Me.RelatedCases
                                             Where x1.CaseRelationLookup IsNot Nothing _
                                                 AndAlso x1.CaseRelationLookup.LookupKey.ToLower = "child"
-                                            Select x1.ChildCaseID.ToString).ToList
+                                            Select CStr(x1.ChildCaseID)).ToList
                 If (s.Count > 0) Then
                     Dim idfn As DataSet = New DataSet
                     ' This branch uses plain descending string order, unlike the padded order
@@ -603,7 +603,7 @@ Partial Public Class cCase
         ' This returns the last character of CaseNumber, upper-cased, and an empty number
         ' gives "A". A number ending in a digit returns that digit.
         If Me.CaseNumber.Length > 0 Then
-            r = Microsoft.VisualBasic.Right(Me.CaseNumber, 1).ToUpper.ToCharArray(0)
+            r = Microsoft.VisualBasic.Right(Me.CaseNumber, 1).ToUpper.ToCharArray()(0)
         End If
         Return r
     End Function

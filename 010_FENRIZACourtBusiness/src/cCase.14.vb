@@ -84,7 +84,7 @@ Partial Public Class cCase
             ' child rows reference it.
             oNewCodefCase.Save()
 
-            Dim oNewRelatedCase As New FENRIZA.eRecord.cRelatedCase(MyBase._DB, MyBase._GlobalClass)
+            Dim oNewRelatedCase As New cRelatedCase(MyBase._DB, MyBase._GlobalClass)
             oNewRelatedCase.ParentCaseID = Me.CaseID
             oNewRelatedCase.ChildCaseID = oNewCodefCase.CaseID
             oNewRelatedCase.Relation = "Codefendant"

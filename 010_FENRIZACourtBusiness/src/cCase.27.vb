@@ -35,7 +35,7 @@ Public Class cCaseReopens
     ''' Counts link rows, not reopens, so a reopen linking the same charge twice adds 2. Returns
     ''' 0 when no reopen links the charge.
     ''' </summary>
-    Default Public Overloads ReadOnly Property CaseChargeCount(ByVal pID As Integer) As Integer
+    Public Overloads ReadOnly Property CaseChargeCount(ByVal pID As Integer) As Integer
         Get
             Dim iresult As Integer = 0
 

@@ -272,7 +272,7 @@ Partial Public Class cCase
             ' The first case party with primary type "mag", compared case-insensitively, that has
             ' a loaded party is returned. Only when there is none does the sworn-by magistrate
             ' serve as a fallback.
-            For Each oCaseParty As CourtParty.cCaseParty In CaseParties
+            For Each oCaseParty As cCaseParty In CaseParties
                 If oCaseParty.PrimaryPartyType.ToLower = "mag" Then
                     If oCaseParty.Party IsNot Nothing Then
                         Return oCaseParty.Party
@@ -599,7 +599,7 @@ Partial Public Class cCase
         ' here because the case does not always hold the eRecord ID. The Using block disposes the
         ' loaded record before returning.
         If eRecordID > 0 Then
-            Using oERecord As New FENRIZA.eRecord.ceRecord(GlobalClass.Database, GlobalClass)
+            Using oERecord As New ceRecord(GlobalClass.Database, GlobalClass)
                 oERecord.Load(eRecordID)
                 If oERecord IsNot Nothing Then
                     decRecordingFeeAmount = oERecord.RecordingFees

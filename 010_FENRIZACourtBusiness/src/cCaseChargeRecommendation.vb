@@ -216,7 +216,7 @@ Public Class cCaseChargeRecommendation
             ' match column names exactly, because spaces around commas are not trimmed.
             Dim ProsecutorRecommendationExcludeFields() As String = GlobalClass.Settings.ProsecutorRecommendationExcludeFields.Split(","c)
             Dim cols As System.Collections.ArrayList = newTemplate.DBColumnProperties
-            For Each col As ComponentModel.PropertyDescriptor In cols
+            For Each col As System.ComponentModel.PropertyDescriptor In cols
                 If Not ProsecutorRecommendationExcludeFields.Contains(col.Name) Then
                     ' Only columns that also exist on this recommendation are copied; the rest
                     ' keep their defaults.
@@ -314,7 +314,7 @@ Public Class cCaseChargeRecommendation
         End If
         Dim ProsecutorRecommendationExcludeFields() As String = GlobalClass.Settings.ProsecutorRecommendationExcludeFields.Split(","c)
         Dim cols As System.Collections.ArrayList = returnVal.DBColumnProperties
-        For Each col As ComponentModel.PropertyDescriptor In cols
+        For Each col As System.ComponentModel.PropertyDescriptor In cols
             If Not ProsecutorRecommendationExcludeFields.Contains(col.Name) Then
                 If FieldExists(col.Name) Then
                     returnVal.FieldByName(col.Name) = FieldByName(col.Name)
@@ -364,7 +364,7 @@ Public Class cCaseChargeRecommendation
         ' recommendation.
         Dim SkipFieldMove() As String = {"CaseChargeRecommendationID", "CaseChargeID", "CourtStatuteID", "Active", "RecommendationDate", "RecommendedByID", "CreateByUserID", "CreateDate", "ModifyByUserID", "ModifyDate"}
         Dim cols As System.Collections.ArrayList = temp.DBColumnProperties
-        For Each col As ComponentModel.PropertyDescriptor In cols
+        For Each col As System.ComponentModel.PropertyDescriptor In cols
             If Not SkipFieldMove.Contains(col.Name) Then
                 If FieldExists(col.Name) Then
                     Me.FieldByName(col.Name) = temp.FieldByName(col.Name)

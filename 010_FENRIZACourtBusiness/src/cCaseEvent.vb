@@ -499,7 +499,7 @@ Public Class cCaseEvent
 
         Dim nextPartyId As Integer = -1
 
-        For Each id In list
+        For Each id As String In list
           If Integer.TryParse(id, nextPartyId) Then
             casePartyIds.Add(nextPartyId)
           End If

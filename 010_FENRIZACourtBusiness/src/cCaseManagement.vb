@@ -350,7 +350,7 @@ Partial Public Class cCase
                                         ' The disposition type is matched case-sensitively. The
                                         ' list is only used to confirm that a match exists;
                                         ' AutoDisposeCase is given the type itself.
-                                        AutoDispositions = Me.AutoDispositions().Where(Function(c) ((String.Compare(c.DispositionType, ParameterCaseDocket.DocketCodeObject.AutoDispositionType) = 0))).ToList()
+                                        AutoDispositions = Me.AutoDispositions().Where(Function(c) ((String.Compare(c.AutoDispositionType, ParameterCaseDocket.DocketCodeObject.AutoDispositionType) = 0))).ToList()
                                         If AutoDispositions.Count > 0 Then
                                             AutoDisposeCase(False, False, ParameterCaseDocket.DocketCodeObject.AutoDispositionType, Nothing)
                                         End If

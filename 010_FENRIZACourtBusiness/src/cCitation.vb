@@ -1827,7 +1827,7 @@ Partial Public Class cCitation
                 s.Load(Me.StatuteID)
                 ret = s.Summary()
             Else
-                Dim s As cStatute = _GlobalClass.Statutes(Me.StatuteID)
+                Dim s As cStatute = _GlobalClass.Statutes.Item(Me.StatuteID)
                 ret = s.Summary()
             End If
         End If

@@ -137,7 +137,7 @@ Public Class cPartyAddress
     End Function
 
     Public Function GetPartyAddressToUpdate() As IEnumerable(Of PartyAddressUpdateResult)
-        Dim DS As System.Data.DataSet 'Query and return a dataset
+        Dim DS As DbDataReader 'Query and return a dataset
         Dim P() As KeyValuePair(Of String, Object) = {
             New KeyValuePair(Of String, Object)("@PartyAddressID", PartyAddressID)
         }

@@ -82,7 +82,7 @@ Public Class cPartyCounty
 		End Get
 	End Property
 
-	Public ReadOnly Property ComboBoxDisplayMember2() As String Implements ISubPartySingleItemClass.ComboBoxDisplayMember2
+	Public ReadOnly Property ComboBoxDisplayMember2() As String
 		Get
 			' For example, PartyCode "C7" and DisplayName "North" give "C7 - North".
 			Return PartyCode + " - " + DisplayName

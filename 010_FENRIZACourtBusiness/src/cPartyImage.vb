@@ -124,7 +124,7 @@ Partial Public Class cPartyImage
     ''' <summary>
     ''' Default Get of the Documents Class that is only called once, just stores in the _Documents Class so there is only one of them no mater how many times it is referenced
     ''' </summary>
-    Default Private ReadOnly Property Documents(Optional ByVal piDocumentSequence As Integer = 0) As cDocuments Implements IImageClass.Item
+    Public ReadOnly Property Documents(Optional ByVal piDocumentSequence As Integer = 0) As cDocuments Implements IImageClass.Documents
         Get
             ' The sequence argument only matters on the first access. Later calls return the
             ' cached collection whatever sequence is passed.
