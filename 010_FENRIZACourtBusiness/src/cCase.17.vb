@@ -453,7 +453,7 @@ Partial Public Class cCase
       If Not cacd.DocketCodeObject Is Nothing AndAlso cacd.DocketCodeObject.AutoDispositionType.Length > 0 Then
         ' Auto-disposes only when a court type is set and the case has case-level rows for
         ' CaseCloseDate or CaseStatus.
-        If (Not Me.CourtType Is Nothing AndAlso (From c As cAutoDisposition In Me.AutoDispositions Where c.ObjectType = Constants.ObjectType.Case AndAlso (String.Equals(c.FieldName, "CaseCloseDate", StringComparison.CurrentCultureIgnoreCase) OrElse String.Equals(c.FieldName, "CaseStatus", StringComparison.CurrentCultureIgnoreCase))).ToList.Count > 0) Then
+        If (Not Me.CourtType Is Nothing AndAlso (From c As cAutoDisposition In Me.AutoDispositions Where c.ObjectType = CourtConstants.Constants.ObjectType.Case AndAlso (String.Equals(c.FieldName, "CaseCloseDate", StringComparison.CurrentCultureIgnoreCase) OrElse String.Equals(c.FieldName, "CaseStatus", StringComparison.CurrentCultureIgnoreCase))).ToList.Count > 0) Then
           AutoDisposeCase(False, False, cacd.DocketCodeObject.AutoDispositionType, Nothing)
         End If
       End If

@@ -491,7 +491,7 @@ Partial Public Class cCase
             'We are working on making it invisible
             For Each docket As cCaseDocket In Me.CaseDockets
                 If docket.SourceTableName = pcCaseProcessAction.GetTableName AndAlso docket.SourceTableID = pcCaseProcessAction.ID Then
-                    If Not docket.DocketCodeObject.DefaultHideFromWeb = eHideCode.ShowAll_NeverChange Then
+                    If Not docket.DocketCodeObject.DefaultHideFromWeb = eHideCode.AlwaysShowDocketandImage Then
                         docket.HideCode = eHideCode.HideAll
                     End If
                 End If
@@ -500,7 +500,7 @@ Partial Public Class cCase
             'We are making visible
             For Each docket As cCaseDocket In Me.CaseDockets
                 If docket.SourceTableName = pcCaseProcessAction.GetTableName AndAlso docket.SourceTableID = pcCaseProcessAction.ID Then
-                    If Not docket.DocketCodeObject.DefaultHideFromWeb = eHideCode.ShowAll_NeverChange Then
+                    If Not docket.DocketCodeObject.DefaultHideFromWeb = eHideCode.AlwaysShowDocketandImage Then
                         ' Making visible always sets Normal, whatever hide code the docket had
                         ' before it was hidden.
                         docket.HideCode = eHideCode.Normal

@@ -37,7 +37,7 @@ Public Class cPartyAgencies
   End Function
 
 
-  Public Overrides Function Load() As Integer
+  Public Overrides Function Load() As Integer Implements ISubPartyCollectionClass.Load
     ' Only parties whose primary type is AGCY are loaded.
     Return LoadByPrimaryPartyType(Me.AssociatedPartyType)
   End Function

@@ -28,7 +28,7 @@ Public Class cPartyCounties
 		Return New cPartyCounty(_DB_, _GlobalClass)
 	End Function
 
-	Public Overrides Function Load() As Integer
+	Public Overrides Function Load() As Integer Implements ISubPartyCollectionClass.Load
 		' NOLOCK reads without shared locks, so uncommitted rows may appear.
 		Dim result As Integer = MyBase.Load("SELECT * FROM view_PartyAttorney WITH (NOLOCK)")
 		Return result
