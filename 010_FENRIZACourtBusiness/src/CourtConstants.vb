@@ -186,25 +186,6 @@ Namespace Global.CourtConstants
 
 #End Region
 
-#Region " Object kinds "
-
-	''' <summary>
-	''' Constants grouped as the business classes name them (CourtConstants.Constants.X).
-	''' </summary>
-	Public NotInheritable Class Constants
-
-		''' <summary>The kind of record an auto rule works on.</summary>
-		Public Enum ObjectType As Short
-			[Case] = 0
-			Charge = 1
-			Party = 2
-			Other = 3
-		End Enum
-
-	End Class
-
-#End Region
-
 #Region " Table and column names "
 
 	''' <summary>
