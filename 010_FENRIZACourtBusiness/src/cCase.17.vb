@@ -263,7 +263,7 @@ Partial Public Class cCase
     End Get
   End Property
 
-  Public Property EvidenceTypeID() As Integer
+  Public Property EvidenceTypeID() As Integer Implements IPurgeItem.EvidenceTypeID
     Get
       ' Always -1. The setter discards the value.
       Return -1

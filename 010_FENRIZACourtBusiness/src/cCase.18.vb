@@ -17,7 +17,7 @@ Partial Public Class cCase
 
 #Region "Purge and Retention Related Code"
 
-  Public Sub Purge()
+  Public Sub Purge() Implements IPurgeItem.Purge
 
     ' PurgeDate is set first and always, even when neither images are deleted nor a docket is
     ' added.
@@ -185,7 +185,7 @@ Partial Public Class cCase
   ''' <value></value>
   ''' <returns></returns>
   ''' <remarks></remarks>
-  Public Overloads Overrides Property RetentionDate() As Date
+  Public Overloads Overrides Property RetentionDate() As Date Implements IPurgeItem.RetentionDate
     Get
       Return MyBase.RetentionDate
     End Get
@@ -237,7 +237,7 @@ Partial Public Class cCase
   ''' whose first "|" field is a document name. Each name needs at least one purge document. For
   ''' example, "A|x~~B|y" is complete only when A and B each have a document.
   ''' </summary>
-  Public Sub HandleDocsCollectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+  Public Sub HandleDocsCollectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Implements IPurgeItem.HandleDocsCollectionChanged
 
     'Beware, do not access the PurgeDocDoc collection here
     '        It will cause a DEATH Loop..
@@ -380,7 +380,7 @@ Partial Public Class cCase
     Return MyBase.LoadProcedure("win_GetCase_CaseOpenYear_SequenceNumber_TOP1_DefendantIdentifier_CourtType_ASC_2_4", params)
   End Function
 
-  Public Sub ReloadDocuments()
+  Public Sub ReloadDocuments() Implements IImageClass.ReloadDocuments
     If Not _documents Is Nothing Then
       _documents.Dispose()
       _documents = Nothing

@@ -200,7 +200,7 @@ Partial Public Class cCase
         Get
             ' Select is deferred, so each enumeration builds new cCaseBond objects. Changes
             ' made to one enumeration's bonds are not seen by the next.
-            Return Me.RelatedCaseBonds.Select(Function(x) New cCaseBond(x.LinkedCaseID, Me, Me.GlobalClass))
+            Return Me.RelatedCaseBonds.Select(Function(x) New cCaseBond(x.CaseBondID, Me, Me.GlobalClass))
         End Get
     End Property
 

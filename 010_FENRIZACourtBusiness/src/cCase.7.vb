@@ -399,7 +399,7 @@ Partial Public Class cCase
                     For Each lcpt As cCasePartyType In Me.CaseType.CasePartyTypes
                         ' Only active types available in a new case are added, and each type ID is
                         ' added only once.
-                        If lcpt.AvailableInNewCase AndAlso lcpt.Active AndAlso Not Me._NewCasePartyTypes.ContainsItem(lcpt.CasePartyTypeID) Then
+                        If lcpt.AvailableInNewCase AndAlso lcpt.Active AndAlso Not Me._NewCasePartyTypes.Contains(lcpt.CasePartyTypeID) Then
                             Me._NewCasePartyTypes.AddItemNoEvents(lcpt)
                             plstCourtCPT.Add(lcpt.CasePartyType)
                         End If
@@ -411,7 +411,7 @@ Partial Public Class cCase
             If Not Me.CourtType Is Nothing Then
                 If Me.CourtType.NewCasePartyTypes.Count > 0 Then
                     For Each lcpt As cCasePartyType In Me.CourtType.CasePartyTypes
-                        If lcpt.AvailableInNewCase AndAlso lcpt.Active AndAlso Not plstCourtCPT.Contains(lcpt.CasePartyType) AndAlso Not Me._NewCasePartyTypes.ContainsItem(lcpt.CasePartyTypeID) Then
+                        If lcpt.AvailableInNewCase AndAlso lcpt.Active AndAlso Not plstCourtCPT.Contains(lcpt.CasePartyType) AndAlso Not Me._NewCasePartyTypes.Contains(lcpt.CasePartyTypeID) Then
                             Me._NewCasePartyTypes.AddItemNoEvents(lcpt)
                         End If
                     Next

@@ -267,9 +267,9 @@ Partial Public Class cCase
                                     ' The division is picked from the branch's collection by the
                                     ' sequence number. Case type divisions are used whenever the
                                     ' case type has any.
-                                    pDiv = Me.CaseType.CourtTypeDivisionsByCountyBranchID(Me.CountyBranchID).Item(Me.CaseSequenceNumber)
+                                    pDiv = Me.CaseType.CourtTypeDivisionsByCountyBranchID(Me.CountyBranchID).Item(Me.CaseSequenceNumber).Division
                                 Else
-                                    pDiv = Me.CourtType.CourtTypeDivisionsByCountyBranchID(Me.CountyBranchID()).Item(Me.CaseSequenceNumber)
+                                    pDiv = Me.CourtType.CourtTypeDivisionsByCountyBranchID(Me.CountyBranchID()).Item(Me.CaseSequenceNumber).Division
                                 End If
 
                                 If Not pDiv Is Nothing Then

@@ -1136,7 +1136,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
         If Me.PostCaseDocketID > 0 AndAlso Not pcCase.CaseDockets.Contains(Me.PostCaseDocket.CaseDocketID) Then
             pcCase.CaseDockets.Add(Me.PostCaseDocket)
         End If
-        If Not pcCase.CaseBonds.ContainsItem(Me.CaseBondID) Then pcCase.CaseBonds.Add(Me)
+        If Not pcCase.CaseBonds.Contains(Me.CaseBondID) Then pcCase.CaseBonds.Add(Me)
         If Me.PostCaseDocket IsNot Nothing AndAlso Me.PostCaseDocket.DocketCodeObject IsNot Nothing Then
             ' The docket text is reparsed once the bond belongs to the case.
             Using parser As New FENRIZAParser(False, False)

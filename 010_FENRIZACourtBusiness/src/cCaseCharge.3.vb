@@ -248,7 +248,7 @@ Partial Public Class cCaseCharge
     End Property
 
 
-    Public ReadOnly Property ParentCase As cCase
+    Public ReadOnly Property ParentCase As cCase Implements IMultiSelectChildren.ParentCase
         Get
 
             ' A parent collection owned by a cCase is returned directly and not cached. This keeps

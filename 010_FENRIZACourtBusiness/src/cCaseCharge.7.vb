@@ -673,25 +673,25 @@ Partial Public Class cCaseCharge
         End Set
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeProbationConditions As cCaseChargeProbationConditions
+    Public Overrides ReadOnly Property CaseChargeProbationConditions As cCaseChargeProbationConditions Implements IMultiSelectChildren.CaseChargeProbationConditions
         Get
             Return MyBase.CaseChargeProbationConditions
         End Get
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeSentenceProvisions As cCaseChargeSentenceProvisions
+    Public Overrides ReadOnly Property CaseChargeSentenceProvisions As cCaseChargeSentenceProvisions Implements IMultiSelectChildren.CaseChargeSentenceProvisions
         Get
             Return MyBase.CaseChargeSentenceProvisions
         End Get
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeSpecialSentenceProvisions As cCaseChargeSpecialSentenceProvisions
+    Public Overrides ReadOnly Property CaseChargeSpecialSentenceProvisions As cCaseChargeSpecialSentenceProvisions Implements IMultiSelectChildren.CaseChargeSpecialSentenceProvisions
         Get
             Return MyBase.CaseChargeSpecialSentenceProvisions
         End Get
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeSentenceStatuses As cCaseChargeSentenceStatuses
+    Public Overrides ReadOnly Property CaseChargeSentenceStatuses As cCaseChargeSentenceStatuses Implements IMultiSelectChildren.CaseChargeSentenceStatuses
         Get
             Return MyBase.CaseChargeSentenceStatuses
         End Get

@@ -116,31 +116,31 @@ Public Class cCaseChargeRecommendation
         End Set
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeProbationConditions As cCaseChargeProbationConditions
+    Public Overrides ReadOnly Property CaseChargeProbationConditions As cCaseChargeProbationConditions Implements IMultiSelectChildren.CaseChargeProbationConditions
         Get
             Return MyBase.CaseChargeProbationConditions
         End Get
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeSentenceProvisions As cCaseChargeSentenceProvisions
+    Public Overrides ReadOnly Property CaseChargeSentenceProvisions As cCaseChargeSentenceProvisions Implements IMultiSelectChildren.CaseChargeSentenceProvisions
         Get
             Return MyBase.CaseChargeSentenceProvisions
         End Get
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeSpecialSentenceProvisions As cCaseChargeSpecialSentenceProvisions
+    Public Overrides ReadOnly Property CaseChargeSpecialSentenceProvisions As cCaseChargeSpecialSentenceProvisions Implements IMultiSelectChildren.CaseChargeSpecialSentenceProvisions
         Get
             Return MyBase.CaseChargeSpecialSentenceProvisions
         End Get
     End Property
 
-    Public Overrides ReadOnly Property CaseChargeSentenceStatuses As cCaseChargeSentenceStatuses
+    Public Overrides ReadOnly Property CaseChargeSentenceStatuses As cCaseChargeSentenceStatuses Implements IMultiSelectChildren.CaseChargeSentenceStatuses
         Get
             Return MyBase.CaseChargeSentenceStatuses
         End Get
     End Property
 
-    Public ReadOnly Property ParentCase As cCase
+    Public ReadOnly Property ParentCase As cCase Implements IMultiSelectChildren.ParentCase
         Get
             If _ParentCase Is Nothing Then
                 If ParentCollection IsNot Nothing AndAlso ParentCollection.ParentItem IsNot Nothing Then

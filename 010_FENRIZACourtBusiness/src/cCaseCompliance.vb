@@ -213,7 +213,7 @@ Public Class cCaseCompliance
                 ' on every citation.
                 If _ComplianceAction <> String.Empty AndAlso value = String.Empty Then
                     Dim la As cLookup = GlobalClass.Lookups.GetByCodeLookupGroup(_ComplianceAction, "ComplianceAction")
-                    If TCATSD6Action > 0 AndAlso la IsNot Nothing AndAlso GlobalClass.Settings.Item(la.LookupKey) = True Then
+                    If TCATSD6Action > 0 AndAlso la IsNot Nothing AndAlso GlobalClass.Settings(la.LookupKey) = True Then
                         Select Case TCATSD6Action
                             Case 1 'did not yet go to TCATS, so set action to 0 and delete on TCATS
                                 TCATSD6Action = 0

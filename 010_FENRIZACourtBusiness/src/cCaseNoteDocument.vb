@@ -108,7 +108,7 @@ Public Class cCaseNoteDocument
         End Get
     End Property
 
-    Public Overrides Function Load(piID As Integer) As Integer
+    Public Overrides Function Load(piID As Integer) As Integer Implements IImageClass.Load
         Dim ret = MyBase.Load(piID)
 
         Return ret
@@ -117,7 +117,7 @@ Public Class cCaseNoteDocument
     ''' <summary>
     ''' Drops the cached set so the next Documents access reloads it from the database.
     ''' </summary>
-    Public Sub ReloadDocuments()
+    Public Sub ReloadDocuments() Implements IImageClass.ReloadDocuments
         If Me._documents IsNot Nothing Then
             Me._documents.Dispose()
             Me._documents = Nothing

@@ -2153,6 +2153,10 @@ Partial Public Class cCitation
         AddNew
         Sent
         Update
+        SingleNoAction
+        SingleAddNew
+        SentSingle
+        SingleUpdate
     End Enum
 
     Public Overrides Property VehicleTagNumber() As String

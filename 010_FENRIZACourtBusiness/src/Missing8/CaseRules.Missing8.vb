@@ -55,6 +55,30 @@ Partial Public Class cPartyImage
     End Property
 End Class
 
+Namespace BLL
+    ''' <summary>tblPartyName.PartyNameType: 0 is the party's own (primary) name, 1 an alias.</summary>
+    Public Enum PartyNameType As Short
+        Defendant = 0
+        [Alias] = 1
+    End Enum
+
+    ''' <summary>tblCaseCompliance.TCATSD6Action: 0 = not sent, 1 = D6 add, 2 = sent, 3 = D6 clearance (removal).</summary>
+    Public Enum CaseEventType As Integer
+        NotTransmitted = 0
+        TCATSD6Added = 1
+        TCATSD6Sent = 2
+        TCATSD6Removed = 3
+    End Enum
+End Namespace
+
+''' <summary>Small helpers shared by the calendar rules.</summary>
+Public Module SharedModule
+    ''' <summary>True when the two date ranges overlap (a range ending exactly when the other starts does not).</summary>
+    Public Function RangeOverlap(ByVal start1 As Date, ByVal end1 As Date, ByVal start2 As Date, ByVal end2 As Date) As Boolean
+        Return start1 < end2 AndAlso start2 < end1
+    End Function
+End Module
+
 Namespace Global.CourtConstants
     Partial Public NotInheritable Class Constants
         ''' <summary>The record a rule (auto disposition, auto docket field) applies to.</summary>
