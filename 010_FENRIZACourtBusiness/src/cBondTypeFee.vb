@@ -46,10 +46,10 @@ Partial Public Class cBondTypeFee
     Public Overloads Function Delete(ByVal pBondTypeFeeID As Integer) As Boolean
         ' Only the key is passed on, so the field values held in memory play no part in
         ' choosing the row.
-        Dim strSQL As String = GetDeleteStatement(pBondTypeFeeID)
+        Dim strSQL As String = "DELETE FROM tblBondTypeFee WHERE BondTypeFeeID = @BondTypeFeeID"
         ' The Boolean from ExecuteNonQuery is handed straight back. Nothing here retries or
         ' throws on a false result.
-        Return ExecuteNonQuery(strSQL)
+        Return _DB.ExecuteNonQuery(strSQL, New List(Of KeyValuePair(Of String, Object)) From {New KeyValuePair(Of String, Object)("@BondTypeFeeID", pBondTypeFeeID)}) > 0
     End Function
 #End Region
 

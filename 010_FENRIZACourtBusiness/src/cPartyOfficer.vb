@@ -50,7 +50,7 @@ Public Class cPartyOfficers
     ''' </summary>
     Public Function LoadActiveCombo() As List(Of cPartyComboItem)
         Using con As DbConnection = Me._DB.GetConnection()
-            Return Dapper.SqlMapper.Query(Of cPartyComboItem)(con, "win_LoadActiveOfficers_2_8", Nothing, CommandType.StoredProcedure).ToList
+            Return Dapper.SqlMapper.Query(Of cPartyComboItem)(con, "win_LoadActiveOfficers_2_8", Nothing, commandType:=CommandType.StoredProcedure).ToList
         End Using
     End Function
 

@@ -14,9 +14,9 @@ Partial Public Class cPartyRecusal
       If pLastNameFirst Then
         ' The middle name is added only when a first name is present. A one-letter middle name is
         ' kept as is, with no period.
-        Return Me.LastOrBusinessName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.FirstName Is Nothing AndAlso Me.FirstName.Length > 0, ", " & Me.FirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.MiddleName Is Nothing AndAlso Me.MiddleName.Length > 0, ", " & IIf(pMiddleInitialOnly AndAlso Me.MiddleName.Length > 1, Me.MiddleName.Substring(0, 1) & ".", Me.MiddleName), ""), "")
+        Return Me.RecusalLastOrBusinessName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalFirstName Is Nothing AndAlso Me.RecusalFirstName.Length > 0, ", " & Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, ", " & IIf(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName), ""), "")
       Else
-        Return Me.FirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.MiddleName Is Nothing AndAlso Me.MiddleName.Length > 0, " " & IIf(pMiddleInitialOnly AndAlso Me.MiddleName.Length > 1, Me.MiddleName.Substring(0, 1) & ".", Me.MiddleName) & " " & Me.LastOrBusinessName, Me.LastOrBusinessName)
+        Return Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, " " & IIf(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName) & " " & Me.RecusalLastOrBusinessName, Me.RecusalLastOrBusinessName)
       End If
     End Get
   End Property

@@ -168,7 +168,7 @@ Public Class cStorageItem
     ''' Runs the given query text as is on the shared connection.
     ''' </summary>
     Public Shared Function GetCaseNumbersFromStorageItemQuery(queryText As String) As IEnumerable(Of StorageItemCourtTypeSearchResult)
-        Return plaintext.Dapper.SqlMapper.Query(Of StorageItemCourtTypeSearchResult)(CourtDataLayer.DataBaseShared.GetConnection(), queryText, Nothing)
+        Return Dapper.SqlMapper.Query(Of StorageItemCourtTypeSearchResult)(CourtDataLayer.DataBaseShared.GetConnection(), queryText, Nothing)
     End Function
 
     ''' <summary>
@@ -245,7 +245,7 @@ Public Class cStorageItem
                 If Me.StorageItemGroups.Count = 0 AndAlso bDestroyGroup Then
                     Me.Delete(True)
                 End If
-            Case enumGroupType.NONE, enumGroupType.MEMBER
+            Case enumGroupType.NONE, enumGroupType.INGROUP
                 If bDestroyGroup Then
                     Me.GroupName = String.Empty
                     ' Setting NONE through eGroupType also detaches this instance from

@@ -10,6 +10,15 @@ Partial Public Class cAutoFeeField
     End Enum
 End Class
 
+Partial Public Class cAutoTaskField
+    ''' <summary>tblAutoTaskField.AddType: 0 = always add; 1 = add when the case has no incomplete task of the type; 2 = add when it has no task of the type.</summary>
+    Public Enum eAddType As Short
+        Always = 0
+        NoneOpen = 1
+        NoneInCompleted = 2
+    End Enum
+End Class
+
 Partial Public Class cAutoDisposition
     ''' <summary>The kind of record the disposition field belongs to, from FieldTableName (tblCase, tblCaseCharge, tblCaseParty).</summary>
     Public ReadOnly Property ObjectType As CourtConstants.Constants.ObjectType
