@@ -383,7 +383,7 @@ Partial Public Class cCase
 
             progress = 30
             ' The PDF goes into the docket's first document.
-            processDocket.Documents(0).AddPDFStream(citationImage, cDocument.DocumentTypes.PDF, True)
+            processDocket.Documents(0).AddPDFStream(citationImage, DocumentType.pdf, True)
 
             progress = 31
             processDocket.SetDocketIcon()
