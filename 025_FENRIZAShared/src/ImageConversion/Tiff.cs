@@ -7,6 +7,7 @@ using System.IO;
 using System.Linq;
 using System.Windows.Media.Imaging;
 using FENRIZA.Shared;
+using FENRIZA.Shared.ImageManipulation;
 using badPixelFormat = System.Drawing.Imaging.PixelFormat;
 using goodPixelFormat = System.Windows.Media.PixelFormats;
 

@@ -1,4 +1,5 @@
 using ImageMagick;
+using ImageMagick.Factories;
 using System;
 using System.Drawing;
 using System.Drawing.Imaging;
