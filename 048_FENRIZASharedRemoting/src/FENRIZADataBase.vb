@@ -682,10 +682,10 @@ Imports Dapper
     If psString.StartsWith("*E*") Then
       Dim lsAssemblyName As String = GetCallingAssemblyName()
       If lsAssemblyName = cDratarelExcise Or lsAssemblyName = cBenchDratarelExcise Then
-        _ConnectionString = ElvaRo.Encryption.Decrypt_DratarelExcise(psString.Substring(3, psString.Length - 3))
+        _ConnectionString = FENRIZA.Shared.Utilities.Encryption64.Decrypt_DratarelExcise(psString.Substring(3, psString.Length - 3))
       End If
       If lsAssemblyName = cBenchMark Then
-        _ConnectionString = ElvaRo.Encryption.Decrypt(psString.Substring(3, psString.Length - 3))
+        _ConnectionString = FENRIZA.Shared.Utilities.Encryption64.Decrypt(psString.Substring(3, psString.Length - 3))
       End If
     Else
       _ConnectionString = psString

@@ -6,7 +6,7 @@ Public Class ConnectionStringTests
 
   <Fact>
   Public Sub AnEncryptedConnectionStringIsDecryptedBeforeUse()
-    Using db As New FENRIZADataBase("*E*" & ElvaRo.Encryption.Encrypt(Plain), FENRIZADataBase.PTGDBPlatform.dbPlatformMSSQL)
+    Using db As New FENRIZADataBase("*E*" & FENRIZA.Shared.Utilities.Encryption64.Encrypt(Plain), FENRIZADataBase.PTGDBPlatform.dbPlatformMSSQL)
       Assert.Equal(Plain, db.ConnectionString)
       Assert.Equal("Court", db.DatabaseName())
     End Using
