@@ -87,5 +87,14 @@ namespace Benchmark.Infrastructure.CrossCutting.IoC
                 throw new ArgumentNullException("implementationType");
             _container.RegisterType(serviceType, implementationType, new TransientLifetimeManager());
         }
+
+        public void RegisterInstance(Type serviceType, object instance)
+        {
+            if (serviceType == null)
+                throw new ArgumentNullException("serviceType");
+            if (instance == null)
+                throw new ArgumentNullException("instance");
+            _container.RegisterInstance(serviceType, instance);
+        }
     }
 }
