@@ -13,9 +13,6 @@ namespace Benchmark.Infrastructure.CrossCutting.IoC
         /// <summary>An instance of the given service type.</summary>
         object Resolve(Type serviceType);
 
-        /// <summary>Registers (or replaces) the implementation of a service.</summary>
-        void RegisterType(Type serviceType, Type implementationType);
-
         /// <summary>Makes one existing instance the service (for the life of the container).</summary>
         void RegisterInstance(Type serviceType, object instance);
     }

@@ -79,15 +79,6 @@ namespace Benchmark.Infrastructure.CrossCutting.IoC
             return _container.Resolve(serviceType);
         }
 
-        public void RegisterType(Type serviceType, Type implementationType)
-        {
-            if (serviceType == null)
-                throw new ArgumentNullException("serviceType");
-            if (implementationType == null)
-                throw new ArgumentNullException("implementationType");
-            _container.RegisterType(serviceType, implementationType, new TransientLifetimeManager());
-        }
-
         public void RegisterInstance(Type serviceType, object instance)
         {
             if (serviceType == null)
