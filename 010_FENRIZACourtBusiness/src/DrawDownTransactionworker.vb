@@ -21,7 +21,7 @@ Public Class DrawDownTransactionworker
     ''' finished run.
     ''' </summary>
     Public Property GUID As Guid Implements IPTGBackGroundWorker.GUID
-    Public Event WorkIsCompleted As IPTGBackGroundWorker.WorkIsCompletedEventHandler
+    Public Event WorkIsCompleted As IPTGBackGroundWorker.WorkIsCompletedEventHandler Implements IPTGBackGroundWorker.WorkIsCompleted
     'Constructors
     Public Sub New(ByVal cfid As Integer, ByVal cid As Integer, ByVal fID As Integer, ByVal ft As Integer, ByVal userid As Integer, ByVal connstring As String)
         CurrentUserID = userid
@@ -130,7 +130,7 @@ Public Class DrawDownVoidTransactionworker
 
     Public Property Globals() As cGlobal Implements IPTGBackGroundWorker.Globals
     Public Property GUID As Guid Implements IPTGBackGroundWorker.GUID
-    Public Event WorkIsCompleted As IPTGBackGroundWorker.WorkIsCompletedEventHandler
+    Public Event WorkIsCompleted As IPTGBackGroundWorker.WorkIsCompletedEventHandler Implements IPTGBackGroundWorker.WorkIsCompleted
     'Constructors
     Public Sub New(ByVal cfid As Integer, ByVal userid As Integer, ByVal connstring As String)
         CurrentUserID = userid

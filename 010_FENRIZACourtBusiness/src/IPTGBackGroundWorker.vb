@@ -4,6 +4,7 @@ Public Interface IPTGBackGroundWorker
 ''' Guid matches the GUID property of the finished worker.
 ''' </summary>
 Delegate Sub WorkIsCompletedEventHandler(ByVal pGuid As Guid, ByVal e As System.EventArgs)
+Event WorkIsCompleted As WorkIsCompletedEventHandler
 Property GUID() As Guid
 Property Globals As cGlobal
 Sub Dispose()

@@ -246,10 +246,45 @@ Partial Public Class cGlobal
     Public Sub AddWorker(ByVal worker As IPTGBackGroundWorker)
         If worker Is Nothing Then Return
         If worker.Globals Is Nothing Then worker.Globals = Me
+        If worker.GUID = Guid.Empty Then worker.GUID = Guid.NewGuid()
+        AddHandler worker.WorkIsCompleted, AddressOf WorkerCompleted
         SyncLock _workers
             _workers(worker.GUID) = worker
         End SyncLock
     End Sub
+
+    ''' <summary>Converts the PDF documents of the collection to TIFF pages on a background worker.</summary>
+    Public Sub ConvertPDFToTiffsAsync(ByVal pDocuments As cDocuments)
+        Dim worker As New ConvertPDFToTiffsBackgroundWorker(pDocuments, Me)
+        AddWorker(worker)
+        worker.RunWorkerAsync()
+    End Sub
+
+    ''' <summary>Renders and stores the check's image on a background worker.</summary>
+    Public Sub CreateCheckImageAsync(ByVal pCheck As cCheck)
+        Dim worker As New CreateCheckImageBackgroundWorker(pCheck, Me)
+        AddWorker(worker)
+        worker.RunWorkerAsync()
+    End Sub
+
+    ''' <summary>
+    ''' Renders each page of the PDF to a TIFF work file (300 dpi, as the conversion worker does) and
+    ''' returns the file paths. An error comes back in psErrors; unless pbKeepFilesOnError, the
+    ''' pages already written are then deleted. A progress line goes to pWriter when one is given.
+    ''' </summary>
+    Public Function ConvertPDFToTiff(ByVal pPdfStream As Stream, ByRef psErrors As String, Optional ByVal pWriter As StreamWriter = Nothing, Optional ByVal pbKeepFilesOnError As Boolean = False) As List(Of String)
+        psErrors = String.Empty
+        Dim converter As New ConvertPDFToTiffsBackgroundWorker(Nothing, Me)
+        Dim files As List(Of String) = converter.ConvertPdfToTiff(pPdfStream, psErrors)
+        If pWriter IsNot Nothing Then pWriter.WriteLine("CONVERT_PDF: {0} page(s) written{1}", files.Count, If(psErrors.Length > 0, ", error: " & psErrors, ""))
+        If psErrors.Length > 0 AndAlso Not pbKeepFilesOnError Then
+            For Each f As String In files
+                If File.Exists(f) Then File.Delete(f)
+            Next
+            files.Clear()
+        End If
+        Return files
+    End Function
 
     ''' <summary>Removes and disposes the finished worker with this GUID.</summary>
     Public Sub WorkerCompleted(ByVal pGuid As Guid, ByVal e As EventArgs)
