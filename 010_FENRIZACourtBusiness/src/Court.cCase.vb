@@ -329,15 +329,15 @@ Partial Public Class cCase
 			' A redemption ID above zero overrides typeCode entirely. An empty typeCode
 			' matches any type. Nothing is returned when no recording matches.
 			If caseRedemptionID > 0 Then
-				Return (From x In Me.CaseRecordings Where caseRedemptionID = x.CaseRedeemableID).OrderBy(Function(x) x.RecordingDate).FirstOrDefault
+				Return (From x In Me.CaseRecordings Where caseRedemptionID = x.CaseRedemptionID).OrderBy(Function(x) x.RecordingDate).FirstOrDefault
 			Else
-				Return (From x In Me.CaseRecordings Where String.IsNullOrEmpty(typeCode) OrElse x.CaseRecordingType = typeCode).OrderBy(Function(x) x.RecordingDate).FirstOrDefault
+				Return (From x In Me.CaseRecordings Where String.IsNullOrEmpty(typeCode) OrElse x.RecordDocumentType = typeCode).OrderBy(Function(x) x.RecordingDate).FirstOrDefault
 			End If
 		Else
 			If caseRedemptionID > 0 Then
-				Return (From x In Me.CaseRecordings Where caseRedemptionID = x.CaseRedeemableID).OrderByDescending(Function(x) x.RecordingDate).FirstOrDefault
+				Return (From x In Me.CaseRecordings Where caseRedemptionID = x.CaseRedemptionID).OrderByDescending(Function(x) x.RecordingDate).FirstOrDefault
 			Else
-				Return (From x In Me.CaseRecordings Where String.IsNullOrEmpty(typeCode) OrElse x.CaseRecordingType = typeCode).OrderByDescending(Function(x) x.RecordingDate).FirstOrDefault
+				Return (From x In Me.CaseRecordings Where String.IsNullOrEmpty(typeCode) OrElse x.RecordDocumentType = typeCode).OrderByDescending(Function(x) x.RecordingDate).FirstOrDefault
 			End If
 		End If
 	End Function
@@ -351,7 +351,7 @@ Partial Public Class cCase
 		Dim eventTypeCodes As New HashSet(Of String)(caseEventTypeCode.Split(","c))
 		' In VB, Nothing compares equal to String.Empty. True selects events with no
 		' disposition, and False selects events whose disposition is set.
-		Return (From x In Me.CaseEvents Where (x.CaseEventDisposition = String.Empty) = disposed AndAlso eventTypeCodes.Contains(x.CaseEventType)).FirstOrDefault
+		Return (From x In Me.CaseEvents Where (x.CourtResult = String.Empty) = disposed AndAlso eventTypeCodes.Contains(x.CaseEventTypeCode)).FirstOrDefault
 	End Function
 
 	Public Function CasePartyByPartyType(ByVal partyType As String) As cCaseParty
@@ -359,7 +359,7 @@ Partial Public Class cCase
 	End Function
 
 	Public Function ChargesByFinalPlea(finalPlea As String) As List(Of cCaseCharge)
-		Return (From x As cCaseCharge In Me.CaseChargesOrdered Where x.FinalPlea = finalPlea).ToList
+		Return (From x As cCaseCharge In Me.CaseChargesOrdered Where x.CourtFinalPlea = finalPlea).ToList
 	End Function
 
 	Public Function ChargesByCourtActionTaken(courtActionTaken As String) As List(Of cCaseCharge)

@@ -626,7 +626,7 @@ Partial Public Class cCase
                 If oCourtTypeCourtResult.CourtTypeCourtResultID > 0 Then
                     ' get all the case event that match
                     oCaseEvents = From r In Me.CaseEvents
-                         Where r.CourtTypeEventTypeID = oCourtTypeEventType.CourtTypeEventTypeID
+                         Where r.CaseEventTypeID = oCourtTypeEventType.EventTypeID
                     ' update them all to the new court result
                     For Each oCaseEvent As cCaseEvent In oCaseEvents
                         ' Only events that start after now get the closing court result. All

@@ -695,7 +695,7 @@ Partial Public Class cCaseCharge
         Get
             If Me.CaseChargeID > 0 AndAlso (Not Me.ParentCollection Is Nothing) AndAlso (Not Me.ParentCollection.ParentItem Is Nothing) AndAlso TypeOf Me.ParentCollection.ParentItem Is cCase Then
                 '// Get bonds directly linked to this charge.
-                Dim directLinkedCharges As IEnumerable(Of cCaseBond) = From bd In Me.ParentCase.CaseBonds Order By bd.BondID Descending
+                Dim directLinkedCharges As IEnumerable(Of cCaseBond) = From bd In Me.ParentCase.CaseBonds Order By bd.CaseBondID Descending
                 Dim relatedLinkedCharges As IEnumerable(Of cCaseBond) = From bd2 In directLinkedCharges Where (bd2.CaseChargeID = Me.CaseChargeID)
 
                 '// If bonds were not found directly linked, get bonds with related charges.
