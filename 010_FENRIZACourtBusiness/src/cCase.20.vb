@@ -233,7 +233,7 @@ Partial Public Class cCase
                 '***NOTE:  This LINQ Statement will load the case charge logic that requires the case charge object
                 Dim ccd = From cc In ParentProbationCase.CaseCharges
                         Group Join cd In Me.GlobalClass.Lookups.GetLookups("CourtActionTaken" & ParentProbationCase.CourtTypeCode, "", "")
-                        On cd.LookupKey Equals cc.CDR_LookupKey Into CaseDispositions = Group
+                        On cd.LookupKey Equals cc.CourtActionTaken Into CaseDispositions = Group
                         From cd In CaseDispositions.DefaultIfEmpty
                         Select New With {.CaseCharge = cc, .Disposition = cd}
                 '***NOTE:  Then we take the loaded data above and compare it, so we dont create 2 instances of the case charge object
