@@ -454,7 +454,7 @@ Partial Public Class cCase
 						' personal event from 10:00 to 11:00 passes, but one from 9:30 to
 						' 10:30 conflicts. Personal events must have both start and end set,
 						' or .Value throws.
-						conflictingPersonalEvents.AddRange(personalEvents.Where(Function(p) Not (pEvent.EndDateTime <= p.StartDateTime.Value OrElse pEvent.StartDateTime >= p.EndDateTime.Value)).ToList())
+						conflictingPersonalEvents.AddRange(personalEvents.Where(Function(p) Not (pEvent.EndDateTime <= p.StartDateTime OrElse pEvent.StartDateTime >= p.EndDateTime)).ToList())
 					End If
 				End Using
 			End If
