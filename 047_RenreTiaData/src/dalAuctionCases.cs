@@ -11,7 +11,8 @@ namespace RenreTia.Data
     using System.Collections.Generic;
     using System.Text;
     using FENRIZA.Database.SQL;
-    using FENRIZA.Shared.Dapper;
+    using Dapper;
+    using DataCommand = FENRIZA.Database.DataCommand;
     using System.Linq;
 
 	/// <summary>
