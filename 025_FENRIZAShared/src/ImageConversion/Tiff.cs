@@ -242,6 +242,7 @@ namespace FENRIZA.Shared.ImageConversion
         /// <returns></returns>
         public static List<byte[]> GetSinglePagesFromStream(Stream stream, bool retainImageFormat)
         {
+            if (MonoTiff.Active) return MonoTiff.Split(stream, retainImageFormat);
             List<byte[]> images = new List<byte[]>();
 
             // PreservePixelFormat keeps each frame's stored format, so the BlackWhite check below
@@ -271,6 +272,7 @@ namespace FENRIZA.Shared.ImageConversion
         #region IsTifStreamPixelFormatBlackAndWhite
         public static bool IsTifStreamPixelFormatBlackAndWhite(Stream stream)
         {
+            if (MonoTiff.Active) return MonoTiff.IsBlackAndWhite(stream);
             var decoder = new System.Windows.Media.Imaging.TiffBitmapDecoder(stream, System.Windows.Media.Imaging.BitmapCreateOptions.PreservePixelFormat, System.Windows.Media.Imaging.BitmapCacheOption.Default);
             // Every frame must be BlackWhite for this to return true. A decoder with no frames
             // also gives true.
@@ -304,6 +306,7 @@ namespace FENRIZA.Shared.ImageConversion
         /// <returns></returns>
         public static byte[] FromBitmap(Bitmap bitmap)
         {
+            if (MonoTiff.Active) return MonoTiff.Encode(new Image[] { bitmap }, false);
             byte[] retVal = null;
 
             ImageCodecInfo[] encoders = ImageCodecInfo.GetImageEncoders();
@@ -456,6 +459,7 @@ namespace FENRIZA.Shared.ImageConversion
             }
 
             MemoryStream toReturn = new MemoryStream();
+            if (MonoTiff.Active) return MonoTiff.Merge(pages);
             Bitmap firstPage = null;
 
             ImageCodecInfo[] encoders = ImageCodecInfo.GetImageEncoders();
@@ -540,6 +544,7 @@ namespace FENRIZA.Shared.ImageConversion
                 }
 
                 MemoryStream toReturn = new MemoryStream();
+                if (MonoTiff.Active) return MonoTiff.MergeFiles(filepaths);
                 Bitmap firstPage = null;
 
                 ImageCodecInfo[] encoders = ImageCodecInfo.GetImageEncoders();

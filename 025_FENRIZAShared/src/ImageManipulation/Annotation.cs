@@ -143,7 +143,8 @@ namespace FENRIZA.Shared.ImageManipulation
                         if (count > 1)
                             source.SelectActiveFrame(FrameDimension.Page, i);
                         Bitmap page = new Bitmap(source);
-                        page.SetResolution(source.HorizontalResolution, source.VerticalResolution);
+                        // An image without a resolution counts as 96 dpi, as GDI+ on Windows reads it.
+                        page.SetResolution(source.HorizontalResolution > 0 ? source.HorizontalResolution : 96, source.VerticalResolution > 0 ? source.VerticalResolution : 96);
                         int pageNumber = i + 1;
                         bool stampIt = pageNumber >= startPage && (!firstOnly || pageNumber == Math.Max(startPage, 1));
                         if (stampIt)
@@ -177,6 +178,8 @@ namespace FENRIZA.Shared.ImageManipulation
                         color |= AnnotateStamp.IsColor(b);
                 foreach (Bitmap b in pages)
                     encoded.Add(color ? BitonalConverter.ConvertToRGB(b) : BitonalConverter.ConvertToBitonal(b));
+                if (ImageConversion.MonoTiff.Active)
+                    return ImageConversion.MonoTiff.Encode(encoded.ConvertAll(b => (Image)b), color);
 
                 ImageCodecInfo codec = Array.Find(ImageCodecInfo.GetImageEncoders(), c => c.MimeType == "image/tiff");
                 using (MemoryStream output = new MemoryStream())

@@ -162,6 +162,7 @@ namespace FENRIZA.Shared.ImageManipulation
                     // off-white.
                     temp.ColorFuzz = new Percentage(5);
                     temp.Transparent(MagickColors.White);
+                    temp.Format = MagickFormat.Png32; // a palette PNG's transparency is lost by libgdiplus (Mono)
 
                     return temp.ToByteArray();
                 }
