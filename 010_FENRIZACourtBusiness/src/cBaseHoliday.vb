@@ -6,7 +6,7 @@ Imports System.Data
 Imports System.Reflection
 
 Imports FENRIZA.SharedRemoting.Attributes
-Imports ElvaRo = FENRIZA.SharedRemoting
+Imports FENRIZA.SharedRemoting
 
 Imports FENRIZAConstants = CourtConstants
 
@@ -24,7 +24,7 @@ Imports CourtFunctions
 <CategoryAttribute("Foreign Parents"), _
 DescriptionAttribute("Contains a List of days considered to be Holidays, used for scheduling - Individual Row Class for the tblHoliday Table")> _
 Public MustInherit Class cBaseHoliday
-    Inherits ElvaRo.FENRIZABaseClassItem
+    Inherits FENRIZA.SharedRemoting.FENRIZABaseClassItem
 
 #Region " Class Variables "
     ''' <summary>
@@ -55,7 +55,7 @@ Public MustInherit Class cBaseHoliday
     ''' <summary>  Normal Constructor used in Derived classes </summary>
     ''' <param name="pGlobal">Global Object to reference</param>
     ''' <remarks></remarks>
-    Public Sub New(ByVal pDB As ElvaRo.FENRIZADataBase, ByVal pGlobal As cGlobal)
+    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
         ' Passing the shared global counts the same as passing none. The field stays Nothing, so
         ' GlobalClass reads CourtDataLayer.GlobalsShared at each access instead of holding a

@@ -4,7 +4,7 @@ Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 
 Imports FENRIZA.SharedRemoting.Attributes
-Imports ElvaRo = FENRIZA.SharedRemoting
+Imports FENRIZA.SharedRemoting
 
 Imports FENRIZAConstants = CourtConstants
 
@@ -21,7 +21,7 @@ Imports CourtFunctions
     IsAdminClass:=False, IsSettingsClass:=False)> _
 <DescriptionAttribute("Collection of cJudgeDocketHighlight objects for tblJudgeDocketHighlight Table - Used to Highlight a particular Docket Code's color highlight based a Judge preferences.  (This probably Should not be a global!)")> _
 Public MustInherit Class cBaseJudgeDocketHighlights
-    Inherits ElvaRo.FENRIZABaseClassCollection(Of cJudgeDocketHighlight)
+    Inherits FENRIZA.SharedRemoting.FENRIZABaseClassCollection(Of cJudgeDocketHighlight)
 
 #Region " Class Variables "
 
@@ -52,7 +52,7 @@ Public MustInherit Class cBaseJudgeDocketHighlights
 
     ''' <summary>  Normal Constructor used in Derived classes </summary>
     ''' <remarks></remarks>
-    Public Sub New(ByVal pDB As ElvaRo.FENRIZADataBase, ByVal pGlobal As cGlobal)
+    Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
         MyBase.New(pDB)
         ' The shared global is treated like none, so the field stays Nothing and GlobalClass keeps
         ' following GlobalsShared.

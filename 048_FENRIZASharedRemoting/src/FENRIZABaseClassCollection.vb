@@ -572,6 +572,11 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
         Return StringUtils.GetString(tResult, "")
     End Function
 
+    ''' <summary>The value as text, or psDefault when it is Nothing or DBNull.</summary>
+    Public Overridable Function GetString(ByVal tResult As Object, ByVal psDefault As String) As String
+        Return StringUtils.GetString(tResult, psDefault)
+    End Function
+
 
     Public Function GetTableAttributes() As FENRIZATableInfo
         If _TableAttribs Is Nothing Then
@@ -755,7 +760,12 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
     ''' <param name="poValues">Values to search (Last one as filter for binary search if sorting (ex. sorting by ID and filter by name))</param>
     ''' <returns>FENRIZABaseClassItem if found, else nothing</returns>
     ''' <remarks>All Values within poValues must be searched as exacts unless the last one is a string, then it will filter based on that value only</remarks>
-    Public Function GetItemByFieldsValues(ByVal psFieldNames() As String, ByVal poValues() As Object) As FENRIZABaseClassItem
+    Public Function GetItemByFieldsValues(ByVal psFieldNames() As String, ByVal poValues() As Object) As T
+        ' The item found is always one of this collection's items, so of type T.
+        Return DirectCast(FindItemByFieldsValues(psFieldNames, poValues), T)
+    End Function
+
+    Private Function FindItemByFieldsValues(ByVal psFieldNames() As String, ByVal poValues() As Object) As FENRIZABaseClassItem
         ' Every field except the last narrows liTop and liBottom to the run of exact matches. The
         ' last field is then binary-searched inside that run. This only works because the items
         ' are first sorted by all the fields in the given order. Arrays of different length throw
@@ -867,7 +877,11 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
     ''' <param name="psFieldName">Field to search</param>
     ''' <param name="poValue">Value to search for</param>
     ''' <returns>FENRIZABaseClassItem if found, else nothing</returns>
-    Public Function GetItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object) As FENRIZABaseClassItem Implements IPTGBaseClassCollection.GetItemByFieldValue
+    Public Function GetItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object) As T
+        Return GetItemByFieldValue(psFieldName, poValue, Nothing)
+    End Function
+
+    Private Function IPTGBaseClassCollection_GetItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object) As FENRIZABaseClassItem Implements IPTGBaseClassCollection.GetItemByFieldValue
         Return GetItemByFieldValue(psFieldName, poValue, Nothing)
     End Function
 
@@ -879,7 +893,16 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
     ''' <param name="pFilter">Additional filter that the item must match</param>
     ''' <returns>FENRIZABaseClassItem if found, else nothing</returns>
     ''' <remarks>Large collections without a filter are sorted by the field and searched with a binary search</remarks>
-    Public Function GetItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object, ByVal pFilter As FENRIZAFilterValue) As FENRIZABaseClassItem Implements IPTGBaseClassCollection.GetItemByFieldValue
+    Public Function GetItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object, ByVal pFilter As FENRIZAFilterValue) As T
+        ' The item found is always one of this collection's items, so of type T.
+        Return DirectCast(FindItemByFieldValue(psFieldName, poValue, pFilter), T)
+    End Function
+
+    Private Function IPTGBaseClassCollection_GetItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object, ByVal pFilter As FENRIZAFilterValue) As FENRIZABaseClassItem Implements IPTGBaseClassCollection.GetItemByFieldValue
+        Return FindItemByFieldValue(psFieldName, poValue, pFilter)
+    End Function
+
+    Private Function FindItemByFieldValue(ByVal psFieldName As String, ByVal poValue As Object, ByVal pFilter As FENRIZAFilterValue) As FENRIZABaseClassItem
         If psFieldName.Trim.Length = 0 Then Return Nothing
 
         Dim lsValueAsString As String = StringUtils.GetString(poValue, "")
@@ -1180,6 +1203,23 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
     ''' </summary>
     ''' <param name="pCmd">Command to execute</param>
     ''' <returns>Count of items loaded</returns>
+    <NonSerialized()> Private _PendingTableReader As System.Data.Common.DbDataReader = Nothing
+
+    ''' <summary>
+    ''' Loads the items from rows already read (for example by FENRIZADataBase.GetDataTable). The
+    ''' table's columns are matched to the DBColumn properties by name, as for a query.
+    ''' </summary>
+    Public Overridable Function Load(ByVal pTable As DataTable) As Integer
+        Dim loCmd As System.Data.Common.DbCommand = _DB.GetCommand()
+        _PendingTableReader = pTable.CreateDataReader()
+        Try
+            Return Load(loCmd)
+        Finally
+            _PendingTableReader = Nothing
+            loCmd.Dispose()
+        End Try
+    End Function
+
     Public Overridable Function Load(ByVal pCmd As System.Data.Common.DbCommand) As Integer Implements IPTGBaseClassCollection.Load
 
         ' SyncLock Me serializes loads on one instance. The rows, the child result sets and
@@ -1220,7 +1260,12 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
             ' instead.
             _DB.PushLoad(c.Name)
 
-            dr = _DB.GetDataReader(pCmd)
+            If _PendingTableReader IsNot Nothing Then
+                ' Load(DataTable): the rows were already read; they are walked like a query's result.
+                dr = _PendingTableReader
+            Else
+                dr = _DB.GetDataReader(pCmd)
+            End If
 
             ' While this is True, Add, Insert and Remove raise no events, and Add and Insert
             ' return Nothing.
@@ -1534,7 +1579,12 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
             ' reader cannot run beside this one.
             _bSuppressDirty = False
 
-            _DB.CloseDataReader(dr, pCmd)
+            If _PendingTableReader IsNot Nothing Then
+                ' Rows of a DataTable: no connection was opened for them.
+                dr.Close()
+            Else
+                _DB.CloseDataReader(dr, pCmd)
+            End If
 
             ' In load on demand mode the count is the rows read in this call. Otherwise it is
             ' every item now held.

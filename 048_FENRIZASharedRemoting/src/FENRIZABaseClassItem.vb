@@ -18,6 +18,7 @@ Public MustInherit Class FENRIZABaseClassItem
   Implements IDisposable
   Implements INotifyPropertyChanged
   Implements IPTGAutoDocketItem
+  Implements IPTGRow
 
   Public MustOverride Property ID() As Integer Implements IPTGBaseClassItem.ID
   Private Shared _GlobalSuppress As Boolean
@@ -130,6 +131,11 @@ Public MustInherit Class FENRIZABaseClassItem
   Public Event PercentDoneNotification(ByVal sender As Object, ByVal e As PercentDoneNotificationEventArgs)
 
   Public Event Disposed(ByVal sender As Object, ByVal e As EventArgs)
+
+  ''' <summary>Raised by Save once the row's DELETE has run and the item has been cleared.</summary>
+  Public Event DeleteParentComplete(ByVal row As IPTGRow)
+  ''' <summary>Raised by Save after an insert, once the new ID has been handed to the child and foreign-key collections.</summary>
+  Public Event ParentIDChanged(ByVal sender As Object, ByVal e As EventArgs)
 
 #End Region
 
@@ -1688,6 +1694,11 @@ Public MustInherit Class FENRIZABaseClassItem
 
   End Function
 
+  ''' <summary>The SELECT of every DBColumn field of the table, with no WHERE clause.</summary>
+  Protected Friend Overridable Function CreateBaseSelectSql() As String
+    Return "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName
+  End Function
+
   Public Overridable Function Load(ByVal piID As Integer) As Integer
     ' IDFieldName drops a leading tbl, ignoring case, and appends ID. For example, tblWidget gives
     ' WidgetID, and a name without that prefix gives ID. The ID is written into the SQL as integer
@@ -2048,6 +2059,7 @@ Public MustInherit Class FENRIZABaseClassItem
         If bCreateNew Then
           Me.SetForeignKeyParentIDs()
           Me.SetChildTableParentIDs()
+          RaiseEvent ParentIDChanged(Me, EventArgs.Empty)
           lRowCount = Me.SaveChildren(pSaveDate)
           lRowCount += Me.SaveForeignKeys(pSaveDate)
           ChildrenDirty = False
@@ -2104,6 +2116,7 @@ Public MustInherit Class FENRIZABaseClassItem
         ' default and clears child collections.
         Me.Clear()
         params = Nothing
+        RaiseEvent DeleteParentComplete(Me)
       ElseIf Not _FieldChangeCollection Is Nothing AndAlso Not fieldChangeEnumerator Is Nothing Then
         'BE SURE THAT WE HAVE A COLLECTION OF CHANGED VALUES
         fieldChangeEnumerator = _FieldChangeCollection.GetEnumerator
@@ -3111,6 +3124,11 @@ Public MustInherit Class FENRIZABaseClassItem
   Public Overridable Function GetString(ByVal tResult As Object) As String
     'wraps the code to allow overriding
     Return StringUtils.GetString(tResult, "")
+  End Function
+
+  ''' <summary>The value as text, or psDefault when it is Nothing or DBNull.</summary>
+  Public Overridable Function GetString(ByVal tResult As Object, ByVal psDefault As String) As String
+    Return StringUtils.GetString(tResult, psDefault)
   End Function
 
 #End Region

@@ -676,6 +676,9 @@ Imports Dapper
   End Function
 
   Public Sub SetConnectionString(ByVal psString As String)
+    ' The first database given a connection is the shared parent of the classes over the older
+    ' collection base (FENRIZACollectionGlobals.DataBase_Parent).
+    If DataBase_Parent Is Nothing Then DataBase_Parent = Me
     ' A "*E*" prefix marks an encrypted string. The three marker characters are removed before
     ' decryption, so "*E*abc" decrypts "abc". The decrypt routine is chosen by where this
     ' assembly was loaded from. Strings without the prefix are stored as given.
@@ -1484,6 +1487,20 @@ Imports Dapper
     loCmd.Dispose()
 
     Return ds
+  End Function
+
+  ''' <summary>
+  ''' How a named parameter is written in the SQL text of this platform (SQL Server: @Name). A name
+  ''' that already carries the marker is returned as it is.
+  ''' </summary>
+  Public Function pWrite_Variable_String(ByVal psName As String) As String
+    If psName.StartsWith("@") Then Return psName
+    Return "@" & psName
+  End Function
+
+  ''' <summary>The first result set of the command, as a DataTable.</summary>
+  Public Function GetDataTable(ByVal pCmd As DbCommand) As DataTable
+    Return GetDataSet(pCmd).Tables(0)
   End Function
 
   Public Function GetDataSet(ByVal pCmd As DbCommand, Optional ByVal pbGetSchema As Boolean = False) As DataSet

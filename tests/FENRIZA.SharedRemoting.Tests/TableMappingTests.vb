@@ -137,6 +137,35 @@ Public Class TableMappingTests
     Assert.Equal("", w.Name)
   End Sub
 
+  <Fact>
+  Public Sub CollectionLoadsFromADataTableReadThroughACommandAndFindsItemsByField()
+    Using ws As New cWidgets(_db)
+      Dim cmd = _db.GetCommand("SELECT WidgetID, Name, Amount, Active, CreateByUserID, CreateDate, ModifyByUserID, ModifyDate FROM [tblWidget] WHERE Amount > @Amount")
+      cmd.Parameters.Add(_db.Param("@Amount", 1))
+      Assert.Equal(2, ws.Load(_db.GetDataTable(cmd)))
+      Dim gear As cWidget = ws.GetItemByFieldValue("Name", "Gear")
+      Assert.Equal(8, gear.ID)
+      Assert.False(gear.Active)
+      Assert.Null(ws.GetItemByFieldValue("Name", "Nut"))
+    End Using
+    Assert.Equal(1, _srv.Calls.Single().Values("@Amount"))
+  End Sub
+
+  <Fact>
+  Public Sub DeleteParentCompleteIsRaisedOnceTheDeleteHasRunAndTheRowIsCleared()
+    Dim w As cWidget = LoadedWidget()
+    Dim seen As IPTGRow = Nothing
+    Dim deletesBefore As Integer = -1
+    AddHandler w.DeleteParentComplete, Sub(row As IPTGRow)
+                                         seen = row
+                                         deletesBefore = _srv.Calls.Where(Function(c) c.Text.StartsWith("DELETE FROM")).Count()
+                                       End Sub
+    w.Delete(True)
+    Assert.Same(w, seen)
+    Assert.Equal(1, deletesBefore)
+    Assert.Equal("", w.Name)
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _db.Dispose()
     _srv.Dispose()
