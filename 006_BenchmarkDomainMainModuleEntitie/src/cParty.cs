@@ -970,7 +970,7 @@ namespace Benchmark.Domain.MainModule.Entities
         private Nullable<int> _userLoginCount;
     
         [DataMember()]
-        public Nullable<Guid> UserGUID
+        public Nullable<int> UserGUID
         {
             get
             {
@@ -987,7 +987,7 @@ namespace Benchmark.Domain.MainModule.Entities
                 }
             }
         }
-        private Nullable<Guid> _userGUID;
+        private Nullable<int> _userGUID;
     
         [DataMember()]
         public Nullable<global::System.DateTime> UserLastLogin

@@ -17,7 +17,7 @@ using Benchmark.Application.MainModule.ServicesManagement;
 
 using FENRIZA.Domain.Core;
 using FENRIZA.Domain.Core.Specification;
-using FENRIZA.Utilities.Encryption;
+using FENRIZA.Shared.Utilities;
 using FENRIZA.Utilities.eFile;
 using FastMember;
 
@@ -1077,7 +1077,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
             {
                 if (party.UserGUID != null)
                 {
-                    Password pe = new Password(userPassword, (Guid)party.UserGUID);
+                    Password pe = new Password(userPassword, (int)party.UserGUID);
                     if (pe.ComputeSaltedHash() == party.UserPassword)
                     {
                         party = _partyRepository.ItemById(party.PartyID);

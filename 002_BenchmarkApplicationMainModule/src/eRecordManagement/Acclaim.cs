@@ -308,7 +308,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
             RecordingEndorsement endorsement = null;
 
-            eRecord.Pria242.Response.PRIA_RECORDING_ENDORSEMENT_Type recordingEndorsement = ((eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)package).RESPONSE.RESPONSE_DATA.PACKAGE.PRIA_DOCUMENT[0].RECORDING_ENDORSEMENT;
+            eRecord.Pria242.PRIA_RECORDING_ENDORSEMENT_Type recordingEndorsement = ((eRecord.Pria242.Response.PRIA_RESPONSE_GROUP_Type)package).RESPONSE.RESPONSE_DATA.PACKAGE.PRIA_DOCUMENT[0].RECORDING_ENDORSEMENT;
 
 
             int pagecount = 0;
