@@ -1,6 +1,4 @@
 using FileHelpers;
-using PT.BMD.DataTransferObjects.Bank;
-using FENRIZA.CollectionsManagement;
 using System;
 
 namespace DalnoTo

@@ -7,11 +7,8 @@ using System.IO;
 using System.Security.Principal;
 using static System.Net.Mime.MediaTypeNames;
 using FileHelpers;
-using static CitationDataReader.ProcessPaymentsEngine;
 using static CitationDataReader.ProcessPayments;
 using System.Linq;
-using static CitationDataReader.ProcessPayablesSetting;
-using static CitationDataReader.ProcessPaymentsSetting;
 
 namespace DalnoTo
 {
@@ -358,7 +355,7 @@ namespace DalnoTo
                 FTPSettings fTPSettings = FTPSettings.Create(ftpURL, ftpUserName, ftpPassword, ftpSshKey, ftpSecure,
                     ftpUsePassive, ftpSecureType, ftpCertificate, ftpPort1, false, null, "");
 
-                FTPFile[] aFtpFile = FTPWrap.Download(fTPSettings, ftpFilePath, "", "", ftpFilter);
+                FTPFile[] aFtpFile = FTPWrap.Download(fTPSettings, ftpFilePath, "", "", ftpFilter).ToArray();
                 foreach (var a in aFtpFile)
                 {
                     tempData = GetPaymentsFromData(a.Data, ftpFilePath + a.FileName);

@@ -25,7 +25,10 @@ namespace CitationDataReader
             SUCCESS = 0,
             WARNING = 1,
             INFORMATION = 2,
-            ERROR = 3
+            ERROR = 3,
+            // the spellings the hosts and the payment readers use (012, 046, 035, 043)
+            Success = SUCCESS, Warning = WARNING, Alert = WARNING, Information = INFORMATION, info = INFORMATION,
+            Error = ERROR, error = ERROR, Failure = ERROR
         }
 
         public BondExport()
@@ -152,7 +155,7 @@ namespace CitationDataReader
             Log.CreateEntry(action, parameters, info);
             // The entry is opened and closed at once, so this call cannot be balanced with
             // CloseLog.
-            Log.CloseEntry(result,"","");
+            Log.CloseEntry((ServiceLog.ActionResultType)result, "", "");
         }
         /// <summary>
         ///  this function starts a balanced service log call
@@ -177,7 +180,7 @@ namespace CitationDataReader
         public void CloseLog(ActionResultType result, string info, string error)
         {
             // This must follow a StartLog; if nothing has been logged yet, Log is still null here.
-            Log.CloseEntry(result, info, error);
+            Log.CloseEntry((ServiceLog.ActionResultType)result, info, error);
         }
         public void Dispose()
         {

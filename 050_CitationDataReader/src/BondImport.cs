@@ -7,7 +7,6 @@ using FENRIZA.AppServices.Logs;
 using FENRIZA.Court.Business;
 using FENRIZA.Shared;
 using FENRIZA.SharedRemoting;
-using DataAccessLayer.Global;
 using SydeRen;
 namespace CitationDataReader
 {
@@ -27,7 +26,10 @@ namespace CitationDataReader
             SUCCESS = 0,
             WARNING = 1,
             INFORMATION = 2,
-            ERROR = 3
+            ERROR = 3,
+            // the spellings the hosts and the payment readers use (012, 046, 035, 043)
+            Success = SUCCESS, Warning = WARNING, Alert = WARNING, Information = INFORMATION, info = INFORMATION,
+            Error = ERROR, error = ERROR, Failure = ERROR
         }
 
         public BondImport()
@@ -592,7 +594,7 @@ INSERT INTO [tblServiceSetting]
             Log.CreateEntry(action, parameters, info);
             // The entry is opened and closed immediately, so it stands alone rather than pairing
             // with CloseLog.
-            Log.CloseEntry(result, "", "");
+            Log.CloseEntry((ServiceLog.ActionResultType)result, "", "");
         }
         /// <summary>
         ///  this function starts a balanced service log call
@@ -617,7 +619,7 @@ INSERT INTO [tblServiceSetting]
         public void CloseLog(ActionResultType result, string info, string error)
         {
             // This assumes StartLog has already created Log; calling it first fails on a null Log.
-            Log.CloseEntry(result, info, error);
+            Log.CloseEntry((ServiceLog.ActionResultType)result, info, error);
         }
         public void Dispose()
         {

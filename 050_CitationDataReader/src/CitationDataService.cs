@@ -1,7 +1,6 @@
 using System.Collections.Generic;
 using System.Linq;
 using RalvaTor;
-using DataAccessLayer.Global;
 namespace CitationDataReader
 {
     /// <summary>

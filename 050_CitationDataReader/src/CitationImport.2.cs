@@ -5,10 +5,8 @@ using System.IO;
 using System.Linq;
 using System.Web.Script.Serialization;
 using FENRIZA.Court.Business;
-using FENRIZA.Integration;
 using FENRIZA.SharedRemoting;
 using RalvaTor;
-using PTGSERVICES.CourtDataIntegration;
 using WinSCP;
 
 namespace CitationDataReader

@@ -2,10 +2,8 @@ using System;
 using System.Data;
 using System.Data.OleDb;
 using System.Linq;
-using FENRIZA.AppLib;
 using FENRIZA.Court.Business;
 using FENRIZA.SharedRemoting;
-using FENRIZA.Collecting.Interfaces;
 using RalvaTor;
 
 namespace CitationDataReader

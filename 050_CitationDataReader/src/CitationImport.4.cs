@@ -4,8 +4,6 @@ using System.Linq;
 
 using FENRIZA.Court;
 using RalvaTor;
-using CitationGlobal;
-using Citation;
 using System.ServiceModel;
 using System.Security.Cryptography;
 

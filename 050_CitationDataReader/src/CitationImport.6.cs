@@ -6,7 +6,6 @@ using FENRIZA.AppServices.Logs;
 using Microsoft.Win32;
 using System.IO;
 using System.Timers;
-using FENRIZA.AppServices.Management;
 using FENRIZA.AppServices.Database;
 
 namespace CitationDataReader
@@ -22,7 +21,10 @@ namespace CitationDataReader
             SUCCESS,
             WARNING,
             INFORMATION,
-            ERROR
+            ERROR,
+            // the spellings the hosts and the payment readers use (012, 046, 035, 043)
+            Success = SUCCESS, Warning = WARNING, Alert = WARNING, Information = INFORMATION, info = INFORMATION,
+            Error = ERROR, error = ERROR, Failure = ERROR
         };
 
 
@@ -461,7 +463,7 @@ namespace CitationDataReader
             // Each call opens and closes an entry at once, so it must not be used between StartLog
             // and CloseLog.
             Log.CreateEntry(action, parameters, info);
-            Log.CloseEntry((FENRIZA.AppServices.Logs.ServiceLog.ResultType)result, "", "");
+            Log.CloseEntry((FENRIZA.AppServices.Logs.ServiceLog.ActionResultType)result, "", "");
         }
 
         /// <summary>
@@ -481,7 +483,7 @@ namespace CitationDataReader
         public void CloseLog(ActionResultType result, string info, string error)
         {
             // This assumes StartLog or WriteLog has already created Log; otherwise Log is null.
-            Log.CloseEntry((FENRIZA.AppServices.Logs.ServiceLog.ResultType)result, info, error);
+            Log.CloseEntry((FENRIZA.AppServices.Logs.ServiceLog.ActionResultType)result, info, error);
         }
 
         /// <summary>

@@ -156,7 +156,10 @@ namespace CitationDataReader
             SUCCESS,
             WARNING,
             INFORMATION,
-            ERROR
+            ERROR,
+            // the spellings the hosts and the payment readers use (012, 046, 035, 043)
+            Success = SUCCESS, Warning = WARNING, Alert = WARNING, Information = INFORMATION, info = INFORMATION,
+            Error = ERROR, error = ERROR, Failure = ERROR
         }
 
         public void WriteLog(string action, string parameters, string info, ActionResultType result)
@@ -172,7 +175,7 @@ namespace CitationDataReader
             }
 
             Log.CreateEntry(action, parameters, info);
-            Log.CloseEntry(result, "", "");
+            Log.CloseEntry((ServiceLog.ActionResultType)result, "", "");
         }
 
         public void StartLog(string action, string parameters, string info)
@@ -188,7 +191,7 @@ namespace CitationDataReader
         public void CloseLog(ActionResultType result, string info, string error)
         {
             // StartLog must be called first; otherwise Log is null here.
-            Log.CloseEntry(result, info, error);
+            Log.CloseEntry((ServiceLog.ActionResultType)result, info, error);
         }
 
         /// <summary>

@@ -4194,7 +4194,7 @@ INSERT INTO [tblServiceSetting]
 
 
             Log.CreateEntry(action, parameters, info);
-            Log.CloseEntry(result, "", "");
+            Log.CloseEntry((ServiceLog.ActionResultType)result, "", "");
             }
 
         /// <summary>
@@ -4229,7 +4229,7 @@ INSERT INTO [tblServiceSetting]
         public void CloseLog(ActionResultType result, string info, string error)
             {
             // Assumes StartLog has already created Log; calling this first would dereference null.
-            Log.CloseEntry(result, info, error);
+            Log.CloseEntry((ServiceLog.ActionResultType)result, info, error);
             }
 
         /// <summary>
@@ -4245,7 +4245,10 @@ INSERT INTO [tblServiceSetting]
             SUCCESS,
             WARNING,
             INFORMATION,
-            ERROR
+            ERROR,
+            // the spellings the hosts and the payment readers use (012, 046, 035, 043)
+            Success = SUCCESS, Warning = WARNING, Alert = WARNING, Information = INFORMATION, info = INFORMATION,
+            Error = ERROR, error = ERROR, Failure = ERROR
             }
 
         /// <summary>

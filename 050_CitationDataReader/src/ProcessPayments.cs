@@ -15,7 +15,10 @@ namespace CitationDataReader
             SUCCESS,
             WARNING,
             INFORMATION,
-            ERROR
+            ERROR,
+            // the spellings the hosts and the payment readers use (012, 046, 035, 043)
+            Success = SUCCESS, Warning = WARNING, Alert = WARNING, Information = INFORMATION, info = INFORMATION,
+            Error = ERROR, error = ERROR, Failure = ERROR
         }
 
         #region Private Vars
@@ -875,7 +878,7 @@ INSERT INTO [tblServiceSetting]
                 Log = new ServiceLog(ProcessPaymentsSettingSingleton.GetInstance().GetConnectionStringFromRegistry(), "Payment Service");
             }
             Log.CreateEntry(action, parameters, info);
-            Log.CloseEntry(result, "", "");
+            Log.CloseEntry((ServiceLog.ActionResultType)result, "", "");
         }
 
         public void StartLog(string action, string parameters, string info)
@@ -890,7 +893,7 @@ INSERT INTO [tblServiceSetting]
 
         public void CloseLog(ActionResultType result, string info, string error)
         {
-            Log.CloseEntry(result, info, error);
+            Log.CloseEntry((ServiceLog.ActionResultType)result, info, error);
         }
 
 
