@@ -18,4 +18,10 @@ Public Enum enumRollBackExceptionType
 	FENRIZABaseClassCollection
 	PTBBaseClassItem
 	PostTransaction
+	PostAdjustment
+	Save
+	Database
+	BLLValidationError
+	CriticalError
+	Notify
 End Enum

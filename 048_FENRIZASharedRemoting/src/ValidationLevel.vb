@@ -4,4 +4,8 @@
 Public Enum ValidationLevel
 	Warning
 	[Error]
+	' A rule that only signals (for example ShouldAddStatuteFee): it blocks nothing.
+	None
+	' A rule that sets up a fee (cFee's fee validations).
+	FEE
 End Enum
