@@ -108,12 +108,21 @@ namespace WebSupergoo.ABCpdf11
                 Read(ms);
         }
 
+        /// <summary>Reads a PDF; an image (TIFF, PNG, JPEG...) becomes a PDF with one page per frame at the image's size.</summary>
         public void Read(Stream stream)
         {
             MemoryStream copy = new MemoryStream();
             if (stream.CanSeek) stream.Position = 0;
             stream.CopyTo(copy);
             copy.Position = 0;
+            byte[] head = new byte[Math.Min(1024, (int)copy.Length)];
+            copy.Read(head, 0, head.Length);
+            copy.Position = 0;
+            if (System.Text.Encoding.ASCII.GetString(head).IndexOf("%PDF", StringComparison.Ordinal) < 0)
+            {
+                ReadImage(copy.ToArray());
+                return;
+            }
             _pdf = PdfReader.Open(copy, PdfDocumentOpenMode.Modify);
             _page = _pdf.PageCount > 0 ? 1 : 0;
             ResetRect();
@@ -122,6 +131,78 @@ namespace WebSupergoo.ABCpdf11
         public void Read(string path)
         {
             Read(File.ReadAllBytes(path));
+        }
+
+        private void ReadImage(byte[] data)
+        {
+            _pdf = new PdfDocument();
+            _page = 0;
+            XImage image = new XImage();
+            image.SetData(data);
+            for (int frame = 1; frame <= image.FrameCount; frame++)
+            {
+                image.Frame = frame;
+                _mediaBox = new XRect(0, 0, image.Width * 72.0 / image.HRes, image.Height * 72.0 / image.VRes);
+                Page = AddPage();
+                AddImageObject(image, false);
+            }
+            Page = 1;
+        }
+
+        /// <summary>Draws a picture into Rect on the current page (a page of MediaBox size is added when there is none).</summary>
+        public int AddImage(Bitmap bitmap)
+        {
+            if (CurrentPage == null)
+                Page = AddPage();
+            return AddImageBitmap(bitmap, true);
+        }
+
+        /// <summary>Font size (points) for AddTextStyled.</summary>
+        public double FontSize { get; set; } = 10;
+
+        /// <summary>
+        /// Writes the text of the (HTML) string into Rect on the current page from its top left, at FontSize, lines
+        /// wrapped to the Rect's width; markup tags are dropped, &lt;br&gt; and &lt;p&gt; start new lines.
+        /// </summary>
+        public int AddTextStyled(string text)
+        {
+            if (CurrentPage == null)
+                Page = AddPage();
+            string plain = System.Text.RegularExpressions.Regex.Replace(text ?? string.Empty, @"<\s*(br|/p|/div)\s*/?>", "\n", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+            plain = System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(plain, "<[^>]*>", string.Empty));
+            StubFontResolver.Install();
+            PdfPage page = CurrentPage;
+            using (XGraphics gfx = XGraphics.FromPdfPage(page, XGraphicsPdfPageOptions.Append))
+            {
+                XFont font = new XFont("Arial", FontSize);
+                double lineHeight = font.GetHeight();
+                double x = _rect.Left, y = page.Height.Point - _rect.Top;
+                double limit = page.Height.Point - _rect.Bottom;
+                foreach (string paragraph in plain.Replace("\r", "").Split('\n'))
+                {
+                    string line = string.Empty;
+                    foreach (string word in paragraph.Split(' '))
+                    {
+                        string candidate = line.Length == 0 ? word : line + " " + word;
+                        if (line.Length > 0 && gfx.MeasureString(candidate, font).Width > _rect.Width)
+                        {
+                            // As in ABCpdf, text that does not fit in Rect is not drawn.
+                            if (y + lineHeight > limit) return _page;
+                            gfx.DrawString(line, font, XBrushes.Black, x, y, XStringFormats.TopLeft);
+                            y += lineHeight;
+                            line = word;
+                        }
+                        else
+                        {
+                            line = candidate;
+                        }
+                    }
+                    if (y + lineHeight > limit) return _page;
+                    gfx.DrawString(line, font, XBrushes.Black, x, y, XStringFormats.TopLeft);
+                    y += lineHeight;
+                }
+            }
+            return _page;
         }
 
         public byte[] GetData()
@@ -213,7 +294,7 @@ namespace WebSupergoo.ABCpdf11
         }
 
         /// <summary>Draws the image (its current frame) into Rect on the current page; returns the page id.</summary>
-        public int AddImageObject(XImage image, bool transparent)
+        public int AddImageObject(XImage image, bool transparent = true)
         {
             using (MemoryStream ms = new MemoryStream(image.Data))
             using (Image source = Image.FromStream(ms))

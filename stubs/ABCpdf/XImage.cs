@@ -44,6 +44,39 @@ namespace WebSupergoo.ABCpdf11
 
         public int Frame { get; set; } = 1;
 
+        /// <summary>Width in pixels of the current frame.</summary>
+        public int Width { get { return Measure().Width; } }
+
+        /// <summary>Height in pixels of the current frame.</summary>
+        public int Height { get { return Measure().Height; } }
+
+        /// <summary>Horizontal resolution (dpi); 96 when the image names none.</summary>
+        public double HRes { get { return Measure().DpiX; } }
+
+        /// <summary>Vertical resolution (dpi); 96 when the image names none.</summary>
+        public double VRes { get { return Measure().DpiY; } }
+
+        private struct Size4 { public int Width, Height; public double DpiX, DpiY; }
+
+        private Size4 Measure()
+        {
+            if (Data == null)
+                throw new InvalidOperationException("The image has no data.");
+            using (MemoryStream ms = new MemoryStream(Data))
+            using (Image img = Image.FromStream(ms))
+            {
+                if (Frame > 1 && img.FrameDimensionsList.Length > 0)
+                    img.SelectActiveFrame(System.Drawing.Imaging.FrameDimension.Page, Frame - 1);
+                return new Size4
+                {
+                    Width = img.Width,
+                    Height = img.Height,
+                    DpiX = img.HorizontalResolution > 1 ? img.HorizontalResolution : 96,
+                    DpiY = img.VerticalResolution > 1 ? img.VerticalResolution : 96
+                };
+            }
+        }
+
         public void Clear()
         {
             Data = null;

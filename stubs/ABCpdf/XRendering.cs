@@ -11,7 +11,7 @@ namespace WebSupergoo.ABCpdf11
     {
         public enum ColorSpaceType { None = 0, Gray = 1, Rgb = 2, Cmyk = 3 }
 
-        public enum Compression { None = 0, Jpeg = 1, Flate = 2, G3 = 3, G4 = 4, Lzw = 5 }
+        public enum Compression { None = 0, Jpeg = 1, Flate = 2, G3 = 3, G4 = 4, LZW = 5 }
 
         private readonly Doc _doc;
 
@@ -31,7 +31,7 @@ namespace WebSupergoo.ABCpdf11
 
         public ColorSpaceType ColorSpace { get; set; } = ColorSpaceType.Rgb;
         public int BitsPerChannel { get; set; } = 8;
-        public Compression SaveCompression { get; set; } = Compression.Lzw;
+        public Compression SaveCompression { get; set; } = Compression.LZW;
         public int SaveQuality { get; set; } = 75;
         public bool SaveAppend { get; set; }
         public bool AntiAliasImages { get; set; } = true;
@@ -108,6 +108,13 @@ namespace WebSupergoo.ABCpdf11
             }
         }
 
+        /// <summary>Writes the current page to the stream in the format that <paramref name="name"/>'s extension names.</summary>
+        public void Save(string name, Stream stream)
+        {
+            byte[] data = GetData(Path.GetExtension(name));
+            stream.Write(data, 0, data.Length);
+        }
+
         private static MagickFormat FormatFor(string extension)
         {
             switch ((extension ?? string.Empty).TrimStart('.').ToLowerInvariant())
@@ -130,7 +137,7 @@ namespace WebSupergoo.ABCpdf11
                 case Compression.G3: image.ColorType = ColorType.Bilevel; image.Settings.Compression = CompressionMethod.Fax; break;
                 case Compression.Jpeg: image.Settings.Compression = CompressionMethod.JPEG; break;
                 case Compression.Flate: image.Settings.Compression = CompressionMethod.Zip; break;
-                case Compression.Lzw: image.Settings.Compression = CompressionMethod.LZW; break;
+                case Compression.LZW: image.Settings.Compression = CompressionMethod.LZW; break;
                 default: image.Settings.Compression = CompressionMethod.NoCompression; break;
             }
         }
