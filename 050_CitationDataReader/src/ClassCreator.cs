@@ -30,7 +30,7 @@ namespace CitationDataReader
             {
                 string fileName = creationInfo.Split(';')[0];
                 name = creationInfo.Split(';')[1];
-                assembly = Assembly.LoadFile(Application.StartupPath + @"\" + fileName);                
+                assembly = Assembly.LoadFile(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, fileName)); // the service's folder (under mono-service StartupPath is mono-service's own)                
             }
             else
             {

@@ -94,7 +94,7 @@ namespace CitationDataReader
             if (process)
             {
                 WriteLog("Processing Payments", "", "", ActionResultType.INFORMATION);
-                Globals.ProcessPayments();
+                PaymentService.ProcessPayments(Globals);
             }
         }
 

@@ -1,0 +1,14 @@
+#!/bin/sh
+# Starts "Benchmark Citation Service" (BenchmarkCitationService.exe, citations only) under mono-service, next to this script in the build output.
+# Usage: start-benchmark-citation-service.sh [serviceName] [mode] [settingGroup] [intervalMs]
+#   defaults: "Citation Service" Test COUNTY 10000. The service reads its settings from tblServiceSetting
+#   through the SQL connection seeded into Mono's registry first (HKLM\SOFTWARE\CyvoTra\Benchmark Citation Service,
+#   see seed-registry.csx: COURT_SQL_SERVER defaults to 127.0.0.1, COURT_SQL_PASSWORD must be set).
+# Stop it with: kill $(cat "$LOCK")
+cd "$(dirname "$0")" || exit 1
+export MONO_IOMAP=all
+# the service turns on its event log from its command line: keep it in a file beside the service
+export MONO_EVENTLOG_TYPE="local:$(pwd)/eventlog"
+SEED_SUBKEY="Benchmark Citation Service" SEED_MODE="${2:-Test}" csharp -r:FENRIZA.AppServices.dll seed-registry.csx || exit 1
+LOCK="${LOCK:-/tmp/benchmark-citation-service.lock}"
+exec mono-service -l:"$LOCK" -d:"$(pwd)" BenchmarkCitationService.exe "${1:-Citation Service}" "${2:-Test}" "${3:-COUNTY}" "${4:-10000}" 0
