@@ -55,7 +55,7 @@ namespace RenreTia.Business
         private DialogResult MessageBoxHandler(string message, string title, MessageBoxButtons buttons,
                                MessageBoxIcon icon)
         {
-            WriteLog("MESSAGE BOX", "Title:" + title, message, ServiceLog.ActionResultType.Notification);
+            WriteLog("MESSAGE BOX", "Title:" + title, message, ServiceLog.ActionResultType.INFORMATION);
 
             return DialogResult.OK;
         }
@@ -91,7 +91,7 @@ namespace RenreTia.Business
                     catch
                     {
                         WriteLog("GET CASHIER ID", "ServiceSetting: CashierID", "Does Not Exist or is Not Set",
-                                 ServiceLog.ActionResultType.Failed);
+                                 ServiceLog.ActionResultType.ERROR);
                     }
                 }
                 return _cashierID;
@@ -118,7 +118,7 @@ namespace RenreTia.Business
         /// </summary>
         public void Send()
         {
-            WriteLog("Sending Files", "", "", ServiceLog.ActionResultType.Notification);
+            WriteLog("Sending Files", "", "", ServiceLog.ActionResultType.INFORMATION);
             AuctionCases cases = null;
             // get cases that we have to upload from the database
             StartLog("Getting Cases To Send", "", ""); 
@@ -128,12 +128,12 @@ namespace RenreTia.Business
                 {
                     cases = c.GetCasesToSend(); 
                 }
-                CloseLog(ServiceLog.ActionResultType.Success, "Cases: " + cases.Count.ToString(), "");
+                CloseLog(ServiceLog.ActionResultType.SUCCESS, "Cases: " + cases.Count.ToString(), "");
 
             }
             catch (Exception ex)
             {
-                CloseLog(ServiceLog.ActionResultType.Failed, ex.Message, ex.ToString());
+                CloseLog(ServiceLog.ActionResultType.ERROR, ex.Message, ex.ToString());
             }
 
 
@@ -149,11 +149,11 @@ namespace RenreTia.Business
                     {
                         StartLog("Loading Case Details", currentCase.CaseNumber, ""); 
                         LoadCaseDetails(currentCase);
-                        CloseLog(ServiceLog.ActionResultType.Success, "", "");
+                        CloseLog(ServiceLog.ActionResultType.SUCCESS, "", "");
                     }
                     catch (Exception ex)
                     {
-                        CloseLog(ServiceLog.ActionResultType.Failed, ex.Message, ex.ToString());
+                        CloseLog(ServiceLog.ActionResultType.ERROR, ex.Message, ex.ToString());
                     }
                 }
                 foreach (BaseItem bi in cases)
@@ -166,11 +166,11 @@ namespace RenreTia.Business
                         StartLog("Creating XML File", currentCase.CaseNumber, ""); 
                     // create the document
                     CreateFile(foreclosure);
-                        CloseLog(ServiceLog.ActionResultType.Success, "", "");
+                        CloseLog(ServiceLog.ActionResultType.SUCCESS, "", "");
                     }
                     catch (Exception ex)
                     {
-                        CloseLog(ServiceLog.ActionResultType.Failed, ex.Message, ex.ToString());
+                        CloseLog(ServiceLog.ActionResultType.ERROR, ex.Message, ex.ToString());
                     }
 
                     string err = string.Empty;
@@ -182,16 +182,16 @@ namespace RenreTia.Business
 
                         if (success)
                         {
-                            CloseLog(ServiceLog.ActionResultType.Success, "", "");
+                            CloseLog(ServiceLog.ActionResultType.SUCCESS, "", "");
                         }
                         else
                         {
-                            CloseLog(ServiceLog.ActionResultType.Failed, err, err); 
+                            CloseLog(ServiceLog.ActionResultType.ERROR, err, err); 
                         }
                     }
                     catch (Exception ex)
                     {
-                        CloseLog(ServiceLog.ActionResultType.Failed, ex.Message, ex.ToString());
+                        CloseLog(ServiceLog.ActionResultType.ERROR, ex.Message, ex.ToString());
                     }
 
                     // The outcome is recorded per case. A failed case is marked with its error so
@@ -238,11 +238,11 @@ namespace RenreTia.Business
             string dest = Path.Combine(XMLFilePath, f.Case.FileName);
             string source = Path.Combine(config.UploadPath, f.Case.FileName);
 
-            WriteLog("SENDING FILE", dest, dest, ServiceLog.ActionResultType.Notification); 
+            WriteLog("SENDING FILE", dest, dest, ServiceLog.ActionResultType.INFORMATION); 
             // A case whose local file is missing is reported as failed, but err stays empty.
             if (!File.Exists(dest))
             {
-                WriteLog("FILE DOES NOT EXIST", dest, dest, ServiceLog.ActionResultType.Failed);
+                WriteLog("FILE DOES NOT EXIST", dest, dest, ServiceLog.ActionResultType.ERROR);
                 return success;
             }
 
@@ -274,7 +274,7 @@ namespace RenreTia.Business
 
         private void CheckForFilesToGet()
         {
-            WriteLog("Checking for Files to Download", "", "", ServiceLog.ActionResultType.Notification); 
+            WriteLog("Checking for Files to Download", "", "", ServiceLog.ActionResultType.INFORMATION); 
             try
             {
                 // Only names starting with auc, pmt, payment or defaults are downloaded, compared
@@ -317,18 +317,18 @@ namespace RenreTia.Business
 
                                 ProcessDownloadedFile(file);
                                 
-                                CloseLog(ServiceLog.ActionResultType.Success, "", "");
+                                CloseLog(ServiceLog.ActionResultType.SUCCESS, "", "");
                                 
                             }
                             catch (Exception ex)
                             {
-                                CloseLog(ServiceLog.ActionResultType.Failed, "", ex.ToString());
+                                CloseLog(ServiceLog.ActionResultType.ERROR, "", ex.ToString());
                                 continue;
                             }
                         }
                         else
                         {
-                            CloseLog(ServiceLog.ActionResultType.Failed, "Filename: " + file , "The file is empty!");
+                            CloseLog(ServiceLog.ActionResultType.ERROR, "Filename: " + file , "The file is empty!");
                             continue;
                         
                         }
@@ -337,7 +337,7 @@ namespace RenreTia.Business
             }
             catch (Exception ex)
             {
-                WriteLog("Download File", ex.Message, ex.ToString(),  ServiceLog.ActionResultType.Failed);
+                WriteLog("Download File", ex.Message, ex.ToString(),  ServiceLog.ActionResultType.ERROR);
             }
             
 
@@ -359,11 +359,11 @@ namespace RenreTia.Business
                 {
                     ProcessPaymentFile(file);
                 }
-                CloseLog(ServiceLog.ActionResultType.Success, "", "");
+                CloseLog(ServiceLog.ActionResultType.SUCCESS, "", "");
             }
             catch (Exception ex)
             {
-                CloseLog(ServiceLog.ActionResultType.Failed, ex.Message, ex.ToString());
+                CloseLog(ServiceLog.ActionResultType.ERROR, ex.Message, ex.ToString());
             }
         }
 
@@ -1045,7 +1045,7 @@ namespace RenreTia.Business
                     // UpdateCaseEventFromDetail but does not take this branch.
                     if (string.Compare(detail.Status.Trim().ToLower(), "canceled", true) == 0 && detail.SaleDate > DateTime.MinValue && caseId > 0)
                     {
-                        WriteLog("CANCEL EVENT", detail.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+                        WriteLog("CANCEL EVENT", detail.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
                         /// get the case detail and check the case number
                         using (cCase c = new cCase(g.DataLayer.DataBase, g))
                         {
@@ -1110,7 +1110,7 @@ namespace RenreTia.Business
                         if (caseId > 0)
                         {
 
-                            WriteLog("LOAD CASE", detail.CaseNumber,  "", ServiceLog.ActionResultType.Notification); 
+                            WriteLog("LOAD CASE", detail.CaseNumber,  "", ServiceLog.ActionResultType.INFORMATION); 
                             c.Load(caseId);
                             /// save the case fee
                             try
@@ -1128,18 +1128,18 @@ namespace RenreTia.Business
                             catch (Exception ex)
                             {
 
-                                WriteLog("ERROR ADDING RENRETIA FEE", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                                WriteLog("ERROR ADDING RENRETIA FEE", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                             }
                             finally
                             {
-                                WriteLog("ADD RENRETIA FEE", "DepositAmount;" + detail.DepositAmount.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                                WriteLog("ADD RENRETIA FEE", "DepositAmount;" + detail.DepositAmount.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
 
                             }
 
                             /// save the transaction
                             try
                             {
-                                WriteLog("CREATE TRANSACTION", detail.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+                                WriteLog("CREATE TRANSACTION", detail.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
                                 cMasterFinancial masterF = new cMasterFinancial(g);
                                 cTransaction transaction = new cTransaction(g.DataLayer.DataBase, g);
 
@@ -1187,7 +1187,7 @@ namespace RenreTia.Business
                                 }
                                 catch (Exception ex)
                                 {
-                                    WriteLog("ERROR CREATING RECEIPT", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                                    WriteLog("ERROR CREATING RECEIPT", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                                 }
 
                                 /// Create GL Detail Record
@@ -1196,7 +1196,7 @@ namespace RenreTia.Business
 
                                     // Only the first payment on the transaction is passed to the
                                     // GL update.
-                                    WriteLog("SETTING GLDetail INFO", "TransactionID: " + transaction.ID.ToString() + "TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + "CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                                    WriteLog("SETTING GLDetail INFO", "TransactionID: " + transaction.ID.ToString() + "TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + "CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
                                     using (dalAuctionCases d = new dalAuctionCases(Connection.ConnectionString))
                                     {
                                         d.UpdateGLDetailRecords(transaction.ID, transaction.TransactionPayments.Items[0].ID, CashierID);
@@ -1205,23 +1205,23 @@ namespace RenreTia.Business
                                 }
                                 catch (Exception ex)
                                 {
-                                    WriteLog("ERROR SETTING GLDetail INFO", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed);
+                                    WriteLog("ERROR SETTING GLDetail INFO", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR);
 
                                 }
                             }
                             catch (Exception ex)
                             {
-                                WriteLog("ERROR CREATING RECEIPT", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                                WriteLog("ERROR CREATING RECEIPT", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                             }
                             finally
                             {
-                                WriteLog("COMPLETE CREATE TRANSACTION", "", "", ServiceLog.ActionResultType.Failed); 
+                                WriteLog("COMPLETE CREATE TRANSACTION", "", "", ServiceLog.ActionResultType.ERROR); 
 
                             }
                         }
                         else
                         {
-                            WriteLog("ADD DEPOSIT FEE", detail.CaseNumber, "Could Not Find Case for Case Number", ServiceLog.ActionResultType.Failed); 
+                            WriteLog("ADD DEPOSIT FEE", detail.CaseNumber, "Could Not Find Case for Case Number", ServiceLog.ActionResultType.ERROR); 
                                
                         }
                         c.Dispose();
@@ -1747,7 +1747,7 @@ namespace RenreTia.Business
                 {
                     if (caseId > 0)
                     {
-                        WriteLog("LOAD CASE", c.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+                        WriteLog("LOAD CASE", c.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
                         cs.Load(caseId);
 
                         // The same single payment item that the file values were written into.
@@ -1797,7 +1797,7 @@ namespace RenreTia.Business
 
                             if (saveFee)
                             {
-                                WriteLog("ADD RENRETIA FEE", fee + ";" + amount.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                                WriteLog("ADD RENRETIA FEE", fee + ";" + amount.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
 
                                 /// save the case fee
                                 try
@@ -1835,24 +1835,24 @@ namespace RenreTia.Business
                                                     dal.UpdateClerkFee(cf.ID, DateTime.Now.Date, CashierID, true);
                                                 }
                                             }
-                                            WriteLog("CASE FEE SAVED", fee + ";" + amount.ToString(), "CaseFeeID:" + cf.CaseFeeID.ToString(), ServiceLog.ActionResultType.Notification); 
+                                            WriteLog("CASE FEE SAVED", fee + ";" + amount.ToString(), "CaseFeeID:" + cf.CaseFeeID.ToString(), ServiceLog.ActionResultType.INFORMATION); 
 
                                         }
                                         else
                                         {
-                                            WriteLog("GET FEE BY CODE", feeCode, "FEE Does Not Exist!", ServiceLog.ActionResultType.Failed); 
+                                            WriteLog("GET FEE BY CODE", feeCode, "FEE Does Not Exist!", ServiceLog.ActionResultType.ERROR); 
                                         }
                                     }
                                     else
                                     {
-                                        WriteLog("GET SERVICE SETTING FEE CODE", fee, "Service Setting Does Not Exist!", ServiceLog.ActionResultType.Failed); 
+                                        WriteLog("GET SERVICE SETTING FEE CODE", fee, "Service Setting Does Not Exist!", ServiceLog.ActionResultType.ERROR); 
                                     }
 
                                 }
                                 catch (Exception ex)
                                 {
 
-                                    WriteLog("ERROR ADDING RENRETIA FEES", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                                    WriteLog("ERROR ADDING RENRETIA FEES", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                                 }
 
                             }
@@ -1860,7 +1860,7 @@ namespace RenreTia.Business
 
                         decimal amt = payment.Amount;
 
-                        WriteLog("CREATE TRANSACTION", c.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+                        WriteLog("CREATE TRANSACTION", c.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
                         cMasterFinancial masterF = null;
                         cTransaction transaction = null;
                         cCase emptyCase = null;
@@ -1922,7 +1922,7 @@ namespace RenreTia.Business
                                     catch (Exception ex)
                                     {
 
-                                        WriteLog("SET PAYMENT TYPE", "RenreTia Type: " + pay.TransType.ToUpper(), ex.ToString(),  ServiceLog.ActionResultType.Failed); 
+                                        WriteLog("SET PAYMENT TYPE", "RenreTia Type: " + pay.TransType.ToUpper(), ex.ToString(),  ServiceLog.ActionResultType.ERROR); 
                                         tPayment.PaymentTypeID = g.PaymentTypes.GetByPaymentType(Settings.AsString(Connection.ConnectionString, "PaymentType", "")).PaymentTypeID;
                                     }
                                     break;
@@ -1961,7 +1961,7 @@ namespace RenreTia.Business
                             }
                             catch (Exception ex)
                             {
-                                WriteLog("ERROR CREATING RECEIPT", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                                WriteLog("ERROR CREATING RECEIPT", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                             }
 
 
@@ -1969,7 +1969,7 @@ namespace RenreTia.Business
                             try
                             {
 
-                                WriteLog("SETTING GLDetail INFO", "TransactionID: " + transaction.ID.ToString() + " TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + " CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                                WriteLog("SETTING GLDetail INFO", "TransactionID: " + transaction.ID.ToString() + " TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + " CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
                                 using (dalAuctionCases d = new dalAuctionCases(Connection.ConnectionString))
                                 {
                                     d.UpdateGLDetailRecords(transaction.ID, transaction.TransactionPayments.Items[0].ID, CashierID);
@@ -1978,7 +1978,7 @@ namespace RenreTia.Business
                             }
                             catch (Exception ex)
                             {
-                                WriteLog("ERROR SETTING GLDetail INFO", "TransactionID: " + transaction.ID.ToString() + "TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + "CashierID: " + CashierID.ToString(), ex.ToString(), ServiceLog.ActionResultType.Failed);
+                                WriteLog("ERROR SETTING GLDetail INFO", "TransactionID: " + transaction.ID.ToString() + "TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + "CashierID: " + CashierID.ToString(), ex.ToString(), ServiceLog.ActionResultType.ERROR);
 
                             }
                             // The return still runs the finally block, so the objects are disposed
@@ -1988,7 +1988,7 @@ namespace RenreTia.Business
                         catch (Exception ex)
                         {
 
-                            WriteLog("ERROR CREATING TRANSACTION", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                            WriteLog("ERROR CREATING TRANSACTION", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
 
                         }
                         finally
@@ -2014,12 +2014,12 @@ namespace RenreTia.Business
                                 tPayment.Dispose();
                             }
                             
-                            WriteLog("COMPLETE CREATE TRANSACTION", "TransactionID: " + transaction.ID.ToString() + " TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + " CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                            WriteLog("COMPLETE CREATE TRANSACTION", "TransactionID: " + transaction.ID.ToString() + " TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + " CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
                         }
                     }
                     else
                     {
-                        WriteLog("PROCESS PAYMENT FOR CASE", c.CaseNumber, "Could Not Find Case for Case Number", ServiceLog.ActionResultType.Failed); 
+                        WriteLog("PROCESS PAYMENT FOR CASE", c.CaseNumber, "Could Not Find Case for Case Number", ServiceLog.ActionResultType.ERROR); 
                     }
                 }
             }
@@ -2031,12 +2031,12 @@ namespace RenreTia.Business
 
         private void CreateFile(ForeClosure foreclosure)
         {
-            WriteLog("SERIALIZING XML FILE", foreclosure.Case.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+            WriteLog("SERIALIZING XML FILE", foreclosure.Case.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
             XmlRootAttribute xRoot = new XmlRootAttribute(config.RootNodeName);
 
             XmlSerializer x = new XmlSerializer(typeof(ForeClosure), null, new Type[] { typeof(AuctionParty) }, xRoot, config.Namespace);
 
-            WriteLog("WRITING XML FILE", foreclosure.Case.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+            WriteLog("WRITING XML FILE", foreclosure.Case.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
             // The path is built by plain concatenation, not Path.Combine, so XMLFilePath has to
             // end with a directory separator. SendFileToAuction looks for the file with
             // Path.Combine, and the two paths only match when that separator is there.
@@ -2045,7 +2045,7 @@ namespace RenreTia.Business
                 x.Serialize(writer, foreclosure);
             }
 
-            WriteLog("CLEANING XML FILE", foreclosure.Case.CaseNumber, "", ServiceLog.ActionResultType.Notification); 
+            WriteLog("CLEANING XML FILE", foreclosure.Case.CaseNumber, "", ServiceLog.ActionResultType.INFORMATION); 
 
             string data = string.Empty;
             data = Files.ReadFile(XMLFilePath + foreclosure.Case.FileName);
@@ -2079,7 +2079,7 @@ namespace RenreTia.Business
             {
                 try
                 {
-                    WriteLog("WRITING FINAL XML FILE", foreclosure.Case.CaseNumber, XMLFilePath + foreclosure.Case.FileName, ServiceLog.ActionResultType.Notification); 
+                    WriteLog("WRITING FINAL XML FILE", foreclosure.Case.CaseNumber, XMLFilePath + foreclosure.Case.FileName, ServiceLog.ActionResultType.INFORMATION); 
                     Files.WriteFile(XMLFilePath + foreclosure.Case.FileName, data);
 
                 }
@@ -2206,7 +2206,7 @@ namespace RenreTia.Business
                         }
                         catch (Exception ex)
                         {
-                            WriteLog("LOAD REPORT FAILED", xTempPath + "\r\n" + sql, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                            WriteLog("LOAD REPORT FAILED", xTempPath + "\r\n" + sql, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                         }
 
                         try
@@ -2215,7 +2215,7 @@ namespace RenreTia.Business
                         }
                         catch (Exception ex)
                         {
-                            WriteLog("SET DATA SOURCE FAILED", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                            WriteLog("SET DATA SOURCE FAILED", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                         }
 
                     }
@@ -2228,7 +2228,7 @@ namespace RenreTia.Business
                     catch (Exception ex)
                     {
 
-                        WriteLog("EXPORT RECEIPT STREAM FAILED", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                        WriteLog("EXPORT RECEIPT STREAM FAILED", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
                     }
                 }
                 /// save the pdf image
@@ -2247,7 +2247,7 @@ namespace RenreTia.Business
 
 
 
-                WriteLog("ADDING RECEIPT TO CASE DOCKET", d.ID.ToString(), "CaseDocketID: " + docket.ID.ToString(), ServiceLog.ActionResultType.Notification); 
+                WriteLog("ADDING RECEIPT TO CASE DOCKET", d.ID.ToString(), "CaseDocketID: " + docket.ID.ToString(), ServiceLog.ActionResultType.INFORMATION); 
                 d.SourceTableName = "tblCaseDocket";
                 d.SourceTableID = docket.CaseDocketID;
                 d.DocumentExtension = "pdf";
@@ -2272,7 +2272,7 @@ namespace RenreTia.Business
 
                 try
                 {
-                    WriteLog("SETTING CREATEBY ON DOCKET", "CashierID: " + CashierID.ToString() + " CaseDocketID: " + docket.ID.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                    WriteLog("SETTING CREATEBY ON DOCKET", "CashierID: " + CashierID.ToString() + " CaseDocketID: " + docket.ID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
                     using (dalAuctionCases d1 = new dalAuctionCases(Connection.ConnectionString))
                     {
                         d1.SetCreateByOnDocket(docket.ID, CashierID);
@@ -2303,7 +2303,7 @@ namespace RenreTia.Business
                 d.Save();
                 try
                 {
-                    WriteLog("SETTING CREATEBY ON DOCUMENT", "CashierID: " + CashierID.ToString() + " DocumentID: " + d.ID.ToString(), "", ServiceLog.ActionResultType.Notification); 
+                    WriteLog("SETTING CREATEBY ON DOCUMENT", "CashierID: " + CashierID.ToString() + " DocumentID: " + d.ID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
                     using (dalAuctionCases d1 = new dalAuctionCases(Connection.ConnectionString))
                     {
                         d1.SetCreateByOnDocument(d.ID, CashierID);
@@ -2330,7 +2330,7 @@ namespace RenreTia.Business
             }
             catch (Exception ex)
             {
-                WriteLog("CREATE RECEIPT FAILED", ex.Message, ex.ToString(), ServiceLog.ActionResultType.Failed); 
+                WriteLog("CREATE RECEIPT FAILED", ex.Message, ex.ToString(), ServiceLog.ActionResultType.ERROR); 
             }
             finally
             {

@@ -1,11 +1,8 @@
 using System;
 using System.Data.Sql;
 using FENRIZA.AppServices;
-using FENRIZA.AppServices.ActiveDirectory;
-using FENRIZA.AppServices.Configuration;
 using FENRIZA.AppServices.Database;
 using FENRIZA.AppServices.Logs;
-using FENRIZA.Common;
 using RenreTia.Core;
 
 namespace RenreTia.Business
