@@ -34,6 +34,10 @@ namespace RenreTia.Tests
         public int RowsAffected = 1;
         /// <summary>Statements whose text contains this fragment fail with a SQL error.</summary>
         public string FailOn;
+        /// <summary>Statements for which this answers true fail with a SQL error.</summary>
+        public Func<SqlCall, bool> Refuse;
+        /// <summary>Asked first for each statement: the rows to answer with (with its parameter values at hand), or null.</summary>
+        public Func<SqlCall, DataTable> Responder;
 
         public FakeSqlServer()
         {
@@ -285,7 +289,7 @@ namespace RenreTia.Tests
             {
                 if (bare.StartsWith(prefix, StringComparison.OrdinalIgnoreCase)) bare = bare.Substring(prefix.Length).Trim();
             }
-            if (FailOn != null && bare.IndexOf(FailOn, StringComparison.OrdinalIgnoreCase) >= 0)
+            if ((FailOn != null && bare.IndexOf(FailOn, StringComparison.OrdinalIgnoreCase) >= 0) || (Refuse != null && Refuse(c)))
             {
                 WriteError(ms, "Fake failure for " + FailOn);
                 byte[] e = Done((byte)(isRpc ? 0xFE : 0xFD), 0x2, 0);
@@ -293,7 +297,8 @@ namespace RenreTia.Tests
                 return ms.ToArray();
             }
             int resultRows = -1;
-            DataTable t = null;
+            DataTable t = Responder != null ? Responder(c) : null;
+            if (t == null)
             lock (_results)
             {
                 foreach (KeyValuePair<string, DataTable> kv in _results)
