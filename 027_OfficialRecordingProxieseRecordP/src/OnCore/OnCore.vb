@@ -42,6 +42,8 @@ Namespace OnCore
         BelongsToAnotherAgent
         
         NotRecorded
+        
+        Completed
     End Enum
     
     ''' <summary>

@@ -13,6 +13,7 @@ Public Enum RECORDED_DOCUMENT_BookType
     Mortgage
     Maps
     Other
+    [OR]
 End Enum
 
 <System.SerializableAttribute(), _
@@ -79,6 +80,7 @@ Public Enum typeStatusEnum
     ERRORS
     REJECTED
     RECORDED
+    ReRoute
 End Enum
 
 End Namespace

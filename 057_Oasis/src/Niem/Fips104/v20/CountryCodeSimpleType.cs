@@ -985,6 +985,9 @@ namespace Niem.Fips104.v20 {
         [System.Xml.Serialization.XmlEnumAttribute("UK")]
         UK,
         
+        [System.Xml.Serialization.XmlEnumAttribute("UN")]
+        _UN,
+        
         /// <remarks/>
         [System.Xml.Serialization.XmlEnumAttribute("UP")]
         UP,
