@@ -44,6 +44,7 @@ namespace WebSupergoo.ABCpdf11
         {
             if (_doc.PageCount == 0)
                 throw new InvalidOperationException("The document has no pages.");
+            MagickNativeLoader.Load();
             int page = Math.Max(_doc.PageNumber, 1);
             MagickReadSettings settings = new MagickReadSettings
             {

@@ -1,13 +1,29 @@
+using System;
 using System.Drawing;
+using System.IO;
 using FENRIZA.Shared.ImageManipulation;
-using ImageMagick;
 using Xunit;
 
 namespace FENRIZA.Shared.Tests
 {
-    /// <summary>ImageHelper's TIFF compression through Magick.NET (its Linux native library runs under Mono).</summary>
+    /// <summary>ImageHelper's TIFF compression through Magick.NET (its Linux native library, under Mono, beside GDI+).</summary>
     public class CompressionTests
     {
+        /// <summary>The Compression tag (259) of the first page of a little-endian TIFF.</summary>
+        private static int TiffCompression(byte[] tiff)
+        {
+            Assert.Equal((byte)'I', tiff[0]);
+            int ifd = BitConverter.ToInt32(tiff, 4);
+            int count = BitConverter.ToUInt16(tiff, ifd);
+            for (int i = 0; i < count; i++)
+            {
+                int entry = ifd + 2 + i * 12;
+                if (BitConverter.ToUInt16(tiff, entry) == 259)
+                    return BitConverter.ToUInt16(tiff, entry + 8);
+            }
+            return 1;
+        }
+
         [Fact]
         public void ColourImageBecomesGroup4WhenTheFormatIsNotKept()
         {
@@ -16,11 +32,8 @@ namespace FENRIZA.Shared.Tests
                 png = TestImages.Png(page);
 
             byte[] tiff = ImageHelper.CompressTiff(png, false);
-            using (MagickImage image = new MagickImage(tiff))
-            {
-                Assert.Equal(MagickFormat.Tiff, image.Format);
-                Assert.Equal(CompressionMethod.Group4, image.Compression);
-            }
+            Assert.Equal(4, TiffCompression(tiff));   // CCITT Group 4
+            Assert.Equal(new Size(64, 64), TestImages.SizeOf(tiff));
         }
 
         [Fact]
@@ -30,8 +43,7 @@ namespace FENRIZA.Shared.Tests
             using (Bitmap page = TestImages.Page(64, 64, Color.Red))
                 png = TestImages.Png(page);
 
-            using (MagickImage image = new MagickImage(ImageHelper.CompressTiff(png, true)))
-                Assert.Equal(CompressionMethod.JPEG, image.Compression);
+            Assert.Equal(7, TiffCompression(ImageHelper.CompressTiff(png, true)));   // JPEG
         }
 
         [Fact]
@@ -43,6 +55,16 @@ namespace FENRIZA.Shared.Tests
             byte[] group4 = ImageHelper.CompressTiff(png, false);
 
             Assert.Same(group4, ImageHelper.CompressTiff(group4, false));
+        }
+
+        [Fact]
+        public void StreamCompressionAlwaysReencodes()
+        {
+            byte[] png;
+            using (Bitmap page = TestImages.Page(32, 32, Color.White))
+                png = TestImages.Png(page);
+            using (MemoryStream result = ImageHelper.CompressTiffToStream(new MemoryStream(png), false))
+                Assert.Equal(4, TiffCompression(result.ToArray()));
         }
 
         [Fact]

@@ -27,23 +27,23 @@ namespace FENRIZA.Shared.ImageConversion
         {
             List<Page> pages = new List<Page>();
             foreach (Image image in images)
-                pages.Add(ReadPage(image, keepColour));
+                pages.Add(ReadPage(image, keepColour && image.PixelFormat != PixelFormat.Format1bppIndexed));
             return Write(pages);
         }
 
+        /// <summary>Joins the pages; a page that was 1-bit stays 1-bit, others keep their colour.</summary>
         internal static byte[] Merge(IEnumerable<byte[]> pageBytes)
         {
-            List<Image> images = new List<Image>();
-            try
+            List<Page> pages = new List<Page>();
+            foreach (byte[] bytes in pageBytes)
             {
-                foreach (byte[] bytes in pageBytes)
-                    images.AddRange(Frames(new MemoryStream(bytes)));
-                return Encode(images, true);
+                List<bool> bilevel = BilevelFrames(bytes);
+                List<Image> frames = Frames(new MemoryStream(bytes));
+                for (int i = 0; i < frames.Count; i++)
+                    using (frames[i])
+                        pages.Add(ReadPage(frames[i], !(i < bilevel.Count && bilevel[i])));
             }
-            finally
-            {
-                images.ForEach(i => i.Dispose());
-            }
+            return Write(pages);
         }
 
         internal static byte[] MergeFiles(IEnumerable<string> files)
@@ -54,22 +54,66 @@ namespace FENRIZA.Shared.ImageConversion
             return Merge(pages);
         }
 
+        /// <summary>One TIFF per page: 1-bit pages stay 1-bit; others keep their colour only with retainImageFormat.</summary>
         internal static List<byte[]> Split(Stream stream, bool retainImageFormat)
         {
+            byte[] bytes = ReadAll(stream);
+            List<bool> bilevel = BilevelFrames(bytes);
             List<byte[]> result = new List<byte[]>();
-            foreach (Image frame in Frames(stream))
-                using (frame)
-                    result.Add(Encode(new[] { frame }, retainImageFormat));
+            List<Image> frames = Frames(new MemoryStream(bytes));
+            for (int i = 0; i < frames.Count; i++)
+                using (frames[i])
+                    result.Add(Write(new List<Page> { ReadPage(frames[i], retainImageFormat && !(i < bilevel.Count && bilevel[i])) }));
             return result;
         }
 
+        /// <summary>True when every page of the TIFF is 1 bit a pixel (also for a TIFF with no pages).</summary>
         internal static bool IsBlackAndWhite(Stream stream)
         {
-            bool all = true;
-            foreach (Image frame in Frames(stream))
-                using (frame)
-                    all &= frame.PixelFormat == PixelFormat.Format1bppIndexed;
-            return all;
+            return BilevelFrames(ReadAll(stream)).TrueForAll(b => b);
+        }
+
+        private static byte[] ReadAll(Stream stream)
+        {
+            using (MemoryStream ms = new MemoryStream())
+            {
+                stream.CopyTo(ms);
+                return ms.ToArray();
+            }
+        }
+
+        /// <summary>Per page of a TIFF, whether it is 1 bit a pixel, read from its tags (libgdiplus hands every TIFF page over as 32-bit).</summary>
+        private static List<bool> BilevelFrames(byte[] tiff)
+        {
+            List<bool> result = new List<bool>();
+            if (tiff.Length < 8 || !((tiff[0] == 'I' && tiff[1] == 'I') || (tiff[0] == 'M' && tiff[1] == 'M')))
+                return result;
+            bool little = tiff[0] == 'I';
+            Func<long, int> u16 = o => little ? tiff[o] | (tiff[o + 1] << 8) : (tiff[o] << 8) | tiff[o + 1];
+            Func<long, long> u32 = o => little
+                ? (uint)(tiff[o] | (tiff[o + 1] << 8) | (tiff[o + 2] << 16) | (tiff[o + 3] << 24))
+                : (uint)((tiff[o] << 24) | (tiff[o + 1] << 16) | (tiff[o + 2] << 8) | tiff[o + 3]);
+            long ifd = u32(4);
+            HashSet<long> seen = new HashSet<long>();
+            while (ifd > 0 && ifd + 2 <= tiff.Length && seen.Add(ifd))
+            {
+                int count = u16(ifd);
+                int bits = 1, samples = 1;
+                for (int i = 0; i < count && ifd + 2 + i * 12 + 12 <= tiff.Length; i++)
+                {
+                    long entry = ifd + 2 + i * 12;
+                    int tag = u16(entry), type = u16(entry + 2);
+                    long n = u32(entry + 4);
+                    if (tag == 258)
+                        bits = n == 1 ? (type == 3 ? u16(entry + 8) : (int)u32(entry + 8)) : (n * 2 <= 4 ? u16(entry + 8) : u16(u32(entry + 8)));
+                    else if (tag == 277)
+                        samples = type == 3 ? u16(entry + 8) : (int)u32(entry + 8);
+                }
+                result.Add(bits == 1 && samples == 1);
+                long next = ifd + 2 + count * 12;
+                ifd = next + 4 <= tiff.Length ? u32(next) : 0;
+            }
+            return result;
         }
 
         /// <summary>Every page of an image as its own bitmap (1-bit pages stay 1-bit).</summary>

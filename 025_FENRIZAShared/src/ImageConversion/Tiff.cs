@@ -243,6 +243,8 @@ namespace FENRIZA.Shared.ImageConversion
         public static List<byte[]> GetSinglePagesFromStream(Stream stream, bool retainImageFormat)
         {
             if (MonoTiff.Active) return MonoTiff.Split(stream, retainImageFormat);
+            return WithWpf(); // WPF's codec in a method of its own: Mono, which has no WPF, never compiles it
+            List<byte[]> WithWpf() {
             List<byte[]> images = new List<byte[]>();
 
             // PreservePixelFormat keeps each frame's stored format, so the BlackWhite check below
@@ -266,6 +268,7 @@ namespace FENRIZA.Shared.ImageConversion
                 }
             }
             return images;
+            }
         }
         #endregion
 
@@ -273,10 +276,13 @@ namespace FENRIZA.Shared.ImageConversion
         public static bool IsTifStreamPixelFormatBlackAndWhite(Stream stream)
         {
             if (MonoTiff.Active) return MonoTiff.IsBlackAndWhite(stream);
+            return WithWpf(); // as above
+            bool WithWpf() {
             var decoder = new System.Windows.Media.Imaging.TiffBitmapDecoder(stream, System.Windows.Media.Imaging.BitmapCreateOptions.PreservePixelFormat, System.Windows.Media.Imaging.BitmapCacheOption.Default);
             // Every frame must be BlackWhite for this to return true. A decoder with no frames
             // also gives true.
             return decoder.Frames.All(x => x.Format == System.Windows.Media.PixelFormats.BlackWhite);
+            }
         }
         #endregion
 

@@ -13,6 +13,7 @@ namespace FENRIZA.Shared.ImageManipulation
     /// </summary>
     public static class ImageHelper
     {
+        private static readonly bool _nativeLoaded = MagickNativeLoader.Load(); // Mono on Linux: see MagickNativeLoader
         private static readonly MagickFactory _factory = new MagickFactory();
 
         /// <summary>
