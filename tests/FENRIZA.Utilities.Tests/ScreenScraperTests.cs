@@ -11,33 +11,51 @@ namespace FENRIZA.Utilities.Tests
 #pragma warning disable 618
     public class ScreenScraperTests
     {
-        [Fact]
-        public void ProcessRequest_FetchesAPageOfThisSiteInPrinterFriendlyForm()
+        // Serves one page on 127.0.0.1 and runs the handler as a request to that same site.
+        private static FakeWorkerRequest Scrape(string query, out string askedFor)
         {
             var listener = new TcpPortListener();
             using (var http = new HttpListener())
             {
                 http.Prefixes.Add("http://127.0.0.1:" + listener.Port + "/");
                 http.Start();
-                string askedFor = null;
+                string path = null;
                 var serve = Task.Run(() =>
                 {
                     var ctx = http.GetContext();
-                    askedFor = ctx.Request.Url.PathAndQuery;
+                    path = ctx.Request.Url.PathAndQuery;
                     var body = Encoding.UTF8.GetBytes("<html><body>Docket for 2024-CF-1</body></html>");
                     ctx.Response.OutputStream.Write(body, 0, body.Length);
                     ctx.Response.Close();
                 });
 
-                var wr = new FakeWorkerRequest("PageUrl=" + HttpUtility.UrlEncode("/Docket.aspx?id=5"), port: listener.Port);
+                var wr = new FakeWorkerRequest(query, port: listener.Port);
                 var context = FakeWorkerRequest.Context(wr);
                 new ScreenScraper().ProcessRequest(context);
                 context.Response.Flush();
                 serve.Wait(10000);
-
-                Assert.Equal("/Docket.aspx?id=5&ViewPrinterFriendly=True", askedFor);
-                Assert.Contains("Docket for 2024-CF-1", wr.BodyText);
+                askedFor = path;
+                return wr;
             }
+        }
+
+        [Fact]
+        public void ProcessRequest_FetchesAPageOfThisSiteInPrinterFriendlyForm()
+        {
+            var wr = Scrape("PageUrl=" + HttpUtility.UrlEncode("/Docket.aspx?id=5"), out var askedFor);
+
+            Assert.Equal("/Docket.aspx?id=5&ViewPrinterFriendly=True", askedFor);
+            Assert.Contains("Docket for 2024-CF-1", wr.BodyText);
+        }
+
+        [Fact]
+        public void ProcessRequest_UsePdfRendersThePageAsPdf()
+        {
+            var wr = Scrape("UsePdf=1&PageUrl=" + HttpUtility.UrlEncode("/Docket.aspx"), out var askedFor);
+
+            Assert.Equal("/Docket.aspx?ViewPrinterFriendly=True", askedFor);
+            Assert.StartsWith("application/pdf", wr.ResponseHeaders["Content-Type"]);
+            Assert.StartsWith("%PDF", wr.BodyText);
         }
 
         [Fact]
