@@ -1,0 +1,58 @@
+using System;
+using System.IO;
+using System.Linq;
+using CitationDataReader;
+using Xunit;
+
+namespace OBNEVEL.Tests
+{
+    public class DIGIDALTests
+    {
+        [Fact]
+        public void GetCitations_ReadsFentetorCitationXml_WithItsOffensesAndCitationImage()
+        {
+            string root = Path.Combine(Path.GetTempPath(), "fentetor-" + Guid.NewGuid().ToString("N"));
+            string inbox = Path.Combine(root, "in"), outbox = Path.Combine(root, "out"), errors = Path.Combine(root, "err");
+            Directory.CreateDirectory(inbox); Directory.CreateDirectory(outbox); Directory.CreateDirectory(errors);
+            File.WriteAllText(Path.Combine(inbox, "F100.xml"),
+@"<?xml version=""1.0""?>
+<Citation>
+  <ReportID>R-9</ReportID>
+  <AgencyCitationNumber>F100</AgencyCitationNumber>
+  <County>LEON</County>
+  <AgencyName>SHERIFF</AgencyName>
+  <DayOfWeek>FRI</DayOfWeek>
+  <CitationDate>2024-03-15T08:00:00</CitationDate>
+  <OfficerID>55</OfficerID>
+  <OfficerName>A B</OfficerName>
+  <LocStreet1>US 90</LocStreet1>
+  <CourtAppear>2024-04-01T09:00:00</CourtAppear>
+  <CitationDrivers><CitationDriver><LastName>POE</LastName><FirstName>ED</FirstName><DOB>1980-05-06T00:00:00</DOB><Height>510</Height></CitationDriver></CitationDrivers>
+  <CitationOffenses><CitationOffense><Status>approved</Status><StatuteSection>316.183</StatuteSection><StatuteDescription>SPEEDING</StatuteDescription><Comments1>CAR, BLUE</Comments1><BAL /><MPH>55</MPH><MPHPosted>40</MPHPosted></CitationOffense></CitationOffenses>
+  <CitationRegistrations><CitationRegistration><LicenseNumber>TAG1</LicenseNumber><LicenseState>FL</LicenseState></CitationRegistration></CitationRegistrations>
+  <CitationImage>JVBERi0xLjQK</CitationImage>
+</Citation>");
+
+            var settings = new TestSettings();
+            settings.Values["1_UseUNCToGetData"] = "true";
+            settings.Values["1_uncFile"] = inbox;
+            settings.Values["1_OutBox"] = outbox + "/";
+            settings.Values["1_ErrorBox"] = errors + "/";
+            CitationServiceSettingSingleton.Init(new[] { "Citation Service", "Test", "COUNTY", "10000" }, settings);
+
+            var citations = new OBNEVEL.DIGIDAL { DAOPrefix = "1" }.GetCitations();
+
+            Assert.Equal("", string.Join("", Directory.GetFiles(errors, "*.error.txt").Select(File.ReadAllText)));
+            var c = Assert.Single(citations);
+            Assert.Equal("F100", c.CitationNumber);
+            Assert.Equal("R-9", c.CaseNumber);
+            Assert.Equal("ED", c.FirstName);
+            Assert.Equal("TAG1", c.VehicleTagNumber);
+            Assert.Equal("316.183", Assert.Single(c.Charges).StatuteSection);
+            Assert.Equal("CAR", c.VehicleType);
+            Assert.Equal("55", c.ActualSpeed);
+            Assert.True(File.Exists(Path.Combine(outbox, "F100.pdf")));
+            Directory.Delete(root, true);
+        }
+    }
+}
