@@ -92,12 +92,16 @@ namespace FENRIZA.Shared.Tests
             SortedList<string, string> settings = new SortedList<string, string>
             {
                 { "Text", "Page {x} of {xx}" }, { "FontSize", "10" }, { "XLoc", "10" }, { "YLoc", "10" },
-                { "IsPDF", "True" }, { "PDFPage", "2" }
+                { "IsPDF", "True" }, { "PDFPage", "2" }, { "AnnotationImagePosition", "BEFORETEXT" }
             };
             byte[] pdf = ThreePagePdf();
             byte[] stamped = new AnnotateStamp().Stamp(pdf, settings);
             Assert.Equal(3, PDFHelper.GetPageCount(stamped));
             Assert.True(stamped.Length > pdf.Length);
+
+            byte[] removed = new AnnotateStamp().RemoveStamp(stamped, settings, null);
+            Assert.Equal(3, PDFHelper.GetPageCount(removed));
+            Assert.True(removed.Length > stamped.Length);   // a white box over the stamp
         }
 
         [Fact]

@@ -63,12 +63,12 @@ namespace FENRIZA.Shared.ImageManipulation
 
         /// <summary>
         /// Takes the stamp off again: the added white band is cut away (and the page scaled back when its
-        /// size was kept), or, with no white space, the stamp's area is whited out.
+        /// size was kept), or, with no white space (and on a PDF page), the stamp's area is whited out.
         /// </summary>
         public byte[] RemoveAnnotation()
         {
             if (GetBool("IsPDF"))
-                throw new NotSupportedException("A stamp cannot be removed from a PDF page; the PDF keeps its stamps.");
+                return PDFHelper.StampText(_image, GetInt("PDFPage", 1), _settings, _annotationImage, _annotationImageLocation, true);
             return TransformPages(1, UnstampPage);
         }
 
