@@ -50,7 +50,7 @@ Public Class cSplitInfo : Implements IDisposable
             _party = value
             If _party IsNot Nothing Then
                 Me.PartyID = _party.ID
-                Me.CheckName = _party.GetFormattedCheckName
+                Me.CheckName = _party.GetFormattedCheckName(enumCheckNameFormat.ProperName)
                 ' If the party has no current address, the address fields keep whatever they held
                 ' before.
                 If _party.CurrentAddress IsNot Nothing Then

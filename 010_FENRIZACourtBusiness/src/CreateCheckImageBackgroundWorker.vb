@@ -92,7 +92,7 @@ Public Class CreateCheckImageBackgroundWorker
                                     Using ms As New MemoryStream(bytes)
                                         ' Each page becomes its own TIFF document, added in page
                                         ' order.
-                                        Check.Documents().AddTiffDocument(ElvaRo.TiffUtilities.SaveSourceStreamAsStreamWithCompression_AsyncSafe(ms, ThisDatalayer.Globals.Settings.RetainReceivedImageFormat))
+                                        Check.Documents().AddTiffDocument(ElvaRo.TiffUtilities.SaveSourceStreamAsStreamWithCompression_AsyncSafe(ms, ThisDatalayer.Globals.Settings.RetainReceivedImageFormat), 1)
                                     End Using
                                     Array.Resize(bytes, 0)
                                     bytes = Nothing

@@ -444,7 +444,7 @@ Public Class ImprintImageBackgroundWorker
                     'Update conformance level after stamping
                     doc.Conformance = "PDFA"
                     ' The page count is taken from the bytes that were just saved.
-                    doc.PageCount = PDFHelper.GetPageCount(doc.DocumentBytes)
+                    doc.PageCount = FENRIZA.Shared.ImageManipulation.PDFHelper.GetPageCount(doc.DocumentBytes)
                 End If
                 loglist.Add("Save success")
                 doc.SetCurrentStorageType(storageType)

@@ -93,7 +93,7 @@ Public Class cCaseFeeInterests
         ' Fee disbursements are added only for accruing types whose disbursement type is None.
         If pinteresttype.DoNotAccrueInterest = False Then
             Select Case pinteresttype.eInterestDisbursementType
-                Case cCaseFee.eInterestDisbursementType.None
+                Case cCaseFee.eInterestDisbursementType.UserDetermined
                     ParentCaseFee.Fee.AddInterestDisbursements(pinteresttype)
             End Select
         End If

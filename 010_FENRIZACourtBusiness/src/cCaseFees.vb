@@ -160,7 +160,7 @@ Public Class cCaseFees
             ' Items already in FeeBasedOnItems are skipped, so passing duplicates adds each
             ' one only once.
             If pfeeBasedOnItems IsNot Nothing Then
-                For Each item In pfeeBasedOnItems
+                For Each item As FENRIZA.SharedRemoting.FENRIZABaseClassItem In pfeeBasedOnItems
                     If Not caseFee.FeeBasedOnItems.Contains(item) Then
                         caseFee.FeeBasedOnItems.Add(item)
                     End If
@@ -245,7 +245,7 @@ Public Class cCaseFees
             For Each cfee As cCaseFee In Me
                 ' Restitution fees, as defined for the case's court type, are left out. This
                 ' needs ParentCase to be set.
-                If cfee.Assessed AndAlso Not GlobalClass.CourtTypeFees.IsRestitutionFee(cfee.FeeID, Me.ParentCase.CourtTypeID) Then
+                If cfee.Assessed AndAlso Not GlobalClass.CourtTypeFees.IsRestitutionFeeID(cfee.FeeID, Me.ParentCase.CourtTypeID) Then
                     If cfee.Fee.FeeType = cCourtType.CCourtTypeFee.Judgment OrElse cfee.Fee.FeeType = cCourtType.CCourtTypeFee.Payments OrElse cfee.Fee.FeeType = cCourtType.CCourtTypeFee.InterestAdjustment Then
                         total -= cfee.AmountOutstanding
                     Else
@@ -260,7 +260,7 @@ Public Class cCaseFees
     Public Function GetRestitutionTotalAssessedAmountOutstandingLessWaived() As Decimal
         Dim total As Decimal = Decimal.Zero
         For Each cfee As cCaseFee In Me
-            If cfee.Assessed AndAlso GlobalClass.CourtTypeFees.IsRestitutionFee(cfee.FeeID, Me.ParentCase.CourtTypeID) Then
+            If cfee.Assessed AndAlso GlobalClass.CourtTypeFees.IsRestitutionFeeID(cfee.FeeID, Me.ParentCase.CourtTypeID) Then
                 ' Restitution-linked fees (RestitutionID > 0) use their restitution
                 ' outstanding instead of the fee outstanding, and waived amounts are taken off
                 ' either way.
@@ -278,7 +278,7 @@ Public Class cCaseFees
         Dim total As Decimal = Decimal.Zero
         For Each cfee As cCaseFee In Me
             If plistCaseFeeID.Contains(cfee.CaseFeeID) Then
-                If GlobalClass.CourtTypeFees.IsRestitutionFee(cfee.FeeID, Me.ParentCase.CourtTypeID) Then
+                If GlobalClass.CourtTypeFees.IsRestitutionFeeID(cfee.FeeID, Me.ParentCase.CourtTypeID) Then
                     total += cfee.EffectiveAmountOutstanding
                 End If
             End If
@@ -1496,12 +1496,12 @@ Public Class cCaseFees
     ' 2718
     Public Overloads Shared Function CaseFeeHasLien(caseFeeId As Integer) As Integer
         ' Both helpers run stored procedures and convert the scalar result.
-        Dim retval As Integer = ElvaRo.Conversion.CIntFromObj(ExecuteScalarProcedure("win_CaseFeeHasLien_2_4", "@CaseFeeID", caseFeeId))
+        Dim retval As Integer = ElvaRo.Conversion.CIntFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_CaseFeeHasLien_2_4", "@CaseFeeID", caseFeeId))
         Return retval
     End Function
 
     Public Overloads Shared Function UpdateCaseLienPercentage(caseLienID As Integer) As Decimal
-        Dim retval As Decimal = ElvaRo.Conversion.CDecFromObj(ExecuteScalarProcedure("win_UpdateCaseLienPercentage_2_4", "@CaseLienID", caseLienID))
+        Dim retval As Decimal = ElvaRo.Conversion.CDecFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_UpdateCaseLienPercentage_2_4", "@CaseLienID", caseLienID))
         Return retval
     End Function
 

@@ -65,7 +65,7 @@ Public Class cCaseHoldingAccount
             .Save()
         End With
         'Add Holding account drawdown fee paid from appropriate fee (do not go negative),
-        t.AddFeeDetail(feeToDrawFrom, 1, detailAmount, eEntryType.ReceiptPayment)
+        t.AddFeeDetail(feeToDrawFrom, 1, detailAmount, eEntryType.NORMAL)
 
         'Add payment with fee paid to.
         Dim tp As cTransactionPayment = t.TransactionPayments.CreateNew
@@ -80,9 +80,9 @@ Public Class cCaseHoldingAccount
         End With
 
         'Add fee to pay check payment to MasterGL
-        t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.ReceiptPayment)
+        t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.NORMAL)
         'Add Trust Liability fee paired with MasterGL
-        t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.ReceiptPayment)
+        t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.NORMAL)
         t.Save()
         ' Final save in PENDINGCHECK status, done only after every fee detail and the payment are
         ' attached.

@@ -425,12 +425,12 @@ Public Class cCheck
             tx.Save()
 
             For Each ri As cReclaimInfo In lst
-                tx.TransactionDetails.Add(tx.AddFeeDetail(_GlobalClass.Fees.Item(ri.FeeID), 1, ri.Amount, eEntryType.CREDIT, , 0, tx.Comment))
+                tx.TransactionDetails.Add(tx.AddFeeDetail(_GlobalClass.Fees.Item(ri.FeeID), 1, ri.Amount, eEntryType.NORMAL, , 0, tx.Comment))
             Next
 
             tx.Save()
             Dim transactiondetailId As Integer = tx.TransactionDetails.FirstOrDefault.TransactionDetailID
-            tx.TransactionPayments.Add(tx.AddPayment(paymentType, iAmount))
+            tx.TransactionPayments.Add(tx.AddPayment(paymentType, iAmount, "", Nothing))
             tx.Save()
 
             Dim transactionpaymentId As Integer = tx.TransactionPayments.FirstOrDefault.TransactionPaymentID
@@ -439,7 +439,7 @@ Public Class cCheck
             ' tied to the payment.
             tx.TransactionDetails.InnerList.ForEach(Sub(x) x.TransactionPaymentID = transactionpaymentId)
 
-            tx.TransactionDetails.Add(tx.AddFeeDetail(_GlobalClass.Fees.Item(Me.CheckAccount.ClaimFundsFeeID), 1, iAmount, eEntryType.DEBIT, , 0, tx.Comment))
+            tx.TransactionDetails.Add(tx.AddFeeDetail(_GlobalClass.Fees.Item(Me.CheckAccount.ClaimFundsFeeID), 1, iAmount, eEntryType.REVERSE, , 0, tx.Comment))
             tx.Save()
             tx.Post()
             tx.Dispose()
@@ -477,7 +477,7 @@ Public Class cCheck
                         For Each txd As cTransactionDetail In tx.TransactionDetails
                             txd.ReverseEntries(edittransdate, edittranspartyid, tx.TransactionDetails.MaxGLDetailDate)
                         Next
-                        tx.SaveTransaction()
+                        tx.SaveTransaction(False)
 
                         If Not cb Is Nothing Then
                             If tx.TransactionDetails.Items(0).GLDetails.Count > 0 Then
@@ -771,7 +771,7 @@ Public Class cCheck
                     ' in Reissue.
                     If Not tx.CashierDate = #12:00:00 AM# Then
                         Call tx.ReverseTransaction(dReversalDate, _DB.CurrentUser.PartyID)
-                        tx.SaveTransaction()
+                        tx.SaveTransaction(False)
                         tx.Dispose()
                     Else
 
@@ -796,7 +796,7 @@ Public Class cCheck
 
                             For Each ptRevtxd As cTransactionDetail In tx.TransactionDetails              'reversal transaction detail
                                 For Each ptpytxd As cTransactionDetail In ptpytx.TransactionDetails    'check account transaction detail
-                                    If ptpytxd.eEntryType = eEntryType.DEBIT Then
+                                    If ptpytxd.eEntryType = eEntryType.REVERSE Then
                                         If ptRevtxd.FeeID = ptpytxd.FeeID AndAlso ptRevtxd.TotalFee = ptpytxd.TotalFee Then
                                             ptpytxd.DoNotModify = False
                                             Exit For
@@ -968,7 +968,7 @@ Public Class cCheck
 
                         For Each ptRevtxd As cTransactionDetail In ptTX.TransactionDetails            'reversal transaction detail
                             For Each ptpytxd As cTransactionDetail In ptpytx.TransactionDetails    'check account transaction detail
-                                If ptpytxd.eEntryType = eEntryType.DEBIT Then
+                                If ptpytxd.eEntryType = eEntryType.REVERSE Then
                                     If ptRevtxd.FeeID = ptpytxd.FeeID AndAlso ptRevtxd.TotalFee = ptpytxd.TotalFee Then
                                         ptpytxd.DoNotModify = False
                                         Exit For
@@ -1103,7 +1103,7 @@ Public Class cCheck
 
         Using ptTx As New cTransaction(_GlobalClass.Database, _GlobalClass)
             With ptTx
-                .AddFeeDetail(_GlobalClass.Fees(_GlobalClass.CheckAccounts(Me.CheckAccountID).FeeID), 1, pAmount, eEntryType.DEBITREVERSE, prestdetail.ToBaseItem, "")
+                .AddFeeDetail(_GlobalClass.Fees(_GlobalClass.CheckAccounts(Me.CheckAccountID).FeeID), 1, pAmount, eEntryType.REVERSE, prestdetail.ToBaseItem, "")
                 .ImportPartyInfo(prestdetail.Victim)
                 .SaveTransaction(False, eTransactionStatus.PENDINGCHECK)
                 iID = .ID
@@ -1423,7 +1423,7 @@ Public Class cCheck
                                         ptRevtxd.Fee.FeeDisbursements.Sort("MasterGLID DESC")
                                         For Each ptpytxd As cTransactionDetail In ptpytx.TransactionDetails    'check account transaction detail
                                             ptpytxd.Fee.FeeDisbursements.Sort("TransferMasterGLID DESC")
-                                            If ptpytxd.eEntryType = eEntryType.DEBIT Then
+                                            If ptpytxd.eEntryType = eEntryType.REVERSE Then
                                                 ' An originating debit is locked (DoNotModify) only
                                                 ' when its AmountPaid matches exactly and either the
                                                 ' fee, the disbursement GL or the restitution check

@@ -78,7 +78,7 @@ Public Class cDocuments
         Else
             If action = eDocActionMode.Replace OrElse action = eDocActionMode.DeletePage Then
                 'Delete endorsements on the page being deleted or replaced
-                For Each item In (From de In tDoc.DocumentEndorsements Where de.Page = page)
+                For Each item As cDocumentEndorsement In (From de In tDoc.DocumentEndorsements Where de.Page = page)
                     item.Delete(False)
                 Next
                 tDoc.DocumentEndorsements.Save()
@@ -150,7 +150,7 @@ Public Class cDocuments
                                 ' their bytes are read, so the merged PDF reflects that
                                 ' result.
                                 p = RemoveOldStamp(p)
-                                PDFHelper.AddImageToPdf(myDoc, Sub(img) img.SetData(p.DocumentBytes), 0)
+                                FENRIZA.Shared.ImageManipulation.PDFHelper.AddImageToPdf(myDoc, Sub(img) img.SetData(p.DocumentBytes), 0)
                                 If p.DocumentID <> ParentDoc.DocumentID Then
                                     p.Delete(False)
                                     If pi IsNot Nothing Then
@@ -250,7 +250,7 @@ Public Class cDocuments
 
                     ' The edited document is converted to PDF/A before it overwrites the
                     ' parent's image.
-                    Using finalStream As New MemoryStream(PDFHelper.PDFToPDFA(myDoc, True, False))
+                    Using finalStream As New MemoryStream(FENRIZA.Shared.ImageManipulation.PDFHelper.PDFToPDFA(myDoc, True, False))
                         ParentDoc.SaveImage(finalStream, True, 0, True, "", True, True)
                     End Using
 
@@ -323,8 +323,8 @@ Public Class cDocuments
         If Not String.IsNullOrWhiteSpace(sourceDocumentExtension) AndAlso " doc docx txt ".Contains(sourceDocumentExtension) Then
             doc1.Read(_wordProcessor.WordToPDFA(sourceStream(0)))
         ElseIf Not String.IsNullOrWhiteSpace(sourceDocumentExtension) AndAlso " tif tiff ".Contains(sourceDocumentExtension) Then
-            For Each str In sourceStream
-                PDFHelper.AddImageToPdf(doc1, Sub(img) img.SetStream(str), 0)
+            For Each str As Stream In sourceStream
+                FENRIZA.Shared.ImageManipulation.PDFHelper.AddImageToPdf(doc1, Sub(img) img.SetStream(str), 0)
             Next
         Else
             doc1.Read(sourceStream(0))
@@ -1079,7 +1079,7 @@ Public Class cDocuments
     End Function
 
     Public Function FromTiffsToPDF(Optional ByVal Original As Boolean = False) As Byte()
-        PDFHelper.InstallLicense()
+        FENRIZA.Shared.ImageManipulation.PDFHelper.InstallLicense()
         Using pdf = New Doc()
 
             For Each sourceDoc In Me
@@ -1119,11 +1119,11 @@ Public Class cDocuments
                 End Using
             Next
 
-            Return PDFHelper.UseGhostscriptToPDFA(pdf.GetData(), True, Nothing, False)
+            Return FENRIZA.Shared.ImageManipulation.PDFHelper.UseGhostscriptToPDFA(pdf.GetData(), True, Nothing, False)
         End Using
     End Function
     Public Function GetPDF() As Byte()
-        PDFHelper.InstallLicense()
+        FENRIZA.Shared.ImageManipulation.PDFHelper.InstallLicense()
         ' When the first row is a PDF, only that row's PDF is returned.
         If Items.Count > 0 AndAlso Items(0).eDocumentExtension = eImageType.PDF Then
             Return Items(0).GetDocumentPDFBytes
@@ -1132,7 +1132,7 @@ Public Class cDocuments
             For Each sourceDoc As cDocument In Me
                 Dim bytes = DirectCast(sourceDoc.ImageStream, MemoryStream).ToArray
                 Select Case sourceDoc.eDocumentExtension
-                    Case eImageType.PDF, eImageType.PDFCONVERTING
+                    Case eImageType.PDF
                         Using anotherPdf As New Doc()
                             anotherPdf.Read(bytes)
                             pdf.Append(anotherPdf)
@@ -1158,7 +1158,7 @@ Public Class cDocuments
             Next
 
             If GlobalClass.Settings.StoreDocumentsAsPdfA Then
-                Return PDFHelper.GetPDFBytes(pdf, False, False, False)
+                Return FENRIZA.Shared.ImageManipulation.PDFHelper.GetPDFBytes(pdf, False, False, False)
             Else
                 Return pdf.GetData
             End If
@@ -1185,7 +1185,7 @@ Public Class cDocuments
 
         Dim FinalStream As MemoryStream = New MemoryStream()
 
-        Dim ttiff As TiffPdfWriter = New TiffPdfWriter(workStream)
+        Dim ttiff As FENRIZA.AppServices.Utility.TiffPdfWriter = New FENRIZA.AppServices.Utility.TiffPdfWriter(workStream)
 
         ttiff.Pages = Count(pDocumentSequence)
         ttiff.WriteBeginDocument()

@@ -211,7 +211,7 @@ Public Class cEfile
         Dim mailConfig As SMTPConfig = GlobalClass.GetSMTPConfig()
         Dim fromAddress = New System.Net.Mail.MailAddress(GlobalClass.Settings.SmtpFromAddress)
 
-        If mailConfig.IsValid AndAlso fromAddress.Address.IsNotNull Then
+        If mailConfig.IsValid AndAlso fromAddress.Address IsNot Nothing Then
             For Each email As String In emailAddresses
 
                 Dim parameters As New List(Of KeyValuePair(Of String, Object))
@@ -770,7 +770,7 @@ Public Class cEfile
                         tBaseDocument.Save()
                     Next
                     temporaryCaseDocket.Documents(0).LoadBySourceTableIDSourceTableName(temporaryCaseDocket.CaseDocketID, "tblCaseDocket", 1)
-                    temporaryCaseDocket.DocketIcon = ElvaRo.Conversion.CIntFromObj(temporaryCaseDocket.UpdateDocketIcon())
+                    temporaryCaseDocket.UpdateDocketIcon()
                     temporaryCaseDocket.Save()
                 End If
             Next

@@ -76,7 +76,7 @@ Public Shared Sub RecalculateDisbursementsAsPerTheCurrentStatute(ByVal globals A
 
         ' The query text is built once and {0} is replaced by each fee's integer FeeID.
         lsql = String.Format(sb.ToString, lFee.FeeID)
-        lState = FENRIZA.Shared.Dapper.SqlMapper.Query(Of ChangedFeeResult)(CourtDataLayer.DataBaseShared.GetConnection(), lsql, Nothing).ToList
+        lState = Dapper.SqlMapper.Query(Of ChangedFeeResult)(CourtDataLayer.DataBaseShared.GetConnection(), lsql, Nothing).ToList
 
         ' This is raised before the cases are processed, even when the count is zero.
         RaiseEvent FeeCodeChanged(lFee.FeeCode, lState.Count)
@@ -383,7 +383,7 @@ End Property
 Public Sub AddInterestDisbursements(ByVal pinteresttype As cInterestType)
     Select Case pinteresttype.eInterestDisbursementType
 
-        Case cCaseFee.eInterestDisbursementType.CalculateOnDailyBalance
+        Case cCaseFee.eInterestDisbursementType.UserDetermined
             CheckInterestDisbursements(pinteresttype)
 
     End Select

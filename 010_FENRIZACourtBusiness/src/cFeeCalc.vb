@@ -655,7 +655,7 @@ Public Class cFeeCalc
                     basefeeamount = disb.FeeDisb.FeeBaseAmount
                 Else
 
-                    If disb.FeeDisb.ProratedFeeBaseAmount.Trim.Length > 0 Then
+                    If CStr(disb.FeeDisb.ProratedFeeBaseAmount).Trim.Length > 0 Then
 
                         Dim ranges() As String
                         ' ProratedFeeBaseAmount holds ranges split by "|", each in the form

@@ -408,8 +408,8 @@ Public Class cFeeDisbursement
     ''' </summary>
     Public Function MaxPercentBaseFineAmountAddToTotal() As Decimal
         Dim ramount As Decimal = 0I
-        If Me.ProratedFeeBaseAmount.Trim.ToUpper.StartsWith("MAX") Then
-            Dim minmaxes() As String = Me.ProratedFeeBaseAmount.Split("|".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+        If CStr(Me.ProratedFeeBaseAmount).Trim.ToUpper.StartsWith("MAX") Then
+            Dim minmaxes() As String = CStr(Me.ProratedFeeBaseAmount).Split("|".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
             If minmaxes.Length = 2 Then Decimal.TryParse(minmaxes(1), ramount)
             Array.Resize(minmaxes, 0)
             minmaxes = Nothing

@@ -294,7 +294,7 @@ End Sub
            .CaseBondID = CaseBondID                                    'copy case bond
         End With
      Else
-        Throw New Exception("Offset GL for GLID " & Me.BaseObject.ID & " has not been configured.  This transaction cannot be posted.")
+        Throw New Exception("Offset GL for GLID " & Me.ID & " has not been configured.  This transaction cannot be posted.")
      End If
      Return gld
   End Function

@@ -52,7 +52,7 @@ Public Class cInterestType
        Public Overrides Function ToString() As String
            Dim perrate As String = String.Empty
            Select Case ePercentageRateType
-               Case cCaseFee.ePercentageRateType.None, cCaseFee.ePercentageRateType.CurrentInterestRate
+               Case cCaseFee.ePercentageRateType.VariableUseTable
                    ' Uses the dated table rate for today, so when no record covers today the
                    ' label shows IR@0%, not the PaymentPlanInterestRate fallback.
                    perrate = String.Format("IR@{0}%", Math.Round((GlobalClass.InterestRates.InterestRateByDate(GlobalClass.Database.GetCurrentDateTime)) * 100, 2))
@@ -73,7 +73,7 @@ Public Class cInterestType
 	Public ReadOnly Property AllowChoosePercentageRate() As Boolean
 		Get
 			Select Case ePercentageRateType
-				Case cCaseFee.ePercentageRateType.None, cCaseFee.ePercentageRateType.CurrentInterestRate
+				Case cCaseFee.ePercentageRateType.VariableUseTable
 					Return False
 				Case cCaseFee.ePercentageRateType.Fixed
 					If Me.PercentageRate > 0 Then Return False Else Return True
@@ -88,7 +88,7 @@ Public Class cInterestType
 	''' </summary>
 	Public Function CurrentPercentageRate(ByVal pdate As Date) As Decimal
 		Select Case ePercentageRateType
-			Case cCaseFee.ePercentageRateType.None, cCaseFee.ePercentageRateType.CurrentInterestRate
+			Case cCaseFee.ePercentageRateType.VariableUseTable
 				Return GlobalClass.InterestRates.InterestRateByDate(pdate)
 			Case cCaseFee.ePercentageRateType.Fixed
 				Return PercentageRate

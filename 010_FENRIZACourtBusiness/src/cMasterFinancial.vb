@@ -1260,12 +1260,12 @@ Public Class cMasterFinancial
     ''' </summary>
     Private Sub RemovePaymentsForInterestReductions()
         Dim tList As New List(Of cPayment)
-        For Each pmt In GlobalPayments
+        For Each pmt As cPayment In GlobalPayments
             If pmt.PaymentType = "INTEREST" AndAlso pmt.RealPaymentID <= 0 Then
                 tList.Add(pmt)
             End If
         Next
-        For Each pmt In tList
+        For Each pmt As cPayment In tList
             GlobalPayments.Remove(pmt)
             pmt.Dispose()
         Next
@@ -1764,7 +1764,7 @@ Public Class cMasterFinancial
                     lCaseFin.PaymentPlanID = If(Me.PaymentPlan IsNot Nothing, Me.PaymentPlan.PaymentPlanID, 0)
                     ' A case applied in this transaction gets back its stored cap and flags. A
                     ' case never applied takes its current state from the case.
-                    If pcTransaction.TransactionCases(lCaseFin.CaseID) Then
+                    If pcTransaction.TransactionCases.ContainsCase(lCaseFin.CaseID) Then
                         'this case was applied; set flags, etc
                         tTransCase = pcTransaction.TransactionCases.GetByCaseID(lCaseFin.CaseID)
                         lCaseFin.MaxAmountCanPayOnCase = tTransCase.AppliedAmount

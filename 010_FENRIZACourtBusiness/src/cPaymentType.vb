@@ -60,7 +60,7 @@ Public Sub New()
 		Dim amount As Decimal = 0.0
 		Dim refundInfo As cRefundInfo = Nothing
 		For Each td As cTransactionDetail In trans.TransactionDetails
-			If td.eEntryType = cTransactionDetail.eEntryTypes.debit Then
+			If td.eEntryType = eEntryType.REVERSE Then
 				If glbl.PaymentTypes.IsRefundFeeID(td.FeeID) Then
 					'We store single GL records when issuing a refund rather than debit-credit pairs 
 					For Each GLD As cGLDetail In td.GLDetails
