@@ -9,10 +9,10 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Data.Common;
 using System.ServiceModel;
-using Benchmark.Core.Logging;
-using Benchmark.Core.Exceptions;
+// using Benchmark.Core.Logging; (declared nowhere in the suite)
+// using Benchmark.Core.Exceptions; (declared nowhere in the suite)
 using System.Configuration;
-using Benchmark.Core.Cache;
+// using Benchmark.Core.Cache; (declared nowhere in the suite)
 using ElvaRo;
 using System.Net;
 using Benchmark.Data.Service;
@@ -212,7 +212,7 @@ namespace Benchmark.Data
             {
                 using (cGlobal g = new cGlobal())
                 {
-                    g.DataLayer = new CourtDataLayer(true, _conn.ConnectionString);
+                    g.DataLayer = new CourtDataLayer(true, _conn.ConnectionString, true);
                     g.Load(_conn.SettingsGroup);
                     var settings = g.Settings;
 
@@ -1583,7 +1583,7 @@ namespace Benchmark.Data
         {
             using (cGlobal g = new cGlobal())
             {
-                g.DataLayer = new CourtDataLayer(true, _conn.ConnectionString);
+                g.DataLayer = new CourtDataLayer(true, _conn.ConnectionString, true);
                 g.Load(_conn.SettingsGroup);
 
                 return g.FormatCaseNumber(caseNumber, false, false, ucn, efile);

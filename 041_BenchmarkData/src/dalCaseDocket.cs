@@ -3,6 +3,7 @@ using System.Linq;
 
 using Benchmark.Core;
 using Benchmark.Core.Database;
+using Database = Benchmark.Core.Database; // the files name the command type as Database.dalCommand
 
 namespace Benchmark.Data
 {

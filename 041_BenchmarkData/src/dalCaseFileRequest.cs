@@ -4,6 +4,7 @@ using System.Xml.Serialization;
 
 using Benchmark.Core;
 using Benchmark.Core.Database;
+using Database = Benchmark.Core.Database; // the files name the command type as Database.dalCommand
 
 namespace Benchmark.Data
 {

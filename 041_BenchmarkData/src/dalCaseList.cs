@@ -1,5 +1,6 @@
 using Benchmark.Core;
 using Benchmark.Core.Database;
+using Database = Benchmark.Core.Database; // the files name the command type as Database.dalCommand
 
 namespace Benchmark.Data
 {

@@ -8,7 +8,7 @@ using Benchmark.Core.Database;
 using FENRIZA.Court.Business;
 using ElvaRo;
 using FENRIZA.SharedRemoting;
-using FENRIZA.Shared.Dapper;
+using Dapper; // was FENRIZA.Shared.Dapper, the vendored copy of the Dapper package
 using Newtonsoft.Json;
 
 namespace Benchmark.Data

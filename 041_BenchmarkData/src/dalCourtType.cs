@@ -1,9 +1,9 @@
 using System.Data.OleDb;
 using System.Data.SqlTypes;
     using Benchmark.Core;
-    using Benchmark.Core.ContractHelpers;
+    // using Benchmark.Core.ContractHelpers; (declared nowhere in the suite)
     using Benchmark.Core.Database;
-    using Benchmark.Core.Exceptions;
+    // using Benchmark.Core.Exceptions; (declared nowhere in the suite)
     using FENRIZA.AppServices.Utility;
 
 namespace Benchmark.Data

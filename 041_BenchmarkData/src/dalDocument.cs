@@ -2,8 +2,8 @@ using System.Data.SqlTypes;
     using System.Net;
     using Benchmark.Core;
     using Benchmark.Core.Database;
-    using Benchmark.Core.Exceptions;
-    using Benchmark.Data.Proxies.Data;
+    // using Benchmark.Core.Exceptions; (declared nowhere in the suite)
+    using Proxies.Data; // was Benchmark.Data.Proxies.Data: the proxy is declared in namespace Proxies.Data
     using FENRIZA.AppServices.Utility;
 
 namespace Benchmark.Data

@@ -6,10 +6,10 @@ namespace Benchmark.Data
     using System.Collections.Generic;
     using Benchmark.Core;
     using Benchmark.Core.Database;
-    using Benchmark.Core.Exceptions;
+    // using Benchmark.Core.Exceptions; (declared nowhere in the suite)
     using Benchmark.Core.Entities;
     using FENRIZA.AppServices.Utility;
-    using FENRIZA.Shared.Dapper;
+    using Dapper; // was FENRIZA.Shared.Dapper, the vendored copy of the Dapper package
 
     /// <summary>
     /// Reads and saves per-party annotations on package and template documents, called through

@@ -4,8 +4,8 @@ using System.Data;
 using System.Linq;
 using Benchmark.Core.Database;
 using Benchmark.Core;
-using FENRIZA.Shared.Dapper;
-using Benchmark.Core.hardcode;
+using Dapper; // was FENRIZA.Shared.Dapper, the vendored copy of the Dapper package
+// using Benchmark.Core.hardcode; (declared nowhere in the suite)
 
 namespace Benchmark.Data 
 {

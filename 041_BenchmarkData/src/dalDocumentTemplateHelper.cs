@@ -7,13 +7,22 @@ namespace Benchmark.Data
 	using System.Text.RegularExpressions;
 	using System.Data;
 	using ElvaRo;
-	using FENRIZA.Shared.FastMember;
+	using FastMember; // was FENRIZA.Shared.FastMember, the vendored copy of the FastMember package
 	using FENRIZA.SharedRemoting;
 	using FENRIZA.Court.Business;
-	using FENRIZA.Court.Business.Compare;
+	// using FENRIZA.Court.Business.Compare; (declared nowhere in the suite)
 	using Benchmark.Core.Model;
 	using Benchmark.Core;
-	using Benchmark.Core.Extensions;
+	using DocumentTemplateFieldAndValue = Benchmark.Core.DocumentTemplateFieldAndValue; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateInformation = Benchmark.Core.DocumentTemplateInformation; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateFields = Benchmark.Core.DocumentTemplateFields; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateField = Benchmark.Core.DocumentTemplateField; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateList = Benchmark.Core.DocumentTemplateList; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateListPromptList = Benchmark.Core.DocumentTemplateListPromptList; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateDataField = Benchmark.Core.DocumentTemplateDataField; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateListValue = Benchmark.Core.DocumentTemplateListValue; // 010 FENRIZA.Court.Business has a class of the same name
+	using DocumentTemplateListPromptRow = Benchmark.Core.DocumentTemplateListPromptRow; // 010 FENRIZA.Court.Business has a class of the same name
+	// using Benchmark.Core.Extensions; (declared nowhere in the suite)
 
 	public class dalDocumentTemplateHelper : baseDal, IDocumentTemplateHelper, IDAL
 	{
@@ -612,7 +621,7 @@ namespace Benchmark.Data
 
 				DataTable dataTable = null;
 				var find = new dalQuery(_conn, _user, Cache);
-				dataTable = find.GetDataTable(sqlStmt);
+				dataTable = find.GetDataTable(sqlStmt, new string[0]);
 				foreach (DataRow row in dataTable.Rows)
 				{
 					if (dataTable.Columns.Count == 1)

@@ -2,12 +2,13 @@ using AutoMapper;
 using Benchmark.Core;
 using Benchmark.Core.Database;
 using Benchmark.Core.Entities;
-using Benchmark.Core.Extensions;
+// using Benchmark.Core.Extensions; (declared nowhere in the suite)
 using Benchmark.Core.Model;
-using Benchmark.Data.Extensions;
+// using Benchmark.Data.Extensions; (declared nowhere in the suite)
 using FENRIZA.Court.Business;
-using FENRIZA.Shared.FastMember;
+using FastMember; // was FENRIZA.Shared.FastMember, the vendored copy of the FastMember package
 using FENRIZA.Shared.Serialization;
+using FENRIZAXmlSerialization = FENRIZA.Shared.Serialization.FENRIZAXmlSerialization; // 010 has a class of the same name
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -110,7 +111,7 @@ namespace Benchmark.Data
 						.ForMember(y => y.CaseType,
 							y => y.MapFrom(z => z.CaseTypeId))
 						.ForMember(y => y.Existing,
-							y => y.ResolveUsing(z => z.EfileType == "Existing"));
+							y => y.MapFrom(z => z.EfileType == "Existing"));
 
 					x.CreateMap<cEFileParcel, eFileParcel>();
 					x.CreateMap<cEfile, eFileForeclosure>();
@@ -118,9 +119,9 @@ namespace Benchmark.Data
 
 					x.CreateMap<cEfileParty, eFileParty>()
 						.ForMember(y => y.Party,
-							y => y.ResolveUsing(z => Mapper.Map<Party>(z)))
+							y => y.MapFrom(z => Mapper.Map<Party>(z)))
 						.ForMember(y => y.CasePartyType,
-							y => y.ResolveUsing(z => Mapper.Map<CourtCasePartyType>(z)));
+							y => y.MapFrom(z => Mapper.Map<CourtCasePartyType>(z)));
 
 					x.CreateMap<cEfileParty, CourtCasePartyType>();
 					x.CreateMap<cEfileParty, Party>();

@@ -2,7 +2,7 @@ using System;
 using Benchmark.Core;
 using Benchmark.Core.Database;
 using Benchmark.Data;
-using AppServices;
+// using AppServices; (declared nowhere in the suite)
 
 namespace Benchmark.Data
 {

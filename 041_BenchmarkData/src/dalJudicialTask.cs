@@ -1,7 +1,7 @@
 using System;
 using Benchmark.Core;
 using Benchmark.Core.Database;
-using AppServices;
+// using AppServices; (declared nowhere in the suite)
 
 namespace Benchmark.Data
 {

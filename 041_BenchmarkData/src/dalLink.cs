@@ -1,3 +1,4 @@
+using System;
 using Benchmark.Core;
 using Benchmark.Core.Database;
 

@@ -5,7 +5,7 @@ using System.Linq;
 using Benchmark.Core;
 using Benchmark.Core.Database;
 
-using FENRIZA.Shared.Dapper;
+using Dapper; // was FENRIZA.Shared.Dapper, the vendored copy of the Dapper package
 
 namespace Benchmark.Data
 {

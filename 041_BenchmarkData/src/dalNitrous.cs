@@ -6,7 +6,7 @@ using System.Linq;
 using Benchmark.Core;
 using Benchmark.Core.Database;
 
-using FENRIZA.Shared.Dapper;
+using Dapper; // was FENRIZA.Shared.Dapper, the vendored copy of the Dapper package
 
 namespace Benchmark.Data
 {
@@ -77,7 +77,7 @@ namespace Benchmark.Data
 
                 // Dapper runs the procedure on the command's connection, so the dalCommand serves
                 // only to supply that connection.
-                dbResults = SqlMapper.Query<NitrousDocument>(cmd.Connection, sql, sprocParams, CommandType.StoredProcedure);
+                dbResults = SqlMapper.Query<NitrousDocument>(cmd.Connection, sql, sprocParams, commandType: CommandType.StoredProcedure);
             }
 
             if(dbResults != null && dbResults.Count > 0)

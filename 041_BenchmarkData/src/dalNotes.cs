@@ -227,7 +227,7 @@ namespace Benchmark.Data
                         doc.SourceTableName = "tblCaseNoteDocument";
                         // The share path from settings is cut or padded to 255 characters by
                         // FormatToLength.
-                        doc.DocumentShare = global.Settings.ImageUNC.FormatToLength(255);
+                        doc.DocumentShare = ElvaRo.StringUtils.FormatToLength(global.Settings.ImageUNC, 255);
                         // ext must not be null, since ToLower is called on it directly; comparison
                         // is on the lower-cased text, so "DOCX" and "docx" both match.
                         var docExt = ext.ToLower();
@@ -240,7 +240,7 @@ namespace Benchmark.Data
                         }
                         else
                         {
-                            doc.DocumentExtension = ext.ToUpper().FormatToLength(100);
+                            doc.DocumentExtension = ElvaRo.StringUtils.FormatToLength(ext.ToUpper(), 100);
                         }
 
                         doc.DocumentSequence = 1;

@@ -1,5 +1,6 @@
 using System.Data.Common;
 using Benchmark.Core;
+using Benchmark.Core.Database;
 
 namespace Benchmark.Data
 {

@@ -222,7 +222,7 @@ namespace Benchmark.Data
                 // second limit.
                 command.CommandTimeout = 180;
 
-                using (System.Data.IDataReader reader = command.ExecuteReader())
+                using (System.Data.Common.DbDataReader reader = command.ExecuteReader())
                 {
                     queries = Utl.ReaderToCoreObjectCollection<Queries, Query>(reader, true);
                 }
@@ -245,7 +245,7 @@ namespace Benchmark.Data
             {
                 command.CommandTimeout = _conn.CommandTimeout;
                 command.NewParameter.StringParameter("@QueryKey", key);
-                using (System.Data.IDataReader reader = command.ExecuteReader())
+                using (System.Data.Common.DbDataReader reader = command.ExecuteReader())
                 {
                     query = Utl.ReaderToCoreObject<Query>(reader, true);
                 }
@@ -262,7 +262,7 @@ namespace Benchmark.Data
             {
                 command.CommandTimeout = _conn.CommandTimeout;
                 command.NewParameter.Int32Parameter("@QueryId", id);
-                using (System.Data.IDataReader reader = command.ExecuteReader())
+                using (System.Data.Common.DbDataReader reader = command.ExecuteReader())
                 {
                     query = Utl.ReaderToCoreObject<Query>(reader, true);
                 }

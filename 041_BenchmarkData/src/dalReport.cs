@@ -29,7 +29,7 @@ namespace Benchmark.Data
             using( dalCommand c = this.NewCommand( "Web_GetWebReportsForParty" ) )
             {
                 c.NewParameter.Int32Parameter( "@PartyId", partyId );
-                using( System.Data.IDataReader reader = c.ExecuteReader() ) 
+                using( System.Data.Common.DbDataReader reader = c.ExecuteReader() ) 
                 {
                     reports = Utl.ReaderToCoreObjectCollection<Reports, Report>( reader, true );
                 }

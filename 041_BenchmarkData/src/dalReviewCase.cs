@@ -38,7 +38,7 @@ namespace Benchmark.Data
             using( dalCommand c = this.NewCommand( spGetForParty ) )
             {
                 c.NewParameter.Int32Parameter( "@PartyId", partyid );
-                using( IDataReader reader = c.ExecuteReader() )
+                using( System.Data.Common.DbDataReader reader = c.ExecuteReader() )
                 {
                     reviewCases = Utl.ReaderToCoreObjectCollection<ReviewCases, ReviewCase>( reader, true );
                 }

@@ -8,11 +8,11 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 
-using FENRIZA.Shared.Dapper;
-using FENRIZA.Shared.DapperExtensions;
+using Dapper; // was FENRIZA.Shared.Dapper, the vendored copy of the Dapper package
+// using FENRIZA.Shared.DapperExtensions; (declared nowhere in the suite)
 
 using Benchmark.Core;
-using Benchmark.Core.Search;
+// using Benchmark.Core.Search; (declared nowhere in the suite)
 using Benchmark.Core.Database;
 
 namespace Benchmark.Data

@@ -6,7 +6,7 @@ using Benchmark.Core;
 using Benchmark.Core.Attributes;
 using Benchmark.Core.Database;
 using Benchmark.Data.Service;
-using Benchmark.Core.CustomObjects;
+// using Benchmark.Core.CustomObjects; (declared nowhere in the suite)
 
 namespace Benchmark.Data
 {

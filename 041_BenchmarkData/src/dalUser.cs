@@ -6,12 +6,12 @@ using System.Data.SqlClient;
 
 using Benchmark.Core;
 using Benchmark.Core.Database;
-using Benchmark.Core.Messages;
+// using Benchmark.Core.Messages; (declared nowhere in the suite)
 using Benchmark.Core.Entities;
 
 using Dapper;
-using Benchmark.Core.Utility;
-using Benchmark.Core.Utility.FrameWorks;
+// using Benchmark.Core.Utility; (declared nowhere in the suite)
+// using Benchmark.Core.Utility.FrameWorks; (declared nowhere in the suite)
 
 namespace Benchmark.Data
 {
