@@ -103,7 +103,7 @@ Public Class AsposeWordsProcessor
     Private Sub FillCaseEventInfo(g As cGlobal, parser As ElvaRo.FENRIZAParser, field As DocumentTemplateFieldAndValue, caseEventId As Integer)
         ' An id of 0 leaves Value as it was.
         If (caseEventId > 0) Then
-            Dim caseEvent As cCaseEvent = New FENRIZA.Court.cCaseEvent(_global.Database, _global)
+            Dim caseEvent As cCaseEvent = New cCaseEvent(_global.Database, _global)
             caseEvent.Load(caseEventId)
             parser.OwnerObject = caseEvent
             ' Strips the prefix, for example scheduledcaseevent.Location becomes Location, and
@@ -130,7 +130,7 @@ Public Class AsposeWordsProcessor
     End Sub
 
     Private Sub FillSignatureParty(g As cGlobal, parser As ElvaRo.FENRIZAParser, field As DocumentTemplateFieldAndValue, partyId As Integer)
-        Dim party As cParty = New FENRIZA.Court.cParty(g.Database, g)
+        Dim party As cParty = New cParty(g.Database, g)
         If (partyId > 0) Then
             ' Value stays unset when the id is 0 or the party does not load.
             If (party.Load(partyId) > 0) Then
@@ -462,7 +462,7 @@ Public Class AsposeWordsProcessor
     ''' <returns>Array of bytes</returns>
     ''' <remarks>Referenced in BaseDocumentTemplate</remarks>
     Public Shared Function GetSignature(partyId As Integer) As Byte()
-        Dim party As FENRIZA.Court.cParty = New FENRIZA.Court.cParty(CourtDataLayer.DataBaseShared, CourtDataLayer.GlobalsShared)
+        Dim party As cParty = New cParty(CourtDataLayer.DataBaseShared, CourtDataLayer.GlobalsShared)
         party.Load(partyId)
         Dim signature As Byte() = party.GetSignatureAsByteArray()
         Return ResizeIfNeeded(signature)
@@ -1113,7 +1113,7 @@ Public Class AsposeWordsProcessor
         ''' compare the same.
         ''' </summary>
         Public Shared Function ReplaceQuotes(input As String) As String
-            For Each val In AsposeWordsProcessor._replaceQuotes
+            For Each val As String In AsposeWordsProcessor._replaceQuotes
                 input = input.Replace(val, """")
 
             Next

@@ -3481,7 +3481,7 @@ Public Class cDocument
         Me.AsyncImprintSuccessful = False
         Me.AsyncImprintProcessed = False
         Me.ImprintFinished = False
-        Dim pagestamp As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.PageNumber)
+        Dim pagestamp As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Bottom)
         ' Only the top stamp is applied; the page-number stamp is disabled.
         pagestamp.Enabled = False
         pagestamp.Data = ""
@@ -3538,7 +3538,7 @@ Public Class cDocument
                 If TypeOf Me.ParentCollection.ParentItem Is cCase Then
                     tCase = TryCast(Me.ParentCollection.ParentItem, cCase)
                 ElseIf TypeOf Me.ParentCollection.ParentItem Is cEfileDocument Then
-                    tCase = New cCase()
+                    tCase = New cCase(_DB_, _GlobalClass)
                     tCase.Load("SELECT TOP 1 c.* FROM tblCase c WITH(NOLOCK) INNER JOIN tblEfile e WITH(NOLOCK) ON c.CaseID=e.CaseID INNER JOIN tblEfileDocument ed WITH(NOLOCK) ON e.EFileID=ed.EfileID WHERE ed.EFileDocumentID=" & CType(Me.ParentCollection.ParentItem, cEfileDocument).EfileDocumentID.ToString)
                 Else
                     If Me.ParentCollection.ParentItem IsNot Nothing Then
@@ -3679,7 +3679,7 @@ Public Class cDocument
         Dim lResultList As New List(Of ElvaRo.TiffUtilities.StampSettings)
         Try
             'enumerate the stamp setting apply this setting to the filter letter.
-            Dim topstampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.TopOfZone)
+            Dim topstampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Top)
 
             topstampsetting.Data = MyBase._GlobalClass.Settings.ImprinteFileFormat
             topstampsetting.FontSize = MyBase._GlobalClass.Settings.ImprinteFileFontSize
@@ -3703,7 +3703,7 @@ Public Class cDocument
 
             lResultList.Add(topstampsetting)
 
-            Dim pagestampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.PageNumber)
+            Dim pagestampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Bottom)
             pagestampsetting.Data = String.Empty
             pagestampsetting.Enabled = False
             lResultList.Add(pagestampsetting)
@@ -4130,7 +4130,7 @@ Public Class cDocument
         Dim lResultList As New List(Of ElvaRo.TiffUtilities.StampSettings)
         Try
             'enumerate the stamp setting apply this setting to the filter letter.
-            Dim topstampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.TopOfZone)
+            Dim topstampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Top)
 
             'Ordinary Stamping Method
             topstampsetting.Data = MyBase._GlobalClass.Settings.ImprintFormat
@@ -4149,7 +4149,7 @@ Public Class cDocument
             End If
             lResultList.Add(topstampsetting)
 
-            Dim pagestampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.PageNumber)
+            Dim pagestampsetting As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Bottom)
             If MyBase._GlobalClass.Settings.ImprintPageNumber Then
                 'Ordinary Stamping Method
                 pagestampsetting.FontSize = MyBase._GlobalClass.Settings.ImprintFontSize

@@ -32,7 +32,7 @@ Public Class cDocumentTemplate
 
                 Dim promptList As IEnumerable(Of cDocumentTemplatePrompt)
                 Using cn As IDbConnection = _DB.GetConnection()
-                    promptList = Dapper.SqlMapper.Query(Of cDocumentTemplatePrompt)(cn, "Web_GetDocumentTemplatePromptsForTemplate", New With {.templateId = ID}, CommandType.StoredProcedure)
+                    promptList = Dapper.SqlMapper.Query(Of cDocumentTemplatePrompt)(cn, "Web_GetDocumentTemplatePromptsForTemplate", New With {.templateId = ID}, commandType:=CommandType.StoredProcedure)
                 End Using
 
                 For Each prompt As cDocumentTemplatePrompt In promptList
@@ -336,7 +336,7 @@ Public Class cDocumentTemplateVersion
 
                 Dim promptList As IEnumerable(Of cDocumentTemplatePrompt)
                 Using cn As IDbConnection = _DB.GetConnection()
-                    promptList = Dapper.SqlMapper.Query(Of cDocumentTemplatePrompt)(cn, "Web_GetDocumentTemplatePromptsForTemplate", New With {.templateId = DocumentTemplateId}, CommandType.StoredProcedure)
+                    promptList = Dapper.SqlMapper.Query(Of cDocumentTemplatePrompt)(cn, "Web_GetDocumentTemplatePromptsForTemplate", New With {.templateId = DocumentTemplateId}, commandType:=CommandType.StoredProcedure)
                 End Using
 
                 For Each prompt As cDocumentTemplatePrompt In promptList

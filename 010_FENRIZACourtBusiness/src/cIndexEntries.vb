@@ -67,7 +67,7 @@ Public Class cIndexEntries
     End Property
 
     <XmlIgnore()>
-    Default Public Overloads ReadOnly Property Count(pVolNumber As Integer) As Integer
+    Public Overloads ReadOnly Property Count(pVolNumber As Integer) As Integer
         Get
             Dim lReturn As Integer = 0
             For i As Integer = 0 To Me.Count - 1

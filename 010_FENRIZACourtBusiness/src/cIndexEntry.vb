@@ -79,6 +79,8 @@ Public Class cIndexEntry
             _isSplit = value
         End Set
     End Property
+    ''' <summary>Set on an entry that stands for volumes merged into one (the split entries carry IsSplit).</summary>
+    Public Property IsMerge As Boolean
     Public Property NewItem As Boolean
         Get
             Return _newItem

@@ -36,13 +36,13 @@ Partial Public Class cTransaction
 
 		' A base item that is neither a bond nor a holding account leaves the case and holding
 		' account fields unset, and CaseBondID becomes -1 below.
-		Select Case pcBaseItem.IsA(cCaseBond.FENRIZABaseClassName)
+		Select Case TypeOf pcBaseItem Is cCaseBond
 			Case True
 				cNewDetail.CaseBond = DirectCast(pcBaseItem, cCaseBond)
 				cNewDetail.CaseBond.Save()
 
 			Case Else
-				Select Case pcBaseItem.IsA(cCaseHoldingAccount.FENRIZABaseClassName)
+				Select Case TypeOf pcBaseItem Is cCaseHoldingAccount
 					Case True
 						With DirectCast(pcBaseItem, cCaseHoldingAccount)
 							cNewDetail.CaseHoldingAccountID = .ID

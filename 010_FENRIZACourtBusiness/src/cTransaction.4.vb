@@ -387,7 +387,7 @@ Partial Public Class cTransaction
                     If Detail.AmountPaid > Decimal.Zero AndAlso caseFee IsNot Nothing AndAlso caseFee.CheckPayeePartyID > 0 AndAlso caseFee.IsGarnishmentFee() Then
                         'only create this transaction if the code says it should
                         If caseFee.ParentCase.CourtType.CreateGarnishmentCheckWhenPaymentIsMade _
-                            AndAlso caseFee.ParentCase.CourtType.CourtTypeFees.Where(Function(xx) (xx.CheckFeeID = Detail.FeeID)).Count > 0 Then
+                            AndAlso caseFee.ParentCase.CourtType.CourtTypeFees.Where(Function(xx) (xx.FeeID = Detail.FeeID)).Count > 0 Then
 
                             ' This court type fee supplies DefaultComplianceDays for the
                             ' garnishment check's due date.

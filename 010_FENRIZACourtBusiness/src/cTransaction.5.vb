@@ -81,7 +81,7 @@ Partial Public Class cTransaction
                 For Each pair2 In pair1.Value.colFeeAmounts
                     ' Each fee amount is credited on the check account's fee, using the check
                     ' account's MasterGLID.
-                    newTransaction.AddFeeDetail(Me.GlobalClass.Fees.Item(newCheck.CheckAccount.FeeID), 1, pair2.Value, eEntryType.CREDIT, Nothing, Me.GlobalClass.CheckAccounts.Item(pair.Key).MasterGLID, "Refund")
+                    newTransaction.AddFeeDetail(Me.GlobalClass.Fees.Item(newCheck.CheckAccount.FeeID), 1, pair2.Value, eEntryType.REVERSE, Nothing, Me.GlobalClass.CheckAccounts.Item(pair.Key).MasterGLID, "Refund")
                     total = total + pair2.Value
                 Next
 
@@ -158,7 +158,7 @@ Partial Public Class cTransaction
                                                     ' court and case type wins. Otherwise the first type
                                                     ' matching both is used. If none match, no account
                                                     ' comes from this fee.
-                                                    oType = (From x In listTypes Where x.CourtTypeID = courtTypeID AndAlso x.CaseTypeID = caseTypeID AndAlso x.IsDefault).FirstOrDefault
+                                                    oType = (From x In listTypes Where x.CourtTypeID = courtTypeID AndAlso x.CaseTypeID = caseTypeID AndAlso x.DefaultType).FirstOrDefault
                                                     If oType Is Nothing Then
                                                         'if there was no default then just use the firstOrDefault
                                                         oType = (From x In listTypes Where x.CourtTypeID = courtTypeID AndAlso x.CaseTypeID = caseTypeID).FirstOrDefault
@@ -230,7 +230,7 @@ Partial Public Class cTransaction
                     newTransaction.AddPayment(Me.GlobalClass.PaymentTypes.GetByPaymentType("TRANSFER"), total, "Payment from Payment Plan")
                     Dim checkAccount As cCheckAccount = GlobalClass.CheckAccounts(checkAccountID)
                     newTransaction.AddFeeDetail(GlobalClass.Fees(checkAccount.FeeID), 1, total, eEntryType.NORMAL, Nothing, "")
-                    newTransaction.AddFeeDetail(GlobalClass.Fees(checkAccount.FeeID), 1, total, eEntryType.CREDIT, Nothing, "")
+                    newTransaction.AddFeeDetail(GlobalClass.Fees(checkAccount.FeeID), 1, total, eEntryType.REVERSE, Nothing, "")
 
                     ' Name and address stay unset when the party does not load or has no
                     ' mailing address.
@@ -299,7 +299,7 @@ Partial Public Class cTransaction
             If casefin.CaseID > 0 Then
                 ' An existing row for this case is reused, so a repeated case ID updates one
                 ' row.
-                If TransactionCases(casefin.CaseID) Then
+                If TransactionCases.ContainsCase(casefin.CaseID) Then
                     item = TransactionCases.GetByCaseID(casefin.CaseID)
                 Else
                     item = TransactionCases.CreateNew()
@@ -404,7 +404,7 @@ Partial Public Class cTransaction
         Dim newTransPay As cTransactionPayment = Nothing
         For Each pay As cPayment In pcMF.GlobalPayments
             'REM - 3.3.10.4 SEE if the payment already exists within the transaction with a valid paymentid based on this same try
-            If TransactionPayments.ContainsItem(pay.PaymentID) = False Then
+            If TransactionPayments.Contains(pay.PaymentID) = False Then
                 'REM  retrieve the 'RETURN CHECK' if it exists, please look at the criteria
                 If Not pay.CheckID > 0 Then
                     If String.Compare(pay.PaymentCategory, "CREDIT", True) <> 0 Then

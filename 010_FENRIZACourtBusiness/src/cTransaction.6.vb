@@ -181,7 +181,7 @@ Partial Public Class cTransaction
                                     ' outstanding amount stays the same. The disbursement's
                                     ' own AmountPaid was already raised by the full amount in
                                     ' both cases.
-                                    If GlobalClass.Fees(tMF.FeeID).FeeDisbursements(tCFD.FeeDisbursementID) Is Nothing OrElse GlobalClass.Fees(tMF.FeeID).FeeDisbursements(tCFD.FeeDisbursementID).FeeCalculationType <> eFeeCalculationType.FIVEPERCNT_INTEREST_CALCULATION Then
+                                    If GlobalClass.Fees(tMF.FeeID).FeeDisbursements(tCFD.FeeDisbursementID) Is Nothing OrElse GlobalClass.Fees(tMF.FeeID).FeeDisbursements(tCFD.FeeDisbursementID).FeeCalculationType <> cBaseFeeDisbursement.eFeeCalculationType.FIVEPERCNT_INTEREST_CALCULATION Then
                                         tCF.AmountPaid += md.TotalPaid	'amount_paid comes from cFeeDisbursements for this one fee
                                         tCF.SetAmountOutstanding()
                                         'Some fees have a restitution amount.  A portion of that restitution fee can be paid and the payment plan is what can start that payment plan.

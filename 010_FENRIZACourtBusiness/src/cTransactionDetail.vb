@@ -684,7 +684,7 @@ Public Class cTransactionDetail
                 ha = Nothing
             End If
 
-            Dim FC As New cFeeCalc(TotalFee, Fee, , , , , hid)
+            Dim FC As New cFeeCalc(TotalFee, Fee, Nothing, Nothing, Nothing, New List(Of FENRIZABaseClassItem), hid)
             'reCalculate the amount
             FC.CalculateDisburseAmounts()
             Dim fcd As cFeeCalcDisb = Nothing

@@ -674,7 +674,7 @@ Public Class cWinReport
                         ' it isn't always necessary to fill a param that's a select from this particpant query set.
                         Dim oPartyNamesParty As New cParty(GlobalsShared.Database, GlobalsShared)
                         oPartyNamesParty.SuppressDirty = True
-                        oPartyNamesParty.ID = -1 * iPartyNamesTemporaryID
+                        oPartyNamesParty.PartyID = -1 * iPartyNamesTemporaryID
                         iPartyNamesTemporaryID += 1
                         Dim oPartyName As New cPartyName(GlobalsShared.Database, GlobalsShared)
                         oPartyName.SuppressDirty = True

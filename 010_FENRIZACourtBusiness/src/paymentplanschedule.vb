@@ -31,7 +31,7 @@ Public Class cPaymentPlanSchedules
             Sort("PaymentDueDate ASC")
 
             'Generate an amount list of how many times they appear
-            For Each item In Me
+            For Each item As cPaymentPlanSchedule In Me
                 If Not amountgroups.ContainsKey(item.AmountDue) Then
                     amountgroups.Add(item.AmountDue, 1)
                 Else
@@ -62,7 +62,7 @@ Public Class cPaymentPlanSchedules
     Public ReadOnly Property MaxBaseDueDate() As DateTime
         Get
             Dim MaxDate As Date = Nothing
-            For Each item In Me
+            For Each item As cPaymentPlanSchedule In Me
                 If item.BaseDueDate > MaxDate Then
                     MaxDate = item.BaseDueDate
                 End If
@@ -78,7 +78,7 @@ Public Class cPaymentPlanSchedules
     ''' The flag only takes effect on later changes to BaseDueDate or ExtendDays.
     ''' </summary>
     Public Sub SetSuppressPaymentDueDateIfNoAmountDue(ByVal b As Boolean)
-        For Each item In Me
+        For Each item As cPaymentPlanSchedule In Me
             item.SuppressPaymentDueDateChangeIfNoAmountDue = b
         Next
     End Sub
