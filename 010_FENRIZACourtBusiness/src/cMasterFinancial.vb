@@ -389,9 +389,9 @@ Public Class cMasterFinancial
     ''' </summary>
     Public Function AmountToPay(ByVal penumPendingTransactionPaymentRequirement As cSettings.enumPendingTransactionPaymentRequirement, ByVal globals As cGlobal) As Decimal
         Select Case penumPendingTransactionPaymentRequirement
-            Case cSettings.enumPendingTransactionPaymentRequirement.FullPayment
+            Case cSettings.enumPendingTransactionPaymentRequirement.EQUAL
                 Return TotalBalance(globals)
-            Case cSettings.enumPendingTransactionPaymentRequirement.PartialPayment, cSettings.enumPendingTransactionPaymentRequirement.None
+            Case cSettings.enumPendingTransactionPaymentRequirement.EQUALTOORGREATERTHAN, cSettings.enumPendingTransactionPaymentRequirement.NOREQUIREMENT
                 Return SumMaxAmountCanPayOnCase(globals)
             Case Else
                 Return TotalBalance(globals)
@@ -923,7 +923,7 @@ Public Class cMasterFinancial
         End If
 
         Select Case pGlobals.Settings.PaymentMethod
-            Case cSettings.enumPaymentMethod.DisbursementPriority
+            Case cCourtSystemSettings.PaymentMethods.Original
                 For Each cCase As cCaseMasterFinancial In Me
                     Dim tMin As Int32 = cCase.MinFeePaymentPriority
                     Dim tMax As Int32 = cCase.MaxFeePaymentPriority
@@ -935,13 +935,13 @@ Public Class cMasterFinancial
                         cCase.ApplyPayments(GlobalPayments, pGlobals, cnt, Mode, Me.PaymentPlan, pFromBondRelease)
                     Next
                 Next
-            Case cSettings.enumPaymentMethod.ProRata
+            Case cCourtSystemSettings.PaymentMethods.ProRata
                 Using lprocessor As New ProRataCollection(Me, If(Me.PaymentPlan IsNot Nothing, Me.PaymentPlan.PaymentPlanID, 0), pGlobals, Mode)
                     lprocessor.ApplyPayments(pGlobals, pFromBondRelease)
                 End Using
             ' Each case is taken through all its priorities before the next case starts, so
             ' earlier cases are paid first.
-            Case cSettings.enumPaymentMethod.FinePriority
+            Case cCourtSystemSettings.PaymentMethods.ByPriority
                 For Each cCase As cCaseMasterFinancial In Me
                     cCase.TotalGlobalPaymentAmount = totalAmount
                     Dim tMin As Int32 = cCase.MinFeePaymentPriority
@@ -964,7 +964,7 @@ Public Class cMasterFinancial
     Private Sub ApplyPaymentsToCMFsOutsideOfPaymentPlan(ByVal pGlobals As cGlobal)
         If Me.PaymentPlan IsNot Nothing Then
             Select Case pGlobals.Settings.PaymentMethod
-                Case cSettings.enumPaymentMethod.DisbursementPriority
+                Case cCourtSystemSettings.PaymentMethods.Original
                     For Each cCase As cCaseMasterFinancial In Me
                         Dim tMin As Int32 = cCase.MinFeePaymentPriority
                         Dim tMax As Int32 = cCase.MaxFeePaymentPriority
@@ -973,11 +973,11 @@ Public Class cMasterFinancial
                         Next
                         cCase.UpdateControl()
                     Next
-                Case cSettings.enumPaymentMethod.ProRata
+                Case cCourtSystemSettings.PaymentMethods.ProRata
                     Using lprocessor As New ProRataCollection(Me, 0, pGlobals, Mode)
                         lprocessor.ApplyPayments(pGlobals, False)
                     End Using
-                Case cSettings.enumPaymentMethod.FinePriority
+                Case cCourtSystemSettings.PaymentMethods.ByPriority
                     For Each cCase As cCaseMasterFinancial In Me
                         Dim tMin As Int32 = cCase.MinFeePaymentPriority
                         Dim tMax As Int32 = cCase.MaxFeePaymentPriority

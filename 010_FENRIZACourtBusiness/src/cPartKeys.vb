@@ -60,8 +60,8 @@ Public Class cPartKeys
     ''' </summary>
     Private Sub Parse()
         If AppealTypeLookup IsNot Nothing Then
-            If AppealTypeLookup.UseDescription.Contains("|") Then
-                Dim parts As String() = AppealTypeLookup.UseDescription.Split("|".ToCharArray, StringSplitOptions.None)
+            If CStr(AppealTypeLookup.UseDescription).Contains("|") Then
+                Dim parts As String() = CStr(AppealTypeLookup.UseDescription).Split("|".ToCharArray, StringSplitOptions.None)
                 If parts.Length = 2 Then
                     FirstPageKey = New cPartKey(parts(0))
                     ProgressDocketKey = New cPartKey(parts(1))

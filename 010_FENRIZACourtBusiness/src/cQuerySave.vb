@@ -581,10 +581,10 @@ Public Class cQuerySaveHeader
                         Dim oBaseClass As IImageClass = TryCast(Me.ParentQuerySaveHeaders.ParentCase.GetChild(cGlobal.GetTypeByFullName(String.Format("FENRIZA.Court.Business.{0}", doc.SourceTableName.Replace("tbl", "c"))), doc.SourceTableID, True), IImageClass)
                         If Not oBaseClass Is Nothing Then
                             'see if the doc already exists, if so use it - dispose the doc above just created
-                            If oBaseClass.Document(0).ContainsItem(doc.ID) Then
+                            If oBaseClass.Documents(0).Contains(doc.ID) Then
                                 ' Reuse the case's instance so every reference shares one
                                 ' document. The freshly loaded copy is then disposed.
-                                Me._Document = oBaseClass.Document(0).GetByDocumentID(doc.ID)
+                                Me._Document = oBaseClass.Documents(0).GetByDocumentID(doc.ID)
                                 Me.bDisposeDocument = False
                                 doc.Dispose()
                             Else
@@ -627,7 +627,7 @@ Public Class cQuerySaveHeader
     Public Sub QuerySaveSignedDateChanged(ByVal sender As Object, ByVal e As BaseItemChangedEventArgs) Handles MyBase.ChildChanged
         If TypeOf (e.Item) Is cQuerySave Then
             If e.PropertyName = "SignedDate" OrElse e.PropertyName = "EnteredValue" Then
-                If Me.eFinalizeStatus <> enumFinalizeStatus.NoAction Then
+                If Me.eFinalizeStatus <> enumFinalizeStatus.NotApplicable Then
                     If Me.QuerySaves.IsComplete Then
                         Me.eFinalizeStatus = enumFinalizeStatus.AwaitingFinalize
                         Me.Save() 'save it to the DB, there is not a lot of activity, we want to show this is done though a refresh or logout

@@ -18,7 +18,7 @@ Public Class cQuerySaves
     ''' </summary>
     Public ReadOnly Property IsComplete As Boolean
         Get
-            For Each item In Me
+            For Each item As cQuerySave In Me
                 If Not item.IsComplete Then Return False
             Next
             Return True

@@ -391,7 +391,7 @@ Partial Public Class cSettings
             ' The stored text is matched ignoring case. Text that does not parse falls back to
             ' PDF.
             If System.Enum.TryParse(ERecordImageSubmitFormat, True, lfileType) = False Then
-                lfileType = eFileType.Image_PDF
+                lfileType = eFileType.PDF
             End If
             Return lfileType
         End Get
