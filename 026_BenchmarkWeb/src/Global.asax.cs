@@ -12,6 +12,9 @@ using SimpleInjector;
 using System.Collections.Generic;
 using Glimpse.SimpleInjector;
 using DevExpress.Web.Mvc;
+using ConnectionInfo = Benchmark.Business.ConnectionInfo;
+using CourtCase = Benchmark.Business.CourtCase;
+using Settings = BenchmarkWeb.Application.Settings;
 
 namespace BenchmarkWeb
 {

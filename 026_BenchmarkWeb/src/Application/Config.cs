@@ -6,7 +6,7 @@ using System.Linq;
 using System.Text;
 using System.Web.Configuration;
 using Benchmark.Business.Config;
-using FENRIZA.Shared.Dapper;
+using Dapper;
 
 namespace BenchmarkWeb.Application
 {

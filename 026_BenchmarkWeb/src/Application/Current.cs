@@ -12,10 +12,11 @@ using Benchmark.Core;
 using Benchmark.Core.Entities;
 using Benchmark.Core.Interfaces;
 using BenchmarkWeb.Models;
-using CourtDataLayer;
+using static FENRIZA.Court.Business.CourtDataLayer;
 using Newtonsoft.Json;
 using cEmailType = FENRIZA.Court.Business.cEmailType;
 using WebRights = Benchmark.Core.WebRights;
+using ConnectionInfo = Benchmark.Business.ConnectionInfo;
 
 namespace BenchmarkWeb.Application
 {

@@ -4,7 +4,6 @@ using System.Linq;
 
 using Benchmark.Business;
 using Benchmark.Core;
-using Benchmark.Shared;
 
 using BenchmarkWeb.Application;
 

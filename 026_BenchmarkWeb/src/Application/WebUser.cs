@@ -8,7 +8,8 @@ using Benchmark.Core;
 using Benchmark.Core.Entities;
 using BenchmarkWeb.Helpers;
 using BenchmarkWeb.Models;
-using CourtDataLayer;
+using static FENRIZA.Court.Business.CourtDataLayer;
+using SearchResult = Benchmark.Core.SearchResult;
 
 namespace BenchmarkWeb.Application
 {

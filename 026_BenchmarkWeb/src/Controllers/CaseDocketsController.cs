@@ -9,7 +9,7 @@ using BenchmarkWeb.Models.Dockets;
 using AutoMapper;
 using BenchmarkWeb.Security;
 using System.Web.SessionState;
-using Benchmark.Application.Extensions.CoreExtensions;
+using CourtCase = Benchmark.Business.CourtCase;
 
 namespace BenchmarkWeb.Controllers
 {

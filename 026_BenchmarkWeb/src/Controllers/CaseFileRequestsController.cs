@@ -6,6 +6,8 @@ using System.Web.Mvc;
 using BenchmarkWeb.Security;
 using Benchmark.Business;
 using Benchmark.Core;
+using CourtCase = Benchmark.Business.CourtCase;
+using Party = Benchmark.Business.Party;
 
 namespace BenchmarkWeb.Controllers
 {

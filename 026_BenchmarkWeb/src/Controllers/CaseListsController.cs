@@ -6,6 +6,8 @@ using System.Web.Mvc;
 using BenchmarkWeb.Security;
 using Benchmark.Core;
 using Benchmark.Business;
+using CaseLists = Benchmark.Business.CaseLists;
+using Report = Benchmark.Business.Report;
 
 namespace BenchmarkWeb.Controllers
 {

@@ -20,7 +20,6 @@ using BenchmarkWeb.Security;
 using Benchmark.Core.Entities;
 using Benchmark.Core.Enums;
 using BenchmarkWeb.Models.Case;
-using Benchmark.Business.PioneerPayments;
 using Benchmark.Core.Model.eFile;
 using Benchmark.Core.Model;
 using ExcelToLinq;

@@ -8,6 +8,7 @@ using BenchmarkWeb.Security;
 using BenchmarkWeb.Models;
 using System.Linq;
 using System.Web;
+using CourtCase = Benchmark.Business.CourtCase;
 
 namespace BenchmarkWeb.Controllers
 {

@@ -7,12 +7,9 @@ using Benchmark.Core;
 using BenchmarkWeb.Extensions;
 using BenchmarkWeb.Helpers;
 using BenchmarkWeb.Security;
-using Benchmark.Infrastructure;
-using Benchmark.Infrastructure.Services;
 using BenchmarkWeb.Models;
 using System.Text;
 using BenchmarkWeb.Application;
-using BenchmarkWeb.CourtDocketModels;
 using System.Web.SessionState;
 
 namespace BenchmarkWeb.Controllers

@@ -13,6 +13,9 @@ using System.Web;
 using System.Web.Mvc;
 using System.Web.Script.Serialization;
 using System.Web.SessionState;
+using Report = Benchmark.Business.Report;
+using Party = Benchmark.Business.Party;
+using Settings = Benchmark.Business.Settings;
 
 namespace BenchmarkWeb.Controllers
 {

@@ -14,6 +14,7 @@ using BenchmarkWeb.Models;
 using BenchmarkWeb.Security;
 using FENRIZA.Court.Business;
 using BenchmarkWeb.Helpers;
+using CourtCase = Benchmark.Business.CourtCase;
 
 namespace BenchmarkWeb.Controllers
 {

@@ -16,6 +16,9 @@ using BenchmarkWeb.Security;
 using FENRIZA.Shared.ImageManipulation;
 using DocumentAnnotation = Benchmark.Core.Entities.DocumentAnnotation;
 using DocumentType = BenchmarkWeb.Models.Documents.DocumentType;
+using Party = Benchmark.Business.Party;
+using Annotation = Benchmark.Business.Annotation;
+using CurrentUser = Benchmark.Business.CurrentUser;
 
 namespace BenchmarkWeb.Controllers
 {

@@ -8,7 +8,6 @@ using BenchmarkWeb.Models;
 using BenchmarkWeb.Security;
 using System.Web;
 using Benchmark.Business;
-using BenchmarkWeb.Models.InCourtService;
 using BenchmarkWeb.Helpers;
 using System.Drawing.Imaging;
 

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Web;
 using System.Web.Mvc;
 using Benchmark.Business;
-using Benchmark.Core.Specifications.Nitrous;
 using BenchmarkWeb.Security;
 
 namespace BenchmarkWeb.Controllers

@@ -9,10 +9,10 @@ namespace BenchmarkWeb.Controllers
     using BenchmarkWeb.Models;
     using BenchmarkWeb.Models.Search;
     using Benchmark.Core;
-    using BenchmarkWeb.ViewHelpers;
     using BenchmarkWeb.Helpers;
     using System.Web;
     using Benchmark.Business;
+    using CourtEvent = Benchmark.Business.CourtEvent;
 
     [GlobalAuthorize()]
     public class SessionStateController : Controller

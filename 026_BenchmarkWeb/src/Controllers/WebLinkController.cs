@@ -4,6 +4,7 @@ using System.Web.Mvc;
 using Benchmark.Business;
 using Benchmark.Core;
 using BenchmarkWeb.Security;
+using WebLink = Benchmark.Business.WebLink;
 
 namespace BenchmarkWeb.Controllers
 {

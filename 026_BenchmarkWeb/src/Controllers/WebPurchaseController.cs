@@ -352,7 +352,7 @@ namespace BenchmarkWeb.Controllers
                 pReturn.PricePerPage = priceper.ToString("C");
                 pReturn.ConvFee = convfee.ToString("C");
                 pReturn.Total = (amount + convfee).ToString("C");
-                var inlineResult = PreMailer.Net.PreMailer.MoveDormeliaInline(Helpers.Helpers.RenderPartialToString("~/Views/WebPurchase/ReceiptEmail.ascx", pReturn, ControllerContext), false);
+                var inlineResult = PreMailer.Net.PreMailer.MoveCssInline(Helpers.Helpers.RenderPartialToString("~/Views/WebPurchase/ReceiptEmail.ascx", pReturn, ControllerContext), false);
 
                 string fromEmail = Settings.Setting("SmtpFromAddress")?.SettingValue ?? "";
                 using (var ms = new System.IO.MemoryStream(pReturn.ReceiptImage))

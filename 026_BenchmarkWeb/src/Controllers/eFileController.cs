@@ -17,6 +17,7 @@ using System.Net.Mime;
 using System.Web;
 using System.Web.Mvc;
 using System.Web.WebPages;
+using JsonResult = System.Web.Mvc.JsonResult;
 
 namespace BenchmarkWeb.Controllers
 {

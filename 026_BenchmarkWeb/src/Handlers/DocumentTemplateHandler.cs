@@ -9,7 +9,6 @@ using Benchmark.Business;
 using Benchmark.Core;
 using BenchmarkWeb.Application;
 using Newtonsoft.Json;
-using CaseEvent = Benchmark.Core.CaseEvent;
 
 namespace BenchmarkWeb.Handlers
 {

@@ -18,10 +18,10 @@ using Benchmark.Business;
 using WebSupergoo.ABCpdf11;
 using Newtonsoft.Json;
 using System.Data;
-using Security = Benchmark.Core.CourtCaseNotes.Security;
 
 namespace BenchmarkWeb.Helpers
 {
+  using Security = Benchmark.Core.CourtCaseNotes.Security;
   public static class Helpers
   {
     public const string SecretSalt = "REPLACE_WITH_SECRET_SALT";
@@ -907,7 +907,7 @@ namespace BenchmarkWeb.Helpers
 
       // Set the ID attribute as we need to set event.
       menu.GenerateId("ul_menu_" + menuName);
-      menu.AddDormeliaClass("dropdown-menu");
+      menu.AddCssClass("dropdown-menu");
 
       builder.AppendLine(menu.ToString(TagRenderMode.StartTag));
 
@@ -1185,7 +1185,7 @@ namespace BenchmarkWeb.Helpers
       table.MergeAttribute("cellpadding", "0");
       table.MergeAttribute("cellspacing", "0");
       table.MergeAttribute("style", "width: 100%; margin-bottom: -1px;");
-      table.AddDormeliaClass("dataTable");
+      table.AddCssClass("dataTable");
       result.AppendLine(table.ToString(TagRenderMode.StartTag));
 
       result.AppendLine("<thead><tr>");
@@ -1205,7 +1205,7 @@ namespace BenchmarkWeb.Helpers
       if (select_opts)
       {
         th = new TagBuilder("th");
-        th.AddDormeliaClass("nosort");
+        th.AddCssClass("nosort");
         th.MergeAttribute("nowrap", "nowrap");
         th.MergeAttribute("style", "width: 40px");
         th.InnerHtml = "<div style=\"text-align: center; margin-left: 8px;\"><label><div style='font-size: 8px; width: 44px'>Select All</div><input type=\"checkbox\" class=\"selectAllCheckBox\" /></label></div>";
@@ -1232,7 +1232,7 @@ namespace BenchmarkWeb.Helpers
             {
               case "Money":
               case "Currency":
-                th.AddDormeliaClass("sortable-numeric");
+                th.AddCssClass("sortable-numeric");
                 moneyCol.Add(c.Key);
                 break;
 
@@ -1242,35 +1242,35 @@ namespace BenchmarkWeb.Helpers
               case "Long":
               case "Integer":
               case "Int64":
-                th.AddDormeliaClass("sortable-numeric");
+                th.AddCssClass("sortable-numeric");
                 break;
 
               case "Date":
               case "DateTime":
-                th.AddDormeliaClass("sortable-date");
+                th.AddCssClass("sortable-date");
                 dtCols.Add(c.Key);
                 break;
 
               case "Decimal":
-                th.AddDormeliaClass("sortable-numeric");
+                th.AddCssClass("sortable-numeric");
                 break;
 
               default:
-                th.AddDormeliaClass("sortable");
+                th.AddCssClass("sortable");
                 break;
             }
 
             if (string.Equals("DocumentCount", c.Key, StringComparison.CurrentCultureIgnoreCase)
               || string.Equals("Document_Count", c.Key, StringComparison.CurrentCultureIgnoreCase))
             {
-              th.AddDormeliaClass("nosort");
+              th.AddCssClass("nosort");
               th.SetInnerText("Image");
               th.Attributes["style"] += "; width: 35px";
               if (show_red)
               {
                 TagBuilder th2 = new TagBuilder("th");
                 th2.MergeAttribute("style", "text-align: left");
-                th2.AddDormeliaClass("nosort");
+                th2.AddCssClass("nosort");
                 th2.SetInnerText("Redacted");
                 th2.Attributes["style"] += "; width: 35px";
                 result.AppendLine(th2.ToString(TagRenderMode.Normal));

@@ -1,5 +1,4 @@
 using Benchmark.Core;
-using ExcelToLinq.Common.CompilationServices;
 using System;
 using System.Collections.Generic;
 using System.Web;

@@ -11,6 +11,15 @@ using System.Linq;
 using System.Reflection;
 using System.Text;
 using System.Web.Mvc;
+using CaseLists = Benchmark.Business.CaseLists;
+using CourtCase = Benchmark.Business.CourtCase;
+using CourtEvent = Benchmark.Business.CourtEvent;
+using Package = Benchmark.Business.Package;
+using Party = Benchmark.Business.Party;
+using Query = Benchmark.Business.Query;
+using Report = Benchmark.Business.Report;
+using Settings = Benchmark.Business.Settings;
+using WebLink = Benchmark.Business.WebLink;
 
 namespace IoC
 {

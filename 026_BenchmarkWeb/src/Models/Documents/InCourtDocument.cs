@@ -1,4 +1,3 @@
-using BenchmarkWeb.Helper;
 using Benchmark.Core;
 using System.Runtime.Serialization;
 using System.Web;

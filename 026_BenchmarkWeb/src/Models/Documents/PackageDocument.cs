@@ -1,4 +1,3 @@
-using BenchmarkWeb.Helper;
 using Benchmark.Core;
 using Newtonsoft.Json;
 using System;

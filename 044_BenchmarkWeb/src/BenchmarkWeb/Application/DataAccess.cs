@@ -4,6 +4,14 @@ using IoC;
 using SimpleInjector;
 using System.Collections.Generic;
 using System.Web;
+using Party = Benchmark.Business.Party;
+using CourtEvent = Benchmark.Business.CourtEvent;
+using Settings = Benchmark.Business.Settings;
+using CourtCase = Benchmark.Business.CourtCase;
+using Package = Benchmark.Business.Package;
+using Query = Benchmark.Business.Query;
+using Report = Benchmark.Business.Report;
+using WebRole = Benchmark.Business.WebRole;
 
 namespace BenchmarkWeb.Application
 {

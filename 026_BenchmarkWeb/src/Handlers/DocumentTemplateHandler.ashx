@@ -1,0 +1,1 @@
+<%@ WebHandler Language="C#" CodeBehind="DocumentTemplateHandler.cs" Class="BenchmarkWeb.Handlers.DocumentTemplateHandler" %>

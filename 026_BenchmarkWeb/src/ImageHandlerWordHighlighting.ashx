@@ -1,0 +1,1 @@
+<%@ WebHandler Language="C#" CodeBehind="ImageHandlerWordHighlighting.ashx.cs" Class="BenchmarkWeb.ImageHandlerWordHighlighting" %>
