@@ -11,4 +11,8 @@ export MONO_IOMAP=all
 export MONO_EVENTLOG_TYPE="local:$(pwd)/eventlog"
 SEED_SUBKEY="Benchmark Services" SEED_MODE="${2:-Test}" csharp -r:FENRIZA.AppServices.dll seed-registry.csx || exit 1
 LOCK="${LOCK:-/tmp/fenriza-citation-service.lock}"
-exec mono-service -l:"$LOCK" -d:"$(pwd)" NorteDex.exe "${1:-Citation Service}" "${2:-Test}" "${3:-COUNTY}" "${4:-10000}" 0
+# mono-service (the Mono service host) in the background; its /usr/bin wrapper splits arguments with spaces
+# ("Citation Service"), so its host program is started directly, the way the wrapper starts it
+MONO_SERVICE="${MONO_SERVICE:-/usr/lib/mono/4.5/mono-service.exe}"
+nohup mono "$MONO_SERVICE" -l:"$LOCK" -d:"$(pwd)" NorteDex.exe "${1:-Citation Service}" "${2:-Test}" "${3:-COUNTY}" "${4:-10000}" 0 </dev/null >>service.log 2>&1 &
+echo "started: lock file $LOCK, output in $(pwd)/service.log"
