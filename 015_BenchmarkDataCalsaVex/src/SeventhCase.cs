@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using Microsoft.Collections.Extensions; // MultiValueDictionary (package Microsoft.Experimental.Collections)
 using System.Data;
 using System.Data.Common;
 using System.Globalization;
@@ -15,7 +16,7 @@ using Clerk.CaseManagement.CCIS.Contracts;
 using Clerk.CaseManagement.CCIS.Contracts.Model;
 using Clerk.CaseManagement.CCIS.Contracts.Model.Reply;
 using Clerk.CaseManagement.CCIS.Contracts.Model.SearchCriteria;
-using CourtDataLayer;
+// using CourtDataLayer; (CourtDataLayer is a class of FENRIZA.Court.Business, not a namespace)
 using Newtonsoft.Json;
 using ElvaRo;
 using CaseSearchResult = Benchmark.Core.CaseSearchResult;
@@ -27,7 +28,7 @@ namespace Benchmark.Data.CalsaVex
     /// local stored procedures. Per-user docket and charge lookups are kept in session as JSON, and
     /// docket codes are kept in the shared cache.
     /// </summary>
-    public class SeventhCase : baseSeventh, ICase, IDAL
+    public partial class SeventhCase : baseSeventh, ICase, IDAL
     {
         private dalNotes _notes;
         private Lazy<MultiValueDictionary<string, DocketCode>> _docketCodesLazy;

@@ -8,7 +8,7 @@ using System.Linq;
 
 namespace Benchmark.Data.CalsaVex
 {
-    public class SeventhCaseDocket : baseSeventh, ICaseDocket
+    public partial class SeventhCaseDocket : baseSeventh, ICaseDocket
     {
         public SeventhCaseDocket(IUser user, ConnectionInfo connection, ICache cache, ISession session, ISetting settings)
             : base(user, connection, cache, session, settings) { }

@@ -4,17 +4,17 @@ using System.Data;
 using System.Linq;
 using Benchmark.Core;
 using Benchmark.Core.Attributes;
-using Benchmark.Core.DataTypeHandlers;
+// using Benchmark.Core.DataTypeHandlers; (declared nowhere in the suite)
 using Benchmark.Core.Database;
-using Benchmark.Core.EventDispatcher.EventArguments;
-using Benchmark.Core.EventDispatcher.Events;
+// using Benchmark.Core.EventDispatcher.EventArguments; (declared nowhere in the suite)
+// using Benchmark.Core.EventDispatcher.Events; (declared nowhere in the suite)
 using Benchmark.Data.CalsaVex.Model;
 using Benchmark.Data.CalsaVex.Model.DocumentTemplate;
-using ReopenCase = Benchmark.Core.ReopenCase;
+// using ReopenCase = Benchmark.Core.ReopenCase; (unused alias of a type declared nowhere)
 
 namespace Benchmark.Data.CalsaVex
 {
-    public class SeventhCourtEvent : baseSeventh, ICourtEvent, IDAL
+    public partial class SeventhCourtEvent : baseSeventh, ICourtEvent, IDAL
     {
         public SeventhCourtEvent(IUser user, ConnectionInfo connection, ICache cache, ISession session, ISetting settings) : base(user, connection, cache, session, settings)
         {
@@ -123,7 +123,7 @@ namespace Benchmark.Data.CalsaVex
             using (dalCommand c = NewCommand("Web_GetCasesForEvents"))
             {
                 c.NewParameter.StringParameter("@EventIds", string.Join(",", eventIds));
-                using (IDataReader r = c.ExecuteReader())
+                using (System.Data.Common.DbDataReader r = c.ExecuteReader())
                 {
                     evs = Utl.ReaderToCoreObjectCollection<EventCases, EventCase>(r);
                 }
@@ -204,7 +204,7 @@ namespace Benchmark.Data.CalsaVex
                 d.NewParameter.StringParameter("@EventIds", string.Join(",", list.Select(x => x.CaseEventId)));
                 d.NewParameter.Int32Parameter("@PartyId", User.PartyId);
 
-                using (IDataReader r = d.ExecuteReader())
+                using (System.Data.Common.DbDataReader r = d.ExecuteReader())
                 {
                     results = Utl.ReaderToCoreObjectCollection<CaseEventPartyCompleteList, CaseEventPartyComplete>(r);
                 }
@@ -486,7 +486,7 @@ namespace Benchmark.Data.CalsaVex
                 {
                     c.NewParameter.BoolParameter("@IncludeDisposed", displayDisposedEvents);
                 }
-                using (IDataReader r = c.ExecuteReader())
+                using (System.Data.Common.DbDataReader r = c.ExecuteReader())
                 {
                     // Each event id must appear at most once in the result. A duplicate makes
                     // ToDictionary throw.
@@ -580,7 +580,7 @@ namespace Benchmark.Data.CalsaVex
                 c.NewParameter.StringParameter("@Remarks", remarks);
                 c.NewParameter.StringParameter("@AppearanceReason", appearanceReason);
                 c.NewParameter.StringParameter("@AppearanceDuration", appearanceDuration);
-                using (IDataReader r = c.ExecuteReader())
+                using (System.Data.Common.DbDataReader r = c.ExecuteReader())
                 {
                     return Utl.ReaderToCoreObjectCollection<CaseEventResults, CaseEventResult>(r);
                 }

@@ -1,5 +1,5 @@
 using System;
-using System.Ccis.ChannelAdapter.Search.Wrapper.ClientServices;
+// using System.Ccis.ChannelAdapter.Search.Wrapper.ClientServices; (declared nowhere in the suite)
 using System.Collections.Generic;
 using System.Linq;
 
@@ -9,6 +9,11 @@ using Clerk.CaseManagement.CCIS.Contracts;
 using FENRIZA.Court.Business;
 using Benchmark.Core.Attributes;
 using Benchmark.Data.CalsaVex.Model.DocumentTemplate;
+using DocumentTemplateFieldAndValue = Benchmark.Core.DocumentTemplateFieldAndValue; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateInformation = Benchmark.Core.DocumentTemplateInformation; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateFields = Benchmark.Core.DocumentTemplateFields; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateField = Benchmark.Core.DocumentTemplateField; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateListPromptList = Benchmark.Core.DocumentTemplateListPromptList; // 010 FENRIZA.Court.Business has a class of the same name
 using Clerk.CaseManagement.CCIS.Contracts.Model;
 using Clerk.CaseManagement.CCIS.Contracts.Model.Reply;
 using Clerk.CaseManagement.CCIS.Contracts.Model.SearchCriteria;
@@ -76,7 +81,7 @@ namespace Benchmark.Data.CalsaVex
             }).Result?.FirstOrDefault();
             if (parentevent != null)
             {
-                result.ParentEvent = new cEvent() {CourtRoom = new cLookup()};
+                result.ParentEvent = (cEvent)Activator.CreateInstance(typeof(cEvent)); result.ParentEvent.CourtRoom = (cLookup)Activator.CreateInstance(typeof(cLookup)); // 010 marks the parameterless constructors obsolete as errors
                 // The first street line of the event location stands in as the courtroom
                 // description.
                 result.ParentEvent.CourtRoom.Description = parentevent.Location?.Street?.FirstOrDefault();

@@ -1,5 +1,5 @@
 using System;
-using System.Ccis.ChannelAdapter.Search.Wrapper.ClientServices;
+// using System.Ccis.ChannelAdapter.Search.Wrapper.ClientServices; (declared nowhere in the suite)
 using System.Linq;
 using Benchmark.Core;
 using Benchmark.Core.Attributes;

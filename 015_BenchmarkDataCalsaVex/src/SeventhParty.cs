@@ -1,7 +1,7 @@
 using AutoMapper;
 using Benchmark.Core;
 using Benchmark.Core.Attributes;
-using Benchmark.Core.EF;
+// using Benchmark.Core.EF; (declared nowhere in the suite)
 using Benchmark.Data.CalsaVex.Model.DocumentTemplate;
 using Clerk.CaseManagement.CCIS.Contracts;
 using Clerk.CaseManagement.CCIS.Contracts.Model.Reply;

@@ -11,9 +11,9 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Xml.Serialization;
 using Benchmark.Data.CalsaVex.Model;
-using Benchmark.Data.CalsaVex.JudicialOrders.Models;
-using ExtensionHelper = Benchmark.Core.ExtensionHelper;
-using Benchmark.Data.CalsaVex.AppServicesReference;
+// using Benchmark.Data.CalsaVex.JudicialOrders.Models; (declared nowhere in the suite)
+// using ExtensionHelper = Benchmark.Core.ExtensionHelper; (unused alias of a type declared nowhere)
+// using Benchmark.Data.CalsaVex.AppServicesReference; (declared nowhere in the suite)
 
 namespace Benchmark.Data.CalsaVex
 {
@@ -21,7 +21,7 @@ namespace Benchmark.Data.CalsaVex
   /// Searches court cases through the statewide service and turns each case and party into numbered
   /// result rows.
   /// </summary>
-  public class SeventhSearch : baseSeventh, ISearch, IDAL
+  public partial class SeventhSearch : baseSeventh, ISearch, IDAL
   {
     public SeventhSearch(IUser user, ConnectionInfo connection, ICache cache, ISession session, ISetting settings)
       : base(user, connection, cache, session, settings)
