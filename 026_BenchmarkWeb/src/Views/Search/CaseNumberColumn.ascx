@@ -1,0 +1,3 @@
+<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl" %>
+<%-- Case Number Column: the model's fields. --%>
+<%= BenchmarkWeb.Helpers.ViewFields.Render(Model) %>
