@@ -3234,7 +3234,7 @@ Public MustInherit Class FENRIZABaseClassItem
   ''' Both items must have exactly the same runtime type. Values go from this item into
   ''' pDestination, which is also returned.
   ''' </summary>
-  Public Function CopyTo(ByVal pDestination As FENRIZABaseClassItem, Optional ByVal paryExclusionFieldNames() As String = Nothing) As FENRIZABaseClassItem
+  Public Function CopyTo(ByVal pDestination As FENRIZABaseClassItem, ByVal ParamArray paryExclusionFieldNames() As String) As FENRIZABaseClassItem
     If Not Me.GetType Is pDestination.GetType Then
       Throw New InvalidCastException("Type Mismatch Attempting Base Class Copy To Item from types " & Me.GetType.Name & " to " & pDestination.GetType.Name)
     End If
