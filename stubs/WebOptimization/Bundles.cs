@@ -1,6 +1,6 @@
 // Stand-in for System.Web.Optimization (Microsoft.AspNet.Web.Optimization, not served): only the members that the
 // Benchmark web site (026) calls. Bundles keep their files in order; Scripts.Render and Styles.Render write one tag
-// per file of a bundle (nothing is concatenated or minified).
+// per file of a bundle, or with optimizations on one tag per bundle, which BundleModule serves joined.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -8,6 +8,7 @@ using System.Linq;
 using System.Text;
 using System.Text.RegularExpressions;
 using System.Web;
+using System.Web.Hosting;
 
 namespace System.Web.Optimization
 {
@@ -223,12 +224,24 @@ namespace System.Web.Optimization
 
     internal static class TagWriter
     {
+        /// <summary>
+        /// With optimizations on, one tag per bundle, at the bundle's own URL (BundleModule serves it); else one tag
+        /// per file of the bundle. A path that is no bundle gets its own tag.
+        /// </summary>
         internal static IHtmlString Render(string[] paths, string format)
         {
             var sb = new StringBuilder();
             foreach (string path in paths ?? new string[0])
+            {
+                Bundle bundle = BundleTable.Bundles.GetBundleFor(path);
+                if (bundle != null && BundleTable.EnableOptimizations)
+                {
+                    sb.AppendLine(string.Format(format, HttpUtility.HtmlAttributeEncode(Resolve(bundle.Path) + "?v=" + BundleModule.Version(bundle))));
+                    continue;
+                }
                 foreach (string file in BundleTable.Bundles.ResolvePaths(path))
                     sb.AppendLine(string.Format(format, HttpUtility.HtmlAttributeEncode(Resolve(file))));
+            }
             return new HtmlString(sb.ToString());
         }
 
@@ -237,6 +250,77 @@ namespace System.Web.Optimization
             if (virtualPath != null && virtualPath.StartsWith("~") && HttpRuntime.AppDomainAppVirtualPath != null)
                 return VirtualPathUtility.ToAbsolute(virtualPath);
             return virtualPath;
+        }
+    }
+
+    /// <summary>
+    /// Serves a bundle at its own URL (registered in Web.config under system.web/httpModules): its files that exist,
+    /// each through its item transforms, joined, then through the bundle's transforms, as text/javascript for a
+    /// script bundle and text/css for a style bundle.
+    /// </summary>
+    public class BundleModule : IHttpModule
+    {
+        public void Init(HttpApplication application)
+        {
+            application.BeginRequest += (sender, e) =>
+            {
+                var app = (HttpApplication)sender;
+                string virtualPath = "~" + app.Request.AppRelativeCurrentExecutionFilePath.TrimStart('~');
+                Bundle bundle = BundleTable.Bundles.GetBundleFor(virtualPath);
+                if (bundle == null)
+                    return;
+                app.Response.ContentType = bundle is StyleBundle ? "text/css" : "text/javascript";
+                app.Response.Write(BuildContent(bundle, p => app.Server.MapPath(p)));
+                app.CompleteRequest();
+            };
+        }
+
+        public void Dispose() { }
+
+        /// <summary>The bundle's text: each existing, not ignored file through its transforms, then the bundle's.</summary>
+        public static string BuildContent(Bundle bundle, Func<string, string> mapPath)
+        {
+            var sb = new StringBuilder();
+            foreach (BundleFile file in bundle.Files)
+            {
+                if (BundleTable.Bundles.IgnoreList.IsIgnored(file.VirtualPath, true))
+                    continue;
+                string physical = mapPath(file.VirtualPath);
+                if (physical == null || !System.IO.File.Exists(physical))
+                {
+                    sb.AppendLine("/* " + file.VirtualPath + " is not on this site */");
+                    continue;
+                }
+                string text = System.IO.File.ReadAllText(physical);
+                foreach (IItemTransform transform in file.Transforms)
+                    text = transform.Process(file.VirtualPath, text);
+                sb.AppendLine(text);
+                if (bundle is ScriptBundle)
+                    sb.AppendLine(";");
+            }
+            string content = sb.ToString();
+            foreach (IBundleTransform transform in bundle.Transforms)
+                content = transform.Process(content);
+            return content;
+        }
+
+        /// <summary>A version for the bundle's URL: the newest write time of its files.</summary>
+        internal static string Version(Bundle bundle)
+        {
+            long newest = 0;
+            foreach (BundleFile file in bundle.Files)
+            {
+                try
+                {
+                    string physical = HostingEnvironment.MapPath(file.VirtualPath);
+                    if (physical != null && System.IO.File.Exists(physical))
+                        newest = Math.Max(newest, System.IO.File.GetLastWriteTimeUtc(physical).Ticks);
+                }
+                catch (HttpException)
+                {
+                }
+            }
+            return newest.ToString("x");
         }
     }
 }
