@@ -7,17 +7,10 @@ Imports FENRIZA.Court.Business
 Public Class ProRataTests
 
   <Fact>
-  Public Sub AShareIsItsPartOfThePayment()
+  Public Sub AShareIsItsPartOfThePaymentCutToCents()
     Using disbs As New cFeeDisbursementThumbnails(1, 1)
-      ' 100 owed out of 300, paying 60: the share is 20.00
-      Assert.Equal(20D, disbs.DivideWithCommonSense(100D / 300D, 1D / 60D))
-    End Using
-  End Sub
-
-  <Fact>
-  Public Sub ASharesThirdDecimalIsDropped()
-    Using disbs As New cFeeDisbursementThumbnails(1, 1)
-      Assert.Equal(0.66D, disbs.DivideWithCommonSense(2D, 3D))
+      ' 100 owed out of 300, paying 50: a third of 50 is 16.666..., which becomes 16.66
+      Assert.Equal(16.66D, disbs.DivideWithCommonSense(100D / 300D, 1D / 50D))
     End Using
   End Sub
 End Class
