@@ -191,7 +191,7 @@ Public Class cAutoFeeField
                         ' parsed, because parsing it would give today's date at midnight.
                         If (sField1Value = "12:00:00 AM" OrElse DateTime.TryParse(sField1Value, date1)) = False OrElse _
                            (sField2Value = "12:00:00 AM" OrElse DateTime.TryParse(sField2Value, date2)) = False Then
-                            pGlobalClass.LogMessage(String.Format("Could not parse ComparisonFields for {0} ID {1}   date1: '{2}'   date2: '{3}' ", pParentItem.GetTableName, pParentItem.ID.ToString, GetString(date1, ""), GetString(date2, "")), Nothing, TraceEventType.Warning, False)
+                            pGlobalClass.LogMessage(String.Format("Could not parse ComparisonFields for {0} ID {1}   date1: '{2}'   date2: '{3}' ", pParentItem.GetTableName, pParentItem.ID.ToString, StringUtils.GetString(date1, ""), StringUtils.GetString(date2, "")), Nothing, TraceEventType.Warning, False)
                             Return False
                         Else
                             Return CompareFields(date1, date2, sCompareType, pGlobalClass, pParentItem)

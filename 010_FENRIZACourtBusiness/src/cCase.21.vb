@@ -561,7 +561,7 @@ Partial Public Class cCase
 
             For Each DataRow As DataRow In dtCaseHistory.Rows
                 Dim drNewHistory As DataRow = dtHistory.NewRow
-                oEvents = GetString(DataRow("EventInfo"), "").Split("|".ToCharArray())
+                oEvents = StringUtils.GetString(DataRow("EventInfo"), "").Split("|".ToCharArray())
 
                 intCaseID = CIntFromObj(DataRow("CaseID"))
                 drNewHistory("CaseID") = intCaseID
@@ -623,16 +623,16 @@ Partial Public Class cCase
                             If Not (" Case Number, Party Type, Charge, Case Status, Fees Due, Citation Number, " & _
                                     "Next Court Event, Alerts, Disposition, Sent To Collections, LastPaymentDate, " & _
                                     "PaymentPlanID ").Contains(dcField.ColumnName) Then
-                                drNewHistory(dcField.ColumnName) = GetString(DataRow(dcField.ColumnName), "")
+                                drNewHistory(dcField.ColumnName) = StringUtils.GetString(DataRow(dcField.ColumnName), "")
                             End If
                         Next
                     End If
                     ' The security label is appended to the case number, for example "123
                     ' (EXPUNGED) ".
-                    drNewHistory("Case Number") = GetString(DataRow("CaseNumber"), "") & If(strCaseSecurtyType.Length > 0, String.Format(" ({0}) ", strCaseSecurtyType), "")
-                    drNewHistory("Party Type") = GetString(DataRow("CasePartyType"), "")
-                    drNewHistory("Charge") = String.Format(strCharge, GetString(DataRow("UserDefinedCode"), ""), GetString(DataRow("StatuteLongDescription"), ""))
-                    drNewHistory("Case Status") = GetString(DataRow("CaseStatus"), "")
+                    drNewHistory("Case Number") = StringUtils.GetString(DataRow("CaseNumber"), "") & If(strCaseSecurtyType.Length > 0, String.Format(" ({0}) ", strCaseSecurtyType), "")
+                    drNewHistory("Party Type") = StringUtils.GetString(DataRow("CasePartyType"), "")
+                    drNewHistory("Charge") = String.Format(strCharge, StringUtils.GetString(DataRow("UserDefinedCode"), ""), StringUtils.GetString(DataRow("StatuteLongDescription"), ""))
+                    drNewHistory("Case Status") = StringUtils.GetString(DataRow("CaseStatus"), "")
                     ' The fees are formatted with two decimals, so 1234.5 shows as "1234.50" and 0
                     ' as "0.00".
                     drNewHistory("Fees Due") = Format(DataRow("Fees"), "####0.00")
@@ -641,7 +641,7 @@ Partial Public Class cCase
                     ' date and the time come from the first part, and the description from the
                     ' second.
                     If oEvents.Length = 3 Then
-                        drNewHistory("Next Court Event") = String.Format(strNextCourtEvent, CDateFromObj(oEvents(0)).ToShortDateString, CDateFromObj(oEvents(0)).ToShortTimeString, GetString(oEvents(1), ""))
+                        drNewHistory("Next Court Event") = String.Format(strNextCourtEvent, CDateFromObj(oEvents(0)).ToShortDateString, CDateFromObj(oEvents(0)).ToShortTimeString, StringUtils.GetString(oEvents(1), ""))
                     Else
                         drNewHistory("Next Court Event") = String.Empty
                     End If
@@ -650,7 +650,7 @@ Partial Public Class cCase
                     Else
                         drNewHistory("Alerts") = ""
                     End If
-                    Dim courtActionTakenId As String = GetString(DataRow("CourtActionTaken"), "")
+                    Dim courtActionTakenId As String = StringUtils.GetString(DataRow("CourtActionTaken"), "")
                     Using l As cLookup = g.Lookups.GetByCodeOrDescription(courtActionTakenId, "CourtActionTaken")
                         If l IsNot Nothing Then
                             drNewHistory("Disposition") = l.Code

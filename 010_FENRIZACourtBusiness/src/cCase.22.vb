@@ -145,27 +145,27 @@ Partial Public Class cCase
 
                 For Each r As DataRow In dataSet0Table.Rows
                     row = dt.NewRow
-                    Dim aNextEvent() As String = GetString(r("EventInfo"), "").Split("|".ToCharArray)
+                    Dim aNextEvent() As String = StringUtils.GetString(r("EventInfo"), "").Split("|".ToCharArray)
 
                     row("CaseID") = CIntFromObj(r("CaseID"))
                     row("Created") = CDateFromObj(r("CreateDate"))
-                    row("Case Number") = GetString(r("CaseNumber"), "")
-                    row("Party Type") = GetString(r("CasePartyType"), "")
-                    row("Charge") = String.Format(chargeStringFormat, GetString(r("UserDefinedCode"), ""), GetString(r("StatuteLongDescription"), ""))
-                    row("Case Status") = GetString(r("CaseStatus"), "")
+                    row("Case Number") = StringUtils.GetString(r("CaseNumber"), "")
+                    row("Party Type") = StringUtils.GetString(r("CasePartyType"), "")
+                    row("Charge") = String.Format(chargeStringFormat, StringUtils.GetString(r("UserDefinedCode"), ""), StringUtils.GetString(r("StatuteLongDescription"), ""))
+                    row("Case Status") = StringUtils.GetString(r("CaseStatus"), "")
                     row("Fees Due") = Format(r("Fees"), "####0.00")
                     row("Citation Number") = r("CitationNumber")
                     row("Relationship") = r("Relationship")
 
                     If aNextEvent.Length = 3 Then
-                        row("Next Court Event") = String.Format(nextCourtEventFormat, CDateFromObj(aNextEvent(0)).ToShortDateString, CDateFromObj(aNextEvent(0)).ToShortTimeString, GetString(aNextEvent(1), ""))
+                        row("Next Court Event") = String.Format(nextCourtEventFormat, CDateFromObj(aNextEvent(0)).ToShortDateString, CDateFromObj(aNextEvent(0)).ToShortTimeString, StringUtils.GetString(aNextEvent(1), ""))
                     Else
                         row("Next Court Event") = String.Empty
                     End If
 
                     If CBoolFromObj(r("ActiveProcess")) Then row("Alerts") = r("ActiveProcessNames") Else row("Alerts") = ""
 
-                    Dim sDisp As String = GetString(r("CourtActionTaken"), "")
+                    Dim sDisp As String = StringUtils.GetString(r("CourtActionTaken"), "")
                     Dim oDisp As cLookup = Nothing
                     If lookups Is Nothing Then
                         oDisp = g.Lookups.GetByCodeOrDescription(sDisp, "CourtActionTaken")
@@ -247,19 +247,19 @@ Partial Public Class cCase
             Dim CaseIDsAlreadyAdded As New List(Of String)
 
             For Each dr As DataRow In dt1.Rows
-                If CaseIDsAlreadyAdded.Contains(GetString(dr("CaseID"), "")) = False Then
-                    CaseIDsAlreadyAdded.Add(GetString(dr("CaseId"), ""))
+                If CaseIDsAlreadyAdded.Contains(StringUtils.GetString(dr("CaseID"), "")) = False Then
+                    CaseIDsAlreadyAdded.Add(StringUtils.GetString(dr("CaseId"), ""))
                     row = dt.NewRow
                     row("CaseID") = CIntFromObj(dr("CaseID"))
-                    row("Case Number") = GetString(dr("CaseNumber"), "")
+                    row("Case Number") = StringUtils.GetString(dr("CaseNumber"), "")
                     If dr("UserDefinedCode").ToString.Trim.Length > 0 OrElse dr("StatuteLongDescription").ToString.Trim.Length > 0 Then
-                        row("Charge") = String.Format(chargeStringFormat, GetString(dr("UserDefinedCode"), ""), GetString(dr("StatuteLongDescription"), ""))
+                        row("Charge") = String.Format(chargeStringFormat, StringUtils.GetString(dr("UserDefinedCode"), ""), StringUtils.GetString(dr("StatuteLongDescription"), ""))
                     Else
                         row("Charge") = ""
                     End If
-                    row("Case Status") = GetString(dr("CaseStatus"), "")
-                    row("Party Name") = GetString(dr("PartyName"), "")
-                    row("Relation") = GetString(dr("Relation"), "")
+                    row("Case Status") = StringUtils.GetString(dr("CaseStatus"), "")
+                    row("Party Name") = StringUtils.GetString(dr("PartyName"), "")
+                    row("Relation") = StringUtils.GetString(dr("Relation"), "")
 
                     If CBoolFromObj(dr("ActiveProcess")) Then row("Alerts") = "Active Process" Else row("Alerts") = ""
 
