@@ -73,7 +73,7 @@ Public Class cAutoDisposition
                     CheckConditionalCompares = cAutoDocketField.CompareClause(Me.ConditionalCompares, Item, ParentCase, GlobalClass, Me, Parser)
                 End If
             Catch exParse As Exception
-                LogMessage("Could not parse conditional fields on AutoDisposition = " & Me.ID.ToString & " using item " & Conversion.GetObjectName(Item) & " on Parent Case " & cGlobal.GetCaseString(ParentCase) & ": " & exParse.Message, exParse, TraceEventType.Warning, False)
+                GlobalClass.LogMessage("Could not parse conditional fields on AutoDisposition = " & Me.ID.ToString & " using item " & Conversion.GetObjectName(Item) & " on Parent Case " & cGlobal.GetCaseString(ParentCase) & ": " & exParse.Message, exParse, TraceEventType.Warning, False)
                 CheckConditionalCompares = False
                 ' Exit Function still runs the Finally block, so the parser is released on
                 ' this path too.
