@@ -18,4 +18,10 @@ Public Class TemplateMergeTests
     Dim text = New Aspose.Words.Document(New MemoryStream(filled)).Range.Text
     Assert.Equal("Case 2024-CF-000123 is set in {Location}.", text.Trim())
   End Sub
+
+  <Fact>
+  Public Sub AWordDocumentIsConvertedToPdf()
+    Dim pdf = New AsposeWordsProcessor(Nothing).WordToPDFA(Convert.FromBase64String(TemplateDocx))
+    Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(pdf, 0, 4))
+  End Sub
 End Class
