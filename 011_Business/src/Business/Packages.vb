@@ -260,7 +260,12 @@ Namespace Business
         ''' <param name="actionResult"></param>
         ''' <param name="errorInfo"></param>
         Public Shared Sub WriteToServiceLog(info As String, action As String, actionParameters As String, actionResult As String, errorInfo As String)
-            GetPackagesDAL().InsertServiceLog(info, action, actionParameters, actionResult, errorInfo)
+            Try
+                GetPackagesDAL().InsertServiceLog(info, action, actionParameters, actionResult, errorInfo)
+            Catch ex As Exception
+                ' tblServiceLog out of reach (no database): the entry and why go to the event log, and the service goes on.
+                Logging.WriteEntry(String.Join(vbCrLf, action, actionParameters, actionResult, info, errorInfo, ex.Message), TraceEventType.Error)
+            End Try
         End Sub
 
 #End Region
