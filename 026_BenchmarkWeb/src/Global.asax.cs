@@ -12,7 +12,7 @@ using SimpleInjector;
 using System.Collections.Generic;
 using Glimpse.SimpleInjector;
 using DevExpress.Web.Mvc;
-using ConnectionInfo = Benchmark.Business.ConnectionInfo;
+using ConnectionInfo = Benchmark.Core.ConnectionInfo;
 using CourtCase = Benchmark.Business.CourtCase;
 using Settings = BenchmarkWeb.Application.Settings;
 

@@ -7,6 +7,7 @@ using System.Text;
 using System.Web.Configuration;
 using Benchmark.Business.Config;
 using Dapper;
+using SettingAttribute = Benchmark.Business.Config.SettingAttribute;
 
 namespace BenchmarkWeb.Application
 {
@@ -103,8 +104,8 @@ namespace BenchmarkWeb.Application
             // every new setting row.
             var settinggroup = ConfigurationManager.AppSettings["SettingsGroup"];
             var sb = new StringBuilder();
-            var t = typeof(Settings);
-            foreach (var setting in Enum.GetValues(typeof(Settings)).Cast<Settings>())
+            var t = typeof(Benchmark.Business.Config.Settings);
+            foreach (var setting in Enum.GetValues(typeof(Benchmark.Business.Config.Settings)).Cast<Benchmark.Business.Config.Settings>())
             {
                 var attribute = (SettingAttribute)t.GetMember(setting.ToString())[0].GetCustomAttributes(typeof(SettingAttribute), false)[0];
                 sb.AppendLine(AddMissingSetting(settinggroup, setting.ToString(), attribute.Description, attribute.Category, attribute.DataType, attribute.DefaultValue));

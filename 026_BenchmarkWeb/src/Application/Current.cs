@@ -16,7 +16,7 @@ using static FENRIZA.Court.Business.CourtDataLayer;
 using Newtonsoft.Json;
 using cEmailType = FENRIZA.Court.Business.cEmailType;
 using WebRights = Benchmark.Core.WebRights;
-using ConnectionInfo = Benchmark.Business.ConnectionInfo;
+using ConnectionInfo = Benchmark.Core.ConnectionInfo;
 
 namespace BenchmarkWeb.Application
 {

@@ -246,7 +246,7 @@ namespace BenchmarkWeb.Application
         /// after insert, for example if it was not stored or had already been removed. get runs
         /// only when the key is absent, so two concurrent first calls may both run it.
         /// </summary>
-        public static T GetFromCache<T>(string name, Func<T> get, T def, int minutes = 60)
+        public static T GetFromCache<T>(string name, Func<T> get, T def = default(T), int minutes = 60)
         {
             if (!Current.Cache.Contains(name))
                 Current.Cache.Insert(name, get(), 
@@ -267,7 +267,7 @@ namespace BenchmarkWeb.Application
         /// Scopes the cache key per role, e.g. role 3 and name "X" gives "Role.3.X", so users with
         /// different roles do not share the value. Needs Current.User to be set.
         /// </summary>
-        public static T GetFromCacheByRole<T>(string name, Func<T> get, T def) => GetFromCache<T>(string.Concat(UserRole, Current.User.UserRoleId.ToString(), ".", name), get, def);
+        public static T GetFromCacheByRole<T>(string name, Func<T> get, T def = default(T)) => GetFromCache<T>(string.Concat(UserRole, Current.User.UserRoleId.ToString(), ".", name), get, def);
 
         /// <summary>
         /// Reads a JSON string from the session and deserializes it; get is never called here, and
@@ -299,7 +299,7 @@ namespace BenchmarkWeb.Application
         /// The method will add the item to the session and return via
         /// the callback method. 
         /// </summary>
-        public static T GetFromSession<T>(string name, Func<T> get, T def)
+        public static T GetFromSession<T>(string name, Func<T> get, T def = default(T))
         {
             // Outside a session the loader is not called and def is returned.
             if (HttpContext.Current.Session == null)

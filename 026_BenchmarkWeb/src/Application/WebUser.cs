@@ -825,6 +825,9 @@ namespace BenchmarkWeb.Application
             RecentSearches = new RecentSearches();
         }
 
+        /// <summary>True while nobody is signed in (the session's user has no party).</summary>
+        public static bool IsAnonymous => Current.User.IsAnonymous;
+
         public static bool CanEditPartyCalendars()
         {
             // Cached for the session. A permission change shows only in a new session.

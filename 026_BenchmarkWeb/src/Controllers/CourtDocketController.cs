@@ -11,6 +11,7 @@ using BenchmarkWeb.Models;
 using System.Text;
 using BenchmarkWeb.Application;
 using System.Web.SessionState;
+using Settings = BenchmarkWeb.Application.Settings;
 
 namespace BenchmarkWeb.Controllers
 {

@@ -6,6 +6,7 @@ using Benchmark.Core;
 using System;
 using System.IO;
 using Benchmark.Business.Security;
+using CurrentUser = BenchmarkWeb.Application.CurrentUser;
 
 namespace BenchmarkWeb.Controllers
 {

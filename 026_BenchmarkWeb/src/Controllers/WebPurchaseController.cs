@@ -13,6 +13,7 @@ using BenchmarkWeb.Security;
 using Benchmark.Business;
 using FENRIZA.AppServices.Email;
 using PreMailer.Net;
+using Settings = BenchmarkWeb.Application.Settings;
 
 namespace BenchmarkWeb.Controllers
 {

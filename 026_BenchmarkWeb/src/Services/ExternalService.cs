@@ -9,6 +9,8 @@ using System.ServiceModel;
 using System.ServiceModel.Activation;
 using System.ServiceModel.Web;
 using System.Web.Configuration;
+using CourtCase = Benchmark.Business.CourtCase;
+using CurrentUser = BenchmarkWeb.Application.CurrentUser;
 
 namespace BenchmarkWeb.Services
 {
@@ -47,7 +49,7 @@ namespace BenchmarkWeb.Services
                 CaseDocumentService csv = service.GetCaseDocumentService(int.Parse(id));
                 CaseEmailDocument doc = service.GetCaseEmailDocument(csv.CaseEmailDocumentID);
                 CaseDocket docketSerivce = Application.DataAccess.GetCaseDocketService();
-                IUserRepository userservice = Application.DataAccess.GetDAL<IUserRepository>();
+                System.Collections.Generic.IEnumerable<IUserRepository> userservice = Application.DataAccess.GetDAL<IUserRepository>();
                 // set user id
                 User s = BaseBussinessHelper.Execute<IUserRepository, User>(userservice, x => x.GetUserByPartyId(doc.CreateByUserID));
                 if (s != null)

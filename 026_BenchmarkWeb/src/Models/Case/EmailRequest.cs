@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using System.Web;
 
 namespace BenchmarkWeb.Models.Case
 {
@@ -19,6 +20,15 @@ namespace BenchmarkWeb.Models.Case
         public string documenttemplatequerystring { get; set; }
         public bool documenttemplateservicable { get; set; }
         public List<EmailRequestDocket> casedockets { get; set; } = new List<EmailRequestDocket>();
+        /// <summary>Files uploaded with the e-mail, and (same order) whether each is sent as served.</summary>
+        public List<HttpPostedFileBase> files { get; set; }
+        public List<EmailRequestFile> filesservice { get; set; } = new List<EmailRequestFile>();
+    }
+
+    /// <summary>Whether the uploaded file at the same position is sent as served.</summary>
+    public class EmailRequestFile
+    {
+        public bool serviceable { get; set; }
     }
 
     /// <summary>A case docket to attach to the e-mail, and whether it is sent as served.</summary>

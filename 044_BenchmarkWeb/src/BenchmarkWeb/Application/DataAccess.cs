@@ -6,7 +6,6 @@ using System.Collections.Generic;
 using System.Web;
 using Party = Benchmark.Business.Party;
 using CourtEvent = Benchmark.Business.CourtEvent;
-using Settings = Benchmark.Business.Settings;
 using CourtCase = Benchmark.Business.CourtCase;
 using Package = Benchmark.Business.Package;
 using Query = Benchmark.Business.Query;
@@ -62,9 +61,9 @@ namespace BenchmarkWeb.Application
       return GetService<WebPurchase>();
     }
 
-    public static Settings GetSettingsService()
+    public static Benchmark.Business.Settings GetSettingsService()
     {
-      return GetService<Settings>();
+      return GetService<Benchmark.Business.Settings>();
     }
 
     public static CaseFileRequests GetCaseFileRequestsService()
