@@ -1,4 +1,5 @@
 using System;
+using Action = System.Action; // Benchmark.Core has a class Action
 using System.Collections.Generic;
 using System.Net;
 using System.Reflection;
@@ -16,7 +17,7 @@ using FENRIZA.Court.Business;
 using System.Data;
 using ElvaRo;
 using System.Security.Cryptography;
-using HelperFunctions;
+// using HelperFunctions; (declared nowhere in the suite)
 using System.Security.Principal;
 using System.Data.SqlClient;
 using System.Diagnostics;
@@ -545,7 +546,7 @@ namespace Benchmark.Business
                             ret.Result = func.Invoke();
                             // Entries always live at least 15 seconds. A TimeSeconds of 5 gives a
                             // 15 second expiry, and 60 gives 60.
-                            dal.Cache.Insert(startKey, ret.Result, DateTime.UtcNow.AddSeconds(cacheAttr.TimeSeconds > 15 ? cacheAttr.TimeSeconds : 15));
+                            dal.Cache.Insert(startKey, ret.Result, DateTime.UtcNow.AddSeconds(cacheAttr.TimeSeconds > 15 ? cacheAttr.TimeSeconds : 15), TimeSpan.Zero);
                         }
                     }
                     else

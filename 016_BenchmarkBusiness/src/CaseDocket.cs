@@ -11,12 +11,12 @@ using System.Text;
 using Benchmark.Core;
 using Benchmark.Core.Constant;
 using Benchmark.Core.Entities;
-using Benchmark.Core.Interfaces.Business;
+// using Benchmark.Core.Interfaces.Business; (declared nowhere in the suite)
 using Benchmark.Core.Interfaces.Data;
 using FENRIZA.Shared;
 using Tesseract;
 using WebSupergoo.ABCpdf11;
-using WebSupergoo.ABCpdf11.Atoms;
+// using WebSupergoo.ABCpdf11.Atoms; (declared nowhere in the suite)
 using XRendering = WebSupergoo.ABCpdf11.XRendering;
 
 namespace Benchmark.Business {

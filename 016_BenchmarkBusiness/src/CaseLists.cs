@@ -10,7 +10,7 @@ using System.Text;
 using WebSupergoo.ABCpdf9;
 using Newtonsoft.Json;
 using FENRIZA.AppServices.Utility;
-using FENRIZAInterfaces.Common.Utility;
+// using FENRIZAInterfaces.Common.Utility; (declared nowhere in the suite)
 using System.Globalization;
 
 namespace Benchmark.Business
@@ -99,7 +99,7 @@ namespace Benchmark.Business
                 }
                 sb.AppendLine();
             }
-            return sb.ToString().AsByteArray();
+            return ByteArray.AsByteArray(sb.ToString());
         }
 
         /// <summary>

@@ -278,7 +278,7 @@ namespace Benchmark.Business
                     email.Save();
                 }
 
-                Email.Send.CaseEmail(smtpconfig.Host, smtpconfig.Port, smtpconfig.User, smtpconfig.Password, smtpconfig.Domain, new MailAddress(emailType.FromAddress), new MailAddress(emailType.ToAddress), subject, body.Replace(Environment.NewLine, "<br />"), null, null, smtpconfig.UseTLS);
+                FENRIZA.AppServices.Email.Send.CaseEmail(smtpconfig.Host, smtpconfig.Port, smtpconfig.User, smtpconfig.Password, smtpconfig.Domain, new MailAddress(emailType.FromAddress), new MailAddress(emailType.ToAddress), subject, body.Replace(Environment.NewLine, "<br />"), null, null, smtpconfig.UseTLS);
             }, true, caseId);
         }
 
@@ -1127,7 +1127,7 @@ namespace Benchmark.Business
                 if (tabSelected == CaseDetailsTab.History || tabSelected == CaseDetailsTab.Overview)
                 {
                     bool isState = st_case.FirstDefendantId > 0;
-                    Party tempParty = null;
+                    Core.Party tempParty = null;
 
                     if (isState)
                     {
@@ -1499,7 +1499,7 @@ namespace Benchmark.Business
             string bypassCases = string.Empty;
             bypassCases = _settingsService.AsString("WebPublicIPs");
             
-            using (IPList ipList = new IPList())
+            using (FENRIZA.Shared.IPList ipList = new FENRIZA.Shared.IPList())
             {
                 if (ipList.CheckNumber(ipAddress))
                 {

@@ -1,4 +1,5 @@
 using System;
+using Constant = Benchmark.Core.Constant;
 using System.Collections.Generic;
 using System.Configuration;
 using System.IO;
@@ -122,7 +123,7 @@ namespace Benchmark.Business
                         byte[] arr_envelopes = null;
                         bool found_envelopes = false;
 
-                        var qqq = BaseBussinessHelper.Execute<IQuery, Query>(_queryRep, x => x.GetQueryByKey("WebNoticeEnvelope"));
+                        var qqq = BaseBussinessHelper.Execute<IQuery, Core.Query>(_queryRep, x => x.GetQueryByKey("WebNoticeEnvelope"));
                         found_envelopes = qqq != null && qqq.QueryId > 0;
                         if (found_envelopes)
                         {

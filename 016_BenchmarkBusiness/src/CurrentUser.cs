@@ -4,8 +4,8 @@ using System.Linq;
 using System.Text.RegularExpressions;
 using System.Web;
 using Benchmark.Core;
-using Benchmark.Core.Extensions;
-using Benchmark.Core.Objects;
+// using Benchmark.Core.Extensions; (declared nowhere in the suite)
+// using Benchmark.Core.Objects; (declared nowhere in the suite)
 using Benchmark.Core.Entities;
 using FENRIZA.AppServices;
 using FENRIZA.Shared.Utilities;
@@ -398,11 +398,11 @@ namespace Benchmark.Business {
             return judges;
         }
 
-        public Party GetPartyByEmail(string email) {
+        public Core.Party GetPartyByEmail(string email) {
             return BaseBussinessHelper.Execute(_repository, x => x.GetPartyByEmail(email));
         }
 
-        public Party GetPartyByUsername(string username) {
+        public Core.Party GetPartyByUsername(string username) {
             return BaseBussinessHelper.Execute(_repository, x => x.GetPartyByUsername(username));
         }
 

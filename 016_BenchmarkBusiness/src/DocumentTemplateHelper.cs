@@ -1,5 +1,5 @@
 using FENRIZA.Shared.ImageManipulation;
-using FENRIZA.Shared.ImageManipulation.Extensions;
+// using FENRIZA.Shared.ImageManipulation.Extensions; (declared nowhere in the suite)
 using System;
 using System.Collections.Generic;
 using System.IO;

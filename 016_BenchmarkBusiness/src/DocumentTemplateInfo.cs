@@ -1,5 +1,14 @@
 using Benchmark.Core;
 using FENRIZA.Court.Business;
+using DocumentTemplateInformation = Benchmark.Core.DocumentTemplateInformation; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateFieldAndValue = Benchmark.Core.DocumentTemplateFieldAndValue; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateSpecialFields = Benchmark.Core.DocumentTemplateSpecialFields; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateFields = Benchmark.Core.DocumentTemplateFields; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateListPromptList = Benchmark.Core.DocumentTemplateListPromptList; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateList = Benchmark.Core.DocumentTemplateList; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentTemplateField = Benchmark.Core.DocumentTemplateField; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentType = Benchmark.Core.DocumentType; // 010 FENRIZA.Court.Business has an enum of the same name
+using Constant = Benchmark.Core.Constant;
 using ElvaRo;
 using System;
 using System.Collections.Generic;
@@ -133,7 +142,7 @@ namespace Benchmark.Business
             return Logging(@"Get DocumentTemplate SubFolders", () =>
             {
                 return BaseBussinessHelper.Execute(_documentTemplateRep, x => x.GetSubFoldersForUser(User.PartyId));
-            });
+            }, true);
         }
 
         public List<string> GetFoldersForUser()
@@ -330,7 +339,7 @@ namespace Benchmark.Business
             // links to it.
             caseDocket.Save();
 
-            var caseDocketDoc = caseDocket.Documents[0].CreateNew();
+            var caseDocketDoc = caseDocket.get_Documents(0).CreateNew();
             caseDocketDoc.SourceTableID = caseDocket.CaseDocketID;
             caseDocketDoc.SourceTableName = "tblCaseDocket";
             caseDocketDoc.DocumentSequence = 1;
@@ -354,21 +363,21 @@ namespace Benchmark.Business
                 if (!Settings.StoreDocumentsAsPdfA)
                 {
                     string s = "";
-                    if (caseDocket.Documents[0].ConvertPDFToTiffSynchronous(ref s))
+                    if (caseDocket.get_Documents(0).ConvertPDFToTiffSynchronous(ref s))
                     {
-                        caseDocket.Documents[0].StampImagesAsync(DateTime.Today);
+                        caseDocket.get_Documents(0).StampImagesAsync(DateTime.Today);
                     }
                 }
                 else
                 {
-                    caseDocket.Documents[0].StampImagesAsync(DateTime.Today);
+                    caseDocket.get_Documents(0).StampImagesAsync(DateTime.Today);
                 }
             }
             else
             {
                 // When stamping is turned off, every document is marked as already stamped, so
                 // nothing downstream stamps it later.
-                foreach (cDocument doc in caseDocket.Documents[0])
+                foreach (cDocument doc in caseDocket.get_Documents(0))
                 {
                     doc.ImageStamped = true;
                 }

@@ -6,6 +6,9 @@ using System.Text;
 using System.Linq.Expressions;
 using Benchmark.Core;
 using FENRIZA.Court.Business;
+using DocumentTemplateFieldAndValue = Benchmark.Core.DocumentTemplateFieldAndValue; // 010 FENRIZA.Court.Business has a class of the same name
+using DocumentType = Benchmark.Core.DocumentType; // 010 FENRIZA.Court.Business has an enum of the same name
+using Constant = Benchmark.Core.Constant;
 using System.IO;
 using ElvaRo;
 using FENRIZA.AppServices;
@@ -13,12 +16,12 @@ using FENRIZA.AppServices.Utility;
 using FENRIZA.SharedRemoting;
 using System.Collections;
 using BMCreditCardInterface;
-using Aspose.Words.MailMerging;
-using Benchmark.Business.Helpers;
+// using Aspose.Words.MailMerging; (nothing of it is used here)
+// using Benchmark.Business.Helpers; (declared nowhere in the suite)
 using Benchmark.Core.Entities;
 using Benchmark.Core.Interfaces;
 using Benchmark.Core.Model;
-using Benchmark.Core.Types;
+// using Benchmark.Core.Types; (declared nowhere in the suite)
 
 namespace Benchmark.Business
 {
@@ -221,7 +224,7 @@ namespace Benchmark.Business
             try
             {
                 var eParty = new eFileParty(file.Parties.Count - 1, false);
-                eParty.Party = new Party();
+                eParty.Party = new Core.Party();
                 file.Parties.Add(eParty);
                 index = file.Parties.IndexOf(eParty);
                 action.ActionResult = "SUCCESS";
@@ -302,7 +305,7 @@ namespace Benchmark.Business
                         {
                             file.Parties.Add(new eFileParty(file.Parties.Count, false)
                             {
-                                Party = new Party(),
+                                Party = new Core.Party(),
                                 CasePartyType = partyType,
                                 added = true
                             });
@@ -363,10 +366,10 @@ namespace Benchmark.Business
 
                                     switch (ep.CasePartyType.SpecialUseCode)
                                     {
-                                        case (int)CasePartyTypeSpecialUseCode.DEFENDANT:
+                                        case (int)CasePartyTypeSpecialUseCode.Defendant:
                                             defendantID = ep.Party.PartyId;
                                             break;
-                                        case (int)CasePartyTypeSpecialUseCode.PLAINTIFF:
+                                        case (int)CasePartyTypeSpecialUseCode.Plaintiff:
                                             plaintiffID = ep.Party.PartyId;
                                             break;
                                     }
@@ -500,7 +503,7 @@ namespace Benchmark.Business
         private static void SetApplicationParty(cGlobal g, cCase tCase, ref int defendantID, ref int plaintiffID,
             eFileParty eParty)
         {
-            if (eParty.CasePartyType.RespondingParty || eParty.CasePartyType.SpecialUseCode == (int)CasePartyTypeSpecialUseCode.DEFENDANT)
+            if (eParty.CasePartyType.RespondingParty || eParty.CasePartyType.SpecialUseCode == (int)CasePartyTypeSpecialUseCode.Defendant)
             {
                 if (tCase.FirstDefendant == null)
                 {
@@ -518,7 +521,7 @@ namespace Benchmark.Business
                 }
             }
 
-            if (eParty.CasePartyType.FilingParty || eParty.CasePartyType.SpecialUseCode == (int)CasePartyTypeSpecialUseCode.PLAINTIFF)
+            if (eParty.CasePartyType.FilingParty || eParty.CasePartyType.SpecialUseCode == (int)CasePartyTypeSpecialUseCode.Plaintiff)
             {
                 if (tCase.FirstPlaintiff == null)
                 {
@@ -536,11 +539,11 @@ namespace Benchmark.Business
             }
         }
 
-        public Party CreateParty(string lastName, string middleName, string firstName, string address, string address2, string city, string state, string zip, string dateOfBirth, string ssn)
+        public Core.Party CreateParty(string lastName, string middleName, string firstName, string address, string address2, string city, string state, string zip, string dateOfBirth, string ssn)
         {
             DateTime dob;
             DateTime.TryParse(dateOfBirth, out dob);
-            var party = new Party();
+            var party = new Core.Party();
             party.LastOrBusinessName = lastName.Trim().ToUpper();
             party.FirstName = firstName.Trim().ToUpper();
             party.MiddleName = middleName.Trim().ToUpper();
@@ -1710,7 +1713,7 @@ namespace Benchmark.Business
             cEfile tFile = new cEfile(g.DataLayer.DataBase, g);
             tFile.Load(e.EFileId);
             cParty tFilingParty = new cParty(g.DataLayer.DataBase, g);
-            tFilingParty.ID = tFile.FilingPartyId;
+            ((FENRIZA.SharedRemoting.FENRIZABaseClassItem)tFilingParty).ID = tFile.FilingPartyId; // cParty shadows ID with a function
             tFilingParty.Load();
             var strResult = ProcessPaymentForEfile(e, g, tFile.CaseID, tFilingParty);
             if (strResult == "SUCCESS")
@@ -1842,7 +1845,7 @@ namespace Benchmark.Business
                     {
                         eParty.CasePartyType = file.PartyTypes.FirstOrDefault(t => string.Compare(t.Description, "other", true) == 0);
                     }
-                    eParty.Party = new Party();
+                    eParty.Party = new Core.Party();
                     eParty.AttorneyID = model.attorney;
                     eParty.Addresses = new eFilePartyAddresses();
                     var isFirstAddress = true;

@@ -308,7 +308,7 @@ namespace Benchmark.Business
                     // A partyId of 0 means "sign as the current user".
                     int pid = (partyId == 0 ? User.PartyId : partyId);
 
-                    CourtCase cs = BaseBussinessHelper.Execute<ICase, CourtCase>(_caseRep, x => x.GetCaseFromQuerySaveHeader(qshId));
+                    Core.CourtCase cs = BaseBussinessHelper.Execute<ICase, Core.CourtCase>(_caseRep, x => x.GetCaseFromQuerySaveHeader(qshId));
 
                     // The signature image is looked up for the case, so the case must be resolved
                     // from the header first.
@@ -583,7 +583,7 @@ namespace Benchmark.Business
         {
             // The repository receives the inverse of the reviewed argument. Callers pass the
             // current state and the stored flag flips, so passing true stores false.
-            return this.Logging("Reviewed", () => BaseBussinessHelper.Execute<IInCourt, bool>(_inCourtRep, x => x.SetReviewed(id, User.PartyId, !reviewed, isPackage)));
+            return this.Logging("Reviewed", () => BaseBussinessHelper.Execute<IInCourt, bool>(_inCourtRep, x => x.SetReviewed(id, User.PartyId, !reviewed, isPackage)), true);
         }
 
         public bool SetFollowUpFlag(int id, bool? followUp, bool isPackage)

@@ -183,7 +183,7 @@ namespace Benchmark.Business
                 // and on its charges.
                 if (aParty != null)
                 {
-                    iAgencyId = aParty.ID;
+                    iAgencyId = aParty.ID();
                     aAgencyJurisdiction = aGlobal.AgencyJurisdictions.GetByAgencyID(iAgencyId);
 
                     if (aAgencyJurisdiction != null)
@@ -424,7 +424,7 @@ namespace Benchmark.Business
                         // name, address and image rows that follow.
                         p.Save();
 
-                        inmateId = p.ID;
+                        inmateId = p.ID();
                     }
 
                     using (var cParty = new FENRIZA.Court.Business.cParty(aGlobal.DataLayer.DataBase, aGlobal))
@@ -493,7 +493,7 @@ namespace Benchmark.Business
                         }
                         // Create an Image Record to link document to
                         var pImage = cParty.PartyImages.CreateNew();
-                        pImage.PartyID = cParty.ID;
+                        pImage.PartyID = cParty.ID();
                         pImage.CaseID = caseId;
                         pImage.Save();
 

@@ -161,7 +161,7 @@ namespace Benchmark.Business
 
         public Tuple<int, DateTime, string> CaseDocketNote(int caseNoteId, DateTime noteDate, string noteText)
         {
-            return new Tuple<int, DateTime, string>(BaseBussinessHelper.Execute<INotes, int>(_repository, x => x.GetCaseDocketNote(caseNoteId, out noteDate, out noteText)), noteDate, noteText);
+            return new Tuple<int, DateTime, string>(BaseBussinessHelper.Execute<INotes, int>(_repository, x => x.GetCaseDocketNote(caseNoteId, ref noteDate, ref noteText)), noteDate, noteText);
         }
         public  CourtCaseNotes CaseDocketNotes(int caseDocketId)
         {

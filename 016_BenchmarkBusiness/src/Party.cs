@@ -5,7 +5,8 @@ using Benchmark.Core;
 using Benchmark.Core.Model;
 using FENRIZA.AppServices;
 using FENRIZA.Court.Business;
-using FENRIZA.Shared.FastMember;
+using SearchType = Benchmark.Core.SearchType; // 010 FENRIZA.Court.Business has an enum of the same name
+using FastMember; // was FENRIZA.Shared.FastMember, the vendored copy of the FastMember package
 using FENRIZA.SharedRemoting;
 
 namespace Benchmark.Business
@@ -279,7 +280,7 @@ namespace Benchmark.Business
 
             // FieldValue is read by reflection from the TemplateObjectRetrieve property whose name
             // is the item's FieldName. That name must match a property of that type.
-            var accessor = FENRIZA.Shared.FastMember.TypeAccessor.Create(typeof(TemplateObjectRetrieve));
+            var accessor = FastMember.TypeAccessor.Create(typeof(TemplateObjectRetrieve));
             collection = BaseBussinessHelper.Execute(_repository, x => x.GetCasePartyAdditionalAttributes(casePartyId, courtType));
 
             foreach (var item in collection)

@@ -56,7 +56,7 @@ namespace Benchmark.Business
         public DataTable ExecuteQuery(string queryText)
         {
             DataTable dt = null;
-            dt = BaseBussinessHelper.Execute<IQuery, DataTable>(_queryRep, x => x.GetDataTable(queryText));
+            dt = BaseBussinessHelper.Execute<IQuery, DataTable>(_queryRep, x => x.GetDataTable(queryText, new string[0]));
             dt.TableName = "results";
             return dt;
         }

@@ -178,7 +178,7 @@ namespace Benchmark.Business
                     }
                     
                     //get list item names from the linked table
-                    var dt= BaseBussinessHelper.Execute(_queryRep, x => x.GetDataTable(sql), x => x != null);
+                    var dt= BaseBussinessHelper.Execute(_queryRep, x => x.GetDataTable(sql, new string[0]), Options.BENCHMARK, x => x != null);
                     foreach (DataRow dr in dt.Rows)
                     {
                         if (dt.Columns.Count == 1)

@@ -56,7 +56,7 @@ namespace Benchmark.Business
 
         public void RemoveAllFromCart()
         {
-            Logging("REMOVE ALL FROM CART", () => BaseBussinessHelper.Execute(_webpurchase, x => x.RemoveAllFromCart()));
+            Logging("REMOVE ALL FROM CART", () => BaseBussinessHelper.Execute(_webpurchase, x => x.RemoveAllFromCart()), true);
         }
 
         public WebPurchaseSubscription GetActiveWebPurchaseSubscription()
@@ -66,7 +66,7 @@ namespace Benchmark.Business
                 return
                     BaseBussinessHelper.Execute(_webpurchase,
                         x => x.GetActiveWebPurchaseSubscription());
-            }));
+            }), true);
         }
 
         public void UpdateWebPurchaseCart(int casedocketid)

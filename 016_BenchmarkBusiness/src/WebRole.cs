@@ -38,7 +38,7 @@ namespace Benchmark.Business
 
             // The returned role gets its ID from the repository and starts with empty party and
             // right collections; nothing beyond the ID is read back from storage.
-            newWebRole.WebRoleID = BaseBussinessHelper.Execute(_webRoleRepository, x => { return x.AddWebRole(roleName, User.PartyId); });
+            newWebRole.WebRoleID = BaseBussinessHelper.Execute(_webRoleRepository, x => x.AddWebRole(roleName, User.PartyId));
             newWebRole.RoleName = roleName;
             newWebRole.PartyID = this.User.PartyId;
             newWebRole.Parties = new WebRoleParties();
@@ -53,7 +53,7 @@ namespace Benchmark.Business
 
             // Only the new ID comes from the repository; displayName is echoed from the caller and
             // never stored by this call.
-            newWebRoleParty.WebRolePartyID = BaseBussinessHelper.Execute(_webRoleRepository, x => { return x.AddWebRoleParty(webRoleID, partyID, User.PartyId); });
+            newWebRoleParty.WebRolePartyID = BaseBussinessHelper.Execute(_webRoleRepository, x => x.AddWebRoleParty(webRoleID, partyID, User.PartyId));
             newWebRoleParty.WebRoleID = webRoleID;
             newWebRoleParty.PartyID = partyID;
             newWebRoleParty.PartyDisplayName = displayName;
@@ -74,7 +74,7 @@ namespace Benchmark.Business
         }
         public WebRights GetWebRights()
         {
-            return BaseBussinessHelper.Execute(_webRoleRepository, x => { return x.GetWebRights(); });
+            return BaseBussinessHelper.Execute(_webRoleRepository, x => x.GetWebRights());
         }
         //Get Party info for Web Security Maintenance page
         public WebRoleParties GetPartys()

@@ -10,6 +10,8 @@ namespace Benchmark.Core
         Signature,
         [EnumDisplay(Name = "Date Order Signed")]
         [SignatureField]
-        SigningDate
+        SigningDate,
+        PartySignature,
+        Date
     }
 }

@@ -12,6 +12,7 @@ namespace Benchmark.Core
         Document = word,
         DOCX = word,
         Pdf = pdf,
-        PDF = pdf
+        PDF = pdf,
+        Evidence = 2
     }
 }

@@ -10,6 +10,7 @@ namespace Benchmark.Core
         Boolean = 2,
         DateTime = 3,
         Money = 4,
-        LargeText = 5
+        LargeText = 5,
+        Currency = Money
     }
 }

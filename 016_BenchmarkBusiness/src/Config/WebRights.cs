@@ -1,4 +1,4 @@
-using Benchmark.Enums;
+// using Benchmark.Enums; (declared nowhere in the suite)
 
 namespace Benchmark.Business.Config
 {

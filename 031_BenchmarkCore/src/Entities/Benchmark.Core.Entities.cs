@@ -30,6 +30,8 @@ namespace Benchmark.Core.Entities
     public enum DocumentAnnotationType
     {
         Template,
-        Package
+        Package,
+        SAVE_HEADERS = Template,
+        Page = Package
     }
 }

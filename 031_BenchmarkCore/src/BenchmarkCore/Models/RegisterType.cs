@@ -9,6 +9,8 @@ namespace BenchmarkCore.Models
     {
         WebAccess,
         Attorney,
-        LawFirm
+        LawFirm,
+        Public,
+        AttorneyBureau
     }
 }
