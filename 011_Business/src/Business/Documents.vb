@@ -110,15 +110,15 @@ Public NotInheritable Class Documents
 
 			' We save as new so we don't worry about saveImage creating a .bak file on the original
 			Using ms As New MemoryStream(bytes)
-				docs.PerformAction({ms}, eDocActionMode.saveAsNew, 0, "pdf", 0, False)
+				docs.PerformAction({ms}, eDocActionMode.NewDocument, 0, "pdf", 0, False)
 			End Using
 		Else
 			firstDoc.OCRed = False
 
 			' Need to make sure all files are added
 			For i As Integer = 0 To files.Length - 1
-				Dim action As eDocActionMode = eDocActionMode.saveAsNew
-				If i > 0 Then action = eDocActionMode.add
+				Dim action As eDocActionMode = eDocActionMode.NewDocument
+				If i > 0 Then action = eDocActionMode.Append
 
 				Using ms As New MemoryStream(files(i).File())
 					' We tell it NOT to save as OCR'd, otherwise it sees that doc 1 is OCR'd.
