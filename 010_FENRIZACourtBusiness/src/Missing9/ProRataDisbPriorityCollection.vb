@@ -45,16 +45,23 @@ Public Class ProRataDisbPriorityCollection
         Return If(TrackerPrime, _tracker)
     End Function
 
-    ''' <summary>What this item may still take of the current payment.</summary>
-    Private Function Room(item As ProRataItem) As Decimal
+    ''' <summary>
+    ''' What this item may still take of the current payment: what it owes less what this call
+    ''' already gave it, within what its fee and its case have left for the payment.
+    ''' </summary>
+    Private Function Room(item As ProRataItem, given As Dictionary(Of ProRataItem, Decimal)) As Decimal
         Dim t = Applied()
         Dim feeRoom As Decimal = item.MaxCanPayOnFeeRightNow - t.AppliedAmountPerFee(item.CaseID, item.CaseFeeID)
         Dim caseRoom As Decimal = item.MaxCanPayOnCaseRightNow - t.AppliedAmountPerCase(item.CaseID)
-        Return Math.Max(0D, Math.Min(item.AmountOutstanding - item.AmountApplied, Math.Min(feeRoom, caseRoom)))
+        Dim already As Decimal = 0D
+        given.TryGetValue(item, already)
+        Return Math.Max(0D, Math.Min(item.AmountOutstanding - already, Math.Min(feeRoom, caseRoom)))
     End Function
 
-    Private Sub Record(item As ProRataItem, amount As Decimal, result As SortedList(Of String, Decimal))
+    ''' <summary>Books an amount for the item; its AmountApplied sums what this session gave it.</summary>
+    Private Sub Record(item As ProRataItem, amount As Decimal, result As SortedList(Of String, Decimal), given As Dictionary(Of ProRataItem, Decimal))
         If amount <= 0D Then Return
+        If given.ContainsKey(item) Then given(item) += amount Else given.Add(item, amount)
         Applied().AddFeeAmount(item.CaseID, item.CaseFeeID, amount)
         If TrackerPrime IsNot Nothing AndAlso TrackerPrime IsNot _tracker Then _tracker.AddFeeAmount(item.CaseID, item.CaseFeeID, amount)
         item.AmountApplied += amount
@@ -73,11 +80,12 @@ Public Class ProRataDisbPriorityCollection
         Dim result As New SortedList(Of String, Decimal)
         If tPayment Is Nothing OrElse tPayment.Balance <= 0D Then Return result
 
+        Dim given As New Dictionary(Of ProRataItem, Decimal)
         Dim rooms As New Dictionary(Of ProRataItem, Decimal)
         For Each pri As ProRataItem In Me
             If pri Is Nothing OrElse pri.Disb Is Nothing Then Continue For
             If Not tPayment.CanPayFeeIDS.Contains(pri.Fee.FeeID) Then Continue For
-            Dim r As Decimal = Room(pri)
+            Dim r As Decimal = Room(pri, given)
             If r > 0D Then rooms.Add(pri, r)
         Next
         If rooms.Count = 0 Then Return result
@@ -89,34 +97,32 @@ Public Class ProRataDisbPriorityCollection
         If available >= totalRoom Then
             For Each kvp In rooms
                 ' Case caps are shared by the items of one case, so each one is checked again.
-                Dim amt As Decimal = Math.Min(kvp.Value, Room(kvp.Key))
-                Record(kvp.Key, amt, result)
+                Dim amt As Decimal = Math.Min(kvp.Value, Room(kvp.Key, given))
+                Record(kvp.Key, amt, result, given)
                 handedOut += amt
             Next
         Else
             Dim ordered = (From x In rooms Order By x.Key.PercentagePaidDisb Ascending, x.Key.Disb.ProRataID Select x).ToList()
             For Each kvp In ordered
                 Dim share As Decimal = DivideWithCommonSense(kvp.Value / totalRoom, 1D / available)
-                Dim amt As Decimal = Math.Min(Math.Min(share, Room(kvp.Key)), available - handedOut)
-                Record(kvp.Key, amt, result)
+                Dim amt As Decimal = Math.Min(Math.Min(share, Room(kvp.Key, given)), available - handedOut)
+                Record(kvp.Key, amt, result, given)
                 handedOut += Math.Max(0D, amt)
             Next
-            ' Cents lost to cutting the shares go to the least-paid first.
+            ' Cents lost to cutting the shares go one each to the least-paid first; whatever a
+            ' shared case limit left over then goes, in the same order, to those with room.
             Dim leftover As Decimal = available - handedOut
-            Do While leftover > 0D
-                Dim gaveAny As Boolean = False
+            For Each chunk As Decimal In New Decimal() {0.01D, Decimal.MaxValue}
                 For Each kvp In ordered
                     If leftover <= 0D Then Exit For
-                    Dim amt As Decimal = Math.Min(Math.Min(0.01D, leftover), Room(kvp.Key))
+                    Dim amt As Decimal = Math.Min(Math.Min(chunk, leftover), Room(kvp.Key, given))
                     If amt > 0D Then
-                        Record(kvp.Key, amt, result)
+                        Record(kvp.Key, amt, result, given)
                         handedOut += amt
                         leftover -= amt
-                        gaveAny = True
                     End If
                 Next
-                If Not gaveAny Then Exit Do
-            Loop
+            Next
         End If
 
         If handedOut > 0D Then tPayment.AmountUsed += handedOut
