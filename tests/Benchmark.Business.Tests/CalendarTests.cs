@@ -1,0 +1,50 @@
+using System;
+using System.Collections.Generic;
+using Benchmark.Core;
+using BusinessTestDoubles;
+using Xunit;
+
+namespace Benchmark.Business.Tests
+{
+    /// <summary>
+    /// The court calendar as iCalendar text (CourtEvent.GetRFCCourtEvents), from the events the calendar data
+    /// provider gives.
+    /// </summary>
+    public class CalendarTests
+    {
+        private static CourtEvent NewService(FakeCourtEvents events)
+        {
+            return new CourtEvent(new ConnectionInfo(), new User { PartyId = 7 }, new List<ICourtEvent> { events }, new List<ISettings>(),
+                new List<ILog>(), new List<IUserRepository>(), new List<IQuery>(), new List<IAudit>(), null, null, null, null);
+        }
+
+        [Fact]
+        public void EachCourtEventBecomesAnEventWithJudgeTypeTimesAndRoom()
+        {
+            var events = new FakeCourtEvents();
+            events.Events.Add(new Core.CourtEvent { EventId = 41, Judge = "SMITH, ANNE", Type = "ARRAIGNMENT", Location = "COURTROOM 3A",
+                Start = new DateTime(2026, 3, 2, 9, 0, 0), End = new DateTime(2026, 3, 2, 10, 30, 0) });
+
+            string ics = NewService(events).GetRFCCourtEvents(new DateTime(2026, 3, 1), new DateTime(2026, 3, 31), "12");
+
+            Assert.StartsWith("BEGIN:VCALENDAR", ics);
+            Assert.Contains("UID:41", ics);
+            Assert.Contains("SUMMARY:SMITH\\, ANNE - ARRAIGNMENT", ics);
+            Assert.Contains("DTSTART:20260302T090000", ics);
+            Assert.Contains("DTEND:20260302T103000", ics);
+            Assert.Contains("LOCATION:COURTROOM 3A", ics);
+            Assert.Equal(1, events.Calls);
+        }
+
+        [Fact]
+        public void CalendarForAnotherPartyLeavesTheJudgeOutOfTheTitle()
+        {
+            var events = new FakeCourtEvents();
+            events.Events.Add(new Core.CourtEvent { EventId = 5, Judge = "DOE", Type = "TRIAL", Start = DateTime.Today, End = DateTime.Today });
+
+            string ics = NewService(events).GetRFCCourtEvents(DateTime.Today, DateTime.Today, "1", bypassid: 99);
+
+            Assert.Contains("SUMMARY:TRIAL\r\n", ics);
+        }
+    }
+}
