@@ -135,7 +135,7 @@ namespace Benchmark.Business
                         // pages.
                         hasPages = true;
                         var bytes =
-                        ReadFully(cRunReport.Print(pCas, pEvent, pQuery, items, g, null, 0, 0, cRunReport.FinalizeConditions.Finalize));
+                        ReadFully(cRunReport.Print(pCas, pEvent, pQuery, items, g, null, 0, 0, cRunReport.FinalizeConditions.Force));
                         WriteLogEntry(new LogEntry { Action = bytes.Length.ToString() });
                         using (Doc reportDoc = new Doc())
                         {

@@ -1889,7 +1889,7 @@ namespace Benchmark.Business
                     t.eStatus = eTransactionStatus.Pending;
                     try
                     {
-                        StringBuilder cardMessages = t.ProcessCreditCardPayments(mf);
+                        StringBuilder cardMessages = t.ProcessCreditCardPayments(mf, true);
                         if (cardMessages.ToString().Contains("Error Processing Charge"))
                         {
                             t.Save();

@@ -408,7 +408,7 @@ namespace Benchmark.Business
                                         {
                                             caseFee.FeeID = cCaseFee.GetFeeIDByFeeCode(newCaseFee.FeeCode, g.DataLayer);
                                             var feeID = caseFee.FeeID;
-                                            if (caseFee.Fee != null && caseFee.Fee.FeeType == (int)cFeeType.DefendantFine)
+                                            if (caseFee.Fee != null && caseFee.Fee.FeeType == (int)eFeeType.Fine)
                                             {
                                                 caseFee.BaseFineAmount = 1;
                                             }
@@ -454,7 +454,7 @@ namespace Benchmark.Business
                             }
                         }
                         eFile.CaseId = tCase.CaseID;
-                        eFile.AmountDue = g.TotalAmountOutstanding;
+                        eFile.AmountDue = tCase.TotalAmountOutstanding;
                     }
                 }
                 action.ActionResult = "SUCCESS";
@@ -763,7 +763,7 @@ namespace Benchmark.Business
                                             {
                                                 caseFee.FeeID = cCaseFee.GetFeeIDByFeeCode(newCaseFee.FeeCode, global.DataLayer);
                                                 var feeID = caseFee.FeeID;
-                                                if (caseFee.Fee != null && caseFee.Fee.FeeType == (int)cFeeType.DefendantFine)
+                                                if (caseFee.Fee != null && caseFee.Fee.FeeType == (int)eFeeType.Fine)
                                                 {
                                                     caseFee.BaseFineAmount = 1;
                                                 }
@@ -819,7 +819,7 @@ namespace Benchmark.Business
                                         {
                                             caseFee.FeeID = cCaseFee.GetFeeIDByFeeCode(newCaseFee.FeeCode, global.DataLayer);
                                             int feeID = caseFee.FeeID;
-                                            if (caseFee.Fee != null && caseFee.Fee.FeeType == (int)cFeeType.DefendantFine)
+                                            if (caseFee.Fee != null && caseFee.Fee.FeeType == (int)eFeeType.Fine)
                                             {
                                                 caseFee.BaseFineAmount = 1;
                                             }

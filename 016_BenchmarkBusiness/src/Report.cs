@@ -99,9 +99,9 @@ namespace Benchmark.Business
                         cGlobal,
                         null,
                         0,
-                        FENRIZA.Court.Business.cRunReport.JudgeSignatureConditions.MustNotHaveJudgeSignature,
+                        FENRIZA.Court.Business.cRunReport.JudgeSignatureConditions.RemoveJudgeSignature,
                         FENRIZA.Court.Business.cRunReport.FinalizeConditions.FinalizeIfDocumentDoesNotExist,
-                        qfList, FENRIZA.Court.Business.cWinReport.ExportFormatType.PDF,
+                        qfList, FENRIZA.Court.Business.cWinReport.ExportFormatType.PortableDocFormat,
                         forceIOStreamAsOutput));
                 }
             }

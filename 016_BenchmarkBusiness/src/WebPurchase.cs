@@ -371,7 +371,7 @@ namespace Benchmark.Business
                     t_transaction.eStatus = eTransactionStatus.eBalanced;
                     try
                     {
-                        var str = t_transaction.ProcessCreditCardPayments(t_master);
+                        var str = t_transaction.ProcessCreditCardPayments(t_master, true);
                         // A charge failure is signalled by this text in the result, not by an
                         // exception.
                         if (str.ToString().Contains("Error Processing Charge"))
