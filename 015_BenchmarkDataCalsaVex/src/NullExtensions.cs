@@ -27,6 +27,11 @@ namespace Benchmark.Data.CalsaVex
             {
                 return defaultValue;
             }
+            catch (ArgumentNullException)
+            {
+                // A null list on the path read with LINQ (x.Representation.FirstOrDefault()).
+                return defaultValue;
+            }
         }
 
         /// <summary>
