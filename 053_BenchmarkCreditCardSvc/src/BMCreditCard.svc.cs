@@ -186,8 +186,8 @@ namespace BenchmarkCreditCardSvc
 
                     if (tcase.Citations.GetFirstItemInCollection() != null)
                     {
-                        cse.CitationNumber = tcase.Citations.GetFirstItemInCollection().CitationNumber;
-                        cse.ViolationDate = tcase.Citations.GetFirstItemInCollection().ViolationDate;
+                        cse.CitationNumber = ((cCitation)tcase.Citations.GetFirstItemInCollection()).CitationNumber;
+                        cse.ViolationDate = ((cCitation)tcase.Citations.GetFirstItemInCollection()).ViolationDate;
                     }
 
                     //get statute and fine and court date for first charge
@@ -256,7 +256,7 @@ namespace BenchmarkCreditCardSvc
 
                     cse.D6Clearance = tcase.HasD6();
 
-                    cBaseParty collectionParty = null;
+                    cParty collectionParty = null;
 
                     if (tcase.PaymentPlans != null && tcase.PaymentPlans.Count() > 0)
                     {
@@ -452,7 +452,7 @@ namespace BenchmarkCreditCardSvc
                     {
                         if (tcase.Citations.GetFirstItemInCollection() != null)
                         {
-                            cse.CaseNumber = tcase.Citations.GetFirstItemInCollection().CitationNumber;
+                            cse.CaseNumber = ((cCitation)tcase.Citations.GetFirstItemInCollection()).CitationNumber;
                         }
                         else
                         {

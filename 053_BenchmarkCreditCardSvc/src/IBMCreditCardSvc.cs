@@ -1,7 +1,5 @@
 using System;
 using System.ServiceModel;
-using BMDataLib;
-using BMDataLib.Constants;
 
 namespace BenchmarkCreditCardSvc {
     /// <summary>
