@@ -28,7 +28,9 @@ namespace SeventhService.StandIn
             using (var host = Open(url, data))
             {
                 Console.WriteLine("Case-management stand-in listening at " + url + " (Enter stops it)");
-                Console.ReadLine();
+                // Without a console (started in the background) it runs until the process is stopped.
+                if (Console.ReadLine() == null)
+                    System.Threading.Thread.Sleep(System.Threading.Timeout.Infinite);
             }
         }
     }
