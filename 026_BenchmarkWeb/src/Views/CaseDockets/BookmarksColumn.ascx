@@ -1,3 +1,3 @@
-<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl" %>
-<%-- Bookmarks Column: the model's fields. --%>
-<%= BenchmarkWeb.Helpers.ViewFields.Render(Model) %>
+<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl<Benchmark.Core.CourtCaseDocket>" %>
+<%-- Docket grid: the docket's bookmarks. --%>
+<%= Model.BookmarksCount %>

@@ -1,3 +1,3 @@
-<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl" %>
-<%-- Notes Column: the model's fields. --%>
-<%= BenchmarkWeb.Helpers.ViewFields.Render(Model) %>
+<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl<Benchmark.Core.CourtCaseDocket>" %>
+<%-- Docket grid: the docket's notes (CaseDockets.aspx/GetDocketNotes). --%>
+<a href="#" data-url="<%= Url.Action("GetDocketNotes", "CaseDockets") %>" data-docketid="<%= Model.CaseDocketId %>"><%= Model.NoteCount %> note(s)</a>

@@ -1,3 +1,3 @@
-<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl" %>
-<%-- Case Subscription List Column: the model's fields. --%>
-<%= BenchmarkWeb.Helpers.ViewFields.Render(Model) %>
+<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl<Benchmark.Core.CaseSearchResult>" %>
+<%-- Subscription grid: unsubscribe from the case (CaseSubscriptionList.aspx/CaseUnsubscribeList). --%>
+<form method="post" action="<%= Url.Action("CaseUnsubscribeList", "CaseSubscriptionList") %>"><input type="hidden" name="caseId" value="<%= Model.CaseId %>" /><button type="submit">Unsubscribe</button></form>

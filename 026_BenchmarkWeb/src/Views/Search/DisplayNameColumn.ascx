@@ -1,3 +1,3 @@
-<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl" %>
-<%-- Display Name Column: the model's fields. --%>
-<%= BenchmarkWeb.Helpers.ViewFields.Render(Model) %>
+<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl<Benchmark.Core.CaseSearchResult>" %>
+<%-- Search grid: the party's name. --%>
+<%: Model.DisplayName %>

@@ -1,3 +1,3 @@
-<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl" %>
-<%-- Search Case Column: the model's fields. --%>
-<%= BenchmarkWeb.Helpers.ViewFields.Render(Model) %>
+<%@ Control Language="C#" Inherits="System.Web.Mvc.ViewUserControl<Benchmark.Core.CaseSearchResult>" %>
+<%-- Search grid: search this case's documents (Image.aspx/SearchMultipleCases). --%>
+<a href="<%= Url.Action("SearchMultipleCases", "Image") %>" data-caseid="<%= Model.CaseId %>">Search documents</a>
