@@ -2042,7 +2042,7 @@ Public Class cActionTask
         Else
             For i As Integer = 1 To pcol.Count - 1
 
-                If DoCompare(pcol(i).FieldByName(ValueDesired), copybase.FieldByName(ValueDesired), compareType, False) Then
+                If ElvaRo.[Shared].DoCompare(pcol(i).FieldByName(ValueDesired), copybase.FieldByName(ValueDesired), compareType, False) Then
                     copybase = pcol(i)
                 End If
             Next

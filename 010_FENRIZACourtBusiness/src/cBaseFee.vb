@@ -1209,4 +1209,25 @@ Public MustInherit Class cBaseFee
         _GlobalClass = Nothing
     End Sub
 
+    ''' <summary>
+    ''' How the fee's disbursements are spread over a case's charges (eDisbursementOption: 0 = Normal,
+    ''' 1 = AllToFirstChargeOnly).
+    ''' </summary>
+    Protected _DisbursementOption As System.Int16 = 0
+    Public Event DisbursementOptionChanged As EventHandler
+    <DBColumn(True, DbType.Int16, PrimaryKey:=False, Description:="How the fee's disbursements are spread over the case's charges (0 = Normal, 1 = AllToFirstChargeOnly).", MaxLength:=2, DefaultValue:="", NativeType:="smallint", OBTS:=False, ColumnName:="DisbursementOption")> _
+    <System.ComponentModel.Category("Database Fields")> _
+    Public Overridable Property DisbursementOption() As System.Int16
+        Get
+            Return _DisbursementOption
+        End Get
+        Set(ByVal Value As System.Int16)
+            If _DisbursementOption <> Value Then
+                ValueChanged("DisbursementOption", _DisbursementOption, Value)
+                _DisbursementOption = Value
+                If Not _bSuppressDirty Then RaiseEvent DisbursementOptionChanged(Me, System.EventArgs.Empty)
+            End If
+        End Set
+    End Property
+
 End Class

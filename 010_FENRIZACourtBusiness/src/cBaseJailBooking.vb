@@ -43,7 +43,7 @@ Public MustInherit Class cBaseJailBooking
     Protected _DateOfBirth As Date = Date.MinValue
     Protected _DateTimeIn As Date = Date.MinValue
     Protected _DriversLicenseClass As String = String.Empty
-    Protected _DriversLicenseExpYear As Integer = 0
+    Protected _DriversLicenseExpYear As String = String.Empty
     Protected _DriversLicenseNumber As String = String.Empty
     Protected _DriversLicenseState As String = String.Empty
     Protected _Email As String = String.Empty
@@ -521,12 +521,12 @@ Public MustInherit Class cBaseJailBooking
     Public Event DriversLicenseExpYearChanged As System.EventHandler
 
     <CategoryAttribute("Database Fields")> _
-    <DBColumn(False, DbType.Int32, PrimaryKey:=False, Description:="DriversLicenseExpYear", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="DriversLicenseExpYear")> _
-    Public Overridable Property DriversLicenseExpYear() As Integer
+    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="DriversLicenseExpYear", MaxLength:=4, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="DriversLicenseExpYear")> _
+    Public Overridable Property DriversLicenseExpYear() As String
         Get
             Return _DriversLicenseExpYear
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             If _DriversLicenseExpYear <> Value Then
                 Me.ValueChanged("DriversLicenseExpYear", _DriversLicenseExpYear, Value)
                 _DriversLicenseExpYear = Value

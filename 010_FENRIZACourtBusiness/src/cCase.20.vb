@@ -142,7 +142,7 @@ Partial Public Class cCase
         Else
             If shouldAllowTheCreationOfCaseFees Then
                 ' based on another system setting or should the stc amount subtract stc fees
-                If Me.GlobalClass.Settings.SendToCollectionsAmountCalculation = FENRIZA.Court.Common.AmountCalculationType.SendToCollectionsMinusStcFee Then
+                If Me.GlobalClass.Settings.SendToCollectionsAmountCalculation = AmountCalculationType.SendToCollectionsMinusStcFee Then
                     ' CaseFees is indexed by fee ID here. The fee is present because the block
                     ' above ran under the same conditions. Example: a header amount of 500 with a
                     ' 50 collection fee stores 450.

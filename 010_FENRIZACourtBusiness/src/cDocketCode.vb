@@ -47,7 +47,7 @@ Imports CourtFunctions = FENRIZA.Court.Business.cCourtFunctions
 
   Public Overloads Sub RefreshDefaultRights() Implements IDocketCodeDTO.RefreshDefaultRights
     If DocketCodeDefaultRights Is Nothing Then
-      DocketCodeDefaultRights = New cDocketCodeDefaultRights(FENRIZADataBase)
+      DocketCodeDefaultRights = New cDocketCodeDefaultRights(DBUtility)
       DocketCodeDefaultRights.RefreshAll(DocketCodeID)
       ' The handler is attached only when the collection is created, so repeated refreshes never
       ' subscribe it twice.
@@ -62,7 +62,7 @@ Imports CourtFunctions = FENRIZA.Court.Business.cCourtFunctions
 
   Public Overloads Sub RefreshPartyDocketCodes() Implements IDocketCodeDTO.RefreshPartyDocketCodes
     If PartyDocketCodes Is Nothing Then
-      PartyDocketCodes = New cPartyDocketCodes(FENRIZADataBase)
+      PartyDocketCodes = New cPartyDocketCodes(DBUtility)
       PartyDocketCodes.RefreshAll(DocketCodeID)
       AddHandler PartyDocketCodes.DeleteParentComplete, AddressOf PartyDocketCodes_DeleteParentComplete
       PartyDocketCodes.ParentID = Me.DocketCodeID

@@ -517,7 +517,7 @@ Public Class cEvent
         If peventID > 0 Then
             Dim sSelect As String = String.Format("SELECT DISTINCT c.CaseNumber FROM tblCase c INNER JOIN tblCaseEvent ce ON c.CaseID = ce.CaseID WHERE ce.EventID = {0}", peventID)
             Dim sCaseNumber As String = String.Empty
-            Using reader As DbDataReader = GetDataReader(sSelect)
+            Using reader As DbDataReader = CourtDataLayer.DataBaseShared.GetDataReader(sSelect)
                 While reader.Read()
                     sCaseNumber = reader.GetString(0) 'CaseNumber
                     ' Each case number is added only once, in reader order.

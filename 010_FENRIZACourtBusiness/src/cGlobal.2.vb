@@ -424,14 +424,14 @@ Partial Public Class cGlobal
         ' Starts one point above the bitmap height so the first pass always measures a font
         ' larger than can fit, and the loop then shrinks it.
         Dim fontSize As Double = rect.Height + 1
-        Dim textFont As Font
+        Dim textFont As System.Drawing.Font
         Try
-            textFont = New Font(fontName, 12)
+            textFont = New System.Drawing.Font(fontName, 12)
         Catch ex As Exception
             fontName = FontFamily.GenericSerif.Name
         End Try
         Do
-            textFont = New Font(FontFamily.GenericSerif, Convert.ToSingle(fontSize), FontStyle.Bold)
+            textFont = New System.Drawing.Font(FontFamily.GenericSerif, Convert.ToSingle(fontSize), FontStyle.Bold)
             textSize = g.MeasureString(Text, textFont)
             ' Shrinks by one point plus the overflow ratio, so wide text drops faster. A
             ' 5100-pixel measurement against a 2550-pixel width takes 1 + 2 = 3 points off in
@@ -440,7 +440,7 @@ Partial Public Class cGlobal
         Loop While textSize.Width > rect.Width And fontSize > 8
         ' Below 8 the text is drawn at 8 point bold. The textSize used for centring is still
         ' the one measured in the loop's last pass.
-        If fontSize < 8 Then textFont = New Font(FontFamily.GenericSerif, Convert.ToSingle(8), FontStyle.Bold)
+        If fontSize < 8 Then textFont = New System.Drawing.Font(FontFamily.GenericSerif, Convert.ToSingle(8), FontStyle.Bold)
         ' Centres horizontally on the measured width. The clamp keeps text that is still wider
         ' than the bitmap starting at the left edge rather than at a negative x.
         xPos = CLng(rect.Width / 2) - CLng(textSize.Width / 2)

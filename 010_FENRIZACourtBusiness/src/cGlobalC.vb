@@ -395,7 +395,7 @@ Partial Public Class cGlobal
         Try
             Dim pBaseItem As FENRIZABaseClassItem = ElvaRo.ObjectFactory.Create(objectType)
             Dim sr As New StringReader(xmlData)
-            Dim xr As System.Xml.XmlReader = Xml.XmlReader.Create(sr)
+            Dim xr As System.Xml.XmlReader = System.Xml.XmlReader.Create(sr)
 
             ' The reader only moves forward. A property whose element comes earlier in the XML
             ' than the previous property's element is not found. A failure on one property is

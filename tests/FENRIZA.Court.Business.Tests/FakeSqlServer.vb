@@ -376,9 +376,11 @@ Public NotInheritable Class FakeSqlServer
       w.Write(CUShort(1)) ' nullable
       Select Case Type.GetTypeCode(col.DataType)
         Case TypeCode.Int32 : w.Write(CByte(&H26)) : w.Write(CByte(4))
+        Case TypeCode.Int16 : w.Write(CByte(&H26)) : w.Write(CByte(2))
         Case TypeCode.Boolean : w.Write(CByte(&H68)) : w.Write(CByte(1))
         Case TypeCode.DateTime : w.Write(CByte(&H6F)) : w.Write(CByte(8))
         Case TypeCode.Double : w.Write(CByte(&H6D)) : w.Write(CByte(8))
+        Case TypeCode.Decimal : w.Write(CByte(&H6A)) : w.Write(CByte(9)) : w.Write(CByte(18)) : w.Write(CByte(4)) ' decimaln(18,4)
         Case Else : w.Write(CByte(&HE7)) : w.Write(CUShort(8000)) : w.Write(Collation)
       End Select
       w.Write(CByte(col.ColumnName.Length))
@@ -391,6 +393,8 @@ Public NotInheritable Class FakeSqlServer
         Select Case Type.GetTypeCode(col.DataType)
           Case TypeCode.Int32
             If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(4)) : w.Write(CInt(v))
+          Case TypeCode.Int16
+            If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(2)) : w.Write(CShort(v))
           Case TypeCode.Boolean
             If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(1)) : w.Write(CByte(If(CBool(v), 1, 0)))
           Case TypeCode.DateTime
@@ -404,6 +408,16 @@ Public NotInheritable Class FakeSqlServer
             End If
           Case TypeCode.Double
             If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(8)) : w.Write(CDbl(v))
+          Case TypeCode.Decimal
+            If IsDBNull(v) Then
+              w.Write(CByte(0))
+            Else
+              ' sign byte (1 = positive), then the value times 10^scale as a little-endian 8-byte integer
+              Dim d As Decimal = CDec(v)
+              w.Write(CByte(9))
+              w.Write(CByte(If(d < 0, 0, 1)))
+              w.Write(CLng(Math.Abs(d) * 10000D))
+            End If
           Case Else
             If IsDBNull(v) Then
               w.Write(CUShort(&HFFFF))

@@ -16,7 +16,7 @@ Public Class TableClassTests
     _db.CurrentUser.PartyID = 9
     Dim t As New DataTable()
     For Each col In {"DivisionID", "CountyBranchID", "AssignJudgeMethod", "CreateByUserID", "ModifyByUserID", "CourtID"}
-      t.Columns.Add(col, GetType(Integer))
+      t.Columns.Add(col, If(col = "AssignJudgeMethod", GetType(Short), GetType(Integer))) ' AssignJudgeMethod is a smallint
     Next
     t.Columns.Add("DivisionCode", GetType(String))
     t.Columns.Add("DivisionName", GetType(String))
