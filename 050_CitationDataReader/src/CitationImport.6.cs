@@ -237,7 +237,7 @@ namespace CitationDataReader
 
         private FENRIZA.Court.Business.cCitationImports GetCitationImportRecordsReadyToProcess(FENRIZA.Court.Business.cCitationImports citImports)
         {
-            return Globals.GetCitationImportRecordsReadyToProcess(citImports);
+            return Globals.GetCitationImportRecordsReadyToProcess();
         }
 
         private FENRIZA.Court.Business.cCitationImports ReprocessImagesFromOutbox(FENRIZA.Court.Business.cCitationImports citImports)

@@ -175,7 +175,7 @@ namespace CitationDataReader
             }
 
             Log.CreateEntry(action, parameters, info);
-            Log.CloseEntry((ServiceLog.ActionResultType)result, "", "");
+            Log.CloseEntry((FENRIZA.AppServices.Logs.ServiceLog.ActionResultType)result, "", "");
         }
 
         public void StartLog(string action, string parameters, string info)
@@ -191,7 +191,7 @@ namespace CitationDataReader
         public void CloseLog(ActionResultType result, string info, string error)
         {
             // StartLog must be called first; otherwise Log is null here.
-            Log.CloseEntry((ServiceLog.ActionResultType)result, info, error);
+            Log.CloseEntry((FENRIZA.AppServices.Logs.ServiceLog.ActionResultType)result, info, error);
         }
 
         /// <summary>

@@ -930,7 +930,7 @@ INSERT INTO [tblServiceSetting]
                     }
                 _importIssues = _importIssues + "Could not Find Jurisdiction with Jurisdictionid= " + jail.JurisdictionNumber;
                 }
-            cCase oCase = new cCase();
+            cCase oCase = new cCase(_dataLayer.DataBase, Globals);
 
             // Each step below has its own try/catch, so a failing step (charges, defendant,
             // officer, photos and so on) is logged and the following steps still run on the same
@@ -953,7 +953,7 @@ INSERT INTO [tblServiceSetting]
                     if (oCase == null || oCase.CaseID <= 0)
                         {
                         newRecord = true;
-                        oCase = new cCase();
+                        oCase = new cCase(_dataLayer.DataBase, Globals);
                         }
 
                     }
@@ -969,7 +969,7 @@ INSERT INTO [tblServiceSetting]
                     //did we find an existing case
                     if (oCase == null)
                         {
-                        oCase = new cCase();
+                        oCase = new cCase(_dataLayer.DataBase, Globals);
                         }
                     else
                         {
@@ -1870,7 +1870,7 @@ INSERT INTO [tblServiceSetting]
                                 if (photo == null)
                                     {
                                     photo = party.PartyImages.CreateNew();
-                                    photo.PartyID = party.ID;
+                                    photo.PartyID = party.ID();
                                     photo.CaseID = oCase.CaseID;
                                     photo.Save();
                                     photDto.PartyImageImportID = photo.PartyImageID;
@@ -1887,7 +1887,7 @@ INSERT INTO [tblServiceSetting]
                             if (photo == null)
                                 {
                                 photo = party.PartyImages.CreateNew();
-                                photo.PartyID = party.ID;
+                                photo.PartyID = party.ID();
                                 photo.CaseID = oCase.CaseID;
                                 photo.Save();
                                 photDto.PartyImageImportID = photo.PartyImageID;
@@ -1950,7 +1950,7 @@ INSERT INTO [tblServiceSetting]
                             if (photo == null)
                                 {
                                 photo = party.PartyImages.CreateNew();
-                                photo.PartyID = party.ID;
+                                photo.PartyID = party.ID();
                                 photo.CaseID = oCase.CaseID;
                                 photo.Save();
                                 photDto.PartyImageImportID = photo.PartyImageID;
@@ -1970,7 +1970,7 @@ INSERT INTO [tblServiceSetting]
                         if (photo == null)
                             {
                             photo = party.PartyImages.CreateNew();
-                            photo.PartyID = party.ID;
+                            photo.PartyID = party.ID();
                             photo.CaseID = oCase.CaseID;
                             photo.Save();
                             photDto.PartyImageImportID = photo.PartyImageID;
@@ -2200,7 +2200,7 @@ INSERT INTO [tblServiceSetting]
         /// <returns>True or False</returns>
         private bool UpdateJailData(BookingDTO jail, ChargeDTO charge)
             {
-            cCase oCase = new cCase();
+            cCase oCase = new cCase(_dataLayer.DataBase, Globals);
             try
                 {
                 oCase = GetCaseFromJailBookingChargeIfChargePassed(jail, charge);
@@ -2270,7 +2270,7 @@ INSERT INTO [tblServiceSetting]
             {
             WriteLog("Delete Jail Record for Booking #:" + jail.BookingNumber, "", "", ActionResultType.INFORMATION);
 
-            cCase oCase = new cCase();
+            cCase oCase = new cCase(_dataLayer.DataBase, Globals);
             try
                 {
                 oCase = GetCaseFromJailBookingChargeIfChargePassed(jail, charge);
@@ -3102,7 +3102,7 @@ INSERT INTO [tblServiceSetting]
                 {
                 // With no match a new party is created from identity fields only. Names, address
                 // and phone are added below, so they apply to matched and new parties alike.
-                party = new cParty();
+                party = new cParty(_dataLayer.DataBase, Globals);
                 party.DOB = partyDT.DOB;
                 party.Gender = partyDT.Gender.Trim().ToUpper();
                 party.Race = partyDT.Race.Trim().ToUpper();
@@ -3118,7 +3118,7 @@ INSERT INTO [tblServiceSetting]
             else
                 {
 
-                party = new cParty();
+                party = new cParty(_dataLayer.DataBase, Globals);
                 party.Load(partyID);
 
                 }
@@ -3420,7 +3420,7 @@ INSERT INTO [tblServiceSetting]
                 // before the name so the name has a party to attach to.
                 if ((JailServiceSettingSingleton.GetInstance().GetServiceSetting("addofficerifnotfound") ?? "").Trim().ToLower() == "true")
                     {
-                    cParty officer = new cParty();
+                    cParty officer = new cParty(_dataLayer.DataBase, Globals);
                     officer.PrimaryPartyType = "OFF";
                     officer.BadgeNumber = badgeNumber;
                     officer.StateIDNumber = "";
