@@ -519,6 +519,14 @@ namespace BenchmarkWeb.Helpers
     /// </summary>
     /// <param name="input"></param>
     /// <returns></returns>
+    /// <summary>
+    /// The page digest of a value without an HtmlHelper (ImageController names the value "digest").
+    /// </summary>
+    public static string GetDigest(string digest)
+    {
+      return GetDigest(null, digest);
+    }
+
     public static string GetStaticDigest(string input)
     { 
       return GetSHA256Hash(SecretSalt + input + SecretSalt);
