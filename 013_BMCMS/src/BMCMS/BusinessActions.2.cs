@@ -1,7 +1,6 @@
 using System.Transactions;
 using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
 using Benchmark.Business;
-using Benchmark.Core.EData.Filing;
 using System.Web;
 using Benchmark.Core;
 using FENRIZA.AppServices;

@@ -10,7 +10,7 @@ using BMCMS.Common;
 using BMCMS.DependencyInjection;
 using BMCMS.DomainOnjects;
 using Benchmark.Business;
-using Benchmark.Business.Enums;
+using Benchmark.Core.Enums;
 using Benchmark.Core;
 using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
 using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
@@ -25,7 +25,6 @@ using CourtCase = Benchmark.Core.CourtCase;
 using FENRIZA.SharedRemoting;
 using FENRIZA.Court.Business;
 using FENRIZA.AppServices;
-using Shared;
 
 namespace BMCMS
 {
@@ -34,7 +33,7 @@ namespace BMCMS
     /// saves record-filing requests and reports docketing results. Every public query method
     /// returns a response object rather than throwing, and puts its outcome in the Error list.
     /// </summary>
-    public class BusinessActions : IBusinessActions
+    public partial class BusinessActions : IBusinessActions
     {
         public BusinessActions()
         {
@@ -90,7 +89,7 @@ namespace BMCMS
 
             using (EFileLogEntry e = new EFileLogEntry { Action = "Get list of possible cases..." })
             {
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                EFileLog.WriteEntry(connection, user, e);
             }
 
             try
@@ -121,14 +120,14 @@ namespace BMCMS
 
                     using (EFileLogEntry e = new EFileLogEntry { Action = "Search XML", RawUrl = searchXML.ToString() })
                     {
-                        Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                        EFileLog.WriteEntry(connection, user, e);
                     }
                 }
 
                 string caseNumber = string.Empty;
 
                 EFileLogEntry a = new EFileLogEntry { Action = "listCaseTrackingId" };
-                using (EFileLogEntry e = a) { Benchmark.Business.EFileLog.WriteEntry(connection, user, e); }
+                using (EFileLogEntry e = a) { EFileLog.WriteEntry(connection, user, e); }
 
                 string ucn = string.Empty;
                 // Only a tracking ID whose Id is exactly "ucn" is used. If several cases carry
@@ -147,7 +146,7 @@ namespace BMCMS
                 EFileLogEntry b = new EFileLogEntry { Action = "ucn = " + ucn }; 
                 
                 using (EFileLogEntry e = b) 
-                { Benchmark.Business.EFileLog.WriteEntry(connection, user, e); }
+                { EFileLog.WriteEntry(connection, user, e); }
 
                 caseNumber = ucn;
                 // This overwrites the raw value assigned on the line above. GetUCNfromRequestData
@@ -156,7 +155,7 @@ namespace BMCMS
                 caseNumber = GetUCNfromRequestData(ucn);
 
                 EFileLogEntry c = new EFileLogEntry { Action = "Case Number", ActionResult = caseNumber.ToString() };
-                using (EFileLogEntry e = c) { Benchmark.Business.EFileLog.WriteEntry(connection, user, e); }
+                using (EFileLogEntry e = c) { EFileLog.WriteEntry(connection, user, e); }
 
                 // Only an empty string reaches this branch. A null case number has already failed
                 // on the logging line above.
@@ -178,7 +177,7 @@ namespace BMCMS
                             count = caseIDResults.Count;
 
                         EFileLogEntry d = new EFileLogEntry { Action = "Get List of Cases" };
-                        using (EFileLogEntry e = d) { e.AddParam("Count", count); Benchmark.Business.EFileLog.WriteEntry(connection, user, e); }
+                        using (EFileLogEntry e = d) { e.AddParam("Count", count); EFileLog.WriteEntry(connection, user, e); }
 
                         getCaseListResponse.CaseListResponseMessage.Case = new List<object>();
 
@@ -240,14 +239,14 @@ namespace BMCMS
 
                 using (EFileLogEntry e = new EFileLogEntry { Action = "Search List Response", RawUrl = resultXML.ToString() })
                 {
-                    Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                    EFileLog.WriteEntry(connection, user, e);
                 }
             }
             catch (Exception ex)
             {
                 using (EFileLogEntry e = new EFileLogEntry { Action = "Error", RawUrl = ex.Message, Url = ex.InnerException?.ToString(), UrlReferrer = ex.StackTrace })
                 {
-                    Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                    EFileLog.WriteEntry(connection, user, e);
                 }
                 getCaseListResponse.CaseListResponseMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
             }
@@ -273,7 +272,7 @@ namespace BMCMS
             IUser user = new CurrentUser();
 
             EFileLogEntry e = new EFileLogEntry { Action = "Searching Case Number" };
-            Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+            EFileLog.WriteEntry(connection, user, e);
 
             // Built before the try blocks so either catch can set an error on it. A null request
             // still fails later, at the dereference of CaseQueryMessage.
@@ -299,7 +298,7 @@ namespace BMCMS
                     xmlSerializer.Serialize(stream, getCaseRequest);
                     searchXML = Encoding.ASCII.GetString(stream.ToArray());
                     e = new EFileLogEntry { Action = "Search XML", RawUrl = searchXML.ToString() };
-                    Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                    EFileLog.WriteEntry(connection, user, e);
                 }
 
             }
@@ -312,7 +311,7 @@ namespace BMCMS
                     Url = ex.InnerException?.ToString(),
                     UrlReferrer = ex.StackTrace
                 };
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                EFileLog.WriteEntry(connection, user, e);
                 getCaseResponse.CaseResponseMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
             }
 
@@ -360,10 +359,10 @@ namespace BMCMS
                 }
 
                 e = new EFileLogEntry { Action = "CaseTrackingID", ActionResult = caseNumber.ToString() };
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                EFileLog.WriteEntry(connection, user, e);
 
                 e = new EFileLogEntry { Action = "Case Number", ActionResult = searchData1.ToString() };
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                EFileLog.WriteEntry(connection, user, e);
 
                 // A null searchData1, which GetUCNfromRequestData returns when there is no county
                 // match, never reaches this check. It has already thrown on the ToString in the
@@ -395,7 +394,7 @@ namespace BMCMS
                         }
 
                         e = new EFileLogEntry { Action = "Search by..." };
-                        Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                        EFileLog.WriteEntry(connection, user, e);
 
                         if (isCaseTrackingID)
                         {
@@ -442,7 +441,7 @@ namespace BMCMS
                         if (string.Compare("duplicate", searchData1, true) == 0)
                         {
                             e = new EFileLogEntry { Action = "Duplicate", ActionResult = "Result was duplicate" };
-                            Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                            EFileLog.WriteEntry(connection, user, e);
                         }
                         else
                         {
@@ -639,14 +638,14 @@ namespace BMCMS
                 }
 
                 e = new EFileLogEntry { Action = "Search Response", RawUrl = resultXML.ToString() };
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                EFileLog.WriteEntry(connection, user, e);
             }
             catch (Exception ex)
             {
                 // Unlike the earlier catch, Url receives the full exception text rather than only
                 // the inner exception.
                 e = new EFileLogEntry { Action = "Error", RawUrl = ex.Message, Url = ex.ToString(), UrlReferrer = ex.StackTrace };
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                EFileLog.WriteEntry(connection, user, e);
                 getCaseResponse.CaseResponseMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
             }
 
@@ -768,24 +767,24 @@ namespace BMCMS
                                 ApplicationPath = UtiltyMethods.GetApplicationPath()
                             })
                             {
-                                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                                EFileLog.WriteEntry(connection, user, e);
                                 try
                                 {
                                     e.AddParam("RecordFilesSaveFolder", recordFilesSaveFolder);
-                                    Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                                    EFileLog.WriteEntry(connection, user, e);
                                     // CreateDirectory does nothing if the folder already exists. A
                                     // failure here is only logged, and the write below then fails
                                     // on its own.
                                     Directory.CreateDirectory(recordFilesSaveFolder);
                                     e.AddParam("Folder Exists", Directory.Exists(recordFilesSaveFolder));
                                     e.ActionResult = "SUCCESS";
-                                    Benchmark.Business.EFileLog.UpdateEntry(connection, e);
+                                    EFileLog.UpdateEntry(connection, e);
                                 }
                                 catch (Exception ex)
                                 {
                                     e.ActionResult = "ERROR";
                                     e.ErrorInfo = ex.ToString();
-                                    Benchmark.Business.EFileLog.UpdateEntry(connection, e);
+                                    EFileLog.UpdateEntry(connection, e);
                                 }
                             }
 
@@ -806,7 +805,7 @@ namespace BMCMS
                                 }
 
                                 e.AddParam("XML FileName", xmlFileName);
-                                Benchmark.Business.EFileLog.WriteEntry(connection, user, e);
+                                EFileLog.WriteEntry(connection, user, e);
 
                                 using (XmlWriter writer = XmlWriter.Create(xmlFileName))
                                 {
@@ -821,14 +820,14 @@ namespace BMCMS
                                         e.AddParam("Folder Exists", File.Exists(xmlFileName));
                                         e.ActionResult = "SUCCESS";
 
-                                        Benchmark.Business.EFileLog.UpdateEntry(connection, e);
+                                        EFileLog.UpdateEntry(connection, e);
                                     }
                                     catch (Exception ex)
                                     {
                                         e.ActionResult = "ERROR";
                                         e.ErrorInfo = ex.ToString();
 
-                                        Benchmark.Business.EFileLog.UpdateEntry(connection, e);
+                                        EFileLog.UpdateEntry(connection, e);
                                     }
                                 }
                             }
@@ -1172,7 +1171,7 @@ namespace BMCMS
             IUser user = new CurrentUser();
 
             EFileLogEntry ef = new EFileLogEntry { Action = "GetEFilesToSendBack", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
-            Benchmark.Business.EFileLog.WriteEntry(connection, user, ef);
+            EFileLog.WriteEntry(connection, user, ef);
 
             eFiles eFilesToSendBack = null;
             try
@@ -1186,14 +1185,14 @@ namespace BMCMS
                 // returning null.
                 ef.AddParam("Number of files to send back found:", eFilesToSendBack.Count().ToString());
                 ef.ActionResult = "SUCCESS";
-                Benchmark.Business.EFileLog.UpdateEntry(connection, ef);
+                EFileLog.UpdateEntry(connection, ef);
                 return eFilesToSendBack;
             }
             catch (Exception ex)
             {
                 ef.ActionResult = "ERROR";
                 ef.ErrorInfo = ex.ToString();
-                Benchmark.Business.EFileLog.UpdateEntry(connection, ef);
+                EFileLog.UpdateEntry(connection, ef);
                 return null;
             }
         }
@@ -1209,12 +1208,12 @@ namespace BMCMS
             IUser user = new CurrentUser();
 
             EFileLogEntry ef = new EFileLogEntry { Action = "SendEFileBack", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
-            Benchmark.Business.EFileLog.WriteEntry(connection, user, ef);
+            EFileLog.WriteEntry(connection, user, ef);
 
             try
             {
                 ef.AddParam("SendBack eFileID", efile.EFileId.ToString());
-                Benchmark.Business.EFileLog.WriteEntry(connection, user, ef);
+                EFileLog.WriteEntry(connection, user, ef);
 
                 RecordFilingRequest recordFilingRequest = new RecordFilingRequest();
 
@@ -1349,7 +1348,7 @@ namespace BMCMS
                     efile.SentBackResponseError = exc.ToString();
 
                     EFileLogEntry sendError1 = new EFileLogEntry { Action = "SendEFileBack", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
-                    Benchmark.Business.EFileLog.WriteEntry(connection, user, sendError1);
+                    EFileLog.WriteEntry(connection, user, sendError1);
                     sendError = true;
                 }
 
@@ -1379,7 +1378,7 @@ namespace BMCMS
 
                     ef.AddParam("Send Back eFile SUCCESS :", efile.EFileId.ToString());
                     ef.ActionResult = "SUCCESS";
-                    Benchmark.Business.EFileLog.UpdateEntry(connection, ef);
+                    EFileLog.UpdateEntry(connection, ef);
 
 
 
@@ -1398,7 +1397,7 @@ namespace BMCMS
             {
                 ef.ActionResult = "ERROR";
                 ef.ErrorInfo = ex.ToString();
-                Benchmark.Business.EFileLog.UpdateEntry(connection, ef);
+                EFileLog.UpdateEntry(connection, ef);
                 return "";
             }
         }

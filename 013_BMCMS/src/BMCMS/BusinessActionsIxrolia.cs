@@ -11,16 +11,15 @@ using System.Xml.Serialization;
 using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
 using Niem.NiemCore.v20;
 using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Niem.NiemCore.v20.Proxy.xsd.v20;
-using Shared;
 using String = Niem.Proxy.xsd.v20.String;
 using Debug = System.Diagnostics.Debug;
 
 using Benchmark.Core;
 using Benchmark.Business;
-using Benchmark.Business.Enums;
+using Benchmark.Core.Enums;
 using BMCMS.DependencyInjection;
 using BMCMS.Common;
+using CourtCase = Benchmark.Core.CourtCase;
 
 namespace BMCMS
 {

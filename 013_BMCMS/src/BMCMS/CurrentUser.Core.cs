@@ -14,7 +14,7 @@ namespace BMCMS
     /// Adapts the business-layer user to IUser for a service with no web session, so request
     /// details such as session, URL and host are empty.
     /// </summary>
-    public class CurrentUser :IUser, IDisposable
+    public partial class CurrentUser :IUser, IDisposable
     {
         private Benchmark.Business.CurrentUser _bUser;
 

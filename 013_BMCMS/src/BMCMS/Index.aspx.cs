@@ -51,7 +51,7 @@ namespace BMCMS
                             ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath()
                         })
                         {
-                            Benchmark.Business.EFileLog.WriteEntry(BusinessActions.GetConnection(), appUser, log);
+                            EFileLog.WriteEntry(BusinessActions.GetConnection(), appUser, log);
                         }
                     }
                         Niem.NiemCore.v20.CaseType civilCase = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case as Niem.NiemCore.v20.CaseType;
@@ -86,7 +86,7 @@ namespace BMCMS
                             ActionResult = "ERROR"
                         })
                     {
-                            Benchmark.Business.EFileLog.WriteEntry(conn, appUser, log);
+                            EFileLog.WriteEntry(conn, appUser, log);
 
 
                         }
@@ -299,7 +299,7 @@ namespace BMCMS
                                     ErrorInfo = ""
                                 })
                                 {
-                                    Benchmark.Business.EFileLog.WriteEntry(connection, appUser, log);
+                                    EFileLog.WriteEntry(connection, appUser, log);
                                 }
                                 ProcessAttorneyEmail(submitter, requestId, appUser, connection);
                                 #endregion
@@ -321,7 +321,7 @@ namespace BMCMS
                                         ErrorInfo = "filingPartyID value is missing from the xml"
                                     })
                                     {
-                                        Benchmark.Business.EFileLog.WriteEntry(connection, appUser, log);
+                                        EFileLog.WriteEntry(connection, appUser, log);
                                         efile.ExceptionMessage = "filingPartyID missing from the document xml. See tblEFileLog.";
                                     }
                                 }
@@ -578,7 +578,7 @@ namespace BMCMS
                                                     ActionResult = "ERROR"
                                                 })
                                                 {
-                                                    Benchmark.Business.EFileLog.WriteEntry(connection, appUser, log);
+                                                    EFileLog.WriteEntry(connection, appUser, log);
                                                 }
                                             }
                                             int docketCodeID = 0;
@@ -691,7 +691,7 @@ namespace BMCMS
                                                             ActionResult = "ERROR"
                                                         })
                                                         {
-                                                            Benchmark.Business.EFileLog.WriteEntry(connection, appUser, log);
+                                                            EFileLog.WriteEntry(connection, appUser, log);
                                                         }
                                                     }
                                                     int docketCodeID = 0;
@@ -861,7 +861,7 @@ namespace BMCMS
                                         })
                                         {
                                             log.AddParam("Confirm Number", ConfirmNumber);
-                                            Benchmark.Business.EFileLog.WriteEntry(connection, appUser, log);
+                                            EFileLog.WriteEntry(connection, appUser, log);
                                         }
                                     }
                                     catch (Exception ex)
@@ -876,7 +876,7 @@ namespace BMCMS
                                             ActionResult = "ERROR"
                                         })
                                         {
-                                            Benchmark.Business.EFileLog.WriteEntry(connection, appUser, log);
+                                            EFileLog.WriteEntry(connection, appUser, log);
                                         }
                                     }
 
@@ -901,7 +901,7 @@ namespace BMCMS
                         ActionResult = "ERROR"
                     })
                     {
-                        Benchmark.Business.EFileLog.WriteEntry(conn, appUser, log);
+                        EFileLog.WriteEntry(conn, appUser, log);
 
                     }
                 }
@@ -932,7 +932,7 @@ namespace BMCMS
                 return partyId;
         }
 
-        private bool ExistingCaseCheck(Niem.NiemCore.v20.CaseType niemCaseType, Benchmark.Business.ConnectionInfo connection, Benchmark.Core.eFile efile)
+        private bool ExistingCaseCheck(Niem.NiemCore.v20.CaseType niemCaseType, Benchmark.Core.ConnectionInfo connection, Benchmark.Core.eFile efile)
         {
             bool existingCaseNumber = false;
             // With no tracking IDs at all, no lookup is made and the result is false.
@@ -1090,7 +1090,7 @@ namespace BMCMS
         #region Email
 
 
-        private void ProcessAttorneyEmail(Niem.NiemCore.v20.EntityType attorney, long requestId, CurrentUser user, Benchmark.Business.ConnectionInfo connection)
+        private void ProcessAttorneyEmail(Niem.NiemCore.v20.EntityType attorney, long requestId, CurrentUser user, Benchmark.Core.ConnectionInfo connection)
         {
             
             if (attorney != null)
@@ -1136,7 +1136,7 @@ namespace BMCMS
                                           })
                                           {
                                               log.AddParam("Email Address", e);
-                                              Benchmark.Business.EFileLog.WriteEntry(connection, user, log);
+                                              EFileLog.WriteEntry(connection, user, log);
                                           }
                                           using (var eml = prt.PartyEMails.CreateNew())
                                           {
@@ -1171,7 +1171,7 @@ namespace BMCMS
                                         {
                                             log.AddParam("Email Address", e);
 
-                                            Benchmark.Business.EFileLog.WriteEntry(connection, user, log);
+                                            EFileLog.WriteEntry(connection, user, log);
 
                                         }
 

@@ -49,7 +49,7 @@ namespace BMCMS
                     {
                         using (EFileLogEntry eLog = new EFileLogEntry() { Action = "FilingNumber", FilingNumber = filingNumber, PartyId = requestUser.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
                         {
-                            Benchmark.Business.EFileLog.WriteEntry(BusinessActions.GetConnection(), requestUser, eLog);
+                            EFileLog.WriteEntry(BusinessActions.GetConnection(), requestUser, eLog);
                         }
                     }
                     CaseType niemCaseType = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case as CaseType;
@@ -77,7 +77,7 @@ namespace BMCMS
                     {
                         eLog.ErrorInfo = ex.ToString();
                         eLog.ActionResult = "ERROR";
-                        Benchmark.Business.EFileLog.WriteEntry(connection, user, eLog);
+                        EFileLog.WriteEntry(connection, user, eLog);
                     }
                 }
             }
@@ -245,7 +245,7 @@ namespace BMCMS
 
                                     using (EFileLogEntry entry = new EFileLogEntry() { Action = "Checking for attorney email addresses...", FilingNumber = newRequestId, ErrorInfo = "" })
                                     {
-                                        Benchmark.Business.EFileLog.WriteEntry(connection, user, entry);
+                                        EFileLog.WriteEntry(connection, user, entry);
                                     }
                                     ProcessAttorneyEmail(filingAttorney, newRequestId, user, connection);
 
@@ -256,7 +256,7 @@ namespace BMCMS
                                     {
                                         using (EFileLogEntry eLog = new EFileLogEntry() { Action = "PartyID", FilingNumber = newRequestId, ActionResult = "ERROR", ErrorInfo = "filingPartyID value is missing from the xml" })
                                         {
-                                            Benchmark.Business.EFileLog.WriteEntry(connection, user, eLog);
+                                            EFileLog.WriteEntry(connection, user, eLog);
                                             efile.ExceptionMessage = "filingPartyID missing from the document xml. See tblEFileLog.";
                                         }
                                     }
@@ -484,7 +484,7 @@ namespace BMCMS
                                                     {
                                                         eLog.ErrorInfo = exc.ToString();
                                                         eLog.ActionResult = "ERROR";
-                                                        Benchmark.Business.EFileLog.WriteEntry(connection, user, eLog);
+                                                        EFileLog.WriteEntry(connection, user, eLog);
                                                     }
                                                 }
                                                 int docketCodeID = 0;
@@ -580,7 +580,7 @@ namespace BMCMS
                                                         {
                                                             eLog.ErrorInfo = exc.ToString();
                                                             eLog.ActionResult = "ERROR";
-                                                            Benchmark.Business.EFileLog.WriteEntry(connection, user, eLog);
+                                                            EFileLog.WriteEntry(connection, user, eLog);
                                                         }
                                                     }
                                                     int docketCodeID = 0;
@@ -695,7 +695,7 @@ namespace BMCMS
                                         using (EFileLogEntry entry = new EFileLogEntry() { Action = "eFiling Successful", FilingNumber = newRequestId, EFileID = efile.EFileId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
                                         {
                                             entry.AddParam("Confirm Number", ConfirmNumber);
-                                            Benchmark.Business.EFileLog.WriteEntry(connection, user, entry);
+                                            EFileLog.WriteEntry(connection, user, entry);
                                         }
                                     }
                                     catch (Exception exc)
@@ -704,7 +704,7 @@ namespace BMCMS
                                         {
                                             eLog.ErrorInfo = exc.ToString();
                                             eLog.ActionResult = "ERROR";
-                                            Benchmark.Business.EFileLog.WriteEntry(connection, user, eLog);
+                                            EFileLog.WriteEntry(connection, user, eLog);
                                         }
                                     }
                                     #endregion
@@ -723,7 +723,7 @@ namespace BMCMS
                     {
                         eLog.ErrorInfo = ex.ToString();
                         eLog.ActionResult = "ERROR";
-                        Benchmark.Business.EFileLog.WriteEntry(connection, user, eLog);
+                        EFileLog.WriteEntry(connection, user, eLog);
                     }
                 }
             }
@@ -924,7 +924,7 @@ namespace BMCMS
                                                     using (EFileLogEntry entry = new EFileLogEntry() { Action = "Adding new attorney email address.", FilingNumber = requestId, ErrorInfo = "" })
                                                     {
                                                         entry.AddParam("Email Address", addr);
-                                                        Benchmark.Business.EFileLog.WriteEntry(connection, user, entry);
+                                                        EFileLog.WriteEntry(connection, user, entry);
                                                     }
                                                     using (cPartyEMail newEmail = party.PartyEMails.CreateNew())
                                                     {
@@ -949,7 +949,7 @@ namespace BMCMS
                                                     using (EFileLogEntry entry = new EFileLogEntry() { Action = "Email address already exists for attorney party!", FilingNumber = requestId, ErrorInfo = "" })
                                                     {
                                                         entry.AddParam("Email Address", addr);
-                                                        Benchmark.Business.EFileLog.WriteEntry(connection, user, entry);
+                                                        EFileLog.WriteEntry(connection, user, entry);
                                                     }
                                                 }
                                             }
@@ -1762,7 +1762,7 @@ namespace BMCMS
             CoreFilingMessageType coreFilingMessage,
             string caseNumber,
             ReviewedDocumentType reviewedDocument,
-            DateTime filingRecivedTime,
+            System.DateTime filingRecivedTime,
             long requestId)
         {
             string docketId = string.Empty;
@@ -1823,7 +1823,7 @@ namespace BMCMS
             }
             return filingPartyId;
         }
-        private byte[] StampDocument(byte[] documentImage, string caseNumber, string docketId, DateTime filingRecivedTime, long requestId)
+        private byte[] StampDocument(byte[] documentImage, string caseNumber, string docketId, System.DateTime filingRecivedTime, long requestId)
         {
             return documentImage;
         }

@@ -1,0 +1,18 @@
+using System.ServiceModel;
+using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+
+namespace BMCMS.Services
+{
+    /// <summary>
+    /// The Court Record MDE contract of this service: 003's ICourtRecordMDE (RecordFiling, GetCase,
+    /// GetCaseList, GetServiceInformation, GetDocument; same namespace and port name) with CreateCase,
+    /// which CourtRecordMDE also serves.
+    /// </summary>
+    [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
+    [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
+    public interface ICourtRecordMDE : Benchmark.DistributedServices.MainModule.ICourtRecordMDE
+    {
+        [OperationContract]
+        CreateCaseResponse CreateCase(CreateCaseRequest createCaseRequest);
+    }
+}
