@@ -166,7 +166,7 @@ namespace BMCMS
                 else
                 {
                     List<string> caseIDResults = new List<string>();
-                    using (Benchmark.Business.CourtCase oCourtCase = new Benchmark.Business.CourtCase(connection, user, DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), null))
+                    using (Benchmark.Business.CourtCase oCourtCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
                     {
                         int count = 0;
                         // The second argument is passed as true to GetCaseIDList. caseIDResults is
@@ -373,7 +373,7 @@ namespace BMCMS
                 }
                 else
                 {
-                    using (Benchmark.Business.CourtCase oCourtCase = new Benchmark.Business.CourtCase(connection, user, DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), null))
+                    using (Benchmark.Business.CourtCase oCourtCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
                     {
                         Dictionary<string, string> mappings = new Dictionary<string, string>();
                         // The CustomMappings section is optional; without it no mappings are
@@ -665,23 +665,23 @@ namespace BMCMS
 
             if (party != null && courtCase != null)
             {
-                if (courtCase.CaseSecurity == FENRIZA.Court.CourtConstants.CaseSecurity.Sealed)
+                if (courtCase.CaseSecurity == (int)global::CourtConstants.CaseSecurity.Sealed)
                 {
                     retVal = party.Rights.CanAccess("AllowViewSealedCase");
                 }
 
-                if (courtCase.CaseSecurity == FENRIZA.Court.CourtConstants.CaseSecurity.Expunged)
+                if (courtCase.CaseSecurity == (int)global::CourtConstants.CaseSecurity.Expunged)
                 {
                     retVal = party.Rights.CanAccess("AllowViewExpungedCase");
                 }
 
-                if (courtCase.CaseSecurity == FENRIZA.Court.CourtConstants.CaseSecurity.Confidential)
+                if (courtCase.CaseSecurity == (int)global::CourtConstants.CaseSecurity.Confidential)
                 {
                     retVal = party.Rights.CanAccess("AllowViewConfidentialCase");
                 }
 
 
-                if (courtCase.CaseSecurity == FENRIZA.Court.CourtConstants.CaseSecurity.HideFromWeb)
+                if (courtCase.CaseSecurity == (int)global::CourtConstants.CaseSecurity.HideFromWeb)
                 {
                     retVal = party.Rights.CanAccess("ViewCaseMarkedHideFromWeb");
                 }
@@ -696,7 +696,7 @@ namespace BMCMS
         /// </summary>
         private bool CanServiceUserViewCase(CourtCase courtCase)
         {
-            bool canView = (courtCase.CaseSecurity == FENRIZA.Court.CourtConstants.CaseSecurity.Normal || courtCase.CaseSecurity == FENRIZA.Court.CourtConstants.CaseSecurity.VORRequired);
+            bool canView = (courtCase.CaseSecurity == (int)global::CourtConstants.CaseSecurity.Normal || courtCase.CaseSecurity == (int)global::CourtConstants.CaseSecurity.VORRequired);
             if (!canView)
             {
                 using (cGlobal global = new cGlobal())
@@ -1068,19 +1068,19 @@ namespace BMCMS
                                 // through.
                                 switch(bmParty.PartySecurity)
                                 {
-                                    case (int)FENRIZA.Court.CourtConstants.PartySecurity.Sealed:
+                                    case (int)global::CourtConstants.CaseSecurity.Sealed:
                                         if(!party.Rights.CanAccess("AllowViewSealedParty"))
                                         {
                                             name = "SEALED";
                                         }
                                         break;
-                                    case (int)FENRIZA.Court.CourtConstants.PartySecurity.Expunged:
+                                    case (int)global::CourtConstants.CaseSecurity.Expunged:
                                         if(!party.Rights.CanAccess("AllowViewExpungedParty"))
                                         {
                                             name = "EXPUNGED";
                                         }
                                         break;
-                                    case (int)FENRIZA.Court.CourtConstants.PartySecurity.Confidential:
+                                    case (int)global::CourtConstants.CaseSecurity.Confidential:
                                         if(!party.Rights.CanAccess("AllowViewConfidentialParty"))
                                         {
                                             name = "CONFIDENTIAL";
@@ -1102,9 +1102,9 @@ namespace BMCMS
             // above.
             List<int> HideFromWeb = new List<int>()
             {
-                (int)FENRIZA.Court.CourtConstants.PartySecurity.Sealed,
-                (int)FENRIZA.Court.CourtConstants.PartySecurity.Expunged,
-                (int)FENRIZA.Court.CourtConstants.PartySecurity.Confidential
+                (int)global::CourtConstants.CaseSecurity.Sealed,
+                (int)global::CourtConstants.CaseSecurity.Expunged,
+                (int)global::CourtConstants.CaseSecurity.Confidential
             };
             string address1 = HideFromWeb.Contains(bmParty.PartySecurity) ? "" : bmParty.Address1;
             string address2 = HideFromWeb.Contains(bmParty.PartySecurity) ? "" : bmParty.Address2;
@@ -1176,7 +1176,7 @@ namespace BMCMS
             eFiles eFilesToSendBack = null;
             try
             {
-                using (Benchmark.Business.EFile eFile = new Benchmark.Business.EFile(connection, user, DALFactory.GetEFileDAL(), DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), DALFactory.GetPartyDAL()))
+                using (Benchmark.Business.EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
                 {
                     eFilesToSendBack = eFile.GetEFilesToSendBack();
 
@@ -1386,7 +1386,7 @@ namespace BMCMS
                 }
                 // This runs on both paths, so a failed send is also completed, with its error
                 // recorded.
-                using (Benchmark.Business.EFile eFile = new Benchmark.Business.EFile(connection, user, DALFactory.GetEFileDAL(), DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), DALFactory.GetPartyDAL()))
+                using (Benchmark.Business.EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
                 {
                     eFile.CompleteEFile(efile);
                 }

@@ -9,6 +9,7 @@ using System.IO;
 using System.Xml;
 using System.Xml.Serialization;
 using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
+using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
 using Niem.NiemCore.v20;
 using Oasis.PelsaVex.CourtFiling.v40.Ecf;
 using String = Niem.Proxy.xsd.v20.String;
@@ -170,7 +171,7 @@ namespace BMCMS
 
                     SearchResult response = null;
                     // 10000 is passed through to Search as given.
-                    using (Search searchBusiness = new Search(connection, user, 10000))
+                    using (Search searchBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.Search>(connection, user))
                     {
                         response = searchBusiness.GetCasesForSearchNew(searchFilter);
                     }
@@ -183,7 +184,7 @@ namespace BMCMS
 
                         if (caseSearchResults.Count > 0)
                         {
-                            using (CourtCase courtCaseBusiness = new CourtCase(connection, user, DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL()))
+                            using (Benchmark.Business.CourtCase courtCaseBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
                             {
                                 List<int> caseIds = new List<int>();
                                 // The search can return several rows for one case, for example one
@@ -241,7 +242,7 @@ namespace BMCMS
                     // Case is a list of object, so CaseAugmentationType2 must be registered as an
                     // extra type. Without it, serializing a default-branch case, which carries
                     // that augmentation, would fail.
-                    XmlSerializer serializer = new XmlSerializer(typeof(GetCaseListResponse), new Type[] { typeof(CaseAugmentationType2) });
+                    XmlSerializer serializer = new XmlSerializer(typeof(GetCaseListResponse), new Type[] { typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType) });
                     serializer.Serialize(stream, getCaseListResponse);
                     rawResponse = System.Text.Encoding.ASCII.GetString(stream.ToArray());
 
@@ -376,7 +377,7 @@ namespace BMCMS
                         CaseTitleText = NiemStringHelper<TextType>.ToList(courtCase.CaseStyle),
                         ActivityStatus = activityStatus
                     };
-                    ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)niemCase).EcfCaseAugmentation = new CaseAugmentationType2
+                    ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)niemCase).EcfCaseAugmentation = new Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType
                     {
                         CaseTypeText = new TextType(CaseTypeText)
                     };
@@ -511,7 +512,7 @@ namespace BMCMS
                 }
                 else
                 {
-                    using (CourtCase courtCaseBusiness = new CourtCase(connection, user, DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL()))
+                    using (Benchmark.Business.CourtCase courtCaseBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
                     {
                         Dictionary<string, string> Mapping = new Dictionary<string, string>();
 
@@ -1269,7 +1270,7 @@ namespace BMCMS
             eFiles eFiles = null;
             try
             {
-                using (EFile eFile = new EFile(connection, user, DALFactory.GetEFileDAL(), DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), DALFactory.GetPartyDAL()))
+                using (EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
                 {
                     eFiles = eFile.GetEFilesToSendBack();
                 }
@@ -1461,7 +1462,7 @@ namespace BMCMS
                 }
                 // Runs after both success and a failed call, so the e-file is completed in either
                 // case with its response code or error.
-                using (EFile eFileBusiness = new EFile(connection, user, DALFactory.GetEFileDAL(), DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), DALFactory.GetPartyDAL()))
+                using (EFile eFileBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
                 {
                     eFileBusiness.CompleteEFile(efile);
                 }

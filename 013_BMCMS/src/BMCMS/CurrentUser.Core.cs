@@ -46,7 +46,7 @@ namespace BMCMS
                     ConnectionInfo connectionInfo = BusinessActions.GetConnection();
                     // The user and settings DALs come from configuration; if those keys are empty
                     // the factory passes null here.
-                    _bUser = new Benchmark.Business.CurrentUser(connectionInfo,this,DALFactory.GetUserDAL(),DALFactory.GetSettingsDAL());
+                    _bUser = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CurrentUser>(connectionInfo, this);
                 }
 
                 return _bUser;

@@ -155,7 +155,7 @@ namespace BMCMS
                         using (var appUser = new CurrentUser())
                         {
 
-                            using (var svc = new Benchmark.Business.EFile(connection, appUser, DependencyInjection.DALFactory.GetEFileDAL(), DependencyInjection.DALFactory.GetCaseDAL(), DependencyInjection.DALFactory.GetSettingsDAL(), DependencyInjection.DALFactory.GetPartyDAL()))
+                            using (var svc = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, appUser))
                             {
 
 
@@ -185,7 +185,7 @@ namespace BMCMS
 
 
                                     string courtTypeString = null;
-                                    Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType civilCaseType = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(niemCaseType as object);
+                                    Niem.Domains.Jxdm.v40.CaseAugmentationType civilCaseType = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(niemCaseType as object);
                                     if (civilCaseType != null && civilCaseType.CaseCourt != null && civilCaseType.CaseCourt.Count() > 0 && civilCaseType.CaseCourt[0].OrganizationIdentification != null && civilCaseType.CaseCourt[0].OrganizationIdentification.Count() > 0)
                                     {
                                         // Only the first court whose first identification category
@@ -753,7 +753,7 @@ namespace BMCMS
                                                 if (cNum == "NOT FOUND" || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
                                                 {
                                                     useExighngCase = true;
-                                                    using (Benchmark.Business.CourtCase cv = new Benchmark.Business.CourtCase(connection, appUser, DependencyInjection.DALFactory.GetCaseDAL(), DependencyInjection.DALFactory.GetSettingsDAL()))
+                                                    using (Benchmark.Business.CourtCase cv = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, appUser))
                                                     {
                                                         // This line reads the second tracking ID and throws
                                                         // when only one is present. The catch below then

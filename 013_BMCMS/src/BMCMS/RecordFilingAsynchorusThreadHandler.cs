@@ -20,6 +20,9 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
+using DateTime = System.DateTime;
+using String = System.String;
+using Boolean = System.Boolean;
 
 namespace BMCMS
 {
@@ -118,7 +121,7 @@ namespace BMCMS
                         {
                             using (CurrentUser user = new CurrentUser())
                             {
-                                using (Benchmark.Business.EFile eFileSVC = new Benchmark.Business.EFile(connection, user, DALFactory.GetEFileDAL(), DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), DALFactory.GetPartyDAL()))
+                                using (Benchmark.Business.EFile eFileSVC = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
                                 {
                                     string actionDescText = null;
                                     if (niemCaseType.ActivityDescriptionText != null && niemCaseType.ActivityDescriptionText.Count() > 0)
@@ -630,7 +633,7 @@ namespace BMCMS
                                                 if (caseNumber == "NOT FOUND" || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
                                                 {
                                                     isNewCaseFile = true;
-                                                    using (Benchmark.Business.CourtCase existingCase = new Benchmark.Business.CourtCase(connection, user, DALFactory.GetCaseDAL(), DALFactory.GetSettingsDAL(), null))
+                                                    using (Benchmark.Business.CourtCase existingCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
                                                     {
                                                         caseNumber = existingCase.GetFormattedCaseNumber(caseNumber, true, true);
                                                         if (string.IsNullOrEmpty(caseNumber) || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
@@ -733,17 +736,17 @@ namespace BMCMS
         private string GetPartyIdForEntityRepresentationType(EntityType entity)
         {
             string id = string.Empty;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.OrganizationType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.PersonType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
                     break;
             }
             return id;
@@ -974,12 +977,12 @@ namespace BMCMS
             string countryName = null;
             string countryCode = null;
             GetCountryNameAndCode(ref countryName, ref countryCode, entity);
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Ecf.OrganizationType organization = entity.EntityRepresentation as Ecf.OrganizationType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1053,12 +1056,12 @@ namespace BMCMS
         private string GetFilerTypeCode(EntityType entity)
         {
             string result = string.Empty;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Ecf.OrganizationType organization = entity.EntityRepresentation as Ecf.OrganizationType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1123,9 +1126,9 @@ namespace BMCMS
                         }
                         if (person.PersonOtherIdentification != null && person.PersonOtherIdentification.Count() > 0)
                         {
-                            foreach (NiemCore.v20.IdentificationType idType in person.PersonOtherIdentification)
+                            foreach (Niem.NiemCore.v20.IdentificationType idType in person.PersonOtherIdentification)
                             {
-                                if (idType.IdentificationCategories != null && idType.IdentificationCategories.Count() > 0 && idType.IdentificationID != null && idType.IdentificationID.Count() > 0 && string.Compare(((Proxy.xsd.v20.String)idType.IdentificationCategories[0]).Value, "FILER_TYPE_CODE", true) == 0)
+                                if (idType.IdentificationCategories != null && idType.IdentificationCategories.Count() > 0 && idType.IdentificationID != null && idType.IdentificationID.Count() > 0 && string.Compare(((Niem.Proxy.xsd.v20.String)idType.IdentificationCategories[0]).Value, "FILER_TYPE_CODE", true) == 0)
                                 {
                                     result = idType.IdentificationID[0].Value;
                                 }
@@ -1139,12 +1142,12 @@ namespace BMCMS
         private string GetFilerTypeDesc(EntityType entity)
         {
             string result = string.Empty;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Ecf.OrganizationType organization = entity.EntityRepresentation as Ecf.OrganizationType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1209,9 +1212,9 @@ namespace BMCMS
                         }
                         if (person.PersonOtherIdentification != null && person.PersonOtherIdentification.Count() > 0)
                         {
-                            foreach (NiemCore.v20.IdentificationType idType in person.PersonOtherIdentification)
+                            foreach (Niem.NiemCore.v20.IdentificationType idType in person.PersonOtherIdentification)
                             {
-                                if (idType.IdentificationCategories != null && idType.IdentificationCategories.Count() > 0 && idType.IdentificationID != null && idType.IdentificationID.Count() > 0 && string.Compare(((Proxy.xsd.v20.String)idType.IdentificationCategories[0]).Value, "FILER_TYPE", true) == 0)
+                                if (idType.IdentificationCategories != null && idType.IdentificationCategories.Count() > 0 && idType.IdentificationID != null && idType.IdentificationID.Count() > 0 && string.Compare(((Niem.Proxy.xsd.v20.String)idType.IdentificationCategories[0]).Value, "FILER_TYPE", true) == 0)
                                 {
                                     result = idType.IdentificationID[0].Value;
                                 }
@@ -1226,12 +1229,12 @@ namespace BMCMS
         private string GetPartyBarNumber(EntityType entity)
         {
             string BarNumber = string.Empty;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Ecf.OrganizationType organization = entity.EntityRepresentation as Ecf.OrganizationType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1294,9 +1297,9 @@ namespace BMCMS
                             }
                         }
                         // Bar number support
-                        foreach (NiemCore.v20.IdentificationType idType in person.PersonOtherIdentification)
+                        foreach (Niem.NiemCore.v20.IdentificationType idType in person.PersonOtherIdentification)
                         {
-                            if (idType.IdentificationCategories != null && idType.IdentificationCategories.Count() > 0 && string.Equals(((Proxy.xsd.v20.String)idType.IdentificationCategories[0]).Value, "BAR_NUMBER"))
+                            if (idType.IdentificationCategories != null && idType.IdentificationCategories.Count() > 0 && string.Equals(((Niem.Proxy.xsd.v20.String)idType.IdentificationCategories[0]).Value, "BAR_NUMBER"))
                             {
                                 if (idType.IdentificationID != null && idType.IdentificationID.Count() > 0)
                                 {
@@ -1327,12 +1330,12 @@ namespace BMCMS
             string countryName = null;
             string countryCode = null;
             GetCountryNameAndCode(ref countryName, ref countryCode, entity);
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Ecf.OrganizationType organization = entity.EntityRepresentation as Ecf.OrganizationType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1387,7 +1390,7 @@ namespace BMCMS
 
                         if (persontype != null && persontype.PersonAugmentation != null)
                         {
-                            foreach (NiemCore.v20.ContactInformationType contInfo in persontype.PersonAugmentation.ContactInformation)
+                            foreach (Niem.NiemCore.v20.ContactInformationType contInfo in persontype.PersonAugmentation.ContactInformation)
                             {
                                 contInfo.ToSimpleType(out title, out summary, out telephone, out fax, out mobile, out gender, out contactName, out companyName, out email);
                             }
@@ -1406,18 +1409,18 @@ namespace BMCMS
         private void GetCountryNameAndCode(ref string countryName, ref string countryCode, EntityType entity)
         {
             List<ContactInformationType> contactInfoTypes = null;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Ecf.OrganizationType twoOrganization = entity.EntityRepresentation as Ecf.OrganizationType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType twoOrganization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
                     contactInfoTypes = twoOrganization.OrganizationPrimaryContactInformation;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Ecf.PersonType person = entity.EntityRepresentation as Ecf.PersonType;
+                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
                     if (person.PersonAugmentation != null && person.PersonAugmentation.ContactInformation != null)
                     {
                         contactInfoTypes = (person.PersonAugmentation.ContactInformation);
@@ -1477,19 +1480,19 @@ namespace BMCMS
         {
             string id = string.Empty;
             string partyCode = string.Empty;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.OrganizationType).Id;
-                    partyCode = (((entity as Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.PersonType).Id;
-                    partyCode = (((entity as Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
                     break;
             }
 
@@ -1509,17 +1512,17 @@ namespace BMCMS
 
                 id = "";
 
-                switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+                switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
                 {
                     case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                        id = ((entity.EntityRepresentation) as Ecf.OrganizationType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                        id = ((entity.EntityRepresentation) as Ecf.PersonType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 if (inid == id)
@@ -1531,17 +1534,17 @@ namespace BMCMS
 
                 id = "";
 
-                switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+                switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
                 {
                     case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                        id = ((entity.EntityRepresentation) as Ecf.OrganizationType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                        id = ((entity.EntityRepresentation) as Ecf.PersonType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 if (inid == id)
@@ -1603,19 +1606,19 @@ namespace BMCMS
         {
             string id = string.Empty;
             string partyCode = string.Empty;
-            switch ((NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
+            switch ((Niem.NiemCore.v20.EntityRepresentationTpes)entity.EntityRepresentationType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.OrganizationType).Id;
-                    partyCode = (((entity as Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.PersonType).Id;
-                    partyCode = (((entity as Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
                     break;
             }
 
@@ -1625,18 +1628,18 @@ namespace BMCMS
         {
             string id = string.Empty;
             string barNumber = string.Empty;
-            NiemCore.v20.EntityRepresentationTpes entityRepType = entity.EntityRepresentationType;
+            Niem.NiemCore.v20.EntityRepresentationTpes entityRepType = entity.EntityRepresentationType;
             switch (entityRepType)
             {
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.OrganizationType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Ecf.PersonType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
                     break;
             }
             if (id == string.Empty) return "";
@@ -1705,25 +1708,25 @@ namespace BMCMS
         {
             if (id == null) return string.Empty;
 
-            foreach (Ecf.CaseParticipantType caseParticipantType in EcfHelper.GetEcfCaseAugmentation(civilCase).CaseParticipant)
+            foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType caseParticipantType in EcfHelper.GetEcfCaseAugmentation(civilCase).CaseParticipant)
             {
-                switch ((NiemCore.v20.EntityRepresentationTpes)caseParticipantType.EntityRepresentationType)
+                switch ((Niem.NiemCore.v20.EntityRepresentationTpes)caseParticipantType.EntityRepresentationType)
                 {
                     case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                        if (((caseParticipantType.EntityRepresentation) as Ecf.OrganizationType).Id == id)
-                        { return ((caseParticipantType as Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
+                        if (((caseParticipantType.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id == id)
+                        { return ((caseParticipantType as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                        if (((caseParticipantType.EntityRepresentation) as Ecf.PersonType).Id == id)
-                        { return ((caseParticipantType as Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
+                        if (((caseParticipantType.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id == id)
+                        { return ((caseParticipantType as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
                         break;
                 }
-                if (((caseParticipantType) as Ecf.CaseParticipantType).Id == id)
-                { return ((caseParticipantType as Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
+                if (((caseParticipantType) as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).Id == id)
+                { return ((caseParticipantType as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
             }
             return string.Empty;
         }
@@ -1736,7 +1739,7 @@ namespace BMCMS
         private int GetCourtTypeID(CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc, string actDesc)
         {
             string desc = string.Empty;
-            foreach (Domains.Jxdm.v40.CourtType court in EcfHelper.GetCaseAugmentation(coreFilingMessage.Case).CaseCourt)
+            foreach (Niem.Domains.Jxdm.v40.CourtType court in EcfHelper.GetCaseAugmentation(coreFilingMessage.Case).CaseCourt)
             {
                 foreach (TextType text in court.OrganizationUnitName)
                 {
