@@ -205,7 +205,7 @@ namespace BMCMS
                                                 // included.
                                                 if (!string.IsNullOrWhiteSpace(courtCase.CaseTypeCode))
                                                 {
-                                                    hasAccess = user.CanEFileForCaseType(courtCase.CaseTypeCode);
+                                                    hasAccess = ((CurrentUser)user).CanEFileForCaseType(courtCase.CaseTypeCode);
                                                 }
 
                                                 if (hasAccess)

@@ -190,12 +190,12 @@ namespace BMCMS
 
         public bool CanEFileForCourtType(string courtTypeCode)
         {
-            return Me.CanEFileForCourtType(courtTypeCode);
+            return System.Linq.Enumerable.Any(CourtTypes, x => x.AllowEFile && string.Equals(x.CourtType, courtTypeCode, StringComparison.CurrentCultureIgnoreCase));
         }
 
         public bool CanEFileForCaseType(string caseTypeCode)
         {
-            return Me.CanEFileForCaseType(caseTypeCode);
+            return System.Linq.Enumerable.Any(CaseTypes, x => string.Equals(x.CaseType, caseTypeCode, StringComparison.CurrentCultureIgnoreCase));
         }
 
         public bool WebSearchJuvenile
@@ -380,7 +380,7 @@ namespace BMCMS
             // because Me will recreate it.
             if (_bUser != null)
             {
-                _bUser.Dispose();
+                _bUser = null;
             }
         }
         #region "Public Properties"
