@@ -1886,7 +1886,7 @@ namespace Benchmark.Business
                     mf.ApplyPayments(g);
 
                     eTransactionStatus previousStatus = t.eStatus;
-                    t.eStatus = eTransactionStatus.Pending;
+                    t.eStatus = eTransactionStatus.PENDINGTRANS;
                     try
                     {
                         StringBuilder cardMessages = t.ProcessCreditCardPayments(mf, true);

@@ -2093,7 +2093,7 @@ namespace Benchmark.Business
                 var format1 = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat;
                 stream = cReport.ExportToStream(format1);
             }
-            var docImages = g.Settings.AccessSetting("DocImages");
+            var docImages = g.Settings.GetBySettingKey("DocImages")?.SettingValue ?? string.Empty;
             if (docImages.Length == 0)
             {
                 tCaseDocket.DocumentCount += 1;

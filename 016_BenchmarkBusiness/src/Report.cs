@@ -100,7 +100,7 @@ namespace Benchmark.Business
                         null,
                         0,
                         FENRIZA.Court.Business.cRunReport.JudgeSignatureConditions.RemoveJudgeSignature,
-                        FENRIZA.Court.Business.cRunReport.FinalizeConditions.FinalizeIfDocumentDoesNotExist,
+                        FENRIZA.Court.Business.cRunReport.FinalizeConditions.Force,
                         qfList, FENRIZA.Court.Business.cWinReport.ExportFormatType.PortableDocFormat,
                         forceIOStreamAsOutput));
                 }

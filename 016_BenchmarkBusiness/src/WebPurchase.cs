@@ -368,7 +368,7 @@ namespace Benchmark.Business
                     // The status is forced to balanced while the card is charged and put back
                     // afterwards; on either failure path the transaction is saved while still
                     // marked balanced.
-                    t_transaction.eStatus = eTransactionStatus.eBalanced;
+                    t_transaction.eStatus = eTransactionStatus.OK;
                     try
                     {
                         var str = t_transaction.ProcessCreditCardPayments(t_master, true);
