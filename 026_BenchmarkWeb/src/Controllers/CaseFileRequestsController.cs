@@ -182,7 +182,7 @@ namespace BenchmarkWeb.Controllers
 
             if (caseId > 0)
             {
-                var courtCase = _courtCaseService.LoadCase(caseId, Enums.CaseDetailsTab.Summary);
+                var courtCase = _courtCaseService.LoadCase(caseId, Benchmark.Core.Enums.CaseDetailsTab.Summary);
                 ViewData["caseStyle"] = courtCase.CaseStyle;
                 storageItems = _caseFileRequestService.GetCaseStorageItems(courtCase.CaseId);
             }

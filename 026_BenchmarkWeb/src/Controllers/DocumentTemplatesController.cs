@@ -15,6 +15,12 @@ using BenchmarkWeb.Security;
 using FENRIZA.Court.Business;
 using BenchmarkWeb.Helpers;
 using CourtCase = Benchmark.Business.CourtCase;
+using DocumentTemplateInformation = Benchmark.Core.DocumentTemplateInformation;
+using DocumentTemplateList = Benchmark.Core.DocumentTemplateList;
+using DocumentTemplateFieldAndValue = Benchmark.Core.DocumentTemplateFieldAndValue;
+using DocumentType = Benchmark.Core.DocumentType;
+using SignatureBlockSizeAndLocation = Benchmark.Core.SignatureBlockSizeAndLocation;
+using AssignParty = Benchmark.Core.AssignParty;
 
 namespace BenchmarkWeb.Controllers
 {
