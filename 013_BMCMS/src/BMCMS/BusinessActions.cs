@@ -87,10 +87,10 @@ namespace BMCMS
 
             IUser user = new CurrentUser();
 
-            using (EFileLogEntry e = new EFileLogEntry { Action = "Get list of possible cases..." })
+            { EFileLogEntry e = new EFileLogEntry { Action = "Get list of possible cases..." };
             {
                 EFileLog.WriteEntry(connection, user, e);
-            }
+            }}
 
             try
             {
@@ -118,16 +118,16 @@ namespace BMCMS
                     // written to the log as '?'.
                     searchXML = Encoding.ASCII.GetString(stream.ToArray());
 
-                    using (EFileLogEntry e = new EFileLogEntry { Action = "Search XML", RawUrl = searchXML.ToString() })
+                    { EFileLogEntry e = new EFileLogEntry { Action = "Search XML", RawUrl = searchXML.ToString() };
                     {
                         EFileLog.WriteEntry(connection, user, e);
-                    }
+                    }}
                 }
 
                 string caseNumber = string.Empty;
 
                 EFileLogEntry a = new EFileLogEntry { Action = "listCaseTrackingId" };
-                using (EFileLogEntry e = a) { EFileLog.WriteEntry(connection, user, e); }
+                { EFileLogEntry e = a; { EFileLog.WriteEntry(connection, user, e); }}
 
                 string ucn = string.Empty;
                 // Only a tracking ID whose Id is exactly "ucn" is used. If several cases carry
@@ -145,8 +145,8 @@ namespace BMCMS
 
                 EFileLogEntry b = new EFileLogEntry { Action = "ucn = " + ucn }; 
                 
-                using (EFileLogEntry e = b) 
-                { EFileLog.WriteEntry(connection, user, e); }
+                { EFileLogEntry e = b; 
+                { EFileLog.WriteEntry(connection, user, e); }}
 
                 caseNumber = ucn;
                 // This overwrites the raw value assigned on the line above. GetUCNfromRequestData
@@ -155,7 +155,7 @@ namespace BMCMS
                 caseNumber = GetUCNfromRequestData(ucn);
 
                 EFileLogEntry c = new EFileLogEntry { Action = "Case Number", ActionResult = caseNumber.ToString() };
-                using (EFileLogEntry e = c) { EFileLog.WriteEntry(connection, user, e); }
+                { EFileLogEntry e = c; { EFileLog.WriteEntry(connection, user, e); }}
 
                 // Only an empty string reaches this branch. A null case number has already failed
                 // on the logging line above.
@@ -166,7 +166,7 @@ namespace BMCMS
                 else
                 {
                     List<string> caseIDResults = new List<string>();
-                    using (Benchmark.Business.CourtCase oCourtCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
+                    { Benchmark.Business.CourtCase oCourtCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user);
                     {
                         int count = 0;
                         // The second argument is passed as true to GetCaseIDList. caseIDResults is
@@ -177,7 +177,7 @@ namespace BMCMS
                             count = caseIDResults.Count;
 
                         EFileLogEntry d = new EFileLogEntry { Action = "Get List of Cases" };
-                        using (EFileLogEntry e = d) { e.AddParam("Count", count); EFileLog.WriteEntry(connection, user, e); }
+                        { EFileLogEntry e = d; { e.AddParam("Count", count); EFileLog.WriteEntry(connection, user, e); }}
 
                         getCaseListResponse.CaseListResponseMessage.Case = new List<object>();
 
@@ -187,7 +187,7 @@ namespace BMCMS
                             // An ID that does not parse leaves tmpId at 0, and LoadCase(0) is
                             // still attempted.
                             int.TryParse(id, out tmpId);
-                            using (CourtCase courtCase = oCourtCase.LoadCase(tmpId))
+                            { CourtCase courtCase = oCourtCase.LoadCase(tmpId);
                             {
                                 // Cases the service user is not allowed to see are silently
                                 // dropped instead of being reported as errors. This means a sealed
@@ -219,9 +219,9 @@ namespace BMCMS
 
                                     getCaseListResponse.CaseListResponseMessage.Case.Add(oCaseType);
                                 }
-                            }
+                            }}
                         }
-                    }
+                    }}
 
                     // Success is reported once the loop completes, regardless of how many cases
                     // were added.
@@ -237,17 +237,17 @@ namespace BMCMS
                     resultXML = Encoding.ASCII.GetString(stream.ToArray());
                 }
 
-                using (EFileLogEntry e = new EFileLogEntry { Action = "Search List Response", RawUrl = resultXML.ToString() })
+                { EFileLogEntry e = new EFileLogEntry { Action = "Search List Response", RawUrl = resultXML.ToString() };
                 {
                     EFileLog.WriteEntry(connection, user, e);
-                }
+                }}
             }
             catch (Exception ex)
             {
-                using (EFileLogEntry e = new EFileLogEntry { Action = "Error", RawUrl = ex.Message, Url = ex.InnerException?.ToString(), UrlReferrer = ex.StackTrace })
+                { EFileLogEntry e = new EFileLogEntry { Action = "Error", RawUrl = ex.Message, Url = ex.InnerException?.ToString(), UrlReferrer = ex.StackTrace };
                 {
                     EFileLog.WriteEntry(connection, user, e);
-                }
+                }}
                 getCaseListResponse.CaseListResponseMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
             }
 
@@ -373,7 +373,7 @@ namespace BMCMS
                 }
                 else
                 {
-                    using (Benchmark.Business.CourtCase oCourtCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
+                    { Benchmark.Business.CourtCase oCourtCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user);
                     {
                         Dictionary<string, string> mappings = new Dictionary<string, string>();
                         // The CustomMappings section is optional; without it no mappings are
@@ -625,7 +625,7 @@ namespace BMCMS
                                 getCaseResponse.CaseResponseMessage.Error = EcfHelper.ErrorList("-9999", "Invalid Case Number / Case Not Found");
                             }
                         }
-                    }
+                    }}
                 }
 
                 string resultXML = string.Empty;
@@ -760,12 +760,12 @@ namespace BMCMS
                         {
                             string recordFilesSaveFolder = ConfigurationHelper.GetSetting("recordFilingFilesSaveFolder");
 
-                            using (EFileLogEntry e = new EFileLogEntry
+                            { EFileLogEntry e = new EFileLogEntry
                             {
                                 Action = "Saving XML File",
                                 PartyId = user.PartyId,
                                 ApplicationPath = UtiltyMethods.GetApplicationPath()
-                            })
+                            };
                             {
                                 EFileLog.WriteEntry(connection, user, e);
                                 try
@@ -786,14 +786,14 @@ namespace BMCMS
                                     e.ErrorInfo = ex.ToString();
                                     EFileLog.UpdateEntry(connection, e);
                                 }
-                            }
+                            }}
 
-                            using (EFileLogEntry e = new EFileLogEntry
+                            { EFileLogEntry e = new EFileLogEntry
                             {
                                 Action = "Saving XML File",
                                 PartyId = user.PartyId,
                                 ApplicationPath = UtiltyMethods.GetApplicationPath()
-                            })
+                            };
                             {
 
                                 xmlFileName = Path.Combine(recordFilesSaveFolder, eFileId + ".xml");
@@ -830,7 +830,7 @@ namespace BMCMS
                                         EFileLog.UpdateEntry(connection, e);
                                     }
                                 }
-                            }
+                            }}
                             recordFilesSaveFolder = null;
 
                         }
@@ -1176,11 +1176,11 @@ namespace BMCMS
             eFiles eFilesToSendBack = null;
             try
             {
-                using (Benchmark.Business.EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
+                { Benchmark.Business.EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user);
                 {
                     eFilesToSendBack = eFile.GetEFilesToSendBack();
 
-                }
+                }}
                 // A null result from GetEFilesToSendBack would throw here and end up in the catch,
                 // returning null.
                 ef.AddParam("Number of files to send back found:", eFilesToSendBack.Count().ToString());
@@ -1386,10 +1386,10 @@ namespace BMCMS
                 }
                 // This runs on both paths, so a failed send is also completed, with its error
                 // recorded.
-                using (Benchmark.Business.EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
+                { Benchmark.Business.EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user);
                 {
                     eFile.CompleteEFile(efile);
-                }
+                }}
                 return result;
 
             }

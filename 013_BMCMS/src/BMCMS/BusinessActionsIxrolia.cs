@@ -101,10 +101,10 @@ namespace BMCMS
             GetCaseListResponse getCaseListResponse = null;
             ConnectionInfo connection = BusinessActions.GetConnection();
             IUser user = new CurrentUser();
-            using (EFileLogEntry log = new EFileLogEntry() { Action = "Get list of possible cases..." })
+            { EFileLogEntry log = new EFileLogEntry() { Action = "Get list of possible cases..." };
             {
                 EFileLog.WriteEntry(connection, user, log);
-            }
+            }}
 
             try
             {
@@ -130,10 +130,10 @@ namespace BMCMS
                     // The XML is decoded as ASCII, so non-ASCII characters show as '?' in the log.
                     // The request itself is not changed.
                     string xml = System.Text.Encoding.ASCII.GetString(stream.ToArray());
-                    using (EFileLogEntry log = new EFileLogEntry() { Action = "Search XML", RawUrl = xml.ToString() })
+                    { EFileLogEntry log = new EFileLogEntry() { Action = "Search XML", RawUrl = xml.ToString() };
                     {
                         EFileLog.WriteEntry(connection, user, log);
-                    }
+                    }}
                 }
 
                 string caseNumber = GetCaseNumberFromGetCaseListRequest(getCaseListRequest);
@@ -171,10 +171,10 @@ namespace BMCMS
 
                     SearchResult response = null;
                     // 10000 is passed through to Search as given.
-                    using (Search searchBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.Search>(connection, user))
+                    { Search searchBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.Search>(connection, user);
                     {
                         response = searchBusiness.GetCasesForSearchNew(searchFilter);
-                    }
+                    }}
 
                     if (response?.Cases?.Count > 0)
                     {
@@ -184,7 +184,7 @@ namespace BMCMS
 
                         if (caseSearchResults.Count > 0)
                         {
-                            using (Benchmark.Business.CourtCase courtCaseBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
+                            { Benchmark.Business.CourtCase courtCaseBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user);
                             {
                                 List<int> caseIds = new List<int>();
                                 // The search can return several rows for one case, for example one
@@ -194,7 +194,7 @@ namespace BMCMS
                                 {
                                     if (!caseIds.Contains(t.CaseId))
                                     {
-                                        using (CourtCase courtCase = courtCaseBusiness.LoadCase(t.CaseId, CaseDetailsTab.Parties))
+                                        { CourtCase courtCase = courtCaseBusiness.LoadCase(t.CaseId, CaseDetailsTab.Parties);
                                         {
                                             if (courtCase != null)
                                             {
@@ -222,14 +222,14 @@ namespace BMCMS
                                                     caseIds.Add(t.CaseId);
                                                 }
                                             }
-                                        }
+                                        }}
                                     }
                                 }
 
                                 // The "0" code is set only when at least one filtered row was
                                 // processed, even if every case was then denied.
                                 getCaseListResponse.CaseListResponseMessage.Error = EcfHelper.ErrorList("0", "No Error");
-                            }
+                            }}
 
                         }
                     }
@@ -247,17 +247,17 @@ namespace BMCMS
                     rawResponse = System.Text.Encoding.ASCII.GetString(stream.ToArray());
 
                 }
-                using (EFileLogEntry log = new EFileLogEntry() { Action = "Search List Response", RawUrl = rawResponse.ToString() })
+                { EFileLogEntry log = new EFileLogEntry() { Action = "Search List Response", RawUrl = rawResponse.ToString() };
                 {
                     EFileLog.WriteEntry(connection, user, log);
-                }
+                }}
             }
             catch (Exception e)
             {
-                using (EFileLogEntry log = new EFileLogEntry() { Action = "Error", RawUrl = e.Message, Url = e.InnerException?.ToString(), UrlReferrer = e.StackTrace })
+                { EFileLogEntry log = new EFileLogEntry() { Action = "Error", RawUrl = e.Message, Url = e.InnerException?.ToString(), UrlReferrer = e.StackTrace };
                 {
                     EFileLog.WriteEntry(connection, user, log);
-                }
+                }}
                 // The exception message is passed back to the portal as the error text.
                 getCaseListResponse.CaseListResponseMessage.Error = EcfHelper.ErrorList("-9999", e.Message);
             }
@@ -512,7 +512,7 @@ namespace BMCMS
                 }
                 else
                 {
-                    using (Benchmark.Business.CourtCase courtCaseBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
+                    { Benchmark.Business.CourtCase courtCaseBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user);
                     {
                         Dictionary<string, string> Mapping = new Dictionary<string, string>();
 
@@ -765,7 +765,7 @@ namespace BMCMS
                             }
                         }
 
-                    }
+                    }}
                 }
 
                 //Response from search 
@@ -840,7 +840,7 @@ namespace BMCMS
                         {
                             string sFolderPath = BMCMS.Common.ConfigurationHelper.GetSetting("recordFilingFilesSaveFolder");
 
-                            using (EFileLogEntry log = new EFileLogEntry() { Action = "Saving XML File", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                            { EFileLogEntry log = new EFileLogEntry() { Action = "Saving XML File", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                             {
                                 EFileLog.WriteEntry(connection, user, log);
                                 try
@@ -862,11 +862,11 @@ namespace BMCMS
                                     log.ErrorInfo = e.ToString();
                                     EFileLog.UpdateEntry(connection, log);
                                 }
-                            }
+                            }}
 
 
 
-                            using (EFileLogEntry log = new EFileLogEntry() { Action = "Saving XML File", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                            { EFileLogEntry log = new EFileLogEntry() { Action = "Saving XML File", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                             {
                                 // The file is named after the filing ID, so resending the same
                                 // filing replaces the earlier file.
@@ -901,7 +901,7 @@ namespace BMCMS
                                         EFileLog.UpdateEntry(connection, log);
                                     }
                                 }
-                            }
+                            }}
                             sFolderPath = null;
                         }
 
@@ -1270,10 +1270,10 @@ namespace BMCMS
             eFiles eFiles = null;
             try
             {
-                using (EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
+                { EFile eFile = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user);
                 {
                     eFiles = eFile.GetEFilesToSendBack();
-                }
+                }}
 
                 // Count() on a null result throws, and that path returns null just like a load
                 // failure.
@@ -1462,10 +1462,10 @@ namespace BMCMS
                 }
                 // Runs after both success and a failed call, so the e-file is completed in either
                 // case with its response code or error.
-                using (EFile eFileBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
+                { EFile eFileBusiness = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user);
                 {
                     eFileBusiness.CompleteEFile(efile);
-                }
+                }}
                 return result;
             }
             catch (Exception e)

@@ -43,16 +43,16 @@ namespace BMCMS
                 {
                     using (var appUser = new CurrentUser())
                     {
-                        using (var log = new EFileLogEntry
+                        { var log = new EFileLogEntry
                         {
                             Action = "FilingNumber",
                             FilingNumber = filingNumber,
                             PartyId = appUser.PartyId,
                             ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath()
-                        })
+                        };
                         {
                             EFileLog.WriteEntry(BusinessActions.GetConnection(), appUser, log);
-                        }
+                        }}
                     }
                         Niem.NiemCore.v20.CaseType civilCase = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case as Niem.NiemCore.v20.CaseType;
                         DateTime? documentReceivedDate = null;
@@ -77,19 +77,19 @@ namespace BMCMS
                     var conn = BusinessActions.GetConnection();
                     using (var appUser = new CurrentUser())
                     {
-                        using (var log = new EFileLogEntry
+                        { var log = new EFileLogEntry
                         {
                             Action = "ProcessRecordFiling",
                             PartyId = appUser.PartyId,
                             ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath(),
                             ErrorInfo = ex.ToString(),
                             ActionResult = "ERROR"
-                        })
+                        };
                     {
                             EFileLog.WriteEntry(conn, appUser, log);
 
 
-                        }
+                        }}
                     }
                 }
             
@@ -128,7 +128,7 @@ namespace BMCMS
                 
                 var connection = BusinessActions.GetConnection();
                 int spUseCode = 0;
-                using (Benchmark.Core.eFile efile = new Benchmark.Core.eFile())
+                { Benchmark.Core.eFile efile = new Benchmark.Core.eFile();
                 {
                     #region Fees
                     // Set fees
@@ -155,7 +155,7 @@ namespace BMCMS
                         using (var appUser = new CurrentUser())
                         {
 
-                            using (var svc = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, appUser))
+                            { var svc = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, appUser);
                             {
 
 
@@ -292,15 +292,15 @@ namespace BMCMS
                                     }
                                 }
                                 #region Email
-                                using (var log = new EFileLogEntry
+                                { var log = new EFileLogEntry
                                 {
                                     Action = "Checking for attorney email addresses...",
                                     FilingNumber = requestId,
                                     ErrorInfo = ""
-                                })
+                                };
                                 {
                                     EFileLog.WriteEntry(connection, appUser, log);
-                                }
+                                }}
                                 ProcessAttorneyEmail(submitter, requestId, appUser, connection);
                                 #endregion
 
@@ -313,17 +313,17 @@ namespace BMCMS
                                 var filingPartyId = GetFilingPartyIdFromFilingLeadDocument(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument[0]);
                                 if (string.IsNullOrEmpty(filingPartyId))
                                 {
-                                    using (var log = new EFileLogEntry
+                                    { var log = new EFileLogEntry
                                     {
                                         Action = "PartyID",
                                         FilingNumber = requestId,
                                         ActionResult = "ERROR",
                                         ErrorInfo = "filingPartyID value is missing from the xml"
-                                    })
+                                    };
                                     {
                                         EFileLog.WriteEntry(connection, appUser, log);
                                         efile.ExceptionMessage = "filingPartyID missing from the document xml. See tblEFileLog.";
-                                    }
+                                    }}
                                 }
 
                                     string casePartyType = string.Empty;
@@ -569,30 +569,30 @@ namespace BMCMS
                                             }
                                             catch (Exception err)
                                             {
-                                                using (var log = new EFileLogEntry
+                                                { var log = new EFileLogEntry
                                                 {
                                                     Action = "InitiateCourtCase",
                                                     PartyId = appUser.PartyId,
                                                     ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath(),
                                                     ErrorInfo = err.ToString(),
                                                     ActionResult = "ERROR"
-                                                })
+                                                };
                                                 {
                                                     EFileLog.WriteEntry(connection, appUser, log);
-                                                }
+                                                }}
                                             }
                                             int docketCodeID = 0;
                                             // When the docket code is known for this court and
                                             // case type, its ID and e-file description replace the
                                             // raw code.
-                                            using (Benchmark.Core.DocketCode dc = svc.GetDocketCodeID(efile.CourtType, efile.CaseType, docketCode))
+                                            { Benchmark.Core.DocketCode dc = svc.GetDocketCodeID(efile.CourtType, efile.CaseType, docketCode);
                                             {
                                                 if (dc != null)
                                                 {
                                                     docketCodeID = dc.DocketCodeId;
                                                     docketCode = dc.EFileDescription;
                                                 }
-                                            }
+                                            }}
                                             string mimeType = "application/pdf";
                                             string fileName = "file.pdf";
                                             // The client document ID becomes the file name only
@@ -682,27 +682,27 @@ namespace BMCMS
                                                     }
                                                     catch (Exception err)
                                                     {
-                                                        using (var log = new EFileLogEntry
+                                                        { var log = new EFileLogEntry
                                                         {
                                                             Action = "ProcessRecordFiling",
                                                             PartyId = appUser.PartyId,
                                                             ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath(),
                                                             ErrorInfo = err.ToString(),
                                                             ActionResult = "ERROR"
-                                                        })
+                                                        };
                                                         {
                                                             EFileLog.WriteEntry(connection, appUser, log);
-                                                        }
+                                                        }}
                                                     }
                                                     int docketCodeID = 0;
-                                                    using (Benchmark.Core.DocketCode dc = svc.GetDocketCodeID(efile.CourtType, efile.CaseType, docketCode))
+                                                    { Benchmark.Core.DocketCode dc = svc.GetDocketCodeID(efile.CourtType, efile.CaseType, docketCode);
                                                     {
                                                         if (dc != null)
                                                         {
                                                             docketCodeID = dc.DocketCodeId;
                                                             docketCode = dc.EFileDescription;
                                                         }
-                                                    }
+                                                    }}
                                                     string mimeType = "application/pdf";
                                                     string fileName = "file.pdf";
                                                     svc.AddDocument(efile, documentImage, documentImage.Length - 1, mimeType, fileName, docketCodeID, docketCode, -1);
@@ -753,7 +753,7 @@ namespace BMCMS
                                                 if (cNum == "NOT FOUND" || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
                                                 {
                                                     useExighngCase = true;
-                                                    using (Benchmark.Business.CourtCase cv = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, appUser))
+                                                    { Benchmark.Business.CourtCase cv = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, appUser);
                                                     {
                                                         // This line reads the second tracking ID and throws
                                                         // when only one is present. The catch below then
@@ -797,7 +797,7 @@ namespace BMCMS
                                                                 }
                                                             }
                                                         }
-                                                    }
+                                                    }}
                                                 }
                                             }
                                             
@@ -851,22 +851,22 @@ namespace BMCMS
                                         // The public confirmation number is "EFileId-CaseId". For
                                         // example, 1502-0 means no case ID was assigned.
                                         ConfirmNumber = efile.EFileId.ToString() + "-" + efile.CaseId.ToString();
-                                        using (var log = new EFileLogEntry
+                                        { var log = new EFileLogEntry
                                         {
                                             Action = "eFiling Successful",
                                             FilingNumber = requestId,
                                             EFileID = efile.EFileId,
                                             PartyId = appUser.PartyId,
                                             ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath()
-                                        })
+                                        };
                                         {
                                             log.AddParam("Confirm Number", ConfirmNumber);
                                             EFileLog.WriteEntry(connection, appUser, log);
-                                        }
+                                        }}
                                     }
                                     catch (Exception ex)
                                     {
-                                        using (var log = new EFileLogEntry
+                                        { var log = new EFileLogEntry
                                         {
                                             Action = "ProcessRecordFiling",
                                             FilingNumber = requestId,
@@ -874,16 +874,16 @@ namespace BMCMS
                                             ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath(),
                                             ErrorInfo = ex.ToString(),
                                             ActionResult = "ERROR"
-                                        })
+                                        };
                                         {
                                             EFileLog.WriteEntry(connection, appUser, log);
-                                        }
+                                        }}
                                     }
 
-                                }
+                                }}
                         }
                     }
-                 }
+                 }}
             }
             catch (Exception ex)
             {
@@ -891,7 +891,7 @@ namespace BMCMS
 
                 using (var appUser = new CurrentUser())
                 {
-                    using (var log = new EFileLogEntry
+                    { var log = new EFileLogEntry
                     {
                         Action = "ProcessRecordFiling",
                         FilingNumber = requestId,
@@ -899,11 +899,11 @@ namespace BMCMS
                         ApplicationPath = BMCMS.Common.UtiltyMethods.GetApplicationPath(),
                         ErrorInfo = ex.ToString(),
                         ActionResult = "ERROR"
-                    })
+                    };
                     {
                         EFileLog.WriteEntry(conn, appUser, log);
 
-                    }
+                    }}
                 }
             }
             return confirmNumber;
@@ -996,12 +996,12 @@ namespace BMCMS
                 foreach (Oasis.UniversalBusinessLanguage.AllowanceChargeType fees in pmt.AllowanceCharge)
                 {
                     totalFeeAmount += fees.Amount.Value;
-                    using (CourtCaseFee fee = new CourtCaseFee()
+                    { CourtCaseFee fee = new CourtCaseFee()
                     {
                         Amount = fees.Amount.Value,
                         FeeCode = fees.ID.Value.ToString(),
                         Assessed = autoAssess//autoAssess = true means fee to be assessed is added so it shows correctly
-                    })
+                    };
                     {
                         // A single charge that is not prepaid marks the whole filing as requesting
                         // a payment waiver.
@@ -1013,7 +1013,7 @@ namespace BMCMS
                         {
                             efile.Fees.Add(fee);
                         }
-                    }
+                    }}
                 }
                 efile.FeeAmount = totalFeeAmount;
                 if (pmt.Payment.ID != null && !string.IsNullOrEmpty(pmt.Payment.ID.Value))
@@ -1128,16 +1128,16 @@ namespace BMCMS
                                   {
                                       if (emailObj == null)
                                       {
-                                          using (var log = new EFileLogEntry
+                                          { var log = new EFileLogEntry
                                           {
                                               Action = "Adding new attorney email address.",
                                               FilingNumber = requestId,
                                               ErrorInfo = ""
-                                          })
+                                          };
                                           {
                                               log.AddParam("Email Address", e);
                                               EFileLog.WriteEntry(connection, user, log);
-                                          }
+                                          }}
                                           using (var eml = prt.PartyEMails.CreateNew())
                                           {
                                               eml.EMailAddress = e;
@@ -1162,18 +1162,18 @@ namespace BMCMS
                                       }
                                       else
                                       {
-                                          using (var log = new EFileLogEntry
+                                          { var log = new EFileLogEntry
                                           {
                                               Action = "Email address already exists for attorney party!",
                                               FilingNumber = requestId,
                                               ErrorInfo = ""
-                                          })
+                                          };
                                         {
                                             log.AddParam("Email Address", e);
 
                                             EFileLog.WriteEntry(connection, user, log);
 
-                                        }
+                                        }}
 
                                       }
                                   }

@@ -50,10 +50,10 @@ namespace BMCMS
                 {
                     using (CurrentUser requestUser = new CurrentUser())
                     {
-                        using (EFileLogEntry eLog = new EFileLogEntry() { Action = "FilingNumber", FilingNumber = filingNumber, PartyId = requestUser.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                        { EFileLogEntry eLog = new EFileLogEntry() { Action = "FilingNumber", FilingNumber = filingNumber, PartyId = requestUser.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                         {
                             EFileLog.WriteEntry(BusinessActions.GetConnection(), requestUser, eLog);
-                        }
+                        }}
                     }
                     CaseType niemCaseType = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case as CaseType;
 
@@ -76,12 +76,12 @@ namespace BMCMS
                 ConnectionInfo connection = BusinessActions.GetConnection();
                 using (CurrentUser user = new CurrentUser())
                 {
-                    using (EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                    { EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                     {
                         eLog.ErrorInfo = ex.ToString();
                         eLog.ActionResult = "ERROR";
                         EFileLog.WriteEntry(connection, user, eLog);
-                    }
+                    }}
                 }
             }
         }
@@ -107,7 +107,7 @@ namespace BMCMS
             {
                 ConnectionInfo connection = BusinessActions.GetConnection();
                 {
-                    using (eFile efile = new eFile())
+                    { eFile efile = new eFile();
                     {
                         PaymentMessageType pmt = recordFilingRequest.RecordFilingRequestMessage.PaymentMessage;
                         ProcessFilingFees(efile, pmt);
@@ -121,7 +121,7 @@ namespace BMCMS
                         {
                             using (CurrentUser user = new CurrentUser())
                             {
-                                using (Benchmark.Business.EFile eFileSVC = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user))
+                                { Benchmark.Business.EFile eFileSVC = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.EFile>(connection, user);
                                 {
                                     string actionDescText = null;
                                     if (niemCaseType.ActivityDescriptionText != null && niemCaseType.ActivityDescriptionText.Count() > 0)
@@ -246,10 +246,10 @@ namespace BMCMS
                                         }
                                     }
 
-                                    using (EFileLogEntry entry = new EFileLogEntry() { Action = "Checking for attorney email addresses...", FilingNumber = newRequestId, ErrorInfo = "" })
+                                    { EFileLogEntry entry = new EFileLogEntry() { Action = "Checking for attorney email addresses...", FilingNumber = newRequestId, ErrorInfo = "" };
                                     {
                                         EFileLog.WriteEntry(connection, user, entry);
-                                    }
+                                    }}
                                     ProcessAttorneyEmail(filingAttorney, newRequestId, user, connection);
 
                                     efile.EmergencyFiling = recordFilingRequest?.RecordFilingRequestMessage?.CoreFilingMessage?.FilingConfidentialityIndicator?.Value ?? false;
@@ -257,11 +257,11 @@ namespace BMCMS
                                     string fPartyID = GetFilingPartyIdFromFilingLeadDocument(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument[0]);
                                     if (string.IsNullOrEmpty(fPartyID))
                                     {
-                                        using (EFileLogEntry eLog = new EFileLogEntry() { Action = "PartyID", FilingNumber = newRequestId, ActionResult = "ERROR", ErrorInfo = "filingPartyID value is missing from the xml" })
+                                        { EFileLogEntry eLog = new EFileLogEntry() { Action = "PartyID", FilingNumber = newRequestId, ActionResult = "ERROR", ErrorInfo = "filingPartyID value is missing from the xml" };
                                         {
                                             EFileLog.WriteEntry(connection, user, eLog);
                                             efile.ExceptionMessage = "filingPartyID missing from the document xml. See tblEFileLog.";
-                                        }
+                                        }}
                                     }
                                     string partyType = string.Empty;
                                     string deceasedDate;
@@ -483,23 +483,23 @@ namespace BMCMS
                                                 }
                                                 catch (Exception exc)
                                                 {
-                                                    using (EFileLogEntry eLog = new EFileLogEntry() { Action = "InitiateCourtCase", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                                                    { EFileLogEntry eLog = new EFileLogEntry() { Action = "InitiateCourtCase", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                                                     {
                                                         eLog.ErrorInfo = exc.ToString();
                                                         eLog.ActionResult = "ERROR";
                                                         EFileLog.WriteEntry(connection, user, eLog);
-                                                    }
+                                                    }}
                                                 }
                                                 int docketCodeID = 0;
 
-                                                using (Benchmark.Core.DocketCode dCode = eFileSVC.GetDocketCodeID(efile.CourtType, efile.CaseType, docType))
+                                                { Benchmark.Core.DocketCode dCode = eFileSVC.GetDocketCodeID(efile.CourtType, efile.CaseType, docType);
                                                 {
                                                     if (dCode != null)
                                                     {
                                                         docketCodeID = dCode.DocketCodeId;
                                                         docType = dCode.EFileDescription;
                                                     }
-                                                }
+                                                }}
 
                                                 string mimeType = "application/pdf";
                                                 string fileName = "file.pdf";
@@ -579,22 +579,22 @@ namespace BMCMS
                                                     }
                                                     catch (Exception exc)
                                                     {
-                                                        using (EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                                                        { EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                                                         {
                                                             eLog.ErrorInfo = exc.ToString();
                                                             eLog.ActionResult = "ERROR";
                                                             EFileLog.WriteEntry(connection, user, eLog);
-                                                        }
+                                                        }}
                                                     }
                                                     int docketCodeID = 0;
-                                                    using (Benchmark.Core.DocketCode dCode = eFileSVC.GetDocketCodeID(efile.CourtType, efile.CaseType, docType))
+                                                    { Benchmark.Core.DocketCode dCode = eFileSVC.GetDocketCodeID(efile.CourtType, efile.CaseType, docType);
                                                     {
                                                         if (dCode != null)
                                                         {
                                                             docketCodeID = dCode.DocketCodeId;
                                                             docType = dCode.EFileDescription;
                                                         }
-                                                    }
+                                                    }}
                                                     string mimeType = "application/pdf";
                                                     string fileName = "file.pdf";
 
@@ -633,7 +633,7 @@ namespace BMCMS
                                                 if (caseNumber == "NOT FOUND" || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
                                                 {
                                                     isNewCaseFile = true;
-                                                    using (Benchmark.Business.CourtCase existingCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user))
+                                                    { Benchmark.Business.CourtCase existingCase = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, user);
                                                     {
                                                         caseNumber = existingCase.GetFormattedCaseNumber(caseNumber, true, true);
                                                         if (string.IsNullOrEmpty(caseNumber) || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
@@ -661,7 +661,7 @@ namespace BMCMS
                                                                 }
                                                             }
                                                         }
-                                                    }
+                                                    }}
                                                 }
                                             }
                                         }
@@ -695,26 +695,26 @@ namespace BMCMS
                                         }
                                         eFileSVC.SaveFilingXML(efile.EFileId, recordFilingRequestFileName);
                                         ConfirmNumber = efile.EFileId.ToString() + "-" + efile.CaseId.ToString();
-                                        using (EFileLogEntry entry = new EFileLogEntry() { Action = "eFiling Successful", FilingNumber = newRequestId, EFileID = efile.EFileId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                                        { EFileLogEntry entry = new EFileLogEntry() { Action = "eFiling Successful", FilingNumber = newRequestId, EFileID = efile.EFileId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                                         {
                                             entry.AddParam("Confirm Number", ConfirmNumber);
                                             EFileLog.WriteEntry(connection, user, entry);
-                                        }
+                                        }}
                                     }
                                     catch (Exception exc)
                                     {
-                                        using (EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", FilingNumber = newRequestId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                                        { EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", FilingNumber = newRequestId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                                         {
                                             eLog.ErrorInfo = exc.ToString();
                                             eLog.ActionResult = "ERROR";
                                             EFileLog.WriteEntry(connection, user, eLog);
-                                        }
+                                        }}
                                     }
                                     #endregion
-                                }
+                                }}
                             }
                         }
-                    }
+                    }}
                 }
             }
             catch (Exception ex)
@@ -722,12 +722,12 @@ namespace BMCMS
                 ConnectionInfo connection = BusinessActions.GetConnection();
                 using (CurrentUser user = new CurrentUser())
                 {
-                    using (EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", FilingNumber = newRequestId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() })
+                    { EFileLogEntry eLog = new EFileLogEntry() { Action = "ProcessRecordFiling", FilingNumber = newRequestId, PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
                     {
                         eLog.ErrorInfo = ex.ToString();
                         eLog.ActionResult = "ERROR";
                         EFileLog.WriteEntry(connection, user, eLog);
-                    }
+                    }}
                 }
             }
             return id;
@@ -821,14 +821,14 @@ namespace BMCMS
 
                     totalAllowanceAmount += allowanceCharge.Amount.Value;
 
-                    using (Benchmark.Core.CourtCaseFee fee = new Benchmark.Core.CourtCaseFee() { Amount = allowanceCharge.Amount.Value, FeeCode = allowanceCharge.ID.Value.ToString(), Assessed = autoAssessFee })
+                    { Benchmark.Core.CourtCaseFee fee = new Benchmark.Core.CourtCaseFee() { Amount = allowanceCharge.Amount.Value, FeeCode = allowanceCharge.ID.Value.ToString(), Assessed = autoAssessFee };
                     {
                         if (allowanceCharge.PrepaidIndicator.Value == false)
                         {
                             efile.PaymentWaiverRequested = true;
                         }
                         if (fee.Amount > 0) efile.Fees.Add(fee);
-                    }
+                    }}
 
                 }
 
@@ -924,11 +924,11 @@ namespace BMCMS
                                             {
                                                 if (existingEmail == null) //this email addr does not already exist for this party
                                                 {
-                                                    using (EFileLogEntry entry = new EFileLogEntry() { Action = "Adding new attorney email address.", FilingNumber = requestId, ErrorInfo = "" })
+                                                    { EFileLogEntry entry = new EFileLogEntry() { Action = "Adding new attorney email address.", FilingNumber = requestId, ErrorInfo = "" };
                                                     {
                                                         entry.AddParam("Email Address", addr);
                                                         EFileLog.WriteEntry(connection, user, entry);
-                                                    }
+                                                    }}
                                                     using (cPartyEMail newEmail = party.PartyEMails.CreateNew())
                                                     {
                                                         newEmail.EMailAddress = addr;
@@ -949,11 +949,11 @@ namespace BMCMS
                                                 }
                                                 else
                                                 {
-                                                    using (EFileLogEntry entry = new EFileLogEntry() { Action = "Email address already exists for attorney party!", FilingNumber = requestId, ErrorInfo = "" })
+                                                    { EFileLogEntry entry = new EFileLogEntry() { Action = "Email address already exists for attorney party!", FilingNumber = requestId, ErrorInfo = "" };
                                                     {
                                                         entry.AddParam("Email Address", addr);
                                                         EFileLog.WriteEntry(connection, user, entry);
-                                                    }
+                                                    }}
                                                 }
                                             }
                                         }
