@@ -1065,7 +1065,7 @@ namespace BMCMS
             using (FENRIZA.Court.Business.cGlobal global = new FENRIZA.Court.Business.cGlobal())
             {
                 using (FENRIZA.Court.Business.CourtDataLayer dl = global.DataLayer
-                    = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true, FENRIZA.Court.Business.CourtDataLayer.CourtDataLayerDatabases.MicrosoftSqlServer))
+                    = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                 {
                     global.Load(connection.SettingsGroup, false);
 
@@ -1150,7 +1150,7 @@ namespace BMCMS
             {
                 ConnectionInfo connection = BusinessActions.GetConnection();
                 using (FENRIZA.Court.Business.CourtDataLayer dl = global.DataLayer
-                    = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true, FENRIZA.Court.Business.CourtDataLayer.CourtDataLayerDatabases.MicrosoftSqlServer))
+                    = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                 {
                     global.Load(connection.SettingsGroup, false);
                     global.Settings.Load(connection.SettingsGroup);
@@ -1321,7 +1321,7 @@ namespace BMCMS
                 using (FENRIZA.Court.Business.cGlobal global = new FENRIZA.Court.Business.cGlobal())
                 {
                     using (FENRIZA.Court.Business.CourtDataLayer dl = global.DataLayer
-                        = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true, FENRIZA.Court.Business.CourtDataLayer.CourtDataLayerDatabases.MicrosoftSqlServer))
+                        = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                     {
                         global.Load(connection.SettingsGroup, false);
                         global.Settings.Load(connection.SettingsGroup);

@@ -201,7 +201,7 @@ namespace BMCMS
                                     {
                                         using (FENRIZA.Court.Business.cGlobal gbl = new FENRIZA.Court.Business.cGlobal())
                                         {
-                                            using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString))
+                                            using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                                             {
                                             gbl.Load(connection.SettingsGroup);
                                             FENRIZA.Court.Business.cCourtType ct = gbl.CourtTypes.GetByCourtType(courtTypeString);
@@ -269,7 +269,7 @@ namespace BMCMS
                                 {
                                     using (FENRIZA.Court.Business.cGlobal gbl = new FENRIZA.Court.Business.cGlobal())
                                     {
-                                        using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString))
+                                        using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                                         {
                                         gbl.Load(connection.SettingsGroup);
                                         if (fccFilerType == DRAVENORFilerRoleType.ProSe)
@@ -452,7 +452,7 @@ namespace BMCMS
                                                 attorneyBarNumber = new string(attorneyBarNumber.TrimStart('0').ToArray().Where(c => Char.IsDigit(c)).ToArray());
                                                 using (FENRIZA.Court.Business.cGlobal gbl = new FENRIZA.Court.Business.cGlobal())
                                                 {
-                                                    using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString))
+                                                    using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                                                     {
                                                     gbl.Load(connection.SettingsGroup);
                                                     using (FENRIZA.Court.Business.cCase crs = new FENRIZA.Court.Business.cCase(gbl.DataLayer.DataBase, gbl))
@@ -953,7 +953,7 @@ namespace BMCMS
 
                 using (FENRIZA.Court.Business.cGlobal gbl = new FENRIZA.Court.Business.cGlobal())
                 {
-                    using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString))
+                    using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                     {
                     gbl.Load(connection.SettingsGroup);
                     using (FENRIZA.Court.Business.cCase cv = new FENRIZA.Court.Business.cCase(gbl.DataLayer.DataBase, gbl))
@@ -1105,7 +1105,7 @@ namespace BMCMS
                     
                         using(FENRIZA.Court.Business.cGlobal gbl = new FENRIZA.Court.Business.cGlobal())
                         {
-                          using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString))
+                          using (gbl.DataLayer = new FENRIZA.Court.Business.CourtDataLayer(true, connection.ConnectionString, true))
                           {
                           gbl.Load(connection.SettingsGroup);
                           gbl.Settings.Load(connection.SettingsGroup);
