@@ -161,9 +161,9 @@ namespace BenchmarkWeb.Application
       return GetService<WebPreferences>();
     }
 
-    public static CurrentUser GetCurrentUserService()
+    public static Benchmark.Business.CurrentUser GetCurrentUserService()
     {
-      return GetService<CurrentUser>();
+      return GetService<Benchmark.Business.CurrentUser>();
     }
 
     public static WebLog GetWebLogService()
