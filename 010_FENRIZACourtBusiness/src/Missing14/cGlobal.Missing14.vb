@@ -49,7 +49,7 @@ Partial Public Class cGlobal
 
     ''' <summary>A LIKE pattern that matches every text holding these digits in this order.</summary>
     Private Shared Function DigitsLikePattern(ByVal digits As String) As String
-        Return "%" & String.Join("%", digits.ToCharArray()) & "%"
+        Return "%" & String.Join("%", digits.Select(Function(c) c.ToString())) & "%"
     End Function
 
     ''' <summary>
