@@ -30,6 +30,8 @@ Public NotInheritable Class FakeSqlServer
   Public Property RowsAffected As Integer = 1
   ''' <summary>Statements whose text contains this fragment fail with a SQL error.</summary>
   Public Property FailOn As String = Nothing
+  ''' <summary>Asked first for every statement; a table it returns is the answer (for tests that keep rows between statements).</summary>
+  Public Property Answer As Func(Of SqlCall, DataTable) = Nothing
 
   Public Sub New()
     _listener = New TcpListener(IPAddress.Loopback, 0)
@@ -277,11 +279,14 @@ Public NotInheritable Class FakeSqlServer
     End If
     Dim resultRows As Integer = -1
     Dim t As DataTable = Nothing
-    SyncLock _results
-      For Each kv In _results
-        If bare.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then t = kv.Value
-      Next
-    End SyncLock
+    If Answer IsNot Nothing Then t = Answer(c)
+    If t Is Nothing Then
+      SyncLock _results
+        For Each kv In _results
+          If bare.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then t = kv.Value
+        Next
+      End SyncLock
+    End If
     If t Is Nothing AndAlso bare.IndexOf("@@IDENTITY", StringComparison.OrdinalIgnoreCase) >= 0 Then
       t = New DataTable()
       t.Columns.Add("", GetType(Integer))
