@@ -20,7 +20,7 @@ Imports ElvaRo
               HasGlobalPointer:=True, _
               IsSettingsClass:=False)> _
 <DescriptionAttribute("Individual Row Class for the tblRenreTiaPayment Table")> _
-Public MustInherit Class cBaseRenreTiaPayment
+Partial Public MustInherit Class cBaseRenreTiaPayment
     Inherits FENRIZABaseClassItem
 
     Protected _GlobalClass As cGlobal = Nothing
