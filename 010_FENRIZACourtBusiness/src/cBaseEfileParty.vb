@@ -20,7 +20,7 @@ Imports ElvaRo
               HasGlobalPointer:=True, _
               IsSettingsClass:=False)> _
 <DescriptionAttribute("Individual Row Class for the tblEfileParty Table")> _
-Public MustInherit Class cBaseEfileParty
+Partial Public MustInherit Class cBaseEfileParty
     Inherits FENRIZABaseClassItem
 
     Protected _GlobalClass As cGlobal = Nothing
@@ -31,8 +31,8 @@ Public MustInherit Class cBaseEfileParty
     Protected _BarNumber As String = String.Empty
     Protected _CasePartyTypeID As Integer = 0
     Protected _City As String = String.Empty
-    Protected _DOB As String = String.Empty
-    Protected _DOD As String = String.Empty
+    Protected _DOB As Date = Date.MinValue
+    Protected _DOD As Date = Date.MinValue
     Protected _DefendantsAttorney As Boolean = False
     Protected _EfileID As Integer = 0
     Protected _EmailAddress As String = String.Empty
@@ -253,12 +253,12 @@ Public MustInherit Class cBaseEfileParty
     Public Event DOBChanged As System.EventHandler
 
     <CategoryAttribute("Database Fields")> _
-    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="DOB", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="DOB")> _
-    Public Overridable Property DOB() As String
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DOB", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DOB")> _
+    Public Overridable Property DOB() As Date
         Get
             Return _DOB
         End Get
-        Set(ByVal Value As String)
+        Set(ByVal Value As Date)
             If _DOB <> Value Then
                 Me.ValueChanged("DOB", _DOB, Value)
                 _DOB = Value
@@ -273,12 +273,12 @@ Public MustInherit Class cBaseEfileParty
     Public Event DODChanged As System.EventHandler
 
     <CategoryAttribute("Database Fields")> _
-    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="DOD", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="DOD")> _
-    Public Overridable Property DOD() As String
+    <DBColumn(False, DbType.DateTime, PrimaryKey:=False, Description:="DOD", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DOD")> _
+    Public Overridable Property DOD() As Date
         Get
             Return _DOD
         End Get
-        Set(ByVal Value As String)
+        Set(ByVal Value As Date)
             If _DOD <> Value Then
                 Me.ValueChanged("DOD", _DOD, Value)
                 _DOD = Value

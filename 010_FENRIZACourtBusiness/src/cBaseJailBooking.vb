@@ -20,7 +20,7 @@ Imports ElvaRo
               HasGlobalPointer:=True, _
               IsSettingsClass:=False)> _
 <DescriptionAttribute("Individual Row Class for the tblJailBooking Table")> _
-Public MustInherit Class cBaseJailBooking
+Partial Public MustInherit Class cBaseJailBooking
     Inherits FENRIZABaseClassItem
 
     Protected _GlobalClass As cGlobal = Nothing
