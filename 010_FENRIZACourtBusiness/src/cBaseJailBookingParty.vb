@@ -20,7 +20,7 @@ Imports ElvaRo
               HasGlobalPointer:=True, _
               IsSettingsClass:=False)> _
 <DescriptionAttribute("Individual Row Class for the tblJailBookingParty Table")> _
-Public MustInherit Class cBaseJailBookingParty
+Partial Public MustInherit Class cBaseJailBookingParty
     Inherits FENRIZABaseClassItem
 
     Protected _GlobalClass As cGlobal = Nothing
