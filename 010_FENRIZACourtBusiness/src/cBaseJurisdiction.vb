@@ -20,7 +20,7 @@ Imports ElvaRo
               HasGlobalPointer:=True, _
               IsSettingsClass:=False)> _
 <DescriptionAttribute("Individual Row Class for the tblJurisdiction Table")> _
-Public MustInherit Class cBaseJurisdiction
+Partial Public MustInherit Class cBaseJurisdiction
     Inherits FENRIZABaseClassItem
 
     Protected _GlobalClass As cGlobal = Nothing

@@ -31,7 +31,7 @@ Public MustInherit Class cBasePartyName
     Protected _LastOrBusinessName As String = String.Empty
     Protected _ModifyByUserID As Integer = 0
     Protected _ModifyDate As Date = Date.MinValue
-    Protected _PartyNameType As String = String.Empty
+    Protected _PartyNameType As Short = 0
     Protected _SuffixName As String = String.Empty
 
     ''' <summary>
@@ -238,12 +238,12 @@ Public MustInherit Class cBasePartyName
     Public Event PartyNameTypeChanged As System.EventHandler
 
     <CategoryAttribute("Database Fields")> _
-    <DBColumn(False, DbType.AnsiString, PrimaryKey:=False, Description:="PartyNameType", MaxLength:=255, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="PartyNameType")> _
-    Public Overridable Property PartyNameType() As String
+    <DBColumn(False, DbType.Int16, PrimaryKey:=False, Description:="PartyNameType", MaxLength:=2, DefaultValue:="", NativeType:="smallint", OBTS:=False, ColumnName:="PartyNameType")> _
+    Public Overridable Property PartyNameType() As Short
         Get
             Return _PartyNameType
         End Get
-        Set(ByVal Value As String)
+        Set(ByVal Value As Short)
             If _PartyNameType <> Value Then
                 Me.ValueChanged("PartyNameType", _PartyNameType, Value)
                 _PartyNameType = Value

@@ -6,7 +6,7 @@ Imports FENRIZA.Court.Business.cPartyName
 ''' A single name of a party; ToString treats PartyNameType 0 as the main name and any higher type
 ''' as an alias.
 ''' </summary>
-Public Class cPartyName
+Partial Public Class cPartyName
     Inherits cBasePartyName
 
     Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, ByVal pGlobal As cGlobal)
