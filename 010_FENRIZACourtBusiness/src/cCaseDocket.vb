@@ -8,7 +8,7 @@ Imports FENRIZA.SharedRemoting
 ''' tblCaseDocket), its docket icon, its place in the docket sequence and its scan batch state.
 ''' </summary>
 <Description("Links dockets to cases and stores other docket information. - Individual Row Class for the tblCaseDocket Table")> _
-Public Class cCaseDocket
+Partial Public Class cCaseDocket
 	Inherits cBaseCaseDocket
 	Implements IImageClass, IImageParent
 
