@@ -35,3 +35,23 @@ Partial Public Class cGlobal
 #End Region
 
 End Class
+
+Partial Public Class cGlobal
+
+    ''' <summary>
+    ''' The court's party for a vehicle tag: the first defendant of the latest case with a citation for this tag
+    ''' number (and this tag state, when one is given); Nothing when none is found. The citation import uses it
+    ''' for citations that take the defendant from the tag.
+    ''' </summary>
+    Public Function GetPartyFromSvcByTagNumber(ByVal tagNumber As String, ByVal tagState As String) As cParty
+        If String.IsNullOrWhiteSpace(tagNumber) Then Return Nothing
+        Dim cmd As DbCommand = Database.GetCommand("SELECT TOP 1 c.FirstDefendantID FROM tblCitation cit WITH(NOLOCK) INNER JOIN tblCase c WITH(NOLOCK) ON c.CaseID = cit.CaseID WHERE cit.VehicleTagNumber = @TagNumber AND (@TagState = '' OR cit.VehicleState = @TagState) AND c.FirstDefendantID > 0 ORDER BY c.CaseID DESC")
+        cmd.Parameters.Add(Database.Param("@TagNumber", tagNumber.Trim))
+        cmd.Parameters.Add(Database.Param("@TagState", If(tagState, "").Trim))
+        Dim partyID As Integer = CIntFromObj(Database.ExecuteScalar(cmd))
+        cmd.Dispose()
+        If partyID <= 0 Then Return Nothing
+        Return OpenGlobalParty(partyID)
+    End Function
+
+End Class
