@@ -28,6 +28,8 @@ Public NotInheritable Class FakeSqlServer
   Public Property RowsAffected As Integer = 1
   ''' <summary>Statements whose text contains this fragment fail with a SQL error.</summary>
   Public Property FailOn As String = Nothing
+  ''' <summary>Asked first for every statement; a table it returns is the answer (for tests that keep rows between statements).</summary>
+  Public Property Answer As Func(Of SqlCall, DataTable) = Nothing
 
   Public Sub New()
     _listener = New TcpListener(IPAddress.Loopback, 0)
@@ -275,11 +277,14 @@ Public NotInheritable Class FakeSqlServer
     End If
     Dim resultRows As Integer = -1
     Dim t As DataTable = Nothing
-    SyncLock _results
-      For Each kv In _results
-        If bare.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then t = kv.Value
-      Next
-    End SyncLock
+    If Answer IsNot Nothing Then t = Answer(c)
+    If t Is Nothing Then
+      SyncLock _results
+        For Each kv In _results
+          If bare.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then t = kv.Value
+        Next
+      End SyncLock
+    End If
     If t Is Nothing AndAlso bare.IndexOf("@@IDENTITY", StringComparison.OrdinalIgnoreCase) >= 0 Then
       t = New DataTable()
       t.Columns.Add("", GetType(Integer))
@@ -374,9 +379,11 @@ Public NotInheritable Class FakeSqlServer
       w.Write(CUShort(1)) ' nullable
       Select Case Type.GetTypeCode(col.DataType)
         Case TypeCode.Int32 : w.Write(CByte(&H26)) : w.Write(CByte(4))
+        Case TypeCode.Int16 : w.Write(CByte(&H26)) : w.Write(CByte(2))
         Case TypeCode.Boolean : w.Write(CByte(&H68)) : w.Write(CByte(1))
         Case TypeCode.DateTime : w.Write(CByte(&H6F)) : w.Write(CByte(8))
         Case TypeCode.Double : w.Write(CByte(&H6D)) : w.Write(CByte(8))
+        Case TypeCode.Decimal : w.Write(CByte(&H6A)) : w.Write(CByte(9)) : w.Write(CByte(18)) : w.Write(CByte(4)) ' decimaln(18,4)
         Case Else : w.Write(CByte(&HE7)) : w.Write(CUShort(8000)) : w.Write(Collation)
       End Select
       w.Write(CByte(col.ColumnName.Length))
@@ -389,6 +396,8 @@ Public NotInheritable Class FakeSqlServer
         Select Case Type.GetTypeCode(col.DataType)
           Case TypeCode.Int32
             If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(4)) : w.Write(CInt(v))
+          Case TypeCode.Int16
+            If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(2)) : w.Write(CShort(v))
           Case TypeCode.Boolean
             If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(1)) : w.Write(CByte(If(CBool(v), 1, 0)))
           Case TypeCode.DateTime
@@ -402,6 +411,16 @@ Public NotInheritable Class FakeSqlServer
             End If
           Case TypeCode.Double
             If IsDBNull(v) Then w.Write(CByte(0)) Else w.Write(CByte(8)) : w.Write(CDbl(v))
+          Case TypeCode.Decimal
+            If IsDBNull(v) Then
+              w.Write(CByte(0))
+            Else
+              ' sign byte (1 = positive), then the value times 10^scale as a little-endian 8-byte integer
+              Dim d As Decimal = CDec(v)
+              w.Write(CByte(9))
+              w.Write(CByte(If(d < 0, 0, 1)))
+              w.Write(CLng(Math.Abs(d) * 10000D))
+            End If
           Case Else
             If IsDBNull(v) Then
               w.Write(CUShort(&HFFFF))
