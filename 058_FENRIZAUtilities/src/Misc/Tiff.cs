@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using FENRIZA.AppServices.Utility;
 using System.Drawing.Imaging;
 using System.Drawing;
 using System.Collections.Generic;
