@@ -10,6 +10,7 @@ using Xunit;
 namespace CitationDataReader.Tests
 {
     /// <summary>050's own readers, each chosen as the service chooses it: by the setting "1_dao" through BLServiceFactory.</summary>
+    [Collection("service settings")]
     public class NativeReaderTests : IDisposable
     {
         readonly string root = Path.Combine(Path.GetTempPath(), "native-" + Guid.NewGuid().ToString("N"));
