@@ -33,6 +33,7 @@ namespace Benchmark.Business
         private readonly DocumentTemplateInfo _documentTemplateInfo;
         private readonly DocumentTemplateHelper _documentTemplateHelper;
         private readonly CourtCase _courtCaseService;
+        private readonly IEnumerable<IEFileRecording> _recordingRepository;
         private string _uploadPath;
 
         public string UploadPath
@@ -48,8 +49,9 @@ namespace Benchmark.Business
             set { _uploadPath = value; }
         }
 
-        public EFile(ConnectionInfo connection, IUser user, IEnumerable<IEFile> repository, IEnumerable<ISettings> settingsRepository, IEnumerable<ILog> log, IWeaponLicenseProvider weaponLicenseProvider, CourtCase courtCaseService, DocumentTemplateInfo documentTemplateInfo, ISetting settings, ICache cache, DocumentTemplateHelper documentTemplateHelper) : base(connection, user, log, settings, cache)
+        public EFile(ConnectionInfo connection, IUser user, IEnumerable<IEFile> repository, IEnumerable<ISettings> settingsRepository, IEnumerable<ILog> log, IWeaponLicenseProvider weaponLicenseProvider, CourtCase courtCaseService, DocumentTemplateInfo documentTemplateInfo, ISetting settings, ICache cache, DocumentTemplateHelper documentTemplateHelper, IEnumerable<IEFileRecording> recordingRepository) : base(connection, user, log, settings, cache)
         {
+            _recordingRepository = recordingRepository;
             _repository = repository;
             _settingsRepository = settingsRepository;
             _courtCaseService = courtCaseService;
@@ -338,6 +340,7 @@ namespace Benchmark.Business
             {
                 using (var g = CreateGlobal())
                 {
+                    if (eFile.SuppressAutoDockets) g.EnableAutoDocketing = false;
                     bool newCase = eFile.CaseId == 0;
                     using (var tCase = new cCase(g.DataLayer.DataBase, g))
                     {
@@ -375,6 +378,8 @@ namespace Benchmark.Business
                                     }
                                 }                                
                             }
+                            if (eFile.CaseClaimAmount > 0) tCase.ClaimAmount = eFile.CaseClaimAmount;
+                            if (eFile.CaseJuryDemandIndicator) tCase.Jury = true;
                             tCase.Save(DateTime.Now);
                             tCase.CaseFees.Save();
                             List<CourtCaseFee> newCaseFees = eFile.Fees.CaseFees();
@@ -750,6 +755,7 @@ namespace Benchmark.Business
                             using (global.DataLayer = new CourtDataLayer(true, Connection.ConnectionString, true, 0))
                             {
                                 global.Load(Connection.SettingsGroup, false);
+                                if (eFile.SuppressAutoDockets) global.EnableAutoDocketing = false;
                                 using (var tCase = new cCase(global.DataLayer.DataBase, global))
                                 {
                                     tCase.Load(eCase.CaseId);
@@ -806,6 +812,7 @@ namespace Benchmark.Business
                         using (global.DataLayer = new CourtDataLayer(true, Connection.ConnectionString, true, 0))
                         {
                             global.Load(Connection.SettingsGroup, false);
+                            if (eFile.SuppressAutoDockets) global.EnableAutoDocketing = false;
                             using (var tCase = new cCase(global.DataLayer.DataBase, global))
                             {
                                 tCase.Load(eCase.CaseId);
@@ -1754,6 +1761,7 @@ namespace Benchmark.Business
                 g.DataLayer = new CourtDataLayer(true, Connection.ConnectionString, true, 0);
                 g.Load(Connection.SettingsGroup, false);
                 g.Settings.Load(Connection.SettingsGroup);
+                if (e.SuppressAutoDockets) g.EnableAutoDocketing = false;
                 efile = CreateEfileRecord(e, g, noSave);
                 CreateEfileParties(e, g, noSave, efile);
                 CreateEfileDocuments(e, g, noSave, efile);
@@ -1906,6 +1914,187 @@ namespace Benchmark.Business
             {
                 action.ActionResult = "ERROR";
                 action.ErrorInfo = ex.ToString();
+            }
+            finally
+            {
+                UpdateEFileLogEntry(action);
+            }
+        }
+
+        /// <summary>
+        /// Adds a party to the filing (index -1, or one past the last) or replaces the party at index,
+        /// from the plain values of a filing message (the court-record service reads them from the
+        /// ECF participants): the case party type by its id, the names, one address and phone, email,
+        /// bar number, the dates of birth and death, alias and country, and the party already in the
+        /// case system (partyId, 0 for a new one).
+        /// </summary>
+        public void UpdateParty(eFile file, int index, string casePartyTypeId, string lastName, string middleName, string firstName, string suffixName,
+            string address, string address2, string city, string state, string zip, string ssn, string dateOfBirth, string email, bool serviceRequested,
+            string phone, bool plaintiffsAttorney, bool defendantsAttorney, string barNumber, string dateOfDeath, bool isNew, string alias,
+            string country, string countryCode, int partyId = 0)
+        {
+            var action = new EFileLogEntry();
+            action.Action = "UPDATE EFILE PARTY";
+            action.AddParam("CasePartyTypeID", casePartyTypeId);
+            action.AddParam("PartyID", partyId);
+            long filingNumber = -1;
+            long.TryParse(file.CrossRefNumber, out filingNumber);
+            action.FilingNumber = filingNumber;
+            WriteEFileLogEntry(action);
+            try
+            {
+                eFileParty eParty;
+                if (index >= 0 && index < file.Parties.Count)
+                {
+                    eParty = file.Parties[index];
+                }
+                else
+                {
+                    eParty = new eFileParty(file.Parties.Count, isNew);
+                    file.Parties.Add(eParty);
+                }
+                if (file.PartyTypes == null)
+                {
+                    file.PartyTypes = GetCasePartyTypesForCourtType(file.CourtType, file.CaseType);
+                }
+                int typeId;
+                int.TryParse(casePartyTypeId, out typeId);
+                eParty.CasePartyType = file.PartyTypes.FirstOrDefault(t => t.CasePartyTypeId == typeId);
+                eParty.PartyID = partyId;
+                eParty.added = true;
+                eParty.Alias = alias;
+                eParty.PlaintiffsAttorney = plaintiffsAttorney;
+                eParty.DefendantsAttorney = defendantsAttorney;
+                eParty.Party = new Core.Party();
+                eParty.Party.PartyId = partyId;
+                eParty.Party.LastOrBusinessName = lastName?.Trim().ToUpper();
+                eParty.Party.FirstName = firstName?.Trim().ToUpper();
+                eParty.Party.MiddleName = middleName?.Trim().ToUpper();
+                eParty.Party.SuffixName = suffixName?.Trim().ToUpper();
+                eParty.Party.Address1 = address?.ToUpper();
+                eParty.Party.Address2 = address2?.ToUpper();
+                eParty.Party.City = city?.ToUpper();
+                eParty.Party.State = state?.ToUpper();
+                eParty.Party.Zip = zip?.ToUpper();
+                eParty.Party.SSN = ssn?.ToUpper();
+                eParty.Party.EmailAddress = email;
+                eParty.Party.ServiceRequested = serviceRequested;
+                eParty.Party.Phone = phone;
+                eParty.Party.BarNumber = barNumber;
+                eParty.Party.Country = country;
+                eParty.Party.CountryCode = countryCode;
+                DateTime date;
+                if (DateTime.TryParse(dateOfBirth, out date))
+                {
+                    eParty.Party.DOB = date;
+                    eParty.Party.DateOfBirth = dateOfBirth;
+                }
+                if (DateTime.TryParse(dateOfDeath, out date))
+                {
+                    eParty.Party.DOD = date;
+                }
+                eParty.Addresses = new eFilePartyAddresses();
+                eParty.Addresses.Add(new eFilePartyAddress()
+                {
+                    Address = eParty.Party.Address1,
+                    Address2 = eParty.Party.Address2,
+                    City = eParty.Party.City,
+                    State = eParty.Party.State,
+                    Zip = eParty.Party.Zip,
+                });
+                eParty.Phones = new eFilePartyPhones();
+                eParty.Phones.Add(new eFilePartyPhone() { PhoneNumber = phone });
+                action.ActionResult = "SUCCESS";
+            }
+            catch (Exception ex)
+            {
+                action.ActionResult = "ERROR";
+                action.ErrorInfo = ex.ToString();
+            }
+            finally
+            {
+                UpdateEFileLogEntry(action);
+            }
+        }
+
+        /// <summary>
+        /// Stores the request XML of a recorded filing (the file the court-record service saved it
+        /// to) on the filing.
+        /// </summary>
+        public void SaveFilingXML(long eFileId, string fileName)
+        {
+            var action = new EFileLogEntry();
+            action.Action = "SAVE FILING XML";
+            action.EFileID = (int)eFileId;
+            action.AddParam("FileName", fileName);
+            WriteEFileLogEntry(action);
+            try
+            {
+                string xml = File.ReadAllText(fileName);
+                _recordingRepository.Execute(x => x.SaveFilingXML((int)eFileId, xml));
+                action.ActionResult = "SUCCESS";
+            }
+            catch (Exception ex)
+            {
+                action.ActionResult = "ERROR";
+                action.ErrorInfo = ex.ToString();
+                throw;
+            }
+            finally
+            {
+                UpdateEFileLogEntry(action);
+            }
+        }
+
+        /// <summary>
+        /// Accepted filings recorded from the portal whose docketing has not been sent back yet.
+        /// </summary>
+        public eFiles GetEFilesToSendBack()
+        {
+            var action = new EFileLogEntry();
+            action.Action = "GET EFILES TO SEND BACK";
+            WriteEFileLogEntry(action);
+            try
+            {
+                eFiles files = _recordingRepository.Execute(x => x.GetEFilesToSendBack()) ?? new eFiles();
+                action.ActionResult = "SUCCESS";
+                action.Result = files.Count.ToString() + " filings to send back.";
+                return files;
+            }
+            catch (Exception ex)
+            {
+                action.ActionResult = "ERROR";
+                action.ErrorInfo = ex.ToString();
+                throw;
+            }
+            finally
+            {
+                UpdateEFileLogEntry(action);
+            }
+        }
+
+        /// <summary>
+        /// Stores what was sent back to the portal for the filing: the XML sent, when, and the
+        /// response code or error.
+        /// </summary>
+        public void CompleteEFile(eFile e)
+        {
+            var action = new EFileLogEntry();
+            action.Action = "COMPLETE EFILE";
+            action.EFileID = e.EFileId;
+            action.FilingNumber = e.CrossRefNum;
+            action.AddParam("SentBackResponseCode", e.SentBackResponseCode);
+            WriteEFileLogEntry(action);
+            try
+            {
+                _recordingRepository.Execute(x => x.CompleteEFile(e));
+                action.ActionResult = "SUCCESS";
+            }
+            catch (Exception ex)
+            {
+                action.ActionResult = "ERROR";
+                action.ErrorInfo = ex.ToString();
+                throw;
             }
             finally
             {

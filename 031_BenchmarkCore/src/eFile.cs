@@ -415,6 +415,26 @@ namespace Benchmark.Core
         [DataMember()]
         public bool EmergencyFiling { get; set; }
 
+        /// <summary>
+        /// Set by the court-record service (013) from its SuppressAutoDockets app setting: the case
+        /// system makes no automatic dockets while the filing is recorded.
+        /// </summary>
+        [DataMember()]
+        public bool SuppressAutoDockets { get; set; }
+
+        /// <summary>
+        /// The claim amount of the lead document ("claimamount" file control id); goes to the new
+        /// case's ClaimAmount.
+        /// </summary>
+        [DataMember()]
+        public decimal CaseClaimAmount { get; set; }
+
+        /// <summary>
+        /// The civil case's jury demand; goes to the new case's Jury flag.
+        /// </summary>
+        [DataMember()]
+        public bool CaseJuryDemandIndicator { get; set; }
+
 
         #endregion
 

@@ -242,7 +242,7 @@ namespace BMCMS
                     // Case is a list of object, so CaseAugmentationType2 must be registered as an
                     // extra type. Without it, serializing a default-branch case, which carries
                     // that augmentation, would fail.
-                    XmlSerializer serializer = new XmlSerializer(typeof(GetCaseListResponse), new Type[] { typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType) });
+                    XmlSerializer serializer = new XmlSerializer(typeof(GetCaseListResponse), new Type[] { typeof(CaseAugmentationType2) });
                     serializer.Serialize(stream, getCaseListResponse);
                     rawResponse = System.Text.Encoding.ASCII.GetString(stream.ToArray());
 
@@ -377,7 +377,7 @@ namespace BMCMS
                         CaseTitleText = NiemStringHelper<TextType>.ToList(courtCase.CaseStyle),
                         ActivityStatus = activityStatus
                     };
-                    ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)niemCase).EcfCaseAugmentation = new Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType
+                    ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)niemCase).EcfCaseAugmentation = new CaseAugmentationType2
                     {
                         CaseTypeText = new TextType(CaseTypeText)
                     };

@@ -236,7 +236,7 @@ namespace BMCMS
                                         }
                                         if (efile.CaseType > 0 && efile.CourtType <= 0)
                                         {
-                                            efile.CourtType = svc.GetCourtTypeIDFromCaseTypeID(efile.CaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingId.ToString());
+                                            efile.CourtType = svc.GetCourtTypes(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingId.ToString()).SelectMany(c => svc.GetCaseTypes(c.CourtTypeId, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingId.ToString())).FirstOrDefault(t => t.CaseTypeId == efile.CaseType)?.CourtTypeId ?? 0;
                                         }
                                         if (efile.CourtType <= 0)
                                         {
@@ -585,7 +585,7 @@ namespace BMCMS
                                             // When the docket code is known for this court and
                                             // case type, its ID and e-file description replace the
                                             // raw code.
-                                            { Benchmark.Core.DocketCode dc = svc.GetDocketCodeID(efile.CourtType, efile.CaseType, docketCode);
+                                            { Benchmark.Core.DocketCode dc = svc.DocumentTypes(efile.CourtType, efile.CaseType, efile.CrossRefNumber).FirstOrDefault(d => string.Equals(d.Code?.Trim(), docketCode, System.StringComparison.OrdinalIgnoreCase) || string.Equals(d.EFileDescription?.Trim(), docketCode, System.StringComparison.OrdinalIgnoreCase));
                                             {
                                                 if (dc != null)
                                                 {
@@ -695,7 +695,7 @@ namespace BMCMS
                                                         }}
                                                     }
                                                     int docketCodeID = 0;
-                                                    { Benchmark.Core.DocketCode dc = svc.GetDocketCodeID(efile.CourtType, efile.CaseType, docketCode);
+                                                    { Benchmark.Core.DocketCode dc = svc.DocumentTypes(efile.CourtType, efile.CaseType, efile.CrossRefNumber).FirstOrDefault(d => string.Equals(d.Code?.Trim(), docketCode, System.StringComparison.OrdinalIgnoreCase) || string.Equals(d.EFileDescription?.Trim(), docketCode, System.StringComparison.OrdinalIgnoreCase));
                                                     {
                                                         if (dc != null)
                                                         {
@@ -830,19 +830,21 @@ namespace BMCMS
                                             // The review levels are submitted in a fixed order: 1,
                                             // then 2, then 3. The new-case path also adds level -1
                                             // after level 3.
-                                            svc.SubmitFiling(efile, 1, filingType);//first level review
-                                            svc.SubmitFiling(efile, 2, filingType);//the clerk accepts or rejects 
+                                            efile.Presentation = DependencyInjection.BenchmarkServices.PresentationFor(connection, appUser, efile);
+                                            svc.SubmitFiling(efile);//first level review (Benchmark.Business.EFile submits levels 1 to 3 at once)
+                                            // svc.SubmitFiling(efile, 2, filingType);//the clerk accepts or rejects 
 
-                                            svc.SubmitFiling(efile, 3, filingType);//judge or exceptional review
+                                            // svc.SubmitFiling(efile, 3, filingType);//judge or exceptional review
                                         }
                                         else
                                         {
-                                            svc.CreateCase(efile);
-                                            svc.SubmitFiling(efile, 1, "New");//first level review
-                                            svc.SubmitFiling(efile, 2, "New");//the clerk accepts or rejects 
+                                            // svc.CreateCase(efile); (SubmitFiling creates the case of a filing with no case, and records it as "New")
+                                            efile.Presentation = DependencyInjection.BenchmarkServices.PresentationFor(connection, appUser, efile);
+                                            svc.SubmitFiling(efile);//first level review (levels 1 to 3 and -1 at once)
+                                            // svc.SubmitFiling(efile, 2, "New");//the clerk accepts or rejects 
 
-                                            svc.SubmitFiling(efile, 3, "New");//judge or exceptional review
-                                            svc.SubmitFiling(efile, -1, "New");//pick up by the judge while in queue.
+                                            // svc.SubmitFiling(efile, 3, "New");//judge or exceptional review
+                                            // svc.SubmitFiling(efile, -1, "New");//pick up by the judge while in queue.
                                         }
                                         // The request XML is attached only after every submission
                                         // step has succeeded. Any throw above skips this step and
@@ -1928,7 +1930,7 @@ namespace BMCMS
 
         private string GetCasePartyTypeID(int courtTypeID, int caseTypeID, string partyType, Benchmark.Business.EFile svc)
         {
-            return svc.GetPartyTypeIDByCourtTypeIDandCaseTypeID(courtTypeID, caseTypeID, partyType).ToString();
+            return (svc.GetCasePartyTypesForCourtType(courtTypeID, caseTypeID).FirstOrDefault(t => string.Equals(t.CasePartyType?.Trim(), partyType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.Description?.Trim(), partyType, System.StringComparison.OrdinalIgnoreCase))?.CasePartyTypeId ?? 0).ToString();
         }
 
         private int GetCourtTypeID(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc, string actDesc)
@@ -1942,7 +1944,7 @@ namespace BMCMS
                      courtTypeString = ctName.Value;
                  }
              }
-             return svc.GetCourtTypeIDByDescription(courtTypeString, actDesc, coreFilingMessage.FilingId.ToString());
+             return (svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).FirstOrDefault(c => string.Equals(c.CourtTypeDescription?.Trim(), courtTypeString, System.StringComparison.OrdinalIgnoreCase) || string.Equals(c.CourtType?.Trim(), courtTypeString, System.StringComparison.OrdinalIgnoreCase)) ?? svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).FirstOrDefault(c => string.Equals(c.CourtTypeDescription?.Trim(), actDesc, System.StringComparison.OrdinalIgnoreCase)))?.CourtTypeId ?? 0;
         }
 
         private int GetCaseTypeID(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc)
@@ -1955,12 +1957,12 @@ namespace BMCMS
             ct = 0;
             // The acronym lookup runs first with court type 0. Only when it fails is the lookup
             // repeated under the court type resolved from the court name.
-            ct = svc.GetCaseTypeIDByDescription(0, cType, coreFilingMessage.FilingId.ToString());
+            ct = svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).SelectMany(c => svc.GetCaseTypes(c.CourtTypeId, coreFilingMessage.FilingId.ToString())).FirstOrDefault(t => string.Equals(t.CaseType?.Trim(), cType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.CaseTypeDescription?.Trim(), cType, System.StringComparison.OrdinalIgnoreCase))?.CaseTypeId ?? 0;
             //NOTE: Find the correct case type by acronym
             if (ct > 0)
                 return ct;
             //NOTE: Find the correct case type by full case type value
-            return svc.GetCaseTypeIDByDescription(GetCourtTypeID(coreFilingMessage, svc,""), cType, coreFilingMessage.FilingId.ToString());
+            return svc.GetCaseTypes(GetCourtTypeID(coreFilingMessage, svc,""), coreFilingMessage.FilingId.ToString()).FirstOrDefault(t => string.Equals(t.CaseType?.Trim(), cType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.CaseTypeDescription?.Trim(), cType, System.StringComparison.OrdinalIgnoreCase))?.CaseTypeId ?? 0;
                       
         }
 

@@ -192,7 +192,7 @@ namespace BMCMS
                                             if (!(string.IsNullOrEmpty(CaseType)) && efile.CaseType <= 0)
                                                 efile.CaseType = GetCaseTypeID(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, eFileSVC);
                                             if (efile.CaseType > 0 && efile.CourtType <= 0)
-                                                efile.CourtType = eFileSVC.GetCourtTypeIDFromCaseTypeID(efile.CaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingId.ToString());
+                                                efile.CourtType = eFileSVC.GetCourtTypes(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingId.ToString()).SelectMany(c => eFileSVC.GetCaseTypes(c.CourtTypeId, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingId.ToString())).FirstOrDefault(t => t.CaseTypeId == efile.CaseType)?.CourtTypeId ?? 0;
                                             if (efile.CourtType <= 0)
                                                 efile.CourtType = GetCourtTypeID(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, eFileSVC, actionDescText);
                                         }
@@ -492,7 +492,7 @@ namespace BMCMS
                                                 }
                                                 int docketCodeID = 0;
 
-                                                { Benchmark.Core.DocketCode dCode = eFileSVC.GetDocketCodeID(efile.CourtType, efile.CaseType, docType);
+                                                { Benchmark.Core.DocketCode dCode = eFileSVC.DocumentTypes(efile.CourtType, efile.CaseType, efile.CrossRefNumber).FirstOrDefault(d => string.Equals(d.Code?.Trim(), docType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(d.EFileDescription?.Trim(), docType, System.StringComparison.OrdinalIgnoreCase));
                                                 {
                                                     if (dCode != null)
                                                     {
@@ -587,7 +587,7 @@ namespace BMCMS
                                                         }}
                                                     }
                                                     int docketCodeID = 0;
-                                                    { Benchmark.Core.DocketCode dCode = eFileSVC.GetDocketCodeID(efile.CourtType, efile.CaseType, docType);
+                                                    { Benchmark.Core.DocketCode dCode = eFileSVC.DocumentTypes(efile.CourtType, efile.CaseType, efile.CrossRefNumber).FirstOrDefault(d => string.Equals(d.Code?.Trim(), docType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(d.EFileDescription?.Trim(), docType, System.StringComparison.OrdinalIgnoreCase));
                                                     {
                                                         if (dCode != null)
                                                         {
@@ -681,17 +681,19 @@ namespace BMCMS
                                         {
                                             FilingType = "Existing";
                                             eFileSVC.ExistingFile(efile, iniCaseId, ref caseNumber, ref accessRightsResult);
-                                            eFileSVC.SubmitFiling(efile, 1, FilingType, true);
-                                            eFileSVC.SubmitFiling(efile, 2, FilingType, true);
-                                            eFileSVC.SubmitFiling(efile, 3, FilingType, true);
+                                            efile.Presentation = DependencyInjection.BenchmarkServices.PresentationFor(connection, user, efile);
+                                            eFileSVC.SubmitFiling(efile); // Benchmark.Business.EFile records the filing, its parties and documents in one submission (levels 1 to 3)
+                                            // eFileSVC.SubmitFiling(efile, 2, FilingType, true);
+                                            // eFileSVC.SubmitFiling(efile, 3, FilingType, true);
                                         }
                                         else
                                         {
-                                            eFileSVC.CreateCase(efile);
-                                            eFileSVC.SubmitFiling(efile, 1, "New", true);
-                                            eFileSVC.SubmitFiling(efile, 2, "New", true);
-                                            eFileSVC.SubmitFiling(efile, 3, "New", true);
-                                            eFileSVC.SubmitFiling(efile, -1, "New", true);
+                                            // eFileSVC.CreateCase(efile); (SubmitFiling creates the case of a filing with no case, and records it as "New")
+                                            efile.Presentation = DependencyInjection.BenchmarkServices.PresentationFor(connection, user, efile);
+                                            eFileSVC.SubmitFiling(efile); // levels 1 to 3 and -1 in one submission
+                                            // eFileSVC.SubmitFiling(efile, 2, "New", true);
+                                            // eFileSVC.SubmitFiling(efile, 3, "New", true);
+                                            // eFileSVC.SubmitFiling(efile, -1, "New", true);
                                         }
                                         eFileSVC.SaveFilingXML(efile.EFileId, recordFilingRequestFileName);
                                         ConfirmNumber = efile.EFileId.ToString() + "-" + efile.CaseId.ToString();
@@ -1732,7 +1734,7 @@ namespace BMCMS
         }
         private string GetCasePartyTypeID(int courtTypeID, int caseTypeID, string partyType, Benchmark.Business.EFile svc)
         {
-            return svc.GetPartyTypeIDByCourtTypeIDandCaseTypeID(courtTypeID, caseTypeID, partyType).ToString();
+            return (svc.GetCasePartyTypesForCourtType(courtTypeID, caseTypeID).FirstOrDefault(t => string.Equals(t.CasePartyType?.Trim(), partyType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.Description?.Trim(), partyType, System.StringComparison.OrdinalIgnoreCase))?.CasePartyTypeId ?? 0).ToString();
 
         }
 
@@ -1747,7 +1749,7 @@ namespace BMCMS
                 }
             }
 
-            return svc.GetCourtTypeIDByDescription(desc, actDesc, coreFilingMessage.FilingId.ToString());
+            return (svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).FirstOrDefault(c => string.Equals(c.CourtTypeDescription?.Trim(), desc, System.StringComparison.OrdinalIgnoreCase) || string.Equals(c.CourtType?.Trim(), desc, System.StringComparison.OrdinalIgnoreCase)) ?? svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).FirstOrDefault(c => string.Equals(c.CourtTypeDescription?.Trim(), actDesc, System.StringComparison.OrdinalIgnoreCase)))?.CourtTypeId ?? 0;
         }
 
         private int GetCaseTypeID(CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc)
@@ -1756,9 +1758,9 @@ namespace BMCMS
             desc = EcfHelper.GetCaseType(coreFilingMessage.Case as CaseType);
             if (desc == string.Empty) return 0;
             int caseTypeId = 0;
-            caseTypeId = svc.GetCaseTypeIDByDescription(0, desc, coreFilingMessage.FilingId.ToString());
+            caseTypeId = svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).SelectMany(c => svc.GetCaseTypes(c.CourtTypeId, coreFilingMessage.FilingId.ToString())).FirstOrDefault(t => string.Equals(t.CaseType?.Trim(), desc, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.CaseTypeDescription?.Trim(), desc, System.StringComparison.OrdinalIgnoreCase))?.CaseTypeId ?? 0;
             if (caseTypeId > 0) return caseTypeId;
-            return svc.GetCaseTypeIDByDescription(GetCourtTypeID(coreFilingMessage, svc, ""), desc, coreFilingMessage.FilingId.ToString());
+            return svc.GetCaseTypes(GetCourtTypeID(coreFilingMessage, svc, ""), coreFilingMessage.FilingId.ToString()).FirstOrDefault(t => string.Equals(t.CaseType?.Trim(), desc, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.CaseTypeDescription?.Trim(), desc, System.StringComparison.OrdinalIgnoreCase))?.CaseTypeId ?? 0;
         }
 
         private string AddDocketEntry(

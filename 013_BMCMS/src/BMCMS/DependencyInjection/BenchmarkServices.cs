@@ -37,6 +37,17 @@ namespace BMCMS.DependencyInjection
             return container.GetInstance<T>();
         }
 
+        /// <summary>
+        /// The court/case type presentation that Benchmark.Business.EFile.SubmitFiling reads for the
+        /// filing (as the web's eFile controller sets it): an empty one where none is configured.
+        /// </summary>
+        public static CourtTypePresentation PresentationFor(ConnectionInfo connection, IUser user, eFile efile)
+        {
+            return efile.Presentation
+                ?? Get<CourtTypePresentations>(connection, user).GetPresentation(efile.CourtType, efile.CaseType)
+                ?? new CourtTypePresentation();
+        }
+
         private static void RegisterDALs(Container container)
         {
             IEnumerable<Type> dalTypes = typeof(IDAL).Assembly.GetTypes().Where(x => x.IsInterface && x != typeof(IDAL) &&

@@ -7,6 +7,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CaseAugmentationType")]
     [System.Xml.Serialization.XmlRootAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CaseAugmentationType2))]
     public class CaseAugmentationType : AugmentationType {
         
         private System.Collections.Generic.List<CaseParticipantType> caseParticipantField;
