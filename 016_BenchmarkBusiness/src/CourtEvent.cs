@@ -656,7 +656,7 @@ namespace Benchmark.Business
 			return courtEvents;
 		}
 
-		public CourtEvents GetCourtEvents(DateTime fromDate, DateTime toDate, bool withCases, bool includePublic)
+		public CourtEvents GetCourtEvents(DateTime fromDate, DateTime toDate, bool withCases, bool includePublic = true)
 		{
 			var courtEvents = new CourtEvents();
 

@@ -234,7 +234,7 @@ namespace Benchmark.Business
         /// Prompts are loaded using the parent template id of the version. On error, an empty
         /// template is returned with IsVersion false.
         /// </summary>
-        public DocumentTemplate GetDocumentTemplateVersion(int id, bool getContent)
+        public DocumentTemplate GetDocumentTemplateVersion(int id, bool getContent = false)
         {
             var log = CreateLogEntry("Get DocumentTemplateVersion by Id");
             log.AddParam("Document Template Version Id", id);

@@ -512,7 +512,9 @@ namespace Benchmark.Business
             /// <summary>
             /// HTML 4.0.
             /// </summary>
-            HTML40 = 2
+            HTML40 = 2,
+
+            PDF = PortableDocFormat
 
             #endregion
         }

@@ -17,7 +17,7 @@ namespace Benchmark.Core
         /// The numeric values are stored in CourtCaseNote.PrivateNote, so they must not be
         /// renumbered.
         /// </summary>
-        public enum Security{Private =1, Personal =3, Judicial =2, Court=4, Attorney =0, Prosecutor = 5, Judge = Judicial, Pro = Prosecutor}
+        public enum Security{Private =1, Personal =3, Judicial =2, Court=4, Attorney =0, Prosecutor = 5, Judge = Judicial, Pro = Prosecutor, MeOnly = Personal, AllUsersMinusSelected = 6}
         #endregion
         #region Constructors
         public CourtCaseNotes() { }

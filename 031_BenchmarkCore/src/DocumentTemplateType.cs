@@ -7,6 +7,9 @@ namespace Benchmark.Core
 	{
 		Case = 0,
 		EFile = 1,
-        Application = 3
+        Application = 3,
+        Notice = 4,
+        Order = 5,
+        Summons = 6
 	}
 }

@@ -90,6 +90,9 @@ namespace Proxies {
         
         /// <remarks/>
         Force,
+        
+        /// <remarks/>
+        Default,
     }
 
     /// <remarks/>

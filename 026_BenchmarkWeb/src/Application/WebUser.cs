@@ -843,7 +843,7 @@ namespace BenchmarkWeb.Application
         {
             bool res = false;
             // A missing setting or a value that doesn't parse as a boolean gives false.
-            bool.TryParse(Benchmark.Core.Settings.Setting(setting, group)?.SettingValue, out res);
+            bool.TryParse(Settings.Setting(setting, group)?.SettingValue, out res);
             return res;
         }
 

@@ -35,7 +35,7 @@ namespace BenchmarkWeb.Controllers
 		
 	    public PartialViewResult AuditForCaseEvents(string eventIds)
         {
-            var infos = _courtEventService.GetCasesForEvent(new string[] { },eventIds:eventIds);
+            var infos = _courtEventService.GetCasesForEvent(new string[] { },caseEventId:eventIds);
             return PartialView("AuditForCaseEvent", infos);
         }
 

@@ -615,11 +615,11 @@ namespace BenchmarkWeb.Controllers
         }
         private static Dictionary<string, string> _typeToView = new Dictionary<string, string>()
         {
-            {"Info_"+ CalendarEvent.Type.Personal.ToString(), "Calendar/Personal/CalendarPersonalInfo"},
-            {"Edit_"+ CalendarEvent.Type.Personal.ToString(), "Calendar/Personal/CalendarPersonalEvent"},
-            {"Info_"+ CalendarEvent.Type.CourtEvent.ToString(), "Calendar/CourtEvent/CalendarCourtInfo"},
-            {"Edit_"+ CalendarEvent.Type.CourtEvent.ToString(), "Calendar/CourtEvent/CalendarCourtEvent"},
-            {"View_"+ CalendarEvent.Type.CourtEvent.ToString(), "Calendar/CourtEvent/Cases"}
+            {"Info_"+ CalendarEvent.Type.personal.ToString(), "Calendar/Personal/CalendarPersonalInfo"},
+            {"Edit_"+ CalendarEvent.Type.personal.ToString(), "Calendar/Personal/CalendarPersonalEvent"},
+            {"Info_"+ CalendarEvent.Type.courtEvent.ToString(), "Calendar/CourtEvent/CalendarCourtInfo"},
+            {"Edit_"+ CalendarEvent.Type.courtEvent.ToString(), "Calendar/CourtEvent/CalendarCourtEvent"},
+            {"View_"+ CalendarEvent.Type.courtEvent.ToString(), "Calendar/CourtEvent/Cases"}
         };
 
         public ActionResult GetAddSection(int partyId)
@@ -665,22 +665,22 @@ namespace BenchmarkWeb.Controllers
             var todateD = Convert.ToDateTime(todate);
             var fromdateD = Convert.ToDateTime(fromdate);
 
-            if (type == CalendarEvent.Type.Personal.ToString())
-                return PartialView("Calendar/Personal/CalendarPersonalEvent", new PersonalCalendarEvent() { start = fromdate, end = todate, type = CalendarEvent.Type.Personal.ToString(), className = CalendarEvent.TypeClass.Personal.ToString() });
-            else if (type == CalendarEvent.Type.CourtEvent.ToString() || type == CalendarEvent.Type.Court.ToString())
-                return PartialView("Calendar/CourtEvent/CalendarCourtEvent", new CourtCalendarEvent() { start = fromdate, end = todate, days = new CalendarCourtEventDays(Enumerable.Range(0, (todateD-fromdateD).Days).Select(x => new CalendarCourtEventDay() { StartDateTime = fromdateD.AddDays(x) })), type = CalendarEvent.Type.CourtEvent.ToString(), className = CalendarEvent.TypeClass.CourtEvent.ToString(), isPublic = (type == CalendarEvent.Type.Court.ToString()) });
-            else if (type == CalendarEvent.Type.SpecialEvent.ToString())
-                return PartialView("Calendar/CourtEvent/CalendarCourtEventWithCase", new CourtCalendarEvent() { start = fromdate, end = todate, days = new CalendarCourtEventDays(Enumerable.Range(0, (todateD - fromdateD).Days).Select(x => new CalendarCourtEventDay() { StartDateTime = fromdateD.AddDays(x) })), type = CalendarEvent.Type.CourtEvent.ToString(), className = CalendarEvent.TypeClass.CourtEvent.ToString() });
+            if (type == CalendarEvent.Type.personal.ToString())
+                return PartialView("Calendar/Personal/CalendarPersonalEvent", new PersonalCalendarEvent() { start = fromdate, end = todate, type = CalendarEvent.Type.personal.ToString(), className = CalendarEvent.TypeClass.personal_event.ToString() });
+            else if (type == CalendarEvent.Type.courtEvent.ToString() || type == CalendarEvent.Type.publicEvent.ToString())
+                return PartialView("Calendar/CourtEvent/CalendarCourtEvent", new CourtCalendarEvent() { start = fromdate, end = todate, days = new CalendarCourtEventDays(Enumerable.Range(0, (todateD-fromdateD).Days).Select(x => new CalendarCourtEventDay() { StartDateTime = fromdateD.AddDays(x) })), type = CalendarEvent.Type.courtEvent.ToString(), className = CalendarEvent.TypeClass.court_event.ToString(), isPublic = (type == CalendarEvent.Type.publicEvent.ToString()) });
+            else if (type == CalendarEvent.Type.caseCourtEvent.ToString())
+                return PartialView("Calendar/CourtEvent/CalendarCourtEventWithCase", new CourtCalendarEvent() { start = fromdate, end = todate, days = new CalendarCourtEventDays(Enumerable.Range(0, (todateD - fromdateD).Days).Select(x => new CalendarCourtEventDay() { StartDateTime = fromdateD.AddDays(x) })), type = CalendarEvent.Type.courtEvent.ToString(), className = CalendarEvent.TypeClass.court_event.ToString() });
             return null;
         }
 
         private object GetCalendarEvent(string type, int id, bool edit, bool getCases = false)
         {
-            if (type == CalendarEvent.Type.Personal.ToString())
+            if (type == CalendarEvent.Type.personal.ToString())
             {
                 return _service.GetCalendarPersonalEvent(id);
             }
-            else if (type == CalendarEvent.Type.CourtEvent.ToString())
+            else if (type == CalendarEvent.Type.courtEvent.ToString())
             {
                 return _service.GetCalendarCourtEvent(id, edit, getCases);
             }
@@ -699,11 +699,11 @@ namespace BenchmarkWeb.Controllers
 
         public string DeleteCalendarEvent(string type, int id)
         {
-            if (type == CalendarEvent.Type.Personal.ToString())
+            if (type == CalendarEvent.Type.personal.ToString())
             {
                 _service.RemoveCourtPersonalEvent(id);
             }
-            else if (type == CalendarEvent.Type.CourtEvent.ToString())
+            else if (type == CalendarEvent.Type.courtEvent.ToString())
             {
                 return _service.RemoveCourtEvent(id);
             }
@@ -731,7 +731,7 @@ namespace BenchmarkWeb.Controllers
         public string SaveCalendarEvent(string type, string calEvent, int year, bool ignoreDoubleBooking=false)
         {
             string validateResult = null;
-            if (type == CalendarEvent.Type.Personal.ToString())
+            if (type == CalendarEvent.Type.personal.ToString())
             {
                 var pcalEvent = Utility.FromJson<PersonalCalendarEvent>(calEvent);
                 var personalEvnt = pcalEvent.ToCourtPersonalEvent();
@@ -744,7 +744,7 @@ namespace BenchmarkWeb.Controllers
                     _service.InsertCourtPersonalEvent(personalEvnt, pcalEvent.assignTo <= 0? Current.User.PartyId : pcalEvent.assignTo);
                 }
             }
-            else if (type == CalendarEvent.Type.CourtEvent.ToString())
+            else if (type == CalendarEvent.Type.courtEvent.ToString())
             {
                 var ccalEvent = Utility.FromJson<CourtCalendarEvent>(calEvent);
 

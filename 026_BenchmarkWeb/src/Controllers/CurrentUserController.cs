@@ -52,7 +52,7 @@ namespace BenchmarkWeb.Controllers
             var currentUserService =
                 (BenchmarkWeb.Application.CurrentUser)_currentUserService.ChangePassword(oldPassword, newPassword,
                                                                                          confirmPassword,
-                                                                                         out errorMessage, false);
+                                                                                         ref errorMessage, false);
             if (currentUserService != null)
             {
                 Current.User = currentUserService;
@@ -427,7 +427,7 @@ namespace BenchmarkWeb.Controllers
             var currentUserService =
                 _currentUserService.ChangePassword(
                                                       "",
-                                                      newPassword, newPasswordConfirm, out errorMessage, true);
+                                                      newPassword, newPasswordConfirm, ref errorMessage, true);
 
             if (updateLastLogin && (currentUserService != null))
             {

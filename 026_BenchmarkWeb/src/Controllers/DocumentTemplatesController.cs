@@ -57,7 +57,7 @@ namespace BenchmarkWeb.Controllers
                 template.CaseId = ccase.CaseId;
                 template.FieldAndValues = _service.GetFieldAndValuesForDocumentTemplate(template, fields ?? template.FieldList, ccase.CaseId);
                 template.ShowPrompts = true;
-                template.Id = _service.UpdateDocumentTemplateVersion(template.Id, caseId, ccase.CaseNumber, template.Title, template.Description, template.FileContent, createNew: true, fieldValues: template.FieldAndValues.ToJson());
+                template.Id = _service.UpdateDocumentTemplateVersion(template.Id, caseId, ccase.CaseNumber, template.Title, template.Description, template.FileContent, isNew: true, values: template.FieldAndValues.ToJson(), docType: "word");
                 template.IsVersion = true;
             }
             else
@@ -181,7 +181,7 @@ namespace BenchmarkWeb.Controllers
 
         public ActionResult EditDocumentTemplate(int templateId)
         {
-            var f = _service.GetDocumentTemplate(templateId);
+            var f = _service.GetDocumentTemplate(templateId, false);
             return View(f);
         }
 
@@ -221,7 +221,7 @@ namespace BenchmarkWeb.Controllers
             userValues.SingleValues.AddRange(systemValues.SingleValues.Where(x => x.Hidden).ToList());
             fieldValues = userValues.ToJson();
 
-            return _service.UpdateDocumentTemplateVersion(templateId, caseId, caseNumber, title, description, content, createNew: !isVersion, fieldValues: fieldValues, type: type);
+            return _service.UpdateDocumentTemplateVersion(templateId, caseId, caseNumber, title, description, content, isNew: !isVersion, values: fieldValues, docType: type);
         }
 
         public int SignDocumentTemplateVersion(int templateId, bool isVersion, int caseId, string caseNumber, string title, string description, string fieldValues, 
@@ -242,7 +242,7 @@ namespace BenchmarkWeb.Controllers
             else
             {
                 template = _service.GetDocumentTemplateVersion(templateId, true);
-                var fullTemplate = _service.GetDocumentTemplate(template.DocumentTemplateId); // have to load actionId from master template
+                var fullTemplate = _service.GetDocumentTemplate(template.DocumentTemplateId, false); // have to load actionId from master template
                 template.ActionID = fullTemplate.ActionID;
                 content = template.FileContent;
                 type = template.DocumentTypeEnum;
@@ -279,9 +279,9 @@ namespace BenchmarkWeb.Controllers
                 }
             }
             
-            var pdf = _documentTemplateHelperService.GetPDFFromTemplate(template, partyId == 0 ? Application.Current.User.PartyId : partyId, content, fieldValues, generateSigBlock: false, overwriteSigBlock: true, block: signatureBlock, type: type, templateCaseNumber: caseNumber);
+            var pdf = _documentTemplateHelperService.GetPDFFromTemplate(template, partyId == 0 ? Application.Current.User.PartyId : partyId, content, fieldValues, highlight: false, sign: true, sizeLoc: signatureBlock, docType: type, casenumber: caseNumber);
 
-            return _service.SignDocumentTemplateVersion(template, docketText, caseId, caseNumber, title, description, fieldValues, createNew: !isVersion, querySaveHeaderId: qsh, htmlContent: pdf, person: partyId);
+            return _service.SignDocumentTemplateVersion(template, docketText, caseId, caseNumber, title, description, fieldValues, isNew: !isVersion, qsh: qsh, fileContent: pdf, partyId: partyId);
         }
 
         public int SendDocumentTemplateVersionToQueue(int templateId, bool isVersion, int caseId, string caseNumber, string title, string description, string fieldValues, int partyId, string digest)
@@ -311,7 +311,7 @@ namespace BenchmarkWeb.Controllers
             {
                 return View("GenerationItemWithCase", new DocumentTemplate { DocumentTemplateId = templateId, CaseId = caseId });
             }
-            return View("GenerationItem", _service.GetDocumentTemplate(templateId));
+            return View("GenerationItem", _service.GetDocumentTemplate(templateId, false));
         }
 
         public ActionResult Fields()

@@ -144,7 +144,7 @@ namespace BenchmarkWeb.Controllers
         {
             if (!Helpers.Helpers.IsQueryStringParamsTampered(Helpers.Helpers.GetHtmlHelper(this), cid.ToString(), digest))
             {
-                var _model = _caseService.LoadCaseDocket(cid, redacted: redacted, withRelations: false);
+                var _model = _caseService.LoadCaseDocket(cid, redacted: redacted);
 
                 return View("PDFViewer", _model);
             }
@@ -178,7 +178,7 @@ namespace BenchmarkWeb.Controllers
             int pageIndex = 0;
             Application.Current.ImageViewerIds.ToList().ForEach(entry =>
             {
-                Benchmark.Core.CourtCaseDocket docket = _caseService.LoadCaseDocket(entry.Value, addPageCount: true);
+                Benchmark.Core.CourtCaseDocket docket = _caseService.LoadCaseDocket(entry.Value);
 
                 bool pdf = false;
                 if (docket.Documents.First().DocumentExtension.ToLower() == "pdf")

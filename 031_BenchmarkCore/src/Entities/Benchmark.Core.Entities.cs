@@ -32,6 +32,7 @@ namespace Benchmark.Core.Entities
         Template,
         Package,
         SAVE_HEADERS = Template,
-        Page = Package
+        Page = Package,
+        AnnotationType = Package
     }
 }
