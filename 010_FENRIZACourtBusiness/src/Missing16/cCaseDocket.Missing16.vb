@@ -32,13 +32,18 @@ Partial Public Class cCaseDocket
         End Using
         If String.IsNullOrWhiteSpace(documentCode) Then Return False
 
+        ' Read before the images are: reading an image may reload the settings.
         Dim settings As cSettings = _GlobalClass.Settings
         Dim system As eSystem = CType([Enum].Parse(GetType(eSystem), settings.RecordingSystem, True), eSystem)
+        Dim countyName As String = settings.CountyName
+        Dim stateCode As String = settings.ERecordStateCode
+        Dim stateFIPSCode As String = settings.ERecordStateFIPSCode
+        Dim countyFIPSCode As String = settings.ERecordCountyFIPSCode
 
         Using recording As New Global.eRecord.Business.Recording(system, userName, password, Date.Now, False)
             If recording.RecordingPackage Is Nothing Then Return False
 
-            Dim doc As New Global.eRecord.Main.Document(documentCode, settings.CountyName, settings.ERecordStateCode, Me.DocketDate)
+            Dim doc As New Global.eRecord.Main.Document(documentCode, countyName, stateCode, Me.DocketDate)
             If grantors IsNot Nothing Then
                 For Each n As String In grantors
                     AddRecordingName(doc, n, eNameType.Grantor)
@@ -77,9 +82,9 @@ Partial Public Class cCaseDocket
 
             With recording.RecordingPackage
                 If Me.ParentCase IsNot Nothing Then .CaseNumber = ElvaRo.StringUtils.GetString(Me.ParentCase.CaseNumber, "")
-                .StateCode = settings.ERecordStateCode
-                .StateFIPSCode = settings.ERecordStateFIPSCode
-                .CountyFIPSCode = settings.ERecordCountyFIPSCode
+                .StateCode = stateCode
+                .StateFIPSCode = stateFIPSCode
+                .CountyFIPSCode = countyFIPSCode
                 .Transaction.Documents.Add(doc)
             End With
 
