@@ -59,7 +59,14 @@ namespace BenchmarkWeb.Helpers
             {
                 return new List<NitrousRegion>();
             }
-            return JsonConvert.DeserializeObject<List<NitrousRegion>>(json) ?? new List<NitrousRegion>();
+            // NitrousRegion is a [DataContract] without [DataMember]s, so Json.NET would fill none of its
+            // properties: they are read by name.
+            return Newtonsoft.Json.Linq.JArray.Parse(json).Select(t => new NitrousRegion
+            {
+                ZoneLeft = (int?)t["ZoneLeft"] ?? 0, ZoneTop = (int?)t["ZoneTop"] ?? 0,
+                ZoneRight = (int?)t["ZoneRight"] ?? 0, ZoneBottom = (int?)t["ZoneBottom"] ?? 0,
+                ZoneWidth = (int?)t["ZoneWidth"] ?? 0, ZoneHeight = (int?)t["ZoneHeight"] ?? 0
+            }).ToList();
         }
 
         /// <summary>The image as a PNG, with a translucent yellow box over each region.</summary>
