@@ -17,6 +17,7 @@ namespace Benchmark.DistributedServices.Deployment.Tests
     /// The service operations with the application services they reach replaced in the container
     /// (no database): the reprocess key gate, the web case search and the login fault.
     /// </summary>
+    [Collection("Service container")]
     public class ServiceOperationTests
     {
         private static readonly IContainer Container = IoCFactory.Instance.CurrentContainer;
