@@ -77,5 +77,24 @@ namespace DalnoTo.Tests
             Assert.Equal(314, p.PaymentPlanID);
             Directory.Delete(root, true);
         }
+
+        [Fact]
+        public void BelbenixPaymentPPDAL_ChosenByDaoSetting_ReadsPaymentPlanPayments_WithThePrefixsPaymentType()
+        {
+            var settings = new TestSettings();
+            // no chk_rte_num: the short record is padded to its seven fields
+            string root = Setup("55|2020-SC-12|602|031524|75.00|5.00|PAM PAYER\r\n", settings);
+            settings.Values["1_PaymentTypeID"] = "9";
+            settings.Values["1_dao"] = "DalnoTo.dll;DalnoTo.BelbenixPaymentPPDAL";
+
+            var payments = BLServiceFactory.GetPaymentDataServiceWithLoggingDelegate("1", (action, parameters, info, result) => { }).GetPaymentRecords();
+
+            var p = Assert.Single(payments);
+            Assert.Equal("cvCollection_Recv_PP", p.Source);
+            Assert.Equal(75.00m, p.PaymentAmount);
+            Assert.Equal(9, p.PaymentTypeID);
+            Assert.Equal("", p.ReferenceNumber);
+            Directory.Delete(root, true);
+        }
     }
 }
