@@ -64,6 +64,11 @@ namespace BMCMS.DependencyInjection
             else
             {
                 constuctor = ty.GetConstructor(new Type[] { typeof(string), typeof(int) });
+                if (constuctor == null)
+                {
+                    // Benchmark.Data's classes are built for the connection, the service's user and the cache.
+                    return Activator.CreateInstance(ty, BusinessActions.GetConnection(), new CurrentUser(), BenchmarkServices.Cache);
+                }
 
                 // Otherwise uses (connection string, timeout), with 300 unless "CommandTimeout" is
                 // configured.
