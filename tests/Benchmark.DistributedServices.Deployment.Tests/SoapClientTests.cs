@@ -69,6 +69,23 @@ namespace Benchmark.DistributedServices.Deployment.Tests
         }
 
         [Fact]
+        public void An_ecf_filing_is_kept_as_xml_named_by_its_booking_number_before_it_is_recorded()
+        {
+            RecordFilingRequest filing;
+            using (var reader = File.OpenText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RecordFiling.xml")))
+                filing = (RecordFilingRequest)new System.Xml.Serialization.XmlSerializer(typeof(RecordFilingRequest)).Deserialize(reader);
+            string kept = Path.Combine(System.Configuration.ConfigurationManager.AppSettings["Logging"], "xml");
+            int before = Directory.Exists(kept) ? Directory.GetFiles(kept, "B100_*.xml").Length : 0;
+            var recorded = new GetCaseResponse(new CaseResponseMessageType { Error = new List<ErrorType> { new ErrorType("0", "recorded") } });
+            jail.Setup(j => j.RecordFiling(It.IsAny<RecordFilingRequest>())).Returns(recorded);
+
+            GetCaseResponse answer = Call<JailService, IJailService, GetCaseResponse>(c => c.RecordFiling(filing));
+
+            Assert.Equal("recorded", answer.CaseResponseMessage.Error[0].ErrorText.Value);
+            Assert.Equal(before + 1, Directory.GetFiles(kept, "B100_*.xml").Length);
+        }
+
+        [Fact]
         public void Ecf_GetCase_tries_the_case_id_then_the_case_number_then_the_booking_part()
         {
             var found = new GetCaseResponse(new CaseResponseMessageType { Error = new List<ErrorType> { new ErrorType("0", "found by booking") } });
