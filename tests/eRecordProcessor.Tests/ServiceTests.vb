@@ -45,12 +45,16 @@ Public Class ServiceTests
         Private _service As Service.eRecordService
 
         ''' <summary>
-        ''' One OnCore package (grantor Ann B Grantor, one TIFF page) through the send pass's SubmitRecording, with the
-        ''' recorder built as ProcessSubmit builds it, then through the retrieve pass's ProcessSubmittedPackage.
-        ''' Returns the recorder's transaction number.
+        ''' One package (grantor Ann B Grantor, one TIFF page) for the recorder system the service is set to (My.Settings
+        ''' eRecordSystem), through the send pass's SubmitRecording, with the recorder built as ProcessSubmit builds it,
+        ''' then through the retrieve pass's ProcessSubmittedPackage. Returns the key the recorder stored the
+        ''' submission under: the transaction number, or for NewVision the packet id (PackageID).
         ''' </summary>
-        Public Function SubmitAndRetrieve(url As String) As String
-            Dim built As New Recording(eSystem.OnCore, "agent", "secret", url, New Date(2024, 3, 1), False)
+        Public Function SubmitAndRetrieve(system As eSystem, url As String) As String
+            Dim settings = CType(GetType(Service.eRecordService).Assembly.GetType("My.MySettings").GetProperty("Default").GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+            settings("eRecordSystem") = system.ToString()
+
+            Dim built As New Recording(system, "agent", "secret", url, New Date(2024, 3, 1), False)
             Dim deed As New Document("DEED", "Travis", "TX", New Date(2024, 2, 28))
             deed.AddName("Ann", "B", "Grantor", True, eNameType.Grantor)
             deed.AddName("", "", "Acme Title LLC", False, eNameType.Grantee)
@@ -65,15 +69,16 @@ Public Class ServiceTests
             stored.LoadXml(built.RecordingPackage.ToString())
             Dim e As New Global.Common.eRecord With {.eRecordID = 7, .UserName = "agent", .Password = "secret", .PackageSubmitted = stored.DocumentElement.OuterXml}
             Dim packages As Type = GetType(Global.Business.Packages)
-            Using transport As New Recording(eSystem.OnCore, e.UserName, e.Password, url, DateTime.Now, False)
+            Using transport As New Recording(system, e.UserName, e.Password, url, DateTime.Now, False)
                 Dim args As Object() = {e, transport, url, Nothing}
                 Dim submitted = CBool(packages.GetMethod("SubmitRecording", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, args))
                 If Not submitted Then Return Nothing
-                e.TransactionID = CInt(transport.RecordingPackage.Reference)
+                e = CType(args(0), Global.Common.eRecord)
+                If system <> eSystem.NewVision Then e.TransactionID = CInt(transport.RecordingPackage.Reference)
             End Using
 
             packages.GetMethod("ProcessSubmittedPackage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Global.Business.Packages(), {e})
-            Return e.TransactionID.ToString()
+            Return If(system = eSystem.NewVision, e.PackageID, e.TransactionID.ToString())
         End Function
 
         Public Sub Start()
@@ -100,7 +105,7 @@ Public Class ServiceTests
     <Fact>
     Public Sub OnCorePackage_IsSubmittedToTheRecorder_AndItsEndorsementRetrievedUpToSavingItInTheDatabase()
         Using recorder As New RecorderStandIn(Port)
-            Dim transaction As String = NewHost().SubmitAndRetrieve(recorder.BaseUrl & "oncore")
+            Dim transaction As String = NewHost().SubmitAndRetrieve(eSystem.OnCore, recorder.BaseUrl & "oncore")
 
             Assert.NotNull(transaction)
             Assert.Contains("Grantor, Ann B", recorder.Submissions("oncore/" & transaction))
@@ -108,6 +113,22 @@ Public Class ServiceTests
             Assert.Contains(entries, Function(m) m.Contains("Packages.SubmitRecording()") AndAlso m.Contains("Package submitted") AndAlso m.Contains("Transaction # " & transaction))
             Assert.Contains(entries, Function(m) m.Contains("Packages.ProcessSubmittedPackage()") AndAlso m.Contains("Status: Recorded"))
             ' The endorsement came back: the pass went on to store it (and stopped at the database), not to a status update.
+            Assert.Contains(entries, Function(m) m.Contains("Packages.ProcessEndorsement()") AndAlso m.Contains("ERROR") AndAlso m.Contains("SqlException"))
+            Assert.DoesNotContain(entries, Function(m) m.Contains("Packages.CheckForUpdatedStatusOrErrors()"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewVisionPacket_IsSubmittedToTheRequestEndpoint_AndItsEndorsementRetrievedFromTheResponseEndpoint()
+        Using recorder As New RecorderStandIn(Port)
+            ' Submitted to the request URL; retrieved from My.Settings eRecordResponseUrl (the stand-in's /newvision/response).
+            Dim packetId As String = NewHost().SubmitAndRetrieve(eSystem.NewVision, recorder.BaseUrl & "newvision/request")
+
+            Assert.NotNull(packetId)
+            Assert.True(Guid.TryParse(packetId, Nothing))
+            Assert.Contains("Grantor, Ann B", recorder.Submissions("newvision/" & packetId))
+            Dim entries As List(Of String) = Logged()
+            Assert.Contains(entries, Function(m) m.Contains("Packages.SubmitRecording()") AndAlso m.Contains("Package submitted") AndAlso m.Contains("PackageId: " & packetId))
             Assert.Contains(entries, Function(m) m.Contains("Packages.ProcessEndorsement()") AndAlso m.Contains("ERROR") AndAlso m.Contains("SqlException"))
             Assert.DoesNotContain(entries, Function(m) m.Contains("Packages.CheckForUpdatedStatusOrErrors()"))
         End Using
