@@ -36,6 +36,7 @@ namespace Benchmark.Data.Tests
     /// The data layer sends its calls to the remote data service (BenchmarkDataServiceURL) when one is set, and
     /// to SQL Server when the setting is blank or "none".
     /// </summary>
+    [Collection("DataServiceSettings")]
     public class DataServiceTests
     {
         private static int FreePort()

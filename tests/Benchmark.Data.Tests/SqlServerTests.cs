@@ -1,0 +1,62 @@
+using System;
+using System.Data;
+using System.Linq;
+using Benchmark.Core;
+using Benchmark.Core.Entities;
+using RenreTia.Tests;
+using Xunit;
+
+namespace Benchmark.Data.Tests
+{
+    /// <summary>
+    /// With no remote data service set, the data layer reads and writes SQL Server (here the fake SQL Server on
+    /// 127.0.0.1 that answers the rows each test gives).
+    /// </summary>
+    public class SqlServerTests : IDisposable
+    {
+        private readonly FakeSqlServer _sql = new FakeSqlServer();
+        private readonly ConnectionInfo _conn;
+
+        public SqlServerTests()
+        {
+            _conn = new ConnectionInfo { ConnectionString = _sql.ConnectionString, SettingsGroup = "Court" };
+        }
+
+        [Fact]
+        public void CaseFeesAreReadForTheCaseWithTheirAmounts()
+        {
+            var rows = new DataTable();
+            rows.Columns.Add("FeeCode", typeof(string));
+            rows.Columns.Add("Assessed", typeof(bool));
+            rows.Columns.Add("TotalFee", typeof(double));
+            rows.Columns.Add("Paid", typeof(double));
+            rows.Columns.Add("Outstanding", typeof(double));
+            rows.Rows.Add("FILING", true, 300.0, 100.0, 200.0);
+            rows.Rows.Add("COPY", false, 2.5, 0.0, 2.5);
+            _sql.AddResult("Web_GetCaseFees", rows);
+
+            var fees = new dalCase(_conn, new User { PartyId = 4 }, null).GetCaseFees(7);
+
+            Assert.Equal(new[] { "FILING", "COPY" }, fees.Select(f => f.FeeCode));
+            Assert.Equal(200m, fees[0].Outstanding);
+            Assert.True(fees[0].Assessed);
+            Assert.Equal(2.5m, fees[1].TotalFee);
+            Assert.Equal(7, _sql.Calls.Single(c => c.Text == "EXEC Web_GetCaseFees").Values["@CaseId"]);
+        }
+
+        [Fact]
+        public void AllDocketsGoToTheCartOfTheSignedInPartyInOneCall()
+        {
+            new dalWebPurchase(_conn, new User { PartyId = 21 }, null).AddAllToCart("301,302,305");
+
+            var call = _sql.Calls.Single(c => c.Text == "EXEC Web_AddAllToCartWebPurchase");
+            Assert.Equal("301,302,305", call.Values["@CaseDocketIDs"]);
+            Assert.Equal(21, call.Values["@PartyId"]);
+        }
+
+        public void Dispose()
+        {
+            _sql.Dispose();
+        }
+    }
+}
