@@ -316,7 +316,8 @@ namespace RecorderServer
 
         private string LandmarkSubmit(XmlElement op)
         {
-            string id = NewId();
+            string given = Text(op, "transactionNumber");
+            string id = string.IsNullOrEmpty(given) || given == "0" ? NewId() : given;
             Submissions["landmark/" + id] = Text(op, "priaPackage");
             return "<SubmitPackage_1_2Response xmlns=\"http://tempuri.org/\"><SubmitPackage_1_2Result>" + id + "</SubmitPackage_1_2Result></SubmitPackage_1_2Response>";
         }
