@@ -158,6 +158,15 @@ namespace Xsp4Host
             {
                 Completed.Set();
             }
+
+            /// <summary>
+            /// HttpRuntime ends a request that fails before the application runs it (e.g. when Application_Start
+            /// throws) by sending its error page and closing the connection, without EndOfRequest: that also ends it.
+            /// </summary>
+            public override void CloseConnection()
+            {
+                Completed.Set();
+            }
         }
     }
 }
