@@ -38,6 +38,7 @@ namespace Xsp4Host
             private readonly string _localAddress;
             private readonly int _localPort;
             private readonly byte[] _body;
+            private string[] _split;
             private readonly string[] _knownHeaders = new string[RequestHeaderMaximum];
             private readonly List<string[]> _unknownHeaders = new List<string[]>();
 
@@ -79,9 +80,31 @@ namespace Xsp4Host
             public override string GetServerName() { return _localAddress; }
             public override string GetAppPath() { return HttpRuntime.AppDomainAppVirtualPath; }
             public override string GetAppPathTranslated() { return HttpRuntime.AppDomainAppPath; }
-            public override string GetFilePath() { return _path; }
-            public override string GetFilePathTranslated() { return MapPath(_path); }
-            public override string GetPathInfo() { return string.Empty; }
+            public override string GetFilePath() { return SplitPath()[0]; }
+            public override string GetFilePathTranslated() { return MapPath(GetFilePath()); }
+            public override string GetPathInfo() { return SplitPath()[1]; }
+
+            /// <summary>
+            /// The path up to the first segment that is a file of the application (e.g. /Services/X.svc), and the
+            /// rest as path info (/DownloadDocument), as xsp4 splits them; a path with no such file has no path info.
+            /// </summary>
+            private string[] SplitPath()
+            {
+                if (_split == null)
+                {
+                    _split = new[] { _path, string.Empty };
+                    for (int slash = _path.IndexOf('/', 1); slash > 0; slash = _path.IndexOf('/', slash + 1))
+                    {
+                        string prefix = _path.Substring(0, slash);
+                        if (File.Exists(MapPath(prefix)))
+                        {
+                            _split = new[] { prefix, _path.Substring(slash) };
+                            break;
+                        }
+                    }
+                }
+                return _split;
+            }
 
             public override string MapPath(string virtualPath)
             {
