@@ -41,10 +41,13 @@ namespace BusinessTestDoubles
                     settings.Add(new Dictionary<string, object> { { "SettingID", 100 + settings.Count }, { "SettingGroup", settingsGroup }, { "SettingKey", p.Name }, { "SettingValue", item.DefaultValue } });
             }
             Add("FROM tblSetting WHERE SettingGroup", TableOf(typeof(cSetting), settings.ToArray()));
-            Server.Responder = ColumnsOnly;
+            Server.Responder = c => (Answer != null ? Answer(c) : null) ?? ColumnsOnly(c);
         }
 
         public string ConnectionString => Server.ConnectionString;
+
+        /// <summary>Asked first for each statement (with its parameter values): the rows to answer, or null.</summary>
+        public Func<FakeSqlServer.SqlCall, DataTable> Answer { get; set; }
 
         /// <summary>Rows of a table class (its DBColumn properties) answering statements that hold the text.</summary>
         public void Add(string textContains, Type rowType, params Dictionary<string, object>[] rows)
