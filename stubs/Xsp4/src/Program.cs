@@ -67,7 +67,8 @@ namespace Xsp4Host
             if (!File.Exists(copy) || File.GetLastWriteTimeUtc(copy) < File.GetLastWriteTimeUtc(self))
                 File.Copy(self, copy, true);
 
-            var host = (AspNetHost)ApplicationHost.CreateApplicationHost(typeof(AspNetHost), "/", root);
+            _root = root;
+            CreateHost();
 
             var listener = new HttpListener();
             string prefix = string.Format(CultureInfo.InvariantCulture, "http://{0}:{1}/", address, port);
@@ -95,7 +96,7 @@ namespace Xsp4Host
                     {
                         break;
                     }
-                    ThreadPool.QueueUserWorkItem(_ => Serve(host, context));
+                    ThreadPool.QueueUserWorkItem(_ => Serve(context));
                 }
             }) { IsBackground = true };
             acceptThread.Start();
@@ -113,7 +114,24 @@ namespace Xsp4Host
             return 0;
         }
 
-        private static void Serve(AspNetHost host, HttpListenerContext context)
+        private static string _root;
+        private static AspNetHost _host;
+        private static readonly object HostLock = new object();
+
+        /// <summary>
+        /// The application's domain, made anew after ASP.NET unloads it (a changed Web.config or bin/), as xsp4 does.
+        /// </summary>
+        private static AspNetHost CreateHost(AspNetHost unloaded = null)
+        {
+            lock (HostLock)
+            {
+                if (_host == null || _host == unloaded)
+                    _host = (AspNetHost)ApplicationHost.CreateApplicationHost(typeof(AspNetHost), "/", _root);
+                return _host;
+            }
+        }
+
+        private static void Serve(HttpListenerContext context)
         {
             try
             {
@@ -136,10 +154,23 @@ namespace Xsp4Host
                 string statusText;
                 string[] responseHeaders;
                 byte[] responseBody;
-                host.ProcessRequest(request.HttpMethod, request.Url.AbsolutePath, request.Url.Query.TrimStart('?'),
-                    request.RemoteEndPoint.Address.ToString(), request.RemoteEndPoint.Port,
-                    request.LocalEndPoint.Address.ToString(), request.LocalEndPoint.Port,
-                    headers.ToArray(), body, out status, out statusText, out responseHeaders, out responseBody);
+                AspNetHost host = CreateHost();
+                try
+                {
+                    host.ProcessRequest(request.HttpMethod, request.Url.AbsolutePath, request.Url.Query.TrimStart('?'),
+                        request.RemoteEndPoint.Address.ToString(), request.RemoteEndPoint.Port,
+                        request.LocalEndPoint.Address.ToString(), request.LocalEndPoint.Port,
+                        headers.ToArray(), body, out status, out statusText, out responseHeaders, out responseBody);
+                }
+                catch (AppDomainUnloadedException)
+                {
+                    // The application restarted: the request goes to its new domain.
+                    host = CreateHost(host);
+                    host.ProcessRequest(request.HttpMethod, request.Url.AbsolutePath, request.Url.Query.TrimStart('?'),
+                        request.RemoteEndPoint.Address.ToString(), request.RemoteEndPoint.Port,
+                        request.LocalEndPoint.Address.ToString(), request.LocalEndPoint.Port,
+                        headers.ToArray(), body, out status, out statusText, out responseHeaders, out responseBody);
+                }
 
                 HttpListenerResponse response = context.Response;
                 response.StatusCode = status;
