@@ -89,8 +89,8 @@ namespace BusinessTestDoubles
 
         /// <summary>
         /// The columns of a table class; a value not given is NULL (the class reads it as its type's zero).
-        /// Money and smallint columns can only be NULL here: the fake server sends int, bit, datetime, float
-        /// and text columns.
+        /// The linked fake server sends int, bit, datetime, float and text columns: money and smallint values
+        /// arrive as text, which the table classes refuse, so those columns stay NULL in the tests it runs.
         /// </summary>
         private static DataTable TableOf(Type rowType, params Dictionary<string, object>[] rows)
         {
@@ -98,7 +98,7 @@ namespace BusinessTestDoubles
             foreach (var p in rowType.GetProperties())
             {
                 if (Attribute.GetCustomAttribute(p, typeof(DBColumn), true) == null || t.Columns.Contains(p.Name)) continue;
-                t.Columns.Add(p.Name, p.PropertyType == typeof(decimal) || p.PropertyType == typeof(short) ? typeof(string) : p.PropertyType);
+                t.Columns.Add(p.Name, p.PropertyType);
             }
             foreach (var values in rows)
             {
