@@ -80,5 +80,21 @@ namespace BenchmarkWeb.Tests
 
             Assert.Equal("No access", error.Message);
         }
+
+        [Fact]
+        public void The_e_mail_form_takes_its_case_and_template_from_the_document_link_and_signs_the_case()
+        {
+            Site.Request();
+            Site.Cached("Current.CountyKey", "TEST");
+            var controller = Site.Run(new CourtCaseController(null, null, null, null, null, null, null, null, null, null, null));
+
+            var form = (CourtCaseEmail)Assert.IsType<ViewResult>(controller.EmailForm(3, "caseId=9___templateId=4___title=Order")).Model;
+
+            Assert.Equal(9, form.CaseId);
+            Assert.Equal(4, form.DocumentTemplateId);
+            Assert.Equal("Order", form.DocumentTemplate);
+            Assert.Equal(Helpers.Helpers.GetDigest(null, "9"), form.Digest);
+            Assert.Equal("Error: No access", controller.SendEmail(new Models.Case.EmailRequest { caseid = 9, digest = Helpers.Helpers.GetDigest(null, "3") }));
+        }
     }
 }
