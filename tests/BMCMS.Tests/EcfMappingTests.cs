@@ -11,6 +11,7 @@ using Xunit;
 namespace BMCMS.Tests
 {
     /// <summary>The ECF mapping rules of the court-record service that need no court database.</summary>
+    [Collection("BMCMS settings")]
     public class EcfMappingTests
     {
         [Fact]
@@ -67,10 +68,14 @@ namespace BMCMS.Tests
         {
             // Reaches BusinessActions through BusinessFactory (appSetting IBusinessActions); with no
             // document identification nothing is saved or recorded.
-            var response = new CourtRecordMDE().RecordFiling(new RecordFilingRequest
+            RecordFilingResponse response;
+            using (new ServiceSettings())
             {
-                RecordFilingRequestMessage = new RecordFilingRequestMessageType()
-            });
+                response = new CourtRecordMDE().RecordFiling(new RecordFilingRequest
+                {
+                    RecordFilingRequestMessage = new RecordFilingRequestMessageType()
+                });
+            }
 
             var error = response.MessageReceiptMessage.Error.Single();
             Assert.Equal("-9999", error.ErrorCode.Value);

@@ -71,7 +71,7 @@ namespace BMCMS.Common
                 {
                     // The calling assembly is whichever assembly invoked this method, so the
                     // folder depends on the caller.
-                    sPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetCallingAssembly().CodeBase.Replace(@"file:///", ""));
+                    sPath = System.IO.Path.GetDirectoryName(new Uri(System.Reflection.Assembly.GetCallingAssembly().CodeBase).LocalPath /* CodeBase.Replace(@"file:///", "") kept no leading "/" off Windows */);
                 }
             }
             catch
@@ -96,7 +96,7 @@ namespace BMCMS.Common
                 }
                 else
                 {
-                    sPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetCallingAssembly().CodeBase.Replace(@"file:///", ""));
+                    sPath = System.IO.Path.GetDirectoryName(new Uri(System.Reflection.Assembly.GetCallingAssembly().CodeBase).LocalPath /* CodeBase.Replace(@"file:///", "") kept no leading "/" off Windows */);
                 }
             }
             catch
@@ -125,7 +125,7 @@ namespace BMCMS.Common
                 }
                 else
                 {
-                    sUrl = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetCallingAssembly().CodeBase.Replace(@"file:///", ""));
+                    sUrl = System.IO.Path.GetDirectoryName(new Uri(System.Reflection.Assembly.GetCallingAssembly().CodeBase).LocalPath /* CodeBase.Replace(@"file:///", "") kept no leading "/" off Windows */);
                 }
             }
             catch
