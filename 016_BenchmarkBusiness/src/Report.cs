@@ -512,9 +512,7 @@ namespace Benchmark.Business
             /// <summary>
             /// HTML 4.0.
             /// </summary>
-            HTML40 = 2,
-
-            PDF = PortableDocFormat
+            HTML40 = 2
 
             #endregion
         }

@@ -35,7 +35,9 @@ namespace FENRIZA.Shared
                 if (string.IsNullOrEmpty(name))
                     continue;
 
-                PropertyInfo property = type.GetProperty(name, BindingFlags.Public | BindingFlags.Instance | BindingFlags.IgnoreCase);
+                // The exact name first: a type may hold two properties that differ only in case (CaseId, CaseID).
+                PropertyInfo property = type.GetProperty(name, BindingFlags.Public | BindingFlags.Instance)
+                    ?? type.GetProperty(name, BindingFlags.Public | BindingFlags.Instance | BindingFlags.IgnoreCase);
                 if (property != null && property.CanWrite && property.GetIndexParameters().Length == 0)
                 {
                     FastPropertySetHandler setter = DynamicCalls.GetPropertySetter(property);

@@ -102,5 +102,21 @@ namespace Benchmark.Core.Tests
             var info = new ConnectionInfo { ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=Court;User ID=web;Password=p;Connect Timeout=2", CommandTimeout = 30 };
             Assert.ThrowsAny<Exception>(() => new dalTest(info).NewCommand("Web_GetSettings"));
         }
+
+        [Fact]
+        public void FeeRowsMapByExactColumnNameBeforeIgnoringCase()
+        {
+            // PartyCaseFee holds both CaseID and its alias CaseId: the CaseID column must not make the mapping fail.
+            var table = new DataTable();
+            table.Columns.Add("CaseID", typeof(int));
+            table.Columns.Add("outstanding", typeof(decimal));
+            table.Rows.Add(42, 12.5m);
+            using (var reader = table.CreateDataReader())
+            {
+                var fees = reader.ReaderToCoreObjectCollection<System.Collections.Generic.List<PartyCaseFee>, PartyCaseFee>();
+                Assert.Equal(42, Assert.Single(fees).CaseId);
+                Assert.Equal(12.5m, fees[0].AmountOutstanding);
+            }
+        }
     }
 }

@@ -414,6 +414,8 @@ namespace RenreTia.Tests
                 switch (Type.GetTypeCode(col.DataType))
                 {
                     case TypeCode.Int32: w.Write((byte)0x26); w.Write((byte)4); break;
+                    case TypeCode.Int16: w.Write((byte)0x26); w.Write((byte)2); break;
+                    case TypeCode.Decimal: w.Write((byte)0x6A); w.Write((byte)9); w.Write((byte)18); w.Write((byte)4); break; // decimaln(18,4)
                     case TypeCode.Boolean: w.Write((byte)0x68); w.Write((byte)1); break;
                     case TypeCode.DateTime: w.Write((byte)0x6F); w.Write((byte)8); break;
                     case TypeCode.Double: w.Write((byte)0x6D); w.Write((byte)8); break;
@@ -433,6 +435,14 @@ namespace RenreTia.Tests
                     {
                         case TypeCode.Int32:
                             if (isNull) w.Write((byte)0); else { w.Write((byte)4); w.Write((int)v); }
+                            break;
+                        case TypeCode.Int16:
+                            if (isNull) w.Write((byte)0); else { w.Write((byte)2); w.Write((short)v); }
+                            break;
+                        case TypeCode.Decimal:
+                            // sign byte (1 = positive), then the value times 10^scale as a little-endian 8-byte integer
+                            if (isNull) w.Write((byte)0);
+                            else { decimal d = (decimal)v; w.Write((byte)9); w.Write((byte)(d < 0 ? 0 : 1)); w.Write((long)(Math.Abs(d) * 10000m)); }
                             break;
                         case TypeCode.Boolean:
                             if (isNull) w.Write((byte)0); else { w.Write((byte)1); w.Write((byte)((bool)v ? 1 : 0)); }

@@ -156,7 +156,7 @@ namespace BenchmarkWeb.Controllers
             var returnBytes = reportService.RunReport(queryid, caseid, values.ToList(),
                 judgeCondition,
                 finalizeCondition,
-                Benchmark.Business.Report.ReportFormat.PDF,
+                Benchmark.Business.Report.ReportFormat.PortableDocFormat,
                 ref returnException);
                 
             if(returnException != null)
