@@ -26,7 +26,7 @@ namespace BMCMS.Tests
     {
         /// <summary>
         /// The portal, on 127.0.0.1: it keeps the SOAP request it gets and answers with the receipt
-        /// body it is given (in the shape Mono's WCF reads it).
+        /// body it is given (ECF XML: the contract's operations carry the XmlSerializer format).
         /// </summary>
         private class Portal : IDisposable
         {
@@ -73,14 +73,11 @@ namespace BMCMS.Tests
         }
 
         private const string ReceiptId =
-            "<DocumentIdentification xmlns=\"http://schemas.datacontract.org/2004/07/Niem.NiemCore.v20\"><IdentificationType>" +
-            "<IdentificationID xmlns:p=\"http://schemas.datacontract.org/2004/07/Niem.Proxy.xsd.v20\"><p:String><p:Value>{0}</p:Value></p:String></IdentificationID>" +
-            "</IdentificationType></DocumentIdentification>";
+            "<nc:DocumentIdentification xmlns:nc=\"http://niem.gov/niem/niem-core/2.0\"><nc:IdentificationID>{0}</nc:IdentificationID></nc:DocumentIdentification>";
 
         private const string ReceiptError =
-            "<m:Error xmlns:m=\"http://schemas.datacontract.org/2004/07/Oasis.PelsaVex.CourtFiling.v40.Message\" xmlns:e=\"http://schemas.datacontract.org/2004/07/Oasis.PelsaVex.CourtFiling.v40.Ecf\">" +
-            "<e:ErrorType><e:ErrorCode><Value xmlns=\"http://schemas.datacontract.org/2004/07/Niem.Proxy.xsd.v20\">{0}</Value></e:ErrorCode>" +
-            "<e:ErrorText><Value xmlns=\"http://schemas.datacontract.org/2004/07/Niem.Proxy.xsd.v20\">{1}</Value></e:ErrorText></e:ErrorType></m:Error>";
+            "<ecf:Error xmlns:ecf=\"urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0\">" +
+            "<ecf:ErrorCode>{0}</ecf:ErrorCode><ecf:ErrorText>{1}</ecf:ErrorText></ecf:Error>";
 
         private readonly Portal _portal = new Portal();
         private readonly string _configFile = Path.Combine(Path.GetTempPath(), "RecordFilingTask." + Guid.NewGuid().ToString("N") + ".config");
@@ -117,6 +114,7 @@ namespace BMCMS.Tests
             Assert.EndsWith("/FilingReviewMDEPort/NotifyDocketingComplete\"", _portal.SoapAction);
             Assert.Contains(">F</", _portal.Request);
             Assert.Contains(">5501</", _portal.Request);
+            Assert.DoesNotContain("schemas.datacontract.org", _portal.Request);
         }
 
         [Fact]

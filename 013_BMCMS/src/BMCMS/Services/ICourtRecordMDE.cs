@@ -10,9 +10,11 @@ namespace BMCMS.Services
     /// </summary>
     [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
     [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
+    // Each operation repeats the format: Mono's WCF reads it from the operation only, not from the contract.
     public interface ICourtRecordMDE : Benchmark.DistributedServices.MainModule.ICourtRecordMDE
     {
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         CreateCaseResponse CreateCase(CreateCaseRequest createCaseRequest);
     }
 }

@@ -9,12 +9,15 @@ namespace CalleLio.Courts.Services
     /// </summary>
     [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "FilingReviewMDEPort")]
     [XmlSerializerFormat( Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
+    // Each operation repeats the format: Mono's WCF reads it from the operation only, not from the contract.
     public interface IFilingReviewMDE
     {
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         ReviewFilingResponse ReviewFiling(ReviewFilingRequest reviewFilingRequest);
 
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         NotifyDocketingCompleteResponse NotifyDocketingComplete(NotifyDocketingCompleteRequest notifyDocketingCompleteRequest);
     }
 }
