@@ -65,6 +65,24 @@ Public Class TableClassTests
     Assert.Equal("", d.DivisionCode)
   End Sub
 
+  <Fact>
+  Public Sub ACourtTypeWithPrivateBaseFieldsLoadsAndChanges()
+    ' cBaseCourtType keeps its backing fields Private in the base class: loading and changing must still reach them.
+    Dim t As New DataTable()
+    For Each f In GetType(cBaseCourtType).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+      If f.IsPrivate AndAlso Not f.Name.StartsWith("_FKT_") Then t.Columns.Add(f.Name.Substring(1), f.FieldType)
+    Next
+    Dim row As DataRow = t.NewRow()
+    row("CourtTypeID") = 5 : row("CourtType") = "CA" : row("CourtTypeDescription") = "Circuit Civil"
+    t.Rows.Add(row)
+    _srv.AddResult("FROM tblCourtType", t)
+    Dim ct As New cCourtType(_db, Nothing)
+    Assert.Equal(1, ct.Load(5))
+    Assert.Equal(5, ct.CourtTypeID)
+    ct.CourtTypeDescription = "Circuit Civil Division"
+    Assert.Equal("Circuit Civil Division", ct.CourtTypeDescription)
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _db.Dispose()
     _srv.Dispose()

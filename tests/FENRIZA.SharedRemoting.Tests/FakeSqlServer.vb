@@ -85,6 +85,7 @@ Public NotInheritable Class FakeSqlServer
       Catch
         Return
       End Try
+      client.NoDelay = True ' each reply goes out at once (no Nagle wait per statement)
       Dim t As New Thread(Sub() Serve(client))
       t.IsBackground = True
       t.Start()

@@ -77,6 +77,7 @@ namespace RenreTia.Tests
                 TcpClient client;
                 try { client = _listener.AcceptTcpClient(); }
                 catch { return; }
+                client.NoDelay = true; // each reply goes out at once (no Nagle wait per statement)
                 new Thread(() => Serve(client)) { IsBackground = true }.Start();
             }
         }
