@@ -11,6 +11,7 @@ namespace Benchmark.DistributedServices.MainModule
     /// </summary>
     [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
     [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
+    // Each operation repeats the format: Mono's WCF reads it from the operation only, not from the contract.
     public interface ICourtRecordMDE
     {
         #region CourtRecord MDE
@@ -20,18 +21,23 @@ namespace Benchmark.DistributedServices.MainModule
         /// the same operation name.
         /// </summary>
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         RecordFilingResponse RecordFiling(RecordFilingRequest recordFilingRequest);
 
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         GetCaseResponse GetCase(GetCaseRequest getCaseRequest);
 
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         GetCaseListResponse GetCaseList(GetCaseListRequest getCaseListRequest);
 
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         GetServiceInformationResponse GetServiceInformation(GetServiceInformationRequest getServiceInformationRequest);
 
         [OperationContract]
+        [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
         GetDocumentResponse GetDocument(GetDocumentRequest getDocumentRequest);
 
         #endregion
