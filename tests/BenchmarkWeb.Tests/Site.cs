@@ -28,6 +28,13 @@ namespace BenchmarkWeb.Tests
         /// </summary>
         static Site()
         {
+            // A page (MVC's ViewPage, which the site's HtmlHelper for its digests makes) reads the web configuration
+            // of the site's root, which xsp4 names for the application domain: outside a host the test folder is it.
+            if (System.AppDomain.CurrentDomain.GetData(".appPath") == null)
+            {
+                System.AppDomain.CurrentDomain.SetData(".appPath", System.AppDomain.CurrentDomain.BaseDirectory.TrimEnd('/') + "/");
+                System.AppDomain.CurrentDomain.SetData(".appVPath", "/");
+            }
             FieldInfo field = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.Static | BindingFlags.NonPublic);
             object own = field?.GetValue(null);
             new HttpContext(new HttpRequest("", "http://localhost/", ""), new HttpResponse(new StringWriter()));
