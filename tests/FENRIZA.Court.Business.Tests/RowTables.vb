@@ -12,13 +12,18 @@ Friend Module RowTables
       If Attribute.GetCustomAttribute(p, GetType(DBColumn), True) Is Nothing OrElse t.Columns.Contains(p.Name) Then Continue For
       t.Columns.Add(p.Name, p.PropertyType)
       Dim v As Object = Nothing
-      If Not values.TryGetValue(p.Name, v) Then
+      If values Is Nothing OrElse Not values.TryGetValue(p.Name, v) Then
         v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(p.PropertyType)))
       End If
       row.Add(v)
     Next
-    t.Rows.Add(row.ToArray())
+    If values IsNot Nothing Then t.Rows.Add(row.ToArray())
     Return t
+  End Function
+
+  ''' <summary>The columns of a row class and no rows.</summary>
+  Public Function NoRowsOf(ByVal rowType As Type) As DataTable
+    Return RowOf(rowType, Nothing)
   End Function
 
 End Module
