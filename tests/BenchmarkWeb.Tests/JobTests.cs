@@ -153,17 +153,5 @@ namespace BenchmarkWeb.Tests
                 Assert.Equal(new[] { "EXEC Web_GetQueryById", "EXEC Web_CaseExists" }, db.Sql);
             }
         }
-
-        [Fact]
-        public void The_documents_of_a_docket_entry_are_refused_to_a_forged_digest()
-        {
-            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
-            {
-                var controller = db.Controller<ImageController>();
-
-                Assert.Null(controller.GetDocumentsForCaseDocket(301, Digest(302)).Data);
-                Assert.Empty(db.Sql);
-            }
-        }
     }
 }

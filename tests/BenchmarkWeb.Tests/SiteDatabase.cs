@@ -16,9 +16,9 @@ namespace BenchmarkWeb.Tests
     {
         public FakeSqlServer Server { get; } = new FakeSqlServer();
 
-        public SiteDatabase(int partyId, int userRoleId)
+        public SiteDatabase(int partyId, int userRoleId, string url = "http://localhost/Home.aspx")
         {
-            Site.Request();
+            Site.Request(url);
             Site.Cached("Current.CountyKey", "TEST");
             HttpContext.Current.Session["UserConnectionString"] = Server.ConnectionString;
             Current.User = new CurrentUser { PartyId = partyId, UserRoleId = userRoleId };
