@@ -35,12 +35,17 @@ namespace BenchmarkWeb.Tests
                 System.AppDomain.CurrentDomain.SetData(".appPath", System.AppDomain.CurrentDomain.BaseDirectory.TrimEnd('/') + "/");
                 System.AppDomain.CurrentDomain.SetData(".appVPath", "/");
             }
-            FieldInfo field = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.Static | BindingFlags.NonPublic);
-            object own = field?.GetValue(null);
+            object own = ConfigSystem?.GetValue(null);
             new HttpContext(new HttpRequest("", "http://localhost/", ""), new HttpResponse(new StringWriter()));
             if (own != null)
-                field.SetValue(null, own);
+            {
+                ProgramConfiguration = own;
+                ConfigSystem.SetValue(null, own);
+            }
         }
+
+        private static readonly FieldInfo ConfigSystem = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.Static | BindingFlags.NonPublic);
+        private static readonly object ProgramConfiguration;
 
         public static Container Container
         {
@@ -68,6 +73,9 @@ namespace BenchmarkWeb.Tests
         /// <summary>A request for the url on this thread, with an empty session, to the started site.</summary>
         public static HttpContext Request(string url = "http://localhost/Home.aspx")
         {
+            // Mono's crypto configuration (the site's encrypted links) puts the machine's configuration in place too.
+            if (ProgramConfiguration != null && ConfigSystem.GetValue(null) != ProgramConfiguration)
+                ConfigSystem.SetValue(null, ProgramConfiguration);
             Container.GetHashCode();
             var context = new HttpContext(new HttpRequest("", url, new System.Uri(url).Query.TrimStart('?')), new HttpResponse(new StringWriter()));
             SessionStateUtility.AddHttpSessionStateToContext(context, new HttpSessionStateContainer("test-session",
