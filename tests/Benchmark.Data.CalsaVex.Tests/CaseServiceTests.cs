@@ -51,6 +51,7 @@ namespace Benchmark.Data.CalsaVex.Tests
     /// The case data of this provider comes from the outside case-management service (here its stand-in on
     /// 127.0.0.1, stubs/SeventhService, with its sample data file).
     /// </summary>
+    [Collection("DataServiceSettings")]
     public class CaseServiceTests
     {
         private static string LocalUrl(string path)

@@ -1,0 +1,128 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.ServiceModel;
+using Benchmark.Core;
+using Benchmark.Data;
+using Benchmark.Data.CalsaVex;
+using RenreTia.Tests;
+using Xunit;
+
+namespace Benchmark.Data.CalsaVex.Tests
+{
+    internal class MemorySession : ISession
+    {
+        private readonly Dictionary<string, object> _items = new Dictionary<string, object>();
+        public bool Contains(string key) => _items.ContainsKey(key);
+        public void Insert(string key, object value) => _items[key] = value;
+        public T Get<T>(string key) => _items.TryGetValue(key, out var v) ? (T)v : default(T);
+        public bool Exists() => true;
+        public void Remove(string key) => _items.Remove(key);
+        public void Update<T>(string key, T value) => _items[key] = value;
+        public void Abandon() => _items.Clear();
+        public void Clear() => _items.Clear();
+        public object this[string key] { get => _items.TryGetValue(key, out var v) ? v : null; set => _items[key] = value; }
+        public int Timeout { get; set; }
+    }
+
+    /// <summary>
+    /// The provider's operation groups against the case-management service's stand-in (stubs/SeventhService on
+    /// 127.0.0.1, with this project's data file) and the local court database (the fake SQL Server on 127.0.0.1,
+    /// which also takes the provider's log entries).
+    /// </summary>
+    [Collection("DataServiceSettings")]
+    public class SeventhProviderTests : IDisposable
+    {
+        private readonly FakeSqlServer _sql = new FakeSqlServer();
+        private readonly ServiceHost _ccis;
+        private readonly ConnectionInfo _conn;
+        private readonly User _user = new User { PartyId = 3, RoleTypeID = 1, CourtTypes = new CourtCaseCourtTypes(), CaseTypes = new CourtCaseTypes(), Divisions = new Divisions() };
+        private readonly MemoryCache _cache = new MemoryCache();
+        private readonly MemorySession _session = new MemorySession();
+
+        public SeventhProviderTests()
+        {
+            var l = new TcpListener(IPAddress.Loopback, 0);
+            l.Start();
+            string url = "http://127.0.0.1:" + ((IPEndPoint)l.LocalEndpoint).Port + "/CcisGetService";
+            l.Stop();
+            _ccis = global::SeventhService.StandIn.Program.Open(url, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ccis-provider-data.json"));
+            _conn = new ConnectionInfo { ServiceURL = url, ConnectionString = _sql.ConnectionString + ";Enlist=false", SettingsGroup = "Court" };
+        }
+
+        private void Rows(string procedure, string[] columns, params object[][] rows)
+        {
+            var t = new DataTable();
+            for (int i = 0; i < columns.Length; i++) t.Columns.Add(columns[i], rows.Length > 0 ? rows[0][i].GetType() : typeof(string));
+            foreach (var r in rows) t.Rows.Add(r);
+            _sql.AddResult(procedure, t);
+        }
+
+        [Fact]
+        public void CourtEventsOfADayComeFromTheServiceWithLocalAndScheduledCasesCounted()
+        {
+            Rows("Web_GetEventScheduledCaseCount", new[] { "EventId", "CaseCount" }, new object[] { 801, 2 });
+            var events = new SeventhCourtEvent(_user, _conn, _cache, _session, null);
+
+            var day = events.GetCourtEvents(new DateTime(2026, 3, 2), new DateTime(2026, 3, 3), 3, true);
+
+            var e = Assert.Single(day);
+            Assert.Equal(801, e.EventId);
+            Assert.Equal(5, e.CaseCount);
+            Assert.Equal("SMITH, ANNE", e.Judge);
+            Assert.Equal("ARRAIGNMENT", e.Type);
+            Assert.Equal(12, e.JudgeId);
+            Assert.Equal(new DateTime(2026, 3, 2, 9, 0, 0), e.Start);
+            var count = _sql.Calls.Single(c => c.Text == "EXEC Web_GetEventScheduledCaseCount");
+            Assert.Equal("801,802", count.Values["@EventIds"]);
+            Assert.Contains(_sql.Calls, c => c.Text == "EXEC Web_InsertLogEntry" && ((string)c.Values["@Action"]).StartsWith("ExecuteCourtEventSearch"));
+        }
+
+        [Fact]
+        public void NameSearchGivesTheDefendantsCaseFromTheService()
+        {
+            var search = new SeventhSearch(_user, _conn, _cache, _session, null);
+
+            var found = search.PerformSearch(new CaseSearchFilter { Type = SearchType.CaseName, search = "ROE|||MARY" });
+
+            var row = Assert.Single(found);
+            Assert.Equal("2024-CF-000456", row.CaseNumber);
+            Assert.Equal(1002, row.CaseId);
+            Assert.True(row.DefendantParty);
+        }
+
+        [Fact]
+        public void DocketOfAFilingCarriesItsDocumentFromTheService()
+        {
+            var dockets = new SeventhCaseDocket(_user, _conn, _cache, _session, null);
+
+            var docket = dockets.GetCaseDocket(7001, true, false, 1001);
+
+            var data = Assert.Single(docket.Data);
+            Assert.Equal("pdf", data.Extension);
+            Assert.Equal("%PDF-1.4 order of release", System.Text.Encoding.ASCII.GetString(data.Document));
+        }
+
+        [Fact]
+        public void JudgesDocumentsInCourtGetTheirCaseNumbersFromTheService()
+        {
+            Rows("Web_GetTodayDocuments_InCourt", new[] { "CaseID", "Description" }, new object[] { 1001, "ORDER OF RELEASE" });
+            var today = new SeventhJudgeToday(_user, _conn, _cache, _session, new dalJudgeToday(_conn, _user, _cache), null);
+
+            var doc = Assert.Single(today.GetTodayDocumentsInCourt(new DateTime(2026, 3, 2), 3));
+
+            Assert.Equal("2024-CF-000123", doc.CaseNumber);
+            Assert.Equal(3, _sql.Calls.Single(c => c.Text == "EXEC Web_GetTodayDocuments_InCourt").Values["@PartyID"]);
+        }
+
+        public void Dispose()
+        {
+            _ccis.Close();
+            _sql.Dispose();
+        }
+    }
+}
