@@ -54,13 +54,15 @@ namespace Benchmark.Data.CalsaVex.Tests
             _conn = new ConnectionInfo { ServiceURL = url, ConnectionString = _sql.ConnectionString + ";Enlist=false", SettingsGroup = "Court" };
         }
 
-        private void Rows(string procedure, string[] columns, params object[][] rows)
+        private static DataTable Table(string[] columns, params object[][] rows)
         {
             var t = new DataTable();
             for (int i = 0; i < columns.Length; i++) t.Columns.Add(columns[i], rows.Length > 0 ? rows[0][i].GetType() : typeof(string));
             foreach (var r in rows) t.Rows.Add(r);
-            _sql.AddResult(procedure, t);
+            return t;
         }
+
+        private void Rows(string procedure, string[] columns, params object[][] rows) => _sql.AddResult(procedure, Table(columns, rows));
 
         [Fact]
         public void CourtEventsOfADayComeFromTheServiceWithLocalAndScheduledCasesCounted()
@@ -117,6 +119,44 @@ namespace Benchmark.Data.CalsaVex.Tests
 
             Assert.Equal("2024-CF-000123", doc.CaseNumber);
             Assert.Equal(3, _sql.Calls.Single(c => c.Text == "EXEC Web_GetTodayDocuments_InCourt").Values["@PartyID"]);
+        }
+
+        [Fact]
+        public void PartyIsReadFromTheServiceWithItsName()
+        {
+            var parties = new SeventhParty(_user, _conn, _cache, _session, null);
+
+            var party = parties.GetParty(5002, false);
+
+            Assert.Equal("ROE", party.LastOrBusinessName);
+            Assert.Equal("MARY", party.FirstName);
+            Assert.Equal(5002, party.PartyId);
+        }
+
+        [Fact]
+        public void WatchedCasesGetTheirNumbersAndStylesFromTheService()
+        {
+            _sql.AddResult("Web_GetWatchListForParty", Table(new[] { "CaseId" }, new object[] { 1002 }));
+            var watch = new SeventhWatchList(_user, _conn, _cache, _session, new dalWatchList(_conn, _user, _cache), null);
+
+            var row = Assert.Single(watch.GetWatchListForUser(true, 3));
+
+            Assert.Equal("2024-CF-000456", row.CaseNumber);
+            Assert.Equal("STATE VS ROE, MARY", row.CaseStyle);
+            Assert.Equal(3, _sql.Calls.Single(c => c.Text == "EXEC Web_GetWatchListForParty").Values["@PartyID"]);
+        }
+
+        [Fact]
+        public void TemplateCaseHoldsTheServicesCaseJudgeDivisionAndDefendant()
+        {
+            var helper = new SeventhDocumentTemplateHelper(_user, _conn, null, _cache, _session, null);
+
+            var c = helper.GetCase(1001);
+
+            Assert.Equal("2024-CF-000123", c.CaseNumber);
+            Assert.Equal("SMITH, ANNE", c.Judge.LastOrBusinessName);
+            Assert.Equal("FELONY DIVISION A", c.Division.DivisionName);
+            Assert.NotNull(c.FirstDefendant);
         }
 
         public void Dispose()
