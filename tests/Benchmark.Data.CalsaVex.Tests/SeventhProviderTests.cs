@@ -110,6 +110,21 @@ namespace Benchmark.Data.CalsaVex.Tests
         }
 
         [Fact]
+        public void PageOfADocketAlreadyReadIsServedFromTheSessionWithItsExtension()
+        {
+            new SeventhCaseDocket(_user, _conn, _cache, _session, null).GetCaseDocket(7001, true, false, 1001);
+            int served = _sql.Calls.Count(c => c.Text == "EXEC Web_InsertLogEntry" && ((string)c.Values["@Action"]).StartsWith("GetFilingDocument"));
+            Assert.Equal(1, served);
+
+            var page = new SeventhDocument(_user, _conn, _cache, _session, null).GetPageExtension(7001, false);
+
+            Assert.Equal("pdf", page.Extension);
+            var data = (System.Collections.Generic.List<CaseDocketDocumentResult<byte[]>>)new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(new MemoryStream(page.Data));
+            Assert.Equal("%PDF-1.4 order of release", System.Text.Encoding.ASCII.GetString(data.Single().Document));
+            Assert.Equal(served, _sql.Calls.Count(c => c.Text == "EXEC Web_InsertLogEntry" && ((string)c.Values["@Action"]).StartsWith("GetFilingDocument")));
+        }
+
+        [Fact]
         public void JudgesDocumentsInCourtGetTheirCaseNumbersFromTheService()
         {
             Rows("Web_GetTodayDocuments_InCourt", new[] { "CaseID", "Description" }, new object[] { 1001, "ORDER OF RELEASE" });
