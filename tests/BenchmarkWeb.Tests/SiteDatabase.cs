@@ -14,10 +14,13 @@ namespace BenchmarkWeb.Tests
     /// </summary>
     internal sealed class SiteDatabase : IDisposable
     {
-        public FakeSqlServer Server { get; } = new FakeSqlServer();
+        public FakeSqlServer Server { get; }
 
-        public SiteDatabase(int partyId, int userRoleId, string url = "http://localhost/Home.aspx")
+        /// <param name="server">the fake server to use (a court database's), else a new one</param>
+        public SiteDatabase(int partyId, int userRoleId, string url = "http://localhost/Home.aspx", FakeSqlServer server = null)
         {
+            Server = server ?? new FakeSqlServer();
+            _ownServer = server == null;
             Site.Request(url);
             Site.Cached("Current.CountyKey", "TEST");
             HttpContext.Current.Session["UserConnectionString"] = Server.ConnectionString;
@@ -25,6 +28,7 @@ namespace BenchmarkWeb.Tests
         }
 
         private int _built;
+        private readonly bool _ownServer;
 
         /// <summary>The controller as the site's container builds it, running in this request.</summary>
         public T Controller<T>() where T : System.Web.Mvc.Controller
@@ -46,7 +50,8 @@ namespace BenchmarkWeb.Tests
         public void Dispose()
         {
             HttpContext.Current.Application["ConnectionInfo"] = null;
-            Server.Dispose();
+            if (_ownServer)
+                Server.Dispose();
         }
     }
 }
