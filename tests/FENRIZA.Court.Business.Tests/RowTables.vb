@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Text.RegularExpressions
 Imports FENRIZA.SharedRemoting.Attributes
 
 ''' <summary>Rows for the FakeSqlServer shaped like a court row class.</summary>
@@ -25,5 +26,29 @@ Friend Module RowTables
   Public Function NoRowsOf(ByVal rowType As Type) As DataTable
     Return RowOf(rowType, Nothing)
   End Function
+
+  ''' <summary>
+  ''' Answers the server's queries: first its earlier Answer hook, then the given tables (by a
+  ''' piece of their SQL), and a SELECT of plain column names from any other table with no rows.
+  ''' </summary>
+  Public Sub AnswerOthersEmpty(ByVal srv As FakeSqlServer, ByVal tables As Dictionary(Of String, DataTable))
+    Dim earlier = srv.Answer
+    srv.Answer = Function(c As FakeSqlServer.SqlCall) As DataTable
+                   Dim t As DataTable = If(earlier Is Nothing, Nothing, earlier(c))
+                   If t IsNot Nothing Then Return t
+                   For Each kv In tables
+                     If c.Text.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then Return kv.Value
+                   Next
+                   Dim m = Regex.Match(c.Text, "^(SET NOCOUNT ON;)?\s*SELECT\s+(TOP \d+\s+)?(?<cols>[\w\[\], ]+?)\s+FROM\s", RegexOptions.IgnoreCase)
+                   If Not m.Success Then Return Nothing
+                   Dim empty As New DataTable()
+                   For Each col In m.Groups("cols").Value.Split(","c)
+                     Dim name = col.Trim().Trim("["c, "]"c)
+                     If name.Length = 0 OrElse name.Contains(" ") OrElse empty.Columns.Contains(name) Then Return Nothing
+                     empty.Columns.Add(name, GetType(String))
+                   Next
+                   Return empty
+                 End Function
+  End Sub
 
 End Module
