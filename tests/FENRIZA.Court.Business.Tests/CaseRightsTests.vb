@@ -13,18 +13,7 @@ Public Class CaseRightsTests
 
   <Fact>
   Public Sub ACourtTypeRightWithoutPermissionDeniesTheCase()
-    ' tblCourtType as cBaseCourtType keeps it (its columns are its private fields).
-    Dim courtTypes As New DataTable()
-    For Each f In GetType(cBaseCourtType).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
-      If f.IsPrivate AndAlso f.Name.StartsWith("_") AndAlso Not f.Name.StartsWith("_FKT_") AndAlso (f.FieldType.IsValueType OrElse f.FieldType Is GetType(String)) Then
-        courtTypes.Columns.Add(f.Name.Substring(1), f.FieldType).DefaultValue = If(f.FieldType Is GetType(String), "", If(f.FieldType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(f.FieldType)))
-      End If
-    Next
-    For Each ct In {New Object() {5, "CF"}, New Object() {6, "CA"}}
-      Dim row As DataRow = courtTypes.NewRow()
-      row("CourtTypeID") = ct(0) : row("CourtType") = ct(1)
-      courtTypes.Rows.Add(row)
-    Next
+    Dim courtTypes = CourtTypeRows({5, "CF"}, {6, "CA"})
     Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
     Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
     ' Other court tables (case types, fees, ...) have no rows.

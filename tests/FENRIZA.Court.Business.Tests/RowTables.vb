@@ -27,6 +27,22 @@ Friend Module RowTables
     Return RowOf(rowType, Nothing)
   End Function
 
+  ''' <summary>tblCourtType rows as cBaseCourtType keeps them (its columns are its private fields): ID and code given, plain values else.</summary>
+  Public Function CourtTypeRows(ParamArray ByVal idAndCode As Object()()) As DataTable
+    Dim courtTypes As New DataTable()
+    For Each f In GetType(FENRIZA.Court.Business.cBaseCourtType).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+      If f.IsPrivate AndAlso f.Name.StartsWith("_") AndAlso Not f.Name.StartsWith("_FKT_") AndAlso (f.FieldType.IsValueType OrElse f.FieldType Is GetType(String)) Then
+        courtTypes.Columns.Add(f.Name.Substring(1), f.FieldType).DefaultValue = If(f.FieldType Is GetType(String), "", If(f.FieldType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(f.FieldType)))
+      End If
+    Next
+    For Each ct In idAndCode
+      Dim row As DataRow = courtTypes.NewRow()
+      row("CourtTypeID") = ct(0) : row("CourtType") = ct(1)
+      courtTypes.Rows.Add(row)
+    Next
+    Return courtTypes
+  End Function
+
   ''' <summary>
   ''' Answers the server's queries: first its earlier Answer hook, then the given tables (by a
   ''' piece of their SQL), and a SELECT of plain column names from any other table with no rows.
