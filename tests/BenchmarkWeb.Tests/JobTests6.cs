@@ -3,7 +3,9 @@ using System.Data;
 using System.IO;
 using System.Web;
 using System.Web.Hosting;
+using System.Web.Mvc;
 using System.Web.SessionState;
+using BenchmarkWeb.Application;
 using BenchmarkWeb.Controllers;
 using BenchmarkWeb.Extensions;
 using Xunit;
@@ -49,6 +51,30 @@ namespace BenchmarkWeb.Tests
                 Assert.Contains("EXEC Web_DocumentsForCaseDocket", db.Sql);
                 Assert.DoesNotContain(db.Calls, c => c.Values.ContainsValue(71));
                 Assert.Null(controller.GetPDF(ticket));
+            }
+        }
+
+        [Fact]
+        public void The_error_page_describes_the_error_the_client_s_last_request_raised()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<ErrorController>();
+                var request = new HttpContext(new SimpleWorkerRequest("/", AppDomain.CurrentDomain.BaseDirectory, "Error.aspx", "", new StringWriter()));
+                HttpContext.Current = request;
+                Site.Run(controller);
+                request.Application["127.0.0.1"] = new InvalidOperationException("The case file is locked.");
+                try
+                {
+                    var result = Assert.IsType<ViewResult>(controller.HttpError());
+
+                    Assert.Equal("Error", result.ViewName);
+                    Assert.Equal("The case file is locked.", result.ViewData["Description"]);
+                }
+                finally
+                {
+                    request.Application.Remove("127.0.0.1");
+                }
             }
         }
     }
