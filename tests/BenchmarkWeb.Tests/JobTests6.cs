@@ -77,5 +77,23 @@ namespace BenchmarkWeb.Tests
                 }
             }
         }
+
+        [Fact]
+        public void The_word_highlighting_image_handler_answers_a_request_without_search_word_with_its_message()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var output = new StringWriter();
+                var request = new HttpContext(new HttpRequest("", "http://localhost/ImageHandlerWordHighlighting.ashx?documentId=71", "documentId=71"), new HttpResponse(output));
+                SessionStateUtility.AddHttpSessionStateToContext(request, SessionStateUtility.GetHttpSessionStateFromContext(HttpContext.Current));
+                HttpContext.Current = request;
+
+                new ImageHandlerWordHighlighting().ProcessRequest(request);
+                request.Response.Flush();
+
+                Assert.Equal("Could not get requested image", output.ToString());
+                Assert.Empty(db.Sql);
+            }
+        }
     }
 }
