@@ -35,6 +35,36 @@ Public Class BondRulesTests
                  "You must select or create a new depositor." & vbLf, bond.CanPost().ToString())
   End Sub
 
+  <Fact>
+  Public Sub CancellingARefundVoidsThisBondsCheckLinesUnlessTheCheckIsPrinted()
+    Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    g.Load("Court")
+    Dim check = RowOf(GetType(cCheck), New Dictionary(Of String, Object) From {{"CheckID", 12}, {"CheckNumber", 1043}})
+    Dim details = RowOf(GetType(cCheckDetail), New Dictionary(Of String, Object) From {{"CheckDetailID", 31}, {"CheckID", 12}, {"BondID", 8}, {"Valid", True}})
+    AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable) From {{"FROM tblCheckDetail", details}, {"FROM [tblCheckDetail]", details}, {"FROM tblCheck ", check}, {"FROM [tblCheck]", check}})
+    Dim bond As New cCaseBond(g.Database, g)
+    bond.CaseBondID = 8
+    bond.CheckID = 12
+    bond.BondAmountAvailable = 500D
+    bond.BondAmountReleased = 500D
+
+    ' Check 1043 is printed: the funds are refunded and the refund stands.
+    Dim printed = Assert.Throws(Of CourtException)(Sub() bond.CancelRefund())
+    Assert.Equal("The funds have already been refunded.", printed.Message)
+    Assert.Equal(12, bond.CheckID)
+
+    ' A pending check (no number yet): this bond's line on it is made invalid and the bond's
+    ' refund undone.
+    check.Rows(0)("CheckNumber") = 0
+    _srv.ClearCalls()
+    bond.CancelRefund()
+    Assert.Equal(0, bond.CheckID)
+    Assert.Equal(0D, bond.BondAmountAvailable)
+    Assert.Equal(0D, bond.BondAmountReleased)
+    Assert.Contains(_srv.Calls, Function(c) c.Text.Contains("UPDATE tblCheckDetail SET") AndAlso Convert.ToInt32(c.Values("@Valid")) = 0 AndAlso Convert.ToInt32(c.Values("@CheckDetailID")) = 31)
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _srv.Dispose()
   End Sub
