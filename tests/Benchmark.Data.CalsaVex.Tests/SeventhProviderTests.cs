@@ -110,6 +110,21 @@ namespace Benchmark.Data.CalsaVex.Tests
         }
 
         [Fact]
+        public void CaseDocketsAreTheServicesFilingsWithTheLocalNoteCounts()
+        {
+            Rows("Web_GetCaseDocketNoteCounts", new[] { "CaseDocketId", "NoteCount" }, new object[] { 7001, 2 });
+            var cases = new SeventhCase(_user, _conn, new dalNotes(_conn, _user, _cache), _cache, _session, null);
+
+            var docket = Assert.Single(cases.GetCaseDockets(1001, 3));
+
+            Assert.Equal(7001, docket.CaseDocketId);
+            Assert.Equal("ORDER ORDER OF RELEASE", docket.DocketText);
+            Assert.Equal(new DateTime(2024, 3, 2), docket.DocketDate);
+            Assert.Equal(2, docket.NoteCount);
+            Assert.Equal("7001", _sql.Calls.Single(c => c.Text == "EXEC Web_GetCaseDocketNoteCounts").Values["@CaseDocketID"]);
+        }
+
+        [Fact]
         public void PageOfADocketAlreadyReadIsServedFromTheSessionWithItsExtension()
         {
             new SeventhCaseDocket(_user, _conn, _cache, _session, null).GetCaseDocket(7001, true, false, 1001);
