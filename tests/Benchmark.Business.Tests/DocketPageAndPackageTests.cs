@@ -11,7 +11,8 @@ using Xunit;
 namespace Benchmark.Business.Tests
 {
     /// <summary>
-    /// A docket page image read from the file the court database names (CaseDocket over 041 dalDocument), and a
+    /// A docket page image read from the file the court database names (CaseDocket over 041 dalDocument), a view-on-request
+    /// of a docket (over 041 dalCaseDocket), and a
     /// judge's rejection of a package document (Package over 041 dalPackage), on the fake SQL Server on 127.0.0.1.
     /// </summary>
     public class DocketPageAndPackageTests : IDisposable
@@ -35,6 +36,21 @@ namespace Benchmark.Business.Tests
             var call = _sql.Call("Web_GetPagePath");
             Assert.Equal(901, call.Values["@DocumentId"]);
             Assert.Equal((byte)0, call.Values["@Original"]);
+        }
+
+        [Fact]
+        public void ViewOnRequestIsRecordedWithTheRequestorsAddressAndMachine()
+        {
+            var user = new User { PartyId = 8 };
+            var dockets = new CaseDocket(_sql.Connection, user, new List<ICaseDocket> { new dalCaseDocket(_sql.Connection, user, null) }, new List<ICase>(), new List<ISettings>(),
+                new List<IDocument>(), new List<IWebPurchase>(), new List<ILog>(), null, null, null);
+
+            dockets.ViewOnRequest(301, "attorney@law.example", 8, "127.0.0.1");
+
+            var call = _sql.Call("Web_InsertViewOnRequest");
+            Assert.Equal(301, call.Values["@CaseDocketID"]);
+            Assert.Equal("attorney@law.example", call.Values["@Email"]);
+            Assert.Equal("127.0.0.1", call.Values["@IPAddress"]);
         }
 
         [Fact]
