@@ -10,8 +10,8 @@ using Xunit;
 namespace Benchmark.Business.Tests
 {
     /// <summary>
-    /// Web accounts and parties: registration (CurrentUser.Register) and a case party's e-mail addresses
-    /// (Party), through the 041 party provider on the court database (the fake SQL Server on 127.0.0.1).
+    /// Web accounts and parties: registration and the judges' lookup (CurrentUser) and a case party's e-mail addresses
+    /// (Party), through the 041 party and settings providers on the court database (the fake SQL Server on 127.0.0.1).
     /// </summary>
     public class AccountTests : IDisposable
     {
@@ -42,6 +42,19 @@ namespace Benchmark.Business.Tests
             Assert.Equal("Attorney", calls[1].Values["@accessType"]);
             Assert.Equal("12345", calls[1].Values["@barNumber"]);
             Assert.Equal(314, calls[1].Values["@lawFirm"]);
+        }
+
+        [Fact]
+        public void ActiveJudgesAreTheCourtsLookupList()
+        {
+            _sql.Rows("Web_GetActiveJudges", new[] { "PartyId", "DisplayName" }, new object[] { 12, "SMITH, ANNE" }, new object[] { 14, "JONES, BOB" });
+            var current = new CurrentUser(_sql.Connection, _user, null, new List<ISettings> { new dalSettings(_sql.Connection, _user, null) }, new List<ILog>(),
+                null, null, null, null, null, null, null, null);
+
+            var judges = current.GetActiveJudges();
+
+            Assert.Equal(new[] { "SMITH, ANNE", "JONES, BOB" }, judges.Select(j => j.DisplayName));
+            Assert.Equal(12, judges[0].PartyId);
         }
 
         [Fact]
