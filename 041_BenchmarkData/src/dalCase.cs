@@ -433,7 +433,7 @@ namespace Benchmark.Data
             }
 
             // A result with CaseId zero is treated as not found and returned as null.
-            return (acase.CaseId != 0 ? acase : null);
+            return (acase != null && acase.CaseId != 0 ? acase : null);
         }
 
         public CourtCaseEvidences GetCaseEvidences(int caseId)

@@ -153,5 +153,19 @@ namespace BenchmarkWeb.Tests
                 Assert.Equal(new[] { "EXEC Web_GetQueryById", "EXEC Web_CaseExists" }, db.Sql);
             }
         }
+
+        [Fact]
+        public void A_report_with_an_unknown_query_prints_the_reason_instead_of_checking_rights()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<PrintController>();
+
+                var result = Assert.IsType<ImageResult>(controller.LoadDocument(77, 9, "[]", "skip", "default"));
+
+                Assert.True(result.PDF);
+                Assert.Equal(new[] { "EXEC Web_GetQueryById", "EXEC Web_CaseExists" }, db.Sql);
+            }
+        }
     }
 }

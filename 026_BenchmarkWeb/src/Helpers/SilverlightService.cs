@@ -98,11 +98,11 @@ namespace BenchmarkWeb.Helpers
             }
         }
 
-        /// <summary>True when the query exists; it is handed back.</summary>
+        /// <summary>True when the query exists (an unknown id comes back as an empty query); it is handed back.</summary>
         public static bool IsValidQuery(Benchmark.Business.Query queryService, int queryId, out Benchmark.Core.Query query)
         {
             query = queryId > 0 ? queryService.GetQuery(queryId) : null;
-            return query != null;
+            return query != null && query.QueryId > 0;
         }
 
         /// <summary>True when the case exists; it is handed back.</summary>
