@@ -189,6 +189,31 @@ namespace Benchmark.Data.CalsaVex.Tests
             Assert.NotNull(c.FirstDefendant);
         }
 
+        [Fact]
+        public void PendingOrdersGetTheirCaseNumberAndDefendantFromTheServiceOncePerCase()
+        {
+            Rows("Web_GetPendingDocuments_InCourt_2_7", new[] { "CaseID", "Description" }, new object[] { 1001, "ORDER OF RELEASE" }, new object[] { 1001, "ORDER SETTING BOND" });
+            var inCourt = new SeventhInCourt(_user, _conn, new dalInCourt(_conn, _user, _cache), _cache, _session, null);
+
+            var documents = inCourt.GetDocuments(3, 3);
+
+            Assert.All(documents, d => Assert.Equal("2024-CF-000123", d.CaseNumber));
+            Assert.All(documents, d => Assert.Contains("DOE", d.DefendantName));
+            Assert.Equal(1, _sql.Calls.Count(c => c.Text == "EXEC Web_InsertLogEntry" && ((string)c.Values["@Action"]).StartsWith("GetCase - ")));
+        }
+
+        [Fact]
+        public void CasesUnderReviewGetTheirNumbersAndStylesFromTheService()
+        {
+            Rows("Web_GetReviewCasesForParty", new[] { "ReviewCaseId", "CaseId", "ReviewState" }, new object[] { 1, 1002, 2 });
+            var review = new SeventhReviewCase(_conn, _user, new dalReviewCase(_conn, _user, _cache), _cache, _session, null);
+
+            var row = Assert.Single(review.GetForParty(3));
+
+            Assert.Equal("2024-CF-000456", row.CaseNumber);
+            Assert.Equal("STATE VS ROE, MARY", row.CaseStyle);
+        }
+
         public void Dispose()
         {
             _ccis.Close();
