@@ -65,6 +65,36 @@ Public Class BondRulesTests
     Assert.Contains(_srv.Calls, Function(c) c.Text.Contains("UPDATE tblCheckDetail SET") AndAlso Convert.ToInt32(c.Values("@Valid")) = 0 AndAlso Convert.ToInt32(c.Values("@CheckDetailID")) = 31)
   End Sub
 
+  <Fact>
+  Public Sub ASuretyBondOnACaseInTheProsecutorPhaseIsReleasedOnTheProsecutorsDecisionDate()
+    Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    g.Load("Court")
+    ' A bond type without a post fee makes surety bonds (fee record types "PostFeeID" 1 and "HoldFeeID" 3; the type has no fees).
+    Dim recordTypes = RowOf(GetType(cLookup), New Dictionary(Of String, Object) From {{"LookupID", 1}, {"LookupGroup", "BondTypeRecordType"}, {"Code", "1"}, {"Description", "PostFeeID"}, {"Active", True}})
+    recordTypes.ImportRow(RowOf(GetType(cLookup), New Dictionary(Of String, Object) From {{"LookupID", 3}, {"LookupGroup", "BondTypeRecordType"}, {"Code", "3"}, {"Description", "HoldFeeID"}, {"Active", True}}).Rows(0))
+    Dim statuses = RowOf(GetType(cBondStatus), New Dictionary(Of String, Object) From {{"BondStatusID", 1}, {"BondStatus", "POSTED"}})
+    statuses.ImportRow(RowOf(GetType(cBondStatus), New Dictionary(Of String, Object) From {{"BondStatusID", 2}, {"BondStatus", "ESTREATUREUNPAID"}}).Rows(0))
+    AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable) From {{"FROM [tblBondStatus]", statuses},
+      {"FROM [tblLookup]", recordTypes}})
+    Dim bondType As New cBondType(g.Database, g)
+    bondType.BondTypeID = 5
+    Dim charge As New cCaseCharge(g.Database, g)
+    ' A charge with a prosecutor's statute (and none of the court) is in the prosecutor phase.
+    charge.ProsecutorStatuteID = 77
+    charge.ProsecutorFinalDecisionDate = New Date(2024, 4, 2)
+    Dim bond As New cCaseBond(g.Database, g)
+    bond.BondType = bondType
+    bond.BondStatus = "POSTED"
+    bond.CaseCharge = charge
+
+    Dim field As String = "", phase As String = ""
+    Assert.True(bond.SuretyBondBehavior)
+    Assert.Equal(New Date(2024, 4, 2), bond.GetReleaseDate(False, field, phase))
+    Assert.Equal("ProsecutorFinalDecisionDate", field)
+    Assert.Equal("prosecutor", phase)
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _srv.Dispose()
   End Sub
