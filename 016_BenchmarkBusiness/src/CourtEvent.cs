@@ -1534,7 +1534,7 @@ namespace Benchmark.Business
                     switch (r.subType)
                     {
                         case RecurrenceSubType.DayNumber:
-                            theDates = theDates.Where(x => x.Day == r.dayNum && (x.Month - r.start.Month) % r.month == 0);
+                            theDates = theDates.Where(x => x.Day == r.dayNum && ((x.Year - r.start.Year) * 12 + x.Month - r.start.Month) % r.month == 0);
                             break;
                         case RecurrenceSubType.DayType:
                             // get the weekdays and weekend days
@@ -1588,7 +1588,7 @@ namespace Benchmark.Business
                             }
 
                             // put it all together and filter down the dates to those that match
-                            theDates = theDates.Where(x => dayTypeFunc(x) && (x.Month - r.start.Month) % r.month == 0);
+                            theDates = theDates.Where(x => dayTypeFunc(x) && ((x.Year - r.start.Year) * 12 + x.Month - r.start.Month) % r.month == 0);
                             break;
                     }
                     break;

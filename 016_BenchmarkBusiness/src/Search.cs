@@ -511,6 +511,7 @@ namespace Benchmark.Business
                 //format search param based on search type
                 if (filter.Type == SearchType.PartyName)
                 {
+                    searchParam = "Name"; // the repository unpacks last|||middle|||first under "Name"
                     string @lastName = null, @firstName = null, @middleName = null;
                     ParseNameArguments(filter.search, ref lastName, ref @firstName, ref @middleName);
 

@@ -53,10 +53,11 @@ namespace Benchmark.Business.Tests
             var dates = NewService(new User()).GetRecurrenceDates(new CourtEventRecurrence
             {
                 type = RecurrenceType.Monthly, subType = RecurrenceSubType.DayNumber, endType = RecurrenceEndType.Occurences, endNum = 3,
-                start = new DateTime(2026, 1, 15), dayNum = 15, month = 2
+                start = new DateTime(2026, 11, 10), dayNum = 10, month = 5
             });
 
-            Assert.Equal(new[] { new DateTime(2026, 1, 15), new DateTime(2026, 3, 15), new DateTime(2026, 5, 15) }.Select(d => d.ToShortDateString()), dates);
+            // Every five months counts across the new year: April, not January.
+            Assert.Equal(new[] { new DateTime(2026, 11, 10), new DateTime(2027, 4, 10), new DateTime(2027, 9, 10) }.Select(d => d.ToShortDateString()), dates);
         }
 
         public void Dispose() => _sql.Dispose();

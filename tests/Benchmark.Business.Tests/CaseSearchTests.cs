@@ -41,6 +41,22 @@ namespace Benchmark.Business.Tests
             Assert.Equal(8, call.Values["@PartyId"]);
         }
 
+        [Fact]
+        public void PartyNameSearchSendsLastMiddleAndFirstName()
+        {
+            _sql.Rows("Web_CaseSearchDynamic_2_8", new[] { "CaseId", "CaseNumber", "CourtType" }, new object[] { 7, "2026 CF 000123", "CF" });
+            var user = Clerk();
+            var search = new Search(_sql.Connection, user, new List<ISearch> { new dalSearch(_sql.Connection, user, null) }, new List<ILog>(), null, null);
+
+            var result = search.GetCasesForSearchNew(new CaseSearchFilter { Type = SearchType.PartyName, search = "SMITH, JOHN Q", courtTypes = "2", page = 1, pageSize = 25 });
+
+            Assert.Equal("2026 CF 000123", result.Cases.Single().CaseNumber);
+            var call = _sql.Call("Web_CaseSearchDynamic_2_8");
+            Assert.Equal("SMITH", call.Values["@LastOrBusinessName"]);
+            Assert.Equal("Q", call.Values["@MiddleName"]);
+            Assert.Equal("JOHN", call.Values["@FirstName"]);
+        }
+
         public void Dispose() => _sql.Dispose();
     }
 }
