@@ -35,6 +35,9 @@ Public MustInherit Class cBaseCheck
     Protected _City As String = String.Empty
     Protected _CombineToCheckID As Integer = 0
     Protected _CreateDate As Date = Date.MinValue
+    Protected _CreateByUserID As Integer = 0
+    Protected _ModifyByUserID As Integer = 0
+    Protected _ModifyDate As Date = Date.MinValue
     Protected _DisapproveReason As String = String.Empty
     Protected _DisburseImmediately As Boolean = False
     Protected _DueDate As Date = Date.MinValue
@@ -324,6 +327,66 @@ Public MustInherit Class cBaseCheck
                 _CreateDate = Value
                 If Not Me._bSuppressDirty Then
                     RaiseEvent CreateDateChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "CreateByUserID" field changes.</summary>
+    Public Event CreateByUserIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(True, DbType.Int32, PrimaryKey:=False, Description:="Party ID that created this record.", MaxLength:=4, DefaultValue:="((0))", NativeType:="int", OBTS:=False, ColumnName:="CreateByUserID")> _
+    Public Overridable Property CreateByUserID() As Integer
+        Get
+            Return _CreateByUserID
+        End Get
+        Set(ByVal Value As Integer)
+            If _CreateByUserID <> Value Then
+                Me.ValueChanged("CreateByUserID", _CreateByUserID, Value)
+                _CreateByUserID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent CreateByUserIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ModifyByUserID" field changes.</summary>
+    Public Event ModifyByUserIDChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(True, DbType.Int32, PrimaryKey:=False, Description:="Party ID that last modified this record.", MaxLength:=4, DefaultValue:="((0))", NativeType:="int", OBTS:=False, ColumnName:="ModifyByUserID")> _
+    Public Overridable Property ModifyByUserID() As Integer
+        Get
+            Return _ModifyByUserID
+        End Get
+        Set(ByVal Value As Integer)
+            If _ModifyByUserID <> Value Then
+                Me.ValueChanged("ModifyByUserID", _ModifyByUserID, Value)
+                _ModifyByUserID = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ModifyByUserIDChanged(Me, System.EventArgs.Empty)
+                End If
+            End If
+        End Set
+    End Property
+
+    ''' <summary>Event fired when the value in the "ModifyDate" field changes.</summary>
+    Public Event ModifyDateChanged As System.EventHandler
+
+    <CategoryAttribute("Database Fields")> _
+    <DBColumn(True, DbType.DateTime, PrimaryKey:=False, Description:="The last date/time this record was modified.", MaxLength:=8, DefaultValue:="(getdate())", NativeType:="datetime", OBTS:=False, ColumnName:="ModifyDate")> _
+    Public Overridable Property ModifyDate() As Date
+        Get
+            Return _ModifyDate
+        End Get
+        Set(ByVal Value As Date)
+            If _ModifyDate <> Value Then
+                Me.ValueChanged("ModifyDate", _ModifyDate, Value)
+                _ModifyDate = Value
+                If Not Me._bSuppressDirty Then
+                    RaiseEvent ModifyDateChanged(Me, System.EventArgs.Empty)
                 End If
             End If
         End Set

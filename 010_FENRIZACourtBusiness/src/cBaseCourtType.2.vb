@@ -231,7 +231,7 @@ Inherits FENRIZABaseClassItem
 	Private _UseAgencyAsPlaintiff As Boolean = False
 
 	''' <summary>0=None, 1=AssignAggressive, 2=AssignConservative, 3=AskAssignAggressive, 4=AskAssignConservative.  Allowed DataTypes:"Int" </summary>
-	Private _AssignJudgeMethod As Integer = 0
+	Private _AssignJudgeMethod As Short = 0
 
 	''' <summary>Indicates if Cases of this Court Type will use OpenCase to assign judge if not already assigned.  Allowed DataTypes:"Bit" </summary>
 	Private _UseOpenCaseJudge As Boolean = False

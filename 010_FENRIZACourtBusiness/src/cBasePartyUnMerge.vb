@@ -7,6 +7,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 ''' Base for one row of tblPartyUnMerge. It records that MergedPartyID was merged into
 ''' MergedToPartyID, and holds the script that undoes that merge.
 ''' </summary>
+<FENRIZATableInfo("tblPartyUnMerge", "tblPartyUnMerge", FENRIZATableInfo.eClassType.Table, FENRIZATableInfo.eCollectionOrItem.Item, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cPartyUnMerge", CollectionClassName:="cPartyUnmerges", HasGlobalPointer:=True, IsAdminClass:=False, IsSettingsClass:=False)>
 Public MustInherit Class cBasePartyUnMerge
   Inherits FENRIZABaseClassItem
 
@@ -17,7 +18,7 @@ Public MustInherit Class cBasePartyUnMerge
   Protected _GlobalClass As cGlobal = Nothing
   Protected _PartyUnMergeID As Integer = 0
   Protected _MergedPartyID As Integer = 0
-  Protected _MergedToPArtyID As Integer = 0
+  Protected _MergedToPartyID As Integer = 0
   ''' <summary>
   ''' Per the column description, once this is True the script in UnMergeSql must not be run a
   ''' second time.
@@ -147,7 +148,7 @@ Public MustInherit Class cBasePartyUnMerge
 
 #Region "tblPartyUnMerge table access logic"
   <DBColumn(False, DbType.Int32, PrimaryKey:=True, Description:="Primary key/identity ID field for tblPartyUnMerge.   Used to identify an individual or organization.", _
-  MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=True, ColumnName:="PartyID"), _
+  MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=True, ColumnName:="PartyUnMergeID"), _
   System.ComponentModel.Category("Database Fields"), _
   System.ComponentModel.Description("Primary key/identity ID field for tblPartyUnMerge.")> _
   Public Overridable Property PartyUnmergeID() As Integer
@@ -158,7 +159,7 @@ Public MustInherit Class cBasePartyUnMerge
       ' Assigning the same value does nothing. ValueChanged runs before the field is
       ' overwritten, so it receives the old and new values.
       If _PartyUnMergeID <> Value Then
-        ValueChanged("PartyID", _PartyUnMergeID, Value)
+        ValueChanged("PartyUnMergeID", _PartyUnMergeID, Value)
         _PartyUnMergeID = Value
         ' With _bSuppressDirty set, ValueChanged still records the change and only the event is
         ' skipped.

@@ -20,6 +20,7 @@ Public Class PartyUnmergeTests
   Public Sub TheReversingSqlIsRunBeforeTheMergeIsMarkedUndone()
     Dim um As New cPartyUnMerge(_db, Nothing)
     um.MergedPartyID = 5
+    um.MergedToPartyID = 6
     um.UnMergeSql = "UPDATE tblCaseParty SET PartyID=5 WHERE PartyID=6"
 
     _srv.FailOn = "UPDATE tblCaseParty"
@@ -30,6 +31,8 @@ Public Class PartyUnmergeTests
     um.DoUnMerge()
     Assert.True(um.HasBeenUnMerged)
     Assert.Equal(2, _srv.Calls.Where(Function(c) c.Text = "UPDATE tblCaseParty SET PartyID=5 WHERE PartyID=6").Count())
+    Dim saved = _srv.Calls.Single(Function(c) c.Text.StartsWith("INSERT INTO tblPartyUnMerge"))
+    Assert.Equal(6, Convert.ToInt32(saved.Values("@MergedToPartyID")))
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
