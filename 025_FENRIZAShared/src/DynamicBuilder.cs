@@ -47,7 +47,7 @@ namespace FENRIZA.Shared
                     continue;
                 }
 
-                FieldInfo field = FindField(type, name) ?? FindField(type, "_" + name);
+                FieldInfo field = DynamicCalls.FindField(type, name) ?? DynamicCalls.FindField(type, "_" + name);
                 if (field != null && !field.IsInitOnly && !field.IsLiteral)
                 {
                     FastFieldSetHandler setter = DynamicCalls.CreateSetHandler(type, field);
@@ -59,17 +59,6 @@ namespace FENRIZA.Shared
             _ordinals = ordinals.ToArray();
             _setters = setters.ToArray();
             _targetTypes = targetTypes.ToArray();
-        }
-
-        private static FieldInfo FindField(Type type, string name)
-        {
-            for (Type t = type; t != null && t != typeof(object); t = t.BaseType)
-            {
-                FieldInfo field = t.GetField(name, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.IgnoreCase | BindingFlags.DeclaredOnly);
-                if (field != null)
-                    return field;
-            }
-            return null;
         }
 
         public static DynamicBuilder<T> CreateBuilder(IDataRecord reader, MethodInfo addhandlers = null, object parent = null)

@@ -23,6 +23,21 @@ namespace FENRIZA.Shared
     /// </summary>
     public static class DynamicCalls
     {
+        /// <summary>
+        /// The instance field of that name (any case, any access) on the type or the nearest base class
+        /// declaring it; private fields of base classes included.
+        /// </summary>
+        public static FieldInfo FindField(Type type, string name)
+        {
+            for (Type t = type; t != null && t != typeof(object); t = t.BaseType)
+            {
+                FieldInfo field = t.GetField(name, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.IgnoreCase | BindingFlags.DeclaredOnly);
+                if (field != null)
+                    return field;
+            }
+            return null;
+        }
+
         public static InstantiateObjectHandler CreateInstantiateObjectHandler(Type type)
         {
             ConstructorInfo constructorInfo = type.GetConstructor(BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance, null, Type.EmptyTypes, null);

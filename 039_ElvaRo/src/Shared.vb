@@ -629,11 +629,9 @@ Public Class [Shared]
             finfo = pType.GetField(psFieldName)
         End If
         ' A base class's private backing field (cBaseCourtType's) is found on that base class.
-        Dim baseType As Type = pType.BaseType
-        While finfo Is Nothing AndAlso baseType IsNot Nothing
-            finfo = baseType.GetField(psFieldName, BindingFlags.IgnoreCase Or BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-            baseType = baseType.BaseType
-        End While
+        If (finfo Is Nothing) Then
+            finfo = FENRIZA.[Shared].DynamicCalls.FindField(pType.BaseType, psFieldName)
+        End If
         If (finfo IsNot Nothing) Then
             m = FENRIZA.[Shared].DynamicCalls.CreateSetHandler(pType, finfo)
             If (propertyHash Is Nothing) Then

@@ -3077,11 +3077,7 @@ Public MustInherit Class FENRIZABaseClassItem
     'before setting the underlying backing field.
     Dim poBackingField As System.Reflection.FieldInfo = Me.GetType.GetField("_" & psFieldName, BindingFlags.Instance Or BindingFlags.NonPublic)
     ' A base class's private backing field (cBaseCourtType's) is found on that base class.
-    Dim baseType As Type = Me.GetType.BaseType
-    While poBackingField Is Nothing AndAlso baseType IsNot Nothing
-      poBackingField = baseType.GetField("_" & psFieldName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-      baseType = baseType.BaseType
-    End While
+    If poBackingField Is Nothing Then poBackingField = DynamicCalls.FindField(Me.GetType.BaseType, "_" & psFieldName)
     Dim setter As FastFieldSetHandler = ElvaRo.Shared.GetFieldSetterByTypeAndName(Me.GetType, "_" & psFieldName)
     If Not oNewValue Is Nothing Then
       If oNewValue.GetType Is poBackingField.FieldType Then
