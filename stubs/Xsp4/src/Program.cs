@@ -154,22 +154,23 @@ namespace Xsp4Host
                 string statusText;
                 string[] responseHeaders;
                 byte[] responseBody;
-                AspNetHost host = CreateHost();
-                try
+                AspNetHost unloaded = null;
+                for (int attempt = 0; ; attempt++)
                 {
-                    host.ProcessRequest(request.HttpMethod, request.Url.AbsolutePath, request.Url.Query.TrimStart('?'),
-                        request.RemoteEndPoint.Address.ToString(), request.RemoteEndPoint.Port,
-                        request.LocalEndPoint.Address.ToString(), request.LocalEndPoint.Port,
-                        headers.ToArray(), body, out status, out statusText, out responseHeaders, out responseBody);
-                }
-                catch (AppDomainUnloadedException)
-                {
-                    // The application restarted: the request goes to its new domain.
-                    host = CreateHost(host);
-                    host.ProcessRequest(request.HttpMethod, request.Url.AbsolutePath, request.Url.Query.TrimStart('?'),
-                        request.RemoteEndPoint.Address.ToString(), request.RemoteEndPoint.Port,
-                        request.LocalEndPoint.Address.ToString(), request.LocalEndPoint.Port,
-                        headers.ToArray(), body, out status, out statusText, out responseHeaders, out responseBody);
+                    AspNetHost host = CreateHost(unloaded);
+                    try
+                    {
+                        host.ProcessRequest(request.HttpMethod, request.Url.AbsolutePath, request.Url.Query.TrimStart('?'),
+                            request.RemoteEndPoint.Address.ToString(), request.RemoteEndPoint.Port,
+                            request.LocalEndPoint.Address.ToString(), request.LocalEndPoint.Port,
+                            headers.ToArray(), body, out status, out statusText, out responseHeaders, out responseBody);
+                        break;
+                    }
+                    catch (AppDomainUnloadedException) when (attempt == 0)
+                    {
+                        // The application restarted: the request goes once more, to its new domain.
+                        unloaded = host;
+                    }
                 }
 
                 HttpListenerResponse response = context.Response;
