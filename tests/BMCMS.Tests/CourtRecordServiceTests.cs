@@ -150,6 +150,26 @@ namespace BMCMS.Tests
         }
 
         [Fact]
+        public void An_empty_case_tracking_id_is_answered_that_one_is_required()
+        {
+            var empty = new Niem.Proxy.xsd.v20.String("") { Id = "ucn" };
+            var list = new CourtRecordMDE().GetCaseList(new GetCaseListRequest
+            {
+                CaseListQueryMessage = new CaseListQueryMessageType
+                {
+                    CaseListQueryCase = new List<CaseType> { new CaseType { CaseTrackingID = new List<Niem.Proxy.xsd.v20.String> { empty } } }
+                }
+            });
+            Assert.Equal("Case Tracking ID is required", list.CaseListResponseMessage.Error.Single().ErrorText.Value);
+
+            foreach (var trackingId in new[] { new Niem.Proxy.xsd.v20.String(""), null })
+            {
+                var response = new CourtRecordMDE().GetCase(new GetCaseRequest { CaseQueryMessage = new CaseQueryMessageType { CaseTrackingID = trackingId } });
+                Assert.Equal("Case Tracking ID is required", response.CaseResponseMessage.Error.Single().ErrorText.Value);
+            }
+        }
+
+        [Fact]
         public void GetCase_looks_the_clerk_case_number_up_in_the_case_system()
         {
             var response = new CourtRecordMDE().GetCase(new GetCaseRequest

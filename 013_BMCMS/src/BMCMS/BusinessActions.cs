@@ -151,14 +151,15 @@ namespace BMCMS
                 caseNumber = ucn;
                 // This overwrites the raw value assigned on the line above. GetUCNfromRequestData
                 // returns null when it cannot match the county code, so ToString on the next line
-                // would throw, and the catch block would report that exception message.
+                // would throw, and the catch block would report that exception message; an empty
+                // ucn stays empty and gets the answer below.
                 caseNumber = GetUCNfromRequestData(ucn);
 
                 EFileLogEntry c = new EFileLogEntry { Action = "Case Number", ActionResult = caseNumber.ToString() };
                 { EFileLogEntry e = c; { EFileLog.WriteEntry(connection, user, e); }}
 
-                // Only an empty string reaches this branch. A null case number has already failed
-                // on the logging line above.
+                // An empty ucn reaches this branch. A null case number has already failed on the
+                // logging line above.
                 if (caseNumber == string.Empty)
                 {
                     getCaseListResponse.CaseListResponseMessage.Error = EcfHelper.ErrorList("-9999", "Case Tracking ID is required");
@@ -325,13 +326,13 @@ namespace BMCMS
 
                 // When Value is empty, the identifier is expected in Metadata in the form
                 // "ucn=<number>".
-                caseNumber = getCaseRequest.CaseQueryMessage.CaseTrackingID.Value;
+                caseNumber = getCaseRequest.CaseQueryMessage.CaseTrackingID?.Value;
                 isCaseTrackingID = true;
                 // usually it comes populated but if not check for meta data
                 if (string.IsNullOrEmpty(caseNumber))
                 {
                     //The request is for ucn=XX-XXXX-CT-NNNNN case.
-                    caseNumber = getCaseRequest.CaseQueryMessage.CaseTrackingID.Metadata;
+                    caseNumber = getCaseRequest.CaseQueryMessage.CaseTrackingID?.Metadata ?? string.Empty;
                     int tmpIndex = 0;
                     tmpIndex = caseNumber.IndexOf('=');
                     // searchData2 only gets the text after '=' when at least two characters follow
@@ -364,9 +365,9 @@ namespace BMCMS
                 e = new EFileLogEntry { Action = "Case Number", ActionResult = searchData1.ToString() };
                 EFileLog.WriteEntry(connection, user, e);
 
-                // A null searchData1, which GetUCNfromRequestData returns when there is no county
-                // match, never reaches this check. It has already thrown on the ToString in the
-                // log entry above.
+                // An empty tracking ID with no metadata reaches this check. A null searchData1,
+                // which GetUCNfromRequestData returns when there is no county match, has already
+                // thrown on the ToString in the log entry above.
                 if (searchData1 == string.Empty)
                 {
                     getCaseResponse.CaseResponseMessage.Error = EcfHelper.ErrorList("-9999", "Case Tracking ID is required");
@@ -863,12 +864,12 @@ namespace BMCMS
 
         /// <summary>
         /// Strips a leading "ucn=" and returns a clerk case number only when its first 2 or 3
-        /// digits equal the CountyCode setting. It returns null otherwise, and also for input
-        /// shorter than 2 characters.
+        /// digits equal the CountyCode setting. It returns null otherwise, and also for a single
+        /// character; an empty tracking ID gives an empty case number.
         /// </summary>
         private static string GetUCNfromRequestData(string caseTrackingId)
         {
-            string caseNumber = null;
+            string caseNumber = caseTrackingId.Length == 0 ? string.Empty : null;
             if (caseTrackingId.Length >= 2)
             {
                 if (caseTrackingId.StartsWith("ucn="))
