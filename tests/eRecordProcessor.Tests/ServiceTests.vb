@@ -74,7 +74,6 @@ Public Class ServiceTests
                 Dim submitted = CBool(packages.GetMethod("SubmitRecording", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, args))
                 If Not submitted Then Return Nothing
                 e = CType(args(0), Global.Common.eRecord)
-                If system <> eSystem.NewVision Then e.TransactionID = CInt(transport.RecordingPackage.Reference)
             End Using
 
             packages.GetMethod("ProcessSubmittedPackage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Global.Business.Packages(), {e})

@@ -565,6 +565,9 @@ Namespace Business
                 Else
                     transport.RecordingPackage.Submit(xDoc)
                 End If
+                ' The recorder's transaction number is what UpdateStatusAfterSubmission stores and Retrieve asks for.
+                Dim transactionNumber As Integer
+                If Int32.TryParse(transport.RecordingPackage.Reference, transactionNumber) Then e.TransactionID = transactionNumber
                 WriteToServiceLog("Package submitted", "Packages.SubmitRecording()", String.Format("eRecordID: {0}, Transaction # {1}, PackageId: {2}", e.eRecordID, transport.RecordingPackage.Reference, e.PackageID), String.Empty, String.Empty)
                 blnResult = True
             Catch ex As Exception
