@@ -1,6 +1,6 @@
 using System;
 using System.Collections.Generic;
-using System.Data.Objects;
+using System.Data.Entity.Core.Objects;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using Benchmark.Domain.MainModule.Entities;
 using FENRIZA.Domain.Core;
@@ -61,7 +61,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Mock
         /// Wraps an existing EntityConnection, for example one a test builds itself. The same
         /// container name applies.
         /// </summary>
-        public FakeMainModuleUnitOfWork(System.Data.EntityClient.EntityConnection connection)
+        public FakeMainModuleUnitOfWork(System.Data.Entity.Core.EntityClient.EntityConnection connection)
           : base(connection, ContainerName)
         {
             Initialize();

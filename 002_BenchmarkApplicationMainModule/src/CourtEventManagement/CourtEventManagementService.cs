@@ -69,8 +69,8 @@ namespace Benchmark.Application.MainModule.CourtEventManagement
                     // translated into the store query, so this works only when courtEvents is an
                     // Entity Framework query and not an in-memory sequence. With a null
                     // requestedDate this step runs only when the first pass found no event at all.
-                    courtEvent = courtEvents.Where(e => System.Data.Objects.EntityFunctions.TruncateTime(requestedDate) ==
-                                                        System.Data.Objects.EntityFunctions.TruncateTime(e.StartDateTime))
+                    courtEvent = courtEvents.Where(e => System.Data.Entity.DbFunctions.TruncateTime(requestedDate) ==
+                                                        System.Data.Entity.DbFunctions.TruncateTime(e.StartDateTime))
                                         .FirstOrDefault();
                 }
             }

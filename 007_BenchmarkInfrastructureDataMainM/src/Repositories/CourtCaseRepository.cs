@@ -3,7 +3,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
     using System;
     using System.Collections.Generic;
     using System.Linq;
-    using System.Data.Objects;
+    using System.Data.Entity.Core.Objects;
     using System.Globalization;
 
     using FENRIZA.Infrastructure.CrossCutting.Logging;

@@ -1,7 +1,7 @@
 #region
 
 using System;
-using System.Data.Objects;
+using System.Data.Entity.Core.Objects;
 using System.Globalization;
 using System.Linq;
 using System.Linq.Expressions;

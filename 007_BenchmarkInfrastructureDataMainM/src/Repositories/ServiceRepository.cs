@@ -7,7 +7,7 @@ using Benchmark.Domain.MainModule.Services;
 using Benchmark.Domain.MainModule.Settings;
 using Benchmark.Infrastructure.Data.MainModule.Resources;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
-using System.Data.Objects;
+using System.Data.Entity.Core.Objects;
 using FENRIZA.Infrastructure.Data.Core;
 using FENRIZA.Infrastructure.Data.Core.Extensions;
 using FENRIZA.Infrastructure.CrossCutting.Logging;

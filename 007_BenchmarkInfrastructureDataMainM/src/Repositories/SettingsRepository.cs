@@ -4,7 +4,7 @@ using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Settings;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using FENRIZA.Domain.Core.Specification;
-using System.Data.Objects;
+using System.Data.Entity.Core.Objects;
 using FENRIZA.Infrastructure.Data.Core;
 using FENRIZA.Infrastructure.CrossCutting.Logging;
 using System.Globalization;

@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using FENRIZA.Domain.Core.Entities;
-using System.Data.Objects;
+using System.Data.Entity.Core.Objects;
 using Benchmark.Domain.MainModule.Entities;
 using System.Runtime.Serialization;
 using System.Reflection;

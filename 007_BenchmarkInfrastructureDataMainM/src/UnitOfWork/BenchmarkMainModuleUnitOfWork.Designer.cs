@@ -2,11 +2,13 @@ namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork {
     using System;
     using System.Collections.Generic;
     using System.Data;
-    using System.Data.EntityClient;
-    using System.Data.Objects;
-    using System.Data.Objects.DataClasses;
+    using System.Data.Entity.Core;
+    using System.Data.Entity.Core.EntityClient;
+    using System.Data.Entity.Core.Objects;
+    using System.Data.Entity.Core.Objects.DataClasses;
     using System.Linq;
     using System.Xml.Serialization;
+    using EntityState = System.Data.Entity.EntityState;
     using FENRIZA.Domain.Core.Entities;
     using FENRIZA.Infrastructure.Data.Core.Extensions;
     using Benchmark.Domain.MainModule.Entities;

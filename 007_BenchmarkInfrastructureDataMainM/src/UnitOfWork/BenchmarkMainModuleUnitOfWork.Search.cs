@@ -1,6 +1,6 @@
 namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork {
     using System;
-    using System.Data.Objects;
+    using System.Data.Entity.Core.Objects;
     using Benchmark.Domain.MainModule.Entities;
 
     /// <summary>

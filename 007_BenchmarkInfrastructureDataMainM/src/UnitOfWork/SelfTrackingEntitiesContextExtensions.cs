@@ -4,11 +4,12 @@ namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork
     using System.Collections.Generic;
     using System.ComponentModel;
     using System.Data;
-    using System.Data.Common.CommandTrees;
-    using System.Data.EntityClient;
-    using System.Data.Metadata.Edm;
-    using System.Data.Objects;
-    using System.Data.Objects.DataClasses;
+    using System.Data.Entity;
+    using System.Data.Entity.Core;
+    using System.Data.Entity.Core.EntityClient;
+    using System.Data.Entity.Core.Metadata.Edm;
+    using System.Data.Entity.Core.Objects;
+    using System.Data.Entity.Core.Objects.DataClasses;
     using System.Globalization;
     using System.Linq;
     using FENRIZA.Domain.Core.Entities;
