@@ -1,0 +1,61 @@
+using System.Data;
+using System.Data.Common;
+using System.Data.Entity.Core.Objects;
+using System.Data.Entity.Infrastructure.Interception;
+using System.Linq;
+using System.Reflection;
+using Benchmark.Domain.MainModule.Entities;
+using Benchmark.Infrastructure.CrossCutting.IoC;
+using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
+using Moq;
+using Xunit;
+
+namespace Benchmark.DistributedServices.Deployment.Tests
+{
+    /// <summary>
+    /// The unit of work as the services' container builds it (the BenchmarkMainModuleUnitOfWork connection string over
+    /// the res:// model, EntityFramework 6.4.4): with no server, EF's interceptors stand in for opening and closing the
+    /// SqlConnection and answer the settings queries of its start with no rows.
+    /// </summary>
+    [Collection("Service container")]
+    public class UnitOfWorkQueryTests
+    {
+        [Fact]
+        public void A_case_number_query_of_the_unit_of_work_is_sql_over_tblCase()
+        {
+            bool open = false;
+            var connections = new Mock<IDbConnectionInterceptor>();
+            connections.Setup(i => i.StateGetting(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext<ConnectionState>>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext<ConnectionState>>((c, context) => { if (open) context.Result = ConnectionState.Open; });
+            connections.Setup(i => i.Opening(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext>((c, context) => { context.SuppressExecution(); open = true; StateChange(c, ConnectionState.Closed, ConnectionState.Open); });
+            connections.Setup(i => i.Closing(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext>((c, context) => { context.SuppressExecution(); open = false; StateChange(c, ConnectionState.Open, ConnectionState.Closed); });
+            var commands = new Mock<IDbCommandInterceptor>();
+            commands.Setup(i => i.ReaderExecuting(It.IsAny<DbCommand>(), It.IsAny<DbCommandInterceptionContext<DbDataReader>>()))
+                .Callback<DbCommand, DbCommandInterceptionContext<DbDataReader>>((c, context) => context.Result = new DataTable().CreateDataReader());
+            DbInterception.Add(connections.Object);
+            DbInterception.Add(commands.Object);
+            try
+            {
+                var unitOfWork = (BenchmarkMainModuleUnitOfWork)IoCFactory.Instance.CurrentContainer.Resolve<IMainModuleUnitOfWork>();
+                var query = (ObjectQuery<cCase>)unitOfWork.Cases.Where(c => c.CaseNumber == "2009 CF 000123");
+
+                string sql = query.ToTraceString();
+                Assert.Contains("FROM [dbo].[tblCase]", sql);
+                Assert.Contains("WHERE '2009 CF 000123' = [Extent1].[CaseNumber]", sql);
+            }
+            finally
+            {
+                DbInterception.Remove(commands.Object);
+                DbInterception.Remove(connections.Object);
+            }
+        }
+
+        /// <summary>The state change event that opening and closing the SqlConnection would raise (EntityConnection follows it).</summary>
+        private static void StateChange(DbConnection connection, ConnectionState from, ConnectionState to)
+        {
+            typeof(DbConnection).GetMethod("OnStateChange", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(connection, new object[] { new StateChangeEventArgs(from, to) });
+        }
+    }
+}
