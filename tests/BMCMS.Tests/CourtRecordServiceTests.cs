@@ -152,7 +152,7 @@ namespace BMCMS.Tests
         [Fact]
         public void An_empty_case_tracking_id_is_answered_that_one_is_required()
         {
-            var empty = new Niem.Proxy.xsd.v20.String("") { Id = "ucn" };
+            var empty = new Niem.Proxy.xsd.v20.String { Id = "ucn" }; // an empty element over the wire: Value is null
             var list = new CourtRecordMDE().GetCaseList(new GetCaseListRequest
             {
                 CaseListQueryMessage = new CaseListQueryMessageType
@@ -162,7 +162,7 @@ namespace BMCMS.Tests
             });
             Assert.Equal("Case Tracking ID is required", list.CaseListResponseMessage.Error.Single().ErrorText.Value);
 
-            foreach (var trackingId in new[] { new Niem.Proxy.xsd.v20.String(""), null })
+            foreach (var trackingId in new[] { new Niem.Proxy.xsd.v20.String(), null })
             {
                 var response = new CourtRecordMDE().GetCase(new GetCaseRequest { CaseQueryMessage = new CaseQueryMessageType { CaseTrackingID = trackingId } });
                 Assert.Equal("Case Tracking ID is required", response.CaseResponseMessage.Error.Single().ErrorText.Value);

@@ -138,7 +138,7 @@ namespace BMCMS
                     {
                         if (proxyString.Id == "ucn")
                         {
-                            ucn = proxyString.Value;
+                            ucn = proxyString.Value ?? string.Empty;
                         }
                     }
                 }
@@ -152,7 +152,8 @@ namespace BMCMS
                 // This overwrites the raw value assigned on the line above. GetUCNfromRequestData
                 // returns null when it cannot match the county code, so ToString on the next line
                 // would throw, and the catch block would report that exception message; an empty
-                // ucn stays empty and gets the answer below.
+                // ucn (an empty element arrives with a null Value, read as empty above) stays
+                // empty and gets the answer below.
                 caseNumber = GetUCNfromRequestData(ucn);
 
                 EFileLogEntry c = new EFileLogEntry { Action = "Case Number", ActionResult = caseNumber.ToString() };
