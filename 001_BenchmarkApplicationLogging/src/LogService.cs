@@ -16,17 +16,18 @@ namespace Benchmark.Application.Logging
     public class LogService : ILogService
     {
         private ILog logger;
-        private bool isConfigured = false;
+        private static bool isConfigured = false;
 
         public int Id { get; private set; }
 
         public LogService()
         {
-            // isConfigured is never set to true, so every instance reloads the configuration.
+            // isConfigured is shared, so only the first instance loads the configuration.
+            logger = LogManager.GetLogger(typeof(LogService));
             if (!isConfigured)
             {
-                logger = LogManager.GetLogger(typeof(LogService));
                 XmlConfigurator.Configure();
+                isConfigured = true;
             }
         }
 
@@ -41,7 +42,6 @@ namespace Benchmark.Application.Logging
             string fileName = string.Format("{0}{1}{2}_{3}.log",
                 DateTime.Now.Month, DateTime.Now.Day, DateTime.Now.Year, uniqueId.ToString());
             string filePath = System.IO.Path.Combine(folderName, fileName);
-            if (!File.Exists(filePath))
             {
                 log4net.GlobalContext.Properties["ApplicationName"] = GetType().Assembly.GetName().Name;
                 // Uses the first configured appender, which must be a FileAppender or the cast

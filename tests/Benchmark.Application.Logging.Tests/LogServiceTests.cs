@@ -22,5 +22,22 @@ namespace Benchmark.Application.Logging.Tests
             Assert.Contains("jail service call", text);
             Assert.Contains("Benchmark.Application.Logging", text);
         }
+
+        [Fact]
+        public void Configure_after_a_restart_the_same_day_appends_to_the_existing_dated_file()
+        {
+            var now = DateTime.Now;
+            string path = Path.Combine("logs-test", $"{now.Month}{now.Day}{now.Year}_4712.log");
+            Directory.CreateDirectory("logs-test");
+            File.WriteAllText(path, "earlier run" + Environment.NewLine);
+            log4net.Config.XmlConfigurator.Configure();
+
+            ILogService service = new LogService();
+            service.Configure(4712);
+            service.Logger().Info("after restart");
+
+            using (var reader = new StreamReader(new FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
+                Assert.Contains("after restart", reader.ReadToEnd());
+        }
     }
 }
