@@ -523,6 +523,10 @@ namespace Benchmark.Application.MainModule.BondManagement
                                     docketCode = defaultBondDocketCode.SettingValue;
                                 }
                             }
+                            else
+                            {
+                                docketCode = courtDocketCode.DocketCode;
+                            }
                         }
                     }
                     else
@@ -701,7 +705,7 @@ namespace Benchmark.Application.MainModule.BondManagement
                 {
                     depositorParty = _partyManagementService.FindPartyMatch(
                         string.Empty, string.Empty, bond.DepositorLastName, string.Empty, string.Empty,
-                        string.Empty, string.Empty, string.Empty, bond.DepositorSSN, bond.DepositorDLNumber,
+                        string.Empty, string.Empty, bond.DepositorSSN, bond.DepositorDLNumber, string.Empty,
                         bond.DepositorDOB, string.Empty, string.Empty);
                 }
 
