@@ -28,13 +28,13 @@ namespace Benchmark.Application.MainModule.Tests
         private readonly Mock<ICaseDocketRepository> _dockets = new Mock<ICaseDocketRepository>();
         private readonly Mock<IUnitOfWork> _unitOfWork = new Mock<IUnitOfWork>();
 
-        private AutoDocketSubscriber Subscriber()
+        private AutoDocketSubscriber Subscriber(string conditional = null)
         {
             _dockets.Setup(r => r.UnitOfWork).Returns(_unitOfWork.Object);
             var fields = new Mock<IAutoDocketFieldRepository>();
             fields.Setup(r => r.ByTableName("tblCaseProcessAction")).Returns(new[]
             {
-                new cAutoDocketField { FieldName = "ExecuteStatusCode,ExecuteDate", DocketCode = _servedCode }
+                new cAutoDocketField { FieldName = "ExecuteStatusCode,ExecuteDate", DocketCode = _servedCode, ConditionalCompares = conditional }
             }.AsQueryable());
             fields.Setup(r => r.UnitOfWork).Returns(_unitOfWork.Object);
             var cases = new Mock<ICourtCaseRepository>();
@@ -101,6 +101,32 @@ namespace Benchmark.Application.MainModule.Tests
             Assert.Equal("WARRANT SERVED", existing.DocketText);
             _dockets.Verify(r => r.Modify(existing), Times.AtLeastOnce());
             _dockets.Verify(r => r.Add(It.IsAny<cCaseDocket>()), Times.Never());
+        }
+
+        [Fact]
+        public void A_process_action_of_unknown_type_gets_its_docket_shown_as_not_active()
+        {
+            var warrant = new cCaseProcessAction { CaseProcessActionID = 11, CaseID = 5, ProcessActionTypeID = 9 };
+            AutoDocketSubscriber subscriber = Subscriber();
+            subscriber.Subscribe(warrant, _unitOfWork.Object);
+            warrant.ExecuteStatusCode = "E";
+
+            subscriber.AutoDocket(warrant);
+
+            cCaseDocket docket = Assert.Single(_case.CaseDockets);
+            Assert.Equal(0, docket.HideFromWeb);
+        }
+
+        [Fact]
+        public void A_rule_of_two_clauses_joined_by_or_without_brackets_applies_when_the_second_holds()
+        {
+            AutoDocketSubscriber subscriber = Subscriber("1|int|=|2 OR 1|int|=|1");
+            subscriber.Subscribe(_warrant, _unitOfWork.Object);
+            _warrant.ExecuteStatusCode = "E";
+
+            subscriber.AutoDocket(_warrant);
+
+            Assert.Single(_case.CaseDockets);
         }
     }
 }

@@ -407,9 +407,9 @@ namespace Benchmark.Application.MainModule.DocketManagement
                                 cProcessActionType action = _warrantRepository
                                     .GetProcessActionTypeByID(((cCaseProcessAction)item).ProcessActionTypeID.GetValueOrDefault());
                                 // For process actions, web visibility follows the action type: 2
-                                // when it is an active process, otherwise 0. This dereferences the
-                                // action type without a null check.
-                                if (action.ActiveProcess.GetValueOrDefault())
+                                // when it is an active process, otherwise 0. A missing action
+                                // type counts as not active.
+                                if (action != null && action.ActiveProcess.GetValueOrDefault())
                                 {
                                     caseDocket.HideFromWeb = 2;
                                 }
@@ -621,23 +621,23 @@ namespace Benchmark.Application.MainModule.DocketManagement
                     // bResult.
                     if (iClauseCount > 0)
                     {
-                        // For a false clause after OR: if everything so far was already true, stop
-                        // and keep true. Otherwise reset to true, which the line after this block
+                        // For a false clause after OR: if everything so far was already true, keep
+                        // true and move on. Otherwise reset to true, which the line after this block
                         // then overwrites with false.
                         if (string.Compare(paryConjunctions[iClauseCount], "OR", true) == 0)
                         {
                             if (bResult)
-                                break;
+                                continue;
                             else
                                 bResult = true;
                         }
                         else
                         {
                             // For a false clause after AND: if the running result was already
-                            // false, stop early, because the result can no longer become true
-                            // through an AND.
+                            // false, it stays false and evaluation moves on, because a later OR
+                            // can still make it true.
                             if (!bResult)
-                                break;
+                                continue;
                         }
                     }
                     bResult = false;
@@ -655,9 +655,9 @@ namespace Benchmark.Application.MainModule.DocketManagement
                         else
                         {
                             // A true clause after AND cannot rescue a running result that is
-                            // already false, so evaluation stops and returns false.
+                            // already false, so it stays false and evaluation moves on.
                             if (!bResult)
-                                break;
+                                continue;
                         }
                     }
                     bResult = true;
@@ -869,6 +869,7 @@ namespace Benchmark.Application.MainModule.DocketManagement
                             s.EndIndex = iIndex - 1;
                             s.Text = pClause.Substring(s.StartIndex, s.EndIndex - s.StartIndex + 1).Trim();
                             snippets.Add(s);
+                            iOpenBracketIndex = iIndex + 3;
                         }
                     }
                     if (!bIsContainerSignal && iEndOfClause >= iIndex + 1)
@@ -882,6 +883,7 @@ namespace Benchmark.Application.MainModule.DocketManagement
                             s.EndIndex = iIndex - 1;
                             s.Text = pClause.Substring(s.StartIndex, s.EndIndex - s.StartIndex + 1).Trim();
                             snippets.Add(s);
+                            iOpenBracketIndex = iIndex + 2;
                         }
                     }
                 }
@@ -893,6 +895,15 @@ namespace Benchmark.Application.MainModule.DocketManagement
             {
                 bReturn = false;
                 return;
+            }
+
+            if (!bIsParen && snippets.Count > 0)
+            {
+                s = new Snippet();
+                s.StartIndex = iOpenBracketIndex;
+                s.EndIndex = pClause.Length - 1;
+                s.Text = pClause.Substring(s.StartIndex).Trim();
+                snippets.Add(s);
             }
 
             if (snippets.Count == 0)
