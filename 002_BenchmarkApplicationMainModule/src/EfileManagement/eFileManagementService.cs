@@ -62,9 +62,8 @@ namespace Benchmark.Application.MainModule.EfileManagement
             }
             if (!string.IsNullOrEmpty(caseNumber) && !string.IsNullOrWhiteSpace(caseNumber))
             {
-               // Substring throws when the case number is shorter than 14 characters; the result
-               // is not stored.
-               caseNumber.Substring(0, 14);
+               // Truncates the case number to at most 14 characters.
+               caseNumber = caseNumber.Length > 14 ? caseNumber.Substring(0, 14) : caseNumber;
             }
             // The method returns null when no exception occurs.
             returnValue = null;
