@@ -171,15 +171,19 @@ namespace Benchmark.Application.MainModule
                 while (endDate.DayOfWeek == DayOfWeek.Sunday || endDate.DayOfWeek == DayOfWeek.Saturday || Holidays.GetByHolidayDate(endDate) != null)
                     endDate = endDate.AddDays(1);
             }
-            else if (exclHol == 1 && exclWkd == 2)
+            else if (exclWkd == 2)
             {
                 while (appendDays > 0)
                 {
                     endDate = endDate.AddDays(1);
 
-                    if (endDate.DayOfWeek != DayOfWeek.Sunday && endDate.DayOfWeek != DayOfWeek.Saturday && Holidays.GetByHolidayDate(endDate) == null)
+                    if (endDate.DayOfWeek != DayOfWeek.Sunday && endDate.DayOfWeek != DayOfWeek.Saturday && (exclHol == 0 || Holidays.GetByHolidayDate(endDate) == null))
                         appendDays--;
                 }
+            }
+            else
+            {
+                endDate = endDate.AddDays(appendDays);
             }
 
             return endDate;
