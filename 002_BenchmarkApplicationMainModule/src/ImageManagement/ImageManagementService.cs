@@ -199,7 +199,7 @@ namespace Benchmark.Application.MainModule.ImageManagement
                 {
                     // In database mode an empty array counts as having no image.
                     if (StoreImagesInDB)
-                        b = doc.OriginalDocumentImage.Length > 0;
+                        b = doc.OriginalDocumentImage != null && doc.OriginalDocumentImage.Length > 0;
                     else if (!string.IsNullOrEmpty(doc.OriginalDocumentPath) && !string.IsNullOrWhiteSpace(doc.OriginalDocumentShare) &&
                         !string.IsNullOrEmpty(doc.OriginalDocumentPath) && !string.IsNullOrWhiteSpace(doc.OriginalDocumentPath) &&
                         System.IO.File.Exists(string.Format("{0}{1}", doc.OriginalDocumentShare, doc.OriginalDocumentPath)))
@@ -210,7 +210,7 @@ namespace Benchmark.Application.MainModule.ImageManagement
                 else
                 {
                     if (StoreImagesInDB)
-                        b = doc.DocumentImage.Length > 0;
+                        b = doc.DocumentImage != null && doc.DocumentImage.Length > 0;
                     else if (!string.IsNullOrEmpty(doc.DocumentPath) && !string.IsNullOrWhiteSpace(doc.DocumentShare) &&
                         !string.IsNullOrEmpty(doc.DocumentPath) && !string.IsNullOrWhiteSpace(doc.DocumentPath) &&
                         System.IO.File.Exists(string.Format("{0}{1}", doc.DocumentShare, doc.DocumentPath)))
