@@ -236,10 +236,11 @@ namespace Benchmark.Application.MainModule.PartyManagement
                         {
                             CreateByUserID = JailServiceUserPartyID,
                             ModifyByUserID = JailServiceUserPartyID,
-                            LastOrBusinessName = lastName,
+                            LastOrBusinessName = businessName,
                             PartyNameType = (short)(party.Names.Count() > 0 ? 1 : 0)
                         };
                         log("Adding NEW Business Name to Party as " + name.PartyNameType.ToString());
+                        party.Names.Add(name);
                     }
                     else
                     {
@@ -253,6 +254,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
                             PartyNameType = (short)(party.Names.Count() > 0 ? 1 : 0)
                         };
                         log("Adding NEW Individual Name to Party as " + name.PartyNameType.ToString());
+                        party.Names.Add(name);
                     }
 
                     // We need to add if none exists, to have proper standard data set.
@@ -303,9 +305,8 @@ namespace Benchmark.Application.MainModule.PartyManagement
 
             if (!string.IsNullOrWhiteSpace(IssuingJudge))
             {
-                // Splitting on a single space means double spaces give empty parts, and an empty
-                // first part makes Substring throw.
-                string[] parts = IssuingJudge.ToLower().Split(' ');
+                // Empty parts from leading, trailing or repeated spaces are dropped.
+                string[] parts = IssuingJudge.ToLower().Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
                 if (parts.Length > 0 && parts[parts.Length - 1].Length > 3)
                 {
                     partyCodeFormatted = string.Format("{0}{1}", parts[0].Substring(0, 1), parts[parts.Length - 1].Substring(0, 4));
@@ -686,16 +687,16 @@ namespace Benchmark.Application.MainModule.PartyManagement
                         cParty agcy = null;
                         log("Looking for Officer AGENCY with CODE of " + person.Id);
                         // person.Id serves as both the agency code and the agency name. The agency
-                        // is created only when no name equal to that code already exists for this
-                        // party.
-                        if (!_partyRepository.NameExists(party.PartyID, String.Empty, String.Empty, String.Empty, person.Id))
+                        // is created only when no agency party with that code already exists.
+                        agcy = string.IsNullOrWhiteSpace(person.Id) ? null : GetPartyByPartyCode(person.Id).FirstOrDefault(x => x.PrimaryPartyType == "AGCY");
+                        if (agcy == null)
                         {
                             //Create a new Agency
                             agcy = CreateAgencyParty(person.Id, person.Id);
-
-                            if (agcy != null)
-                                party.AgencyID = agcy.PartyID;
                         }
+
+                        if (agcy != null)
+                            party.AgencyID = agcy.PartyID;
                     }
                 }
             }
@@ -1132,7 +1133,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
             {
                 try
                 {
-                    m = (MROCases)DeserializeXMLToObject(x, typeof(MROCases));
+                    m = (MROCases)DeserializeXMLToObject(x, typeof(MROCases)) ?? new MROCases();
                 }
                 catch (Exception)
                 {
@@ -1140,7 +1141,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
 
             }
 
-            // If deserialising returned null, m is null here.
+            // If deserialising returned null, m is an empty collection here.
             return (MROCase[])m.ToArray(typeof(MROCase));
         }
 
