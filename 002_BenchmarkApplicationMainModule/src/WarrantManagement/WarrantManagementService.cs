@@ -702,7 +702,8 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                     // not parsed.
                     if (w.HairColor.Length >= 3)
                     {
-                        Enum.TryParse(w.HairColor.Substring(0, 3), out hairValue);
+                        if (!Enum.TryParse(w.HairColor.Substring(0, 3), out hairValue))
+                            hairValue = Niem.fbi.v20.HAICodeSimpleType.UNK;
                     }
 
                     hair.Value = hairValue;
@@ -717,7 +718,8 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                     var eyeValue = Niem.fbi.v20.EYECodeSimpleType.UNK;
                     if (w.EyeColor.Length >= 3)
                     {
-                        Enum.TryParse(w.EyeColor.Substring(0, 3), out eyeValue);
+                        if (!Enum.TryParse(w.EyeColor.Substring(0, 3), out eyeValue))
+                            eyeValue = Niem.fbi.v20.EYECodeSimpleType.UNK;
                     }
 
                     eye.Value = eyeValue;
@@ -801,7 +803,8 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                     wType.EntityPerson.PersonRace = new System.Collections.Generic.List<object>();
                     Niem.fbi.v20.RACCodeType race = new Niem.fbi.v20.RACCodeType();
                     var raceValue = Niem.fbi.v20.RACCodeSimpleType.U;
-                    Enum.TryParse(w.Race.Substring(0, 1), out raceValue);
+                    if (!Enum.TryParse(w.Race.Substring(0, 1), out raceValue))
+                        raceValue = Niem.fbi.v20.RACCodeSimpleType.U;
                     race.Value = raceValue;
                     wType.EntityPerson.PersonRace.Add(race);
                 }
@@ -814,7 +817,8 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                     // Only the first two characters are parsed against the country code enum.
                     if (w.CountryOfBirth.Length >= 2)
                     {
-                        Enum.TryParse(w.CountryOfBirth.Substring(0, 2), out countryBirthValue);
+                        if (!Enum.TryParse(w.CountryOfBirth.Substring(0, 2), out countryBirthValue))
+                            countryBirthValue = Niem.Fips104.v20.CountryCodeSimpleType.US;
                     }
                     countryBirthType.Value = countryBirthValue;
                     wType.EntityPerson.PersonCitizenship.Add(countryBirthType);
@@ -1246,7 +1250,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                             //Set processaction.executestatuscode/preferreddocketcategory
                             cpa.ChangeTracker.ChangeTrackingEnabled = true;
                             // Only a served/executed reply records the executing agency.
-                            if (string.Compare(statusCode, "E", true) == 0)
+                            if (string.Compare(statusCode, "E", true) == 0 && agcyPt != null)
                             {
                                 log(string.Empty, "Updating CaseProcessAction ExecuteAgencyPartyID", string.Format("WarrantNumber: {0}, CaseProcessActionID: {1}, CaseID: {2}, ExecuteAgencyPartyID: {3}", warrantNumber, cpa.CaseProcessActionID, cpa.CaseID, agcyPt.PartyID));
                                 cpa.ExecuteAgencyPartyID = agcyPt.PartyID;
@@ -1257,7 +1261,8 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                             // its current code.
                             if (new List<string>() { "ACCEPTED", "REJECTED", "ACCEPTRECALL" }.Contains(statusCode))
                             {
-                                cpa.AcceptedByUserID = agcyPt.PartyID;
+                                if (agcyPt != null)
+                                    cpa.AcceptedByUserID = agcyPt.PartyID;
                                 cpa.AcceptedDate = statusDate;
                             }
 
