@@ -59,7 +59,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
 			xml = item.PackageSubmitted;
 			
-			// The package XML is sent as its ASCII bytes; characters outside ASCII become '?'.
+			// The package XML is sent as its UTF-8 bytes.
 			filePack = ToBase64(xml);
 
 			if(Ready)
@@ -327,7 +327,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
         private Byte[] ToBase64(String xml)
 		{
-            return new System.Text.ASCIIEncoding().GetBytes(xml);
+            return new System.Text.UTF8Encoding(false).GetBytes(xml);
         }
 
         private String ConvertStatusCode(String s)
