@@ -88,8 +88,8 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
                 case ".tif":
                 case ".tiff":
                     type = eFileType.Tiff;
-                    // For TIFF input, fileName may now point to a converted copy, and
-                    // deleteConverted reports whether such a copy was made.
+                    // For TIFF input, fileName may now point to a converted copy; deleteConverted
+                    // receives CheckCompression's isSource, so it is false when such a copy was made.
                     fileName = FENRIZA.Utilities.Misc.Tiff.CheckCompression(fileName, ref deleteConverted, currDate);
                     break;
                 case ".pdf":
@@ -124,9 +124,9 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
 
             AddFile(bytes, type);
 
-            // Whichever file was read is then deleted; a failed delete is ignored and the file
-            // stays attached.
-            if (deleteConverted == false)
+            // A converted copy, if one was made, is then deleted; a failed delete is ignored and
+            // the file stays attached.
+            if (type == eFileType.Tiff && deleteConverted == false)
             {
                 try
                 {
