@@ -186,15 +186,16 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
             EncoderParameters eps = null;
             string rvfile = filename;
             string tfile = string.Empty;
+            Bitmap bmp = null;
             try
             {
                 //http://support.microsoft.com/default.aspx/kb/814675
 
-                Bitmap bmp = new Bitmap(filename);
+                bmp = new Bitmap(filename);
                 String tempPath = Path.GetTempPath();
-                // File name comes only from the short time of currDate, so two calls in the same
-                // minute write to the same path and the second overwrites the first.
-                tfile = tempPath + "\\" + currDate.ToShortTimeString().Replace(":", "_") + ".tif";
+                // File name starts with the short time of currDate and ends with a unique suffix,
+                // so each call writes to its own path.
+                tfile = tempPath + "\\" + currDate.ToShortTimeString().Replace(":", "_") + "_" + Guid.NewGuid().ToString("N") + ".tif";
 
                 //ensure dir exists else exception
                 if (!Directory.Exists(tempPath))
@@ -216,9 +217,11 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
             }
             finally
             {
+                if (bmp != null)
+                    bmp.Dispose();
                 // The outcome depends only on whether tfile exists after the attempt, not on
-                // whether Save succeeded; a file left from an earlier call with the same time
-                // string is returned even if this save failed.
+                // whether Save succeeded; a file left by a failed save of this call is still
+                // returned.
                 if (System.IO.File.Exists(tfile))
                 {
                     // isSource false means the caller gets the recompressed temp copy; true means
