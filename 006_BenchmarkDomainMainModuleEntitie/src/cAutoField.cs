@@ -9,7 +9,7 @@ namespace Benchmark.Domain.MainModule.Entities
     /// Base for automatic field definitions; subclasses supply the table, field and comparison text
     /// that are serialized with each instance.
     /// </summary>
-    [DataContract]
+    [DataContract(IsReference = true)]
     [Serializable]
     public abstract class cAutoField : Publisher
     {
