@@ -3852,7 +3852,7 @@ namespace Benchmark.Domain.MainModule.Entities
                 }
                 else
                 {
-                    throw new NullReferenceException("CourtType Not Set");
+                    return string.Empty;
                 }
             }
             set { }
@@ -3905,7 +3905,7 @@ namespace Benchmark.Domain.MainModule.Entities
                 }
                 else
                 {
-                    throw new NullReferenceException("CaseOpenYear Not Set");
+                    return DateTime.MinValue;
 
                 }
             }
