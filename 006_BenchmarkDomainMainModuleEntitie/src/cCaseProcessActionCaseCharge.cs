@@ -576,9 +576,9 @@ namespace Benchmark.Domain.MainModule.Entities
         {
             get
             {
-                // Reads through the navigation property, so CaseProcessAction must be set before
-                // this is read; it reports the parent's key, not the CaseProcessActionID field.
-                return CaseProcessAction.CaseProcessActionID;
+                // Reports the parent's key when CaseProcessAction is loaded, otherwise the
+                // CaseProcessActionID field.
+                return CaseProcessAction != null ? (int?)CaseProcessAction.CaseProcessActionID : CaseProcessActionID;
             }
             set
             {
