@@ -969,7 +969,7 @@ namespace Benchmark.Domain.MainModule.Entities
             {
                 PartyID = party.PartyID;
                 PartyType = party.PrimaryPartyType != null ? party.PrimaryPartyType : string.Empty;
-                DateOfBirth = party.DOB.GetValueOrDefault();
+                DateOfBirth = party.DOB;
                 Race = party.Race != null ? party.Race : string.Empty;
                 Gender = party.Gender != null ? party.Gender : string.Empty;
                 SSN = party.SSN != null ? party.SSN : string.Empty;
