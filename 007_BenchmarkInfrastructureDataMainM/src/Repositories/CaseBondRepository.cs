@@ -104,7 +104,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
                             };
 
                 // Takes the party's first name record with no ordering; a party with no names
-                // gives a null DefendantName, and reading FirstName from it then throws.
+                // gives a null DefendantName, and the entity's name fields are then left null.
                 var query2 = from x in query
                              join p in activeContext.Parties on x.CaseBond.DefendantPartyID equals p.PartyID
                              select new
@@ -148,9 +148,9 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
                                                                                                 }).ToList(),
                                                             DefendantDLNumber = x.Defendant.DriversLicenseNumber,
                                                             DefendantSSN = x.Defendant.SSN,
-                                                            FirstName = x.DefendantName.FirstName,
-                                                            MiddleName = x.DefendantName.MiddleName,
-                                                            LastName = x.DefendantName.LastOrBusinessName,
+                                                            FirstName = x.DefendantName != null ? x.DefendantName.FirstName : null,
+                                                            MiddleName = x.DefendantName != null ? x.DefendantName.MiddleName : null,
+                                                            LastName = x.DefendantName != null ? x.DefendantName.LastOrBusinessName : null,
                                                             DepositorFirstName = "",
                                                             DepositorMiddleName = "",
                                                             DepositorLastName = "",
