@@ -21,6 +21,37 @@ namespace Benchmark.DistributedServices.Deployment.Tests
     public class UnitOfWorkQueryTests
     {
         [Fact]
+        public void Upcoming_court_events_of_a_type_are_sorted_by_start_in_the_store_query()
+        {
+            bool open = false;
+            var connections = new Mock<IDbConnectionInterceptor>();
+            connections.Setup(i => i.StateGetting(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext<ConnectionState>>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext<ConnectionState>>((c, context) => { if (open) context.Result = ConnectionState.Open; });
+            connections.Setup(i => i.Opening(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext>((c, context) => { context.SuppressExecution(); open = true; StateChange(c, ConnectionState.Closed, ConnectionState.Open); });
+            connections.Setup(i => i.Closing(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext>((c, context) => { context.SuppressExecution(); open = false; StateChange(c, ConnectionState.Open, ConnectionState.Closed); });
+            var commands = new Mock<IDbCommandInterceptor>();
+            commands.Setup(i => i.ReaderExecuting(It.IsAny<DbCommand>(), It.IsAny<DbCommandInterceptionContext<DbDataReader>>()))
+                .Callback<DbCommand, DbCommandInterceptionContext<DbDataReader>>((c, context) => context.Result = new DataTable().CreateDataReader());
+            DbInterception.Add(connections.Object);
+            DbInterception.Add(commands.Object);
+            try
+            {
+                var unitOfWork = (BenchmarkMainModuleUnitOfWork)IoCFactory.Instance.CurrentContainer.Resolve<IMainModuleUnitOfWork>();
+                var events = new Benchmark.Infrastructure.Data.MainModule.Repositories.CourtEventRepository(unitOfWork, new Mock<FENRIZA.Infrastructure.CrossCutting.Logging.ITraceManager>().Object);
+
+                string sql = ((ObjectQuery<cEvent>)events.CourtEventsByEventTypeKey("HEARING", 3)).ToTraceString();
+                Assert.Matches(@"ORDER BY \[\w+\]\.\[StartDateTime\] ASC\s*$", sql);
+            }
+            finally
+            {
+                DbInterception.Remove(commands.Object);
+                DbInterception.Remove(connections.Object);
+            }
+        }
+
+        [Fact]
         public void A_case_number_query_of_the_unit_of_work_is_sql_over_tblCase()
         {
             bool open = false;

@@ -54,10 +54,10 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
                         && t.Active == true
                         && e.Active == true
                                  && e.StartDateTime > DateTime.Now
-                        orderby e.StartDateTime ascending
                         select e).Join(uow.CourtTypeEventTypes, e => e.EventTypeID, cet => cet.EventTypeID, (e, cet) => new { e, cet })
                                .Where(row => row.cet.CourtTypeID == courtTypeId)
-                               .Select(row => row.e);
+                               .Select(row => row.e)
+                               .OrderBy(e => e.StartDateTime);
             }
             // Reached only when the unit of work is not the main-module type. The message names
             // the concrete repository type.
