@@ -1,3 +1,4 @@
+using System;
 using System.Data;
 using System.Data.Common;
 using System.Data.Entity.Core.Objects;
@@ -6,7 +7,9 @@ using System.Linq;
 using System.Reflection;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Infrastructure.CrossCutting.IoC;
+using Benchmark.Infrastructure.Data.MainModule.Repositories;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
+using FENRIZA.Infrastructure.CrossCutting.Logging;
 using Moq;
 using Xunit;
 
@@ -75,6 +78,35 @@ namespace Benchmark.DistributedServices.Deployment.Tests
                 string sql = query.ToTraceString();
                 Assert.Contains("FROM [dbo].[tblCase]", sql);
                 Assert.Contains("WHERE '2009 CF 000123' = [Extent1].[CaseNumber]", sql);
+            }
+            finally
+            {
+                DbInterception.Remove(commands.Object);
+                DbInterception.Remove(connections.Object);
+            }
+        }
+
+        [Fact]
+        public void A_holiday_lookup_by_date_runs_in_the_store_and_finds_none_in_an_empty_table()
+        {
+            bool open = false;
+            var connections = new Mock<IDbConnectionInterceptor>();
+            connections.Setup(i => i.StateGetting(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext<ConnectionState>>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext<ConnectionState>>((c, context) => { if (open) context.Result = ConnectionState.Open; });
+            connections.Setup(i => i.Opening(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext>((c, context) => { context.SuppressExecution(); open = true; StateChange(c, ConnectionState.Closed, ConnectionState.Open); });
+            connections.Setup(i => i.Closing(It.IsAny<DbConnection>(), It.IsAny<DbConnectionInterceptionContext>()))
+                .Callback<DbConnection, DbConnectionInterceptionContext>((c, context) => { context.SuppressExecution(); open = false; StateChange(c, ConnectionState.Open, ConnectionState.Closed); });
+            var commands = new Mock<IDbCommandInterceptor>();
+            commands.Setup(i => i.ReaderExecuting(It.IsAny<DbCommand>(), It.IsAny<DbCommandInterceptionContext<DbDataReader>>()))
+                .Callback<DbCommand, DbCommandInterceptionContext<DbDataReader>>((c, context) => context.Result = new DataTable().CreateDataReader());
+            DbInterception.Add(connections.Object);
+            DbInterception.Add(commands.Object);
+            try
+            {
+                var unitOfWork = (BenchmarkMainModuleUnitOfWork)IoCFactory.Instance.CurrentContainer.Resolve<IMainModuleUnitOfWork>();
+
+                Assert.Null(new HolidayRepository(unitOfWork, new Mock<ITraceManager>().Object).GetByHolidayDate(new DateTime(2026, 12, 25, 10, 0, 0)));
             }
             finally
             {

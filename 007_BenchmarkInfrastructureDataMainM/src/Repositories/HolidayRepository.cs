@@ -17,8 +17,8 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
         }
 
         /// <summary>
-        /// Matches on calendar day only, ignoring time of day, by comparing the short date text of
-        /// both values; returns null when no holiday falls on that day, and the first match if
+        /// Matches on calendar day only, ignoring time of day, by checking that the stored value
+        /// falls within that day; returns null when no holiday falls on that day, and the first match if
         /// several do.
         /// </summary>
         public cHoliday GetByHolidayDate(DateTime date)
@@ -26,9 +26,11 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             var activeContext = UnitOfWork as IMainModuleUnitOfWork;
             if (activeContext != null)
             {
+                var dayStart = date.Date;
+                var dayEnd = dayStart.AddDays(1);
                 return activeContext.Holidays.Where(x => x.HolidayDate.HasValue
-                                                         && x.HolidayDate.Value.ToShortDateString() ==
-                                                         date.ToShortDateString()).FirstOrDefault();
+                                                         && x.HolidayDate.Value >= dayStart
+                                                         && x.HolidayDate.Value < dayEnd).FirstOrDefault();
             }
 
             throw new InvalidOperationException(String.Format(CultureInfo.InvariantCulture, m.exception_InvalidStoreContext, GetType().Name));
