@@ -29,11 +29,11 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
 
 			if(null != store)
 			{
-				// A stored null field does not equal any argument, so an address with a null
-				// Address2 is never reported as existing.
+				// A stored null Address2 is compared as an empty string; any other stored null
+				// field does not equal any argument.
 				return store.PartyAddresses.Any (x => x.PartyID == partyID 
 													&& address1.Trim ().ToLower () == x.Address1.Trim ().ToLower ()
-													&& address2.Trim ().ToLower () == x.Address2.Trim ().ToLower ()
+													&& address2.Trim ().ToLower () == (x.Address2 ?? "").Trim ().ToLower ()
 													&& city.Trim ().ToLower () == x.City.Trim ().ToLower ()
 													&& state.Trim ().ToLower () == x.State.Trim ().ToLower ()
 													&& zip.Trim ().ToLower () == x.Zip.Trim ().ToLower ());
