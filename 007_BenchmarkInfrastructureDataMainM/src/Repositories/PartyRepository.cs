@@ -255,11 +255,11 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
 
                 if (!string.IsNullOrEmpty(businessName) && !string.IsNullOrWhiteSpace(businessName))
                 {                    
-                    return uow.PartyNames.Where(pn => pn.LastOrBusinessName.Trim().ToLower() == businessName.Trim().ToLower()).Count() > 0;
+                    return uow.PartyNames.Where(pn => pn.PartyID == partyId && pn.LastOrBusinessName.Trim().ToLower() == businessName.Trim().ToLower()).Count() > 0;
                 }
                 else
                 {
-                    return uow.PartyNames.Where(pn => pn.FirstName.Trim().ToLower() == firstName.Trim().ToLower() && pn.LastOrBusinessName.Trim().ToLower() == lastName.Trim().ToLower()).Count() > 0;
+                    return uow.PartyNames.Where(pn => pn.PartyID == partyId && pn.FirstName.Trim().ToLower() == firstName.Trim().ToLower() && pn.LastOrBusinessName.Trim().ToLower() == lastName.Trim().ToLower()).Count() > 0;
                 }
             }
 
