@@ -115,6 +115,17 @@ namespace Benchmark.DistributedServices.Deployment.Tests
             }
         }
 
+        [Fact]
+        public void An_auto_field_conditional_weighs_every_clause_left_to_right()
+        {
+            MethodInfo check = typeof(BenchmarkMainModuleUnitOfWork).Assembly.GetType("Benchmark.Infrastructure.Data.MainModule.UnitOfWork.AutoHelper")
+                .GetMethod("CheckConditionals", BindingFlags.NonPublic | BindingFlags.Static);
+            Func<string, bool> applies = conditional => (bool)check.Invoke(null, new object[] { null, new cAutoDocketField { ConditionalCompares = conditional }, null });
+
+            Assert.False(applies("1|int|=|1 AND 1|int|=|2"));
+            Assert.False(applies("[1|int|=|1] OR [1|int|=|2] AND [1|int|=|3]"));
+        }
+
         /// <summary>The state change event that opening and closing the SqlConnection would raise (EntityConnection follows it).</summary>
         private static void StateChange(DbConnection connection, ConnectionState from, ConnectionState to)
         {

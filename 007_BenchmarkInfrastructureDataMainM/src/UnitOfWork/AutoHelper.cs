@@ -577,18 +577,18 @@ static bool CompareClause(string pCompareClause, Publisher item, cCase cCase, FE
             // The first clause has no conjunction before it, so its result alone seeds bValid.
             if (x > 0)
             {
-                // A false clause after OR while the result so far is true stops the loop and keeps
-                // true. A false clause after AND while the result is already false stops with
-                // false.
+                // A false clause after OR while the result so far is true keeps true. A false
+                // clause after AND while the result is already false keeps false. Evaluation
+                // moves on, so a later OR can still decide the result.
                 if ((string.Compare(aryConjunctions[x], "OR", true) == 0))
                 {
                     if (bValid == true)
-                        break;
+                        continue;
                     else
                         bValid = true;
                 }
                 else if (bValid == false)
-                    break;
+                    continue;
             }
 
             bValid = false;
@@ -605,7 +605,7 @@ static bool CompareClause(string pCompareClause, Publisher item, cCase cCase, FE
                     bValid = true;
                 }
                 else if (bValid == false)
-                    break;
+                    continue;
             }
 
             bValid = true;
@@ -806,6 +806,7 @@ static void DetermineClauses(string pClause, ref string[] paryClause, ref string
                 snippet.EndIndex = iStart - 1;
                 snippet.Text = pClause.Substring(snippet.StartIndex, snippet.EndIndex - snippet.StartIndex + 1).Trim();
                 lstSnippets.Add(snippet);
+                iStartSnip = iStart + 3;
             }
 
             if (!Quotes && CharsLeft >= iStart + 1 && string.Compare(pClause.Substring(iStart, 2), "OR", true) == 0)
@@ -815,6 +816,7 @@ static void DetermineClauses(string pClause, ref string[] paryClause, ref string
                 snippet.EndIndex = iStart - 1;
                 snippet.Text = pClause.Substring(snippet.StartIndex, snippet.EndIndex - snippet.StartIndex + 1).Trim();
                 lstSnippets.Add(snippet);
+                iStartSnip = iStart + 2;
             }
         }
     }
@@ -825,6 +827,16 @@ static void DetermineClauses(string pClause, ref string[] paryClause, ref string
     {
         bReturn = false;
         return;
+    }
+
+    /*add the clause following the last conjunction*/
+    if (!bNested && lstSnippets.Count > 0)
+    {
+        snippet = new Snippet();
+        snippet.StartIndex = iStartSnip;
+        snippet.EndIndex = pClause.Length - 1;
+        snippet.Text = pClause.Substring(snippet.StartIndex).Trim();
+        lstSnippets.Add(snippet);
     }
 
     /*if there are no snippets, the clause is the whole condition phrase*/
