@@ -183,7 +183,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork {
                 Refresh(RefreshMode.ClientWins, ex.StateEntries.Select(se => se.Entity));
 
                 //Try again
-                SaveChanges();
+                this.CommitAndRefreshChangesAudit(saveAudit, suppressAutos);
 
                 //Mark any IObjectWithChangeTracker entities as StateManged objects so they are not persisted on the next save
                 (from entry in ObjectStateManager.GetObjectStateEntries(~EntityState.Detached)
