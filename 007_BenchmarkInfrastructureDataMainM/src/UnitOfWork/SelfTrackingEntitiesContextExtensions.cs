@@ -420,7 +420,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.UnitOfWork
                 if (values.TryGetValue(lookup, out value))
                 {
                     keys.Add(new EntityKeyMember(keyMember.Name, value));
-                    allNulls = false;
+                    allNulls = allNulls && value == null;
                 }
                 else
                 {
