@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Data.Entity.Core.Objects;
 using Benchmark.Infrastructure.Data.MainModule.UnitOfWork;
 using Benchmark.Domain.MainModule.Entities;
@@ -134,8 +135,23 @@ namespace Benchmark.Infrastructure.Data.MainModule.Mock
                 // A fresh empty list is made on every get and stored in the static field. Nothing
                 // added through one read is seen by the next read or by any other instance.
                 _courtCase = new List<cCase>();
-                return (IObjectSet<cCase>)_courtCase;
+                return new FakeObjectSet<cCase>(_courtCase);
             }
+        }
+
+        private class FakeObjectSet<T> : IObjectSet<T> where T : class
+        {
+            private readonly List<T> _items;
+            public FakeObjectSet(List<T> items) { _items = items; }
+            public void AddObject(T entity) { _items.Add(entity); }
+            public void Attach(T entity) { _items.Add(entity); }
+            public void DeleteObject(T entity) { _items.Remove(entity); }
+            public void Detach(T entity) { _items.Remove(entity); }
+            public IEnumerator<T> GetEnumerator() { return _items.GetEnumerator(); }
+            System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() { return _items.GetEnumerator(); }
+            public Type ElementType { get { return typeof(T); } }
+            public System.Linq.Expressions.Expression Expression { get { return _items.AsQueryable().Expression; } }
+            public IQueryProvider Provider { get { return _items.AsQueryable().Provider; } }
         }
         
         public IObjectSet<cStatute> Statutes
