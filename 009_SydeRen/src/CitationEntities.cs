@@ -19,8 +19,8 @@ namespace SydeRen
             return Serializer.SerializeResponse(this, this.GetType());
         }
         /// <summary>
-        /// Uses the same temp-file-then-move steps as the bond save, and File.Move throws if the
-        /// target already exists.
+        /// Uses the same temp-file-then-move steps as the bond save; a file already at the target
+        /// is removed first, so saving to the same path again replaces it.
         /// </summary>
         public void SaveToXML(string file)
         {
@@ -33,6 +33,10 @@ namespace SydeRen
             // name the temp path.
             System.IO.File.WriteAllText(tempFile, dta);
 
+            if (System.IO.File.Exists(file))
+            {
+                System.IO.File.Delete(file);
+            }
             System.IO.File.Move(tempFile, file);
 
             try

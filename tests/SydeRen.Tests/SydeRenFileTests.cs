@@ -67,5 +67,19 @@ namespace SydeRen.Tests
             }
             finally { File.Delete(xmlFile); File.Delete(pipeFile); }
         }
+
+        [Fact]
+        public void CitationEntities_SavedTwiceToOneFile_HoldsTheSecondSave()
+        {
+            string file = NewPath(".xml");
+            try
+            {
+                new CitationEntities { Citations = { new CitationEntity { CitationNumber = "A1" } } }.SaveToXML(file);
+                new CitationEntities { Citations = { new CitationEntity { CitationNumber = "A2" } } }.SaveToXML(file);
+
+                Assert.Equal("A2", Assert.Single(CitationEntities.LoadXMLFromFile(file).Citations).CitationNumber);
+            }
+            finally { File.Delete(file); }
+        }
     }
 }
