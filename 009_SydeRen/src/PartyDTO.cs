@@ -201,13 +201,13 @@ namespace SydeRen
                             // Only the text before the first comma goes on to be parsed. The
                             // agency is taken from after the last comma.
                             split = wordArray[0].Trim();  //split becomes (before comma)
-                            this.AgencyName = wordArray[wordArray.Length - 1].Trim();    //AgencyName is property
+                            if (wordArray.Length > 1) this.AgencyName = wordArray[wordArray.Length - 1].Trim();    //AgencyName is property
                             break;
                         case "-":
                             // The badge is taken from after the last dash, so a name that contains
                             // dashes keeps only its first part.
                             split = wordArray[0].Trim();
-                            this.BadgeNumber = wordArray[wordArray.Length - 1].Trim();    //Badge Number is property
+                            if (wordArray.Length > 1) this.BadgeNumber = wordArray[wordArray.Length - 1].Trim();    //Badge Number is property
                             break;
                         case " ":
                             // Space is the last delimiter, so clearing split here ends the parse.
