@@ -129,6 +129,27 @@ namespace BMCMS.Tests
         }
 
         [Fact]
+        public void GetCaseList_searches_a_clerk_number_of_this_county_shorter_than_fourteen()
+        {
+            var countyCode = new System.Data.DataTable();
+            countyCode.Columns.Add("SettingValue", typeof(string));
+            countyCode.Rows.Add("58");
+            _sql.AddResult("Web_GetSetting", countyCode);
+            var clerkNumber = new Niem.Proxy.xsd.v20.String("5819CA000123") { Id = "ucn" };
+
+            var response = new CourtRecordMDE().GetCaseList(new GetCaseListRequest
+            {
+                CaseListQueryMessage = new CaseListQueryMessageType
+                {
+                    CaseListQueryCase = new List<CaseType> { new CaseType { CaseTrackingID = new List<Niem.Proxy.xsd.v20.String> { clerkNumber } } }
+                }
+            });
+
+            Assert.Equal("0", response.CaseListResponseMessage.Error.Single().ErrorCode.Value);
+            Assert.Contains(Log(), c => Value(c, "@Action") == "Case Number" && Value(c, "@ActionResult") == "5819CA000123");
+        }
+
+        [Fact]
         public void GetCaseList_of_a_ucn_of_another_county_answers_an_error()
         {
             var countyCode = new System.Data.DataTable();

@@ -926,7 +926,7 @@ namespace BMCMS
                     if (CountyID > 0 && val > 0 && CountyID == val)
                     {
                         //ok the clerk case number starts with court id:
-                        caseNumber = caseTrackingId.Substring(0, 14);
+                        caseNumber = caseTrackingId.Substring(0, Math.Min(14, caseTrackingId.Length));
                         found = true;
                     }
                     if (!found && (caseTrackingId.Length >= 3))
@@ -935,7 +935,7 @@ namespace BMCMS
                         int.TryParse(caseTrackingId.Substring(0, 3), out val);
                         if (CountyID > 0 && val > 0 && CountyID == val)
                         {
-                            caseNumber = caseTrackingId.Substring(0, 15);
+                            caseNumber = caseTrackingId.Substring(0, Math.Min(15, caseTrackingId.Length));
                             found = true;
                         }
 
@@ -1042,7 +1042,7 @@ namespace BMCMS
         /// <summary>
         /// Masks the party's name according to its security level and the service user's rights.
         /// Contact details for sealed, expunged and confidential parties are blanked regardless of
-        /// rights. With no service party configured, names are never masked.
+        /// rights. With no service party configured, names of those parties are always masked.
         /// </summary>
         public static Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType ConvertPartyAugmented(CourtCaseParty bmParty,string id)
         {
@@ -1090,6 +1090,21 @@ namespace BMCMS
                                         break;
                                 }
                             }
+                        }
+                    }
+                    else
+                    {
+                        switch(bmParty.PartySecurity)
+                        {
+                            case (int)global::CourtConstants.CaseSecurity.Sealed:
+                                name = "SEALED";
+                                break;
+                            case (int)global::CourtConstants.CaseSecurity.Expunged:
+                                name = "EXPUNGED";
+                                break;
+                            case (int)global::CourtConstants.CaseSecurity.Confidential:
+                                name = "CONFIDENTIAL";
+                                break;
                         }
                     }
                 }
