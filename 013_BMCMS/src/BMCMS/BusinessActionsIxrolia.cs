@@ -43,7 +43,7 @@ namespace BMCMS
 
         private string GetCaseNumberFromGetCaseListRequest(GetCaseListRequest getCaseListRequest)
         {
-            return getCaseListRequest?.CaseListQueryMessage?.CaseListQueryCase?.FirstOrDefault()?.CaseDocketID?.FirstOrDefault().Value;
+            return getCaseListRequest?.CaseListQueryMessage?.CaseListQueryCase?.FirstOrDefault()?.CaseDocketID?.FirstOrDefault()?.Value;
         }
 
         private string GetSearchNameFromGetCaseListRequest(GetCaseListRequest getCaseListRequest)
