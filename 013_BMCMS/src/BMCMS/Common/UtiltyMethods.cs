@@ -88,11 +88,11 @@ namespace BMCMS.Common
             {
                 if (System.Web.HttpContext.Current != null)
                 {
-                    sPath = System.Web.HttpContext.Current.Server.MapPath("/");
+                    sPath = System.Web.HttpContext.Current.Server.MapPath("~/");
                 }
                 else if (System.ServiceModel.OperationContext.Current != null)
                 {
-                    sPath = System.Web.Hosting.HostingEnvironment.MapPath("/");
+                    sPath = System.Web.Hosting.HostingEnvironment.MapPath("~/");
                 }
                 else
                 {
