@@ -519,7 +519,7 @@ namespace BMCMS
                     return sRetVal;
                 }
 
-                string root = "C:\\SourceSafe\\Court\\Projects\\MVC BenchmarkWeb 2.0\\MVC BenchmarkWeb 2.0\\uploads";
+                string root = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "uploads");
 
                 // One folder per party, created on demand; an anonymous user gets folder "0".
                 sRetVal = string.Format("{0}\\{1}\\", root, PartyId.ToString());
