@@ -55,7 +55,7 @@ namespace BMCMS.DomainOnjects
         {
             string strRetVal = string.Empty;
             #region "Initialize Component"
-            // The channel is built once per instance and reused on later calls.
+            // The channel is built for this call and closed once the service has replied.
             this.InitializeComponent();
             #endregion
 
@@ -64,7 +64,15 @@ namespace BMCMS.DomainOnjects
 
             // Returns the first document identifier from the receipt; a receipt with an error and
             // no identifier throws with the first error text.
-            NotifyDocketingCompleteResponse svcNotifyDocketingCompleteResponse = _serviceClient.NotifyDocketingComplete(notifyDocketingCompleteRequest);
+            NotifyDocketingCompleteResponse svcNotifyDocketingCompleteResponse;
+            try
+            {
+                svcNotifyDocketingCompleteResponse = _serviceClient.NotifyDocketingComplete(notifyDocketingCompleteRequest);
+            }
+            finally
+            {
+                this.DisposeComponent();
+            }
 
             if (svcNotifyDocketingCompleteResponse != null &&
                 svcNotifyDocketingCompleteResponse.MessageReceiptMessage != null &&
