@@ -25,6 +25,22 @@ namespace BMCMS.Tests
         }
 
         [Fact]
+        public void A_filed_person_named_without_a_full_name_element_gives_its_contact_email()
+        {
+            var person = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType("p1", "", "JANE", "Q", "DOE", "", "")
+            {
+                PersonAugmentation = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType
+                {
+                    ContactInformation = new List<ContactInformationType> { new ContactInformationType("1 MAIN ST", "", "TAMPA", "FL", "33601", "8135550100", "", "jane@example.com") }
+                }
+            };
+            person.PersonName[0].PersonFullName = null; // the filing gives the name in parts only
+            MethodInfo method = typeof(IxroliaRecordFilingAsynchorusThreadHandler).GetMethod("GetPartyContactEmail", BindingFlags.NonPublic | BindingFlags.Instance);
+
+            Assert.Equal("jane@example.com", method.Invoke(new IxroliaRecordFilingAsynchorusThreadHandler("5503.xml", 5503), new object[] { new EntityType(person, EntityRepresentationTpes.Person) }));
+        }
+
+        [Fact]
         public void Case_tracking_ids_give_the_clerk_number_first_and_the_ucn_under_id_ucn()
         {
             MethodInfo method = typeof(BusinessActions).GetMethod("GetExistingCaseTrackingId", BindingFlags.NonPublic | BindingFlags.Static);

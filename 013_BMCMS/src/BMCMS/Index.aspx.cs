@@ -628,10 +628,10 @@ namespace BMCMS
                                         bool usedConnectedDocumentMetadata = false;
                                         // Connected metadata entries are paired with
                                         // ReviewedConnectedDocument by position. cnt moves forward
-                                        // only after an accepted reviewed document.
+                                        // after each reviewed document.
                                         foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType metadata in recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConnectedDocument)
                                         {
-                                            Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType rDoc = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument[cnt];
+                                            Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType rDoc = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument.ElementAtOrDefault(cnt);
                                             if (rDoc != null && rDoc.IsDocumentAccepted)
                                             {
                                                 byte[] documentImage = rDoc.IsDocumentAttachedByReference ? Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, rDoc.ParentDocumentId) : rDoc.DocumentImage;
@@ -709,8 +709,8 @@ namespace BMCMS
                                                     Array.Resize(ref documentImage, 0);
                                                     documentImage = null;
                                                 }
-                                                cnt++;
                                             }
+                                            cnt++;
                                         }
 
                                     }
@@ -755,10 +755,9 @@ namespace BMCMS
                                                     useExighngCase = true;
                                                     { Benchmark.Business.CourtCase cv = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, appUser);
                                                     {
-                                                        // This line reads the second tracking ID and throws
-                                                        // when only one is present. The catch below then
-                                                        // logs the error, and no submission happens.
-                                                        string ccNum = niemCaseType.CaseTrackingID[1].Value.Trim();
+                                                        // This line reads the second tracking ID, or an empty
+                                                        // string when only one is present.
+                                                        string ccNum = niemCaseType.CaseTrackingID.Count > 1 ? niemCaseType.CaseTrackingID[1].Value.Trim() : string.Empty;
 
                                                         cNum = cv.GetFormattedCaseNumber(cNum, true);
                                                         if (string.IsNullOrEmpty(cNum) || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
@@ -1250,9 +1249,9 @@ namespace BMCMS
                         string telephoneNumber = "";
                         string faxNumber = "";
                         string emailAddress = "";
-                        // Substring needs a space in personNameMiddle. IndexOf returns -1 when
-                        // there is none, and Substring then throws.
-                        var fields = personNameMiddle.Substring(0, personNameMiddle.IndexOf(' '));
+                        // Only the part of personNameMiddle before its first space is kept. A
+                        // name with no space is kept whole.
+                        var fields = personNameMiddle.IndexOf(' ') > -1 ? personNameMiddle.Substring(0, personNameMiddle.IndexOf(' ')) : personNameMiddle;
                         if (person != null && person.PersonAugmentation != null)
                         {
                             foreach (Niem.NiemCore.v20.ContactInformationType ContactInfo in person.PersonAugmentation.ContactInformation)
@@ -1330,7 +1329,7 @@ namespace BMCMS
                         string telephoneNumber = "";
                         string faxNumber = "";
                         string emailAddress = "";
-                        var fields = personNameMiddle.Substring(0, personNameMiddle.IndexOf(' '));
+                        var fields = personNameMiddle.IndexOf(' ') > -1 ? personNameMiddle.Substring(0, personNameMiddle.IndexOf(' ')) : personNameMiddle;
                         if (person != null && person.PersonAugmentation != null)
                         {
                             foreach (Niem.NiemCore.v20.ContactInformationType ContactInfo in person.PersonAugmentation.ContactInformation)
@@ -1415,7 +1414,7 @@ namespace BMCMS
                         string telephoneNumber = "";
                         string faxNumber = "";
                         string emailAddress = "";
-                        var fields = personNameMiddle.Substring(0, personNameMiddle.IndexOf(' '));
+                        var fields = personNameMiddle.IndexOf(' ') > -1 ? personNameMiddle.Substring(0, personNameMiddle.IndexOf(' ')) : personNameMiddle;
                         if (person != null && person.PersonAugmentation != null)
                         {
                             foreach (Niem.NiemCore.v20.ContactInformationType ContactInfo in person.PersonAugmentation.ContactInformation)
@@ -1497,7 +1496,7 @@ namespace BMCMS
                         string telephoneNumber = "";
                         string faxNumber = "";
                         string emailAddress = "";
-                        var fields = personNameMiddle.Substring(0, personNameMiddle.IndexOf(' '));
+                        var fields = personNameMiddle.IndexOf(' ') > -1 ? personNameMiddle.Substring(0, personNameMiddle.IndexOf(' ')) : personNameMiddle;
                         if (person != null && person.PersonAugmentation != null)
                         {
                             foreach (Niem.NiemCore.v20.ContactInformationType ContactInfo in person.PersonAugmentation.ContactInformation)
@@ -1590,7 +1589,7 @@ namespace BMCMS
                 string telephoneNumber1 = "";
                 string faxNumber1 = "";
                 string emailAddress1 = "";
-                var fields = personNameMiddle.Substring(0, personNameMiddle.IndexOf(' '));
+                var fields = personNameMiddle.IndexOf(' ') > -1 ? personNameMiddle.Substring(0, personNameMiddle.IndexOf(' ')) : personNameMiddle;
                 if(person != null && person.PersonAugmentation != null)
                 {
                     foreach(Niem.NiemCore.v20.ContactInformationType ContactInfo in person.PersonAugmentation.ContactInformation)
@@ -1645,7 +1644,7 @@ namespace BMCMS
                                     {
                                         if (obj1.GetType() == typeof(Niem.NiemCore.v20.StructuredAddressType))
                                         {
-                                            Niem.NiemCore.v20.StructuredAddressType sa = addrMeans.AddressRepresentations[0] as Niem.NiemCore.v20.StructuredAddressType;
+                                            Niem.NiemCore.v20.StructuredAddressType sa = obj1 as Niem.NiemCore.v20.StructuredAddressType;
                                             if (sa != null && sa.LocationCountry != null && sa.LocationCountry.Count() > 0)
                                             {
                                                 foreach (object obj3 in sa.LocationCountry)
@@ -1684,15 +1683,15 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
                     sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
-                    // This returns the role code's Id, not its Value, and that Id is what the
+                    // This returns the role code's Value, and that Value is what the
                     // attorney and DECEDENT checks compare against.
-                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Id;
+                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
                     sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
-                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Id;
+                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
                     break;
             }
             return caseRole;
