@@ -298,6 +298,9 @@ namespace BMCMS
                                             partyType = GetCasePartyType(equipmentDispenser, niemCaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage);
 
                                             string OLDpartyType = GetCasePartyTypeOLD(equipmentDispenser);
+                                            // A role code without an id attribute gives no party type; its value is the role then.
+                                            if (string.IsNullOrEmpty(partyType))
+                                                partyType = OLDpartyType;
 
                                             List<AliasType> aliasTypes = EcfHelper.GetEcfCaseAugmentation(niemCaseType).Alias;
                                             string alias = ProcessAliasData(aliasTypes, partyID);
@@ -536,7 +539,7 @@ namespace BMCMS
                                         bool hasOnlyDocumentMetadata = false;
                                         foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType document in recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConnectedDocument)
                                         {
-                                            Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType response = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument[i];
+                                            Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType response = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument.ElementAtOrDefault(i);
                                             if (response != null && response.IsDocumentAccepted)
                                             {
                                                 byte[] Doc = response.IsDocumentAttachedByReference ? EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, response.ParentDocumentId) : response.DocumentImage;
@@ -604,8 +607,8 @@ namespace BMCMS
                                                     Doc = null;
 
                                                 }
-                                                i++;
                                             }
+                                            i++;
                                         }
                                     }
 
@@ -1450,7 +1453,7 @@ namespace BMCMS
                                         {
                                             if (addressRepresentation.GetType() == typeof(StructuredAddressType))
                                             {
-                                                StructuredAddressType streetAddress = (StructuredAddressType)address.AddressRepresentations[0];
+                                                StructuredAddressType streetAddress = (StructuredAddressType)addressRepresentation;
                                                 if (streetAddress != null)
                                                 {
                                                     if (streetAddress.LocationCountry != null && streetAddress.LocationCountry.Count() > 0)
