@@ -314,11 +314,11 @@ namespace LORRITRO
                 record = string.Empty;
                 if (useFTP)
                 {
-                    record = ftp.DownloadToMemory(path);
+                    try { record = ftp.DownloadToMemory(path); } catch { continue; }
                 }
                 else
                 {
-                    record = File.ReadAllText(path);
+                    try { record = File.ReadAllText(path); } catch { continue; }
                 }
 
                 data.Add(path, record);
@@ -379,9 +379,9 @@ namespace LORRITRO
                 }
                 catch (Exception ex)
                 {
-                    // The error file name takes the text after the last backslash; FTP keys use
-                    // forward slashes, so for them the whole key lands in the name.
-                    using (StreamWriter outputFile = new StreamWriter(errorBox + record.Key.Substring(record.Key.LastIndexOf(@"\") + 1) + ".error.txt"))
+                    // The error file name takes the text after the last backslash or forward
+                    // slash, so share and FTP keys both give just the file name.
+                    using (StreamWriter outputFile = new StreamWriter(errorBox + record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1) + ".error.txt"))
                     {
                         outputFile.WriteLine(ex.Message);
                         outputFile.WriteLine("");
@@ -392,7 +392,7 @@ namespace LORRITRO
                     {
                         DirectoryInfo uncInfoOut = new DirectoryInfo(outbox);
                         FileInfo[] uncFilesOut = uncInfoOut.GetFiles();
-                        string xmlFileName = record.Key.Substring(record.Key.LastIndexOf(@"\") + 1).ToLower().Replace(".xml", "");
+                        string xmlFileName = record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", "");
 
                         var fileEqual = uncFilesOut.Where(x => x.Name.ToLower().StartsWith(xmlFileName) && !x.Name.ToLower().EndsWith(".tif")).FirstOrDefault();
                         if (fileEqual != null)
@@ -400,11 +400,11 @@ namespace LORRITRO
                             // Only the first outbox file whose name starts with the XML's base
                             // name and is not a .tif is moved; with base name "123",
                             // "1234_data_...txt" also matches.
-                            File.Move(fileEqual.FullName, errorBox + record.Key.Substring(record.Key.LastIndexOf(@"\") + 1));
+                            File.Move(fileEqual.FullName, errorBox + record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1));
                         }
                         // This move is in the same try as the one above, so if the .tif is absent
                         // the exception is swallowed and the loop goes on.
-                        File.Move(outbox + record.Key.Substring(record.Key.LastIndexOf(@"\") + 1).ToLower().Replace(".xml", ".tif"), errorBox + record.Key.Substring(record.Key.LastIndexOf(@"\") + 1).ToLower().Replace(".xml", ".tif"));
+                        File.Move(outbox + record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".tif"), errorBox + record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".tif"));
                     }
                     catch
                     {
@@ -876,7 +876,7 @@ namespace LORRITRO
 
                     if (useFTP)
                     {
-                        imageMemory = ftp.DownloadToMemoryStream(fullMainPath);
+                        try { imageMemory = ftp.DownloadToMemoryStream(fullMainPath); } catch { continue; }
                         if (imageMemory != null)
                         {
                             File.WriteAllBytes(destPath, imageMemory.ToArray());
@@ -886,7 +886,7 @@ namespace LORRITRO
                     }
                     else
                     {
-                        imageBytes = File.ReadAllBytes(fullMainPath);
+                        try { imageBytes = File.ReadAllBytes(fullMainPath); } catch { continue; }
                         File.WriteAllBytes(destPath, imageBytes);
                         Array.Resize(ref imageBytes, 0);
                         imageBytes = null;
