@@ -72,9 +72,9 @@ namespace Benchmark.Data.CalsaVex
             // lets look it up first
             var docs = InteralService.Case._docketDocs;
             ElectronicDocumentReply data = new ElectronicDocumentReply();
-            // A cached entry for the same docket supplies its first document's bytes as a PDF with
-            // page 0, so no service call is made.
-            if (docs.ContainsKey(doc.casedocketid) && docs[doc.casedocketid].docket.Data != null)
+            // For the entry's first document, a cached entry with data for the same docket supplies
+            // its first document's bytes as a PDF with page 0, so no service call is made.
+            if (doc.docket.Data.Count == 0 && docs.ContainsKey(doc.casedocketid) && docs[doc.casedocketid].docket.Data != null && docs[doc.casedocketid].docket.Data.Count > 0)
             {
                 data.DocumentData = docs[doc.casedocketid].docket.Data.FirstOrDefault().Document;
                 data.FileFormat = FileFormat.Pdf;
