@@ -34,15 +34,15 @@ namespace Benchmark.Data.CalsaVex
         }
         public PartyCaseCharges GetCaseCharges(IEnumerable<CaseSearchResult> cases)
         {
-            // Mapper.Initialize resets AutoMapper's static configuration, so after this call only
-            // the charge map exists, and any other map set up elsewhere in the process is gone.
-            Mapper.Initialize(x => x.CreateMap<CourtCaseCharge, PartyCaseCharge>());
+            // A private mapper holding only the charge map is built here, so AutoMapper's static
+            // configuration and any other map set up elsewhere in the process are left untouched.
+            var mapper = new MapperConfiguration(x => x.CreateMap<CourtCaseCharge, PartyCaseCharge>()).CreateMapper();
             var retVal = new PartyCaseCharges();
             foreach (var c in cases)
             {
                 // Each charge is stamped with the number of the case it came from, so charges from
                 // several cases stay distinguishable in the single returned list.
-                var cmp = Mapper.Map<CourtCaseCharges, List<PartyCaseCharge>>(this.InteralService.Case.Charges(c.CaseId));
+                var cmp = mapper.Map<CourtCaseCharges, List<PartyCaseCharge>>(this.InteralService.Case.Charges(c.CaseId));
                 cmp.ForEach(x => x.CaseNumber = c.CaseNumber);
                 retVal.AddRange(cmp);
             }
@@ -59,14 +59,14 @@ namespace Benchmark.Data.CalsaVex
         public PartyCaseEvents GetCaseEvents(IEnumerable<CaseSearchResult> cases)
         {
             var retVal = new PartyCaseEvents();
-            // Resets the static AutoMapper configuration to just the event map, in the same way
+            // Builds a private mapper holding just the event map, in the same way
             // GetCaseCharges does.
-            Mapper.Initialize(x => x.CreateMap<CourtCaseEvent, PartyCaseEvent>());
+            var mapper = new MapperConfiguration(x => x.CreateMap<CourtCaseEvent, PartyCaseEvent>()).CreateMapper();
             foreach (var c in cases)
             {
                 // Events from every case are merged into one list in case order, and each event
                 // carries its case number.
-                var cmp = Mapper.Map<CourtCaseEvents, List<PartyCaseEvent>>(this.InteralService.Case.CaseEvents(c.CaseId));
+                var cmp = mapper.Map<CourtCaseEvents, List<PartyCaseEvent>>(this.InteralService.Case.CaseEvents(c.CaseId));
                 cmp.ForEach(x => x.CaseNumber = c.CaseNumber);
 
                 retVal.AddRange(cmp);
@@ -160,12 +160,12 @@ namespace Benchmark.Data.CalsaVex
         public PartyCaseFees GetPartyFees(IEnumerable<CaseSearchResult> cases)
         {
             var retVal = new PartyCaseFees();
-            // Resets the static AutoMapper configuration to just the fee map. Any earlier charge
-            // or event map no longer applies.
-            Mapper.Initialize(x => x.CreateMap<CourtCaseFee, PartyCaseFee>());
+            // Builds a private mapper holding just the fee map. The static AutoMapper
+            // configuration is left untouched.
+            var mapper = new MapperConfiguration(x => x.CreateMap<CourtCaseFee, PartyCaseFee>()).CreateMapper();
             foreach (var c in cases)
             {
-                var cmp = Mapper.Map<CourtCaseFees, List<PartyCaseFee>>(this.InteralService.Case.CaseFees(c.CaseId));
+                var cmp = mapper.Map<CourtCaseFees, List<PartyCaseFee>>(this.InteralService.Case.CaseFees(c.CaseId));
                 cmp.ForEach(x => x.CaseNumber = c.CaseNumber);
 
                 retVal.AddRange(cmp);
