@@ -28,8 +28,9 @@ namespace Benchmark.Data.CalsaVex
                 // One service call per review row, keyed by the row's CaseId sent as the full case
                 // number, so a party with N reviews costs N round trips.
                 CaseMasterReply reply =  Service.GetCase(this.Role, CaseIdentifierType.FullCaseNumber, rv.CaseId.ToString());
-                // The reply's Result is read without a null check, so a case the service cannot
-                // return ends the whole call with an exception.
+                // A case the service cannot return leaves that row's case details unset.
+                if (reply == null || reply.Result == null)
+                    continue;
                 rv.CaseNumber = reply.Result.LocalCaseNumber;
                 rv.CaseStyle = reply.Result.CaseStyle;
             }

@@ -214,6 +214,19 @@ namespace Benchmark.Data.CalsaVex.Tests
             Assert.Equal("STATE VS ROE, MARY", row.CaseStyle);
         }
 
+        [Fact]
+        public void ReviewOfACaseTheServiceCannotReturnStaysListedBesideTheOthers()
+        {
+            Rows("Web_GetReviewCasesForParty", new[] { "ReviewCaseId", "CaseId", "ReviewState" }, new object[] { 1, 9999, 2 }, new object[] { 2, 1002, 2 });
+            var review = new SeventhReviewCase(_conn, _user, new dalReviewCase(_conn, _user, _cache), _cache, _session, null);
+
+            var rows = review.GetForParty(3);
+
+            Assert.Equal(2, rows.Count);
+            Assert.Null(rows[0].CaseNumber);
+            Assert.Equal("2024-CF-000456", rows[1].CaseNumber);
+        }
+
         public void Dispose()
         {
             _ccis.Close();
