@@ -478,6 +478,7 @@ namespace Benchmark.Business
             if (!attr.Any(x => x.GetType() == typeof(IgnoreDALMethodAttribute)))
             {
                 exp.Compile().Invoke(dal);
+                return new RunWrapper();
             }
 
             return new RunWrapper { Ignore = true };
@@ -584,10 +585,13 @@ namespace Benchmark.Business
             // The DAL whose Option equals option is moved to the front. The remaining providers
             // keep their original order.
             var opDAL = dalList.FirstOrDefault(x => option == x.Option);
-            dalList.Remove(opDAL);
+            if (opDAL != null)
+            {
+                dalList.Remove(opDAL);
 
-            //Inserting DAL By Option
-            dalList.Insert(0, opDAL);
+                //Inserting DAL By Option
+                dalList.Insert(0, opDAL);
+            }
 
             foreach (var dal in dalList)
                 try
@@ -598,7 +602,7 @@ namespace Benchmark.Business
                     {
                         result = ret.Result;
 
-                        if (typeof(BaseItemCollection<>).IsAssignableFrom(typeof(R)))
+                        if (result is IEnumerable<BaseItem>)
                         {
                             foreach (var item in result as IEnumerable<BaseItem>)
                             {

@@ -37,6 +37,19 @@ namespace Benchmark.Business.Tests
         }
 
         [Fact]
+        public void CourtEventOpenedFromTheCalendarComesFromItsProvider()
+        {
+            var events = new FakeProvider<ICourtEvent>().Answer("GetCalendarCourtEvent", a => new Core.CourtEvent { EventId = 41, Location = "COURTROOM 3A" });
+            var service = new CourtEvent(new ConnectionInfo(), new User { PartyId = 7 }, new List<ICourtEvent> { events.Provider }, new List<ISettings>(),
+                new List<ILog>(), new List<IUserRepository>(), new List<IQuery>(), new List<IAudit>(), null, null, null, null);
+
+            var opened = service.GetCalendarCourtEvent(41, false);
+
+            Assert.Equal(41, opened.id);
+            Assert.Equal("COURTROOM 3A", opened.location);
+        }
+
+        [Fact]
         public void CalendarForAnotherPartyLeavesTheJudgeOutOfTheTitle()
         {
             var events = new FakeCourtEvents();
