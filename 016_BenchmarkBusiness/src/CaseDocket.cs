@@ -438,7 +438,7 @@ namespace Benchmark.Business {
                                 catch { }
                         }
                     }
-                    if (string.Equals(page.Extension, "pdf") && !original) {
+                    else if (string.Equals(page.Extension, "pdf") && !original && this.Settings.FlattenRedactedImagesOnDownload) {
                         MemoryStream newStream = new MemoryStream();
                         using (var doc = new WebSupergoo.ABCpdf11.Doc()) {
                             doc.Read(result);
@@ -833,6 +833,7 @@ namespace Benchmark.Business {
             }
             finally { UpdateLogEntry(logEntry); }
             int i = 0;
+            if (result != null)
             foreach (var document in result.Documents) {
                 if (document.DocumentExtension == null) {
                     var page = _documentRep.Execute(x => x.GetPageExtension(document.DocumentId, false));
