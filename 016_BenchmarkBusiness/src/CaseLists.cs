@@ -177,7 +177,7 @@ namespace Benchmark.Business
                     // Finds the first column whose name equals "caseid" ignoring case, in the
                     // current culture. If none matches, FirstOrDefault yields -1 and indexing
                     // Values throws.
-                    caseBus.Load(Convert.ToInt32(dataRow.Values[dataRow.Columns.Select((x, ind) => CultureInfo.CurrentCulture.CompareInfo.Compare(x,"caseid", CompareOptions.IgnoreCase) == 0 ? ind : -1).FirstOrDefault(x => x >= 0)]));
+                    caseBus.Load(Convert.ToInt32(dataRow.Values[dataRow.Columns.Select((x, ind) => CultureInfo.CurrentCulture.CompareInfo.Compare(x,"caseid", CompareOptions.IgnoreCase) == 0 ? ind : -1).Where(x => x >= 0).DefaultIfEmpty(-1).First()]));
                     cActionListInfo info = null;
                     string[] sourceTable = null;
                     int id = 0;
