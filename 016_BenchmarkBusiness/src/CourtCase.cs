@@ -149,12 +149,12 @@ namespace Benchmark.Business
             bool caseTypeRightPermission = caseTypeID == 0 || (caseType != null && (caseType.RightPermission > 0 || caseType.RightPermission == -2));
 
             //check case security
-            bool securityCheck = (caseSecurity == 3 && User.CanAccess("ViewCaseMarkedHideFromWeb"))
+            bool securityCheck = (caseType?.HideOnWeb != true || User.CanAccess("ViewCaseTypeMarkedHideFromWeb"))
+                && ((caseSecurity == 3 && User.CanAccess("ViewCaseMarkedHideFromWeb"))
                 || (caseSecurity == 1 && User.CanAccess("WebSealedCaseAccess"))
                 || (caseSecurity == 2 && User.CanAccess("WebExpungedCaseAccess"))
                 || (caseSecurity == 4 && User.CanAccess("WebConfidentialCaseAccess"))
-                || (caseType?.HideOnWeb == true && User.CanAccess("ViewCaseTypeMarkedHideFromWeb"))
-                || (caseSecurity == 0 || caseSecurity == 5);
+                || (caseSecurity == 0 || caseSecurity == 5));
 
             return (caseTypeRightPermission && courtTypeRightPermission && securityCheck) || attorneyOfRecord;
         }
@@ -808,6 +808,7 @@ namespace Benchmark.Business
                     // Send an email to the selected parties
                     try
                     {
+                        RewindAttachments(attachments);
                         FENRIZA.AppServices.Email.Send.CaseEmail(smtpConfig.Host, smtpConfig.Port, smtpConfig.User, smtpConfig.Password, smtpConfig.Domain, from, to, replyTo, email.EmailSubject,
                             sb.ToString().Replace(Environment.NewLine, "<br />"), attachments, smtpConfig.UseTLS);
                     }
@@ -823,7 +824,7 @@ namespace Benchmark.Business
                 }
 
                 //manual addresses
-                foreach (string address in addresses.Distinct().Where(x => !string.IsNullOrEmpty(x)
+                foreach (string address in emailAddresses.Distinct().Where(x => !string.IsNullOrEmpty(x)
                     && !caseEmailParties.Any(y => string.Compare(y.EmailAddress.Trim(), x.Trim(), StringComparison.OrdinalIgnoreCase) == 0)))
                 {
                     StringBuilder sb = new StringBuilder();
@@ -858,6 +859,7 @@ namespace Benchmark.Business
 
                     try
                     {
+                        RewindAttachments(attachments);
                         FENRIZA.AppServices.Email.Send.CaseEmail(smtpConfig.Host, smtpConfig.Port, smtpConfig.User, smtpConfig.Password, smtpConfig.Domain, from, to, replyTo, email.EmailSubject,
                             sb.ToString().Replace(Environment.NewLine, "<br />"), attachments, smtpConfig.UseTLS);
                     }
@@ -1533,6 +1535,17 @@ namespace Benchmark.Business
         internal bool InvolvedInCase(int caseId)
         {
             return _repository.Execute(x => x.InvolvedInCase(caseId, User.PartyId));
+        }
+
+        private static void RewindAttachments(List<Attachment> attachments)
+        {
+            foreach (Attachment attachment in attachments)
+            {
+                if (attachment.ContentStream.CanSeek)
+                {
+                    attachment.ContentStream.Position = 0;
+                }
+            }
         }
 
         void SetBackGroundColor(CourtCaseDocket cd)

@@ -38,6 +38,15 @@ namespace Benchmark.Business.Tests
         }
 
         [Fact]
+        public void OpenCaseOfACaseTypeHiddenFromTheWebIsRefusedWithoutTheHiddenTypeRight()
+        {
+            var user = Clerk();
+            user.CaseTypes[0].HideOnWeb = true;
+
+            Assert.False(NewService(user).CanAccessCase(new Benchmark.Core.CourtCase { CaseId = 7, CourtTypeID = 2, CaseTypeID = 21, CaseSecurity = 0 }));
+        }
+
+        [Fact]
         public void CaseOfACourtTypeTheUserHasNoRightToIsRefused()
         {
             Assert.False(NewService(Clerk()).CanAccessCase(new Benchmark.Core.CourtCase { CaseId = 7, CourtTypeID = 3, CaseTypeID = 21, CaseSecurity = 0 }));
