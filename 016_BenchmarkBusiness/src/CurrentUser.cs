@@ -487,7 +487,7 @@ namespace Benchmark.Business {
                     }
                 }
                 Session.Timeout = (givenUser.Timeout > 0 ? givenUser.Timeout : 20); // session timeout in minutes
-                if (success) {
+                if (success && !cashier) {
                     // set role id for right type.
                     User.UserRoleId = givenUser.UserRoleId;
                     User.RoleName = givenUser.RoleName;
