@@ -99,6 +99,10 @@ namespace Benchmark.Business
         private byte[] SignPDFWithToken(byte[] filecontent, int partyId, string casenumber)
         {
             var sigBitmap = this._documentTemplateWordHelperService.GetCurrentUserSignaturePNGBitmap(partyId, null, casenumber, false);
+            if (sigBitmap == null)
+            {
+                return filecontent;
+            }
 
             // The licence is installed before each Doc is created, in every method that builds
             // one.
