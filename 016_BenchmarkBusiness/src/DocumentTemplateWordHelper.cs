@@ -30,9 +30,8 @@ namespace Benchmark.Business
         }
         public Bitmap GetUserSignaturePNGBitmap(int partyId = 0, SignatureBlockSizeAndLocation sizeLoc = null, string casenumber = null, bool white = false, bool noResize = false)
         {
-            // noResize is passed in the position GetCurrentUserSignaturePNGBitmap uses for
-            // skipAccessCheck.
-            var result = _inCourtService.GetSignatureForPartyId(partyId > 0 ? partyId : User.PartyId, noResize);
+            // noResize goes to the resize flag; the access check always runs here.
+            var result = _inCourtService.GetSignatureForPartyId(partyId > 0 ? partyId : User.PartyId, noResize, false);
             if (result != null)
                 return ImageHelper.ConvertImageWhiteToTransparentBitmap(white ? JpegToTransparentPngBitmap(result, sizeLoc == null ? 0 : (int)sizeLoc.Height, sizeLoc == null ? 0 : (int)sizeLoc.Width, casenumber, white) : JpegToTransparentPngBitmapOld(result, sizeLoc == null ? 0 : (int)sizeLoc.Height, sizeLoc == null ? 0 : (int)sizeLoc.Width, casenumber));
             return null;
@@ -45,6 +44,7 @@ namespace Benchmark.Business
             var image = GetUserSignaturePNGBitmap(partyId, null, caseNumber, true, noResize);
             if (image == null)
                 return null;
+            using (image)
             using (var stream = new MemoryStream())
             {
                 image.Save(stream, ImageFormat.Png);

@@ -33,5 +33,16 @@ namespace Benchmark.Business.Tests
             var status = packages.Calls.Single(c => c.Key == "SetPackageDocumentStatus").Value;
             Assert.Equal(new object[] { 1, 5, 17 }, status);
         }
+
+        [Fact]
+        public void UnresizedSignatureOfAPartyTheUserMayNotSignForIsNotFetched()
+        {
+            var signatures = new FakeProvider<IInCourt>().Answer("GetSignatureForPartyId", a => null);
+            var user = new User { PartyId = 17, SignatureAccess = new DocumentTemplateAccesses() };
+            var inCourt = new InCourt(new ConnectionInfo(), user, null, null, new List<ILog>(), new List<IInCourt> { signatures.Provider }, null, null, null, null, null, null, null, null, null);
+
+            Assert.Null(new DocumentTemplateWordHelper(new ConnectionInfo(), user, new List<ILog>(), inCourt, null, null, null).GetCurrentUserSignaturePNGBytes(99, "2026 CF 000123", true));
+            Assert.Empty(signatures.Calls);
+        }
     }
 }
