@@ -1887,7 +1887,7 @@ namespace Benchmark.Business
                         {
                             if (isFirstAddress)
                             {
-                                eParty.Party.Address1 = p.phoneNumber;
+                                eParty.Party.Phone = p.phoneNumber;
                                 isFirstAddress = false;
                             }
                             eParty.Phones.Add(new eFilePartyPhone()
@@ -2156,7 +2156,7 @@ namespace Benchmark.Business
                 foreach (var ep in eFile.Parties)
                 {
                     ep.Invalid = new List<string>();
-                    bool required = !namesOnly.Contains(ep.CasePartyType.CasePartyType);
+                    bool required = !namesOnly.Contains(ep.CasePartyType?.CasePartyType);
                     if (ep.PartyID <= 0 && ep.AttorneyID <= 0)
                     {
                         string[] values = { ep.Party.LastOrBusinessName, ep.Party.Address1, ep.Party.City, ep.Party.Zip, ep.Party.State };
