@@ -222,8 +222,8 @@ namespace Benchmark.Business
                 if (filter.LogEntries.Count() > 0)
                 {
                     // The total is taken from the first row, because every row carries the same
-                    // count.
-                    filter.TotalRows = filter.LogEntries[0].TotalRowCount;
+                    // count; it is counted before TOP applies, so it is capped at maxResults.
+                    filter.TotalRows = Math.Min(filter.LogEntries[0].TotalRowCount, maxResults);
                     // This always adds one page. For example, 40 rows at 20 per page gives 3
                     // pages, not 2.
                     filter.Pages = (filter.TotalRows / filter.PageSize) + 1;
