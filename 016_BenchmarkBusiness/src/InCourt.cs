@@ -312,7 +312,7 @@ namespace Benchmark.Business
 
                     // The signature image is looked up for the case, so the case must be resolved
                     // from the header first.
-                    byte[] sig2 = _wordHelper.GetCurrentUserSignaturePNGBytes(partyId, cs.CaseNumber, true);
+                    byte[] sig2 = _wordHelper.GetCurrentUserSignaturePNGBytes(pid, cs.CaseNumber, true);
 
                     retVal = BaseBussinessHelper.Execute<IInCourt, bool>(_inCourtRep, x => x.SignPendingDocument(qshId, pid, sig2));
 
