@@ -267,6 +267,7 @@ namespace Benchmark.Business
 
                     foreach (var d in item.Documents)
                     {
+                        iDocketTypeId = aGlobal.DocketCodes.GetFreeTypeID();
                         aDocketType = aGlobal.DocketCodes.GetByDocketCode(d.SheriffDocCode);
 
                         if (aDocketType != null)
