@@ -148,6 +148,7 @@ namespace Benchmark.Business
             }
             catch (System.Exception ex)
             {
+                result = 0;
                 logEntry.ActionResult = "ERROR";
                 logEntry.ErrorInfo = ex.ToString();
             }
