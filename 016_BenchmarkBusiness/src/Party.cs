@@ -199,6 +199,7 @@ namespace Benchmark.Business
             {
                 log.ActionResult = "ERROR";
                 log.ErrorInfo = e.ToString();
+                throw;
             }
             finally
             {
@@ -293,7 +294,7 @@ namespace Benchmark.Business
                     RowSequence = item.RowSequence,
                     TemplateId = item.TemplateId,
                     TemplateObjectId = item.TemplateObjectId,
-                    FieldValue = accessor[item, item.FieldName].ToString()
+                    FieldValue = accessor[item, item.FieldName]?.ToString()
                 });
             }
 
@@ -359,6 +360,7 @@ namespace Benchmark.Business
             {
                 log.ActionResult = "ERROR";
                 log.ErrorInfo = e.ToString();
+                throw;
             }
             finally
             {
@@ -416,7 +418,7 @@ namespace Benchmark.Business
                 return false;
             }
 
-            var address = model.addresses.FirstOrDefault();
+            var address = model.addresses?.FirstOrDefault();
 
             var validateForBlankProperties = new []
             {
