@@ -291,6 +291,11 @@ namespace Benchmark.Business
                INNERTBL.CaseNumber,
                INNERTBL.FirstDefendant,
                INNERTBL.FirstDefendantId,
+               INNERTBL.DefenseAttorney,
+               INNERTBL.FileDate,
+               INNERTBL.CustodyLocation,
+               INNERTBL.StartDateTime,
+               INNERTBL.CourtResult,
                INNERTBL.Disposed
             FROM (
             SELECT @EventID AS [EventId],
@@ -505,6 +510,7 @@ namespace Benchmark.Business
                 }
                 catch (Exception exception)
                 {
+                    recentCases = new RecentCourtDockets();
                     logEntry.ActionResult = "ERROR";
                     logEntry.Result = string.Empty;
                     logEntry.ErrorInfo = exception.ToString();
