@@ -200,26 +200,26 @@ namespace Benchmark.Business
             // Attorney
             if (!(result.Filter.AllPartyTypes || (result.Filter.Plaintiff && result.Filter.Defendant && result.Filter.Judge && result.Filter.Attorney)))
             {
-                sql.AppendLine("AND cpt.CasePartyType = @PartyType");
+                sql.AppendLine("AND cpt.CasePartyType IN (" + string.Join(",", new[] { result.Filter.Plaintiff ? "@PartyTypePLTF" : null, result.Filter.Defendant ? "@PartyTypeDEF" : null, result.Filter.Judge ? "@PartyTypeJDG" : null, result.Filter.Attorney ? "@PartyTypeATT" : null }.Where(x => x != null)) + ")");
 
-                if (result.Filter.Plaintiff && !paramList.Contains(string.Format("@{0}|{1}", "PartyType", "PLTF")))
+                if (result.Filter.Plaintiff && !paramList.Contains(string.Format("@{0}|{1}", "PartyTypePLTF", "PLTF")))
                 {
-                    paramList.Add(string.Format("@{0}|{1}", "PartyType", "PLTF"));
+                    paramList.Add(string.Format("@{0}|{1}", "PartyTypePLTF", "PLTF"));
                 }
 
-                if (result.Filter.Defendant && !paramList.Contains(string.Format("@{0}|{1}", "PartyType", "DEF")))
+                if (result.Filter.Defendant && !paramList.Contains(string.Format("@{0}|{1}", "PartyTypeDEF", "DEF")))
                 {
-                    paramList.Add(string.Format("@{0}|{1}", "PartyType", "DEF"));
+                    paramList.Add(string.Format("@{0}|{1}", "PartyTypeDEF", "DEF"));
                 }
 
-                if (result.Filter.Judge && !paramList.Contains(string.Format("@{0}|{1}", "PartyType", "JDG")))
+                if (result.Filter.Judge && !paramList.Contains(string.Format("@{0}|{1}", "PartyTypeJDG", "JDG")))
                 {
-                    paramList.Add(string.Format("@{0}|{1}", "PartyType", "JDG"));
+                    paramList.Add(string.Format("@{0}|{1}", "PartyTypeJDG", "JDG"));
                 }
 
-                if (result.Filter.Attorney && !paramList.Contains(string.Format("@{0}|{1}", "PartyType", "ATT")))
+                if (result.Filter.Attorney && !paramList.Contains(string.Format("@{0}|{1}", "PartyTypeATT", "ATT")))
                 {
-                    paramList.Add(string.Format("@{0}|{1}", "PartyType", "ATT"));
+                    paramList.Add(string.Format("@{0}|{1}", "PartyTypeATT", "ATT"));
                 }
             }
 
@@ -323,22 +323,17 @@ namespace Benchmark.Business
             sql.AppendLine("LEFT OUTER JOIN tblCasePartyType AS cpt WITH (NOLOCK) ");
             sql.AppendLine("ON cp.CasePartyType = cpt.CasePartyType AND cpt.CourtTypeID = c.CourtTypeID");
             sql.AppendLine("LEFT OUTER JOIN tblCourtType AS ct WITH (NOLOCK) ON ct.CourtTypeID = c.CourtTypeID ");
-            if (filterCourtTypeAndCaseType)
-            {
-                // The court type filter is appended right after the tblCourtType join. Its leading
-                // AND therefore becomes part of that LEFT JOIN's ON clause, not part of the WHERE.
-                sql.AppendLine(FilterCourtTypes(result).ToString());
-            }
             sql.AppendLine("LEFT OUTER JOIN tblCaseType AS cat WITH (NOLOCK) ON cat.CaseTypeID = c.CaseTypeID ");
-            if (filterCourtTypeAndCaseType)
-            {
-                // The case type filter lands in the ON clause of the tblCaseType LEFT JOIN in the
-                // same way.
-                sql.AppendLine(FilterCaseTypes(result).ToString());
-            }
             sql.AppendLine("LEFT OUTER JOIN tblCitation AS cit WITH (NOLOCK) ON c.CaseID = cit.CaseID");
 
             sql.AppendLine(BaseQueryWhere(result, searchType, paramList).ToString());
+            if (filterCourtTypeAndCaseType)
+            {
+                // The court type and case type filters are appended after the WHERE, so their
+                // leading ANDs restrict the rows returned.
+                sql.AppendLine(FilterCourtTypes(result).ToString());
+                sql.AppendLine(FilterCaseTypes(result).ToString());
+            }
 
             return sql;
         }
@@ -723,13 +718,17 @@ namespace Benchmark.Business
             StringBuilder sql = new StringBuilder();
             sql.AppendLine("SET NOCOUNT ON;");
             sql.AppendLine(BaseSelectWhere(result, searchType, paramList, true).ToString());
+            if (User.WebCasePartyAccess)
+            {
+                sql.Append(" AND (cp.PartyID = @WebCasePartyID) ");
+                paramList.Add(string.Format("@{0}|{1}", "WebCasePartyID", User.PartyId));
+            }
             // Both halves of the UNION call BaseQueryWhere with the same paramList. This is why
             // every parameter is added only if its "@Name|value" entry is not already present.
             sql.AppendLine(" UNION ");
-            sql.AppendLine(BaseSelectWhere(result, searchType, paramList, false).ToString());
+            sql.AppendLine(BaseSelectWhere(result, searchType, paramList, true).ToString());
 
-            // This clause is appended after the second SELECT, so it joins that SELECT's WHERE
-            // only.
+            // This clause is appended after each SELECT, so it joins the WHERE of both.
             if (User.WebCasePartyAccess)
             {
                 // The party id is an int, so concatenating it yields digits only.
