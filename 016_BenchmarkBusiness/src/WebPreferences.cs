@@ -51,9 +51,11 @@ namespace Benchmark.Business
             WriteLogEntry(logEntry, false);
 
             string result = string.Empty;
+            bool loaded = false;
             try
             {
                 result = _userRep.Execute(x => x.GetDefaultDocketCodesForParty(User.PartyId));
+                loaded = true;
                 // A null from DeserializeXMLToObject (no stored value or unreadable XML) is passed
                 // straight to the DocketCodeFilters constructor; how that constructor treats null
                 // decides whether this path succeeds or falls into the catch.
@@ -64,13 +66,16 @@ namespace Benchmark.Business
             }
             catch (Exception ex)
             {
-                // On failure the empty default filters are serialized and written back for the
-                // party, so a later load reads a valid empty list instead of failing again. The
-                // saved XML is also what gets logged.
+                // When the stored value was read but could not be used, the empty default filters
+                // are serialized and written back for the party, so a later load reads a valid
+                // empty list instead of failing again. The serialized XML is also what gets logged.
                 result = SerializeObjectToXML(defaultFilters.ToDBList(), typeof(List<SerializableKeyValuePair<string, DocketCodeFilter>>));
                 // This save runs inside the catch block, so an exception thrown here leaves the
                 // method before it returns, though the finally block still updates the log entry.
-                _userRep.Execute(x => x.SaveDefaultDocketCodesForParty(User.PartyId, result));
+                if (loaded)
+                {
+                    _userRep.Execute(x => x.SaveDefaultDocketCodesForParty(User.PartyId, result));
+                }
 
                 logEntry.ActionResult = "ERROR";
                 logEntry.Result = result;
@@ -170,9 +175,11 @@ namespace Benchmark.Business
             // so the entry it builds is never written.
             LogEntry logEntry = CreateLogEntry("LOAD WEB PREFS");
 
+            bool loaded = false;
             try
             {
                 xml = _userRep.Execute(x => x.GetWebPrefs(User.PartyId));
+                loaded = true;
 
                 // Missing or unreadable XML comes back as null rather than as an exception, so the
                 // null check on the next line supplies the defaults. The catch below only runs
@@ -185,11 +192,14 @@ namespace Benchmark.Business
             }
             catch (Exception ex)
             {
-                // When loading fails, a default WebPrefs is saved over the stored value, which
-                // replaces whatever the party had before.
+                // A default WebPrefs is saved over the stored value only when that value was read;
+                // a failed read leaves whatever the party had before untouched.
                 prefs = new WebPrefs();
                 xml = SerializeObjectToXML(prefs, typeof(WebPrefs));
-                _userRep.Execute(x => x.SaveWebPrefs(User.PartyId, xml));
+                if (loaded)
+                {
+                    _userRep.Execute(x => x.SaveWebPrefs(User.PartyId, xml));
+                }
 
                 logEntry.ActionResult = "ERROR";
                 logEntry.Result = xml;

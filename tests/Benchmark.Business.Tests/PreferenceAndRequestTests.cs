@@ -33,6 +33,18 @@ namespace Benchmark.Business.Tests
         }
 
         [Fact]
+        public void PreferencesThatCannotBeReadAreNotOverwrittenWithTheDefaults()
+        {
+            var users = new FakeProvider<IUserRepository>()
+                .Answer("GetWebPrefs", a => throw new TimeoutException("timeout"))
+                .Answer("SaveWebPrefs", a => null);
+            var prefs = new WebPreferences(_sql.Connection, _user, new List<ILog>(), new List<IUserRepository> { users.Provider }, null, null);
+
+            Assert.NotNull(prefs.GetPreferences());
+            Assert.DoesNotContain(users.Calls, c => c.Key == "SaveWebPrefs");
+        }
+
+        [Fact]
         public void OpenedCaseGoesFirstInTheRecentCasesStoredForTheUser()
         {
             var recent = new RecentActivity(_sql.Connection, _user, null, new List<ILog>(), Users(), null, null);
