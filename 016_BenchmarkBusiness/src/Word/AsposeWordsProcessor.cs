@@ -186,6 +186,7 @@ namespace Benchmark.Business.Word
                 using (var stream = new System.IO.MemoryStream())
                 {
                     doc.Save(stream, Aspose.Words.SaveFormat.Docx);
+                    stream.Position = 0;
                     doc = new Aspose.Words.Document(stream);
                 }
 
@@ -320,7 +321,7 @@ namespace Benchmark.Business.Word
                             Display = name,
                             Field = fieldParsed,
                             TemplateField = _fields.FirstOrDefault(x => x.FieldName == ReplaceHelper.ReplaceLessThanGreaterThan(e.Match.Groups[1].Value)),
-                            Sign = enums.Contains(fieldParsed) || (fieldParsed.Contains("Signature") && !fieldParsed.Contains("LoggedInUserSignature")),
+                            Sign = enums.Contains(fieldParsed) || (fieldParsed.Contains("Signature") && !fieldParsed.Contains("LoggedInUserSignature") && !_anySignatureMatch.IsMatch(fieldParsed)),
                             Hidden = hiddenItems.Any(x => fieldParsedUpper.StartsWith(x.ToUpper())),
                             CurrentUserSignature = string.Compare(value, DocumentTemplateHiddenField.LoggedInUserSignature.ToString(), false) == 0,
                             AnySignature = value != null && _anySignatureMatch.IsMatch(value)
@@ -626,6 +627,12 @@ namespace Benchmark.Business.Word
                             Aspose.Words.Tables.Cell secondRowCell = (Aspose.Words.Tables.Cell)table.Rows[i + 1].Cells[cellIndex];
                             ReplaceText(secondRowCell, list.Values[i].Value);
                         }
+                    }
+
+                    // Rows left over after the values are emptied.
+                    for (int i = 2; i < table.Rows.Count; i++)
+                    {
+                        ReplaceText(table.Rows[i].Cells[cellIndex], "");
                     }
 
                     // The template row is filled last; with no values it is emptied.
