@@ -92,13 +92,13 @@ namespace RenreTia.Core
         public void Sort(string propertyName,bool ascending)
         {
             if(ascending==true){
-                // Sort looks the property up on BaseItem, not on the concrete item type, so only
-                // properties declared on BaseItem can be used as a sort key.
-                this.Sort(new GenericComparer<BaseItem>(propertyName, GenericComparer<BaseItem>.SortOrder.Ascending));
+                // Sort reads the property from each item's concrete type, so properties declared
+                // on the concrete item type can be used as a sort key.
+                this.Sort((x, y) => Comparer<object>.Default.Compare(x.GetFieldValue(propertyName), y.GetFieldValue(propertyName)));
             }
             else
             {
-                this.Sort(new GenericComparer<BaseItem>(propertyName, GenericComparer<BaseItem>.SortOrder.Descending));
+                this.Sort((x, y) => Comparer<object>.Default.Compare(y.GetFieldValue(propertyName), x.GetFieldValue(propertyName)));
 
             }
         }

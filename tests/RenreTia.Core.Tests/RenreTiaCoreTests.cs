@@ -75,5 +75,18 @@ namespace RenreTia.Core.Tests
             Assert.Equal("2020CA9", ((AuctionCase)item).CaseNumber);
             Assert.Equal("2020CA9", item.GetFieldValue("CaseNumber"));
         }
+
+        [Fact]
+        public void BaseItemCollection_SortsByAPropertyOfTheItemType()
+        {
+            var pays = new ForeClosurePaymentItems();
+            foreach (decimal amount in new[] { 30m, 10m, 20m })
+                ((ForeClosurePaymentItem)pays.AddItem()).Amount = amount;
+
+            pays.Sort("Amount", true);
+            Assert.Equal(new[] { 10m, 20m, 30m }, pays.Select(p => ((ForeClosurePaymentItem)p).Amount));
+            pays.Sort("Amount", false);
+            Assert.Equal(new[] { 30m, 20m, 10m }, pays.Select(p => ((ForeClosurePaymentItem)p).Amount));
+        }
     }
 }
