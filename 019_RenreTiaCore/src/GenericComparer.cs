@@ -54,17 +54,17 @@ namespace RenreTia.Core
             // propInfo and a NullReferenceException.
             System.Reflection.PropertyInfo propInfo = typeof(T).GetProperty(sortColumn);
 
-            // The property type must implement IComparable, or the cast throws. A null value on x
-            // also throws when CompareTo is called below.
+            // The property type must implement IComparable, or the cast throws. Null values sort
+            // before non-null values.
             IComparable object1 = (IComparable)propInfo.GetValue(x, null);
             IComparable object2 = (IComparable)propInfo.GetValue(y, null);
 
             if (sortingOrder == SortOrder.Ascending)
-                return object1.CompareTo(object2);
+                return System.Collections.Comparer.Default.Compare(object1, object2);
 
             // Descending order is done by swapping the operands, not by negating the result, which
             // avoids overflow when CompareTo returns int.MinValue.
-            return object2.CompareTo(object1);
+            return System.Collections.Comparer.Default.Compare(object2, object1);
         }
     }
 }
