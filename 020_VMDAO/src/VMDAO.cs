@@ -130,8 +130,8 @@ namespace VMDAO
         #endregion
 
         /// <summary>
-        /// When both UNC and FTP are enabled, the FTP result replaces the UNC result. The UNC files
-        /// have already been deleted by then, so their records never reach the citation list.
+        /// When both UNC and FTP are enabled, the FTP result is merged into the UNC result, so
+        /// records from both sources reach the citation list.
         /// </summary>
         private List<CitationEntity> GetCitationData()
         {
@@ -152,7 +152,8 @@ namespace VMDAO
             {
                 // The FTP client is passed on so that later steps can reuse the same connection
                 // settings.
-                data = GetDataFromFTP(out ftp);
+                foreach (var kv in GetDataFromFTP(out ftp))
+                    data[kv.Key] = kv.Value;
             }
 
             return GetCitationsFromData(data, useFTP, ftp);
@@ -279,9 +280,16 @@ namespace VMDAO
                 thisFullPath = Path.Combine(mainPath, p);
                 destination = string.Empty;
 
-                // An FTP download or file read that fails throws out of the whole batch. Files
-                // already deleted earlier in the loop are gone from the source by then.
-                destination = useFTP ? ftp.DownloadToMemory(thisFullPath) : File.ReadAllText(thisFullPath);
+                // An FTP download or file read that fails skips only that file, which stays at the
+                // source for the next run; the rest of the batch continues.
+                try
+                {
+                    destination = useFTP ? ftp.DownloadToMemory(thisFullPath) : File.ReadAllText(thisFullPath);
+                }
+                catch
+                {
+                    continue;
+                }
 
                 // Add throws on a duplicate key, so a path listed twice aborts the batch.
                 data.Add(thisFullPath, destination);
