@@ -55,9 +55,9 @@ namespace BrariRex
             var ftp = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_UseFTPToGetData");
             var bFTP = false;
             bool.TryParse(ftp, out bFTP);
-            // When both flags are true, the FTP result is assigned over the UNC list.
+            // When both flags are true, the FTP result is appended to the UNC list.
             if (bFTP)
-                strData = GetDataFromFTP();
+                strData.AddRange(GetDataFromFTP());
 
             // An empty list gives an empty result, not null.
             var citations = GetCitationsFromData(strData);
@@ -135,7 +135,7 @@ namespace BrariRex
                         receivedata = string.Empty;
                         // The outbox copy is written before the delete, so a file's data is on
                         // local disk before it is removed from the share.
-                        receivedata = File.ReadAllText(fl + file.Name);
+                        try { receivedata = File.ReadAllText(fl + file.Name); } catch { continue; }
                         rData.Add(receivedata);
                         this.WriteDataToOutBox(receivedata, file.Name);
                         // Data was read, delete the file from unc
@@ -161,7 +161,7 @@ namespace BrariRex
                     }
 
                     receivedata = string.Empty;
-                    receivedata = File.ReadAllText(fl + file.Name);
+                    try { receivedata = File.ReadAllText(fl + file.Name); } catch { continue; }
                     rData.Add(receivedata);
                     this.WriteDataToOutBox(receivedata, file.Name);
                     // Data was read, delete the file from unc
@@ -206,7 +206,7 @@ namespace BrariRex
                 receivedata = string.Empty;
                 // FTP has no lock check, so a file the sender is still uploading can be read
                 // part-way.
-                receivedata = ftpClient.DownloadToMemory(ftpFilePath1 + nm);
+                try { receivedata = ftpClient.DownloadToMemory(ftpFilePath1 + nm); } catch { continue; }
 
                 rData.Add(receivedata);
                 this.WriteDataToOutBox(receivedata, nm);
