@@ -278,8 +278,8 @@ namespace FENRIZA.AppServices
         {
             get
             {
-                // A state cannot be Broken and Closed at once, so this always returns true.
-                return !(this.ConnectionState == System.Data.ConnectionState.Broken &&
+                // A broken or closed connection is not valid.
+                return !(this.ConnectionState == System.Data.ConnectionState.Broken ||
                         this.ConnectionState == System.Data.ConnectionState.Closed);
             }
         }
