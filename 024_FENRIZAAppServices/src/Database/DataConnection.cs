@@ -60,7 +60,11 @@ namespace FENRIZA.AppServices.Database
 		{
 			try
 			{
-				m_connection = new SqlConnection(m_connectionString);
+				if (m_connection != null)
+				{
+					m_connection.Dispose();
+				}
+				m_connection = new SqlConnection(connection);
 				m_connection.Open();
 			} 
 			catch(Exception e ) 
