@@ -240,9 +240,8 @@ namespace FENRIZA.AppServices.Database
 				if ((direction == ParameterDirection.Input) || 
 					(direction == ParameterDirection.InputOutput))
 				{
-					// A null byte array is assigned as-is rather than converted to DBNull, unlike
-					// the string path.
-					object value = parameter ;
+					// A null byte array is converted to DBNull, as in the string path.
+					object value = ( parameter != null ) ? (object)parameter : DBNull.Value ;
 					param.Value = value ;
 				}
 
@@ -600,9 +599,8 @@ namespace FENRIZA.AppServices.Database
 				IDbDataParameter p = m_command.CreateParameter() ;
 			
 				p.ParameterName = parameterName ;
-				// DbType.Date carries only the date part on providers that honour it, so any time
-				// of day in the value may be dropped.
-				p.DbType		= DbType.Date ;
+				// DbType.DateTime carries both the date and the time of day.
+				p.DbType		= DbType.DateTime ;
 				p.Direction		= direction ;
 				m_command.Parameters.Add( p ) ;
 
@@ -634,7 +632,7 @@ namespace FENRIZA.AppServices.Database
 				IDbDataParameter p = m_command.CreateParameter() ;
 			
 				p.ParameterName = parameterName ;
-				p.DbType		= DbType.Date ;
+				p.DbType		= DbType.DateTime ;
 				p.Direction		= direction ;
 				m_command.Parameters.Add( p ) ;
 
