@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using FENRIZA.AppServices.Database;
+using Moq;
 using Xunit;
 
 namespace FENRIZA.AppServices.Tests
@@ -59,6 +60,21 @@ namespace FENRIZA.AppServices.Tests
             // failure surfaces from there
             Assert.ThrowsAny<Exception>(() =>
                 new FENRIZA.AppServices.ServiceSettings.Settings("Data Source=127.0.0.1,1;Initial Catalog=Court;User Id=court;Password=court;Connect Timeout=3", "Citation Service"));
+        }
+
+        [Fact]
+        public void ReadColumn_keeps_the_fraction_of_a_decimal_column()
+        {
+            DataTable table = new DataTable();
+            table.Columns.Add("Amount", typeof(decimal));
+            table.Rows.Add(250.75m);
+            Mock<IDbCommand> command = new Mock<IDbCommand>();
+            command.Setup(c => c.ExecuteReader()).Returns(table.CreateDataReader());
+
+            DataReader reader = new DataReader(command.Object).Execute();
+            Assert.True(reader.Read());
+            Assert.Equal(250.75m, reader.ReadColumn("Amount"));
+            Assert.Equal(250.75m, reader.ReadColumnByIndex(0));
         }
     }
 }

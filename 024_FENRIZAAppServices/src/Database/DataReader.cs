@@ -350,13 +350,13 @@ namespace FENRIZA.AppServices.Database
             {
                 if (!m_reader.IsClosed)
                 {
-                    // DBNull leaves 0 here, which DateTimeFromInt turns into DateTime.MinValue.
+                    // DBNull leaves the given default value in place.
                     int dateInt = 0;
                     if (m_reader[columnName] != DBNull.Value)
                     {
                         dateInt = Convert.ToInt32(m_reader[columnName], CultureInfo.CurrentUICulture);
+                        date = DateTimeFromInt(dateInt);
                     }
-                    date = DateTimeFromInt(dateInt);
                 }
                 else
                 {
@@ -449,7 +449,7 @@ namespace FENRIZA.AppServices.Database
                     returnValue = 0;
                     if (m_reader[columnName] != DBNull.Value)
                     {
-                        returnValue = Convert.ToInt32(m_reader[columnName], CultureInfo.CurrentUICulture);
+                        returnValue = Convert.ToDecimal(m_reader[columnName], CultureInfo.CurrentUICulture);
                     }
                 }
                 else if (columnType == typeof(double))
@@ -531,7 +531,7 @@ namespace FENRIZA.AppServices.Database
                     returnValue = 0;
                     if (m_reader[columnIndex] != DBNull.Value)
                     {
-                        returnValue = Convert.ToInt32( m_reader[columnIndex], CultureInfo.CurrentUICulture);
+                        returnValue = Convert.ToDecimal( m_reader[columnIndex], CultureInfo.CurrentUICulture);
                     }
                 }
                 else if (columnType == typeof(double))
