@@ -75,6 +75,8 @@ namespace FENRIZA.AppServices{
         public object GetValue(string key) {
             if (_cache == null)
                 LoadValues();
+            if (_cache == null)
+                return null;
 
             // Most specific first: application+category, then category, then application, then
             // global. Scope keys are plain concatenations, so with application "web" and no
@@ -112,6 +114,8 @@ namespace FENRIZA.AppServices{
                 }
             }
 
+            if (_cache == null)
+                return null;
             Hashtable table = _cache[category] as Hashtable;
             return table[key];
         }
