@@ -42,5 +42,28 @@ namespace FENRIZA.AppServices.Tests
                 Directory.Delete(dir, true);
             }
         }
+
+        [Fact]
+        public void Files_written_over_longer_files_hold_only_the_new_data()
+        {
+            string dir = Path.Combine(Path.GetTempPath(), "appservices-enc-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(dir);
+            try
+            {
+                byte[] data = System.Text.Encoding.ASCII.GetBytes("Case 2024-CR-0042");
+                File.WriteAllBytes(Path.Combine(dir, "plain.bin"), data);
+                File.WriteAllBytes(Path.Combine(dir, "cipher.bin"), new byte[4096]);
+                File.WriteAllBytes(Path.Combine(dir, "back.bin"), new byte[4096]);
+
+                SymmetricEncryption.Encrypt(Path.Combine(dir, "plain.bin"), Path.Combine(dir, "cipher.bin"), "bench");
+                SymmetricEncryption.Decrypt(Path.Combine(dir, "cipher.bin"), Path.Combine(dir, "back.bin"), "bench");
+
+                Assert.Equal(data, File.ReadAllBytes(Path.Combine(dir, "back.bin")));
+            }
+            finally
+            {
+                Directory.Delete(dir, true);
+            }
+        }
     }
 }

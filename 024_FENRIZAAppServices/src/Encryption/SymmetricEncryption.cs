@@ -71,7 +71,7 @@ namespace FENRIZA.AppServices.Encryption
             if (password.Length == 0) { throw new System.ArgumentOutOfRangeException("password cannot be empty"); }
 
             FileStream fread = new FileStream(fileIn, FileMode.Open, FileAccess.Read);
-            FileStream fwrite = new FileStream(fileOut, FileMode.OpenOrCreate, FileAccess.Write);
+            FileStream fwrite = new FileStream(fileOut, FileMode.Create, FileAccess.Write);
 
             PasswordDeriveBytes pdb = new PasswordDeriveBytes(password, salt);
             Rijndael alg = Rijndael.Create();
@@ -147,7 +147,7 @@ namespace FENRIZA.AppServices.Encryption
             if (password.Length == 0) { throw new System.ArgumentOutOfRangeException("password cannot be empty"); }
 
             FileStream fread = new FileStream(fileIn, FileMode.Open, FileAccess.Read);
-            FileStream fwrite = new FileStream(fileOut, FileMode.OpenOrCreate, FileAccess.Write);
+            FileStream fwrite = new FileStream(fileOut, FileMode.Create, FileAccess.Write);
 
             PasswordDeriveBytes pdb = new PasswordDeriveBytes(password, salt);
             Rijndael alg = Rijndael.Create();
