@@ -55,7 +55,7 @@ namespace FENRIZA.AppServices{
 
             // So, if the 'select' value exists, get the new subsection 
             // and search the current section for the new subsection
-            IDictionary d2 = ConfigurationManager.GetSection(section) as IDictionary;
+            IDictionary d2 = ConfigurationManager.GetSection(subSection) as IDictionary;
 
             if (d2 == null){
                 throw new Exception(
@@ -107,7 +107,7 @@ namespace FENRIZA.AppServices{
 
             // So, if the 'select' value exists, get the new subsection 
             // and search the current section for the new subsection
-            IDictionary d2 = ConfigurationManager.GetSection(section) as IDictionary;
+            IDictionary d2 = ConfigurationManager.GetSection(subSection) as IDictionary;
             if (d2 == null){
                 return defaultVal;
             }
