@@ -26,5 +26,15 @@ namespace FENRIZA.AppServices.Tests
             Assert.Equal("2024-CR-0042", Strings.GetValue("<case> 2024-CR-0042 </case>", "<case>", "</case>"));
             Assert.Equal("", Strings.GetValue("no markers", "<case>", "</case>"));
         }
+
+        [Fact]
+        public void Html_table_rows_become_elements_named_after_the_columns()
+        {
+            string xml = FENRIZA.AppServices.Http.Tools.XmlFromHtmlTable(
+                "<table><tr><td>Case</td><td>Judge</td></tr><tr><td>2024-CR-1</td><td>Lee</td></tr><tr><td>2024-CR-2</td><td>Roe</td></tr></table>");
+
+            Assert.Equal("<case><case_item>2024-cr-1</case_item></case><judge><judge_item>lee</judge_item></judge>"
+                + "<case><case_item>2024-cr-2</case_item></case><judge><judge_item>roe</judge_item></judge>", xml);
+        }
     }
 }

@@ -89,6 +89,7 @@ namespace FENRIZA.AppServices.Http
                 if (row.Length > 0)
                 {
                     count++;
+                    columnCount = 0;
 
                     // Split the columns into an array.
                     foreach (string col in System.Text.RegularExpressions.Regex.Split(row, "<td>"))
@@ -114,7 +115,7 @@ namespace FENRIZA.AppServices.Http
                                 for (int i = 0; i < items.Length; i++)
                                 {
                                     if (items[i].Trim().Length > 0)
-                                    { xml = xml + "<" + columnNames[columnCount].ToString().Trim() + "_item>" + items[i].Trim() + "</" + columnNames[columnCount].ToString().Trim() + "_item>"; }
+                                    { xml = xml + "<" + columnNames[columnCount].ToString().Trim() + "_item>" + System.Security.SecurityElement.Escape(items[i].Trim()) + "</" + columnNames[columnCount].ToString().Trim() + "_item>"; }
                                 }
                                 xml = xml + "</" + columnNames[columnCount].ToString().Trim() + ">";
                                 columnCount = columnCount + 1;
@@ -169,7 +170,7 @@ namespace FENRIZA.AppServices.Http
         {
             // The whole input is lowercased, not only the matched tag, so callers receive
             // lower-case text and must match lower-case markup afterwards.
-            Regex regExp = new Regex("<" + tag + "(.|\n)+?>");
+            Regex regExp = new Regex("<" + tag + "(.|\n)*?>");
             string cleanResult = regExp.Replace(html.ToLower(), "<" + tag + ">");
 
             return cleanResult;
