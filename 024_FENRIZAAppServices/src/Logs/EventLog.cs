@@ -12,7 +12,7 @@ namespace FENRIZA.AppServices.Logs
     public static void WriteEntry(string message, System.Diagnostics.EventLogEntryType entryType)
     {
       // Create log source
-      string sSource = Assembly.GetEntryAssembly().GetName().Name;
+      string sSource = (Assembly.GetEntryAssembly() ?? Assembly.GetExecutingAssembly()).GetName().Name;
 
       if (!System.Diagnostics.EventLog.SourceExists(sSource))
         System.Diagnostics.EventLog.CreateEventSource(sSource, "Application");
