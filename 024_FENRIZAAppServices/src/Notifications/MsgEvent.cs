@@ -212,7 +212,7 @@ namespace FENRIZA.AppServices.Notifications
 
     public static object Receive(string strLabel, string strQueuePath)
     {
-      return Receive(int.MaxValue, true, strQueuePath, strLabel);
+      return Receive((int)MessageQueue.InfiniteTimeout.TotalSeconds, true, strQueuePath, strLabel);
     }
 
     public static Hashtable Receive(int intTimeOut, bool bClean, string strQueuePath, Hashtable keys)
@@ -404,7 +404,7 @@ namespace FENRIZA.AppServices.Notifications
           {
             farfromDone = false;
             string label = oEnum.Current.Label.Split(';')[0].Trim();
-            if (keys.Contains(label))
+            if (keys.Contains(label) && keys[label] == null)
             {
               // Check label is the one looking for
               keys[label] = oEnum.Current.Body;
