@@ -77,6 +77,10 @@ namespace FENRIZA.AppServices.ServiceSettings
       catch (InvalidCastException)
       {
       }
+      catch (FormatException)
+      {
+        i = defaultValue;
+      }
 
       return i;
     }
@@ -92,6 +96,10 @@ namespace FENRIZA.AppServices.ServiceSettings
       }
       catch (InvalidCastException)
       {
+      }
+      catch (FormatException)
+      {
+        i = defaultValue;
       }
 
       return i;
