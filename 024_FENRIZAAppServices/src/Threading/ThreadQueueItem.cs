@@ -27,6 +27,14 @@ namespace FENRIZA.AppServices.Threading
     public abstract void Run();
     public virtual void Abort()
     {
+      if(this.thread != null && !this.thread.IsAlive)
+      {
+        if(this.status == ThreadStatus.Running || this.status == ThreadStatus.Overdue)
+        {
+          this.RaiseThreadComplete();
+        }
+        return;
+      }
       this.RaiseThreadAborting();
       if(this.thread != null && this.thread.IsAlive)
       {
