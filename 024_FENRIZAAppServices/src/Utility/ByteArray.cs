@@ -111,8 +111,10 @@ namespace FENRIZA.AppServices.Utility {
                 return ((System.IO.MemoryStream)input).ToArray();
             }
             else {
-                // A non-seekable stream throws NotSupportedException here.
-                input.Seek(0, SeekOrigin.Begin);
+                // A non-seekable stream is read from its current position.
+                if (input.CanSeek) {
+                    input.Seek(0, SeekOrigin.Begin);
+                }
                 byte[] buffer = new byte[16 * 1024];
                 using (System.IO.MemoryStream ms = new System.IO.MemoryStream()) {
                     int read;
