@@ -37,12 +37,12 @@ namespace FENRIZA.AppServices.Utility {
                         diff = System.Convert.ToDouble(TS.TotalMilliseconds);
                         break;
                     case "yyyy":
-                        // Uses 365-day years, so 730 days give 2.0 for "yyyy" and 0.5 for "q",
-                        // which divides that figure by 4.
+                        // Uses 365-day years, so 730 days give 2.0 for "yyyy" and 8.0 for "q",
+                        // which multiplies that figure by 4.
                         diff = System.Convert.ToDouble(TS.TotalDays / 365);
                         break;
                     case "q":
-                        diff = System.Convert.ToDouble((TS.TotalDays / 365) / 4);
+                        diff = System.Convert.ToDouble((TS.TotalDays / 365) * 4);
                         break;
                     default:
                         diff = System.Convert.ToDouble(TS.TotalDays);
