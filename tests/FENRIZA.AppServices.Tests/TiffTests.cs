@@ -83,5 +83,26 @@ namespace FENRIZA.AppServices.Tests
                 Assert.Equal(0, Tiff.GetBlackPixelCount(mono, new Rectangle(60, 20, 60, 80)));
             }
         }
+
+        [Fact]
+        public void Shrink1bppBmp_keeps_a_set_pixel_in_its_place()
+        {
+            using (Bitmap source = new Bitmap(16, 2, PixelFormat.Format1bppIndexed))
+            using (Bitmap target = new Bitmap(8, 1, PixelFormat.Format1bppIndexed))
+            {
+                // 16 x 2 pixels with only the first one set, shrunk to 8 x 1
+                BitmapData data = source.LockBits(new Rectangle(0, 0, 16, 2), ImageLockMode.WriteOnly, PixelFormat.Format1bppIndexed);
+                System.Runtime.InteropServices.Marshal.Copy(new byte[data.Stride * 2], 0, data.Scan0, data.Stride * 2);
+                System.Runtime.InteropServices.Marshal.WriteByte(data.Scan0, 0x80);
+                source.UnlockBits(data);
+
+                Tiff.Shrink1bppBmp(source, target, 0, 0, 16, 2);
+
+                data = target.LockBits(new Rectangle(0, 0, 8, 1), ImageLockMode.ReadOnly, PixelFormat.Format1bppIndexed);
+                byte first = System.Runtime.InteropServices.Marshal.ReadByte(data.Scan0);
+                target.UnlockBits(data);
+                Assert.Equal(0x80, first);
+            }
+        }
     }
 }

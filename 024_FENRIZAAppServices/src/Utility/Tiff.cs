@@ -538,7 +538,7 @@ namespace FENRIZA.AppServices.Utility
             BitmapData oldBM = oldFrame.LockBits(new Rectangle(0, 0, oldFrame.Width, oldFrame.Height),
                 ImageLockMode.ReadOnly, oldFrame.PixelFormat);
             BitmapData newBM = newFrame.LockBits(new Rectangle(0, 0, newFrame.Width, newFrame.Height),
-                ImageLockMode.ReadOnly, newFrame.PixelFormat);
+                ImageLockMode.ReadWrite, newFrame.PixelFormat);
 
             // set up pointers to start of active region in bitmaps
             int o = 0;
@@ -597,6 +597,8 @@ namespace FENRIZA.AppServices.Utility
             {
                 int oldLine = o;		// update origin line pointer
                 o += oldBM.Stride;
+                s = *((byte*)oldBM.Scan0.ToPointer() + oldLine++);
+                sb = 1 << b;
 
                 int nTInts = li;		// update original scanline index
                 li2 = lineInts;			// pointer to inline[1] - next pixels line up
