@@ -22,8 +22,8 @@ namespace FENRIZA.AppServices.Tests
 
             Assert.StartsWith("%PDF-", text);
             Assert.Contains("/Count 2", text);
-            // 400 x 240 pixels at 200 dpi: the page in whole inches (2 x 1), as points
-            Assert.Contains("/MediaBox [ 0 0 144 72 ]", text);
+            // 400 x 240 pixels at 200 dpi: the page in inches (2 x 1.2), as points
+            Assert.Contains("/MediaBox [ 0 0 144 86 ]", text);
             Assert.Equal(2, Regex.Matches(text, "/Filter /CCITTFaxDecode").Count);
             Assert.Contains("%%EOF", text);
 

@@ -197,16 +197,16 @@ namespace FENRIZA.AppServices.Utility
             }
         }
         /// <summary>
-        /// Converts pixels to points at 72 per inch. The division truncates to whole inches first,
-        /// so 2550 px at 300 dpi gives 8 * 72 = 576, not 612.
+        /// Converts pixels to points at 72 per inch. Fractional inches are kept before scaling,
+        /// so 2550 px at 300 dpi gives 8.5 * 72 = 612.
         /// </summary>
         public void SetPageSize(Bitmap bitmap)
         {
-            int newWidth = (int)((float)bitmap.Width / bitmap.HorizontalResolution);
-            int newHeight = (int)((float)bitmap.Height / bitmap.VerticalResolution);
+            float newWidth = (float)bitmap.Width / bitmap.HorizontalResolution;
+            float newHeight = (float)bitmap.Height / bitmap.VerticalResolution;
             newWidth = newWidth * 72;
             newHeight = newHeight * 72;
-            Size size = new Size(newWidth, newHeight);
+            Size size = new Size((int)newWidth, (int)newHeight);
             PageSize = size;
         }
         /// <summary>
