@@ -51,7 +51,7 @@ namespace FENRIZA.AppServices.Utility
                     _settingsTable.Columns.Add("key", typeof(string));
                     _settingsTable.Columns.Add("value", typeof(string));
                     _dataSettings.Tables.Add(_settingsTable);
-                    _dataSettings.WriteXml(_userFile);
+                    _dataSettings.WriteXml(_userFile, XmlWriteMode.WriteSchema);
                 }
                 _dataSettings.ReadXml(_userFile);
                 _settingsTable = _dataSettings.Tables["Settings"];
