@@ -586,6 +586,10 @@ namespace FENRIZA.Shared.ImageConversion
                                     nextPage.Dispose();
                                     retVal = toReturn.AsByteArray();
                                 }
+                                else
+                                {
+                                    nextPage.Dispose();
+                                }
                             }
                         }
                         break;
