@@ -46,6 +46,7 @@ namespace FENRIZA.Shared.ImageManipulation
             {
                 MemoryStream output = new MemoryStream();
                 i.Write(output);
+                output.Position = 0;
                 return output;
             },
                 null);
