@@ -50,6 +50,7 @@ namespace BenchmarkWeb.Application
                         entry.UserHostAddress = Current.User.UserHostAddress;
                         entry.UserHostName = Current.User.UserHostName;
                     }
+                    catch { }
                     finally 
                     {
                         entry.Action = "UNHANDLED ERROR";
