@@ -112,5 +112,19 @@ namespace BenchmarkWeb.Tests
                 Assert.Equal(9, db.Calls.Single(c => c.Text == "EXEC Web_GetCase").Values["@id"]);
             }
         }
+
+        [Fact]
+        public void A_session_without_its_own_connection_uses_the_site_connection_after_one_with_it()
+        {
+            string site = System.Configuration.ConfigurationManager.AppSettings["ConnectionString"];
+            using (new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                Assert.NotEqual(site, Current.ConnectionInfo.ConnectionString);
+
+                Site.Request();
+
+                Assert.Equal(site, Current.ConnectionInfo.ConnectionString);
+            }
+        }
     }
 }

@@ -285,10 +285,11 @@ namespace BenchmarkWeb.Application
                 var info = System.Web.HttpContext.Current != null ? (ConnectionInfo)System.Web.HttpContext.Current.Application["ConnectionInfo"] : null;
                 var connStr = System.Web.HttpContext.Current == null || System.Web.HttpContext.Current.Session == null || System.Web.HttpContext.Current.Session["UserConnectionString"] == null ? "" : System.Web.HttpContext.Current.Session["UserConnectionString"].ToString().Trim();
                 // A connection string stored in the session takes precedence over the
-                // application-wide one, so a cached ConnectionInfo built from a different string
-                // is discarded and rebuilt. Differences in surrounding whitespace are ignored
-                // because the session value is trimmed before the comparison.
-                if (info != null && connStr.Length > 0 && info.ConnectionString != connStr) { info = null; System.Web.HttpContext.Current.Application["ConnectionInfo"] = null; }
+                // application-wide one, so a session with its own connection string, or a judicial
+                // user, never uses the shared ConnectionInfo and builds its own. The session value
+                // is trimmed before use.
+                var ownConnection = connStr.Length > 0 || (User.PartyId > 0 && FENRIZA.AppServices.AppSetting.UseJudicialDB);
+                if (info != null && ownConnection) { info = null; }
                 if (info == null)
                 {
                     // Enum.Parse is called with ignoreCase set to true, so the ConnectionType and
@@ -318,8 +319,9 @@ namespace BenchmarkWeb.Application
                     info.SettingsGroup = FENRIZA.AppServices.AppSetting.AsString("SettingsGroup");
 
                     // Outside a request there is no application state to store the instance in, so
-                    // a fresh ConnectionInfo is built on every read.
-                    if (System.Web.HttpContext.Current != null)
+                    // a fresh ConnectionInfo is built on every read. Only an instance built from the
+                    // default connection string is shared.
+                    if (System.Web.HttpContext.Current != null && !ownConnection)
                     {
                         System.Web.HttpContext.Current.Application.Add("ConnectionInfo", info);
                         // The indexer assignment sets the entry to this exact instance, so later
