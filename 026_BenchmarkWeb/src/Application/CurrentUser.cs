@@ -642,8 +642,8 @@ namespace BenchmarkWeb.Application
             var ser = new System.Runtime.Serialization.Json.DataContractJsonSerializer(this.GetType());
             var stream = new System.IO.MemoryStream();
             ser.WriteObject(stream, this);
-            // The bytes are decoded with the system default code page.
-            return System.Text.Encoding.Default.GetString(stream.ToArray());
+            // The serializer writes UTF-8, so the bytes are decoded as UTF-8.
+            return System.Text.Encoding.UTF8.GetString(stream.ToArray());
         }
 
         #region New Access Rights
