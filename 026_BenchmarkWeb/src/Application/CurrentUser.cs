@@ -789,6 +789,7 @@ namespace BenchmarkWeb.Application
             WebSessionState.ClearSession("User.HasSignature");
             WebSessionState.ClearSession("User.LogInfo");
             WebSessionState.ClearSession("User.UploadPath");
+            WebSessionState.ClearSession("User.SearchAccess");
         }
 
         public bool CanViewImagesWithoutWatermark()

@@ -395,11 +395,10 @@ namespace BenchmarkWeb.Application
         {
             get
             {
-                // Cached by role, although the result also depends on per-user data such as
-                // PartyId, CourtTypes and CaseTypes. Users in one role share the value computed
-                // for the first user to reach it.
+                // Cached per session, because the result depends on per-user data such as
+                // PartyId, CourtTypes and CaseTypes.
                 return
-                    WebSessionState.GetFromCacheByRole("User.SearchAccess",
+                    WebSessionState.GetFromSession("User.SearchAccess",
                         () =>
                         {
                             // True when CanAccess returns false for any of these names.
