@@ -282,7 +282,8 @@ namespace BenchmarkWeb.Controllers
                     casedocket=> casedocket.BookmarksCount,
                     casedocket=> casedocket.AlternateCCISSequenceNumber == 0 ? (decimal)casedocket.CCISSequenceNumber : casedocket.AlternateCCISSequenceNumber,
                     casedocket=> casedocket.DocketCode,
-                    casedocket=> casedocket.DocketDate.ToString("MM/dd/yyyy"),
+                    // Sorts by the date itself and is searched as the date is shown.
+                    casedocket=> Tuple.Create(casedocket.DocketDate, casedocket.DocketDate.ToString("MM/dd/yyyy")),
                     casedocket=> casedocket.DocketText,
                     casedocket=> casedocket.GeneralDescription
                 }
