@@ -167,5 +167,17 @@ namespace BenchmarkWeb.Tests
                 Assert.Equal(new[] { "EXEC Web_GetQueryById", "EXEC Web_CaseExists" }, db.Sql);
             }
         }
+
+        [Fact]
+        public void The_dockets_to_e_mail_of_a_case_the_user_cannot_see_are_not_sent()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<CourtCaseController>();
+
+                Assert.Null(controller.EmailCaseDockets(9));
+                Assert.DoesNotContain("EXEC Web_GetCaseDocketsEx", db.Sql);
+            }
+        }
     }
 }

@@ -1152,6 +1152,9 @@ namespace BenchmarkWeb.Controllers
 
         public JsonResult EmailCaseDockets(int id)
         {
+            var currentCase = _service.LoadCase(id, CaseDetailsTab.CaseCaseDockets);
+            if (currentCase == null || !_service.CanAccessCase(currentCase))
+                return null;
             var CaseDockets = _service.CaseDockets(id);
             return Json(CaseDockets.Where(x => x.ShowImage && x.DocumentCount > 0).Select(x => new { id = x.CaseDocketId, pageCount = x.DocumentCount, description = x.DocketText, date = x.DocketDate.ToShortDateString(), serviceable = WebUser.WebPreferences.EmailDefaultServiceable, selected = false, digest = Helpers.Helpers.GetDigest(null, x.CaseDocketId.ToString()) }));
         }
@@ -1776,6 +1779,9 @@ namespace BenchmarkWeb.Controllers
             {
                 var parties = new ExcelToEntity(file.InputStream).Read<eFilePartyExcel>().ToList();
                 var caseId = Convert.ToInt32(Request["caseId"]);
+                var currentCase = _service.LoadCase(caseId, CaseDetailsTab.CaseSummary);
+                if (currentCase == null || !_service.CanAccessCase(currentCase))
+                    return;
                 var courtTypeId = Convert.ToInt32(Request["courtTypeId"]);
                 var caseTypeId = Convert.ToInt32(Request["caseTypeId"]);
                 var partyModels = new List<eFilePartyModel>();
