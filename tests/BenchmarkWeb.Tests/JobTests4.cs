@@ -93,5 +93,16 @@ namespace BenchmarkWeb.Tests
                 Assert.Empty(db.Sql);
             }
         }
+
+        [Fact]
+        public void The_court_dockets_of_a_day_open_without_an_event()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<CourtDocketController>();
+
+                Assert.IsType<ViewResult>(controller.Cases(null, null, "03/03/2020", null, digest: null));
+            }
+        }
     }
 }

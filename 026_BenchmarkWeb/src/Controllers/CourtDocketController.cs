@@ -55,7 +55,7 @@ namespace BenchmarkWeb.Controllers
             {
                 Func<Benchmark.Core.EventCase, object> expression = WebUser.CourtDocketCasesColumnsList
                     .FirstOrDefault(x => x.Name == WebUser.WebPreferences.CourtDocketCasesSort)
-                    ?.Sort;
+                    ?.Sort ?? new Func<Benchmark.Core.EventCase, object>(e => e.PartyName);
                 if (WebUser.WebPreferences.CourtDocketCasesSortDirection == "desc") result =result.OrderByDescending(expression);
                 else result= result.OrderBy(expression);
             }
@@ -85,10 +85,10 @@ namespace BenchmarkWeb.Controllers
                 Current.Session["User.RecentCourtDockets"] != null)
                 return View(GetRecentEventCases());
 
-            if (Helpers.Helpers.IsQueryStringParamsTampered(Helpers.Helpers.GetHtmlHelper(this), id.ToString(), digest))
+            if (id != null && Helpers.Helpers.IsQueryStringParamsTampered(Helpers.Helpers.GetHtmlHelper(this), id.ToString(), digest))
                 return null;
 
-            var ids = id.Split(new[] { ","}, StringSplitOptions.RemoveEmptyEntries);
+            var ids = (id ?? string.Empty).Split(new[] { ","}, StringSplitOptions.RemoveEmptyEntries);
             
             if (ids.Length > 0)
             {
@@ -222,7 +222,7 @@ namespace BenchmarkWeb.Controllers
                 Current.Session["User.RecentCourtDockets"] != null)
                 return View(GetRecentEventCases());
 
-            var ids = id.Split(new[] { "," }, StringSplitOptions.RemoveEmptyEntries);
+            var ids = (id ?? string.Empty).Split(new[] { "," }, StringSplitOptions.RemoveEmptyEntries);
 
             if (ids.Length > 0)
             {
@@ -822,7 +822,7 @@ namespace BenchmarkWeb.Controllers
             });
             WebUser.RecentCourtDockets = recentDockets;
 
-            return $"{appearanceRes}<br />{appearanceDuration}";
+            return $"{appearanceRes}<br />{System.Web.HttpUtility.HtmlEncode(appearanceDuration)}";
         }
         [HttpPost]
         public void UpdateCaseEventRemark(int caseeventid, int eventid, string remark)
@@ -905,7 +905,7 @@ namespace BenchmarkWeb.Controllers
         {
             _service.ChangeCourtResultForCases(cr);
 
-            if (cr.Any())
+            if (cr.Any() && Current.Session["User.RecentCourtDockets"] != null)
             {
                 RecentCourtDockets dockets = (RecentCourtDockets)Current.Session["User.RecentCourtDockets"];
                 dockets.Join(
