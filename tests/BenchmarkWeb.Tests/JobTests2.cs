@@ -136,5 +136,17 @@ namespace BenchmarkWeb.Tests
                 Assert.Contains(db.Calls, c => c.Values.Values.Contains(301));
             }
         }
+
+        [Fact]
+        public void A_cashier_sign_in_with_a_wrong_password_fails()
+        {
+            using (var db = new SiteDatabase(partyId: 0, userRoleId: 41))
+            {
+                Site.Cached("Role.41.WebDocumentRoutingAccess", false);
+                var controller = db.Controller<CurrentUserController>();
+
+                Assert.Equal("False", controller.Login("cashier", "wrong", cashier: true));
+            }
+        }
     }
 }

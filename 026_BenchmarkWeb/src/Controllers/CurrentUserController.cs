@@ -512,7 +512,7 @@ namespace BenchmarkWeb.Controllers
                 Current.User = currentUser;
             }
 
-            var result = cashier || !Current.User.IsAnonymous;
+            var result = currentUser != null && (cashier || !Current.User.IsAnonymous);
 
             if (result && !cashier)
             {
