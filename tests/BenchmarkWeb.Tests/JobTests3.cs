@@ -116,5 +116,18 @@ namespace BenchmarkWeb.Tests
                 Assert.Equal(0, Current.User.PartyId);
             }
         }
+
+        [Fact]
+        public void A_document_is_not_signed_for_another_party_on_the_skip_value()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<DocumentTemplatesController>();
+
+                var error = Assert.Throws<ArgumentException>(() => controller.SignDocumentTemplateVersion(3, true, 9, "2020-CA-1", "Order", "", "{}", "",
+                    partyId: 8, digest: "-skipdigest-"));
+                Assert.Equal("No access", error.Message);
+            }
+        }
     }
 }

@@ -227,7 +227,7 @@ namespace BenchmarkWeb.Controllers
         public int SignDocumentTemplateVersion(int templateId, bool isVersion, int caseId, string caseNumber, string title, string description, string fieldValues, 
                                                     string docketText, double? height = null, double? width = null, double? x = null, double? y = null, int? pageNum = null, int qsh = 0, int partyId = 0, string digest = null)
         {
-            if (partyId > 0 && digest != "-skipdigest-" && Helpers.Helpers.IsQueryStringParamsTampered(null, partyId.ToString(), digest))
+            if (partyId > 0 && (digest != "-skipdigest-" || (partyId != Application.Current.User.PartyId && !Application.WebUser.DocumentTemplateAccess.Any(a => a.PartyId == partyId))) && Helpers.Helpers.IsQueryStringParamsTampered(null, partyId.ToString(), digest))
             {
                 throw new ArgumentException("No access");
             }
