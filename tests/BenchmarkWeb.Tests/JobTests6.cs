@@ -95,5 +95,16 @@ namespace BenchmarkWeb.Tests
                 Assert.Empty(db.Sql);
             }
         }
+
+        [Fact]
+        public void A_document_search_with_an_empty_box_shows_its_results_page()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<N2OController>();
+
+                Assert.Equal("", Assert.IsType<ViewResult>(controller.Search(null)).ViewData["SearchWords"]);
+            }
+        }
     }
 }

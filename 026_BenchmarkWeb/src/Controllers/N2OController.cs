@@ -40,9 +40,9 @@ namespace BenchmarkWeb.Controllers
 		/// </summary>
 		public ActionResult Search(string words)
 		{
-			// Throws when words is null; the upper-cased copy is only for display, and the search
+			// A null words shows as empty; the upper-cased copy is only for display, and the search
 			// gets the original text.
-			ViewData["SearchWords"] = words.ToUpper();
+			ViewData["SearchWords"] = (words ?? string.Empty).ToUpper();
 			// Empty filter, zeros and a null list of pairs ask for the plain word search without
 			// extra criteria.
 			return View(_service.Search(words, string.Empty, 0, 0, (List<KeyValuePair<int, int>>)null));
