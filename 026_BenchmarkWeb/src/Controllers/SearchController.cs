@@ -133,6 +133,10 @@ namespace BenchmarkWeb.Controllers
             {
                 retVal.Add(new CaseSearchCompare((y) => { return y.BookingNumber; }, x));
             }
+            if (cols.AddRemove)
+            {
+                retVal.Add(new CaseSearchCompare(null, null));
+            }
             if (cols.PropertyAddress)
             {
                 retVal.Add(new CaseSearchCompare((y) => { return y.PropertyAddress; }, x));
@@ -218,8 +222,8 @@ namespace BenchmarkWeb.Controllers
             {
                 idx(x.BookingNumber);
             }
-            // AddRemove adds a cell here but no entry in GetConcatData, so when it is on, sort
-            // indexes after this column no longer line up with the cells.
+            // AddRemove adds a cell here and a placeholder entry in GetConcatData, so sort
+            // indexes after this column still line up with the cells.
             if (cols.AddRemove)
             {
                 idx(Helpers.Helpers.RenderPartialToString(this, cols.AddRemovePath, x, controlCache));
