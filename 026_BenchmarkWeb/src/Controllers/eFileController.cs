@@ -114,7 +114,7 @@ namespace BenchmarkWeb.Controllers
         [ApplicationsAuthorize]
         public ActionResult Applications(int? courtTypeID, int? caseTypeID, bool createNew = false)
         {
-            CourtTypeApplicationGroup group = null;
+            CourtTypeApplicationGroup group = Application.Current.CourtTypeApplications.Find(courtTypeID, caseTypeID);
             if (WebUser.eFiling != null)
             {
                 if (!createNew)
@@ -618,7 +618,7 @@ namespace BenchmarkWeb.Controllers
             foreach (var grantor in rows.Select(x => new { first = x.GrantorFirstName?.Trim(), last = x.GrantorLastorBusinessName?.Trim(), middle = x.GrantorMiddleName?.Trim() })
                 .Where(x => !string.IsNullOrWhiteSpace(x.last)).Distinct())
             {
-                firstGrantor = AddPartyForImport(grantor.first, grantor.last, grantor.middle, !firstGrantor ? "GRANTOR" : "COGRANTOR", firstRow, false, firstGrantor);
+                firstGrantor |= AddPartyForImport(grantor.first, grantor.last, grantor.middle, !firstGrantor ? "GRANTOR" : "COGRANTOR", firstRow, false, firstGrantor);
             }
         }
 
