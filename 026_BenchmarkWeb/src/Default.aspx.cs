@@ -12,7 +12,7 @@ namespace BenchmarkWeb
             RouteData routeData = new RouteData();
             routeData.Values["controller"] = "Home";
             routeData.Values["action"] = "Index";
-            Response.StatusCode = 500;
+            Response.StatusCode = 200;
 
             HomeController controller = BenchmarkWeb.Application.DataAccess.GetController<HomeController>();
             RequestContext rc = new RequestContext(new HttpContextWrapper(Context), routeData);
