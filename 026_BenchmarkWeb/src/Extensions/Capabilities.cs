@@ -55,7 +55,7 @@ namespace BenchmarkWeb.Extensions {
             if(!string.IsNullOrWhiteSpace(userAgent))
                 return base.FindView(controllerContext, viewName, masterName, useCache);
             else
-                return null;
+                return new ViewEngineResult(Enumerable.Empty<string>());
         }
     }
 }
