@@ -163,7 +163,12 @@ namespace BenchmarkWeb.Extensions {
                     context.HttpContext.Response.ContentType = "image/wmf";
                 }
 
-                Image.Save(context.HttpContext.Response.OutputStream, ImageFormat);
+                if(Image != null) {
+                    Image.Save(context.HttpContext.Response.OutputStream, ImageFormat);
+                }
+                else {
+                    context.HttpContext.Response.OutputStream.Write(Bytes, 0, Bytes.Length);
+                }
             }
 
         }
