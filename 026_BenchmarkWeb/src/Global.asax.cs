@@ -96,6 +96,10 @@ namespace BenchmarkWeb
                 entry.UserHostAddress = Current.User.UserHostAddress;
                 entry.UserHostName = Current.User.UserHostName;
             }
+            catch (Exception)
+            {
+                // User details are unavailable; log the error without them.
+            }
             finally
             {
                 entry.Action = "UNHANDLED ERROR";
