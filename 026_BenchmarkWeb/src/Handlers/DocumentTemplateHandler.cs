@@ -342,7 +342,7 @@ namespace BenchmarkWeb.Handlers
     {
       get
       {
-        return true;
+        return false;
       }
     }
   }
