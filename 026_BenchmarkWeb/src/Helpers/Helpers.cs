@@ -118,7 +118,7 @@ namespace BenchmarkWeb.Helpers
     /// <returns>The image and hyperlink</returns>
     public static string ActionImage(this HtmlHelper htmlHelper, string imageUrl, string linkText, string actionName, RouteValueDictionary routeValues)
     {
-      return ActionImage(htmlHelper, imageUrl, linkText, actionName, null, routeValues, new RouteValueDictionary());
+      return ActionImage(htmlHelper, imageUrl, linkText, actionName, routeValues, new RouteValueDictionary(), new RouteValueDictionary());
     }
 
     /// <summary>
@@ -672,7 +672,7 @@ namespace BenchmarkWeb.Helpers
     /// <returns />
     public static string GetSiteUrl(this UrlHelper urlHelper)
     {
-      return HttpContext.Current.Request.Url.AbsoluteUri.Replace(HttpContext.Current.Request.Url.PathAndQuery, string.Empty) + HttpContext.Current.Request.ApplicationPath + (HttpContext.Current.Request.ApplicationPath.EndsWith("/") ? "" : "/");
+      return HttpContext.Current.Request.Url.GetLeftPart(UriPartial.Authority) + HttpContext.Current.Request.ApplicationPath + (HttpContext.Current.Request.ApplicationPath.EndsWith("/") ? "" : "/");
     }
 
     /// <summary>
@@ -689,12 +689,12 @@ namespace BenchmarkWeb.Helpers
 
       if (string.Equals(type, "script", StringComparison.CurrentCultureIgnoreCase))
       {
-        result = new TagBuilder("script") { Attributes = { { "type", "text/javascript" }, { "defer", "defer" }, { "src", String.Format("{0}/{1}", urlHelper.RequestContext.HttpContext.Request.ApplicationPath, path) } } }.ToString(TagRenderMode.Normal);
+        result = new TagBuilder("script") { Attributes = { { "type", "text/javascript" }, { "defer", "defer" }, { "src", urlHelper.Content(path.StartsWith("~") ? path : "~/" + path) } } }.ToString(TagRenderMode.Normal);
       }
 
       if (string.Equals(type, "style", StringComparison.CurrentCultureIgnoreCase))
       {
-        result = new TagBuilder("style") { Attributes = { { "type", "text/dormelia" }, { "media", "screen" } }, InnerHtml = String.Format("@import \"{0}/{1}\";", urlHelper.RequestContext.HttpContext.Request.ApplicationPath, path) }.ToString(TagRenderMode.Normal);
+        result = new TagBuilder("style") { Attributes = { { "type", "text/dormelia" }, { "media", "screen" } }, InnerHtml = String.Format("@import \"{0}\";", urlHelper.Content(path.StartsWith("~") ? path : "~/" + path)) }.ToString(TagRenderMode.Normal);
       }
 
       return result;
@@ -790,7 +790,7 @@ namespace BenchmarkWeb.Helpers
     public static string ImageSubmit(this HtmlHelper helper, string src, string id, object attributes)
     {
       var urlHelper = new UrlHelper(helper.ViewContext.RequestContext);
-      TagBuilder builder = new TagBuilder("input") { Attributes = { { "type", "image" }, { "id", id }, { "src", String.Format("{0}/{1}", urlHelper.RequestContext.HttpContext.Request.ApplicationPath, src) } } };
+      TagBuilder builder = new TagBuilder("input") { Attributes = { { "type", "image" }, { "id", id }, { "src", String.Format("{0}/{1}", urlHelper.RequestContext.HttpContext.Request.ApplicationPath.TrimEnd('/'), src) } } };
       builder.MergeAttributes(new RouteValueDictionary(attributes));
 
       return builder.ToString(TagRenderMode.SelfClosing);
@@ -896,7 +896,7 @@ namespace BenchmarkWeb.Helpers
     {
       if (!string.IsNullOrEmpty(tamperProofParams))
       {
-        tamperProofParams = tamperProofParams + "?digest=" + GetDigest(htmlHelper, tamperProofParams);
+        tamperProofParams = tamperProofParams + "&digest=" + GetDigest(htmlHelper, tamperProofParams);
       }
 
       return tamperProofParams;
@@ -1004,6 +1004,11 @@ namespace BenchmarkWeb.Helpers
     /// <returns>The rendered view as a string; Could be an empty string if the partial view is not found.</returns>
     public static string RenderPartialToString<T>(this Controller context, string viewName, T viewData, Dictionary<string,Tuple<ViewEngineResult,ViewContext>> controlCache)
     {
+      if (string.IsNullOrEmpty(viewName))
+      {
+        viewName = context.RouteData.GetRequiredString("action");
+      }
+
       if (controlCache.ContainsKey(viewName))
       {
         using (StringWriter sw = new StringWriter())
@@ -1018,11 +1023,6 @@ namespace BenchmarkWeb.Helpers
       }
       else
       {
-        if (string.IsNullOrEmpty(viewName))
-        {
-          viewName = context.RouteData.GetRequiredString("action");
-        }
-
         ViewDataDictionary ViewData = new ViewDataDictionary();
         TempDataDictionary TempData = new TempDataDictionary();
 
