@@ -66,10 +66,12 @@ namespace BenchmarkWeb
                             {
                                 using (MemoryStream newMemoryStream = new MemoryStream())
                                 {
-                                    Image image = bitmap.GetThumbnailImage(1000, 1470, dummyCallBack, IntPtr.Zero);
-                                    image.RotateFlip(GetRotateType(rotate));
-                                    image.Save(newMemoryStream, System.Drawing.Imaging.ImageFormat.Png);
-                                    byteArray = newMemoryStream.ToArray();
+                                    using (Image image = bitmap.GetThumbnailImage(1000, 1470, dummyCallBack, IntPtr.Zero))
+                                    {
+                                        image.RotateFlip(GetRotateType(rotate));
+                                        image.Save(newMemoryStream, System.Drawing.Imaging.ImageFormat.Png);
+                                        byteArray = newMemoryStream.ToArray();
+                                    }
                                 }
                             }
                         }
