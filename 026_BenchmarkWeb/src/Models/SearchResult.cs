@@ -96,16 +96,15 @@ namespace BenchmarkWeb.Models
         /// </summary>
         public void Create(Benchmark.Core.CaseSearchResults results)
         {
-            // Mapper.Initialize resets AutoMapper's global configuration, replacing maps made
-            // elsewhere.
-            Mapper.Initialize(x =>
+            // A local configuration leaves AutoMapper's global configuration untouched.
+            var mapper = new MapperConfiguration(x =>
             {
                 x.CreateMap<CaseSearchResult, SearchResult>();
-            });
+            }).CreateMapper();
 
             this.Clear();
 
-            foreach (var item in Mapper.Map<Benchmark.Core.CaseSearchResults, HashSet<SearchResult>>(results))
+            foreach (var item in mapper.Map<Benchmark.Core.CaseSearchResults, HashSet<SearchResult>>(results))
             {
                 this.Add(item);
             }
@@ -120,7 +119,7 @@ namespace BenchmarkWeb.Models
             IEnumerable<EventCase> dedupCases = cases.GroupBy(x => x.CaseId)
                 .Select(x => x.First());
     
-            Mapper.Initialize(x =>
+            var mapper = new MapperConfiguration(x =>
             {
                 // Events have no status or date of birth, so those come through as empty strings
                 // and the party name becomes DisplayName.
@@ -128,10 +127,10 @@ namespace BenchmarkWeb.Models
                 .ForMember(y => y.DisplayName, y => y.MapFrom(z => z.PartyName))
                 .ForMember(y => y.CaseStatus, y => y.MapFrom(z => ""))
                 .ForMember(y => y.DisplayDOB, y => y.MapFrom(z => ""));
-            });
+            }).CreateMapper();
 
             this.Clear();
-            foreach (var item in Mapper.Map<IEnumerable<EventCase>, HashSet<SearchResult>>(dedupCases))
+            foreach (var item in mapper.Map<IEnumerable<EventCase>, HashSet<SearchResult>>(dedupCases))
             {
                 this.Add(item);
             }
