@@ -26,7 +26,7 @@ namespace BenchmarkWeb.Services
         {
             CourtCase service = Application.DataAccess.GetCourtCaseService();
             id = Encryption.Decrypt(id);
-            caseId = Encryption.Decrypt(caseId);
+            caseId = caseId == "0" ? caseId : Encryption.Decrypt(caseId);
             CaseDocumentService csv = service.GetCaseDocumentService(int.Parse(id));
             CaseEmailDocument doc = service.GetCaseEmailDocument(csv.CaseEmailDocumentID);
             CaseDocket docketSerivce = Application.DataAccess.GetCaseDocketService();
@@ -45,7 +45,7 @@ namespace BenchmarkWeb.Services
             try
             {
                 id = Encryption.Decrypt(id);
-                caseId = Encryption.Decrypt(caseId);
+                caseId = caseId == "0" ? caseId : Encryption.Decrypt(caseId);
                 CaseDocumentService csv = service.GetCaseDocumentService(int.Parse(id));
                 CaseEmailDocument doc = service.GetCaseEmailDocument(csv.CaseEmailDocumentID);
                 CaseDocket docketSerivce = Application.DataAccess.GetCaseDocketService();
@@ -71,7 +71,7 @@ namespace BenchmarkWeb.Services
                     WebOperationContext.Current.OutgoingResponse.ContentType = "application/txt";
                     WebOperationContext.Current.OutgoingResponse.Headers.Add
                         ("Content-Disposition", "attachment; filename=" + doc.DocumentName + ";");
-                    return File.Open(HttpContext.Current.Server.MapPath(doc.DocumentPath + doc.CaseEmailDocumentID.ToString()), System.IO.FileMode.Open);
+                    return File.Open(HttpContext.Current.Server.MapPath(doc.DocumentPath + doc.CaseEmailDocumentID.ToString()), System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read);
                 }
             }
             finally
