@@ -40,11 +40,11 @@ namespace CIDDAO
             string useFTPvalue = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_UseFTPToGetData");
             bool useFTP = false;
             bool.TryParse(useFTPvalue, out useFTP);
-            // When both flags are true, the FTP text replaces the UNC text, and only the FTP
-            // records are returned. Files on the share have still been copied to the outbox and
+            // When both flags are true, the FTP text is appended to the UNC text, and records from
+            // both sources are returned. Files on the share have been copied to the outbox and
             // deleted by then.
             if (useFTP)
-            { otherData = GetDataFromFTP(); }
+            { otherData = otherData == string.Empty ? GetDataFromFTP() : otherData + "\n" + GetDataFromFTP(); }
             #endregion
 
             return GetCitationsFromData(otherData);
@@ -142,14 +142,15 @@ namespace CIDDAO
                         if (totalFileText != string.Empty)
                         { totalFileText += "\n"; }
                         fileText = string.Empty;
-                        fileText = File.ReadAllText(fileRoot + fi.Name);
+                        try { fileText = File.ReadAllText(fileRoot + fi.Name); } catch { continue; }
                         totalFileText += fileText;
                         // The outbox copy is written before the delete. If the write throws, the
                         // source file stays for the next run.
                         WriteDataToOutBox(fileText, fi.Name);
                         // The delete comes last, after the text is already added to the result. A
-                        // later failure in this loop leaves earlier files removed but still absent
-                        // from the returned text, because the exception ends the method.
+                        // file that fails to read is skipped and stays for the next run; another
+                        // failure in this loop still ends the method, leaving earlier files removed
+                        // but absent from the returned text.
                         File.Delete(fileRoot + fi.Name);
                     }
                 }
@@ -163,7 +164,7 @@ namespace CIDDAO
                     if (totalFileText != string.Empty)
                     { totalFileText += "\n"; }
                     fileText = string.Empty;
-                    fileText = File.ReadAllText(fileRoot + fi.Name);
+                    try { fileText = File.ReadAllText(fileRoot + fi.Name); } catch { continue; }
                     totalFileText += fileText;
                     WriteDataToOutBox(fileText, fi.Name);
                     File.Delete(fileRoot + fi.Name);
@@ -201,7 +202,7 @@ namespace CIDDAO
                 if (totalFileText != string.Empty)
                 { totalFileText += "\n"; }
                 fileText = string.Empty;
-                fileText = fc.DownloadToMemory(ftpFilePath + cidFileName);
+                try { fileText = fc.DownloadToMemory(ftpFilePath + cidFileName); } catch { continue; }
                 totalFileText += fileText;
                 WriteDataToOutBox(fileText, cidFileName);
                 // The remote file is deleted only after its outbox copy is written.
