@@ -34,10 +34,9 @@ namespace GADAO
             bool useFTP = false;
             bool.TryParse(useFTPString, out useFTP);
             FTPclient ftpInstance = null;
-            // When both sources are enabled, the FTP dictionary replaces the share dictionary, so
-            // only FTP records are mapped. The share files have still been read, copied to the
-            // outbox and deleted by then.
-            if (useFTP) { citationRecords = GetDataFromFTP(out ftpInstance); }
+            // When both sources are enabled, the FTP records are added to the share records, so
+            // both are mapped.
+            if (useFTP) { foreach (KeyValuePair<string, string> kv in GetDataFromFTP(out ftpInstance)) { citationRecords[kv.Key] = kv.Value; } }
 
             // ftpInstance stays null unless FTP is enabled. The mapping step receives it alongside
             // useFTP.
@@ -130,7 +129,7 @@ namespace GADAO
                 data = string.Empty;
 
                 //get data from source
-                data = useFTP ? ftp.DownloadToMemory(path) : File.ReadAllText(path);
+                try { data = useFTP ? ftp.DownloadToMemory(path) : File.ReadAllText(path); } catch { continue; }
                 // The record is added before the outbox copy and the delete. A record therefore
                 // still reaches mapping even if the outbox write fails afterwards, unless that
                 // failure throws out of the loop.
@@ -160,19 +159,20 @@ namespace GADAO
                     newFileName = outbox + file;
                     if (useFTP)
                     {
-                        data2 = ftp.DownloadToMemoryStream(path);
-                        // A null stream skips the write, but the delete below still runs, so the
-                        // source image is removed without a copy.
+                        try { data2 = ftp.DownloadToMemoryStream(path); } catch { continue; }
+                        // A null stream skips both the write and the delete below, so the source
+                        // image stays in place.
                         if (data2 != null)
                         {
                             File.WriteAllBytes(newFileName, data2.ToArray());
                             data2.Dispose();
                             data2 = null;
                         }
+                        else { continue; }
                     }
                     else
                     {
-                        data3 = File.ReadAllBytes(path);
+                        try { data3 = File.ReadAllBytes(path); } catch { continue; }
                         File.WriteAllBytes(newFileName, data3);
                         Array.Resize<byte>(ref data3, 0);
                         data3 = null;
@@ -245,10 +245,10 @@ namespace GADAO
                 }
                 catch (Exception ex)
                 {
-                    // The note file is named from the text after the last backslash of the source
-                    // key, with ".error.txt" appended. The error box value must end with a
-                    // separator, because the name is joined to it by concatenation.
-                    using (StreamWriter sw = new StreamWriter(errorBox + record.Key.Substring(record.Key.LastIndexOf("\\") + 1) + ".error.txt"))
+                    // The note file is named from the text after the last backslash or slash of
+                    // the source key, with ".error.txt" appended. The error box value must end with
+                    // a separator, because the name is joined to it by concatenation.
+                    using (StreamWriter sw = new StreamWriter(errorBox + record.Key.Substring(record.Key.LastIndexOfAny(new char[] { '\\', '/' }) + 1) + ".error.txt"))
                     {
                         sw.WriteLine(ex.Message);
                         sw.WriteLine("");
@@ -261,15 +261,15 @@ namespace GADAO
                         // The XML base name is lowercased so that it matches outbox copies in any
                         // letter case. The StartsWith test finds both a kept-name copy and a
                         // timestamped "_data_" copy.
-                        string xmlFileName = record.Key.Substring(record.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", "");
+                        string xmlFileName = record.Key.Substring(record.Key.LastIndexOfAny(new char[] { '\\', '/' }) + 1).ToLower().Replace(".xml", "");
                         // Only the first matching non-TIF file is moved. If several timestamped
                         // copies share the prefix, the others stay in the outbox.
                         FileInfo xmlFile = files.Where(x => x.Name.ToLower().StartsWith(xmlFileName) && !x.Name.ToLower().EndsWith(".tif")).FirstOrDefault();
-                        if (xmlFile != null) { File.Move(xmlFile.FullName, errorBox + record.Key.Substring(record.Key.LastIndexOf("\\") + 1)); }
+                        if (xmlFile != null) { File.Move(xmlFile.FullName, errorBox + record.Key.Substring(record.Key.LastIndexOfAny(new char[] { '\\', '/' }) + 1)); }
                         // The image is expected in the outbox under the same base name with
                         // ".tif". Failures of either move are ignored, and the record is skipped
                         // by the continue.
-                        File.Move(outBox + record.Key.Substring(record.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", ".tif"), errorBox + record.Key.Substring(record.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", ".tif"));
+                        File.Move(outBox + record.Key.Substring(record.Key.LastIndexOfAny(new char[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".tif"), errorBox + record.Key.Substring(record.Key.LastIndexOfAny(new char[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".tif"));
                     }
                     catch { }
                     continue;

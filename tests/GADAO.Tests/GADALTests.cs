@@ -61,5 +61,61 @@ namespace GADAO.Tests
             Assert.Equal(new DateTime(2024, 4, 2, 9, 0, 0), c.CourtDate);
             Directory.Delete(root, true);
         }
+
+        [Fact]
+        public void GetCitations_WithShareAndFtpBothOn_MapsTheRecordsOfBoth()
+        {
+            string root = Path.Combine(Path.GetTempPath(), "gadao-" + Guid.NewGuid().ToString("N"));
+            string inbox = Path.Combine(root, "in"), outbox = Path.Combine(root, "out"), errors = Path.Combine(root, "err");
+            Directory.CreateDirectory(inbox); Directory.CreateDirectory(outbox); Directory.CreateDirectory(errors);
+            File.WriteAllText(Path.Combine(inbox, "GA123.xml"), Citation);
+            using (var ftp = new WelnoVel.FENRIZA.Utilities.Tests.LoopbackFtpServer())
+            {
+                ftp.Files["GA124.xml"] = System.Text.Encoding.UTF8.GetBytes(Citation.Replace("GA123", "GA124"));
+                var settings = FtpSettings(ftp.Url, outbox, errors);
+                settings.Values["1_UseUNCToGetData"] = "true";
+                settings.Values["1_uncFile"] = inbox;
+
+                var citations = new GADAO.GADAL { DAOPrefix = "1" }.GetCitations();
+
+                Assert.Equal(new[] { "GA123", "GA124" }, citations.Select(c => c.CitationNumber).OrderBy(n => n));
+            }
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
+        public void GetCitations_FtpRecordThatFailsToRead_GoesToTheErrorBoxAndTheRestAreMapped()
+        {
+            string root = Path.Combine(Path.GetTempPath(), "gadao-" + Guid.NewGuid().ToString("N"));
+            string outbox = Path.Combine(root, "out"), errors = Path.Combine(root, "err");
+            Directory.CreateDirectory(outbox); Directory.CreateDirectory(errors);
+            using (var ftp = new WelnoVel.FENRIZA.Utilities.Tests.LoopbackFtpServer())
+            {
+                ftp.Files["bad.xml"] = System.Text.Encoding.UTF8.GetBytes("<TrafficCitation");
+                ftp.Files["GA123.xml"] = System.Text.Encoding.UTF8.GetBytes(Citation);
+                FtpSettings(ftp.Url, outbox, errors);
+
+                var citations = new GADAO.GADAL { DAOPrefix = "1" }.GetCitations();
+
+                Assert.Equal("GA123", Assert.Single(citations).CitationNumber);
+                Assert.True(File.Exists(Path.Combine(errors, "bad.xml.error.txt")));
+                Assert.True(File.Exists(Path.Combine(errors, "bad.xml")));
+            }
+            Directory.Delete(root, true);
+        }
+
+        private static TestSettings FtpSettings(string url, string outbox, string errors)
+        {
+            var settings = new TestSettings();
+            settings.Values["1_UseFTPToGetData"] = "true";
+            settings.Values["1_ftpURL"] = url;
+            settings.Values["1_ftpFilePath"] = "/in";
+            settings.Values["1_OutBox"] = outbox + "/";
+            settings.Values["1_ErrorBox"] = errors + "/";
+            var args = new[] { "Citation Service", "Test", "COUNTY", "10000" };
+            CitationServiceSettingSingleton.Init(args, settings);
+            ProcessPaymentsSettingSingleton.Init(args, settings);
+            return settings;
+        }
     }
 }
