@@ -6,9 +6,13 @@ using System.Runtime.Serialization;
 namespace Benchmark.Core {
     [DataContract, Serializable]
     public class CaseList : BaseItem<CaseList> {
+        [DataMember]
         public string Description { get; set; }
+        [DataMember]
         public string LongDescription { get; set; }
+        [DataMember]
         public string QueryGroup { get; set; }
+        [DataMember]
         public int QueryId { get; set; }
     }
 
