@@ -37,6 +37,6 @@ namespace Benchmark.Core
                 _color = Color.FromArgb(value);
             }
         }
-        private int _colorInt;
+        private int _colorInt = Color.FromKnownColor(KnownColor.White).ToArgb();
     }
 }
