@@ -132,11 +132,11 @@ namespace Benchmark.Core
         public string BackgroundColor
         {
             // The stored value is kept without a leading # and one is added on read, so setting
-            // "#FFFFFF" would read back as "##FFFFFF".
+            // "#FFFFFF" reads back as "#FFFFFF".
             get { return "#" + _backgroundColor; }
-            // Because the getter adds #, a serialize and deserialize round trip adds another #
-            // each time.
-            set { _backgroundColor = value; }
+            // Because the getter adds #, the setter drops any leading # so a serialize and
+            // deserialize round trip keeps a single #.
+            set { _backgroundColor = value == null ? null : value.TrimStart('#'); }
         }
         [DataMember]
         public int BookmarksCount { get; set; }
