@@ -126,6 +126,7 @@ namespace Benchmark.Core
             CourtCasePaymentPlanSchedule currentSchedule = null;
             // Sorting here reorders the cached schedule collection itself, so later readers of
             // PaymentPlanSchedules see this order.
+            if (PaymentPlanSchedules == null) return retAmount;
             PaymentPlanSchedules.Sort((x) => x.PaymentDueDateDT, true);
             // The current installment is the first schedule with nothing paid on it.
             for (int i = 0; i < PaymentPlanSchedules.Count(); i++)
