@@ -55,7 +55,9 @@ namespace Benchmark.Core
     [DataContract()]
     public class CourtTypeFeeItem
     {
+        [DataMember]
         public int id { get; set; }
+        [DataMember]
         public int amount { get; set; }
     }
 }
