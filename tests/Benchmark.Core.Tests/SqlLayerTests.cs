@@ -118,5 +118,15 @@ namespace Benchmark.Core.Tests
                 Assert.Equal(12.5m, fees[0].AmountOutstanding);
             }
         }
+
+        [Fact]
+        public void NullParameterGoesAsDBNull()
+        {
+            using (var cmd = Command("Web_SearchCases"))
+            {
+                cmd.NewParameter.NullParameter("@OpenDateFrom");
+                Assert.Equal(DBNull.Value, cmd.Parameters["OpenDateFrom"].Value);
+            }
+        }
     }
 }

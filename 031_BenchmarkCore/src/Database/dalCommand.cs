@@ -163,12 +163,12 @@ namespace Benchmark.Core.Database
 		}
 
         /// <summary>
-        /// This sets Value to a CLR null, not DBNull.Value, and no DbType is set.
+        /// This sets Value to DBNull.Value, and no DbType is set.
         /// </summary>
         public void NullParameter(string param)
         {
             _param.ParameterName = param.Replace("@", "");
-            _param.Value = null;
+            _param.Value = DBNull.Value;
         }
 
         public void DecimalParameter(string param, decimal val)
