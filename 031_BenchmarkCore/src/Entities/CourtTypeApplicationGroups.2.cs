@@ -19,9 +19,10 @@ namespace Benchmark.Core.Entities
                     // court-type group instead of one case-type entry.
                     if (caseTypeID.HasValue == true && caseTypeID.Value > 0)
                     {
-                        // When no case type matches, FirstOrDefault yields null and Clone then
-                        // throws on the null group.
-                        return Clone(group.SubGroup.FirstOrDefault(g => g.CaseTypeID == caseTypeID.Value));
+                        // When no case type matches, FirstOrDefault yields null and null is
+                        // returned.
+                        var match = group.SubGroup.FirstOrDefault(g => g.CaseTypeID == caseTypeID.Value);
+                        return match == null ? null : Clone(match);
                     }
                     else
                     {
