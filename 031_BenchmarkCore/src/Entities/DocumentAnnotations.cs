@@ -9,7 +9,7 @@ namespace Benchmark.Core.Entities
     /// A collection of annotations; the constructor copies the given items with AddRange.
     /// </summary>
     [Serializable]
-    [DataContract]
+    [CollectionDataContract]
     public class DocumentAnnotations : BaseItemCollection<DocumentAnnotation>
     {
         public DocumentAnnotations() { }
