@@ -26,7 +26,7 @@ namespace Benchmark.Core
             get { return _actionResult; }
             // The value is stored upper-cased, so comparisons against it should use upper-case
             // text.
-            set { _actionResult = value.ToUpper(); }
+            set { _actionResult = value == null ? null : value.ToUpper(); }
         }
         string _actionResult = string.Empty;
 
