@@ -2,6 +2,7 @@
 namespace Benchmark.Core
 {
     using System;
+    using System.Globalization;
     using System.Runtime.Serialization;
 
     [Serializable]
@@ -9,7 +10,7 @@ namespace Benchmark.Core
     {
         /// <summary>
         /// An empty or unparsable start or end becomes DateTime.MinValue, not an exception.
-        /// TryParse uses the current culture.
+        /// TryParse uses the invariant culture.
         /// </summary>
         public CourtPersonalEvent ToCourtPersonalEvent()
         {
@@ -17,10 +18,10 @@ namespace Benchmark.Core
             // TryParse sets the out value to MinValue on failure anyway, so the value set just
             // before has no effect.
             var dateTime = DateTime.MinValue;
-            DateTime.TryParse(start, out dateTime);
+            DateTime.TryParse(start, CultureInfo.InvariantCulture, DateTimeStyles.None, out dateTime);
             result.Start = dateTime;
             dateTime = DateTime.MinValue;
-            DateTime.TryParse(end, out dateTime);
+            DateTime.TryParse(end, CultureInfo.InvariantCulture, DateTimeStyles.None, out dateTime);
             result.End = dateTime;
             return result;
         }
@@ -34,8 +35,8 @@ namespace Benchmark.Core
             var result = new PersonalCalendarEvent
             {
                 id = item.ID,
-                end = item.End.ToString("MM/dd/yyyy hh:mm tt"),
-                start = item.Start.ToString("MM/dd/yyyy hh:mm tt"),
+                end = item.End.ToString("MM/dd/yyyy hh:mm tt", CultureInfo.InvariantCulture),
+                start = item.Start.ToString("MM/dd/yyyy hh:mm tt", CultureInfo.InvariantCulture),
                 title = item.PartyName + Environment.NewLine + item.Title,
                 description = item.Description,
                 type = CalendarEvent.Type.personal.ToString(),
