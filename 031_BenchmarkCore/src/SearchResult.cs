@@ -40,7 +40,7 @@ namespace Benchmark.Core
         {
             get
             {
-                return _filter;
+                return _filter ?? (_filter = new SearchFilter());
             }
         }
 
@@ -75,18 +75,18 @@ namespace Benchmark.Core
             {
                 // Each pair is appended with a trailing "&", and the last one is trimmed off at
                 // the end. Unset dates print as the short form of DateTime.MinValue rather than
-                // blank. Filter.CourtTypes must be non-null for string.Join.
+                // blank. A null Filter.CourtTypes gives an empty value.
                 string qs = "{0}={1}&";
                 StringBuilder output = new StringBuilder();
                 output.Append("?");
                 output.AppendFormat(qs, "searchType", this.SearchType);
-                output.AppendFormat(qs, "arg", this.SearchArgument);
+                output.AppendFormat(qs, "arg", this.SearchArgument == null ? null : Uri.EscapeDataString(this.SearchArgument));
                 output.AppendFormat(qs, "openFromDate", this.Filter.OpenFromDate.ToShortDateString());
                 output.AppendFormat(qs, "openToDate", this.Filter.OpenToDate.ToShortDateString());
                 output.AppendFormat(qs, "closedFromDate", this.Filter.ClosedFromDate.ToShortDateString());
                 output.AppendFormat(qs, "closedToDate", this.Filter.ClosedToDate.ToShortDateString());
                 output.AppendFormat(qs, "allCourtTypes", this.Filter.AllCourtTypes.ToString());
-                output.AppendFormat(qs, "courtTypes", string.Join(",", this.Filter.CourtTypes));
+                output.AppendFormat(qs, "courtTypes", string.Join(",", this.Filter.CourtTypes ?? new string[0]));
                 output.AppendFormat(qs, "partyTypeAll", this.Filter.AllPartyTypes.ToString());
                 output.AppendFormat(qs, "partyTypePlaintiff", this.Filter.Plaintiff.ToString());
                 output.AppendFormat(qs, "partyTypeDefendant", this.Filter.Defendant.ToString());

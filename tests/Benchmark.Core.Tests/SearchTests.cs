@@ -87,5 +87,17 @@ namespace Benchmark.Core.Tests
             var filter = new EFileLogSearchResultFilter { SearchTimeMs = 1234 };
             Assert.Equal(1.234m, filter.SearchTimeSec);
         }
+
+        [Fact]
+        public void QueryStringOfAReceivedResultEscapesTheArgument()
+        {
+            var serializer = new System.Runtime.Serialization.DataContractSerializer(typeof(SearchResult));
+            var stream = new System.IO.MemoryStream();
+            serializer.WriteObject(stream, new SearchResult { SearchType = "Party", SearchArgument = "SMITH & SONS" });
+            stream.Position = 0;
+            var received = (SearchResult)serializer.ReadObject(stream);
+
+            Assert.StartsWith("?searchType=Party&arg=SMITH%20%26%20SONS&openFromDate=", received.QueryString);
+        }
     }
 }
