@@ -25,8 +25,10 @@ namespace Benchmark.Core
 		/// </summary>
 		public SerializableKeyValuePair() { }
 
+		[DataMember]
 		public K Key { get; set; }
 
+		[DataMember]
 		public V Value { get; set; }
 	}
 }
