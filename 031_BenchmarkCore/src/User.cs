@@ -151,7 +151,7 @@ namespace Benchmark.Core
         /// </summary>
         /// <value><c>true</c> if this instance is anonymous; otherwise, <c>false</c>.</value>
         [DataMember(EmitDefaultValue = true)]
-        public bool IsAnonymous => PartyId > 0;
+        public bool IsAnonymous => PartyId <= 0;
 
         /// <summary>
         /// Gets or sets a value indicating whether this instance is judge.

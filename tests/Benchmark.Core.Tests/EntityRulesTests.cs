@@ -109,5 +109,12 @@ namespace Benchmark.Core.Tests
             Assert.True(new CourtCase { CaseSecurity = 2 }.isSecured);
             Assert.False(new CourtCase { CaseSecurity = 3 }.isSecured);
         }
+
+        [Fact]
+        public void UserWithAPartyIsKnownAndWithoutOneAnonymous()
+        {
+            Assert.False(new User { PartyId = 12 }.IsAnonymous);
+            Assert.True(new User { PartyId = 0 }.IsAnonymous);
+        }
     }
 }
