@@ -312,9 +312,10 @@ namespace Benchmark.Core {
         [System.Runtime.Serialization.DataMemberAttribute]
         public string EmailReplyTo { get; set; }
         /// <summary>
-        /// EmailBody is Required but carries no DataMember, so data-contract serialization drops
-        /// it. A round-tripped email comes back with a null body and then fails validation.
+        /// EmailBody is Required and carries a DataMember, so data-contract serialization keeps
+        /// it. A round-tripped email comes back with its body.
         /// </summary>
+        [System.Runtime.Serialization.DataMemberAttribute]
         [System.ComponentModel.DataAnnotations.Required()]
         public string EmailBody { get; set; }
         [System.Runtime.Serialization.DataMemberAttribute]
