@@ -47,13 +47,16 @@ namespace IXDALIX
             if (useFTP)
             {
                 var dataFromFTP = this.GetDataFromFTP(out ftp);
-                data = dataFromFTP;
+                foreach (var kv in dataFromFTP)
+                {
+                    data[kv.Key] = kv.Value;
+                }
             }
 
 
-            // When both sources are enabled, the FTP dictionary replaces the UNC one, so only FTP
-            // records reach parsing; the UNC files have already been deleted and copied to the
-            // outbox by then.
+            // When both sources are enabled, the FTP records are added to the UNC ones, so both
+            // reach parsing; the UNC files have already been deleted and copied to the outbox by
+            // then.
             return this.GetCitationsFromData(data, useFTP, ftp);
         }
 
@@ -182,7 +185,7 @@ namespace IXDALIX
 
                 data = string.Empty;
 
-                data = useFTP ? ftp.DownloadToMemory(filePath) : File.ReadAllText(filePath);
+                try { data = useFTP ? ftp.DownloadToMemory(filePath) : File.ReadAllText(filePath); } catch { continue; }
 
                 // Dictionary.Add throws on a duplicate key, which aborts the whole batch; keys are
                 // the combined source paths, so a name listed twice would fail here.
@@ -247,18 +250,22 @@ namespace IXDALIX
                     var filePath = Path.Combine(mainPath, path);
                     if (useFTP)
                     {
-                        // A null stream skips the copy, but the source tif is still deleted below.
-                        MemoryStream tifStream = ftp.DownloadToMemoryStream(filePath);
+                        // A null stream skips the copy and leaves the source tif in place.
+                        MemoryStream tifStream; try { tifStream = ftp.DownloadToMemoryStream(filePath); } catch { continue; }
                         if (tifStream != null)
                         {
                             File.WriteAllBytes(xmlFilePath, tifStream.ToArray());
                             tifStream.Dispose();
                             tifStream = null;
                         }
+                        else
+                        {
+                            continue;
+                        }
                     }
                     else
                     {
-                        byte[] tifbytes = File.ReadAllBytes(filePath);
+                        byte[] tifbytes; try { tifbytes = File.ReadAllBytes(filePath); } catch { continue; }
 
                         //write outbox
                         File.WriteAllBytes(xmlFilePath, tifbytes);
@@ -360,12 +367,12 @@ namespace IXDALIX
                 }
                 catch (Exception ex)
                 {
-                    // The error file name is the part of the key after the last backslash plus
-                    // ".error.txt"; errorBoxPath is joined as is, so it needs its own trailing
+                    // The error file name is the part of the key after the last backslash or slash
+                    // plus ".error.txt"; errorBoxPath is joined as is, so it needs its own trailing
                     // separator.
                     using (StreamWriter sw = new StreamWriter(
                     errorBoxPath +
-                    item.Key.Substring(item.Key.LastIndexOf("\\") + 1) +
+                    item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1) +
                     ".error.txt"
                     ))
                     {
@@ -380,7 +387,7 @@ namespace IXDALIX
                         var dir = new DirectoryInfo(destinationPath);
                         FileInfo[] fi = dir.GetFiles();
 
-                        string xmlFileName = item.Key.Substring(item.Key.LastIndexOf("\\") + 1)
+                        string xmlFileName = item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1)
                                 .ToLower()
                                 .Replace(".xml", "");
 
@@ -391,12 +398,12 @@ namespace IXDALIX
 
                         if (xmlInFile != null)
                         {
-                            File.Move(xmlInFile.FullName, errorBoxPath + item.Key.Substring(item.Key.LastIndexOf("\\") + 1));
+                            File.Move(xmlInFile.FullName, errorBoxPath + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1));
                         }
 
                         // Errors from either move are swallowed, so a missing tif or outbox copy
                         // never stops the loop.
-                        File.Move(destinationPath + item.Key.Substring(item.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", ".tif"), errorBoxPath + item.Key.Substring(item.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", ".tif"));
+                        File.Move(destinationPath + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".tif"), errorBoxPath + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".tif"));
                     }
                     catch
                     {
