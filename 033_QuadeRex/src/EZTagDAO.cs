@@ -27,8 +27,8 @@ namespace QuadeRex
         }
 
         /// <summary>
-        /// Both sources are checked in turn. If both flags parse as true, the FTP text replaces the
-        /// UNC text in data. A missing or unparseable flag counts as false, and with neither flag
+        /// Both sources are checked in turn. If both flags parse as true, the FTP text is appended
+        /// to the UNC text in data. A missing or unparseable flag counts as false, and with neither flag
         /// set the empty string yields an empty list.
         /// </summary>
         private List<CitationEntity> GetCitationData()
@@ -49,7 +49,7 @@ namespace QuadeRex
             bool.TryParse(useFTP, out bUseFTP);
             if (bUseFTP)
             {
-                data = GetDataFromFTP();
+                data += (data != String.Empty ? "\n" : "") + GetDataFromFTP();
             }
 
             // parse data
@@ -145,7 +145,7 @@ namespace QuadeRex
                             data += "\n";
                         }
                         backupString = string.Empty;
-                        backupString = System.IO.File.ReadAllText(uncFile + fi.Name);
+                        try { backupString = System.IO.File.ReadAllText(uncFile + fi.Name); } catch { continue; }
                         data += backupString;
 
                         // The copy is written before the delete, so a file's text reaches the out
@@ -166,7 +166,7 @@ namespace QuadeRex
                         data += "\n";
                     }
                     backupString = string.Empty;
-                    backupString = System.IO.File.ReadAllText(uncFile + fi.Name);
+                    try { backupString = System.IO.File.ReadAllText(uncFile + fi.Name); } catch { continue; }
                     data += backupString;
 
                     WriteDataToOutBox(backupString, fi.Name);
@@ -210,7 +210,7 @@ namespace QuadeRex
                     data += "\n";
                 }
                 backupString = string.Empty;
-                backupString = ftp.DownloadToMemory(mailServiceFilePath + strFile);
+                try { backupString = ftp.DownloadToMemory(mailServiceFilePath + strFile); } catch { continue; }
                 data += backupString;
                 WriteDataToOutBox(backupString, strFile);
                 ftp.FtpDelete(mailServiceFilePath + strFile);
@@ -302,8 +302,11 @@ namespace QuadeRex
             DateTime dtCitationDateTime = DateTime.MinValue;
             // CitationTime is expected as HHmm, e.g. "1430" becomes "<date> 14:30". If the
             // combined text does not parse, ViolationDate stays DateTime.MinValue. A time shorter
-            // than four characters makes Substring throw.
-            DateTime.TryParse(ez.CitationDate + " " + ez.CitationTime.Substring(0, 2) + ":" + ez.CitationTime.Substring(2, 2), out dtCitationDateTime);
+            // than four characters also leaves ViolationDate as DateTime.MinValue.
+            if (ez.CitationTime.Length >= 4)
+            {
+                DateTime.TryParse(ez.CitationDate + " " + ez.CitationTime.Substring(0, 2) + ":" + ez.CitationTime.Substring(2, 2), out dtCitationDateTime);
+            }
             ce.ViolationDate = dtCitationDateTime;
             ce.Agency = String.Empty;
             ce.JurisdictionNumber = String.Empty;
