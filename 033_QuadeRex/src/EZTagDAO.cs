@@ -274,7 +274,7 @@ namespace QuadeRex
                 ez.VehicleStyle = record.Substring((int)EZTagFieldStarts.VehicleStyle, (int)EZTagFieldLengths.VehicleStyle).Trim();
                 ez.Unknown5 = record.Substring((int)EZTagFieldStarts.Unknown5, (int)EZTagFieldLengths.Unknown5).Trim();
                 ez.Comment1 = record.Substring((int)EZTagFieldStarts.Comment1, (int)EZTagFieldLengths.Comment1).Trim();
-                ez.Comment2 = record.Substring((int)EZTagFieldStarts.Comment2, (int)EZTagFieldLengths.Comment2).Trim();
+                ez.Comment2 = record.Substring((int)EZTagFieldStarts.Comment2, Math.Min((int)EZTagFieldLengths.Comment2, record.Length - (int)EZTagFieldStarts.Comment2)).Trim();
             }
             else
             {

@@ -25,6 +25,6 @@ public enum EZTagFieldStarts
     VehicleStyle = 181,
     Unknown5 = 183,
     Comment1 = 185,
-    Comment2 = 224
+    Comment2 = 225
 }
 }

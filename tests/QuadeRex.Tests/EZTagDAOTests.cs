@@ -67,6 +67,19 @@ namespace QuadeRex.Tests
         }
 
         [Fact]
+        public void GetCitations_ReadsBothCommentColumnsOfAFullRecord()
+        {
+            var settings = new TestSettings();
+            string root = Inbox(settings, Ticket("P000123456", "1430", "PARKED IN LOADING ZONE DURING POSTED HRS", "TOWED"));
+            CitationServiceSettingSingleton.Init(new[] { "Citation Service", "Test", "COUNTY", "10000" }, settings);
+
+            var c = Assert.Single(new QuadeRex.EZTagDAO { DAOPrefix = "1" }.GetCitations());
+
+            Assert.Equal("PARKED IN LOADING ZONE DURING POSTED HRS TOWED", c.Comments);
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
         public void GetCitations_KeepsATicketWithABlankTime()
         {
             var settings = new TestSettings();
