@@ -105,7 +105,7 @@ namespace selroVioPaymentDAO
             // Ensures a trailing backslash so Path.Combine and file names join correctly; an empty
             // setting throws here because Substring gets a negative start.
             if (uncDirectory.Substring(uncDirectory.Length - 1, 1) != @"\") { uncDirectory += @"\"; }
-            if (!Directory.Exists(uncDirectory))
+            if (!bUseSecurity && !Directory.Exists(uncDirectory))
             {
                 WriteToLog("GetDataFromUNC", "Invalid directory", uncDirectory, ProcessPayments.ActionResultType.Error);
                 return new List<PaymentDTO>();
@@ -115,9 +115,8 @@ namespace selroVioPaymentDAO
             {
                 using (new Impersonator(uncUserName, uncDomain, uncPassword))
                 {
-                    // Checked again inside the impersonation because the earlier existence check
-                    // ran under the service account, which may see the share differently from the
-                    // impersonated user.
+                    // Checked inside the impersonation because the service account may see the
+                    // share differently from the impersonated user.
                     if (!Directory.Exists(uncDirectory))
                     {
                         WriteToLog("GetDataFromUNC", "uncSecurity", "Not available on this OS", ProcessPayments.ActionResultType.Error);
