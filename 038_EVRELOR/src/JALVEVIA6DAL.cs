@@ -47,9 +47,7 @@ namespace EVRELOR
         }
 
         /// <summary>
-        /// If both UNC and FTP are enabled, both are read, but only the FTP result is kept. The UNC
-        /// files have already been archived and deleted by that point, so their records are not
-        /// returned.
+        /// If both UNC and FTP are enabled, both are read and their records are returned together.
         /// </summary>
         private List<CitationEntity> GetCitationData()
         {
@@ -70,15 +68,16 @@ namespace EVRELOR
             bool.TryParse(useFTPToGetData, out blUseFTPToGetData);
 
             FTPclient ftp = null;
+            //call common method to convert Dictionary to List<CitationEntity>
+            List<CitationEntity> result = GetCitationsFromData(data, false, ftp);
             if (blUseFTPToGetData)
             {
                 // The FTP client created here is passed on so that signature handling can reach
                 // the same server. It stays null when FTP is off.
-                data = GetDataFromFTP(out ftp);
+                result.AddRange(GetCitationsFromData(GetDataFromFTP(out ftp), true, ftp));
             }
 
-            //call common method to convert Dictionary to List<CitationEntity>
-            return GetCitationsFromData(data, blUseFTPToGetData, ftp);
+            return result;
         }
 
         /// <summary>
@@ -209,7 +208,7 @@ namespace EVRELOR
             {
                 filePath = Path.Combine(mainPath, path);
                 fileData = string.Empty;
-                fileData = useFTP ? ftp.DownloadToMemory(filePath) : File.ReadAllText(filePath);
+                try { fileData = useFTP ? ftp.DownloadToMemory(filePath) : File.ReadAllText(filePath); } catch { continue; }
                 // Dictionary.Add throws on a duplicate key. Keys are full paths from a single
                 // listing, so each appears once per run.
                 data.Add(filePath, fileData);
@@ -655,6 +654,10 @@ namespace EVRELOR
             // including blank ones, are dropped.
             if (jalvevia6.Length >= 117)
             {
+                if (jalvevia6.Length < 138)
+                {
+                    Array.Resize(ref jalvevia6, 138);
+                }
                 JALVEVIA.UpdateType = jalvevia6[1] ?? "";
                 JALVEVIA.CitationNumber = jalvevia6[2] ?? "";
                 JALVEVIA.CheckDigit = jalvevia6[3] ?? "";
