@@ -6,6 +6,7 @@ using CitationDataReader;
 using FENRIZA.Shared.Serialization;
 using OH.DAO;
 using EComplaint.XSD.NIEM.Citation;
+using WelnoVel.FENRIZA.Utilities.Tests;
 using Xunit;
 
 namespace WELLALIO.Tests
@@ -13,7 +14,7 @@ namespace WELLALIO.Tests
     public class ZENLERIATests
     {
         // a CitationBatchDocument as the e-citation senders write it, with its PDF court copy beside it
-        static string MakeBatchFile(string folder)
+        static string MakeBatchFile(string folder, string id = "OH778")
         {
             var doc = new CitationBatchDocumentType
             {
@@ -21,7 +22,7 @@ namespace WELLALIO.Tests
                 {
                     ActivityIdentification = new IdentificationType
                     {
-                        IdentificationID = new @string { Value = "OH778" },
+                        IdentificationID = new @string { Value = id },
                         IdentificationEffectiveDate = new DateType { Item = new date { Value = new DateTime(2024, 3, 15) } }
                     },
                     CitationAgency = new OrganizationType { OrganizationName = new TextType { Value = "OSP" } },
@@ -39,9 +40,9 @@ namespace WELLALIO.Tests
             };
             var ns = new XmlSerializerNamespaces();
             ns.Add("", "http://citations.example/NIEM/eCitation/CitationExchange/1.0");
-            File.WriteAllText(Path.Combine(folder, "OH778.xml"), FENRIZAXmlSerialization.Serialize(doc, ns));
-            File.WriteAllBytes(Path.Combine(folder, "OH778.pdf"), new byte[] { 0x25, 0x50, 0x44, 0x46 });
-            return Path.Combine(folder, "OH778.xml");
+            File.WriteAllText(Path.Combine(folder, id + ".xml"), FENRIZAXmlSerialization.Serialize(doc, ns));
+            File.WriteAllBytes(Path.Combine(folder, id + ".pdf"), new byte[] { 0x25, 0x50, 0x44, 0x46 });
+            return Path.Combine(folder, id + ".xml");
         }
 
         [Fact]
@@ -72,6 +73,33 @@ namespace WELLALIO.Tests
             Assert.Equal("OHTAG1", c.VehicleTagNumber);
             Assert.Equal("4511.21", Assert.Single(c.Charges).StatuteSection);
             Assert.Equal(Path.Combine(outbox, "OH778.pdf"), c.CitationTifFileName);
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
+        public void GetCitations_ReadsTheShareAndTheFtpFolderWhenBothAreOn()
+        {
+            string root = Path.Combine(Path.GetTempPath(), "ohdao-" + Guid.NewGuid().ToString("N"));
+            string inbox = Path.Combine(root, "in"), outbox = Path.Combine(root, "out"), ftpFiles = Path.Combine(root, "ftp");
+            Directory.CreateDirectory(inbox); Directory.CreateDirectory(outbox); Directory.CreateDirectory(ftpFiles);
+            MakeBatchFile(inbox);
+            using (var server = new LoopbackFtpServer())
+            {
+                server.Files["OH779.xml"] = File.ReadAllBytes(MakeBatchFile(ftpFiles, "OH779"));
+                var settings = new TestSettings();
+                settings.Values["1_UseUNCToGetData"] = "true";
+                settings.Values["1_uncFile"] = inbox;
+                settings.Values["1_UseFTPToGetData"] = "true";
+                settings.Values["1_ftpURL"] = server.Url;
+                settings.Values["1_ftpFilePath"] = "/in/";
+                settings.Values["1_OutBox"] = outbox + "/";
+                CitationServiceSettingSingleton.Init(new[] { "Citation Service", "Test", "COUNTY", "10000" }, settings);
+                ProcessPaymentsSettingSingleton.Init(new[] { "Citation Service", "Test", "COUNTY", "10000" }, settings);
+
+                var citations = new WELLALIO.ZENLERIA { DAOPrefix = "1" }.GetCitations();
+
+                Assert.Equal(new[] { "OH778", "OH779" }, citations.Select(c => c.CitationNumber).OrderBy(n => n));
+            }
             Directory.Delete(root, true);
         }
     }

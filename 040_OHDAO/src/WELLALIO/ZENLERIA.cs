@@ -55,7 +55,10 @@ namespace WELLALIO
 
             if (useFTP)
             {
-                data = GetDataFromFTP(out ftp);
+                foreach (var entry in GetDataFromFTP(out ftp))
+                {
+                    data[entry.Key] = entry.Value;
+                }
             }
 
             return GetCitationsFromData(data, useFTP, ftp);
@@ -96,7 +99,7 @@ namespace WELLALIO
                     // The folder path is joined to the file name by plain concatenation, so the
                     // _ErrorBox setting must end with a backslash. Example: "D:\err\" plus
                     // "c1.xml" gives "D:\err\c1.xml.error.txt".
-                    using (StreamWriter writer = new StreamWriter(error + item.Key.Substring(item.Key.LastIndexOf("\\") + 1) + ".error.txt"))
+                    using (StreamWriter writer = new StreamWriter(error + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1) + ".error.txt"))
                     {
                         writer.WriteLine(e.Message);
                         writer.WriteLine("");
@@ -114,7 +117,7 @@ namespace WELLALIO
                         // Example: key "\\srv\in\C123.XML" gives the prefix "c123". The match is
                         // case-insensitive and finds the OutBox data copy whatever suffix
                         // WriteDataToOutBox added.
-                        var xmlFileName = item.Key.Substring(item.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", "");
+                        var xmlFileName = item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", "");
 
                         var dataFile = files.Where(x => (x.Name.ToLower()).StartsWith(xmlFileName) && !x.Name.ToLower().EndsWith(".pdf")).FirstOrDefault();
 
@@ -122,13 +125,13 @@ namespace WELLALIO
                         {
                             // The data copy is moved under the original XML file name, not under
                             // its own OutBox name.
-                            File.Move(dataFile.FullName, error + item.Key.Substring(item.Key.LastIndexOf("\\") + 1));
+                            File.Move(dataFile.FullName, error + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1));
                         }
 
                         // The image is looked up by the lower-cased XML name with ".pdf" in place
                         // of ".xml". The move throws when no such file exists, and that is caught
                         // below.
-                        File.Move(outBox + item.Key.Substring(item.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", ".pdf"), error + item.Key.Substring(item.Key.LastIndexOf("\\") + 1).ToLower().Replace(".xml", ".pdf"));
+                        File.Move(outBox + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".pdf"), error + item.Key.Substring(item.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", ".pdf"));
 
                     }
                     catch
@@ -1038,11 +1041,11 @@ namespace WELLALIO
                 record = string.Empty;
                 if (useFTP)
                 {
-                    record = ftp.DownloadToMemory(path);
+                    try { record = ftp.DownloadToMemory(path); } catch { continue; }
                 }
                 else
                 {
-                    record = File.ReadAllText(path);
+                    try { record = File.ReadAllText(path); } catch { continue; }
                 }
 
                 // Added before the source is deleted, so the record is kept even if the delete
@@ -1070,8 +1073,8 @@ namespace WELLALIO
                 }
             }
 
-            // Images are moved only after all XML records are read. A failure while reading an XML
-            // file throws before any PDF is moved.
+            // Images are moved only after all XML records are read. An XML file that fails to read
+            // is skipped and stays in the source.
             ProcessImagesFromMainToOutBox(mainPath, paths, useFTP, ftp);
 
             return data;
@@ -1102,9 +1105,9 @@ namespace WELLALIO
 
                     if (useFTP)
                     {
-                        pdfFile = ftp.DownloadToMemoryStream(path);
-                        // A failed FTP download yields null. The file is then not written, but the
-                        // source delete below is still attempted.
+                        try { pdfFile = ftp.DownloadToMemoryStream(path); } catch { continue; }
+                        // A failed FTP download yields null. The file is then not written, and
+                        // the source is kept on the server.
                         if (pdfFile != null)
                         {
                             File.WriteAllBytes(destPath, pdfFile.ToArray());
@@ -1112,10 +1115,14 @@ namespace WELLALIO
                             pdfFile.Dispose();
                             pdfFile = null;
                         }
+                        else
+                        {
+                            continue;
+                        }
                     }
                     else
                     {
-                        pdfBytes = File.ReadAllBytes(path);
+                        try { pdfBytes = File.ReadAllBytes(path); } catch { continue; }
                         File.WriteAllBytes(destPath, pdfBytes);
 
                         Array.Resize(ref pdfBytes, 0);
