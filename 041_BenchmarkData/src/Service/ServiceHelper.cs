@@ -24,6 +24,8 @@ namespace Benchmark.Data.Service
             binding.ReaderQuotas.MaxDepth = Int32.MaxValue;
             binding.ReaderQuotas.MaxNameTableCharCount = Int32.MaxValue;
             binding.ReaderQuotas.MaxStringContentLength = Int32.MaxValue;
+            binding.MaxReceivedMessageSize = Int32.MaxValue;
+            binding.MaxBufferSize = Int32.MaxValue;
 
             // The check is case-sensitive. An "HTTPS" address keeps the default security mode, so
             // transport security is not switched on for it.
