@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data.Common;
 using System.Data.SqlClient;
+using System.Globalization;
 using System.Linq;
 using Benchmark.Core;
 using Benchmark.Core.Database;
@@ -278,7 +279,7 @@ namespace Benchmark.Data
         public CourtEvent GetCalendarCourtEvent(int id) {
             using (var newCommand = NewCommand(spGetCalendarCourtEventById)) {
                 newCommand.NewParameter.Int32Parameter("@CourtEventId", id);
-                newCommand.NewParameter.Int32Parameter("@PartyId", id);
+                newCommand.NewParameter.Int32Parameter("@PartyId", this._user.PartyId);
                 using (var reader = newCommand.ExecuteReader()) {
                     return reader.ReaderToCoreObject<CourtEvent>(true);
                 }
@@ -415,12 +416,12 @@ namespace Benchmark.Data
         /// <summary>
         /// Formats the date with a fixed time of day and parses the text back, so the result keeps
         /// the date and takes the given time. For example, a value at 14:30 with "MM/dd/yyyy
-        /// 23:59:59" comes back as 23:59:59 on the same day. ToString replaces "/" with the current
-        /// culture's date separator, and TryParse reads the text by the current culture. If that
+        /// 23:59:59" comes back as 23:59:59 on the same day. ToString and TryParse both use the
+        /// invariant culture. If that
         /// parse fails, the result is DateTime.MinValue and no error is raised.
         /// </summary>
         private DateTime GetDateTimeParameterValue(DateTime sourceDate, string format) {
-            DateTime.TryParse(sourceDate.ToString(format), out var outVal);
+            DateTime.TryParse(sourceDate.ToString(format, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture, DateTimeStyles.None, out var outVal);
             return outVal;
         }          
         public CourtEvents GetCourtEvents(DateTime fromDate, DateTime toDate, int partyid, bool withCases) {
@@ -460,11 +461,11 @@ namespace Benchmark.Data
             using (var newCommand = NewCommand(spCourtEventsDateRangeJudgeFilter)) {
                 newCommand.NewParameter.Int32Parameter("@ViewerPartyID", viewerJudgeID);
                 newCommand.NewParameter.Int32Parameter("@FilterPartyID", filterJudgeID);
-                // The same culture-dependent round trip as GetDateTimeParameterValue, written out
+                // The same invariant-culture round trip as GetDateTimeParameterValue, written out
                 // inline. A failed parse sends DateTime.MinValue as the bound.
-                DateTime.TryParse(fromDate.ToString("MM/dd/yyyy 00:00:00"), out var fromDateParam);
+                DateTime.TryParse(fromDate.ToString("MM/dd/yyyy 00:00:00", CultureInfo.InvariantCulture), CultureInfo.InvariantCulture, DateTimeStyles.None, out var fromDateParam);
                 newCommand.NewParameter.DateTimeParameter("@fromDate", fromDateParam);
-                DateTime.TryParse(toDate.ToString("MM/dd/yyyy 23:59:59"), out var toDateParam);
+                DateTime.TryParse(toDate.ToString("MM/dd/yyyy 23:59:59", CultureInfo.InvariantCulture), CultureInfo.InvariantCulture, DateTimeStyles.None, out var toDateParam);
                 newCommand.NewParameter.DateTimeParameter("@toDate", toDateParam);
                 using (var reader = newCommand.ExecuteReader()) {
                     courtEvents = reader.ReaderToCoreObjectCollection<CourtEvents, CourtEvent>(true);
@@ -480,9 +481,9 @@ namespace Benchmark.Data
 
                 // Widens the range to cover all of fromDate through 23:59:59 on toDate. If the
                 // parse fails, the bound becomes DateTime.MinValue.
-                DateTime.TryParse(fromDate.ToString("MM/dd/yyyy 00:00:00"), out var fromDateParam);
+                DateTime.TryParse(fromDate.ToString("MM/dd/yyyy 00:00:00", CultureInfo.InvariantCulture), CultureInfo.InvariantCulture, DateTimeStyles.None, out var fromDateParam);
                 newCommand.NewParameter.DateTimeParameter("@fromDate", fromDateParam);
-                DateTime.TryParse(toDate.ToString("MM/dd/yyyy 23:59:59"), out var toDateParam);
+                DateTime.TryParse(toDate.ToString("MM/dd/yyyy 23:59:59", CultureInfo.InvariantCulture), CultureInfo.InvariantCulture, DateTimeStyles.None, out var toDateParam);
                 newCommand.NewParameter.DateTimeParameter("@toDate", toDateParam);
 
                 using (var reader = newCommand.ExecuteReader()) {

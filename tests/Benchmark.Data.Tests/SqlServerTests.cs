@@ -1,6 +1,8 @@
 using System;
 using System.Data;
+using System.Globalization;
 using System.Linq;
+using System.Threading;
 using Benchmark.Core;
 using Benchmark.Core.Entities;
 using RenreTia.Tests;
@@ -52,6 +54,35 @@ namespace Benchmark.Data.Tests
             var call = _sql.Calls.Single(c => c.Text == "EXEC Web_AddAllToCartWebPurchase");
             Assert.Equal("301,302,305", call.Values["@CaseDocketIDs"]);
             Assert.Equal(21, call.Values["@PartyId"]);
+        }
+
+        [Fact]
+        public void CalendarCourtEventIsReadForTheSignedInParty()
+        {
+            new dalCourtEvent(_conn, new User { PartyId = 21 }, null).GetCalendarCourtEvent(305);
+
+            var call = _sql.Calls.Single(c => c.Text == "EXEC Web_GetCalendarCourtEventById");
+            Assert.Equal(305, call.Values["@CourtEventId"]);
+            Assert.Equal(21, call.Values["@PartyId"]);
+        }
+
+        [Fact]
+        public void JudgeCalendarBoundsAreTheGivenDaysUnderADayFirstCulture()
+        {
+            var culture = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("en-GB");
+            try
+            {
+                new dalCourtEvent(_conn, new User { PartyId = 21 }, null).GetCourtEventsForJudge(new DateTime(2024, 3, 15, 9, 30, 0), new DateTime(2024, 3, 20), 21, 0);
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = culture;
+            }
+
+            var call = _sql.Calls.Single(c => c.Text == "EXEC Web_GetCourtEventsForDateRange_JudgeFilter");
+            Assert.Equal(new DateTime(2024, 3, 15), call.Values["@fromDate"]);
+            Assert.Equal(new DateTime(2024, 3, 20, 23, 59, 59), call.Values["@toDate"]);
         }
 
         public void Dispose()
