@@ -906,6 +906,7 @@ namespace Benchmark.Data
 			if (DataServiceSettings.ShouldUseBenchmarkDataService())
 			{
 				var bm = new BenchmarkDataServiceClass(DataServiceSettings.BenchmarkDataServiceURL, _user);
+				bm.DeleteDocumentTemplatePrompt(promptid);
 				return;
 			}
 			using (dalCommand cmd = NewCommand(spDeleteDocumentTemplatePrompt))

@@ -77,6 +77,30 @@ namespace Benchmark.Data.Tests
         }
 
         [Fact]
+        public void PromptDeleteGoesToTheDataService()
+        {
+            var service = new RecordingDataService { Answer = "" };
+            string url = "http://127.0.0.1:" + FreePort() + "/DataService";
+            var host = new ServiceHost(service, new Uri(url));
+            host.AddServiceEndpoint(typeof(IDataService), new BasicHttpBinding(), "");
+            host.Open();
+            try
+            {
+                DataServiceSettings.BenchmarkDataServiceURL = url;
+
+                new dalDocumentTemplate(new ConnectionInfo(), new User { PartyId = 9 }, null).DeleteDocumentTemplatePrompt(31);
+
+                Assert.Equal("DeleteDocumentTemplatePrompt", service.Last.Method);
+                Assert.Equal(new object[] { 31 }, service.Last.Parameters);
+            }
+            finally
+            {
+                DataServiceSettings.BenchmarkDataServiceURL = string.Empty;
+                host.Close();
+            }
+        }
+
+        [Fact]
         public void BlankOrNoneDataServiceAddressMeansTheDatabase()
         {
             try
