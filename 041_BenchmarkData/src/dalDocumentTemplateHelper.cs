@@ -322,10 +322,10 @@ namespace Benchmark.Data
 
 			if (checkName.EndsWith("s") || checkName.EndsWith("ies")) //remove trailing s if the context was pluralized - should handle case against
 			{
-				if (checkName.EndsWith("s"))
-					checkName = checkName.Substring(0, checkName.Length - 1);
-				else
+				if (checkName.EndsWith("ies"))
 					checkName = checkName.Substring(0, checkName.Length - 3) + "y";
+				else
+					checkName = checkName.Substring(0, checkName.Length - 1);
 
 				parser.Text = "{{" + checkName + "}}";
 				try
@@ -345,7 +345,7 @@ namespace Benchmark.Data
 			foreach (var prefix in prefixes)
 			{
 				checkName = checkName + "." + prefix?.Trim();
-				parser.Text = "{" + checkName + "}";
+				parser.Text = "{{" + checkName + "}}";
 				try
 				{
 					list = (IEnumerable)parser.Eval(ref hasError, ref errorText);
@@ -469,6 +469,7 @@ namespace Benchmark.Data
 
 					foreach (var field in list.SingleValues.Where(x => x.Field.StartsWith(prompt.PromptName + ".")))
 					{
+						var matched = false;
 						foreach (var item in (IEnumerable)parser.Eval(ref hasError, ref errorText))
 						{
 							if (!string.IsNullOrWhiteSpace(prompt.ConditionalCompare) && item is FENRIZABaseClassItem)
@@ -488,6 +489,7 @@ namespace Benchmark.Data
 							if (selection.Selections.Contains(id))
 							{
 								parser.OwnerObject = item;
+								matched = true;
 								break;
 							}
 
@@ -496,7 +498,7 @@ namespace Benchmark.Data
 						}
 
 						// Removing the prompt name from the field to account for {{casemember.}} name converting to just the name instead of {{casemember.name}}
-						field.Value = Parse(field.Field.Replace(prompt.PromptName + ".", ""), parser);
+						field.Value = matched ? Parse(field.Field.Replace(prompt.PromptName + ".", ""), parser) : "";
 						parser.OwnerObject = case1;
 						parser.Text = "{{" + className + "}}";
 						field.Hidden = false;
@@ -664,7 +666,7 @@ namespace Benchmark.Data
 					var selection = template.PromptSelections.FirstOrDefault(x => x.DocumentTemplatePromptID == prompt.DocumentTemplatePromptID);
 					var hasError = false;
 					string errorText = null;
-					foreach (var item in (IEnumerable) parser.Eval(ref hasError, ref errorText))
+					foreach (var item in (IEnumerable) parser.Eval(ref hasError, ref errorText) ?? new object[0])
 					{
 						var row = new DocumentTemplateListPromptRow { Values = new List<string>() };
 
