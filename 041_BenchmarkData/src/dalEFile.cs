@@ -115,6 +115,7 @@ namespace Benchmark.Data
 
 					x.CreateMap<cEFileParcel, eFileParcel>();
 					x.CreateMap<cEfile, eFileForeclosure>();
+					x.CreateMap<cEFileParcel, eFileForeclosure>();
 					x.CreateMap<cEFileReRecording, eFileReRecording>();
 
 					x.CreateMap<cEfileParty, eFileParty>()
@@ -345,9 +346,12 @@ namespace Benchmark.Data
 								if (save)
 								{
 									// Save converts the text value to the runtime type of the
-									// current field value, so a null field value throws here and
-									// the error lands in ParseError instead of stopping the loop.
-									access[item.FieldName] = Convert.ChangeType(item.FieldValue, access[item.FieldName].GetType());
+									// current field value, or to the declared property type when
+									// that value is null; a failed conversion lands in ParseError
+									// instead of stopping the loop.
+									object current = access[item.FieldName];
+									System.Type targetType = current != null ? current.GetType() : access.Target.GetType().GetProperty(item.FieldName).PropertyType;
+									access[item.FieldName] = Convert.ChangeType(item.FieldValue, Nullable.GetUnderlyingType(targetType) ?? targetType);
 								}
 								else
 								{
@@ -396,7 +400,7 @@ namespace Benchmark.Data
 				List<ApplicationTemplateItem> items = new List<ApplicationTemplateItem>();
 				foreach (ApplicationTemplate t in templates)
 				{
-					if (!tempCourtType.ContainsKey(t.FieldTableName))
+					if (t.FieldTableName != null && !tempCourtType.ContainsKey(t.FieldTableName))
 					{
 						// The business type name is built from the table name, for example
 						// tblCaseParty gives FENRIZA.Court.Business.cCaseParty. Note that Replace

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
 using System.Globalization;
 using System.Linq;
@@ -54,6 +55,19 @@ namespace Benchmark.Data.Tests
             var call = _sql.Calls.Single(c => c.Text == "EXEC Web_AddAllToCartWebPurchase");
             Assert.Equal("301,302,305", call.Values["@CaseDocketIDs"]);
             Assert.Equal(21, call.Values["@PartyId"]);
+        }
+
+        [Fact]
+        public void AnApplicationTemplateLoadsWithAHeaderThatHasNoTable()
+        {
+            var header = new ApplicationTemplate { ObjectType = "HEADER", FieldQuestion = "Applicant" };
+            var group = new CourtTypeApplicationGroup { CourtTypeID = 3, Templates = new List<List<ApplicationTemplate>> { new List<ApplicationTemplate> { header } } };
+
+            var loaded = new dalEFile(_conn, new User { PartyId = 4 }, null).LoadApplicationTemplate(group);
+
+            var item = Assert.Single(Assert.Single(loaded.Templates));
+            Assert.Equal(ApplicationTemplateDataType.Header, item.DataTypeEnum);
+            Assert.Equal("Applicant", item.FieldQuestion);
         }
 
         [Fact]
