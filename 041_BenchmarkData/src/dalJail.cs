@@ -42,8 +42,8 @@ namespace Benchmark.Data
                 sqlCmd.NewParameter.StringParameter("@jailRefNum", jailRefNum);
                 sqlCmd.NewParameter.StringParameter("@bookingNumber", bookingNumber);
 
-                // ExecuteScalar yields null when no row matches, so ToString would then throw.
-                return sqlCmd.ExecuteScalar().ToString();
+                // ExecuteScalar yields null when no row matches, which Convert.ToString turns into an empty string.
+                return Convert.ToString(sqlCmd.ExecuteScalar());
             }
         }
 
@@ -73,11 +73,12 @@ namespace Benchmark.Data
         public int GetNextEventId(string code, DateTime start)
         {
             int retVal = 0;
-            // This returns the first matching row with no ORDER BY, so it is not necessarily the
-            // earliest event.
+            // This returns the first matching row ordered by start time, so it is the earliest
+            // event.
             string sqlCommand = "SELECT EventID FROM tblEvent e WITH(NOLOCK) " +
                                 "LEFT OUTER JOIN tblEventType et WITH(NOLOCK) ON e.EventTypeID = et.EventTypeID " +
-                                "WHERE et.EventTypeCode = @code AND e.StartDateTime >= @StartDateTime";
+                                "WHERE et.EventTypeCode = @code AND e.StartDateTime >= @StartDateTime " +
+                                "ORDER BY e.StartDateTime";
 
             using (dalCommand sqlCmd = NewSqlCommand(sqlCommand))
             {

@@ -99,6 +99,12 @@ namespace Benchmark.Data.Tests
             Assert.Equal(new DateTime(2024, 3, 20, 23, 59, 59), call.Values["@toDate"]);
         }
 
+        [Fact]
+        public void ABookingWithNoCaseGivesAnEmptyCaseNumber()
+        {
+            Assert.Equal("", new dalJail(_conn, new User { PartyId = 4 }, null).CaseNumberForBooking("J-77", "B-100"));
+        }
+
         public void Dispose()
         {
             _sql.Dispose();
