@@ -820,14 +820,15 @@ namespace Benchmark.Data
                 // A row with CaseTypeID above zero adds a case-type node that carries its court
                 // type's templates. A row with CaseTypeID of zero gives the court-type node those
                 // templates instead. A negative CaseTypeID adds nothing.
+                templates.TryGetValue(item.CourtTypeID, out var courtTemplates);
                 if (item.CaseTypeID > 0 && !casedict.ContainsKey(item.CaseTypeID))
                 {
-                    var ag = new CourtTypeApplicationGroup { Description = item.CaseTypeDescription, CourtTypeID = item.CourtTypeID, CaseTypeID = item.CaseTypeID, Templates = templates[item.CourtTypeID] };
+                    var ag = new CourtTypeApplicationGroup { Description = item.CaseTypeDescription, CourtTypeID = item.CourtTypeID, CaseTypeID = item.CaseTypeID, Templates = courtTemplates };
                     casedict.Add(item.CaseTypeID, ag);
                     courttypedict[item.CourtTypeID].SubGroup.Add(ag);
                 }
                 else if (item.CaseTypeID == 0)
-                    courttypedict[item.CourtTypeID].Templates = templates[item.CourtTypeID];
+                    courttypedict[item.CourtTypeID].Templates = courtTemplates;
             }
             return list;
         }
