@@ -1,5 +1,6 @@
 using System;
 using FileHelpers;
+using System.Globalization;
 
 namespace DalnoTo
 {
@@ -38,7 +39,7 @@ namespace DalnoTo
         public string trans_dateIN;
         /// <summary>
         /// The first six characters are read as MMDDYY. Example: "010524" becomes "01/05/24", which
-        /// is then parsed with the current culture's date order. Values that are short or
+        /// is then parsed in month, day, year order. Values that are short or
         /// unparsable give DateTime.MinValue.
         /// </summary>
         public DateTime trans_date
@@ -48,7 +49,7 @@ namespace DalnoTo
                 DateTime dt = DateTime.MinValue;
                 if ((this.trans_dateIN != null) && (this.trans_dateIN.Length >= 6))
                 {
-                    DateTime.TryParse(string.Format("{0}/{1}/{2}", this.trans_dateIN.Substring(0, 2), this.trans_dateIN.Substring(2, 2), this.trans_dateIN.Substring(4, 2)), out dt);
+                    DateTime.TryParse(string.Format("{0}/{1}/{2}", this.trans_dateIN.Substring(0, 2), this.trans_dateIN.Substring(2, 2), this.trans_dateIN.Substring(4, 2)), CultureInfo.InvariantCulture, DateTimeStyles.None, out dt);
                 }
                 return dt;
             }

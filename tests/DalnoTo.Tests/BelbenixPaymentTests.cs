@@ -1,5 +1,7 @@
 using System;
+using System.Globalization;
 using System.IO;
+using System.Threading;
 using CitationDataReader;
 using Xunit;
 
@@ -39,6 +41,22 @@ namespace DalnoTo.Tests
             Assert.Equal("cvCollection_Recv", p.Source);
             Assert.Equal(6, p.PaymentTypeID);
             Assert.False(File.Exists(Path.Combine(root, "in", "recv.txt")));
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
+        public void BelbenixPaymentDAL_ReadsTheDateMonthFirst_UnderADayFirstCulture()
+        {
+            var settings = new TestSettings();
+            string root = Setup("1042|2023-CF-77|5501|031524|200.00|30.00|JOHN PAYER|CHK100\r\n", settings);
+            CultureInfo culture = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("en-GB");
+            try
+            {
+                var p = Assert.Single(new DalnoTo.BelbenixPaymentDAL { DAOPrefix = "1" }.GetPaymentRecords());
+                Assert.Equal(new DateTime(2024, 3, 15), p.PaymentDate);
+            }
+            finally { Thread.CurrentThread.CurrentCulture = culture; }
             Directory.Delete(root, true);
         }
 
