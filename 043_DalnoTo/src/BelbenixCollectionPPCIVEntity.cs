@@ -50,8 +50,7 @@ namespace DalnoTo
         }
         /// <summary>
         /// Reads the plan id from the second hyphen-separated part, so "12345 - 7" gives 7. With no
-        /// hyphen, the whole text is parsed instead, which turns a bare numeric case number into
-        /// the plan id. Anything after a second hyphen is ignored.
+        /// hyphen, it gives 0. Anything after a second hyphen is ignored.
         /// </summary>
         public int paymentplan_id
         {
@@ -64,6 +63,10 @@ namespace DalnoTo
                 if (vTemp.Length >= 2)
                 {
                     vTempString = vTemp[1].Trim();
+                }
+                else
+                {
+                    vTempString = String.Empty;
                 }
 
                 Array.Resize(ref vTemp, 0);
@@ -106,7 +109,7 @@ namespace DalnoTo
 
                 // This needs at least six characters and throws on shorter or null input. A date
                 // that does not parse gives DateTime.MinValue.
-                DateTime.TryParse(String.Format("{0}/{1}/{2}", trans_dateIN.Substring(0, 2), trans_dateIN.Substring(2, 2), trans_dateIN.Substring(4, 2)), out vReturn);
+                DateTime.TryParse(String.Format("{0}/{1}/{2}", trans_dateIN.Substring(0, 2), trans_dateIN.Substring(2, 2), trans_dateIN.Substring(4, 2)), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, out vReturn);
 
                 return vReturn;
             }

@@ -97,6 +97,18 @@ namespace DalnoTo.Tests
         }
 
         [Fact]
+        public void BelbenixPaymentPPCIVDAL_ABareCaseNumber_GivesNoPaymentPlan()
+        {
+            var settings = new TestSettings();
+            string root = Setup("88|2021000005|601|031524|40.00|0.00|PAT PAYER|CHK8\r\n", settings);
+
+            var p = Assert.Single(new DalnoTo.BelbenixPaymentPPCIVDAL { DAOPrefix = "1" }.GetPaymentRecords());
+
+            Assert.Equal(0, p.PaymentPlanID);
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
         public void BelbenixPaymentPPDAL_ChosenByDaoSetting_ReadsPaymentPlanPayments_WithThePrefixsPaymentType()
         {
             var settings = new TestSettings();
