@@ -129,7 +129,7 @@ namespace DalnoTo
         /// <summary>
         /// Same flow as BelbenixPaymentDAL, with one difference: in the impersonated branch, a file
         /// with no records is deleted only if a matching ".ERROR" file already exists. Otherwise it
-        /// stays and is read again on the next run. The plain branch always deletes it.
+        /// stays and is read again on the next run. The plain branch renames it with .ERROR.
         /// </summary>
         private List<PaymentDTO> GetDataFromUNC()
         {
@@ -155,7 +155,7 @@ namespace DalnoTo
             {
                 uncFile += "\\";
             }
-            if (!Directory.Exists(uncFile))
+            if (isUncSecurity == false && !Directory.Exists(uncFile))
             {
                 WriteToLog("GetDataFromUNC", "Invalid directory", uncFile, ActionResultType.Failure);
                 return new List<PaymentDTO>();
@@ -165,7 +165,7 @@ namespace DalnoTo
             {
                 using (new Impersonator(uncUserName, uncDomain, uncPassword))
                 {
-                    // Checked again because access may differ under the impersonated account.
+                    // Checked here because access may differ under the impersonated account.
                     if (!Directory.Exists(uncFile))
                     {
                         WriteToLog("GetDataFromUNC", "uncSecurity", "Not available on this OS", ActionResultType.Failure);
@@ -276,8 +276,8 @@ namespace DalnoTo
                         FileName1 = Path.Combine(uncFile, file.Name);
                         data1 = File.ReadAllText(FileName1);
                         tempData = GetPaymentsFromData(data1, FileName1);
-                        // In this branch, a file with no records is deleted whether or not an
-                        // .ERROR file exists.
+                        // In this branch, a file with no records is renamed with .ERROR, so it is
+                        // kept and not read again.
                         if (tempData.Count > 0)
                         {
                             fromData = CombineData(fromData, tempData);
@@ -291,7 +291,7 @@ namespace DalnoTo
                             WriteToLog("GetDataFromUNC()", "0 payment records in file", FileName1, ActionResultType.Alert);
                             try
                             {
-                                File.Delete(FileName1);
+                                File.Move(FileName1, FileName1 + cError);
                             }
                             catch (Exception ex)
                             {
@@ -381,7 +381,7 @@ namespace DalnoTo
 
         /// <summary>
         /// One unparseable line empties the result for the whole file. Lines with case_id of 0 or
-        /// less are skipped silently. Lines split only on "\r\n".
+        /// less are skipped silently. Lines split on "\r\n" or on a bare "\n".
         /// </summary>
         private List<PaymentDTO> GetPaymentsFromData(string data, string fileName)
         {
@@ -390,7 +390,7 @@ namespace DalnoTo
             BelbenixCollectionCJEntity x = null;
             bool isError = false;
             data = data.Trim();
-            string[] aPaymentsData = data.Split(new string[] { "\r\n" }, System.StringSplitOptions.None);
+            string[] aPaymentsData = data.Split(new string[] { "\r\n", "\n" }, System.StringSplitOptions.None);
             foreach (string apayment in aPaymentsData)
             {
                 string paymentStr = apayment.TrimEnd();
