@@ -132,8 +132,8 @@ namespace DalnoTo
 
         /// <summary>
         /// Processes every eligible file in the share folder. A file with at least one record is
-        /// copied to the OutBox and deleted. A file that yields no records is logged and also
-        /// deleted, so it is not retried.
+        /// copied to the OutBox and deleted. A file that yields no records is logged and
+        /// renamed with .ERROR, so it is not retried.
         /// </summary>
         private List<PaymentDTO> GetDataFromUNC()
         {
@@ -159,7 +159,7 @@ namespace DalnoTo
             {
                 uncFile += "\\";
             }
-            if (!Directory.Exists(uncFile))
+            if (isUncSecurity == false && !Directory.Exists(uncFile))
             {
                 WriteToLog("GetDataFromUNC", "Invalid directory", uncFile, ActionResultType.Failure);
                 return new List<PaymentDTO>();
@@ -238,7 +238,7 @@ namespace DalnoTo
                                 WriteToLog("GetDataFromUNC()", "0 payment records in file", FileName1, ActionResultType.Alert);
                                 try
                                 {
-                                    File.Delete(FileName1);
+                                    File.Move(FileName1, FileName1 + cError);
                                 }
                                 catch (Exception ex)
                                 {
@@ -298,7 +298,7 @@ namespace DalnoTo
                             WriteToLog("GetDataFromUNC()", "0 payment records in file", FileName1, ActionResultType.Alert);
                             try
                             {
-                                File.Delete(FileName1);
+                                File.Move(FileName1, FileName1 + cError);
                             }
                             catch (Exception ex)
                             {
@@ -392,8 +392,8 @@ namespace DalnoTo
 
         /// <summary>
         /// All or nothing per file: one line that fails to parse empties the whole result. Lines
-        /// with case_id of 0 or less are skipped and do not count as an error. Only "\r\n" splits
-        /// lines, so a file using bare "\n" is read as one record.
+        /// with case_id of 0 or less are skipped and do not count as an error. Lines split on
+        /// "\r\n" or on a bare "\n".
         /// </summary>
         private List<PaymentDTO> GetPaymentsFromData(string data, string fileName)
         {
@@ -404,7 +404,7 @@ namespace DalnoTo
             // The leading and trailing whitespace of the file is removed first, so a trailing
             // newline does not produce an empty last line.
             data = data.Trim();
-            string[] aPaymentsData = data.Split(new string[] { "\r\n" }, System.StringSplitOptions.None);
+            string[] aPaymentsData = data.Split(new string[] { "\r\n", "\n" }, System.StringSplitOptions.None);
             foreach (string apayment in aPaymentsData)
             {
                 string paymentStr = apayment.TrimEnd();

@@ -61,6 +61,18 @@ namespace DalnoTo.Tests
         }
 
         [Fact]
+        public void BelbenixPaymentDAL_KeepsAFileWithAMalformedLine_AsError()
+        {
+            var settings = new TestSettings();
+            string root = Setup("1042|2023-CF-77|5501|031524|200.00|30.00|JOHN PAYER|CHK100\r\n1|2|3|4|5|6|7|8|9|10\r\n", settings);
+
+            Assert.Empty(new DalnoTo.BelbenixPaymentDAL { DAOPrefix = "1" }.GetPaymentRecords());
+
+            Assert.True(File.Exists(Path.Combine(root, "in", "recv.txt.ERROR")));
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
         public void BelbenixPaymentCJDAL_ReadsClerkPaymentInterestAndFilingFee()
         {
             var settings = new TestSettings();
