@@ -162,9 +162,9 @@ namespace DalnoTo
                 unc = unc + "\\";
             }
 
-            // This first check runs under the service's own account. A share that only the
-            // impersonated account can see fails here before impersonation is tried.
-            if (!System.IO.Directory.Exists(unc))
+            // This first check runs under the service's own account, so it is made only when no
+            // impersonation is configured; the secured branch checks again after impersonating.
+            if (bSecurity == false && !System.IO.Directory.Exists(unc))
             {
                 this.WriteToLog("GetDataFromUNC", "Invalid directory", unc, ProcessPayments.ActionResultType.Error);
                 return new List<PaymentDTO>();
@@ -231,7 +231,7 @@ namespace DalnoTo
                                 lstTemp = GetPaymentsFromData(data, FileandDrive);
                                 // A single bad line empties the list (see GetPaymentsFromData), so
                                 // a partly invalid file goes down this branch and is deleted with
-                                // only a warning. This branch never writes an outbox copy.
+                                // only a warning, after its outbox copy is written.
                                 if (lstTemp.Count > 0)
                                 {
                                     lst = CombineData(lst, lstTemp);
@@ -248,6 +248,7 @@ namespace DalnoTo
                                     this.WriteToLog("GetDataFromUNC()", "0 payment records in file", FileandDrive, ProcessPayments.ActionResultType.Warning);
                                     try
                                     {
+                                        this.WriteDataToOutBox(data, file.Name);
                                         File.Delete(FileandDrive);
                                     }
                                     catch (Exception ex)
@@ -315,6 +316,7 @@ namespace DalnoTo
                                 this.WriteToLog("GetDataFromUNC()", "0 payment records in file", FileandDrive, ProcessPayments.ActionResultType.Warning);
                                 try
                                 {
+                                    this.WriteDataToOutBox(data, file.Name);
                                     File.Delete(FileandDrive);
                                 }
                                 catch (Exception ex)
@@ -424,9 +426,8 @@ namespace DalnoTo
 
             data = data.Trim();
 
-            // Lines are split only on CRLF. A file with LF-only line endings stays one line, fails
-            // to parse as a single record, and so yields nothing.
-            string[] lines = data.Split(new string[] { "\r\n" }, StringSplitOptions.None);
+            // Lines are split on CRLF or on LF alone.
+            string[] lines = data.Split(new string[] { "\r\n", "\n" }, StringSplitOptions.None);
             foreach (string line in lines)
             {
                 string s = line.TrimEnd();

@@ -121,6 +121,16 @@ namespace DalnoTo.Tests
         }
 
         [Fact]
+        public void BelbenixPaymentPPDAL_ReadsAFileWithLineFeedEndings()
+        {
+            var settings = new TestSettings();
+            string root = Setup("55|2020-SC-12|602|031524|75.00|5.00|PAM PAYER\n56|2020-SC-13|602|031524|25.00|5.00|AL PAYER\n", settings);
+
+            Assert.Equal(2, new DalnoTo.BelbenixPaymentPPDAL { DAOPrefix = "1" }.GetPaymentRecords().Count);
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
         public void BelbenixPaymentPPDAL_ChosenByDaoSetting_ReadsPaymentPlanPayments_WithThePrefixsPaymentType()
         {
             var settings = new TestSettings();
