@@ -46,11 +46,11 @@ namespace OBNEVEL
             bool.TryParse(getDataFromFTP, out useFTPToGetData);
             FTPclient ftp = null;
             if (useFTPToGetData)
-                data = GetDataFromFTP(out ftp);
+                foreach (KeyValuePair<string, string> ftpRecord in GetDataFromFTP(out ftp))
+                    data[ftpRecord.Key] = ftpRecord.Value;
 
-            // When both the UNC and FTP flags are true, the FTP result replaces the UNC
-            // dictionary, so only FTP files are parsed, even though the UNC files were already
-            // archived and deleted above.
+            // When both the UNC and FTP flags are true, the FTP results are added to the UNC
+            // dictionary, so files from both sources are parsed.
             return GetCitationsFromData(data, useFTPToGetData, ftp);
 
         }
@@ -142,9 +142,8 @@ namespace OBNEVEL
                 string filePath = Path.Combine(mainPath, path);
                 rawData = string.Empty;
                 // The file is read completely before it is archived and deleted. A failed read
-                // throws out of the loop before the delete, so that file and the files after it
-                // stay in the source folder.
-                rawData = (useFTP) ? ftp.DownloadToMemory(filePath) : File.ReadAllText(filePath);
+                // skips only that file, which stays in the source folder for the next run.
+                try { rawData = (useFTP) ? ftp.DownloadToMemory(filePath) : File.ReadAllText(filePath); } catch { continue; }
                 // Dictionary.Add throws on a duplicate key. Keys are full paths built from a
                 // single directory listing, so each file appears once per run.
                 data.Add(filePath, rawData);
@@ -227,7 +226,7 @@ namespace OBNEVEL
                 catch (Exception ex)
                 {
                     //write error file
-                    using (StreamWriter sw = new StreamWriter(errorBoxPath + record.Key.Substring(record.Key.LastIndexOf(@"\") + 1) + ".error.txt"))
+                    using (StreamWriter sw = new StreamWriter(errorBoxPath + record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1) + ".error.txt"))
                     {
                         sw.WriteLine(ex.Message);
                         sw.WriteLine(String.Empty);
@@ -240,11 +239,11 @@ namespace OBNEVEL
                         FileInfo[] fileList = dir.GetFiles();
                         // The archived copy is found by prefix, using the XML name without ".xml".
                         // PDFs saved for the citation are left in the outbox.
-                        string xmlFileName = record.Key.Substring(record.Key.LastIndexOf(@"\") + 1).ToLower().Replace(".xml", "");
+                        string xmlFileName = record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1).ToLower().Replace(".xml", "");
                         FileInfo doneFile = fileList.Where(x => x.Name.ToLower().StartsWith(xmlFileName) && !x.Name.ToLower().EndsWith(".pdf")).FirstOrDefault();
                         // The archived copy is renamed to the XML file name in the error box. An
                         // existing file there makes Move throw, and that is swallowed.
-                        if (doneFile != null) File.Move(doneFile.FullName, (errorBoxPath + record.Key.Substring(record.Key.LastIndexOf(@"\") + 1)));
+                        if (doneFile != null) File.Move(doneFile.FullName, (errorBoxPath + record.Key.Substring(record.Key.LastIndexOfAny(new[] { '\\', '/' }) + 1)));
                     }
                     catch
                     {

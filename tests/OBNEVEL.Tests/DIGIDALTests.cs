@@ -54,5 +54,41 @@ namespace OBNEVEL.Tests
             Assert.True(File.Exists(Path.Combine(outbox, "F100.pdf")));
             Directory.Delete(root, true);
         }
+
+        static string Minimal(string number)
+        {
+            return "<Citation><ReportID>R</ReportID><AgencyCitationNumber>" + number + "</AgencyCitationNumber><DayOfWeek>FRI</DayOfWeek>" +
+                "<CitationDrivers><CitationDriver><LastName>POE</LastName></CitationDriver></CitationDrivers>" +
+                "<CitationOffenses><CitationOffense><Status>approved</Status><Comments1>CAR</Comments1><BAL /></CitationOffense></CitationOffenses>" +
+                "<CitationRegistrations><CitationRegistration /></CitationRegistrations></Citation>";
+        }
+
+        [Fact]
+        public void GetCitations_WithTheShareAndFtpBothOn_ReadsTheFilesOfBoth()
+        {
+            string root = Path.Combine(Path.GetTempPath(), "fentetor-" + Guid.NewGuid().ToString("N"));
+            string inbox = Path.Combine(root, "in"), outbox = Path.Combine(root, "out");
+            Directory.CreateDirectory(inbox); Directory.CreateDirectory(outbox);
+            File.WriteAllText(Path.Combine(inbox, "U1.xml"), Minimal("U1"));
+            using (var ftp = new WelnoVel.FENRIZA.Utilities.Tests.LoopbackFtpServer())
+            {
+                ftp.Files["F1.xml"] = System.Text.Encoding.UTF8.GetBytes(Minimal("F1"));
+                var settings = new TestSettings();
+                settings.Values["1_UseUNCToGetData"] = "true";
+                settings.Values["1_uncFile"] = inbox;
+                settings.Values["1_OutBox"] = outbox + "/";
+                settings.Values["1_UseFTPToGetData"] = "true";
+                settings.Values["1_ftpURL"] = ftp.Url;
+                settings.Values["1_ftpFilePath"] = "/in/";
+                var args = new[] { "Citation Service", "Test", "COUNTY", "10000" };
+                CitationServiceSettingSingleton.Init(args, settings);
+                ProcessPaymentsSettingSingleton.Init(args, settings);
+
+                var citations = new OBNEVEL.DIGIDAL { DAOPrefix = "1" }.GetCitations();
+
+                Assert.Equal(new[] { "F1", "U1" }, citations.Select(c => c.CitationNumber).OrderBy(n => n));
+            }
+            Directory.Delete(root, true);
+        }
     }
 }
