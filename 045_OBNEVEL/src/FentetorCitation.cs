@@ -672,10 +672,9 @@ namespace OBNEVEL {
                 // leaves MinValue.
                 DateTime dt = DateTime.MinValue;
 
-                // Parsing uses the current culture, but the setter writes month first. In a
-                // day-first culture "03/04/2001" reads back as 3 April, and "12/25/2001" fails and
-                // reads as MinValue.
-                DateTime.TryParse(this.dOBField, out dt);
+                // Parsing uses the same month-first layout and culture separator that the setter
+                // writes, so the day-first or month-first order of the culture does not matter.
+                DateTime.TryParseExact(this.dOBField, "MM/dd/yyyy", null, System.Globalization.DateTimeStyles.None, out dt);
                 return dt;
 
             }

@@ -1,6 +1,8 @@
 using System;
+using System.Globalization;
 using System.IO;
 using System.Linq;
+using System.Threading;
 using CitationDataReader;
 using Xunit;
 
@@ -89,6 +91,19 @@ namespace OBNEVEL.Tests
                 Assert.Equal(new[] { "F1", "U1" }, citations.Select(c => c.CitationNumber).OrderBy(n => n));
             }
             Directory.Delete(root, true);
+        }
+
+        [Fact]
+        public void DriverDOB_ReadsBackTheDateItWasSetTo_UnderADayFirstCulture()
+        {
+            CultureInfo culture = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("en-GB");
+            try
+            {
+                var driver = new OBNEVEL.CitationCitationDriversCitationDriver { DOB = new DateTime(2001, 12, 25) };
+                Assert.Equal(new DateTime(2001, 12, 25), driver.DOB);
+            }
+            finally { Thread.CurrentThread.CurrentCulture = culture; }
         }
     }
 }
