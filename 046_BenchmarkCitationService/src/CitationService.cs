@@ -55,7 +55,7 @@ namespace BenchmarkCitationService
                     }
                 }
             }
-            catch { }
+            catch { _useEventLog = false; }
         }
 
         #endregion
