@@ -116,13 +116,14 @@ namespace CitationDataReader
         }
 
         /// <summary>
-        /// Every file in the folder is read, parsed, copied and deleted in turn.
+        /// Every file in the folder is read and parsed, then each is copied and deleted in turn.
         /// </summary>
         private List<RalvaTor.CitationEntity> GetDataFromUNC()
         {
             List<RalvaTor.CitationEntity> records = new List<RalvaTor.CitationEntity>();
             List<RalvaTor.CitationEntity> temp = null;
             string oneData = string.Empty;
+            List<KeyValuePair<string, string>> parsed = new List<KeyValuePair<string, string>>();
             string data = string.Empty;
             string userName = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_uncUserName");
             string domain = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_uncDomain");
@@ -155,16 +156,21 @@ namespace CitationDataReader
                         }
                         oneData = string.Empty;
                         oneData = File.ReadAllText(pathToFiles + file.Name);
-                        // A parse error throws before the copy and delete, so the failing file
+                        // A parse error throws before any copy or delete, so every file
                         // stays and the rest of the folder is not read.
                         temp = GetCitationsFromData(oneData);
                         records = CombineData(records, temp);
 
-                        WriteDataToOutBox(oneData, file.Name);
+                        parsed.Add(new KeyValuePair<string, string>(file.Name, oneData));
                         data = data + oneData;
+                    }
+
+                    foreach (KeyValuePair<string, string> one in parsed)
+                    {
+                        WriteDataToOutBox(one.Value, one.Key);
                         // Runs only after the copy succeeds; the outbox copy is then the only
                         // saved record.
-                        File.Delete(pathToFiles + file.Name);
+                        File.Delete(pathToFiles + one.Key);
                     }
 
                 }
@@ -183,9 +189,14 @@ namespace CitationDataReader
                     temp = GetCitationsFromData(oneData);
                     records = CombineData(records, temp);
 
-                    WriteDataToOutBox(oneData, file.Name);
+                    parsed.Add(new KeyValuePair<string, string>(file.Name, oneData));
                     data = data + oneData;
-                    File.Delete(pathToFiles + file.Name);
+                }
+
+                foreach (KeyValuePair<string, string> one in parsed)
+                {
+                    WriteDataToOutBox(one.Value, one.Key);
+                    File.Delete(pathToFiles + one.Key);
                 }
             }
 
@@ -197,6 +208,7 @@ namespace CitationDataReader
             List<RalvaTor.CitationEntity> records = new List<RalvaTor.CitationEntity>();
             List<RalvaTor.CitationEntity> temp = null;
             string ftpData = string.Empty;
+            List<KeyValuePair<string, string>> parsed = new List<KeyValuePair<string, string>>();
             string data = string.Empty;
             string url = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpURL");
 
@@ -228,13 +240,18 @@ namespace CitationDataReader
                     }
                     ftpData = string.Empty;
                     ftpData = ftpClient.DownloadToMemory(filePath + file);
-                    // A parse error throws before FtpDelete, so the file stays on the server.
+                    // A parse error throws before any FtpDelete, so every file stays on the server.
                     temp = GetCitationsFromData(ftpData);
                     records = CombineData(records, temp);
 
-                    WriteDataToOutBox(ftpData, file);
+                    parsed.Add(new KeyValuePair<string, string>(file, ftpData));
                     data = data + ftpData;
-                    ftpClient.FtpDelete(filePath + file);
+                }
+
+                foreach (KeyValuePair<string, string> one in parsed)
+                {
+                    WriteDataToOutBox(one.Value, one.Key);
+                    ftpClient.FtpDelete(filePath + one.Key);
                 }
             }
 

@@ -49,6 +49,28 @@ namespace CitationDataReader.Tests
             Assert.Single(Directory.GetFiles(outbox));
         }
 
+        // two files, the first (in the order the folder lists them) written by writeGood, the second malformed XML
+        string GoodThenMalformed(Action<string> writeGood)
+        {
+            File.WriteAllText(Path.Combine(inbox, "a.xml"), ""); File.WriteAllText(Path.Combine(inbox, "b.xml"), "");
+            FileInfo[] listed = new DirectoryInfo(inbox).GetFiles();
+            writeGood(Path.Combine(root, "good.xml"));
+            File.WriteAllText(listed[0].FullName, File.ReadAllText(Path.Combine(root, "good.xml")));
+            File.WriteAllText(listed[1].FullName, "<broken");
+            return listed[0].FullName;
+        }
+
+        [Fact]
+        public void NativeDAO_ALaterMalformedFile_LeavesTheEarlierFileInTheFolder()
+        {
+            string good = GoodThenMalformed(path => new CitationEntities { Citations = new List<CitationEntity> { new CitationEntity { CitationNumber = "N-2" } } }.SaveToXML(path));
+            settings.Values["1_dao"] = "CitationDataReader.dll;CitationDataReader.NativeDAO";
+
+            Assert.ThrowsAny<Exception>(() => BLServiceFactory.GetCitationDataService("1").GetCitations());
+
+            Assert.True(File.Exists(good));
+        }
+
         [Fact]
         public void VendorReader_ChosenByDaoSetting_IsLoadedFromItsDllBesideTheService()
         {
