@@ -75,8 +75,8 @@ namespace CitationDataReader
         }
 
         /// <summary>
-        /// Reads every matching file in the configured folder, parses it, archives it and then
-        /// deletes it, so each file is taken once.
+        /// Reads and parses every matching file in the configured folder, then archives and
+        /// deletes each, so each file is taken once.
         /// </summary>
         private List<PaymentDTO> GetDataFromUNC()
         {
@@ -84,6 +84,7 @@ namespace CitationDataReader
             List<PaymentDTO> add = null;
             string buffer = string.Empty;
             string output = string.Empty;
+            List<KeyValuePair<string, string>> parsed = new List<KeyValuePair<string, string>>();
 
             #region Get Settings from Registry
             string uncUserName = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_uncUserName");
@@ -125,14 +126,18 @@ namespace CitationDataReader
                     {
                         if (output != string.Empty) { output += "\n"; }
                         buffer = string.Empty;
-                        // The file is parsed before it is archived and deleted. If parsing throws,
-                        // the loop stops and this file and the rest stay in the folder.
+                        // Every file is parsed before any is archived and deleted. If parsing
+                        // throws, the loop stops and all the files stay in the folder.
                         buffer = File.ReadAllText(uncFile + file.Name);
                         add = GetPaymentRecordsFromData(buffer);
                         data = CombineData(data, add);
                         output += buffer;
-                        WriteDataToOutBox(buffer, file.Name);
-                        File.Delete(uncFile + file.Name);
+                        parsed.Add(new KeyValuePair<string, string>(file.Name, buffer));
+                    }
+                    foreach (KeyValuePair<string, string> one in parsed)
+                    {
+                        WriteDataToOutBox(one.Value, one.Key);
+                        File.Delete(uncFile + one.Key);
                     }
                 }
             }
@@ -156,8 +161,12 @@ namespace CitationDataReader
                     add = GetPaymentRecordsFromData(buffer);
                     data = CombineData(data, add);
                     output += buffer;
-                    WriteDataToOutBox(buffer, file.Name);
-                    File.Delete(uncFile + file.Name);
+                    parsed.Add(new KeyValuePair<string, string>(file.Name, buffer));
+                }
+                foreach (KeyValuePair<string, string> one in parsed)
+                {
+                    WriteDataToOutBox(one.Value, one.Key);
+                    File.Delete(uncFile + one.Key);
                 }
             }
             #endregion
@@ -174,6 +183,7 @@ namespace CitationDataReader
             List<PaymentDTO> add = null;
             string buffer = string.Empty;
             string output = string.Empty;
+            List<KeyValuePair<string, string>> parsed = new List<KeyValuePair<string, string>>();
 
             #region Get Settings from Registry
             string ftpUrl = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpURL");
@@ -220,9 +230,13 @@ namespace CitationDataReader
                         add = GetPaymentRecordsFromData(buffer);
                         data = CombineData(data, add);
                         output += buffer;
-                        WriteDataToOutBox(buffer, file);
-                        ftpClient.FtpDelete(ftpFilePath + file);
+                        parsed.Add(new KeyValuePair<string, string>(file, buffer));
                     }
+                }
+                foreach (KeyValuePair<string, string> one in parsed)
+                {
+                    WriteDataToOutBox(one.Value, one.Key);
+                    ftpClient.FtpDelete(ftpFilePath + one.Key);
                 }
                 #endregion
             }

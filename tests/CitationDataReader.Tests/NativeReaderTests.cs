@@ -121,6 +121,17 @@ namespace CitationDataReader.Tests
         }
 
         [Fact]
+        public void NativePaymentDAO_ALaterMalformedFile_LeavesTheEarlierFileInTheFolder()
+        {
+            string good = GoodThenMalformed(path => new PaymentDTOs { Payments = new List<PaymentDTO> { new PaymentDTO { ReferenceNumber = "R-6" } } }.SaveToXML(path));
+            settings.Values["1_dao"] = "CitationDataReader.dll;CitationDataReader.NativePaymentDAO";
+
+            Assert.ThrowsAny<Exception>(() => BLServiceFactory.GetPaymentDataService("1").GetPaymentRecords());
+
+            Assert.True(File.Exists(good));
+        }
+
+        [Fact]
         public void AnEmptyDaoSetting_GivesNoReader()
         {
             settings.Values["1_dao"] = "";
