@@ -560,7 +560,7 @@ INSERT INTO [tblServiceSetting]
                 }
                 qry += "," + payment.TransactionID.ToString() + ")";
 
-                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND [trans_date]='{2}' AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, payment.PaymentDate, payment.PaymentAmount);
+                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND {2} AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, (payment.PaymentDate == DateTime.MinValue) ? "[trans_date] IS NULL" : "[trans_date]='" + payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt") + "'", payment.PaymentAmount);
                 if (Convert.ToInt32(Globals.Database.ExecuteScalar(check)) <= 0)
                 {
                     Globals.Database.ExecuteNonQuery(qry);
@@ -625,7 +625,7 @@ INSERT INTO [tblServiceSetting]
                 qry += "," + payment.TransactionID.ToString()+")";
 
 
-                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv_CJ WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND [trans_date]='{2}' AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, payment.PaymentDate, payment.TotalPayment);
+                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv_CJ WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND {2} AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, (payment.PaymentDate == DateTime.MinValue) ? "[trans_date] IS NULL" : "[trans_date]='" + payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt") + "'", payment.TotalPayment);
                 if (Convert.ToInt32(Globals.Database.ExecuteScalar(check)) <= 0)
                 {
                     Globals.Database.ExecuteNonQuery(qry);
@@ -682,7 +682,7 @@ INSERT INTO [tblServiceSetting]
                     qry += "," + paymentTypeId.ToString();
                 }
                 qry += "," + payment.TransactionID.ToString() + ")";
-                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv_PP WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND [trans_date]='{2}' AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, payment.PaymentDate, payment.PaymentAmount);
+                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv_PP WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND {2} AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, (payment.PaymentDate == DateTime.MinValue) ? "[trans_date] IS NULL" : "[trans_date]='" + payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt") + "'", payment.PaymentAmount);
                 if (Convert.ToInt32(Globals.Database.ExecuteScalar(check)) <= 0)
                 {
                     Globals.Database.ExecuteNonQuery(qry);
@@ -741,7 +741,7 @@ INSERT INTO [tblServiceSetting]
                     qry += "," + paymentTypeId.ToString();
                 }
                 qry += "," + payment.TransactionID.ToString() + ")";
-                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv_PP WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND [trans_date]='{2}' AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, payment.PaymentDate, payment.PaymentAmount);
+                string check = String.Format("SELECT COUNT(*) FROM cvCollection_Recv_PPCIV WITH(NOLOCK) WHERE [case_number]='{0}' AND [cubs_number]='{1}' AND {2} AND tot_amt={3}", SqlEscape(payment.CaseNumber), payment.CollectionAgencyNumber, (payment.PaymentDate == DateTime.MinValue) ? "[trans_date] IS NULL" : "[trans_date]='" + payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt") + "'", payment.PaymentAmount);
                 if (Convert.ToInt32(Globals.Database.ExecuteScalar(check)) <= 0)
                 {
                     Globals.Database.ExecuteNonQuery(qry);
