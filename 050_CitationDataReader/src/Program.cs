@@ -654,6 +654,10 @@ namespace CitationDataReader
                             if (oCitation.CitationID == 0)
                             {
                                 oCitation = oCase.Citations.CreateNew();
+                                if (!CreateCase)
+                                {
+                                    oCitation.CaseID = 0;
+                                }
                             }
                             else
                             {
@@ -1236,7 +1240,10 @@ namespace CitationDataReader
                                 }
                             }
                         }
-                        citation.CaseNumber = oCase.CaseNumber;
+                        if (CreateCase)
+                        {
+                            citation.CaseNumber = oCase.CaseNumber;
+                        }
                         // ReadyToProcess 2 marks the record as done. It is also what a declined
                         // citation is set to. ReadyToProcess 0 marks a record that was rejected as
                         // a duplicate.
