@@ -919,15 +919,15 @@ namespace FENRIZA.Utilities.Misc
 
             string fileName1 = filename;
             string fileName2 = string.Empty;
+            System.Drawing.Bitmap image = null;
             try
             {
-                System.Drawing.Bitmap image = new System.Drawing.Bitmap(filename);
+                image = new System.Drawing.Bitmap(filename);
                 string sTifFilePath = System.IO.Path.GetTempPath();
 
-                // The temp file name comes only from the short time string, with ':' changed to
-                // '_'. Two calls in the same minute (under culture formats without seconds) write
-                // to the same file.
-                fileName2 = sTifFilePath + "\\" + currDate.ToShortTimeString().Replace(":", "_") + ".tif";
+                // The temp file name starts with the short time string, with ':' changed to '_',
+                // and ends with a unique suffix, so each call writes to its own file.
+                fileName2 = sTifFilePath + "\\" + currDate.ToShortTimeString().Replace(":", "_") + "_" + Guid.NewGuid().ToString("N") + ".tif";
                 if (!System.IO.Directory.Exists(sTifFilePath))
                 {
                     System.IO.Directory.CreateDirectory(sTifFilePath);
@@ -941,8 +941,7 @@ namespace FENRIZA.Utilities.Misc
                 compression = new EncoderParameter(enc, System.Convert.ToInt64(EncoderValue.CompressionCCITT4));
                 compressionParams.Param[0] = compression;
 
-                // Re-encodes with CCITT G4. The source bitmap is not disposed, so the original
-                // file stays locked.
+                // Re-encodes with CCITT G4.
                 image.Save(fileName2, codec, compressionParams);
 
                     
@@ -954,8 +953,10 @@ namespace FENRIZA.Utilities.Misc
             }
             finally
             {
+                if (image != null)
+                    image.Dispose();
                 // The result depends only on whether the temp file exists. A save that fails can
-                // still return an older file of the same name, with isSource false.
+                // still return the partial file it left, with isSource false.
                 if (System.IO.File.Exists(fileName2))
                 {
                     isSource = false;
