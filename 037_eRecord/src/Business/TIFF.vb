@@ -259,14 +259,15 @@ Namespace Business
         Public Shared Function CheckCompression(filename As String, ByRef isSource As Boolean, currDate As DateTime) As String
             Dim outfile As String = filename
             Dim tempFileName As String = String.Empty
+            Dim img As Bitmap = Nothing
             Try
-                Dim img As Bitmap = New Bitmap(filename)
+                img = New Bitmap(filename)
 
                 ' Save to the temporary path.
                 Dim tempPath As String = System.IO.Path.GetTempPath()
-                ' The name comes from the short time with colons replaced, so "2:05 PM" becomes
-                ' "2_05 PM.tif". Calls made within the same minute share one file name.
-                tempFileName = tempPath & "\" & currDate.ToShortTimeString().Replace(":", "_") & ".tif"
+                ' The name starts with the short time with colons replaced, so "2:05 PM" becomes
+                ' "2_05 PM_<unique>.tif", and each call gets a file name of its own.
+                tempFileName = tempPath & "\" & currDate.ToShortTimeString().Replace(":", "_") & "_" & Guid.NewGuid().ToString("N") & ".tif"
 
                 If ((System.IO.Directory.Exists(tempPath) = False)) Then
                     System.IO.Directory.CreateDirectory(tempPath)
@@ -284,6 +285,7 @@ Namespace Business
                 isSource = True
                 outfile = filename
             Finally
+                If img IsNot Nothing Then img.Dispose()
                 ' The result depends only on whether the temp file exists, not on whether Save
                 ' succeeded.
                 If System.IO.File.Exists(tempFileName) Then
