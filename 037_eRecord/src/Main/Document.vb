@@ -187,7 +187,7 @@ Namespace Main
         End Sub
 		''' <summary>
 		''' TIFF sources go through CheckCompression first. The path it returns is the one that is
-		''' read, and it is deleted afterwards unless bDidCompress was set.
+		''' read, and it is deleted afterwards only when it is a converted copy.
 		''' </summary>
 		Public Sub AddFile(ByVal fileName As String, ByVal currDate As Date)
             Dim bDidCompress As Boolean = False
@@ -219,8 +219,9 @@ Namespace Main
 
             AddFile(fileBytes, _fileType)
             fileBytes = Nothing
-            ' Delete failures are ignored, so the source file may remain.
-            If bDidCompress = False Then
+            ' Only a converted TIFF copy is deleted (CheckCompression sets bDidCompress, its
+            ' isSource, to False for one); delete failures are ignored, so it may remain.
+            If _fileType = eFileType.Tiff AndAlso bDidCompress = False Then
                 Try
                     System.IO.File.Delete(fileName)
 
