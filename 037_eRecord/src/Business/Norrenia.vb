@@ -974,8 +974,8 @@ Public Class Norrenia
     End Function
 
     Private Function ToBase64(ByVal xml As String) As Byte()
-        ' Returns the ASCII bytes of the string; characters outside ASCII become "?".
-        Return New System.Text.ASCIIEncoding().GetBytes(xml)
+        ' Returns the UTF-8 bytes of the string.
+        Return New System.Text.UTF8Encoding(False).GetBytes(xml)
     End Function
 End Class
 
