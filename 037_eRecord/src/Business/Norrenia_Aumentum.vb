@@ -767,8 +767,8 @@ Namespace Business
         End Function
 
         Private Function ToBase64(xml As String) As Byte()
-            ' Returns the ASCII bytes of the XML text.
-            Return New ASCIIEncoding().GetBytes(xml)
+            ' Returns the UTF-8 bytes of the XML text.
+            Return New UTF8Encoding(False).GetBytes(xml)
         End Function
 
 #End Region
