@@ -102,14 +102,14 @@ namespace Benchmark.Data.CalsaVex
         public DocCourtCase GetCase(int caseId, bool query = false, IBaseCcisCaseMaster bcase = null,
             bool charges = false)
         {
-            // Mapper.Initialize replaces the global AutoMapper setup on every call, so any other
-            // maps defined elsewhere are dropped when this runs.
-            Mapper.Initialize(x =>
+            // A private mapper holds these maps, so AutoMapper's static configuration and any
+            // other map set up elsewhere in the process are left untouched.
+            var mapper = new MapperConfiguration(x =>
             {
                 x.CreateMap<CourtCase, DocCourtCase>()
                     .ForMember(y => y.Judge, y => { y.Ignore(); });
                 x.CreateMap<Party, DocParty>();
-            });
+            }).CreateMapper();
 
             IBaseCcisCaseMaster cMaster = null;
             // The callback captures the raw case record the service used, which can be a full
@@ -119,8 +119,8 @@ namespace Benchmark.Data.CalsaVex
                 cMaster = x;
             }, bcase, true, false, true);
 
-            var result = AutoMapper.Mapper.Map<CourtCase, DocCourtCase>(cc);
-            result.GlobalClass = GetGlobalClass();
+            var result = mapper.Map<CourtCase, DocCourtCase>(cc);
+            result.GlobalClass = GetGlobalClass(mapper);
 
             var master = cMaster as CcisCaseMaster;
             var result1 = cMaster as CcisCaseResultItem;
@@ -154,7 +154,7 @@ namespace Benchmark.Data.CalsaVex
             result.FirstDefendant = result.CaseParties.FirstOrDefault(x => x.Defendant);
             // The defendant attorney is mapped only when a first defendant exists.
             result.DefendantAttorney = result.FirstDefendant != null
-                ? Mapper.Map<DocParty>(result.FirstDefendant.AttParty)
+                ? mapper.Map<DocParty>(result.FirstDefendant.AttParty)
                 : null;
             result.FirstPlaintiff = result.CaseParties.FirstOrDefault(x => x.Plaintiff);
 
@@ -175,11 +175,11 @@ namespace Benchmark.Data.CalsaVex
         /// Global template data holds only the logged-in user's party, mapped to the template party
         /// shape.
         /// </summary>
-        private Model.DocumentTemplate.GC GetGlobalClass()
+        private Model.DocumentTemplate.GC GetGlobalClass(IMapper mapper)
         {
             var p = this.ExternalService.Party.GetParty(this.User.PartyId, false);
             var o = new Model.DocumentTemplate.GC();
-            o.LoggedInParty = Mapper.Map<DocParty>(p);
+            o.LoggedInParty = mapper.Map<DocParty>(p);
             return o;
         }
 
