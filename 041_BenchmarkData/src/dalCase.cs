@@ -761,9 +761,9 @@ namespace Benchmark.Data
                 }
             }
 
-            // The map is set up on the static mapper on every call. Any other static mapping set
-            // up elsewhere is replaced by this one.
-            Mapper.Initialize(x => x.CreateMap<CourtCaseParty, CasePartyAttorney>());
+            // A private mapper holds the map, so AutoMapper's static configuration and any other
+            // map set up elsewhere in the process are left untouched.
+            var mapper = new MapperConfiguration(x => x.CreateMap<CourtCaseParty, CasePartyAttorney>()).CreateMapper();
 
             var result = parties.GroupBy(x => x.CasePartyId);
             var retval = new CourtCaseParties();
@@ -778,7 +778,7 @@ namespace Benchmark.Data
                     && !String.IsNullOrWhiteSpace(x.AttorneyName))
                     ?? g.ElementAt(0);
 
-                party.Attorneys = new CasePartyAttorneys(Mapper.Map<IEnumerable<CasePartyAttorney>>(g.Select(x => x)));
+                party.Attorneys = new CasePartyAttorneys(mapper.Map<IEnumerable<CasePartyAttorney>>(g.Select(x => x)));
                 retval.Add(party);
             }
 
