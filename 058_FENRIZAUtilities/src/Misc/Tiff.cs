@@ -623,9 +623,9 @@ namespace FENRIZA.Utilities.Misc
                 (new Rectangle(0, 0, oldFrame.Width, oldFrame.Height), ImageLockMode.ReadOnly,
                 oldFrame.PixelFormat);
 
-            // The destination is written through Scan0 even though it is locked ReadOnly.
+            // The destination is written through Scan0, so it is locked ReadWrite.
             BitmapData newData = newFrame.LockBits
-                (new Rectangle(0, 0, newFrame.Width, newFrame.Height), ImageLockMode.ReadOnly,
+                (new Rectangle(0, 0, newFrame.Width, newFrame.Height), ImageLockMode.ReadWrite,
                 newFrame.PixelFormat);
 
             //
@@ -696,6 +696,8 @@ namespace FENRIZA.Utilities.Misc
             {
                 int nOldX = upPixelBitsPosition;
                 upPixelBitsPosition += oldData.Stride;
+                nSourceByte = (((byte*)oldData.Scan0)[nOldX++]);
+                nShift = 1 << pixelShiftPosition;
                 int nLine1I_Line = nLine1I;
                 int nLine2_Line = nLine2;
                 int nHCoeffI_Line = 0;
@@ -709,9 +711,9 @@ namespace FENRIZA.Utilities.Misc
                     int verticalIndex = VerCoeffs[nLineI];
                     int horizontalIndex = HorCoeffs[nHCoeffI_Line];
                     nPixelWeight = (uint)(horizontalIndex * verticalIndex);
-                    // Starts with the bit from pixelShiftPosition (7 - (oldX & 7)). Once the mask
-                    // reaches zero, the next source byte is loaded and the mask resets to 0x80,
-                    // MSB first.
+                    // Each row starts at the mask of bit pixelShiftPosition (7 - (oldX & 7)). Once
+                    // the mask reaches zero, the next source byte is loaded and the mask resets to
+                    // 0x80, MSB first.
                     if (nShift == 0)
                     {
                         nSourceByte = (((byte*)oldData.Scan0)[nOldX++]);
