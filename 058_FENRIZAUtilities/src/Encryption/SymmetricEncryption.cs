@@ -110,7 +110,7 @@ namespace FENRIZA.Utilities.Encryption
 
             // create input and output streams
             FileStream fsIn = new FileStream(fileIn, FileMode.Open, FileAccess.Read);
-            FileStream fsOut = new FileStream(fileOut, FileMode.OpenOrCreate, FileAccess.Write);
+            FileStream fsOut = new FileStream(fileOut, FileMode.Create, FileAccess.Write);
 
             // create Rjindael object
             PasswordDeriveBytes pdb = new PasswordDeriveBytes(password, salt);
@@ -232,7 +232,7 @@ namespace FENRIZA.Utilities.Encryption
 
             // create input and output streams
             FileStream fsIn = new FileStream(fileIn, FileMode.Open, FileAccess.Read);
-            FileStream fsOut = new FileStream(fileOut, FileMode.OpenOrCreate, FileAccess.Write);
+            FileStream fsOut = new FileStream(fileOut, FileMode.Create, FileAccess.Write);
 
             // create Rjindael object
             PasswordDeriveBytes pdb = new PasswordDeriveBytes(password, salt);
