@@ -496,13 +496,12 @@ Public Class DataReader
 
         Try
             If Not Me.m_reader.IsClosed Then
-                ' Starts at 0, so a NULL column falls through to DateTimeFromInt(0), which yields
-                ' DateTime.MinValue.
+                ' A NULL column leaves the given default value in place.
                 Dim intDate As Int32 = 0
                 If Me.m_reader.Item(columnName) IsNot DBNull.Value Then
                     intDate = Convert.ToInt32(Me.m_reader.Item(columnName), Globalization.CultureInfo.CurrentCulture)
+                    result = DateTimeFromInt(intDate)
                 End If
-                result = DateTimeFromInt(intDate)
             Else
                 Throw New ApplicationException("Datareader Not Open")
             End If
@@ -546,7 +545,7 @@ Public Class DataReader
     ''' Retrieves the value of the object and returns an object value.
     ''' </summary>
     ''' <param name="columnName">The column name to get the data from</param>
-    ''' <returns>Retrieves the value of the object and returns an object value.  We will return one of the following types: string, int, uint, DateTime, or double; decimal columns are returned as int.  Null is returned when 
+    ''' <returns>Retrieves the value of the object and returns an object value.  We will return one of the following types: string, int, uint, DateTime, decimal or double.  Null is returned when 
     '''          dataReader(columnName) is of type DBNull. The returned object should be cast to the appropriate type via ctype (VB.NET), 
     '''          or cast via (type) syntax (in C#).</returns>
     Public Function ReadColumn(ByVal columnName As String) As Object
@@ -582,11 +581,9 @@ Public Class DataReader
                         value = DateTime.MinValue
                     End If
                 ElseIf type Is GetType(Decimal) Then
-                    ' Decimal values are narrowed to Int32: fractions are rounded to even (7.5
-                    ' gives 8) and values outside Int32 range throw OverflowException.
                     value = New Int32
                     If Me.m_reader.Item(columnName) IsNot DBNull.Value Then
-                        value = Convert.ToInt32(Me.m_reader(columnName), Globalization.CultureInfo.CurrentCulture)
+                        value = Convert.ToDecimal(Me.m_reader(columnName), Globalization.CultureInfo.CurrentCulture)
                     End If
                 ElseIf type Is GetType(Double) Then
                     value = New Double
@@ -616,7 +613,7 @@ Public Class DataReader
     ''' Retrieves the value of the object and returns an object value.
     ''' </summary>
     ''' <param name="columnIndex">The column index to get the data from</param>
-    ''' <returns>Retrieves the value of the object and returns an object value.  We will return one of the following types: string, int, uint, DateTime, or double; decimal columns are returned as int.  Null is returned when 
+    ''' <returns>Retrieves the value of the object and returns an object value.  We will return one of the following types: string, int, uint, DateTime, decimal or double.  Null is returned when 
     '''          dataReader(columnIndex) is of type DBNull. The returned object should be cast to the appropriate type via ctype (VB.NET), 
     '''          or cast via (type) syntax (in C#).</returns>
     Public Function ReadColumnByIndex(ByVal columnIndex As Integer) As Object
@@ -653,7 +650,7 @@ Public Class DataReader
                 ElseIf type Is GetType(Decimal) Then
                     value = New Int32
                     If Me.m_reader(columnIndex) IsNot DBNull.Value Then
-                        value = Convert.ToInt32(Me.m_reader(columnIndex), Globalization.CultureInfo.CurrentCulture)
+                        value = Convert.ToDecimal(Me.m_reader(columnIndex), Globalization.CultureInfo.CurrentCulture)
                     End If
                 ElseIf type Is GetType(Double) Then
                     value = New Double
