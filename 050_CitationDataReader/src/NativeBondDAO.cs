@@ -126,7 +126,7 @@ namespace CitationDataReader
                             data = data + "\n";
                         }
                         oneData = string.Empty;
-                        oneData = File.ReadAllText(pathToFiles + file.Name);
+                        try { oneData = File.ReadAllText(pathToFiles + file.Name); } catch { continue; }
                         temp = GetBondRecordsFromData(oneData);
                         records = CombineData(records, temp);
 
@@ -151,7 +151,7 @@ namespace CitationDataReader
                         data = data + "\n";
                     }
                     oneData = string.Empty;
-                    oneData = File.ReadAllText(pathToFiles + file.Name);
+                    try { oneData = File.ReadAllText(pathToFiles + file.Name); } catch { continue; }
                     temp = GetBondRecordsFromData(oneData);
                     records = CombineData(records, temp);
 
@@ -202,7 +202,7 @@ namespace CitationDataReader
                         data = data + "\n";
                     }
                     ftpData = string.Empty;
-                    ftpData = ftpClient.DownloadToMemory(filePath + file);
+                    try { ftpData = ftpClient.DownloadToMemory(filePath + file); } catch { continue; }
                     temp = GetBondRecordsFromData(ftpData);
                     records = CombineData(records, temp);
 
