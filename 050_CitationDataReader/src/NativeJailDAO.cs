@@ -121,7 +121,7 @@ namespace CitationDataReader
                             data = data + "\n";
                         }
                         oneData = string.Empty;
-                        oneData = File.ReadAllText(pathToFiles + file.Name);
+                        try { oneData = File.ReadAllText(pathToFiles + file.Name); } catch { continue; }
                         // A parse error throws before the copy and delete, so the failing file
                         // stays in place.
                         temp = GetJailRecordsFromData(oneData);
@@ -145,7 +145,7 @@ namespace CitationDataReader
                         data = data + "\n";
                     }
                     oneData = string.Empty;
-                    oneData = File.ReadAllText(pathToFiles + file.Name);
+                    try { oneData = File.ReadAllText(pathToFiles + file.Name); } catch { continue; }
                     temp = GetJailRecordsFromData(oneData);
                     records = CombineData(records, temp);
 
@@ -193,7 +193,7 @@ namespace CitationDataReader
                         data = data + "\n";
                     }
                     ftpData = string.Empty;
-                    ftpData = ftpClient.DownloadToMemory(filePath + file);
+                    try { ftpData = ftpClient.DownloadToMemory(filePath + file); } catch { continue; }
                     // A parse error throws before FtpDelete, so the file stays on the server.
                     temp = GetJailRecordsFromData(ftpData);
                     records = CombineData(records, temp);
