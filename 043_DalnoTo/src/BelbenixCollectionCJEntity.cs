@@ -59,9 +59,9 @@ namespace DalnoTo
                 DateTime vReturn = DateTime.MinValue;
 
                 // Takes the first six characters as three two-digit parts, e.g. "031524" becomes
-                // "03/15/24". The order they land in depends on the current culture. A value
-                // shorter than six characters, or null, throws here.
-                DateTime.TryParse(String.Format("{0}/{1}/{2}", trans_dateIN.Substring(0, 2), trans_dateIN.Substring(2, 2), trans_dateIN.Substring(4, 2)), out vReturn);
+                // "03/15/24", read in month, day, year order. A value shorter than six characters,
+                // or null, throws here.
+                DateTime.TryParse(String.Format("{0}/{1}/{2}", trans_dateIN.Substring(0, 2), trans_dateIN.Substring(2, 2), trans_dateIN.Substring(4, 2)), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, out vReturn);
                 
                 // This is DateTime.MinValue when the text does not parse.
                 return vReturn;
