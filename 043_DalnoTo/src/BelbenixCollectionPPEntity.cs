@@ -54,10 +54,10 @@ namespace DalnoTo
             {
                 DateTime vReturn = DateTime.MinValue;
 
-                // Builds "aa/bb/cc" from the first six characters, with the part order left to the
-                // current culture. Fewer than six characters, or null, throws. An unparsable date
-                // gives DateTime.MinValue.
-                DateTime.TryParse(String.Format("{0}/{1}/{2}", trans_dateIN.Substring(0, 2), trans_dateIN.Substring(2, 2), trans_dateIN.Substring(4, 2)), out vReturn);
+                // Builds "aa/bb/cc" from the first six characters, read in month, day, year order.
+                // Fewer than six characters, or null, throws. An unparsable date gives
+                // DateTime.MinValue.
+                DateTime.TryParse(String.Format("{0}/{1}/{2}", trans_dateIN.Substring(0, 2), trans_dateIN.Substring(2, 2), trans_dateIN.Substring(4, 2)), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, out vReturn);
 
                 return vReturn;
             }
