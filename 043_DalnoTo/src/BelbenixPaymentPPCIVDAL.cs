@@ -147,8 +147,9 @@ namespace DalnoTo
                 unc = unc + "\\";
             }
 
-            // This check runs under the service's own account, before any impersonation.
-            if (!System.IO.Directory.Exists(unc))
+            // This check runs under the service's own account, so it is made only when no
+            // impersonation is configured; the secured branch checks again after impersonating.
+            if (bSecurity == false && !System.IO.Directory.Exists(unc))
             {
                 this.WriteToLog("GetDataFromUNC", "Invalid directory", unc, ProcessPayments.ActionResultType.Error);
                 return new List<PaymentDTO>();
@@ -208,7 +209,7 @@ namespace DalnoTo
 
                                 lstTemp = GetPaymentsFromData(data, FileandDrive);
                                 // A single bad line empties the list, so a partly invalid file is
-                                // deleted here with only a warning and no outbox copy.
+                                // deleted here with only a warning, after its outbox copy is written.
                                 if (lstTemp.Count > 0)
                                 {
                                     lst = CombineData(lst, lstTemp);
@@ -224,6 +225,7 @@ namespace DalnoTo
                                     this.WriteToLog("GetDataFromUNC()", "0 payment records in file", FileandDrive, ProcessPayments.ActionResultType.Warning);
                                     try
                                     {
+                                        this.WriteDataToOutBox(data, file.Name);
                                         File.Delete(FileandDrive);
                                     }
                                     catch (Exception ex)
@@ -290,6 +292,7 @@ namespace DalnoTo
                                 this.WriteToLog("GetDataFromUNC()", "0 payment records in file", FileandDrive, ProcessPayments.ActionResultType.Warning);
                                 try
                                 {
+                                    this.WriteDataToOutBox(data, file.Name);
                                     File.Delete(FileandDrive);
                                 }
                                 catch (Exception ex)
@@ -391,7 +394,7 @@ namespace DalnoTo
 
             data = data.Trim();
 
-            string[] lines = data.Split(new string[] { "\r\n" }, StringSplitOptions.None);
+            string[] lines = data.Split(new string[] { "\r\n", "\n" }, StringSplitOptions.None);
             foreach (string line in lines)
             {
                 string s = line.TrimEnd();
