@@ -47,7 +47,7 @@ namespace NorteDex
 							EventLog.CreateEventSource("FENRIZA Citation Service", "Application");
 					}
 				}
-			} catch { };
+			} catch { _useEventLog = false; };
 		}
 
 		protected override void OnStart(string[] args)
