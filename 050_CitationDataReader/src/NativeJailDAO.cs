@@ -83,13 +83,14 @@ namespace CitationDataReader
         }
 
         /// <summary>
-        /// Every file in the folder is read, parsed, copied and deleted in turn.
+        /// Every file in the folder is read and parsed, then each is copied and deleted in turn.
         /// </summary>
         private List<SydeRen.BookingDTO> GetDataFromUNC()
         {
             List<SydeRen.BookingDTO> records = new List<SydeRen.BookingDTO>();
             List< SydeRen.BookingDTO > temp = null;
             string oneData = string.Empty;
+            List<KeyValuePair<string, string>> parsed = new List<KeyValuePair<string, string>>();
             string data = string.Empty;
             string userName = JailServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_uncUserName");
             string domain = JailServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_uncDomain");
@@ -122,15 +123,20 @@ namespace CitationDataReader
                         }
                         oneData = string.Empty;
                         try { oneData = File.ReadAllText(pathToFiles + file.Name); } catch { continue; }
-                        // A parse error throws before the copy and delete, so the failing file
+                        // A parse error throws before any copy or delete, so every file
                         // stays in place.
                         temp = GetJailRecordsFromData(oneData);
                         records = CombineData(records, temp);
 
-                        WriteDataToOutBox(oneData, file.Name);
+                        parsed.Add(new KeyValuePair<string, string>(file.Name, oneData));
                         data = data + oneData;
+                    }
+
+                    foreach (KeyValuePair<string, string> one in parsed)
+                    {
+                        WriteDataToOutBox(one.Value, one.Key);
                         // Runs only after the copy succeeds.
-                        File.Delete(pathToFiles + file.Name);
+                        File.Delete(pathToFiles + one.Key);
                     }
 
                 }
@@ -149,9 +155,14 @@ namespace CitationDataReader
                     temp = GetJailRecordsFromData(oneData);
                     records = CombineData(records, temp);
 
-                    WriteDataToOutBox(oneData, file.Name);
+                    parsed.Add(new KeyValuePair<string, string>(file.Name, oneData));
                     data = data + oneData;
-                    File.Delete(pathToFiles + file.Name);
+                }
+
+                foreach (KeyValuePair<string, string> one in parsed)
+                {
+                    WriteDataToOutBox(one.Value, one.Key);
+                    File.Delete(pathToFiles + one.Key);
                 }
             }
 
@@ -163,6 +174,7 @@ namespace CitationDataReader
             List<SydeRen.BookingDTO> records = new List<SydeRen.BookingDTO>();
             List<SydeRen.BookingDTO> temp = null;
             string ftpData = string.Empty;
+            List<KeyValuePair<string, string>> parsed = new List<KeyValuePair<string, string>>();
             string data = string.Empty;
             string url = JailServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpURL");
 
@@ -194,13 +206,18 @@ namespace CitationDataReader
                     }
                     ftpData = string.Empty;
                     try { ftpData = ftpClient.DownloadToMemory(filePath + file); } catch { continue; }
-                    // A parse error throws before FtpDelete, so the file stays on the server.
+                    // A parse error throws before any FtpDelete, so every file stays on the server.
                     temp = GetJailRecordsFromData(ftpData);
                     records = CombineData(records, temp);
 
-                    WriteDataToOutBox(ftpData, file);
+                    parsed.Add(new KeyValuePair<string, string>(file, ftpData));
                     data = data + ftpData;
-                    ftpClient.FtpDelete(filePath + file);
+                }
+
+                foreach (KeyValuePair<string, string> one in parsed)
+                {
+                    WriteDataToOutBox(one.Value, one.Key);
+                    ftpClient.FtpDelete(filePath + one.Key);
                 }
             }
 
