@@ -14,10 +14,18 @@ passed=0; failed=0; status=0
 for dll in tests/*/bin/Release/*.Tests.dll; do
   [ -f "$dll" ] || continue
   dir="$(dirname "$dll")"; name="$(basename "$dll")"
-  xml="$(mktemp)"
-  (cd "$dir" && mono "$runner" "$name" -noshadow -nologo -xml "$xml") || status=1
-  p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
-  e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
+  xml="$(mktemp -u)"
+  # Mono can hang while unloading a finished test domain (its timer thread is aborted mid-sort);
+  # a runner that has not ended within 300 s is stopped and run once more.
+  for try in 1 2; do
+    rm -f "$xml"
+    (cd "$dir" && timeout -k 10 300 mono "$runner" "$name" -noshadow -nologo -xml "$xml"); rc=$?
+    [ "$rc" -eq 124 ] || [ "$rc" -eq 137 ] || break
+    echo "$name: the runner did not end within 300 s"
+  done
+  [ "$rc" -eq 0 ] || status=1
+  p=$(grep -o 'passed="[0-9]*"' "$xml" 2>/dev/null | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" 2>/dev/null | head -1 | tr -dc 0-9)
+  e=$(grep -o 'errors="[0-9]*"' "$xml" 2>/dev/null | head -1 | tr -dc 0-9)
   [ -n "$p" ] || { f=1; p=0; }
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0} + ${e:-0}))
   rm -f "$xml"
