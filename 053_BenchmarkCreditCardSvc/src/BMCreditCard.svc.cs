@@ -472,15 +472,15 @@ namespace BenchmarkCreditCardSvc
                         foreach (var charge in tcase.CaseCharges)
                         {
                             var chargeToAdd = new CaseChargeEntity();
-                            chargeToAdd.Charge = charge.CurrentPhaseStatute.StatuteShortDescription;
-                            chargeToAdd.Code = charge.CurrentPhaseStatute.StatuteNumber;
+                            chargeToAdd.Charge = charge.CurrentPhaseStatute?.StatuteShortDescription;
+                            chargeToAdd.Code = charge.CurrentPhaseStatute?.StatuteNumber;
                             if (tcase.AllChargesDisposed())
                             {
                                 chargeToAdd.MustAppear = false;
                             }
                             else
                             {
-                                chargeToAdd.MustAppear = chargeIdsPaymentRequired.Contains(tcase.CaseCharges.Items[0].CurrentPhaseStatute.CaseEventRequired);
+                                chargeToAdd.MustAppear = charge.CurrentPhaseStatute != null && chargeIdsPaymentRequired.Contains(charge.CurrentPhaseStatute.CaseEventRequired);
                             }
 
                             decimal chargeFee = 0, chargeCost = 0;
