@@ -60,8 +60,8 @@ namespace JalvaVex
 
         /// <summary>
         /// The body is always read as DalnoLiaResponse and only its Item is converted to T.
-        /// Convert.ChangeType needs Item to implement IConvertible. That works for decimal, but a
-        /// JSON object cannot convert to a class type and throws InvalidCastException.
+        /// Convert.ChangeType is used when Item implements IConvertible, as for decimal; a JSON
+        /// object is instead read into T from the Item field of the body.
         /// </summary>
         private T ExecuteRestRequest<T>(IRestRequest request)
         {
@@ -78,7 +78,9 @@ namespace JalvaVex
             // Success is nullable, so a missing flag is treated as failure just like false.
             if (data.Success == true)
             {
-                return (T)Convert.ChangeType(data.Item, typeof(T));
+                if (data.Item is IConvertible)
+                    return (T)Convert.ChangeType(data.Item, typeof(T));
+                return new RestSharp.Serialization.Json.JsonDeserializer { RootElement = "Item" }.Deserialize<T>(response);
             }
             else
                 throw new Exception(data.FailureInformation ?? "");
@@ -100,7 +102,7 @@ namespace JalvaVex
                 request.AddParameter("ptype", this._paymentTypeId);
                 // The fee is worked out from the summed citation total taken from
                 // CaseDetail.GetTotal, not from each citation separately.
-                request.AddBody(new { Amount = CaseDetail.GetTotal(caseDetails) });
+                request.AddParameter("Amount", CaseDetail.GetTotal(caseDetails));
 
                 // The decimal fee is returned as a double because ReturnCalcFeeStatus.Amount is a
                 // double.

@@ -71,6 +71,52 @@ namespace JalvaVex.Tests
         }
 
         [Fact]
+        public void Rest_fee_is_asked_for_the_total_and_an_accepted_capture_comes_back_as_paid()
+        {
+            // A processor that accepts: the capture's Item is the payment response object.
+            var listener = new System.Net.HttpListener();
+            string baseUrl = "http://127.0.0.1:" + GatewayStandIn.FreePort() + "/";
+            listener.Prefixes.Add(baseUrl);
+            listener.Start();
+            string feeAmount = null;
+            var serve = System.Threading.Tasks.Task.Run(() =>
+            {
+                for (int i = 0; i < 2; i++)
+                {
+                    var ctx = listener.GetContext();
+                    string body = "{\"Item\":{\"TransactionID\":\"T-9\",\"ReceiptMessage\":\"Paid\",\"PaymentAccepted\":true},\"Success\":true}";
+                    if (ctx.Request.Url.AbsolutePath.EndsWith("/servicefee"))
+                    {
+                        feeAmount = ctx.Request.QueryString["Amount"];
+                        body = "{\"Item\":2.5,\"Success\":true}";
+                    }
+                    byte[] bytes = System.Text.Encoding.UTF8.GetBytes(body);
+                    ctx.Response.ContentType = "application/json";
+                    ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
+                    ctx.Response.Close();
+                }
+            });
+            var settings = new SortedList<string, string>
+            {
+                { "USERNAME", "court" }, { "PASSWORD", "secret" }, { "~~Endpoint", baseUrl }, { "PAYMENTTYPEID", "3" }
+            };
+            try
+            {
+                using (var p = new DalnoLiaProviderAPI(settings))
+                {
+                    ReturnPaymentAndCalcFeeStatus paid = p.PayCasesAndCalcFee(Submission());
+                    Assert.False(paid.Err, paid.ErrMsg);
+                    Assert.Equal("T-9", paid.AuthorizationInvoice);
+                    Assert.True(paid.AuthorizationSuccess);
+                    Assert.Equal(2.5, paid.Amount);
+                }
+                Assert.True(serve.Wait(10000));
+                Assert.Equal("150.5", feeAmount);
+            }
+            finally { listener.Close(); }
+        }
+
+        [Fact]
         public void Rest_provider_refuses_a_blank_payment_type()
         {
             var settings = new SortedList<string, string>
