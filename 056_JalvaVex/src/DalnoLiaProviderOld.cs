@@ -58,6 +58,21 @@ namespace JalvaVex
             return cli;
         }
         /// <summary>
+        /// Closes the client, or aborts it when the channel is faulted or Close fails.
+        /// </summary>
+        private static void CloseClient(ServiceSoapClient cli)
+        {
+            try
+            {
+                if (cli.State == CommunicationState.Faulted) cli.Abort();
+                else cli.Close();
+            }
+            catch (Exception)
+            {
+                cli.Abort();
+            }
+        }
+        /// <summary>
         /// Copies each CaseDetail field into the service's Citation type. The result has one
         /// element per case, in the same order, and an empty list gives an empty array. A null list
         /// throws, which the callers catch.
@@ -151,10 +166,9 @@ namespace JalvaVex
                 // null here if mapping failed. Close is skipped in that case.
                 if (cli != null)
                 {
-                    // Close can itself throw if the channel is faulted. Because that happens in
-                    // finally, the exception escapes this method instead of being placed in
-                    // ErrMsg.
-                    cli.Close();
+                    // A faulted channel is aborted rather than closed, so nothing escapes from
+                    // finally and the error stays in ErrMsg.
+                    CloseClient(cli);
                 }
             }
 
@@ -205,7 +219,7 @@ namespace JalvaVex
             {
                 if (cli != null)
                 {
-                    cli.Close();
+                    CloseClient(cli);
                 }
             }
 
@@ -261,7 +275,7 @@ namespace JalvaVex
             {
                 if (cli != null)
                 {
-                    cli.Close();
+                    CloseClient(cli);
                 }
             }
 
