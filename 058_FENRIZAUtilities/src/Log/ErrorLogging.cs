@@ -129,7 +129,7 @@ namespace FENRIZA.Utilities.Log
             {
                 
                 sExceptionMessage = psAdditionalInfo;
-                sShortMessage = psAdditionalInfo.Trim();
+                sShortMessage = (psAdditionalInfo ?? "").Trim();
                 if (sShortMessage == "")
                 {
                     return; // dont log anything.
@@ -138,9 +138,8 @@ namespace FENRIZA.Utilities.Log
 
             try
             {
-                // A null psAdditionalInfo throws here, and the outer catch swallows it, so nothing
-                // is written.
-                if (psAdditionalInfo.Trim() != "")
+                // Additional info is appended only when it is not blank.
+                if (!string.IsNullOrWhiteSpace(psAdditionalInfo))
                 {
                     sb.Append("Additional Info: \n");
 
@@ -184,7 +183,7 @@ namespace FENRIZA.Utilities.Log
                             System.Enum.GetName(pErrorType.GetType(), pErrorType)));
                         if (pEx != null)
                         {
-                            comm.Parameters.Add(new SqlParameter("@ErrorText", pEx.ToString() + "\r\n" + sShortMessage));
+                            comm.Parameters.Add(new SqlParameter("@ErrorText", pEx.ToString() + "\r\n" + psAdditionalInfo));
 
                         }
                         else
