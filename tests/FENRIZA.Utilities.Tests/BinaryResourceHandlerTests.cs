@@ -63,6 +63,25 @@ namespace FENRIZA.Utilities.Tests
         }
 
         [Fact]
+        public void ProcessRequest_OpenEndedRangeSendsTheRestOfTheFile()
+        {
+            var content = new byte[100];
+            for (var i = 0; i < content.Length; i++) content[i] = (byte)i;
+            var path = TempFile(content);
+            try
+            {
+                var wr = new FakeWorkerRequest("Path=" + HttpUtility.UrlEncode(path) + "&ContentType=pdf",
+                    new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase) { { "Range", "bytes=90-" } });
+                Run(wr);
+
+                Assert.Equal(206, wr.Status);
+                Assert.Equal("bytes 90-99/100", wr.ResponseHeaders["Content-Range"]);
+                Assert.Equal(new byte[] { 90, 91, 92, 93, 94, 95, 96, 97, 98, 99 }, wr.BodyBytes);
+            }
+            finally { File.Delete(path); }
+        }
+
+        [Fact]
         public void ProcessRequest_WithoutSecureOrContentTypeParametersThrows()
         {
             var wr = new FakeWorkerRequest("Path=x");

@@ -387,12 +387,12 @@ namespace FENRIZA.Utilities.Misc
                   }
                   else
                   {
-                     end = TotalLength - start;
+                     end = TotalLength - 1;
                   }
 
-                  if (end > TotalLength)
+                  if (end >= TotalLength)
                   {
-                     end = TotalLength - start;
+                     end = TotalLength - 1;
                   }
 
                   context.Response.StatusCode = 206;
@@ -588,12 +588,12 @@ namespace FENRIZA.Utilities.Misc
                         }
                         else
                         {
-                           LastPosition = dataLength - StartByte;
+                           LastPosition = dataLength - 1;
                         }
 
-                        if (LastPosition > dataLength)
+                        if (LastPosition >= dataLength)
                         {
-                           LastPosition = dataLength - StartByte;
+                           LastPosition = dataLength - 1;
                         }
 
                         context.Response.StatusCode = 206;
