@@ -133,7 +133,16 @@ namespace FENRIZA.Utilities.Misc
          {
             output = new byte[stream.Length];
             stream.Seek(0, SeekOrigin.Begin);
-            stream.Read(output, 0, Convert.ToInt32(stream.Length));
+            int total = 0;
+            while (total < output.Length)
+            {
+               int read = stream.Read(output, total, output.Length - total);
+               if (read == 0)
+               {
+                  throw new EndOfStreamException();
+               }
+               total += read;
+            }
             stream.Close();
          }
          catch (Exception e)
