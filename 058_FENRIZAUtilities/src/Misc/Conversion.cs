@@ -38,7 +38,7 @@ namespace FENRIZA.Utilities.Misc
                      output = false;
                      break;
                   default:
-                     output = Convert.ToBoolean(Convert.ToInt32(digits[obj.ToString().LastIndexOfAny(digits)]));
+                     output = Convert.ToBoolean(Convert.ToInt32(obj.ToString()[obj.ToString().LastIndexOfAny(digits)].ToString()));
                      break;
                }
             }
