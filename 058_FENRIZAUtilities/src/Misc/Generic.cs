@@ -68,14 +68,13 @@ namespace FENRIZA.Utilities.Misc
         public static string EscapeJavascript(string psIntText)
         {
 
-            // Order matters here. Backslash sequences already typed as text, such as \r\n, are
+            // Order matters here. Every backslash already in the text, such as in a typed \r\n, is
             // doubled first. Real CR and LF characters become \r and \n last, so those new
             // sequences are not doubled again. "//-->" and "'-->" are removed before the bare
             // "-->" so their leading characters go too. Quotes are escaped only after the
             // removals. A null input throws.
             return psIntText
-                .Replace("\\r\\n", "\\\\r\\\\n")
-                .Replace("\\t", "\\\\t")
+                .Replace("\\", "\\\\")
                 .Replace("<!--", "")
                 .Replace("//-->", "")
                 .Replace("'-->", "")
