@@ -224,7 +224,7 @@ namespace FENRIZA.Utilities.Misc
             }
             catch (SmtpFailedRecipientsException vException)
             {
-                // Only SmtpFailedRecipientsException is caught, and any other exception leaves
+                // Only recipient failures are caught, and any other exception leaves
                 // this method. The whole message goes to every recipient again, once for each
                 // recipient whose status is MailboxUnavailable or MailboxBusy. With the default
                 // delay, two busy recipients mean two resends and ten seconds of sleep. The result
@@ -259,6 +259,33 @@ namespace FENRIZA.Utilities.Misc
                             ErrorLogging.LogException(ex);
                             bReturn = false;
                         }
+                    }
+                }
+            }
+            catch (SmtpFailedRecipientException vException)
+            {
+                bReturn = false;
+                SmtpStatusCode status = vException.StatusCode;
+                if (emailTryAgainOnFailure && (status == SmtpStatusCode.MailboxUnavailable ||
+                    status == SmtpStatusCode.MailboxBusy))
+                {
+                    try
+                    {
+                        System.Threading.Thread.Sleep(emailTryAgainDelayTime);
+
+                        object objWaitCallBack = "";
+
+                        if (EmailSendAsync)
+                            Smtp.SendAsync(Email, objWaitCallBack);
+                        else
+                            Smtp.Send(Email);
+                        bReturn = true;
+                    }
+                    catch (Exception ex)
+                    {
+                        //Log Error.
+                        ErrorLogging.LogException(ex);
+                        bReturn = false;
                     }
                 }
             }
@@ -323,8 +350,7 @@ namespace FENRIZA.Utilities.Misc
             tSendEmail.EmailPriority = emailPriority;
 
             // Prefer TSL settings over SMTP Server settings.
-            emailSmtpServer = tEmailTslProperties.SendEmailViaTSLDomainName;
-            emailSmtpSSL = tEmailTslProperties.SendEmailViaTSLSmtpSSL;
+            tSendEmail.EmailSmtpServer = tEmailTslProperties.SendEmailViaTSLDomainName;
             // The relay's SSL setting replaces the value this instance would otherwise use.
             tSendEmail.EmailSmtpSSL = tEmailTslProperties.SendEmailViaTSLSmtpSSL;
 
