@@ -61,7 +61,7 @@ namespace FENRIZA.Utilities.Web
               // Attempt to pull the applciation path out of the Http Context...
               if (HttpContext.Current != null)
               {
-                 output = HttpContext.Current.Server.MapPath(".");
+                 output = HttpContext.Current.Request.PhysicalApplicationPath;
               }
               else if (OperationContext.Current != null)
               {
@@ -129,11 +129,11 @@ namespace FENRIZA.Utilities.Web
              // Attempt to pull the applciation path out of the Http Context...
              if (HttpContext.Current != null)
              {
-                output = HttpContext.Current.Request.Url.AbsoluteUri;
+                output = HttpContext.Current.Request.Url.GetLeftPart(UriPartial.Authority) + HttpContext.Current.Request.ApplicationPath;
              }
              else if (OperationContext.Current != null)
              {
-                output = HostingEnvironment.ApplicationVirtualPath;
+                output = OperationContext.Current.EndpointDispatcher.EndpointAddress.Uri.GetLeftPart(UriPartial.Authority) + HostingEnvironment.ApplicationVirtualPath;
              }
              else
              {
