@@ -61,6 +61,21 @@ namespace FENRIZA.Utilities.Tests
         }
 
         [Fact]
+        public void Parse_SkipsStatusesWithoutADescription()
+        {
+            var filing = MadeFiling();
+            var undescribed = new Niem.NiemCore.v20.StatusType { StatusText = new System.Collections.Generic.List<Niem.NiemCore.v20.TextType> { new Niem.NiemCore.v20.TextType("Pending") } };
+            filing.RecordFilingRequestMessage.DocumentStatus.Add(undescribed);
+            filing.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase.ActivityStatus.Add(undescribed);
+
+            var file = Static.Parse(filing);
+
+            Assert.Equal("amended", file.FilingType);
+            Assert.Null(file.OverrideCourtTypeCode);
+            Assert.Single(file.Compliances);
+        }
+
+        [Fact]
         public void Parse_SplitsCourtChargesFromWarrantCharges()
         {
             var file = Static.Parse(MadeFiling());

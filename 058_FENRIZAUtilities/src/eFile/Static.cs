@@ -30,14 +30,14 @@ namespace FENRIZA.Utilities.eFile
 
             if (filingRequest?.RecordFilingRequestMessage?.DocumentStatus?.Count > 0)
             {
-                // ToDictionary throws ArgumentException when two statuses share a description,
-                // compared after lower-casing. It also throws when a status has no description
-                // text, because that gives a null key. A status with a description but no status
-                // text throws NullReferenceException, since the value selector calls ToLower
-                // without a null check.
-                if (((DocumentType)filingRequest.RecordFilingRequestMessage).DocumentStatus.ToDictionary(x => x.StatusDescriptionText?.FirstOrDefault(y => y.Value != null)?.Value?.ToLower(), x => x.StatusText?.FirstOrDefault(y => y.Value != null)?.Value.ToLower()).TryGetValue("filingtype", out var throwAway))
+                // The first status whose description, compared after lower-casing, reads
+                // "filingtype" is used. Statuses without description text are skipped. A matching
+                // status with no status text throws NullReferenceException, since ToLower is
+                // called without a null check.
+                var filingTypeStatus = ((DocumentType)filingRequest.RecordFilingRequestMessage).DocumentStatus.FirstOrDefault(x => x.StatusDescriptionText?.FirstOrDefault(y => y.Value != null)?.Value?.ToLower() == "filingtype");
+                if (filingTypeStatus != null)
                 {
-                    filingType = throwAway;
+                    filingType = filingTypeStatus.StatusText?.FirstOrDefault(y => y.Value != null)?.Value.ToLower();
                 }
             }
 
@@ -92,14 +92,12 @@ namespace FENRIZA.Utilities.eFile
 
             if (caseDetails?.ActivityStatus?.Count > 0)
             {
-                // The same duplicate or null description rule as the filing-type lookup applies.
-                // Two statuses with the same description throw ArgumentException instead of one
-                // winning.
-                caseDetails.ActivityStatus
-                    .ToDictionary(
-                    x => x.StatusDescriptionText?.FirstOrDefault(y => y.Value != null)?.Value?.ToLower(),
-                    x => x.StatusText?.FirstOrDefault(y => y.Value != null)?.Value)
-                    .TryGetValue("overridecourttypecode", out overrideCourtTypeCode);
+                // The same rule as the filing-type lookup applies. The first status with the
+                // matching description wins, and statuses without a description are skipped.
+                var overrideStatus = caseDetails.ActivityStatus
+                    .FirstOrDefault(
+                    x => x.StatusDescriptionText?.FirstOrDefault(y => y.Value != null)?.Value?.ToLower() == "overridecourttypecode");
+                overrideCourtTypeCode = overrideStatus?.StatusText?.FirstOrDefault(y => y.Value != null)?.Value;
             }
 
             return overrideCourtTypeCode;
