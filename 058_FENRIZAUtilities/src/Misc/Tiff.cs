@@ -232,26 +232,41 @@ namespace FENRIZA.Utilities.Misc
                         for (int i = 1; i <= filepaths.Count; i++)
                         {
                             // Frames are loaded from the file paths. The first frame stays open
-                            // until the flush, and intermediate frames are not disposed.
+                            // until the flush, and each later frame is disposed once added.
                             System.Drawing.Bitmap currentFrame = new System.Drawing.Bitmap(filepaths[i-1]);
-                            if (i == 1)
+                            try
                             {
-                                firstBitmap = currentFrame;
-                                multiplePageEncoder.Param[0] = new EncoderParameter(Encoder.SaveFlag, System.Convert.ToInt64(EncoderValue.MultiFrame));
-                                firstBitmap.Save(OutPutStream, cd, multiplePageEncoder);
-                            }
-                            else
-                            {
-                                multiplePageEncoder.Param[0] = new EncoderParameter(Encoder.SaveFlag, System.Convert.ToInt64(EncoderValue.FrameDimensionPage));
-                                firstBitmap.SaveAdd(currentFrame, multiplePageEncoder);
-                                if (i == filepaths.Count)
+                                if (i == 1)
                                 {
-                                    multiplePageEncoder.Param[0] = new EncoderParameter(Encoder.SaveFlag, System.Convert.ToInt64(EncoderValue.Flush));
-                                    firstBitmap.SaveAdd(multiplePageEncoder);
-                                    multiplePageEncoder.Dispose();
-                                    firstBitmap.Dispose();
+                                    firstBitmap = currentFrame;
+                                    multiplePageEncoder.Param[0] = new EncoderParameter(Encoder.SaveFlag, System.Convert.ToInt64(EncoderValue.MultiFrame));
+                                    firstBitmap.Save(OutPutStream, cd, multiplePageEncoder);
+                                }
+                                else
+                                {
+                                    multiplePageEncoder.Param[0] = new EncoderParameter(Encoder.SaveFlag, System.Convert.ToInt64(EncoderValue.FrameDimensionPage));
+                                    firstBitmap.SaveAdd(currentFrame, multiplePageEncoder);
+                                    if (i == filepaths.Count)
+                                    {
+                                        multiplePageEncoder.Param[0] = new EncoderParameter(Encoder.SaveFlag, System.Convert.ToInt64(EncoderValue.Flush));
+                                        firstBitmap.SaveAdd(multiplePageEncoder);
+                                        multiplePageEncoder.Dispose();
+                                        firstBitmap.Dispose();
+                                        currentFrame.Dispose();
+                                        output = OutPutStream.AsByteArray();
+                                    }
+                                }
+                            }
+                            catch
+                            {
+                                firstBitmap?.Dispose();
+                                throw;
+                            }
+                            finally
+                            {
+                                if (currentFrame != firstBitmap)
+                                {
                                     currentFrame.Dispose();
-                                    output = OutPutStream.AsByteArray();
                                 }
                             }
                            
@@ -822,7 +837,7 @@ namespace FENRIZA.Utilities.Misc
                     //
                     // Finished with an area that doesn't saturate the byte.
                     // 
-                    if (nShift != 0x80)
+                    if (nWorkShift != 0x80)
                     {
                         ((byte*)newData.Scan0)[pixelByteArrayPosition] = workingBitArray;
                     }
@@ -952,13 +967,13 @@ namespace FENRIZA.Utilities.Misc
             {
                 isSource = true;
                 fileName1 = filename;
+                fileName2 = string.Empty;
             }
             finally
             {
                 if (image != null)
                     image.Dispose();
-                // The result depends only on whether the temp file exists. A save that fails can
-                // still return the partial file it left, with isSource false.
+                // The temp file is used only when this call saved it and it exists.
                 if (System.IO.File.Exists(fileName2))
                 {
                     isSource = false;
