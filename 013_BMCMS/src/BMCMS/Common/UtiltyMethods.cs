@@ -59,9 +59,7 @@ namespace BMCMS.Common
             {
                 if (System.Web.HttpContext.Current != null)
                 {
-                    // MapPath(".") resolves against the current request's folder, so this can be a
-                    // subfolder of the application root.
-                    sPath = System.Web.HttpContext.Current.Server.MapPath(".");
+                    sPath = System.Web.HttpContext.Current.Request.PhysicalApplicationPath;
                 }
                 else if (System.ServiceModel.OperationContext.Current != null)
                 {
