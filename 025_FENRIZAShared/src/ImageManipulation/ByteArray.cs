@@ -139,11 +139,20 @@ namespace FENRIZA.Shared.ImageManipulation
             byte[] bytes = null;
             try
             {
-                // Needs a seekable stream with a known Length and fills it with one Read call.
-                // Streams that return fewer bytes leave the tail zeroed.
+                // Needs a seekable stream with a known Length. Read is called until the array is
+                // full, as a stream may return fewer bytes than asked for.
                 bytes = new byte[stream.Length];
                 stream.Seek(0, SeekOrigin.Begin);
-                stream.Read(bytes, 0, Convert.ToInt32(stream.Length));
+                int total = 0;
+                while (total < bytes.Length)
+                {
+                    int read = stream.Read(bytes, total, bytes.Length - total);
+                    if (read == 0)
+                    {
+                        throw new EndOfStreamException();
+                    }
+                    total += read;
+                }
                 stream.Close();
             }
             catch (Exception ex)
