@@ -148,7 +148,7 @@ Public Class StringUtils
     ''' <returns>Escaped Javascript</returns>
     ''' -----------------------------------------------------------------------------
     Public Shared Function EscapeJavascript(ByVal psIntText As String) As String
-        Return psIntText.Replace("\" & "r\" & "n", "\" & "\" & "r\" & "\" & "n").Replace("\" & "t", "\" & "\" & "t").Replace("<" & "!--", "").Replace("//-->", "").Replace("'-->", "").Replace("-->", "").Replace(ControlChars.Quote, "\" & ControlChars.Quote).Replace("'", "\'").Replace(">", "\>")
+        Return psIntText.Replace("\", "\" & "\").Replace("<" & "!--", "").Replace("//-->", "").Replace("'-->", "").Replace("-->", "").Replace(ControlChars.Quote, "\" & ControlChars.Quote).Replace("'", "\'").Replace(">", "\>")
     End Function
 
     ''' -----------------------------------------------------------------------------
