@@ -15,13 +15,15 @@ for dll in tests/*/bin/Release/*.Tests.dll; do
   [ -f "$dll" ] || continue
   dir="$(dirname "$dll")"; name="$(basename "$dll")"
   xml="$(mktemp -u)"
-  # Mono can hang while unloading a finished test domain (its timer thread is aborted mid-sort);
-  # a runner that has not ended within 300 s is stopped and run once more.
+  # Mono can hang while unloading a finished test domain (its timer thread is aborted mid-sort),
+  # or die in a WCF listener thread after a host is aborted: a runner stopped after 300 s, or one
+  # that ended without writing its results, is run once more.
   for try in 1 2; do
     rm -f "$xml"
     (cd "$dir" && timeout -k 10 300 mono "$runner" "$name" -noshadow -nologo -xml "$xml"); rc=$?
-    [ "$rc" -eq 124 ] || [ "$rc" -eq 137 ] || break
-    echo "$name: the runner did not end within 300 s"
+    if [ "$rc" -eq 124 ] || [ "$rc" -eq 137 ]; then echo "$name: the runner did not end within 300 s"
+    elif [ ! -s "$xml" ]; then echo "$name: the runner ended ($rc) without writing its results"
+    else break; fi
   done
   [ "$rc" -eq 0 ] || status=1
   p=$(grep -o 'passed="[0-9]*"' "$xml" 2>/dev/null | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" 2>/dev/null | head -1 | tr -dc 0-9)

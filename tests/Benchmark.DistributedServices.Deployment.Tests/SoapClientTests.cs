@@ -49,7 +49,9 @@ namespace Benchmark.DistributedServices.Deployment.Tests
 
             var host = new ServiceHost(typeof(TService), address);
             host.AddServiceEndpoint(typeof(TContract), new BasicHttpBinding(), "");
-            host.Open();
+            // Mono's ServiceHost.Open leaves an ambient transaction on the thread that opens it, where the unit of
+            // work's queries of a later test would meet it; the host is opened on a thread of its own.
+            System.Threading.Tasks.Task.Factory.StartNew(host.Open, System.Threading.Tasks.TaskCreationOptions.LongRunning).Wait();
             try
             {
                 var factory = new ChannelFactory<TContract>(new BasicHttpBinding(), new EndpointAddress(address));
