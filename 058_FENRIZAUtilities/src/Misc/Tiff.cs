@@ -252,7 +252,6 @@ namespace FENRIZA.Utilities.Misc
                                         firstBitmap.SaveAdd(multiplePageEncoder);
                                         multiplePageEncoder.Dispose();
                                         firstBitmap.Dispose();
-                                        currentFrame.Dispose();
                                         output = OutPutStream.AsByteArray();
                                     }
                                 }
