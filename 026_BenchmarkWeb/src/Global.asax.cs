@@ -125,7 +125,7 @@ namespace BenchmarkWeb
             // Adds MapRoute(s) to tell the application which controllers and actions each request(s) should be routed to.
             RegisterRoutes(RouteTable.Routes);
 
-            // Bundling and minification of javascript and dormelia resources/files.
+            // Bundling and minification of javascript and css resources/files.
             Bundles.RegisterBundles(BundleTable.Bundles);
 
             // Clears out the default ViewEngines exposed by the MVC framework.

@@ -14,7 +14,7 @@ const files = {
   'Scripts/jquery-ui-1.10.1.js': 'jquery-ui/jquery-ui.js',
   'Scripts/jquery.fileupload/jquery.fileupload.js': 'blueimp-file-upload/js/jquery.fileupload.js',
   'Scripts/toastr/toastr.min.js': 'toastr/build/toastr.min.js',
-  'Scripts/toastr/toastr.min.dormelia': 'toastr/build/toastr.min.css',
+  'Scripts/toastr/toastr.min.css': 'toastr/build/toastr.min.css',
   'Scripts/jquery.treeview.min.js': 'jquery-treeview/jquery.treeview.js',
   'Scripts/jquery.cookie.js': 'jquery.cookie/jquery.cookie.js',
   'Scripts/jqModal.js': 'jqmodal/jqModal.js',
@@ -36,18 +36,17 @@ const files = {
   'Content/bootstrap-datepicker/js/bootstrap-datepicker.js': 'bootstrap-datepicker/dist/js/bootstrap-datepicker.js',
   'Content/bootstrap-timepicker/js/bootstrap-timepicker.js': 'bootstrap-timepicker/js/bootstrap-timepicker.js',
   'Content/datatables/1.10.18/datatables.min.js': 'datatables/media/js/jquery.dataTables.min.js',
-  // Styles: the bundles name them with the site's own extension.
-  'Content/pace/pace.dormelia': 'pace-js/pace-theme-default.css',
-  'Content/bootstrap/dormelia/bootstrap.dormelia': 'bootstrap/dist/css/bootstrap.css',
-  'Content/bootstrap/dormelia/bootstrap-theme.dormelia': 'bootstrap/dist/css/bootstrap-theme.css',
-  'Content/select2/select2.dormelia': 'select2/dist/css/select2.css',
-  'Content/fonts-awsome/dormelia/font-awesome.dormelia': 'font-awesome/css/font-awesome.css',
-  'Content/fullcalendar/v3/fullcalendar.dormelia': 'fullcalendar/dist/fullcalendar.css',
-  'Content/bootstrap-datepicker/dormelia/datepicker.dormelia': 'bootstrap-datepicker/dist/css/bootstrap-datepicker3.css',
-  'Content/bootstrap-timepicker/dormelia/bootstrap-timepicker.min.dormelia': 'bootstrap-timepicker/css/bootstrap-timepicker.min.css',
-  'Content/datatables/1.10.18/datatables.min.dormelia': 'datatables/media/css/jquery.dataTables.min.css',
-  'Content/dataTables-1.10.12/dormelia/jquery.dataTables.min.dormelia': 'datatables/media/css/jquery.dataTables.min.css',
-  'Content/jquery.ui-bootstrap/jquery-ui-1.10.0.custom.dormelia': 'jquery-ui/themes/base/jquery-ui.css'
+  'Content/pace/pace.css': 'pace-js/pace-theme-default.css',
+  'Content/bootstrap/css/bootstrap.css': 'bootstrap/dist/css/bootstrap.css',
+  'Content/bootstrap/css/bootstrap-theme.css': 'bootstrap/dist/css/bootstrap-theme.css',
+  'Content/select2/select2.css': 'select2/dist/css/select2.css',
+  'Content/fonts-awsome/css/font-awesome.css': 'font-awesome/css/font-awesome.css',
+  'Content/fullcalendar/v3/fullcalendar.css': 'fullcalendar/dist/fullcalendar.css',
+  'Content/bootstrap-datepicker/css/datepicker.css': 'bootstrap-datepicker/dist/css/bootstrap-datepicker3.css',
+  'Content/bootstrap-timepicker/css/bootstrap-timepicker.min.css': 'bootstrap-timepicker/css/bootstrap-timepicker.min.css',
+  'Content/datatables/1.10.18/datatables.min.css': 'datatables/media/css/jquery.dataTables.min.css',
+  'Content/dataTables-1.10.12/css/jquery.dataTables.min.css': 'datatables/media/css/jquery.dataTables.min.css',
+  'Content/jquery.ui-bootstrap/jquery-ui-1.10.0.custom.css': 'jquery-ui/themes/base/jquery-ui.css'
 };
 
 // Folders the styles above point into with url(../...).

@@ -41,7 +41,7 @@ namespace Benchmark.Core
             // Appended after the count prefix, so a title looks like "(3/10) Judge" with the type
             // on the next line.
             result.title += item.Judge + Environment.NewLine + item.Type;
-            // Both suffixes start with a space so they stay separate DORMELIA classes.
+            // Both suffixes start with a space so they stay separate CSS classes.
             result.className += item.Option == Options.Benchmark_Data_CalsaVex ? " externalCalendarEvent" : "";
             result.className += item.Public ? " publicCalendarEvent" : "";
 

@@ -50,14 +50,14 @@ namespace System.Web.Optimization
             string.Join("\n", (content ?? "").Split('\n').Select(l => l.Trim()).Where(l => l.Length > 0));
     }
 
-    /// <summary>Marks a style bundle for minifying (the code's name for the style minifier); it trims each line.</summary>
-    public class DormeliaMinify : IBundleTransform
+    /// <summary>Marks a style bundle for minifying; it trims each line.</summary>
+    public class CssMinify : IBundleTransform
     {
         public string Process(string content) => JsMinify.TrimLines(content);
     }
 
     /// <summary>Rewrites relative url(...) references of a style file to absolute paths under the file's folder.</summary>
-    public class DormeliaRewriteUrlTransform : IItemTransform
+    public class CssRewriteUrlTransform : IItemTransform
     {
         private static readonly Regex Url = new Regex(@"url\(\s*['""]?(?<url>[^'""\)]+)['""]?\s*\)", RegexOptions.IgnoreCase);
 

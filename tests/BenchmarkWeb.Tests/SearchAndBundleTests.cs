@@ -19,7 +19,7 @@ namespace BenchmarkWeb.Tests
         [Fact]
         public void The_style_url_transform_prefixes_relative_urls_and_keeps_inline_images()
         {
-            var transform = new Bundles.DormeliaUrlTransform("/Content/bootstrap/");
+            var transform = new Bundles.CssUrlTransform("/Content/bootstrap/");
 
             string result = transform.Process("~/Content/bootstrap/x", "a{background:url('img/a.png')} b{background:url(data:image/png;base64,AA)}");
 

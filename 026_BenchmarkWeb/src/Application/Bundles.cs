@@ -26,10 +26,10 @@ namespace BenchmarkWeb.Application
             AddDataTablesJs(bundles);
             AddCourtDocketCasesJs(bundles);
 
-            AddMasterDormelia(bundles);
-            AddCalendarDormelia(bundles);
-            AddDataTablesDormelia(bundles);
-            AddCourtDocketCasesDormelia(bundles);
+            AddMasterCss(bundles);
+            AddCalendarCss(bundles);
+            AddDataTablesCss(bundles);
+            AddCourtDocketCasesCss(bundles);
         }
 
 
@@ -114,55 +114,55 @@ namespace BenchmarkWeb.Application
                             "~/Scripts/vue.js/multiselect/vue-multiselect.min.js",
                             "~/Scripts/vue.js/components.js");
         }
-        private static void AddCourtDocketCasesDormelia(BundleCollection bundles)
+        private static void AddCourtDocketCasesCss(BundleCollection bundles)
         {
-            bundles.AddDORMELIABundle(
+            bundles.AddCssBundle(
                 "~/Content/bundles/courtdocketcases",
-                "~/Content/bootstrap-datepicker/dormelia/datepicker.dormelia",
-                "~/Content/bootstrap-timepicker/dormelia/bootstrap-timepicker.min.dormelia",
+                "~/Content/bootstrap-datepicker/css/datepicker.css",
+                "~/Content/bootstrap-timepicker/css/bootstrap-timepicker.min.css",
 
-                "~/Content/datatables/1.10.18/datatables.min.dormelia",
-                "~/Content/dataTables/benchmark.dormelia",
-                "~/Content/bootstrap/dormelia/bootstrap.benchmarkwebtable.dormelia");
+                "~/Content/datatables/1.10.18/datatables.min.css",
+                "~/Content/dataTables/benchmark.css",
+                "~/Content/bootstrap/css/bootstrap.benchmarkwebtable.css");
         }
-        private static void AddDataTablesDormelia(BundleCollection bundles)
+        private static void AddDataTablesCss(BundleCollection bundles)
         {
-            bundles.AddDORMELIABundle(
+            bundles.AddCssBundle(
                 "~/Content/bundles/dataTables",
-                "~/Content/dataTables-1.10.12/dormelia/jquery.dataTables.min.dormelia",
-                "~/Content/dataTables-1.10.12/dormelia/fixedColumns.dataTables.min.dormelia",
-                "~/Content/dataTables/benchmark.dormelia",
-                "~/Content/bootstrap/dormelia/bootstrap.benchmarkwebtable.dormelia");
+                "~/Content/dataTables-1.10.12/css/jquery.dataTables.min.css",
+                "~/Content/dataTables-1.10.12/css/fixedColumns.dataTables.min.css",
+                "~/Content/dataTables/benchmark.css",
+                "~/Content/bootstrap/css/bootstrap.benchmarkwebtable.css");
         }
-        private static void AddMasterDormelia(BundleCollection bundles)
+        private static void AddMasterCss(BundleCollection bundles)
         {
-            bundles.AddDORMELIABundle(
+            bundles.AddCssBundle(
                             "~/Content/bundles/master",
-                            "~/Content/pace/pace.dormelia",
-                            "~/Content/ui.custom.dormelia",
-                            "~/Content/../Scripts/toastr/toastr.min.dormelia",
-                            "~/Content/page.dormelia",
-                            "~/Content/slide.dormelia",
-                            "~/Content/bootstrap/dormelia/typeahead.js-bootstrap.dormelia",
-                            "~/Content/bootstrap/dormelia/bootstrap.dormelia",
-                            "~/Content/bootstrap/dormelia/bootstrap.benchmarkweb.dormelia",
-                            "~/Content/bootstrap/dormelia/bootstrap-combobox.dormelia",
-                            "~/Content/dataTables/DT_bootstrap.dormelia",
-                            "~/Content/bootstrap/dormelia/bootstrap-theme.dormelia",
-                            "~/Content/select2/select2.dormelia",
-                            "~/Content/select2/select2-bootstrap.dormelia",
-                            "~/Content/fonts-awsome/dormelia/font-awesome.dormelia",
-                            "~/Content/bootstrap/dormelia/sb.dormelia");
+                            "~/Content/pace/pace.css",
+                            "~/Content/ui.custom.css",
+                            "~/Content/../Scripts/toastr/toastr.min.css",
+                            "~/Content/page.css",
+                            "~/Content/slide.css",
+                            "~/Content/bootstrap/css/typeahead.js-bootstrap.css",
+                            "~/Content/bootstrap/css/bootstrap.css",
+                            "~/Content/bootstrap/css/bootstrap.benchmarkweb.css",
+                            "~/Content/bootstrap/css/bootstrap-combobox.css",
+                            "~/Content/dataTables/DT_bootstrap.css",
+                            "~/Content/bootstrap/css/bootstrap-theme.css",
+                            "~/Content/select2/select2.css",
+                            "~/Content/select2/select2-bootstrap.css",
+                            "~/Content/fonts-awsome/css/font-awesome.css",
+                            "~/Content/bootstrap/css/sb.css");
         }
 
-        private static void AddCalendarDormelia(BundleCollection bundles)
+        private static void AddCalendarCss(BundleCollection bundles)
         {
-            bundles.AddDORMELIABundle("~/Content/bundles/calendar",
-           "~/Content/fullcalendar/v3/fullcalendar.dormelia",
-           "~/Content/courtDocket/calendar.dormelia",
-           "~/Content/bootstrap-datepicker/dormelia/datepicker.dormelia",
-           "~/Content/bootstrap-timepicker/dormelia/bootstrap-timepicker.min.dormelia",
-           "~/Content/jquery.ui-bootstrap/jquery-ui-1.10.0.custom.dormelia");
+            bundles.AddCssBundle("~/Content/bundles/calendar",
+           "~/Content/fullcalendar/v3/fullcalendar.css",
+           "~/Content/courtDocket/calendar.css",
+           "~/Content/bootstrap-datepicker/css/datepicker.css",
+           "~/Content/bootstrap-timepicker/css/bootstrap-timepicker.min.css",
+           "~/Content/jquery.ui-bootstrap/jquery-ui-1.10.0.custom.css");
         }
         public static void AddJsBundle(this BundleCollection bundles, string name, params string[] paths)
         {
@@ -172,14 +172,14 @@ namespace BenchmarkWeb.Application
             bundles.Add(bundle);
         }
 
-        public static void AddDORMELIABundle(this BundleCollection bundles, string name, params string[] paths)
+        public static void AddCssBundle(this BundleCollection bundles, string name, params string[] paths)
         {
             var bundle = new StyleBundle(name);
             foreach (string path in paths)
             {
-                bundle.Include(path, new DormeliaRewriteUrlTransformWrapper());
+                bundle.Include(path, new CssRewriteUrlTransformWrapper());
             }
-            bundle.Transforms.Add(new DormeliaMinify());
+            bundle.Transforms.Add(new CssMinify());
             bundles.Add(bundle);
         }
 
@@ -195,11 +195,11 @@ namespace BenchmarkWeb.Application
             ignoreList.Ignore("*.debug.js", OptimizationMode.WhenEnabled);
         }
 
-        public class DormeliaUrlTransform : IItemTransform
+        public class CssUrlTransform : IItemTransform
         {
             public string Path { get; set; }
 
-            public DormeliaUrlTransform(string path)
+            public CssUrlTransform(string path)
             {
                 this.Path = path;
             }
@@ -219,11 +219,11 @@ namespace BenchmarkWeb.Application
             }
 
         }
-        public class DormeliaRewriteUrlTransformWrapper : IItemTransform
+        public class CssRewriteUrlTransformWrapper : IItemTransform
         {
             public string Process(string includedVirtualPath, string input)
             {
-                return new DormeliaRewriteUrlTransform()
+                return new CssRewriteUrlTransform()
                   .Process("~" + VirtualPathUtility.ToAbsolute(includedVirtualPath), input);
             }
         }

@@ -256,7 +256,7 @@ namespace BenchmarkWeb.Controllers
                 idx(Helpers.Helpers.RenderPartialToString(this, "~/Views/Search/AddToCartColumn.ascx", x, controlCache));
             }
 
-            // DT_RowClass is a row-level key the grid reads as a DORMELIA class, not a column.
+            // DT_RowClass is a row-level key the grid reads as a CSS class, not a column.
             if (Application.Current.User.WebViewHiddenDockets && x.ActiveProcess)
             {
                 retval.Add("DT_RowClass", "activeprocess");

@@ -676,7 +676,7 @@ namespace BenchmarkWeb.Helpers
     }
 
     /// <summary>
-    /// Returns javascript or dormelia reference that correctly resolves the relative path.
+    /// Returns javascript or css reference that correctly resolves the relative path.
     /// </summary>
     /// <param name="path">The full path of the file, ie. ~/Scripts/script.js</param>
     /// <param name="type">The type of file, either 'style' or 'script'.</param>
@@ -694,7 +694,7 @@ namespace BenchmarkWeb.Helpers
 
       if (string.Equals(type, "style", StringComparison.CurrentCultureIgnoreCase))
       {
-        result = new TagBuilder("style") { Attributes = { { "type", "text/dormelia" }, { "media", "screen" } }, InnerHtml = String.Format("@import \"{0}\";", urlHelper.Content(path.StartsWith("~") ? path : "~/" + path)) }.ToString(TagRenderMode.Normal);
+        result = new TagBuilder("style") { Attributes = { { "type", "text/css" }, { "media", "screen" } }, InnerHtml = String.Format("@import \"{0}\";", urlHelper.Content(path.StartsWith("~") ? path : "~/" + path)) }.ToString(TagRenderMode.Normal);
       }
 
       return result;
@@ -1172,7 +1172,7 @@ namespace BenchmarkWeb.Helpers
     {
       var urlHelper = new UrlHelper(helper.ViewContext.RequestContext);
 
-      TagBuilder builder = new TagBuilder("link") { Attributes = { { "type", "text/dormelia" }, { "rel", "stylesheet" } } };
+      TagBuilder builder = new TagBuilder("link") { Attributes = { { "type", "text/css" }, { "rel", "stylesheet" } } };
 
       var asmVersion = Assembly.GetExecutingAssembly()?.GetName()?.Version?.ToString();
 
