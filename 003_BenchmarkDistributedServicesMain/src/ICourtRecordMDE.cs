@@ -1,7 +1,7 @@
 using System.ServiceModel;
 using System.ServiceModel.Activation;
 using FENRIZA.DistributedServices.Core.ErrorHandlers;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace Benchmark.DistributedServices.MainModule
 {
@@ -9,7 +9,7 @@ namespace Benchmark.DistributedServices.MainModule
     /// The namespace and port name are fixed by the court-filing web service messaging profile, so
     /// changing them breaks clients generated from that WSDL.
     /// </summary>
-    [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
+    [ServiceContract(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
     [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
     // Each operation repeats the format: Mono's WCF reads it from the operation only, not from the contract.
     public interface ICourtRecordMDE

@@ -2,7 +2,7 @@ using System.ServiceModel;
 using System.ServiceModel.Activation;
 using SydeRen;
 using FENRIZA.DistributedServices.Core.ErrorHandlers;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace Benchmark.DistributedServices.MainModule
 {
@@ -10,7 +10,7 @@ namespace Benchmark.DistributedServices.MainModule
     /// Shares the court-filing profile namespace with the record MDE contract, but uses its own
     /// port name.
     /// </summary>
-    [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "IJailService")]
+    [ServiceContract(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "IJailService")]
     [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
     // Each operation repeats the format: Mono's WCF reads it from the operation only, not from the contract.
     public interface IJailService

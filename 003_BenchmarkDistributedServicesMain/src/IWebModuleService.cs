@@ -3,7 +3,7 @@ using System.ServiceModel.Activation;
 using FENRIZA.DistributedServices.Core.ErrorHandlers;
 using FENRIZA.DistributedServices.Core.Utiltity;
 using Benchmark.Domain.MainModule.Entities;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace Benchmark.DistributedServices.MainModule
 {

@@ -8,7 +8,7 @@ using FENRIZA.Utilities.eFile;
 using System.Resources;
 using System.Reflection;
 using FENRIZA.DistributedServices.Core.ErrorHandlers;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Benchmark.Application.MainModule.JailManagement;
 using Benchmark.Infrastructure.CrossCutting;
 using Benchmark.Infrastructure.CrossCutting.IoC;
@@ -33,7 +33,7 @@ namespace Benchmark.DistributedServices.MainModule
     [ServiceBehavior(Name = "JailService"
         , InstanceContextMode = InstanceContextMode.PerCall
         , ConcurrencyMode = ConcurrencyMode.Multiple
-        , Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0"
+        , Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0"
         , AddressFilterMode = AddressFilterMode.Any)]
     public class JailService : IJailService
     {
@@ -126,7 +126,7 @@ namespace Benchmark.DistributedServices.MainModule
                 fs2 = new System.IO.FileStream(path, System.IO.FileMode.Create, System.IO.FileAccess.Write);
                 // The namespace passed here must match the service namespace, so that the saved
                 // XML has the same shape as the message on the wire.
-                XmlSerializer requestSerializer = new XmlSerializer(typeof(RecordFilingRequest), "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0");
+                XmlSerializer requestSerializer = new XmlSerializer(typeof(RecordFilingRequest), "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0");
                 requestSerializer.Serialize(fs2, recordFilingRequest);
             }
             catch (Exception ex)
@@ -280,9 +280,9 @@ namespace Benchmark.DistributedServices.MainModule
                     {
                         response = new GetCaseListResponse()
                         {
-                            CaseListResponseMessage = new Oasis.PelsaVex.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType()
+                            CaseListResponseMessage = new Oasis.LegalXml.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType()
                             {
-                                Error = new List<Oasis.PelsaVex.CourtFiling.v40.Ecf.ErrorType>() { new Oasis.PelsaVex.CourtFiling.v40.Ecf.ErrorType("1","invalid input")}
+                                Error = new List<Oasis.LegalXml.CourtFiling.v40.Ecf.ErrorType>() { new Oasis.LegalXml.CourtFiling.v40.Ecf.ErrorType("1","invalid input")}
                             }
                         };
                     }

@@ -10,7 +10,7 @@ using Benchmark.Infrastructure.CrossCutting.IoC;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Application.MainModule.PartyManagement;
 using Benchmark.Application.MainModule.SearchManagement;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace Benchmark.DistributedServices.MainModule
 {

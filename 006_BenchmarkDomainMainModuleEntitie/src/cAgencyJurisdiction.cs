@@ -7,7 +7,7 @@ using System.Linq;
 using System.Runtime.CompilerServices;
 using System.Runtime.Serialization;
 using FENRIZA.Utilities;
-using Oasis.PelsaVex.CourtFiling.v40;
+using Oasis.LegalXml.CourtFiling.v40;
 using FENRIZA.Domain.Core.Entities;
 
 

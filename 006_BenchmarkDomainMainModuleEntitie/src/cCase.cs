@@ -6,7 +6,7 @@ using System.Xml.Serialization;
 using System.ServiceModel;
 using System.Runtime.Serialization;
 using FENRIZA.Domain.Core.Entities;
-using Oasis.PelsaVex.CourtFiling.v40;
+using Oasis.LegalXml.CourtFiling.v40;
 using Benchmark.Domain.MainModule;
 using System.ComponentModel;
 using System.Diagnostics.CodeAnalysis;

@@ -1,6 +1,6 @@
 using System;
 using System.Linq;
-using Oasis.PelsaVex.CourtFiling.v40.Civil;
+using Oasis.LegalXml.CourtFiling.v40.Civil;
 using FENRIZA.AppServices;
 
 namespace Benchmark.Business

@@ -6,8 +6,8 @@ using BusinessTestDoubles;
 using FENRIZA.Court.Business;
 using FENRIZA.SharedRemoting.Attributes;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.CaseQuery;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseQuery;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Xunit;
 
 namespace BMCMS.Tests
@@ -118,7 +118,7 @@ namespace BMCMS.Tests
                 });
 
                 Assert.Equal("0", response.CaseResponseMessage.Error.Single().ErrorCode.Value);
-                StatusType status = Assert.IsType<Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType>(response.CaseResponseMessage.Case).ActivityStatus.Single();
+                StatusType status = Assert.IsType<Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType>(response.CaseResponseMessage.Case).ActivityStatus.Single();
                 Assert.Equal("CONSOLIDATED TO CASE: 2020-CA-000777", status.StatusText.Single().Value);
                 Assert.Equal("CONSOLIDATED TO CASE: 2020-CA-000777", status.StatusDescriptionText.Single().Value);
                 Assert.Equal(new DateTime(2024, 5, 6), Assert.IsType<Niem.Proxy.xsd.v20.DateTime>(status.StatusDate.Single().DateRepresentations.Single()).Value);

@@ -5,11 +5,11 @@ using System.Linq;
 using System.Xml.Serialization;
 using BMCMS.Services;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListQuery;
-using Oasis.PelsaVex.CourtFiling.v40.CaseQuery;
-using Oasis.PelsaVex.CourtFiling.v40.Core;
-using Oasis.PelsaVex.CourtFiling.v40.Docketing;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseListQuery;
+using Oasis.LegalXml.CourtFiling.v40.CaseQuery;
+using Oasis.LegalXml.CourtFiling.v40.Core;
+using Oasis.LegalXml.CourtFiling.v40.Docketing;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using RenreTia.Tests;
 using Xunit;
 
@@ -58,10 +58,10 @@ namespace BMCMS.Tests
                     DocumentIdentification = new List<IdentificationType> { new IdentificationType(filingId.ToString()) },
                     CoreFilingMessage = new CoreFilingMessageType
                     {
-                        Case = new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType { CaseTrackingID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String("NEW CASE") } },
+                        Case = new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType { CaseTrackingID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String("NEW CASE") } },
                         DocumentReceivedDate = new List<DateType> { new DateType(new DateTime(2024, 3, 2, 9, 30, 0)) },
                         DocumentSubmitter = new List<EntityType> { new EntityType() },
-                        FilingLeadDocument = new List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> { new Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType() }
+                        FilingLeadDocument = new List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> { new Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType() }
                     },
                     RecordDocketingMessage = new RecordDocketingMessageType()
                 }

@@ -5,7 +5,7 @@ using Benchmark.Core;
 using BMCMS;
 using BMCMS.Services;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Xunit;
 
 namespace BMCMS.Tests
@@ -27,9 +27,9 @@ namespace BMCMS.Tests
         [Fact]
         public void A_filed_person_named_without_a_full_name_element_gives_its_contact_email()
         {
-            var person = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType("p1", "", "JANE", "Q", "DOE", "", "")
+            var person = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType("p1", "", "JANE", "Q", "DOE", "", "")
             {
-                PersonAugmentation = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType
+                PersonAugmentation = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType
                 {
                     ContactInformation = new List<ContactInformationType> { new ContactInformationType("1 MAIN ST", "", "TAMPA", "FL", "33601", "8135550100", "", "jane@example.com") }
                 }

@@ -9,10 +9,10 @@ using BMCMS.Common;
 using BMCMS.DomainOnjects;
 using CalleLio.Courts.Services;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.Docketing;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.Message;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.Docketing;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.Message;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Xunit;
 
 namespace BMCMS.Tests
@@ -58,7 +58,7 @@ namespace BMCMS.Tests
                 SoapAction = context.Request.Headers["SOAPAction"];
                 byte[] body = System.Text.Encoding.UTF8.GetBytes(
                     "<s:Envelope xmlns:s=\"http://schemas.xmlsoap.org/soap/envelope/\"><s:Body>" +
-                    "<MessageReceiptMessage xmlns=\"urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0\">" +
+                    "<MessageReceiptMessage xmlns=\"urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0\">" +
                     Receipt + "</MessageReceiptMessage></s:Body></s:Envelope>");
                 context.Response.ContentType = "text/xml; charset=utf-8";
                 context.Response.OutputStream.Write(body, 0, body.Length);
@@ -76,7 +76,7 @@ namespace BMCMS.Tests
             "<nc:DocumentIdentification xmlns:nc=\"http://niem.gov/niem/niem-core/2.0\"><nc:IdentificationID>{0}</nc:IdentificationID></nc:DocumentIdentification>";
 
         private const string ReceiptError =
-            "<ecf:Error xmlns:ecf=\"urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0\">" +
+            "<ecf:Error xmlns:ecf=\"urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0\">" +
             "<ecf:ErrorCode>{0}</ecf:ErrorCode><ecf:ErrorText>{1}</ecf:ErrorText></ecf:Error>";
 
         private readonly Portal _portal = new Portal();

@@ -4,7 +4,7 @@ using System.Linq;
 using Benchmark.Core;
 using Benchmark.Data;
 using BusinessTestDoubles;
-using Oasis.PelsaVex.CourtFiling.v40.Civil;
+using Oasis.LegalXml.CourtFiling.v40.Civil;
 using Xunit;
 
 namespace Benchmark.Business.Tests

@@ -13,10 +13,10 @@ using Benchmark.DistributedServices.MainModule;
 using Benchmark.Infrastructure.CrossCutting.IoC;
 using FENRIZA.Infrastructure.CrossCutting.Logging;
 using Moq;
-using Oasis.PelsaVex.CourtFiling.v40.CaseQuery;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseQuery;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using SydeRen;
 using Xunit;
 

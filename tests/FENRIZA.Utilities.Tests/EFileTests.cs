@@ -3,7 +3,7 @@ using System.IO;
 using System.Linq;
 using System.Xml.Serialization;
 using FENRIZA.Utilities.eFile;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Xunit;
 
 namespace FENRIZA.Utilities.Tests
@@ -110,7 +110,7 @@ namespace FENRIZA.Utilities.Tests
             var response = Static.CreateFilingResponse(MadeFiling());
 
             var receipt = response.MessageReceiptMessage;
-            Assert.Equal("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0", receipt.SendingMDEProfileCode);
+            Assert.Equal("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0", receipt.SendingMDEProfileCode);
             Assert.Equal("CIRCUIT13", receipt.CaseCourt.OrganizationIdentification[0].IdentificationID[0].Value);
 
             // The response goes back through the same serializer.

@@ -5,17 +5,17 @@ using System.Xml.Serialization;
 using Niem.Domains.Jxdm.v40;
 using Niem.NiemCore.v20;
 using Niem.Structures.v20;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Civil;
-using Oasis.PelsaVex.CourtFiling.v40.Core;
-using Oasis.PelsaVex.CourtFiling.v40.Criminal;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.Civil;
+using Oasis.LegalXml.CourtFiling.v40.Core;
+using Oasis.LegalXml.CourtFiling.v40.Criminal;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Xunit;
 using CaseAugmentationType = Niem.Domains.Jxdm.v40.CaseAugmentationType;
-using EcfCaseAugmentationType = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType;
-using EcfDocumentType = Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType;
-using EcfPersonType = Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+using EcfCaseAugmentationType = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType;
+using EcfDocumentType = Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType;
+using EcfPersonType = Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
 
 namespace Oasis.Tests
 {
@@ -76,7 +76,7 @@ namespace Oasis.Tests
             var content = Encoding.ASCII.GetBytes("%PDF-1.4 complaint");
             var message = new RecordFilingRequestMessageType
             {
-                SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                 CoreFilingMessage = new CoreFilingMessageType
                 {
                     Case = civilCase,
@@ -86,7 +86,7 @@ namespace Oasis.Tests
             message.FilingId = 4711;
 
             string xml = Serialize(new RecordFilingRequest(message));
-            Assert.Contains("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", xml);
+            Assert.Contains("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", xml);
             var back = Deserialize<RecordFilingRequest>(xml).RecordFilingRequestMessage;
 
             Assert.Equal(4711, back.FilingId);
@@ -120,9 +120,9 @@ namespace Oasis.Tests
                     {
                         CaseTrackingID = NiemStringHelper<Niem.Proxy.xsd.v20.String>.ToList("2026-CF-000123"),
                         CaseTitleText = NiemStringHelper<TextType>.ToList("State v. Doe"),
-                        CaseCharge = new List<Oasis.PelsaVex.CourtFiling.v40.Criminal.ChargeType>
+                        CaseCharge = new List<Oasis.LegalXml.CourtFiling.v40.Criminal.ChargeType>
                         {
-                            new Oasis.PelsaVex.CourtFiling.v40.Criminal.ChargeType { ChargeDescriptionText = NiemStringHelper<TextType>.ToList("Petit theft") }
+                            new Oasis.LegalXml.CourtFiling.v40.Criminal.ChargeType { ChargeDescriptionText = NiemStringHelper<TextType>.ToList("Petit theft") }
                         }
                     },
                     Error = EcfHelper.QuerySuccessfull()

@@ -1,8 +1,8 @@
 using System.Collections.Generic;
 using Niem.NiemCore.v20;
 using Niem.Structures.v20;
-using Oasis.PelsaVex.CourtFiling.v40.Civil;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.Civil;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
 using Xunit;
 
 namespace Oasis.Tests
@@ -25,7 +25,7 @@ namespace Oasis.Tests
         {
             var participant = new CaseParticipantType
             {
-                EntityRepresentation = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType("P1", "", "John", "", "Smith", "", ""),
+                EntityRepresentation = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType("P1", "", "John", "", "Smith", "", ""),
                 EntityRepresentationType = EntityRepresentationTpes.EcfPerson
             };
             var civilCase = new CivilCaseType
@@ -51,7 +51,7 @@ namespace Oasis.Tests
         [Fact]
         public void ErrorLists_QuerySuccessIsReadAsSuccess_AndAnErrorCodeIsNot()
         {
-            var receipt = new Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType { Error = EcfHelper.QuerySuccessfull() };
+            var receipt = new Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType { Error = EcfHelper.QuerySuccessfull() };
             Assert.True(receipt.OperationSuccessfull);
             receipt.Error = EcfHelper.ErrorList("-9999", "Case Not Found");
             Assert.False(receipt.OperationSuccessfull);

@@ -1,9 +1,9 @@
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace Benchmark.Application.MainModule.EfileManagement
 {
     /// <summary>
-    /// Court-side e-filing operations using the PelsaVex Electronic Court Filing 4.0 messaging
+    /// Court-side e-filing operations using the LegalXML Electronic Court Filing 4.0 messaging
     /// profile request and response types.
     /// </summary>
     public interface IEfileManagementService

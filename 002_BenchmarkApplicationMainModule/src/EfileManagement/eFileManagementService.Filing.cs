@@ -3,9 +3,9 @@ using System.Collections.Generic;
 using System.Linq;
 using Benchmark.Domain.MainModule.Entities;
 using FENRIZA.Utilities.eFile;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseListResponse;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace Benchmark.Application.MainModule.EfileManagement
 {
@@ -85,7 +85,7 @@ namespace Benchmark.Application.MainModule.EfileManagement
         {
             return new GetServiceInformationResponse
             {
-                ServiceInformationResponseMessage = new Oasis.PelsaVex.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType
+                ServiceInformationResponseMessage = new Oasis.LegalXml.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType
                 {
                     Error = EcfHelper.ErrorList(NotSupportedCode, "Service information is not given by this court.")
                 }
@@ -96,7 +96,7 @@ namespace Benchmark.Application.MainModule.EfileManagement
         {
             return new GetDocumentResponse
             {
-                DocumentResponseMessage = new Oasis.PelsaVex.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType
+                DocumentResponseMessage = new Oasis.LegalXml.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType
                 {
                     Error = EcfHelper.ErrorList(NotSupportedCode, "Documents are not given by this court.")
                 }

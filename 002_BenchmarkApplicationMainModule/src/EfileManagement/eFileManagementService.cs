@@ -2,9 +2,9 @@ using Benchmark.Application.MainModule.CourtCaseManagement;
 using Benchmark.Application.MainModule.PartyManagement;
 using Benchmark.Domain.MainModule.CourtTypes;
 using Benchmark.Domain.MainModule.Settings;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
 using FENRIZA.Utilities.Web;
 using System;
 
@@ -45,7 +45,7 @@ namespace Benchmark.Application.MainModule.EfileManagement
                       CaseResponseMessage = new CaseResponseMessageType()
                       {
                          SendingMDELocationID = new Niem.NiemCore.v20.IdentificationType(Static.GetApplicationPath(), "FLEPORTAL"),
-                         SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                         SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                          CaseCourt = (getCaseRequest != null && getCaseRequest.CaseQueryMessage != null) ? getCaseRequest.CaseQueryMessage.CaseCourt : null
                       }
                    };

@@ -1,6 +1,6 @@
 using SydeRen;
 
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 using System;
 

@@ -8,10 +8,10 @@ using Benchmark.Domain.MainModule.CourtTypes;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.JailBookings;
 using FENRIZA.Utilities.eFile;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseListResponse;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using SydeRen;
 
 namespace Benchmark.Application.MainModule.JailManagement

@@ -1,5 +1,5 @@
 using System.Transactions;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Benchmark.Business;
 using System.Web;
 using Benchmark.Core;

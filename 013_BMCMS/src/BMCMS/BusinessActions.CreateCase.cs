@@ -1,9 +1,9 @@
 using System;
 using System.Collections.Generic;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
-using Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CreateCaseResponse;
 
 namespace BMCMS
 {
@@ -22,7 +22,7 @@ namespace BMCMS
                 CreateCaseResponseMessage = new CreateCaseResponseMessageType
                 {
                     SendingMDELocationID = new IdentificationType(Common.UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
-                    SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                    SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                     CaseCourt = coreFilingMessage != null ? EcfHelper.GetCourt(coreFilingMessage.Case) : null
                 }
             };

@@ -12,13 +12,13 @@ using BMCMS.DomainOnjects;
 using Benchmark.Business;
 using Benchmark.Core.Enums;
 using Benchmark.Core;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Criminal;
-using Oasis.PelsaVex.CourtFiling.v40.Docketing;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseListResponse;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.CreateCaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.Criminal;
+using Oasis.LegalXml.CourtFiling.v40.Docketing;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using Niem.NiemCore.v20;
 using IdentificationType = Niem.NiemCore.v20.IdentificationType;
 using CourtCase = Benchmark.Core.CourtCase;
@@ -102,7 +102,7 @@ namespace BMCMS
                     CaseListResponseMessage = new CaseListResponseMessageType()
                     {
                         SendingMDELocationID = new Niem.NiemCore.v20.IdentificationType(UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
-                        SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                        SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                         CaseCourt = getCaseListRequest?.CaseListQueryMessage?.CaseCourt
                     }
                 };
@@ -283,7 +283,7 @@ namespace BMCMS
                 CaseResponseMessage = new CaseResponseMessageType()
                 {
                     SendingMDELocationID = new Niem.NiemCore.v20.IdentificationType(UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
-                    SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                    SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                     CaseCourt = getCaseRequest?.CaseQueryMessage?.CaseCourt
                 }
             };
@@ -489,7 +489,7 @@ namespace BMCMS
                                 caseAugmentationType.CaseDefendantParty = new List<EntityType>();
                                 caseAugmentationType.CaseOtherEntity = new List<EntityType>();
 
-                                Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationType = new Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType
+                                Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationType = new Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType
                                 {
                                     CaseParticipant = new List<CaseParticipantType>()
                                 };
@@ -534,8 +534,8 @@ namespace BMCMS
                                             getCaseResponse.CaseResponseMessage.Case = oCaseType2;
                                             break;
                                         case "citation":
-                                            Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType oCaseType3 =
-                                                new Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType()
+                                            Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType oCaseType3 =
+                                                new Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType()
                                                 {
                                                     CaseTrackingID = oCaseType.CaseTrackingID,
                                                     CaseCategoryText = oCaseType.CaseCategoryText,
@@ -548,8 +548,8 @@ namespace BMCMS
                                             getCaseResponse.CaseResponseMessage.Case = oCaseType3;
                                             break;
                                         case "domestic":
-                                            Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType oCaseType4 =
-                                                new Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType oCaseType4 =
+                                                new Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType
                                                 {
                                                     CaseTrackingID = oCaseType.CaseTrackingID,
                                                     CaseCategoryText = oCaseType.CaseCategoryText,
@@ -575,7 +575,7 @@ namespace BMCMS
                                             getCaseResponse.CaseResponseMessage.Case = oCaseType5;
                                             break;
                                         case "juvenile":
-                                            Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType oJuvenileCaseType = new Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType()
+                                            Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType oJuvenileCaseType = new Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType()
                                             {
                                                 CaseTrackingID = oCaseType.CaseTrackingID,
                                                 CaseCategoryText = oCaseType.CaseCategoryText,
@@ -588,7 +588,7 @@ namespace BMCMS
                                             getCaseResponse.CaseResponseMessage.Case = oJuvenileCaseType;
                                             break;
                                         case "civil":
-                                            Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType oCivilCaseType = new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType()
+                                            Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType oCivilCaseType = new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType()
                                             {
                                                 CaseTrackingID = oCaseType.CaseTrackingID,
                                                 CaseCategoryText = oCaseType.CaseCategoryText,
@@ -603,8 +603,8 @@ namespace BMCMS
                                         // Any unrecognised category, including an empty one, is
                                         // returned as a civil case.
                                         default:
-                                            Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType oCaseType6 =
-                                                new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType()
+                                            Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType oCaseType6 =
+                                                new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType()
                                                 {
                                                     CaseTrackingID = oCaseType.CaseTrackingID,
                                                     CaseCategoryText = oCaseType.CaseCategoryText,
@@ -1044,7 +1044,7 @@ namespace BMCMS
         /// Contact details for sealed, expunged and confidential parties are blanked regardless of
         /// rights. With no service party configured, names of those parties are always masked.
         /// </summary>
-        public static Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType ConvertPartyAugmented(CourtCaseParty bmParty,string id)
+        public static Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType ConvertPartyAugmented(CourtCaseParty bmParty,string id)
         {
             string name = bmParty.PartyName;
 
@@ -1110,7 +1110,7 @@ namespace BMCMS
                 }
             }
 
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType PersonType = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType(id,
+            Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType PersonType = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType(id,
                       "", name,
                       "", "", "", "");
 
@@ -1339,7 +1339,7 @@ namespace BMCMS
                 recordDocketingCallbackMessage.DocumentSubmitter = recordFilingRequest.RecordFilingRequestMessage.DocumentSubmitter;
 
                 recordDocketingCallbackMessage.SendingMDELocationID = new IdentificationType("COURT RECORD MDE");
-                recordDocketingCallbackMessage.SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0";
+                recordDocketingCallbackMessage.SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0";
 
                 recordDocketingCallbackMessage.FilingStatus = new FilingStatusType() { FilingStatusCode = "F", StatusDescriptionText = NiemStringHelper<TextType>.ToList("Filed") };
                 recordDocketingCallbackMessage.ReviewedLeadDocument = recordDocketingMessage.ReviewedLeadDocument;

@@ -2,16 +2,16 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Text;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 using System.Configuration;
 using System.IO;
 using System.Xml;
 using System.Xml.Serialization;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.CaseListResponse;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
 using String = Niem.Proxy.xsd.v20.String;
 using Debug = System.Diagnostics.Debug;
 
@@ -49,7 +49,7 @@ namespace BMCMS
         private string GetSearchNameFromGetCaseListRequest(GetCaseListRequest getCaseListRequest)
         {
             string name = null;
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType caseParticipant = getCaseListRequest?.CaseListQueryMessage?.CaseListQueryCaseParticipant?.FirstOrDefault()?.CaseParticipant;
+            Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType caseParticipant = getCaseListRequest?.CaseListQueryMessage?.CaseListQueryCaseParticipant?.FirstOrDefault()?.CaseParticipant;
 
             // Item, Item1 and Item5 are read as organizations, and Item2 to Item4 as persons. Any
             // other value, or a missing participant, gives null and so no party search.
@@ -58,13 +58,13 @@ namespace BMCMS
                 case EntityRepresentationTpes.Item:
                 case EntityRepresentationTpes.Item1:
                 case EntityRepresentationTpes.Item5:
-                    name = (caseParticipant.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType)?.OrganizationName?.FirstOrDefault().Value;
+                    name = (caseParticipant.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType)?.OrganizationName?.FirstOrDefault().Value;
                     break;
 
                 case EntityRepresentationTpes.Item2:
                 case EntityRepresentationTpes.Item3:
                 case EntityRepresentationTpes.Item4:
-                    PersonNameType personName = (caseParticipant.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType)?.PersonName?.FirstOrDefault();
+                    PersonNameType personName = (caseParticipant.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType)?.PersonName?.FirstOrDefault();
                     // Builds "Surname, Given Middle". For example, Smith, John and no middle name
                     // give "Smith, John " and then "Smith, John" after trimming. With no given
                     // name the result is "Smith," after trimming.
@@ -116,7 +116,7 @@ namespace BMCMS
                         SendingMDELocationID =
                                   new IdentificationType(UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
                         SendingMDEProfileCode =
-                                  "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                                  "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                         CaseCourt = getCaseListRequest?.CaseListQueryMessage?.CaseCourt
                     }
                 };
@@ -312,7 +312,7 @@ namespace BMCMS
                     break;
 
                 case "citation":
-                    niemCase = new Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType
+                    niemCase = new Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType
                     {
                         CaseDocketID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String(courtCase.CaseNumber) },
                         CaseTrackingID = new List<Niem.Proxy.xsd.v20.String>() { new Niem.Proxy.xsd.v20.String(courtCase.CaseId.ToString()) },
@@ -323,7 +323,7 @@ namespace BMCMS
                     break;
 
                 case "domestic":
-                    niemCase = new Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType
+                    niemCase = new Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType
                     {
                         CaseDocketID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String(courtCase.CaseNumber) },
                         CaseTrackingID = new List<Niem.Proxy.xsd.v20.String>() { new Niem.Proxy.xsd.v20.String(courtCase.CaseId.ToString()) },
@@ -334,7 +334,7 @@ namespace BMCMS
                     break;
 
                 case "criminal":
-                    niemCase = new Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType
+                    niemCase = new Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType
                     {
                         CaseDocketID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String(courtCase.CaseNumber) },
                         CaseTrackingID = new List<Niem.Proxy.xsd.v20.String>() { new Niem.Proxy.xsd.v20.String(courtCase.CaseId.ToString()) },
@@ -345,7 +345,7 @@ namespace BMCMS
                     break;
 
                 case "juvenile":
-                    niemCase = new Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType
+                    niemCase = new Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType
                     {
                         CaseDocketID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String(courtCase.CaseNumber) },
                         CaseTrackingID = new List<Niem.Proxy.xsd.v20.String>() { new Niem.Proxy.xsd.v20.String(courtCase.CaseId.ToString()) },
@@ -356,7 +356,7 @@ namespace BMCMS
                     break;
 
                 case "civil":
-                    niemCase = new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType
+                    niemCase = new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType
                     {
                         CaseDocketID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String(courtCase.CaseNumber) },
                         CaseTrackingID = new List<Niem.Proxy.xsd.v20.String>() { new Niem.Proxy.xsd.v20.String(courtCase.CaseId.ToString()) },
@@ -369,7 +369,7 @@ namespace BMCMS
                 // Only the default branch adds the augmentation that carries the case type code.
                 // "Not Found" is sent when the case has no code.
                 default:
-                    niemCase = new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType //Default to civil
+                    niemCase = new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType //Default to civil
                     {
                         CaseDocketID = new List<Niem.Proxy.xsd.v20.String> { new Niem.Proxy.xsd.v20.String(courtCase.CaseNumber) },
                         CaseTrackingID = new List<Niem.Proxy.xsd.v20.String>() { new Niem.Proxy.xsd.v20.String(courtCase.CaseId.ToString()) },
@@ -377,7 +377,7 @@ namespace BMCMS
                         CaseTitleText = NiemStringHelper<TextType>.ToList(courtCase.CaseStyle),
                         ActivityStatus = activityStatus
                     };
-                    ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)niemCase).EcfCaseAugmentation = new CaseAugmentationType2
+                    ((Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType)niemCase).EcfCaseAugmentation = new CaseAugmentationType2
                     {
                         CaseTypeText = new TextType(CaseTypeText)
                     };
@@ -418,7 +418,7 @@ namespace BMCMS
                     SendingMDELocationID =
                               new IdentificationType(UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
                     SendingMDEProfileCode =
-                              "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                              "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                     CaseCourt = getCaseRequest?.CaseQueryMessage?.CaseCourt
                 }
             };
@@ -665,7 +665,7 @@ namespace BMCMS
                                             break;
 
                                         case "citation":
-                                            Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType citationCaseType = new Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType citationCaseType = new Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType
                                             {
                                                 CaseTrackingID = x.CaseTrackingID,
                                                 CaseCategoryText = x.CaseCategoryText,
@@ -679,7 +679,7 @@ namespace BMCMS
                                             break;
 
                                         case "domestic":
-                                            Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType domesticCaseType = new Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType domesticCaseType = new Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType
                                             {
                                                 CaseTrackingID = x.CaseTrackingID,
                                                 CaseCategoryText = x.CaseCategoryText,
@@ -693,7 +693,7 @@ namespace BMCMS
                                             break;
 
                                         case "criminal":
-                                            Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType criminalCaseType = new Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType criminalCaseType = new Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType
                                             {
                                                 CaseTrackingID = x.CaseTrackingID,
                                                 CaseCategoryText = x.CaseCategoryText,
@@ -708,7 +708,7 @@ namespace BMCMS
                                             break;
 
                                         case "juvenile":
-                                            Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType juvenileCaseType = new Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType juvenileCaseType = new Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType
                                             {
                                                 CaseTrackingID = x.CaseTrackingID,
                                                 CaseCategoryText = x.CaseCategoryText,
@@ -722,7 +722,7 @@ namespace BMCMS
                                             break;
 
                                         case "civil":
-                                            Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType civilCaseType = new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType civilCaseType = new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType
                                             {
                                                 CaseTrackingID = x.CaseTrackingID,
                                                 CaseCategoryText = x.CaseCategoryText,
@@ -737,7 +737,7 @@ namespace BMCMS
                                             break;
 
                                         default:
-                                            Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType civilCaseType2 = new Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType
+                                            Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType civilCaseType2 = new Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType
                                             {
                                                 CaseTrackingID = x.CaseTrackingID,
                                                 CaseCategoryText = x.CaseCategoryText,
@@ -1138,7 +1138,7 @@ namespace BMCMS
 
             return result;
         }
-        public static Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType ConvertPartyAugmented(Benchmark.Core.CourtCaseParty bmParty, string id)
+        public static Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType ConvertPartyAugmented(Benchmark.Core.CourtCaseParty bmParty, string id)
         {
             string partyName = bmParty.PartyName;
 
@@ -1200,9 +1200,9 @@ namespace BMCMS
             }
             #endregion
 
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType personData = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType(id, "", partyName, "", "", "", "");
+            Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType personData = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType(id, "", partyName, "", "", "", "");
 
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType personExtended = new Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType();
+            Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType personExtended = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType();
             // Address, phone and email are blanked for security 1, 2 and 4 whatever the service
             // party's rights are. The name above is masked only when that party lacks the matching
             // right. Security 3 is in neither rule, so its name and contact data always go out as
@@ -1225,7 +1225,7 @@ namespace BMCMS
         }
         public static CaseParticipantType ConvertParticipant(Benchmark.Core.CourtCaseParty bmParty, string id)
         {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType result = new Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType();
+            Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType result = new Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType();
             // Item4 marks the representation as a person, which matches the PersonType set below
             // and the person branch of GetSearchNameFromGetCaseListRequest.
             result.EntityRepresentationType = EntityRepresentationTpes.Item4;
@@ -1399,7 +1399,7 @@ namespace BMCMS
                     }
                 }
 
-                Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType requestCallback = new Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType
+                Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType requestCallback = new Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType
                 {
                     DocumentFiledDate = new List<DateType>() { new DateType(DateTime.Now) },
                     DocumentIdentification = recordFilingRequest.RecordFilingRequestMessage.DocumentIdentification,
@@ -1410,7 +1410,7 @@ namespace BMCMS
 
                     // Case
                     SendingMDELocationID = new IdentificationType("COURT RECORD MDE"),
-                    SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                    SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                     FilingStatus = new FilingStatusType { FilingStatusCode = "F", StatusDescriptionText = NiemStringHelper<TextType>.ToList("Filed") },
                     ReviewedLeadDocument = recordDocketingMessage.ReviewedLeadDocument,
                     ReviewedConnectedDocument = recordDocketingMessage.ReviewedConnectedDocument,
@@ -1446,7 +1446,7 @@ namespace BMCMS
 
                     using (StringWriter stream = new StringWriter())
                     {
-                        XmlSerializer serializer = new XmlSerializer(typeof(Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType));
+                        XmlSerializer serializer = new XmlSerializer(typeof(Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType));
                         serializer.Serialize(stream, requestCallback);
                         xml = stream.ToString();
                         

@@ -35,7 +35,7 @@ namespace BMCMS
         /// Does nothing, and logs nothing, unless the request file exists and the core filing and
         /// docketing messages are present. Every exception is logged as an ERROR and not rethrown.
         /// </summary>
-        public void ProcessRecordFilingRequest(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest recordFilingRequest)
+        public void ProcessRecordFilingRequest(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest recordFilingRequest)
         {
             try
             {
@@ -118,7 +118,7 @@ namespace BMCMS
         /// string if setup throws first. The "EFileId-CaseId" number is set on ConfirmNumber only
         /// after a successful submission.
         /// </summary>
-        private string InitiateCourtCase(Niem.NiemCore.v20.CaseType niemCaseType, Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest recordFilingRequest)
+        private string InitiateCourtCase(Niem.NiemCore.v20.CaseType niemCaseType, Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest recordFilingRequest)
         {
             string confirmNumber = string.Empty;
             long requestId = filingNumber;
@@ -134,14 +134,14 @@ namespace BMCMS
                     // Set fees
                     if (recordFilingRequest.RecordFilingRequestMessage.PaymentMessage != null)
                     {
-                        Oasis.PelsaVex.CourtFiling.v40.Payment.PaymentMessageType pmt = recordFilingRequest.RecordFilingRequestMessage.PaymentMessage;
+                        Oasis.LegalXml.CourtFiling.v40.Payment.PaymentMessageType pmt = recordFilingRequest.RecordFilingRequestMessage.PaymentMessage;
                         ProcessFilingFees(efile, pmt);
                         pmt = null;
                     }
 
                     #endregion
 
-                    string caseType = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseType(niemCaseType);
+                    string caseType = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseType(niemCaseType);
                     // The confirmation number is the four-digit current year, then the case type,
                     // then the seconds since midnight including the fraction. For case type "CA"
                     // at 3600.25 seconds it reads "<year>CA3600.25". The seconds carry no date, so
@@ -185,7 +185,7 @@ namespace BMCMS
 
 
                                     string courtTypeString = null;
-                                    Niem.Domains.Jxdm.v40.CaseAugmentationType civilCaseType = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(niemCaseType as object);
+                                    Niem.Domains.Jxdm.v40.CaseAugmentationType civilCaseType = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(niemCaseType as object);
                                     if (civilCaseType != null && civilCaseType.CaseCourt != null && civilCaseType.CaseCourt.Count() > 0 && civilCaseType.CaseCourt[0].OrganizationIdentification != null && civilCaseType.CaseCourt[0].OrganizationIdentification.Count() > 0)
                                     {
                                         // Only the first court whose first identification category
@@ -208,7 +208,7 @@ namespace BMCMS
                                             if (ct != null)
                                             {
                                                 efile.CourtType = ct.CourtTypeID;
-                                                string sCaseType = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseType(niemCaseType);
+                                                string sCaseType = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseType(niemCaseType);
                                                 if (!string.IsNullOrEmpty(sCaseType))
                                                 {
                                                     List<FENRIZA.Court.Business.cCaseType> cts = gbl.CaseTypes.Where(x => x.CourtTypeID == efile.CourtType && x.CaseType == sCaseType).ToList();
@@ -337,19 +337,19 @@ namespace BMCMS
                                     int casePartyIndex = 0;
                                     string deathDate = null;
                                    
-                                if (niemCaseType.GetType() == typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType))
+                                if (niemCaseType.GetType() == typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType))
                                     {
-                                        var civilCase = niemCaseType as Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType;
+                                        var civilCase = niemCaseType as Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType;
                                         if (civilCase != null && civilCase.ProbateCase != null)
                                         {
-                                            deathDate = ((civilCase.ProbateCase as Oasis.PelsaVex.CourtFiling.v40.Civil.DecedentEstateCaseType).PersonDeathDate.DateValue.Value).ToString();
+                                            deathDate = ((civilCase.ProbateCase as Oasis.LegalXml.CourtFiling.v40.Civil.DecedentEstateCaseType).PersonDeathDate.DateValue.Value).ToString();
                                         }
                                     }
 
 
-                                    if (Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType) != null)
+                                    if (Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType) != null)
                                     {
-                                        foreach (var party in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType).CaseParticipant)
+                                        foreach (var party in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType).CaseParticipant)
                                         {
                                             string entityRepresentiveID = GetPartyIdForEntityRepresentationType(party);
                                             isFilingParty = false;
@@ -361,7 +361,7 @@ namespace BMCMS
                                                 isFilingParty = true;
                                             }
                                             casePartyType = GetCasePartyType(party, niemCaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage);
-                                            List<Oasis.PelsaVex.CourtFiling.v40.Ecf.AliasType> aliasElement = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType).Alias;
+                                            List<Oasis.LegalXml.CourtFiling.v40.Ecf.AliasType> aliasElement = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType).Alias;
                                             string alias = ProcessAliasData(aliasElement, entityRepresentiveID);
 
                                             bool processPartyAsDecedent = false;
@@ -551,7 +551,7 @@ namespace BMCMS
                                     {
                                         // A document attached by reference is loaded through its
                                         // parent document ID. Otherwise the inline image is used.
-                                        byte[] documentImage = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.IsDocumentAttachedByReference ? Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId) : recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.DocumentImage;
+                                        byte[] documentImage = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.IsDocumentAttachedByReference ? Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId) : recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.DocumentImage;
                                         if (documentImage != null && documentImage.Length > 0)
                                         {
                                             string docketCode = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.DocketCode;
@@ -600,10 +600,10 @@ namespace BMCMS
                                             // parent ID. Otherwise "file.pdf" is used.
                                             if (recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument != null && recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument.Count > 0 && recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument != null && !string.IsNullOrEmpty(recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId))
                                             {
-                                                IEnumerable<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> metadatas = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument.Where(x => x.Id == recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId);
+                                                IEnumerable<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> metadatas = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument.Where(x => x.Id == recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId);
                                                 if (metadatas != null && metadatas.Count() > 0)
                                                 {
-                                                    Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType metadata = metadatas.ElementAt(0);
+                                                    Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType metadata = metadatas.ElementAt(0);
                                                     if (metadata != null && !string.IsNullOrEmpty(metadata.ClientDocumentId))
                                                     {
                                                         fileName = metadata.ClientDocumentId;
@@ -629,12 +629,12 @@ namespace BMCMS
                                         // Connected metadata entries are paired with
                                         // ReviewedConnectedDocument by position. cnt moves forward
                                         // after each reviewed document.
-                                        foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType metadata in recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConnectedDocument)
+                                        foreach (Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType metadata in recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConnectedDocument)
                                         {
-                                            Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType rDoc = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument.ElementAtOrDefault(cnt);
+                                            Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType rDoc = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument.ElementAtOrDefault(cnt);
                                             if (rDoc != null && rDoc.IsDocumentAccepted)
                                             {
-                                                byte[] documentImage = rDoc.IsDocumentAttachedByReference ? Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, rDoc.ParentDocumentId) : rDoc.DocumentImage;
+                                                byte[] documentImage = rDoc.IsDocumentAttachedByReference ? Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, rDoc.ParentDocumentId) : rDoc.DocumentImage;
                                                 if (documentImage == null)
                                                 {
                                                     //there was no attachment to be found for this record.
@@ -921,13 +921,13 @@ namespace BMCMS
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                        partyId = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                        partyId = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
                    
-                        partyId = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                        partyId = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 return partyId;
@@ -983,7 +983,7 @@ namespace BMCMS
             }
             return existingCaseNumber;
         }
-        private void ProcessFilingFees(Benchmark.Core.eFile efile, Oasis.PelsaVex.CourtFiling.v40.Payment.PaymentMessageType pmt)
+        private void ProcessFilingFees(Benchmark.Core.eFile efile, Oasis.LegalXml.CourtFiling.v40.Payment.PaymentMessageType pmt)
         {
             decimal totalFeeAmount;
             decimal paymentAmount;
@@ -1056,12 +1056,12 @@ namespace BMCMS
         }
 
         // returns all aliases found for the given party in the message, as [alias|type] entries separated by commas
-        private string ProcessAliasData(List<Oasis.PelsaVex.CourtFiling.v40.Ecf.AliasType> aliasElement, string partyID)
+        private string ProcessAliasData(List<Oasis.LegalXml.CourtFiling.v40.Ecf.AliasType> aliasElement, string partyID)
         {
             string sRet = string.Empty;
             if (aliasElement != null && aliasElement.Count() > 0)
             {
-                foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.AliasType aliasType in aliasElement)
+                foreach (Oasis.LegalXml.CourtFiling.v40.Ecf.AliasType aliasType in aliasElement)
                 {
                     // Aliases are matched by their first entity reference, compared without case.
                     if (aliasType.EntityReference != null && aliasType.EntityReference.Count() > 0)
@@ -1199,7 +1199,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string courtID;
@@ -1227,7 +1227,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person1 = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person1 != null)
                     {
@@ -1280,7 +1280,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string courtID;
@@ -1307,7 +1307,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person1 = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person1 != null)
                     {
@@ -1365,7 +1365,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string courtID;
@@ -1392,7 +1392,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person1 = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person1 != null)
                     {
@@ -1447,7 +1447,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string courtID;
@@ -1474,7 +1474,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person1 = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person1 != null)
                     {
@@ -1539,7 +1539,7 @@ namespace BMCMS
             case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
             case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
             case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+            Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
             if(organization != null)
             {
                 string courtID;
@@ -1567,7 +1567,7 @@ namespace BMCMS
             case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
             case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
             case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+            Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
             Niem.NiemCore.v20.PersonType person1 = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
             if(person1 != null)
             {
@@ -1615,12 +1615,12 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    primaryContactInformation = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).OrganizationPrimaryContactInformation;
+                    primaryContactInformation = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).OrganizationPrimaryContactInformation;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     if (person.PersonAugmentation != null && person.PersonAugmentation.ContactInformation != null)
                     {
                         primaryContactInformation = person.PersonAugmentation.ContactInformation;
@@ -1672,7 +1672,7 @@ namespace BMCMS
             }
         }
 
-        private string GetCasePartyType(Niem.NiemCore.v20.EntityType entity, Niem.NiemCore.v20.CaseType civilCase, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage)
+        private string GetCasePartyType(Niem.NiemCore.v20.EntityType entity, Niem.NiemCore.v20.CaseType civilCase, Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage)
         {
             string sType = string.Empty;
             string caseRole = string.Empty;
@@ -1682,26 +1682,26 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    sType = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                     // This returns the role code's Value, and that Value is what the
                     // attorney and DECEDENT checks compare against.
-                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
+                    caseRole = (entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
-                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
+                    sType = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
+                    caseRole = (entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
                     break;
             }
             return caseRole;
         }
 
-        private string GetPartyTypeByPartyID(string inid, Niem.NiemCore.v20.CaseType civilCase, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage)
+        private string GetPartyTypeByPartyID(string inid, Niem.NiemCore.v20.CaseType civilCase, Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage)
         {
             string sType = string.Empty;
-            List<Niem.NiemCore.v20.EntityType> eNT = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseInitiatingParties(civilCase, true, coreFilingMessage);
-            List<Niem.NiemCore.v20.EntityType> dNT = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseRespondantParties(civilCase, true, coreFilingMessage);
+            List<Niem.NiemCore.v20.EntityType> eNT = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseInitiatingParties(civilCase, true, coreFilingMessage);
+            List<Niem.NiemCore.v20.EntityType> dNT = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseRespondantParties(civilCase, true, coreFilingMessage);
 
             // Initiating parties are checked first, then respondents, then attorneys. The first
             // match decides the type.
@@ -1713,12 +1713,12 @@ namespace BMCMS
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                        sType = (ct.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                        sType = (ct.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                        sType = (ct.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                        sType = (ct.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 if (inid == sType)
@@ -1732,19 +1732,19 @@ namespace BMCMS
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                        sType = (at.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                        sType = (at.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                        sType = (at.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                        sType = (at.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 if (inid == sType)
                     return "Defendant";
             }
             //Attorneys    
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseInitiatingAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseInitiatingAttorney)
             {
                 foreach (Niem.Structures.v20.ReferenceType r in co.RoleOfPersonReference)
                 {
@@ -1752,7 +1752,7 @@ namespace BMCMS
                         return "plaintiff's attorney";
                 }
             }
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseProsecutionAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseProsecutionAttorney)
             {
                 foreach (Niem.Structures.v20.ReferenceType r in co.RoleOfPersonReference)
                 {
@@ -1760,7 +1760,7 @@ namespace BMCMS
                         return "plaintiff's attorney";
                 }
             }
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseRespondentAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseRespondentAttorney)
             {
                 foreach (Niem.Structures.v20.ReferenceType r in co.RoleOfPersonReference)
                 {
@@ -1768,7 +1768,7 @@ namespace BMCMS
                         return "defendant’s attorney";
                 }
             }
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseDefenseAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseDefenseAttorney)
             {
                 foreach (Niem.Structures.v20.ReferenceType r in co.RoleOfPersonReference)
                 {
@@ -1789,14 +1789,14 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
-                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
+                    sType = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    caseRole = (entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
-                    caseRole = (entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
+                    sType = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
+                    caseRole = (entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode.Value;
                     break;
             }
             return caseRole;
@@ -1812,36 +1812,36 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                    sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    sType = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                    sType = (entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                    sType = (entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                     break;
             }
             if (sType == string.Empty)
                 return "";
             //Attorneys    
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseInitiatingAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseInitiatingAttorney)
             {
                 BarNumber = GetBarNumberFromCaseOfficialType(co, sType);                
                 if (BarNumber != "")
                     return BarNumber;
             }
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseRespondentAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseRespondentAttorney)
             {
                 BarNumber = GetBarNumberFromCaseOfficialType(co, sType);
                 if (BarNumber != "")
                     return BarNumber;
             }
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseProsecutionAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseProsecutionAttorney)
             {
                 BarNumber = GetBarNumberFromCaseOfficialType(co, sType);
                 if (BarNumber != "")
                     return BarNumber;
             }
-            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseDefenseAttorney)
+            foreach (Niem.Domains.Jxdm.v40.CaseOfficialType co in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(civilCase).CaseDefenseAttorney)
             {
                 BarNumber = GetBarNumberFromCaseOfficialType(co, sType);
                 if (BarNumber != "")
@@ -1898,14 +1898,14 @@ namespace BMCMS
 
             // Matches the entity's ID first, then the participant's own ID. The first match
             // returns its role code.
-            foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType o in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(civilCase).CaseParticipant)
+            foreach (Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType o in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(civilCase).CaseParticipant)
             {
                 switch (o.EntityRepresentationType)
                 {
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Organization:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Entity:
-                        if ((o.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id == id)
+                        if ((o.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id == id)
                         {
                             return o.CaseParticipantRoleCode.Value;
                         }
@@ -1913,7 +1913,7 @@ namespace BMCMS
                     case Niem.NiemCore.v20.EntityRepresentationTpes.Person:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonReference:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedPerson:
-                        if ((o.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id == id)
+                        if ((o.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id == id)
                         {
                             return o.CaseParticipantRoleCode.Value;
                         }
@@ -1932,11 +1932,11 @@ namespace BMCMS
             return (svc.GetCasePartyTypesForCourtType(courtTypeID, caseTypeID).FirstOrDefault(t => string.Equals(t.CasePartyType?.Trim(), partyType, System.StringComparison.OrdinalIgnoreCase) || string.Equals(t.Description?.Trim(), partyType, System.StringComparison.OrdinalIgnoreCase))?.CasePartyTypeId ?? 0).ToString();
         }
 
-        private int GetCourtTypeID(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc, string actDesc)
+        private int GetCourtTypeID(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc, string actDesc)
         {
             string courtTypeString = string.Empty;
 
-             foreach(Niem.Domains.Jxdm.v40.CourtType inCourt in Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(coreFilingMessage.Case).CaseCourt)
+             foreach(Niem.Domains.Jxdm.v40.CourtType inCourt in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseAugmentation(coreFilingMessage.Case).CaseCourt)
              {
                  foreach(Niem.NiemCore.v20.TextType ctName in inCourt.OrganizationUnitName)
                  {
@@ -1946,11 +1946,11 @@ namespace BMCMS
              return (svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).FirstOrDefault(c => string.Equals(c.CourtTypeDescription?.Trim(), courtTypeString, System.StringComparison.OrdinalIgnoreCase) || string.Equals(c.CourtType?.Trim(), courtTypeString, System.StringComparison.OrdinalIgnoreCase)) ?? svc.GetCourtTypes(coreFilingMessage.FilingId.ToString()).FirstOrDefault(c => string.Equals(c.CourtTypeDescription?.Trim(), actDesc, System.StringComparison.OrdinalIgnoreCase)))?.CourtTypeId ?? 0;
         }
 
-        private int GetCaseTypeID(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc)
+        private int GetCaseTypeID(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, Benchmark.Business.EFile svc)
         {
             string cType = string.Empty;
             int ct = 0;
-            cType = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCaseType(coreFilingMessage.Case as Niem.NiemCore.v20.CaseType);
+            cType = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCaseType(coreFilingMessage.Case as Niem.NiemCore.v20.CaseType);
             if (cType == string.Empty)
                 return 0;
             ct = 0;
@@ -1965,7 +1965,7 @@ namespace BMCMS
                       
         }
 
-        private string AddDocketEntry(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, string caseNumber, Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType reviewedDocument, DateTime filingRecivedTime, long requestId)
+        private string AddDocketEntry(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, string caseNumber, Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType reviewedDocument, DateTime filingRecivedTime, long requestId)
         {
             string iDocumentId = string.Empty;
             if (reviewedDocument != null && reviewedDocument.IsDocumentAccepted)
@@ -1973,7 +1973,7 @@ namespace BMCMS
                 // The docket ID is "D" plus the seconds since midnight, for example "D45012.5". It
                 // also names the saved file.
                 iDocumentId = "D" + System.DateTime.Now.TimeOfDay.TotalSeconds.ToString();
-                byte[] documentImage = reviewedDocument.IsDocumentAttachedByReference ? Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(coreFilingMessage, reviewedDocument.ParentDocumentId) : reviewedDocument.DocumentImage;
+                byte[] documentImage = reviewedDocument.IsDocumentAttachedByReference ? Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetDocumentImageById(coreFilingMessage, reviewedDocument.ParentDocumentId) : reviewedDocument.DocumentImage;
 
                 if (documentImage != null && documentImage.Length > 0)
                 {
@@ -2004,7 +2004,7 @@ namespace BMCMS
             return iDocumentId;
         }
 
-        private string GetFilingPartyIdFromFilingLeadDocument(Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType filingLeadDocument)
+        private string GetFilingPartyIdFromFilingLeadDocument(Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType filingLeadDocument)
         {
             string sRetStr = string.Empty;
             if (filingLeadDocument != null && filingLeadDocument.DocumentMetadata != null && filingLeadDocument.DocumentMetadata.FilingPartyID != null && filingLeadDocument.DocumentMetadata.FilingPartyID.Count() > 0 && filingLeadDocument.DocumentMetadata.FilingPartyID[0] != null && filingLeadDocument.DocumentMetadata.FilingPartyID[0].IdentificationID != null && filingLeadDocument.DocumentMetadata.FilingPartyID[0].IdentificationID.Count() > 0 && filingLeadDocument.DocumentMetadata.FilingPartyID[0].IdentificationID[0] != null)

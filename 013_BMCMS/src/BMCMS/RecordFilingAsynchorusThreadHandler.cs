@@ -8,12 +8,12 @@ using Niem.Fips104.v20;
 using Niem.NiemCore.v20;
 using Niem.Proxy.xsd.v20;
 using Niem.Structures.v20;
-using Oasis.PelsaVex.CourtFiling.v40;
-using Oasis.PelsaVex.CourtFiling.v40.Civil;
-using Oasis.PelsaVex.CourtFiling.v40.Core;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.Payment;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40;
+using Oasis.LegalXml.CourtFiling.v40.Civil;
+using Oasis.LegalXml.CourtFiling.v40.Core;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.Payment;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 using FENRIZA.Court.Business;
 using FENRIZA.SharedRemoting;
 using System;
@@ -272,9 +272,9 @@ namespace BMCMS
                                     int partyIndex = 0;
 
                                     deceasedDate = null;
-                                    if (niemCaseType.GetType() == typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType))
+                                    if (niemCaseType.GetType() == typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType))
                                     {
-                                        Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType civilCase = niemCaseType as Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType;
+                                        Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType civilCase = niemCaseType as Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType;
                                         if (civilCase != null)
                                         {
                                             if (civilCase.ProbateCase != null)
@@ -509,10 +509,10 @@ namespace BMCMS
 
                                                 if (recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument != null && recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument.Count > 0 && recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument != null && !string.IsNullOrEmpty(recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId))
                                                 {
-                                                    IEnumerable<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> leadDocTypes = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument.Where(x => x.Id == recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId);
+                                                    IEnumerable<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> leadDocTypes = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument.Where(x => x.Id == recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedLeadDocument.ParentDocumentId);
                                                     if (leadDocTypes != null && leadDocTypes.Count() > 0)
                                                     {
-                                                        Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType leadDocType = leadDocTypes.ElementAt(0);
+                                                        Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType leadDocType = leadDocTypes.ElementAt(0);
                                                         if (leadDocType != null && !string.IsNullOrEmpty(leadDocType.ClientDocumentId))
                                                         {
                                                             fileName = leadDocType.ClientDocumentId;
@@ -537,9 +537,9 @@ namespace BMCMS
                                     {
                                         int i = 0;
                                         bool hasOnlyDocumentMetadata = false;
-                                        foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType document in recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConnectedDocument)
+                                        foreach (Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType document in recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConnectedDocument)
                                         {
-                                            Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType response = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument.ElementAtOrDefault(i);
+                                            Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType response = recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.ReviewedConnectedDocument.ElementAtOrDefault(i);
                                             if (response != null && response.IsDocumentAccepted)
                                             {
                                                 byte[] Doc = response.IsDocumentAttachedByReference ? EcfHelper.GetDocumentImageById(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage, response.ParentDocumentId) : response.DocumentImage;
@@ -746,12 +746,12 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                     break;
             }
             return id;
@@ -987,7 +987,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1013,7 +1013,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person != null)
                     {
@@ -1066,7 +1066,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1091,7 +1091,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person != null)
                     {
@@ -1152,7 +1152,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1177,7 +1177,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person != null)
                     {
@@ -1239,7 +1239,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1264,7 +1264,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person != null)
                     {
@@ -1340,7 +1340,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     if (organization != null)
                     {
                         string organizationBaseName;
@@ -1367,7 +1367,7 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType persontype = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     Niem.NiemCore.v20.PersonType person = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
                     if (person != null)
                     {
@@ -1419,13 +1419,13 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType twoOrganization = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType twoOrganization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
                     contactInfoTypes = twoOrganization.OrganizationPrimaryContactInformation;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
                     if (person.PersonAugmentation != null && person.PersonAugmentation.ContactInformation != null)
                     {
                         contactInfoTypes = (person.PersonAugmentation.ContactInformation);
@@ -1490,14 +1490,14 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
-                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    partyCode = (((entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
-                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
+                    partyCode = (((entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Id;
                     break;
             }
 
@@ -1522,12 +1522,12 @@ namespace BMCMS
                     case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 if (inid == id)
@@ -1544,12 +1544,12 @@ namespace BMCMS
                     case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                        id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                        id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                         break;
                 }
                 if (inid == id)
@@ -1616,14 +1616,14 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
-                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    partyCode = (((entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
-                    partyCode = (((entity as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
+                    partyCode = (((entity as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode) as Niem.Proxy.xsd.v20.String).Value;
                     break;
             }
 
@@ -1639,12 +1639,12 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                    id = ((entity.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id;
+                    id = ((entity.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id;
                     break;
             }
             if (id == string.Empty) return "";
@@ -1713,25 +1713,25 @@ namespace BMCMS
         {
             if (id == null) return string.Empty;
 
-            foreach (Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType caseParticipantType in EcfHelper.GetEcfCaseAugmentation(civilCase).CaseParticipant)
+            foreach (Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType caseParticipantType in EcfHelper.GetEcfCaseAugmentation(civilCase).CaseParticipant)
             {
                 switch ((Niem.NiemCore.v20.EntityRepresentationTpes)caseParticipantType.EntityRepresentationType)
                 {
                     case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                        if (((caseParticipantType.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType).Id == id)
-                        { return ((caseParticipantType as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
+                        if (((caseParticipantType.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType).Id == id)
+                        { return ((caseParticipantType as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
                         break;
                     case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
                     case Niem.NiemCore.v20.EntityRepresentationTpes.RestrictedMinorRepresentation:
-                        if (((caseParticipantType.EntityRepresentation) as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType).Id == id)
-                        { return ((caseParticipantType as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
+                        if (((caseParticipantType.EntityRepresentation) as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType).Id == id)
+                        { return ((caseParticipantType as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
                         break;
                 }
-                if (((caseParticipantType) as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).Id == id)
-                { return ((caseParticipantType as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
+                if (((caseParticipantType) as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).Id == id)
+                { return ((caseParticipantType as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode as Niem.Proxy.xsd.v20.String).Value; }
             }
             return string.Empty;
         }
@@ -1815,7 +1815,7 @@ namespace BMCMS
             return docketId;
         }
 
-        private string GetFilingPartyIdFromFilingLeadDocument(Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType filingLeadDocument)
+        private string GetFilingPartyIdFromFilingLeadDocument(Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType filingLeadDocument)
         {
             string filingPartyId = string.Empty;
             if (filingLeadDocument != null &&

@@ -2,7 +2,7 @@ using System.Data.OleDb;
 using System.Data.OracleClient;
 using System.Data.SqlClient;
 using System.Web;
-//using Oasis.PelsaVex.CourtFiling.v40.CourtFilingService;
+//using Oasis.LegalXml.CourtFiling.v40.CourtFilingService;
 using FENRIZA.Utilities;
 using FENRIZA.Utilities.Misc;
 using FENRIZA.Shared;

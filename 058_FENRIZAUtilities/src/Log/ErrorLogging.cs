@@ -6,7 +6,7 @@ using System.Linq;
 using System.Reflection;
 using System.Text;
 using System.Web;
-//using Oasis.PelsaVex.CourtFiling.v40.CourtFilingService;
+//using Oasis.LegalXml.CourtFiling.v40.CourtFilingService;
 
 namespace FENRIZA.Utilities.Log
 {

@@ -24,7 +24,7 @@ namespace FENRIZA.Utilities.eFile
                 return null;
             }
 
-            var ecfPerson = entity.EntityRepresentation as Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType;
+            var ecfPerson = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType;
             var niemPerson = entity.EntityRepresentation as Niem.NiemCore.v20.PersonType;
             var organization = entity.EntityRepresentation as Niem.NiemCore.v20.OrganizationType;
 
@@ -41,7 +41,7 @@ namespace FENRIZA.Utilities.eFile
             return null;
         }
 
-        private static Person GetPerson(Niem.NiemCore.v20.PersonType niemPerson, Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType ecfPerson)
+        private static Person GetPerson(Niem.NiemCore.v20.PersonType niemPerson, Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType ecfPerson)
         {
             niemPerson.ToSimpleType(out var id, out var prefix, out var givenName, out var middleName, out var surName, out var suffix, out var fullName, out var firstOtherId);
 

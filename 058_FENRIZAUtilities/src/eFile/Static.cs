@@ -5,8 +5,8 @@ namespace FENRIZA.Utilities.eFile
     using System.Linq;
     using System.Xml.Serialization;
     using Niem.NiemCore.v20;
-    using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-    using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+    using Oasis.LegalXml.CourtFiling.v40.Ecf;
+    using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
     using DocumentType = Niem.NiemCore.v20.DocumentType;
 
     public partial class Static
@@ -66,14 +66,14 @@ namespace FENRIZA.Utilities.eFile
         /// The receipt sent back to the filing portal. The case court is copied from the request
         /// only when a core filing message exists; otherwise it is left null.
         /// </summary>
-        public static Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingResponse CreateFilingResponse(RecordFilingRequest request)
+        public static Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingResponse CreateFilingResponse(RecordFilingRequest request)
         {
-            var response = new Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingResponse();
-            response.MessageReceiptMessage = new Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType
+            var response = new Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingResponse();
+            response.MessageReceiptMessage = new Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType
             {
                 SendingMDELocationID = new IdentificationType(Web.Static.GetApplicationPath(), "FLEPORTAL"),
-                SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
-                CaseCourt = request?.RecordFilingRequestMessage?.CoreFilingMessage != null ? Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.GetCourt(request.RecordFilingRequestMessage.CoreFilingMessage.Case) : null,
+                SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                CaseCourt = request?.RecordFilingRequestMessage?.CoreFilingMessage != null ? Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetCourt(request.RecordFilingRequestMessage.CoreFilingMessage.Case) : null,
             };
             return response;
         }
@@ -83,7 +83,7 @@ namespace FENRIZA.Utilities.eFile
         /// "overridecourttypecode". The text is not lower-cased. Returns null when there is no such
         /// status or no criminal case.
         /// </summary>
-        public static string GetOverrideCourtTypeCode(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static string GetOverrideCourtTypeCode(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             string overrideCourtTypeCode = null;
             // Dereferences the message and core filing message without null checks, so a request
@@ -107,7 +107,7 @@ namespace FENRIZA.Utilities.eFile
         /// Collects every criminal-case status described "Compliance", compared case-insensitively,
         /// as one compliance deadline each. Duplicates are allowed and kept in input order.
         /// </summary>
-        public static IQueryable<Compliance> GetCompliances(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static IQueryable<Compliance> GetCompliances(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             var compliances = new List<Compliance>();
             var caseDetails = request.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase;
@@ -137,7 +137,7 @@ namespace FENRIZA.Utilities.eFile
         /// Reads the custody location from the first booking only, taken from its status described
         /// "custodylocation". Later bookings are ignored. Returns null when any step is absent.
         /// </summary>
-        public static string GetCustodyLocation(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static string GetCustodyLocation(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             string custodyLocation = null;
             var caseDetails = request.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase;
@@ -207,7 +207,7 @@ namespace FENRIZA.Utilities.eFile
         /// speed are read once for the whole citation, so every violation record carries the same
         /// three values.
         /// </summary>
-        public static IQueryable<Citation> GetCitations(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static IQueryable<Citation> GetCitations(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             var citations = new List<Citation>();
             var caseDetails = request.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase;
@@ -226,7 +226,7 @@ namespace FENRIZA.Utilities.eFile
 
                     // Speeds are read only when the incident is a driving incident. For any other
                     // incident type both speeds stay 0.
-                    if (caseDetails.CitationCaseAugmentation.Incident is Oasis.PelsaVex.CourtFiling.v40.Citation.DrivingIncidentType incident)
+                    if (caseDetails.CitationCaseAugmentation.Incident is Oasis.LegalXml.CourtFiling.v40.Citation.DrivingIncidentType incident)
                     {
                         var strPostedSpeed = incident.DrivingIncidentLegalSpeedRate?.FirstOrDefault()?.MeasureValues?.FirstOrDefault()?.Value;
                         var strActualSpeed = incident.DrivingIncidentRecordedSpeedRate?.FirstOrDefault()?.MeasureValues?.FirstOrDefault()?.Value;
@@ -397,7 +397,7 @@ namespace FENRIZA.Utilities.eFile
         /// <summary>
         /// The request id is the first ID of the first document identification, parsed as long.
         /// </summary>
-        public static long RequestId(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static long RequestId(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             // The -1 start value never survives. TryParse writes 0 on failure, so a missing or
             // non-numeric id returns 0.
@@ -410,7 +410,7 @@ namespace FENRIZA.Utilities.eFile
         /// The filed date falls back in order: the first filed date, then the first posted date,
         /// then the current local time. The result is never DateTime.MinValue.
         /// </summary>
-        public static DateTime DocumentFiledDate(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static DateTime DocumentFiledDate(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             var filedDate = DateTime.MinValue;
 
@@ -471,7 +471,7 @@ namespace FENRIZA.Utilities.eFile
         /// string when that identification has no IDs, and null when the person or license is
         /// absent.
         /// </summary>
-        private static string GetDriverLicenseNumberFromPerson(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person)
+        private static string GetDriverLicenseNumberFromPerson(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person)
         {
             string driverLicense = null;
 
@@ -491,7 +491,7 @@ namespace FENRIZA.Utilities.eFile
         /// empty when the identification exists without one and null when there is no license
         /// identification.
         /// </summary>
-        private static string GetDriverLicenseStateFromPerson(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person)
+        private static string GetDriverLicenseStateFromPerson(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person)
         {
             string driverLicenseState = null;
 
@@ -510,7 +510,7 @@ namespace FENRIZA.Utilities.eFile
         /// Only a year in gYear form counts. A full date in the first representation gives null,
         /// not its year.
         /// </summary>
-        private static string GetDriverLicenseExpirationYearFromPerson(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person)
+        private static string GetDriverLicenseExpirationYearFromPerson(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person)
         {
             string expirationYear = null;
 
@@ -529,7 +529,7 @@ namespace FENRIZA.Utilities.eFile
             return expirationYear;
         }
 
-        private static string GetDriverLicenseClassFromPerson(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person)
+        private static string GetDriverLicenseClassFromPerson(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person)
         {
             Niem.AnsiD20.v20.DriverLicenseClassCodeSimpleType? driverLicenseClass = person?.PersonAugmentation?.PersonDriverLicense?.DriverLicenseCommercialClassCode?.FirstOrDefault()?.Value;
             return driverLicenseClass?.ToString();
@@ -604,13 +604,13 @@ namespace FENRIZA.Utilities.eFile
         /// Takes only the first document submitter; a filing without one throws. Its role is the
         /// role code's Id, not its value, and becomes an empty string when there is no role.
         /// </summary>
-        public static Person DocumentSubmitter(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
+        public static Person DocumentSubmitter(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest request)
         {
             var submitter = ((DocumentType)request.RecordFilingRequestMessage).DocumentSubmitter[0];
             var returnValue = GetPerson(submitter);
-            if (submitter is Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType && (submitter as Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode != null && !string.IsNullOrEmpty(((Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType)submitter).CaseParticipantRoleCode.Id))
+            if (submitter is Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType && (submitter as Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType).CaseParticipantRoleCode != null && !string.IsNullOrEmpty(((Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType)submitter).CaseParticipantRoleCode.Id))
             {
-                returnValue.Role = ((Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType)submitter).CaseParticipantRoleCode.Id;
+                returnValue.Role = ((Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType)submitter).CaseParticipantRoleCode.Id;
             }
             else
             {
@@ -626,7 +626,7 @@ namespace FENRIZA.Utilities.eFile
         /// release option, type, issue date and judge, creating a warrant when its number is not
         /// yet present.
         /// </summary>
-        public static IQueryable<Warrant> GetWarrants(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static IQueryable<Warrant> GetWarrants(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var wrants = new List<Warrant>();
             Warrant warrant = null;
@@ -750,17 +750,17 @@ namespace FENRIZA.Utilities.eFile
         /// usable closure status. Each charge also adds its warrant number to warrNums at the same
         /// index. Charges without a warrant are skipped entirely.
         /// </summary>
-        public static IQueryable<Charge> GetWarrantCharges(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest, ref List<string> warrNums)
+        public static IQueryable<Charge> GetWarrantCharges(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest, ref List<string> warrNums)
         {
             var charges = new List<Charge>();
             Charge charge = null;
-            var eCharges = new List<Oasis.PelsaVex.CourtFiling.v40.Criminal.ChargeType>();
+            var eCharges = new List<Oasis.LegalXml.CourtFiling.v40.Criminal.ChargeType>();
 
             // Only criminal cases have charges. For any other case type the list stays empty and
             // nothing is returned.
             switch (filingRequest.RecordFilingRequestMessage.CoreFilingMessage.CaseTypeSelection)
             {
-                case Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase:
+                case Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase:
                     eCharges = filingRequest.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase.CaseCharge;
                     break;
             }
@@ -955,7 +955,7 @@ namespace FENRIZA.Utilities.eFile
         /// Returns the case's arrest directly; the new instance made first is discarded. It throws
         /// when there is no criminal case.
         /// </summary>
-        public static Niem.Domains.Jxdm.v40.ArrestType GetCaseArrestDetails(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static Niem.Domains.Jxdm.v40.ArrestType GetCaseArrestDetails(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var arrestDetails = new Niem.Domains.Jxdm.v40.ArrestType();
             arrestDetails = filingRequest.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase.CaseArrest;
@@ -967,15 +967,15 @@ namespace FENRIZA.Utilities.eFile
         /// status. That means status text with no "|" and not "W"; warrant-only charges are left to
         /// GetWarrantCharges.
         /// </summary>
-        public static IQueryable<Charge> GetCharges(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static IQueryable<Charge> GetCharges(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var charges = new List<Charge>();
             Charge charge = null;
-            var eCharges = new List<Oasis.PelsaVex.CourtFiling.v40.Criminal.ChargeType>();
+            var eCharges = new List<Oasis.LegalXml.CourtFiling.v40.Criminal.ChargeType>();
 
             switch (filingRequest.RecordFilingRequestMessage.CoreFilingMessage.CaseTypeSelection)
             {
-                case Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase:
+                case Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase:
                     eCharges = filingRequest.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase.CaseCharge;
                     break;
             }
@@ -1116,7 +1116,7 @@ namespace FENRIZA.Utilities.eFile
             return charges.AsQueryable<Charge>();
         }
 
-        public static IQueryable<Person> Defendants(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static IQueryable<Person> Defendants(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             // Participants are read from the generic case. Defendants are gathered from the
             // respondent parties and from participants whose role code is "Defendant",
@@ -1161,7 +1161,7 @@ namespace FENRIZA.Utilities.eFile
         /// Collects every participant except defendants, plaintiffs and attorneys. The role is kept
         /// exactly as sent, while the switch compares it lower-cased.
         /// </summary>
-        public static IQueryable<Person> OtherParticipants(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static IQueryable<Person> OtherParticipants(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var caseDetails = filingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case as CaseType;
             var entities = new List<Person>();
@@ -1279,7 +1279,7 @@ namespace FENRIZA.Utilities.eFile
         /// number, or null when none matches. An identification with a null category list throws
         /// inside Any.
         /// </summary>
-        private static string GetReferenceNumber(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        private static string GetReferenceNumber(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var refNum = string.Empty;
 
@@ -1298,7 +1298,7 @@ namespace FENRIZA.Utilities.eFile
         /// even if its booking number is null. Otherwise it comes from the document
         /// identifications.
         /// </summary>
-        public static string GetBookingNumber(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static string GetBookingNumber(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var bookingNum = string.Empty;
 
@@ -1338,7 +1338,7 @@ namespace FENRIZA.Utilities.eFile
         /// The OBTS number comes only from the sequence-1 charge. It is empty when that charge does
         /// not exist and null when the charge has no OBTS number.
         /// </summary>
-        public static string GetOBTSNumber(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static string GetOBTSNumber(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var obtsNum = string.Empty;
 
@@ -1358,7 +1358,7 @@ namespace FENRIZA.Utilities.eFile
         /// identification matches the booking number count as case events; any other identification
         /// marks the event as related to a warrant.
         /// </summary>
-        public static IQueryable<CourtEvent> GetCourtEvents(Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
+        public static IQueryable<CourtEvent> GetCourtEvents(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
             var events = new List<CourtEvent>();
 

@@ -1,14 +1,14 @@
 using System;
 using CalleLio.Courts.Services;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Message;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.Message;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
 using Niem.NiemCore.v20;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
-using Oasis.PelsaVex.CourtFiling.v40.ServiceResponse;
-using Oasis.PelsaVex.CourtFiling.v40.DocumentResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Docketing;
+using Oasis.LegalXml.CourtFiling.v40.CaseListResponse;
+using Oasis.LegalXml.CourtFiling.v40.ServiceResponse;
+using Oasis.LegalXml.CourtFiling.v40.DocumentResponse;
+using Oasis.LegalXml.CourtFiling.v40.Docketing;
 using BMCMS.Common;
 
 

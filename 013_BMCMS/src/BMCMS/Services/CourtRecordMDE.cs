@@ -2,13 +2,13 @@ using System;
 using System.ServiceModel;
 using System.ServiceModel.Activation;
 
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 using BMCMS.DependencyInjection;
-using Oasis.PelsaVex.CourtFiling.v40.CaseResponse;
-using Oasis.PelsaVex.CourtFiling.v40.CaseListResponse;
-using Oasis.PelsaVex.CourtFiling.v40.Message;
+using Oasis.LegalXml.CourtFiling.v40.CaseResponse;
+using Oasis.LegalXml.CourtFiling.v40.CaseListResponse;
+using Oasis.LegalXml.CourtFiling.v40.Message;
 using BMCMS.Common;
 using Niem.NiemCore.v20;
 
@@ -17,7 +17,7 @@ namespace BMCMS.Services
     /// <summary>
     /// CourtRecordMDE - Court Filing Standard web services definition
     /// </summary>
-    [ServiceBehavior(Name = "CourtRecordMDE", Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [ServiceBehavior(Name = "CourtRecordMDE", Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     [AspNetCompatibilityRequirements(RequirementsMode = AspNetCompatibilityRequirementsMode.Allowed)]
     public class CourtRecordMDE : ICourtRecordMDE
     {
@@ -60,7 +60,7 @@ namespace BMCMS.Services
                             MessageReceiptMessage = new MessageReceiptMessageType
                                                     {
                                                         SendingMDELocationID = new IdentificationType(Common.UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
-                                                        SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                                                        SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                                                         CaseCourt = recordFilingRequest != null && recordFilingRequest.RecordFilingRequestMessage != null &&
                                                                     recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage != null ?
                                                                     EcfHelper.GetCourt(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case) : null
@@ -124,7 +124,7 @@ namespace BMCMS.Services
                     CaseResponseMessage = new CaseResponseMessageType
                         {
                             SendingMDELocationID = new IdentificationType(Common.UtiltyMethods.GetApplicationPath(),"FLEPORTAL"), 
-                            SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0",
+                            SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0",
                             CaseCourt = getCaseRequest != null && getCaseRequest.CaseQueryMessage != null ? getCaseRequest.CaseQueryMessage.CaseCourt : null  
                         }
                 };
@@ -159,7 +159,7 @@ namespace BMCMS.Services
                     CaseListResponseMessage = new CaseListResponseMessageType
                         {
                             SendingMDELocationID = new IdentificationType(Common.UtiltyMethods.GetApplicationPath(), "FLEPORTAL"),
-                            SendingMDEProfileCode = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:WebServicesMessaging-2.0"
+                            SendingMDEProfileCode = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:WebServicesMessaging-2.0"
                         }
                 };
 
@@ -189,7 +189,7 @@ namespace BMCMS.Services
             // Always answers success with an empty message; no business call is made.
             svcGetServiceInformationReponse = new GetServiceInformationResponse
             {
-                ServiceInformationResponseMessage = new Oasis.PelsaVex.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType()
+                ServiceInformationResponseMessage = new Oasis.LegalXml.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType()
             };
 
             try
@@ -216,7 +216,7 @@ namespace BMCMS.Services
             // Always answers success with an empty document message.
             svcGetDocumentResponse = new GetDocumentResponse
             {
-                DocumentResponseMessage = new Oasis.PelsaVex.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType()
+                DocumentResponseMessage = new Oasis.LegalXml.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType()
             };
 
             try

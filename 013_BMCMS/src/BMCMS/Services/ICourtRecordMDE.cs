@@ -1,5 +1,5 @@
 using System.ServiceModel;
-using Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile;
+using Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile;
 
 namespace BMCMS.Services
 {
@@ -8,7 +8,7 @@ namespace BMCMS.Services
     /// GetCaseList, GetServiceInformation, GetDocument; same namespace and port name) with CreateCase,
     /// which CourtRecordMDE also serves.
     /// </summary>
-    [ServiceContract(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
+    [ServiceContract(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Name = "CourtRecordMDEPort")]
     [XmlSerializerFormat(Style = OperationFormatStyle.Document, Use = OperationFormatUse.Literal)]
     // Each operation repeats the format: Mono's WCF reads it from the operation only, not from the contract.
     public interface ICourtRecordMDE : Benchmark.DistributedServices.MainModule.ICourtRecordMDE

@@ -8,20 +8,20 @@ namespace Benchmark.DistributedServices.MainModule
     [DebuggerStepThroughAttribute()]
     [GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     [EditorBrowsableAttribute(EditorBrowsableState.Advanced)]
-    [MessageContract(WrapperName = "WarrantAccepted", WrapperNamespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
+    [MessageContract(WrapperName = "WarrantAccepted", WrapperNamespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
     public class WarrantAcceptedRequest
     {
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
         public string warrantNumber;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
         public string acceptedByAgencyCode;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
         public System.DateTime acceptedDate;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
         [System.Xml.Serialization.XmlElementAttribute(DataType = "base64Binary")]
         public byte[] warrantDocument;
         
@@ -41,20 +41,20 @@ namespace Benchmark.DistributedServices.MainModule
     [DebuggerStepThroughAttribute()]
     [GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     [EditorBrowsableAttribute(EditorBrowsableState.Advanced)]
-    [MessageContract(WrapperName = "UpdateCancelledWarrantAsAccepted", WrapperNamespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
+    [MessageContract(WrapperName = "UpdateCancelledWarrantAsAccepted", WrapperNamespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
     public class UpdateCancelledWarrantAsAcceptedRequest
     {
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
         public string warrantNumber;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
         public string acceptedByAgencyCode;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
         public System.DateTime acceptedDate;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
         [System.Xml.Serialization.XmlElementAttribute(DataType = "base64Binary")]
         public byte[] warrantDocument;
         
@@ -74,23 +74,23 @@ namespace Benchmark.DistributedServices.MainModule
     [DebuggerStepThroughAttribute()]
     [GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     [EditorBrowsableAttribute(EditorBrowsableState.Advanced)]
-    [MessageContract(WrapperName = "WarrantRejected", WrapperNamespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
+    [MessageContract(WrapperName = "WarrantRejected", WrapperNamespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
     public class WarrantRejectedRequest
     {
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
         public string warrantNumber;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
         public string rejectedByAgencyCode;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
         public System.DateTime rejectedDate;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
         public string rejectedReason;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 4)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 4)]
         [System.Xml.Serialization.XmlElementAttribute(DataType = "base64Binary")]
         public byte[] warrantDocument;
         
@@ -111,20 +111,20 @@ namespace Benchmark.DistributedServices.MainModule
     [DebuggerStepThroughAttribute()]
     [GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     [EditorBrowsableAttribute(EditorBrowsableState.Advanced)]
-    [MessageContract(WrapperName = "UpdateWarrantAsExecutedOrServed", WrapperNamespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
+    [MessageContract(WrapperName = "UpdateWarrantAsExecutedOrServed", WrapperNamespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsWrapped = true)]
     public class UpdateWarrantAsExecutedOrServedRequest
     {
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 0)]
         public string warrantNumber;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 1)]
         public string servedOrExecutedByAgencyCode;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 2)]
         public System.DateTime servedOrExecutedDate;
 
-        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
+        [MessageBodyMemberAttribute(Namespace = "urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order = 3)]
         [System.Xml.Serialization.XmlElementAttribute(DataType = "base64Binary")]
         public byte[] warrantDocument;
         

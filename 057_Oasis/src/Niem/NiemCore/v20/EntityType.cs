@@ -6,9 +6,9 @@ namespace Niem.NiemCore.v20 {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.Xml.Serialization.XmlRootAttribute("NiemEntity", Namespace = "http://niem.gov/niem/niem-core/2.0", IsNullable = true, ElementName = "EntityType")]
     [System.Xml.Serialization.XmlInclude(typeof(ReferenceType))]
-    [System.Xml.Serialization.XmlInclude(typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType))]
-    [System.Xml.Serialization.XmlInclude(typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType))]
-    [System.Xml.Serialization.XmlInclude(typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType))]
+    [System.Xml.Serialization.XmlInclude(typeof(Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType))]
+    [System.Xml.Serialization.XmlInclude(typeof(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType))]
+    [System.Xml.Serialization.XmlInclude(typeof(Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType))]
     public partial class EntityType : ComplexObjectType {
         
         private object entityRepresentation;
@@ -40,24 +40,24 @@ namespace Niem.NiemCore.v20 {
             entityRepresentationType = EntityRepresentationTpes.EntityPerson;
 
         }
-        public EntityType(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType person)
+        public EntityType(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType person)
         {
             entityRepresentation = person;
             entityRepresentationType = EntityRepresentationTpes.EcfPerson;
 
         }
-        public EntityType(Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType organization)
+        public EntityType(Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization)
         {
             entityRepresentation = organization;
             entityRepresentationType = EntityRepresentationTpes.EcfOrganization;
 
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("EntityPerson", typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("EntityPerson", typeof(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
         [System.Xml.Serialization.XmlElementAttribute("EntityOrganization", typeof(OrganizationType), IsNullable=true, Order=0)]
         [System.Xml.Serialization.XmlElementAttribute("EntityOrganizationReference", typeof(ReferenceType), Order=0)]
         [System.Xml.Serialization.XmlElementAttribute("EntityPerson", typeof(PersonType), IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("EntityOrganization", typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.OrganizationType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("EntityOrganization", typeof(Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
         [System.Xml.Serialization.XmlElementAttribute("EntityPersonReference", typeof(ReferenceType), Order=0)]
         [System.Xml.Serialization.XmlChoiceIdentifierAttribute("EntityRepresentationType")]
         public object EntityRepresentation {

@@ -16,10 +16,10 @@ namespace Niem.NiemCore.v20 {
         [System.Xml.Serialization.XmlEnumAttribute("EntityOrganization")]
         EntityOrganization,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0:EntityPerson")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0:EntityPerson")]
         EcfPerson,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0:EntityOrganization")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0:EntityOrganization")]
         EcfOrganization,
         
         [System.Xml.Serialization.XmlEnumAttribute("EntityPersonReference")]

@@ -79,7 +79,7 @@ namespace Niem.Domains.Jxdm.v40 {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseCourtEvent", typeof(Oasis.PelsaVex.CourtFiling.v40.Ecf.CourtEventType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=true, Order=2)]
+        [System.Xml.Serialization.XmlElementAttribute("CaseCourtEvent", typeof(Oasis.LegalXml.CourtFiling.v40.Ecf.CourtEventType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=true, Order=2)]
         [System.Xml.Serialization.XmlElementAttribute("CaseCourtEvent", typeof(CourtEventType), Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=true, Order=2)]
         public System.Collections.Generic.List<CourtEventType> CaseCourtEvent {
             get {

@@ -399,7 +399,7 @@ namespace Niem.Domains.Jxdm.v40 {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/domains/jxdm/4.0", TypeName="DrivingIncidentType")]
     [System.Xml.Serialization.XmlRootAttribute("DrivingIncident", Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=false)]
-    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Oasis.PelsaVex.CourtFiling.v40.Citation.DrivingIncidentType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Oasis.LegalXml.CourtFiling.v40.Citation.DrivingIncidentType))]
     public class DrivingIncidentType : Niem.NiemCore.v20.IncidentType {
         
         private System.Collections.Generic.List<SpeedMeasureType> drivingIncidentLegalSpeedRateField;

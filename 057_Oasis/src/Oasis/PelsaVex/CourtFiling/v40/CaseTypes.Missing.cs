@@ -1,21 +1,21 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Criminal {
-    // ECF 4.0 criminal case (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.Criminal {
+    // ECF 4.0 criminal case (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", TypeName="CriminalCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("CriminalCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", TypeName="CriminalCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("CriminalCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=false)]
     public class CriminalCaseType : Niem.NiemCore.v20.CaseType {
         
         private Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentationField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
         private Niem.Domains.Jxdm.v40.ArrestType caseArrestField;
         
         private System.Collections.Generic.List<ChargeType> caseChargeField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseAugmentationType citationCaseAugmentationField;
+        private Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseAugmentationType citationCaseAugmentationField;
         
         public CriminalCaseType() {
         }
@@ -33,8 +33,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Criminal {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
             get {
                 return this.ecfCaseAugmentationField;
             }
@@ -72,8 +72,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Criminal {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CitationCaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", Order=4)]
-        public Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseAugmentationType CitationCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CitationCaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", Order=4)]
+        public Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseAugmentationType CitationCaseAugmentation {
             get {
                 return this.citationCaseAugmentationField;
             }
@@ -88,26 +88,26 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Criminal {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", TypeName="ChargeType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseCharge", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", TypeName="ChargeType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseCharge", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=false)]
     public class ChargeType : Niem.Domains.Jxdm.v40.ChargeType {
         
         public ChargeType() {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Domestic {
-    // ECF 4.0 domestic-relations case (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.Domestic {
+    // ECF 4.0 domestic-relations case (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0", TypeName="DomesticCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("DomesticCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0", TypeName="DomesticCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("DomesticCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=false)]
     public class DomesticCaseType : Niem.NiemCore.v20.CaseType {
         
         private Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentationField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
         public DomesticCaseType() {
         }
@@ -125,8 +125,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Domestic {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
             get {
                 return this.ecfCaseAugmentationField;
             }
@@ -139,18 +139,18 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Domestic {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Juvenile {
-    // ECF 4.0 juvenile case (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.Juvenile {
+    // ECF 4.0 juvenile case (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0", TypeName="JuvenileCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("JuvenileCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0", TypeName="JuvenileCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("JuvenileCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=false)]
     public class JuvenileCaseType : Niem.NiemCore.v20.CaseType {
         
         private Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentationField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
         public JuvenileCaseType() {
         }
@@ -168,8 +168,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Juvenile {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
             get {
                 return this.ecfCaseAugmentationField;
             }
@@ -182,22 +182,22 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Juvenile {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Appellate {
-    // ECF 4.0 appellate case (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.Appellate {
+    // ECF 4.0 appellate case (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0", TypeName="AppellateCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("AppellateCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0", TypeName="AppellateCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("AppellateCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=false)]
     public class AppellateCaseType : Niem.Domains.Jxdm.v40.AppellateCaseType {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
         public AppellateCaseType() {
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
             get {
                 return this.ecfCaseAugmentationField;
             }
@@ -210,18 +210,18 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Appellate {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
-    // ECF 4.0 citation case (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.Citation {
+    // ECF 4.0 citation case (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", TypeName="CitationCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("CitationCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", TypeName="CitationCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("CitationCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
     public class CitationCaseType : Niem.NiemCore.v20.CaseType {
         
         private Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentationField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentationField;
         
         private CitationCaseAugmentationType citationCaseAugmentationField;
         
@@ -241,8 +241,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
             get {
                 return this.ecfCaseAugmentationField;
             }
@@ -270,8 +270,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", TypeName="CitationCaseAugmentationType")]
-    [System.Xml.Serialization.XmlRootAttribute("CitationCaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", TypeName="CitationCaseAugmentationType")]
+    [System.Xml.Serialization.XmlRootAttribute("CitationCaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
     public class CitationCaseAugmentationType : Niem.Structures.v20.AugmentationType {
         
         private Niem.Domains.Jxdm.v40.CitationType citationField;
@@ -310,7 +310,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("Incident", typeof(Niem.NiemCore.v20.IncidentType), Namespace="http://niem.gov/niem/niem-core/2.0", Order=2)]
-        [System.Xml.Serialization.XmlElementAttribute("DrivingIncident", typeof(DrivingIncidentType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", Order=2)]
+        [System.Xml.Serialization.XmlElementAttribute("DrivingIncident", typeof(DrivingIncidentType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", Order=2)]
         public Niem.NiemCore.v20.IncidentType Incident {
             get {
                 return this.incidentField;
@@ -326,20 +326,20 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Citation {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", TypeName="DrivingIncidentType")]
-    [System.Xml.Serialization.XmlRootAttribute("DrivingIncident", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", TypeName="DrivingIncidentType")]
+    [System.Xml.Serialization.XmlRootAttribute("DrivingIncident", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=false)]
     public class DrivingIncidentType : Niem.Domains.Jxdm.v40.DrivingIncidentType {
         
         public DrivingIncidentType() {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="AliasType")]
-    [System.Xml.Serialization.XmlRootAttribute("Alias", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="AliasType")]
+    [System.Xml.Serialization.XmlRootAttribute("Alias", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class AliasType : Niem.Structures.v20.ComplexObjectType {
         
         private Niem.NiemCore.v20.TextType aliasAlternateNameField;
@@ -393,8 +393,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="FilingStatusType")]
-    [System.Xml.Serialization.XmlRootAttribute("FilingStatus", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="FilingStatusType")]
+    [System.Xml.Serialization.XmlRootAttribute("FilingStatus", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class FilingStatusType : Niem.NiemCore.v20.StatusType {
         
         private string filingStatusCodeField;
@@ -418,8 +418,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ElectronicFilingCallbackMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("ElectronicFilingCallbackMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ElectronicFilingCallbackMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("ElectronicFilingCallbackMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class ElectronicFilingCallbackMessageType : CaseFilingType {
         
         private FilingStatusType filingStatusField;

@@ -1,12 +1,12 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.CaseQuery {
+namespace Oasis.LegalXml.CourtFiling.v40.CaseQuery {
     using Niem.NiemCore.v20;
-    // ECF 4.0 case query (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseQueryMessage-4.0).
+    // ECF 4.0 case query (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseQueryMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseQueryMessage-4.0", TypeName="CaseQueryMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseQueryMessage-4.0", IsNullable=false)]
-    public class CaseQueryMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseQueryMessage-4.0", TypeName="CaseQueryMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseQueryMessage-4.0", IsNullable=false)]
+    public class CaseQueryMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryMessageType {
         
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
         
@@ -57,15 +57,15 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseQuery {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.CaseListQuery {
+namespace Oasis.LegalXml.CourtFiling.v40.CaseListQuery {
     using Niem.NiemCore.v20;
-    // ECF 4.0 case-list query (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListQueryMessage-4.0).
+    // ECF 4.0 case-list query (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListQueryMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListQueryMessage-4.0", TypeName="CaseListQueryMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseListQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListQueryMessage-4.0", IsNullable=false)]
-    public class CaseListQueryMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListQueryMessage-4.0", TypeName="CaseListQueryMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseListQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListQueryMessage-4.0", IsNullable=false)]
+    public class CaseListQueryMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryMessageType {
         
         private System.Collections.Generic.List<CaseType> caseListQueryCaseField;
         
@@ -118,16 +118,16 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseListQuery {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListQueryMessage-4.0", TypeName="CaseListQueryCaseParticipantType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListQueryMessage-4.0", TypeName="CaseListQueryCaseParticipantType")]
     public class CaseListQueryCaseParticipantType : Niem.Structures.v20.ComplexObjectType {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType caseParticipantField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType caseParticipantField;
         
         public CaseListQueryCaseParticipantType() {
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseParticipant", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseParticipantType CaseParticipant {
+        [System.Xml.Serialization.XmlElementAttribute("CaseParticipant", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseParticipantType CaseParticipant {
             get {
                 return this.caseParticipantField;
             }
@@ -140,14 +140,14 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseListQuery {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.ServiceQuery {
-    // ECF 4.0 service-information query (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.ServiceQuery {
+    // ECF 4.0 service-information query (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0", TypeName="ServiceInformationQueryMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("ServiceInformationQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0", IsNullable=false)]
-    public class ServiceInformationQueryMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0", TypeName="ServiceInformationQueryMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("ServiceInformationQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0", IsNullable=false)]
+    public class ServiceInformationQueryMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryMessageType {
         
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
         
@@ -168,14 +168,14 @@ namespace Oasis.PelsaVex.CourtFiling.v40.ServiceQuery {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.DocumentQuery {
-    // ECF 4.0 document query (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentQueryMessage-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.DocumentQuery {
+    // ECF 4.0 document query (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentQueryMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentQueryMessage-4.0", TypeName="DocumentQueryMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("DocumentQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentQueryMessage-4.0", IsNullable=false)]
-    public class DocumentQueryMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentQueryMessage-4.0", TypeName="DocumentQueryMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("DocumentQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentQueryMessage-4.0", IsNullable=false)]
+    public class DocumentQueryMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryMessageType {
         
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
         
@@ -226,23 +226,23 @@ namespace Oasis.PelsaVex.CourtFiling.v40.DocumentQuery {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.CaseResponse {
-    // ECF 4.0 case response (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseResponseMessage-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.CaseResponse {
+    // ECF 4.0 case response (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseResponseMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseResponseMessage-4.0", TypeName="CaseResponseMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseResponseMessage-4.0", IsNullable=false)]
-    public class CaseResponseMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryResponseMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseResponseMessage-4.0", TypeName="CaseResponseMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseResponseMessage-4.0", IsNullable=false)]
+    public class CaseResponseMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryResponseMessageType {
         
         private Niem.Domains.Jxdm.v40.CourtType caseCourtField;
         
         private object caseField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelectionField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelectionField;
         
         public CaseResponseMessageType() {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
+            Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
         }
         [System.NonSerializedAttribute()]
         [System.Xml.Serialization.XmlNamespaceDeclarationsAttribute()]
@@ -266,13 +266,13 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseResponse {
         /// Setting it also sets CaseTypeSelection to the case type it is.
         /// </summary>
         [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Niem.NiemCore.v20.CaseType), Namespace="http://niem.gov/niem/niem-core/2.0", IsNullable=true, Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=true, Order=1)]
         [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Niem.Domains.Jxdm.v40.AppellateCaseType), Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=true, Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=true, Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=true, Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=true, Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=true, Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=true, Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=true, Order=1)]
         public object Case {
             get {
                 return this.caseField;
@@ -280,7 +280,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseResponse {
             set {
                 if ((object.ReferenceEquals(this.caseField, value) != true)) {
                     this.caseField = value;
-                    this.caseTypeSelectionField = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.SelectionOf(value);
+                    this.caseTypeSelectionField = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.SelectionOf(value);
                     this.RaisePropertyChanged("Case");
                 }
             }
@@ -290,7 +290,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseResponse {
         /// Which case type Case holds; kept as set, it does not change how Case is written.
         /// </summary>
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType CaseTypeSelection {
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType CaseTypeSelection {
             get {
                 return this.caseTypeSelectionField;
             }
@@ -303,21 +303,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseResponse {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.CaseListResponse {
-    // ECF 4.0 case-list response (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListResponseMessage-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.CaseListResponse {
+    // ECF 4.0 case-list response (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListResponseMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListResponseMessage-4.0", TypeName="CaseListResponseMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseListResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListResponseMessage-4.0", IsNullable=false)]
-    public class CaseListResponseMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryResponseMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListResponseMessage-4.0", TypeName="CaseListResponseMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseListResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListResponseMessage-4.0", IsNullable=false)]
+    public class CaseListResponseMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryResponseMessageType {
         
         private Niem.Domains.Jxdm.v40.CourtType caseCourtField;
         
         private System.Collections.Generic.List<object> caseField;
         
         public CaseListResponseMessageType() {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
+            Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
         }
         [System.NonSerializedAttribute()]
         [System.Xml.Serialization.XmlNamespaceDeclarationsAttribute()]
@@ -337,13 +337,13 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseListResponse {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Niem.NiemCore.v20.CaseType), Namespace="http://niem.gov/niem/niem-core/2.0", Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0", Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0", Order=1)]
         [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Niem.Domains.Jxdm.v40.AppellateCaseType), Namespace="http://niem.gov/niem/domains/jxdm/4.0", Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0", Order=1)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0", Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0", Order=1)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0", Order=1)]
         public System.Collections.Generic.List<object> Case {
             get {
                 return this.caseField;
@@ -357,20 +357,20 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CaseListResponse {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.DocumentResponse {
-    // ECF 4.0 document response (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentResponseMessage-4.0).
+namespace Oasis.LegalXml.CourtFiling.v40.DocumentResponse {
+    // ECF 4.0 document response (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentResponseMessage-4.0).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentResponseMessage-4.0", TypeName="DocumentResponseMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("DocumentResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentResponseMessage-4.0", IsNullable=false)]
-    public class DocumentResponseMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryResponseMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentResponseMessage-4.0", TypeName="DocumentResponseMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("DocumentResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentResponseMessage-4.0", IsNullable=false)]
+    public class DocumentResponseMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryResponseMessageType {
         
         private Niem.Domains.Jxdm.v40.CourtType caseCourtField;
         
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
         
-        private System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> documentField;
+        private System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> documentField;
         
         public DocumentResponseMessageType() {
         }
@@ -402,7 +402,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.DocumentResponse {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("Document", Order=2)]
-        public System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> Document {
+        public System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> Document {
             get {
                 return this.documentField;
             }
@@ -415,14 +415,14 @@ namespace Oasis.PelsaVex.CourtFiling.v40.DocumentResponse {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse {
+namespace Oasis.LegalXml.CourtFiling.v40.CreateCaseResponse {
     // Receipt of a case-creation request: the message receipt plus the tracking ID of the new case.
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0", TypeName="CreateCaseResponseMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("CreateCaseResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0", IsNullable=false)]
-    public class CreateCaseResponseMessageType : Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0", TypeName="CreateCaseResponseMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("CreateCaseResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0", IsNullable=false)]
+    public class CreateCaseResponseMessageType : Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType {
         
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
         
@@ -443,13 +443,13 @@ namespace Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Payment {
-    // ECF 4.0 payment message (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:PaymentMessage-4.0), built on UBL.
+namespace Oasis.LegalXml.CourtFiling.v40.Payment {
+    // ECF 4.0 payment message (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:PaymentMessage-4.0), built on UBL.
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:PaymentMessage-4.0", TypeName="PaymentMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("PaymentMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:PaymentMessage-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:PaymentMessage-4.0", TypeName="PaymentMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("PaymentMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:PaymentMessage-4.0", IsNullable=false)]
     public class PaymentMessageType : Niem.Structures.v20.ComplexObjectType {
         
         private Niem.NiemCore.v20.TextType feeExceptionReasonCodeField;
@@ -546,25 +546,25 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Payment {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
-    // ECF 4.0 docketing callback (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0): the court's answer to a record-docketing request.
+namespace Oasis.LegalXml.CourtFiling.v40.Docketing {
+    // ECF 4.0 docketing callback (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0): the court's answer to a record-docketing request.
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0", TypeName="RecordDocketingCallbackMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("RecordDocketingCallbackMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0", IsNullable=false)]
-    public class RecordDocketingCallbackMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.ElectronicFilingCallbackMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0", TypeName="RecordDocketingCallbackMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("RecordDocketingCallbackMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0", IsNullable=false)]
+    public class RecordDocketingCallbackMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.ElectronicFilingCallbackMessageType {
         
         private object caseField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelectionField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelectionField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType reviewedLeadDocumentField;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType reviewedLeadDocumentField;
         
-        private System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType> reviewedConnectedDocumentField;
+        private System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType> reviewedConnectedDocumentField;
         
         public RecordDocketingCallbackMessageType() {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
+            Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
         }
         [System.NonSerializedAttribute()]
         [System.Xml.Serialization.XmlNamespaceDeclarationsAttribute()]
@@ -575,13 +575,13 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
         /// Setting it also sets CaseTypeSelection to the case type it is.
         /// </summary>
         [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Niem.NiemCore.v20.CaseType), Namespace="http://niem.gov/niem/niem-core/2.0", IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=true, Order=0)]
         [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Niem.Domains.Jxdm.v40.AppellateCaseType), Namespace="http://niem.gov/niem/domains/jxdm/4.0", IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=true, Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType), Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=true, Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType), Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=true, Order=0)]
         public object Case {
             get {
                 return this.caseField;
@@ -589,7 +589,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
             set {
                 if ((object.ReferenceEquals(this.caseField, value) != true)) {
                     this.caseField = value;
-                    this.caseTypeSelectionField = Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.SelectionOf(value);
+                    this.caseTypeSelectionField = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.SelectionOf(value);
                     this.RaisePropertyChanged("Case");
                 }
             }
@@ -599,7 +599,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
         /// Which case type Case holds; kept as set, it does not change how Case is written.
         /// </summary>
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType CaseTypeSelection {
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType CaseTypeSelection {
             get {
                 return this.caseTypeSelectionField;
             }
@@ -611,8 +611,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ReviewedLeadDocument", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType ReviewedLeadDocument {
+        [System.Xml.Serialization.XmlElementAttribute("ReviewedLeadDocument", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType ReviewedLeadDocument {
             get {
                 return this.reviewedLeadDocumentField;
             }
@@ -624,8 +624,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("ReviewedConnectedDocument", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=2)]
-        public System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.ReviewedDocumentType> ReviewedConnectedDocument {
+        [System.Xml.Serialization.XmlElementAttribute("ReviewedConnectedDocument", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=2)]
+        public System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType> ReviewedConnectedDocument {
             get {
                 return this.reviewedConnectedDocumentField;
             }
@@ -638,30 +638,30 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
+namespace Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile {
     // ECF 4.0 Web Service Messaging Profile: the message bodies of the MDE operations.
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", TypeName="RecordFilingRequestMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("RecordFilingRequestMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsNullable=false)]
-    public class RecordFilingRequestMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", TypeName="RecordFilingRequestMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("RecordFilingRequestMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsNullable=false)]
+    public class RecordFilingRequestMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessageField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Payment.PaymentMessageType paymentMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Payment.PaymentMessageType paymentMessageField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingMessageType recordDocketingMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingMessageType recordDocketingMessageField;
         
         public RecordFilingRequestMessageType() {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
+            Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
         }
         [System.NonSerializedAttribute()]
         [System.Xml.Serialization.XmlNamespaceDeclarationsAttribute()]
         public System.Xml.Serialization.XmlSerializerNamespaces namespaces = new System.Xml.Serialization.XmlSerializerNamespaces();
         
-        [System.Xml.Serialization.XmlElementAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0", Order=0)]
-        public Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType CoreFilingMessage {
+        [System.Xml.Serialization.XmlElementAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0", Order=0)]
+        public Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType CoreFilingMessage {
             get {
                 return this.coreFilingMessageField;
             }
@@ -673,8 +673,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("PaymentMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:PaymentMessage-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Payment.PaymentMessageType PaymentMessage {
+        [System.Xml.Serialization.XmlElementAttribute("PaymentMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:PaymentMessage-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Payment.PaymentMessageType PaymentMessage {
             get {
                 return this.paymentMessageField;
             }
@@ -686,8 +686,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("RecordDocketingMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingMessage-4.0", Order=2)]
-        public Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingMessageType RecordDocketingMessage {
+        [System.Xml.Serialization.XmlElementAttribute("RecordDocketingMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingMessage-4.0", Order=2)]
+        public Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingMessageType RecordDocketingMessage {
             get {
                 return this.recordDocketingMessageField;
             }
@@ -702,19 +702,19 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", TypeName="ReviewFilingRequestMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("ReviewFilingRequestMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsNullable=false)]
-    public class ReviewFilingRequestMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", TypeName="ReviewFilingRequestMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("ReviewFilingRequestMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", IsNullable=false)]
+    public class ReviewFilingRequestMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessageField;
         
-        private Oasis.PelsaVex.CourtFiling.v40.Payment.PaymentMessageType paymentMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Payment.PaymentMessageType paymentMessageField;
         
         public ReviewFilingRequestMessageType() {
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0", Order=0)]
-        public Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType CoreFilingMessage {
+        [System.Xml.Serialization.XmlElementAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0", Order=0)]
+        public Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType CoreFilingMessage {
             get {
                 return this.coreFilingMessageField;
             }
@@ -726,8 +726,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("PaymentMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:PaymentMessage-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Payment.PaymentMessageType PaymentMessage {
+        [System.Xml.Serialization.XmlElementAttribute("PaymentMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:PaymentMessage-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Payment.PaymentMessageType PaymentMessage {
             get {
                 return this.paymentMessageField;
             }

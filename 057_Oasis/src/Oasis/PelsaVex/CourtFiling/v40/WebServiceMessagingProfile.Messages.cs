@@ -1,11 +1,11 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
+namespace Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile {
     // ECF 4.0 Web Service Messaging Profile: the request and response messages of the MDE operations
     // (document/literal, one body part each).
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("RecordFilingRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("RecordFilingRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class RecordFilingRequest {
         
         private RecordFilingRequestMessageType recordFilingRequestMessageField;
@@ -17,8 +17,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
             this.recordFilingRequestMessageField = recordFilingRequestMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("RecordFilingRequestMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("RecordFilingRequestMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
         public RecordFilingRequestMessageType RecordFilingRequestMessage {
             get {
                 return this.recordFilingRequestMessageField;
@@ -32,21 +32,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("RecordFilingResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("RecordFilingResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class RecordFilingResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessageField;
         
         public RecordFilingResponse() {
         }
         
-        public RecordFilingResponse(Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessage) {
+        public RecordFilingResponse(Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessage) {
             this.messageReceiptMessageField = messageReceiptMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("MessageReceiptMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType MessageReceiptMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("MessageReceiptMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType MessageReceiptMessage {
             get {
                 return this.messageReceiptMessageField;
             }
@@ -59,21 +59,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetCaseRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetCaseRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetCaseRequest {
         
-        private Oasis.PelsaVex.CourtFiling.v40.CaseQuery.CaseQueryMessageType caseQueryMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.CaseQuery.CaseQueryMessageType caseQueryMessageField;
         
         public GetCaseRequest() {
         }
         
-        public GetCaseRequest(Oasis.PelsaVex.CourtFiling.v40.CaseQuery.CaseQueryMessageType caseQueryMessage) {
+        public GetCaseRequest(Oasis.LegalXml.CourtFiling.v40.CaseQuery.CaseQueryMessageType caseQueryMessage) {
             this.caseQueryMessageField = caseQueryMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseQueryMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("CaseQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseQueryMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.CaseQuery.CaseQueryMessageType CaseQueryMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseQueryMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CaseQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseQueryMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.CaseQuery.CaseQueryMessageType CaseQueryMessage {
             get {
                 return this.caseQueryMessageField;
             }
@@ -86,21 +86,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetCaseResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetCaseResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetCaseResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.CaseResponse.CaseResponseMessageType caseResponseMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.CaseResponse.CaseResponseMessageType caseResponseMessageField;
         
         public GetCaseResponse() {
         }
         
-        public GetCaseResponse(Oasis.PelsaVex.CourtFiling.v40.CaseResponse.CaseResponseMessageType caseResponseMessage) {
+        public GetCaseResponse(Oasis.LegalXml.CourtFiling.v40.CaseResponse.CaseResponseMessageType caseResponseMessage) {
             this.caseResponseMessageField = caseResponseMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseResponseMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("CaseResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseResponseMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.CaseResponse.CaseResponseMessageType CaseResponseMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseResponseMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CaseResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseResponseMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.CaseResponse.CaseResponseMessageType CaseResponseMessage {
             get {
                 return this.caseResponseMessageField;
             }
@@ -113,21 +113,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetCaseListRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetCaseListRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetCaseListRequest {
         
-        private Oasis.PelsaVex.CourtFiling.v40.CaseListQuery.CaseListQueryMessageType caseListQueryMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.CaseListQuery.CaseListQueryMessageType caseListQueryMessageField;
         
         public GetCaseListRequest() {
         }
         
-        public GetCaseListRequest(Oasis.PelsaVex.CourtFiling.v40.CaseListQuery.CaseListQueryMessageType caseListQueryMessage) {
+        public GetCaseListRequest(Oasis.LegalXml.CourtFiling.v40.CaseListQuery.CaseListQueryMessageType caseListQueryMessage) {
             this.caseListQueryMessageField = caseListQueryMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListQueryMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("CaseListQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListQueryMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.CaseListQuery.CaseListQueryMessageType CaseListQueryMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListQueryMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CaseListQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListQueryMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.CaseListQuery.CaseListQueryMessageType CaseListQueryMessage {
             get {
                 return this.caseListQueryMessageField;
             }
@@ -140,21 +140,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetCaseListResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetCaseListResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetCaseListResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType caseListResponseMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType caseListResponseMessageField;
         
         public GetCaseListResponse() {
         }
         
-        public GetCaseListResponse(Oasis.PelsaVex.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType caseListResponseMessage) {
+        public GetCaseListResponse(Oasis.LegalXml.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType caseListResponseMessage) {
             this.caseListResponseMessageField = caseListResponseMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListResponseMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("CaseListResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CaseListResponseMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType CaseListResponseMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListResponseMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CaseListResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CaseListResponseMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.CaseListResponse.CaseListResponseMessageType CaseListResponseMessage {
             get {
                 return this.caseListResponseMessageField;
             }
@@ -167,21 +167,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetServiceInformationRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetServiceInformationRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetServiceInformationRequest {
         
-        private Oasis.PelsaVex.CourtFiling.v40.ServiceQuery.ServiceInformationQueryMessageType serviceInformationQueryMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.ServiceQuery.ServiceInformationQueryMessageType serviceInformationQueryMessageField;
         
         public GetServiceInformationRequest() {
         }
         
-        public GetServiceInformationRequest(Oasis.PelsaVex.CourtFiling.v40.ServiceQuery.ServiceInformationQueryMessageType serviceInformationQueryMessage) {
+        public GetServiceInformationRequest(Oasis.LegalXml.CourtFiling.v40.ServiceQuery.ServiceInformationQueryMessageType serviceInformationQueryMessage) {
             this.serviceInformationQueryMessageField = serviceInformationQueryMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("ServiceInformationQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.ServiceQuery.ServiceInformationQueryMessageType ServiceInformationQueryMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("ServiceInformationQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationQueryMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.ServiceQuery.ServiceInformationQueryMessageType ServiceInformationQueryMessage {
             get {
                 return this.serviceInformationQueryMessageField;
             }
@@ -194,21 +194,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetServiceInformationResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetServiceInformationResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetServiceInformationResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType serviceInformationResponseMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType serviceInformationResponseMessageField;
         
         public GetServiceInformationResponse() {
         }
         
-        public GetServiceInformationResponse(Oasis.PelsaVex.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType serviceInformationResponseMessage) {
+        public GetServiceInformationResponse(Oasis.LegalXml.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType serviceInformationResponseMessage) {
             this.serviceInformationResponseMessageField = serviceInformationResponseMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationResponseMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("ServiceInformationResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationResponseMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType ServiceInformationResponseMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationResponseMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("ServiceInformationResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationResponseMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType ServiceInformationResponseMessage {
             get {
                 return this.serviceInformationResponseMessageField;
             }
@@ -221,21 +221,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetDocumentRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetDocumentRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetDocumentRequest {
         
-        private Oasis.PelsaVex.CourtFiling.v40.DocumentQuery.DocumentQueryMessageType documentQueryMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.DocumentQuery.DocumentQueryMessageType documentQueryMessageField;
         
         public GetDocumentRequest() {
         }
         
-        public GetDocumentRequest(Oasis.PelsaVex.CourtFiling.v40.DocumentQuery.DocumentQueryMessageType documentQueryMessage) {
+        public GetDocumentRequest(Oasis.LegalXml.CourtFiling.v40.DocumentQuery.DocumentQueryMessageType documentQueryMessage) {
             this.documentQueryMessageField = documentQueryMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentQueryMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("DocumentQueryMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentQueryMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.DocumentQuery.DocumentQueryMessageType DocumentQueryMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentQueryMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("DocumentQueryMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentQueryMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.DocumentQuery.DocumentQueryMessageType DocumentQueryMessage {
             get {
                 return this.documentQueryMessageField;
             }
@@ -248,21 +248,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("GetDocumentResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("GetDocumentResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class GetDocumentResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType documentResponseMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType documentResponseMessageField;
         
         public GetDocumentResponse() {
         }
         
-        public GetDocumentResponse(Oasis.PelsaVex.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType documentResponseMessage) {
+        public GetDocumentResponse(Oasis.LegalXml.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType documentResponseMessage) {
             this.documentResponseMessageField = documentResponseMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentResponseMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("DocumentResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DocumentResponseMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType DocumentResponseMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentResponseMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("DocumentResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DocumentResponseMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.DocumentResponse.DocumentResponseMessageType DocumentResponseMessage {
             get {
                 return this.documentResponseMessageField;
             }
@@ -275,21 +275,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("CreateCaseRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("CreateCaseRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class CreateCaseRequest {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessageField;
         
         public CreateCaseRequest() {
         }
         
-        public CreateCaseRequest(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
+        public CreateCaseRequest(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
             this.coreFilingMessageField = coreFilingMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType CoreFilingMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType CoreFilingMessage {
             get {
                 return this.coreFilingMessageField;
             }
@@ -302,21 +302,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("CreateCaseResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("CreateCaseResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class CreateCaseResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse.CreateCaseResponseMessageType createCaseResponseMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.CreateCaseResponse.CreateCaseResponseMessageType createCaseResponseMessageField;
         
         public CreateCaseResponse() {
         }
         
-        public CreateCaseResponse(Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse.CreateCaseResponseMessageType createCaseResponseMessage) {
+        public CreateCaseResponse(Oasis.LegalXml.CourtFiling.v40.CreateCaseResponse.CreateCaseResponseMessageType createCaseResponseMessage) {
             this.createCaseResponseMessageField = createCaseResponseMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("CreateCaseResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.CreateCaseResponse.CreateCaseResponseMessageType CreateCaseResponseMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("CreateCaseResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CreateCaseResponseMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.CreateCaseResponse.CreateCaseResponseMessageType CreateCaseResponseMessage {
             get {
                 return this.createCaseResponseMessageField;
             }
@@ -329,7 +329,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("ReviewFilingRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("ReviewFilingRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class ReviewFilingRequest {
         
         private ReviewFilingRequestMessageType reviewFilingRequestMessageField;
@@ -341,8 +341,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
             this.reviewFilingRequestMessageField = reviewFilingRequestMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("ReviewFilingRequestMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("ReviewFilingRequestMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
         public ReviewFilingRequestMessageType ReviewFilingRequestMessage {
             get {
                 return this.reviewFilingRequestMessageField;
@@ -356,21 +356,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("ReviewFilingResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("ReviewFilingResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class ReviewFilingResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessageField;
         
         public ReviewFilingResponse() {
         }
         
-        public ReviewFilingResponse(Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessage) {
+        public ReviewFilingResponse(Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessage) {
             this.messageReceiptMessageField = messageReceiptMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("MessageReceiptMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType MessageReceiptMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("MessageReceiptMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType MessageReceiptMessage {
             get {
                 return this.messageReceiptMessageField;
             }
@@ -383,21 +383,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("NotifyDocketingCompleteRequest", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("NotifyDocketingCompleteRequest", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class NotifyDocketingCompleteRequest {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType recordDocketingCallbackMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType recordDocketingCallbackMessageField;
         
         public NotifyDocketingCompleteRequest() {
         }
         
-        public NotifyDocketingCompleteRequest(Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType recordDocketingCallbackMessage) {
+        public NotifyDocketingCompleteRequest(Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType recordDocketingCallbackMessage) {
             this.recordDocketingCallbackMessageField = recordDocketingCallbackMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("RecordDocketingCallbackMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType RecordDocketingCallbackMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("RecordDocketingCallbackMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingCallbackMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.Docketing.RecordDocketingCallbackMessageType RecordDocketingCallbackMessage {
             get {
                 return this.recordDocketingCallbackMessageField;
             }
@@ -410,21 +410,21 @@ namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
-    [System.Xml.Serialization.XmlRootAttribute("NotifyDocketingCompleteResponse", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("NotifyDocketingCompleteResponse", Namespace="urn:oasis:names:tc:legalxml-courtfiling:wsdl:WebServiceMessagingProfile-Definitions-4.0")]
     public partial class NotifyDocketingCompleteResponse {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessageField;
+        private Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessageField;
         
         public NotifyDocketingCompleteResponse() {
         }
         
-        public NotifyDocketingCompleteResponse(Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessage) {
+        public NotifyDocketingCompleteResponse(Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType messageReceiptMessage) {
             this.messageReceiptMessageField = messageReceiptMessage;
         }
         
-        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0", Order=0)]
-        [System.Xml.Serialization.XmlElementAttribute("MessageReceiptMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
-        public Oasis.PelsaVex.CourtFiling.v40.Message.MessageReceiptMessageType MessageReceiptMessage {
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0", Order=0)]
+        [System.Xml.Serialization.XmlElementAttribute("MessageReceiptMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
+        public Oasis.LegalXml.CourtFiling.v40.Message.MessageReceiptMessageType MessageReceiptMessage {
             get {
                 return this.messageReceiptMessageField;
             }

@@ -2,7 +2,7 @@ using System;
 using System.CodeDom.Compiler;
 using System.Xml.Serialization;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.WebServiceMessagingProfile
+namespace Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile
 {
     [Serializable]
     [GeneratedCode("System.Xml", "4.6.1586.0")]

@@ -1,12 +1,12 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
+namespace Oasis.LegalXml.CourtFiling.v40.Civil {
     using System.Xml.Serialization;
     
     
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", TypeName="DecedentEstateCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("DecedentEstateCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="DecedentEstateCaseType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", TypeName="DecedentEstateCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("DecedentEstateCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="DecedentEstateCaseType")]
     public class DecedentEstateCaseType : Niem.Structures.v20.ComplexObjectType {
         
         private Niem.NiemCore.v20.PersonNameTextType personFullNameField;
@@ -70,15 +70,15 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
+namespace Oasis.LegalXml.CourtFiling.v40.Civil {
     using System.Xml.Serialization;
     
     
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", TypeName="FiduciaryCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("FiduciaryCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="FiduciaryCaseType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", TypeName="FiduciaryCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("FiduciaryCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="FiduciaryCaseType")]
     public class FiduciaryCaseType : Niem.Structures.v20.ComplexObjectType {
         
         private Niem.NiemCore.v20.TextType fiduciaryTypeCodeField;
@@ -128,15 +128,15 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
+namespace Oasis.LegalXml.CourtFiling.v40.Civil {
     using System.Xml.Serialization;
     
     
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", TypeName="PersonFiduciaryAssociationType")]
-    [System.Xml.Serialization.XmlRootAttribute("PersonFiduciaryAssociation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="PersonFiduciaryAssociationType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", TypeName="PersonFiduciaryAssociationType")]
+    [System.Xml.Serialization.XmlRootAttribute("PersonFiduciaryAssociation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="PersonFiduciaryAssociationType")]
     public class PersonFiduciaryAssociationType : Niem.NiemCore.v20.PersonAssociationType {
         
         private Niem.NiemCore.v20.TextType personFiduciaryAssociationTypeTextField;

@@ -2,18 +2,18 @@ using System;
 using System.Diagnostics;
 using System.Xml.Serialization;
 using System.Collections.Generic;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
+namespace Oasis.LegalXml.CourtFiling.v40.Docketing {
     /// <summary>
     /// An XML Schema type deriving from the ecf:ElectronicFilingMessageType and indicating the use of a Reviewed Lead Document.
     /// </summary>
-    [XmlType(TypeName="RecordDocketingMessageType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingMessage-4.0")]
+    [XmlType(TypeName="RecordDocketingMessageType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingMessage-4.0")]
     [DebuggerStepThrough()]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
-    [XmlRoot("RecordDocketingMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:RecordDocketingMessage-4.0",
+    [XmlRoot("RecordDocketingMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:RecordDocketingMessage-4.0",
              IsNullable=false, ElementName="RecordDocketingMessageType")]
-    public class RecordDocketingMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
+    public class RecordDocketingMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
         private Niem.Domains.Jxdm.v40.CourtType caseCourtField;
 
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
@@ -85,7 +85,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
         /// <summary>
         /// Reviewed Lead Document: The document which serves as the basis for the Case Docket messages to be created from this review. Upon acceptance of the Lead Document by the Court, the DocketEntry which will result from this Document shall be considered to be FIRST in sequence.
         /// </summary>
-        [XmlElement(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=2)]
+        [XmlElement(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=2)]
         public ReviewedDocumentType ReviewedLeadDocument {
             get {
                 return this.reviewedLeadDocumentField;
@@ -104,7 +104,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Docketing {
         /// <summary>
         /// Reviewed Connected Document: A Document which is connected to the Lead Document in this review: typically an exhibit or attachment to the Lead Document, or a ConsolidatedCourtesyCopy of all of the Lead Document's exhibits and attachments. Upon acceptance of a ConnectedDocument by the Court, the FilingReviewComments for the ConnectedDocument shall be copied to the Docket Entry Description.
         /// </summary>
-        [XmlElement("ReviewedConnectedDocument", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=3)]
+        [XmlElement("ReviewedConnectedDocument", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=3)]
         public List<ReviewedDocumentType> ReviewedConnectedDocument {
             get {
                 return this.reviewedConnectedDocumentField;

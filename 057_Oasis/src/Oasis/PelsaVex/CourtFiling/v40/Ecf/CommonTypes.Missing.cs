@@ -1,12 +1,12 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     using Niem.Structures.v20;
     using Niem.NiemCore.v20;
-    // ECF 4.0 common types (urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0) that the generated set refers to.
+    // ECF 4.0 common types (urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0) that the generated set refers to.
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CaseAugmentationType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CaseAugmentationType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(CaseAugmentationType2))]
     public class CaseAugmentationType : AugmentationType {
         
@@ -106,8 +106,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CaseParticipantType")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseParticipant", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CaseParticipantType")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseParticipant", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class CaseParticipantType : EntityType {
         
         private TextType caseParticipantRoleCodeField;
@@ -131,8 +131,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="PersonType")]
-    [System.Xml.Serialization.XmlRootAttribute("EntityPerson", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="PersonType")]
+    [System.Xml.Serialization.XmlRootAttribute("EntityPerson", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class PersonType : Niem.NiemCore.v20.PersonType {
         
         private PersonAugmentationType personAugmentationField;
@@ -163,8 +163,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="PersonAugmentationType")]
-    [System.Xml.Serialization.XmlRootAttribute("PersonAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="PersonAugmentationType")]
+    [System.Xml.Serialization.XmlRootAttribute("PersonAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class PersonAugmentationType : AugmentationType {
         
         private ElectronicServiceInformationType electronicServiceInformationField;
@@ -218,8 +218,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ElectronicServiceInformationType")]
-    [System.Xml.Serialization.XmlRootAttribute("ElectronicServiceInformation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ElectronicServiceInformationType")]
+    [System.Xml.Serialization.XmlRootAttribute("ElectronicServiceInformation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class ElectronicServiceInformationType : ComplexObjectType {
         
         private IdentificationType serviceRecipientIDField;
@@ -273,8 +273,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="InsuranceType")]
-    [System.Xml.Serialization.XmlRootAttribute("Insurance", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="InsuranceType")]
+    [System.Xml.Serialization.XmlRootAttribute("Insurance", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false)]
     public class InsuranceType : Niem.NiemCore.v20.InsuranceType {
         
         public InsuranceType() {
@@ -282,7 +282,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     }
 }
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     
     /// <summary>
     /// Choice identifier of the filing's case: which case element (by schema) the case object is written as.
@@ -290,28 +290,28 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     /// message classes read as the element they name.
     /// </summary>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IncludeInSchema=false)]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IncludeInSchema=false)]
     public enum CaseTypeSelectionType {
         
         [System.Xml.Serialization.XmlEnumAttribute("http://niem.gov/niem/niem-core/2.0:Case")]
         NiemCase,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0:AppellateCase")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0:AppellateCase")]
         Appellate,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0:Case")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0:Case")]
         CitationCase,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0:Case")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0:Case")]
         CivilCase,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0:Case")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0:Case")]
         CriminalCase,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0:Case")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0:Case")]
         DomesticCase,
         
-        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0:Case")]
+        [System.Xml.Serialization.XmlEnumAttribute("urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0:Case")]
         JuvenileCase,
         
         Unknown,

@@ -1,6 +1,6 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
-    [System.Xml.Serialization.XmlTypeAttribute(TypeName="CourtEventType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0")]
-    [System.Xml.Serialization.XmlRootAttribute("CaseCourtEvent", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventType")]
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
+    [System.Xml.Serialization.XmlTypeAttribute(TypeName="CourtEventType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("CaseCourtEvent", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class CourtEventType : Niem.Domains.Jxdm.v40.CourtEventType {
@@ -161,11 +161,11 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     
     
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CourtEventOnBehalfOfActorType")]
-    [System.Xml.Serialization.XmlRootAttribute("CourtEventOnBehalfOfActor", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventOnBehalfOfActorType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CourtEventOnBehalfOfActorType")]
+    [System.Xml.Serialization.XmlRootAttribute("CourtEventOnBehalfOfActor", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventOnBehalfOfActorType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class CourtEventOnBehalfOfActorType : Niem.Structures.v20.ComplexObjectType {
@@ -216,11 +216,11 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(CourtEventDocumentType))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(ReviewedDocumentType))]
-    [System.Xml.Serialization.XmlTypeAttribute(TypeName="DocumentType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0")]
-    [System.Xml.Serialization.XmlRootAttribute("Document", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentType")]
+    [System.Xml.Serialization.XmlTypeAttribute(TypeName="DocumentType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("Document", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     public class DocumentType : Niem.NiemCore.v20.DocumentType {
         
@@ -463,9 +463,9 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CourtEventDocumentType")]
-    [System.Xml.Serialization.XmlRootAttribute("CourtEventDocument", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventDocumentType")]
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CourtEventDocumentType")]
+    [System.Xml.Serialization.XmlRootAttribute("CourtEventDocument", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventDocumentType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class CourtEventDocumentType : DocumentType {
@@ -493,10 +493,10 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="DocumentMetadataType")]
-    [System.Xml.Serialization.XmlRootAttribute("DocumentMetadata", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentMetadataType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="DocumentMetadataType")]
+    [System.Xml.Serialization.XmlRootAttribute("DocumentMetadata", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentMetadataType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class DocumentMetadataType : Niem.Structures.v20.MetadataType {
@@ -632,9 +632,9 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="DocumentRenditionMetadataType")]
-    [System.Xml.Serialization.XmlRootAttribute("DocumentRenditionMetadata", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentRenditionMetadataType")]
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="DocumentRenditionMetadataType")]
+    [System.Xml.Serialization.XmlRootAttribute("DocumentRenditionMetadata", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentRenditionMetadataType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class DocumentRenditionMetadataType : Niem.NiemCore.v20.DocumentType {

@@ -3,10 +3,10 @@ using System.Collections.Generic;
 using System.Xml.Serialization;
 using Niem.NiemCore.v20;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf   
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf   
 {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="DocumentRenditionType")]
-    [System.Xml.Serialization.XmlRootAttribute("DocumentRendition", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentRenditionType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="DocumentRenditionType")]
+    [System.Xml.Serialization.XmlRootAttribute("DocumentRendition", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="DocumentRenditionType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class DocumentRenditionType : Niem.NiemCore.v20.DocumentType {

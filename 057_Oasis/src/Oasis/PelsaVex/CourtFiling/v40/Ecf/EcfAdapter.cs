@@ -5,22 +5,22 @@ using System.Diagnostics;
 using System.Xml;
 using System.Xml.Serialization;
 
-using Oasis.PelsaVex.CourtFiling.v40.Message;
-using Oasis.PelsaVex.CourtFiling.v40.Service;
-using Oasis.PelsaVex.CourtFiling.v40.Ecf;
+using Oasis.LegalXml.CourtFiling.v40.Message;
+using Oasis.LegalXml.CourtFiling.v40.Service;
+using Oasis.LegalXml.CourtFiling.v40.Ecf;
 using Niem.NiemCore.v20;
 using Niem.Domains.Jxdm.v40;
 using Niem.Structures.v20;
 using Niem.Proxy.xsd.v20;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf
 {
 	/// <summary>
 	/// Document type "CaseFilingType", derived from NIEM "DocumentType"
 	/// </summary>
 	[GeneratedCode("System.Xml", "2.0.50727.3053")]
-	[XmlRoot("CaseFilingType", Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable = true)]
-	[XmlType(TypeName="CaseFilingType", Namespace = "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0")]
+	[XmlRoot("CaseFilingType", Namespace = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable = true)]
+	[XmlType(TypeName="CaseFilingType", Namespace = "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0")]
 	[XmlInclude(typeof(ElectronicFilingMessageType))]
 	[XmlInclude(typeof(ElectronicFilingCallbackMessageType))]
 	[DebuggerStepThrough()]
@@ -95,13 +95,13 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf
 	}
 }
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Message {
+namespace Oasis.LegalXml.CourtFiling.v40.Message {
 	/// <summary>
 	/// Document type "MessageReceiptMessageType", derived from NIEM "DocumentType"
 	/// </summary>
 	[GeneratedCode("System.Xml", "2.0.50727.3053")]
-	[XmlRoot("MessageReceiptMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0", IsNullable=false, ElementName="MessageReceiptMessageType")]
-	[XmlType(TypeName="MessageReceiptMessageType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
+	[XmlRoot("MessageReceiptMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0", IsNullable=false, ElementName="MessageReceiptMessageType")]
+	[XmlType(TypeName="MessageReceiptMessageType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0")]
 	[DebuggerStepThrough()]
 	public class MessageReceiptMessageType : CaseFilingType
 	{
@@ -155,7 +155,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Message {
 		/// and drop it outside the choice grouping.
 		/// Type: ErrorType from Ecf
 		/// </remarks>
-		[XmlElement("Error", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+		[XmlElement("Error", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
 		public List<ErrorType> Error {
 			get {
 				return this.errorField;
@@ -214,14 +214,14 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Message {
 	}
 }
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Service {
+namespace Oasis.LegalXml.CourtFiling.v40.Service {
 
 	/// <summary>
 	/// Document type "ServiceReceiptMessageType", derived from NIEM "DocumentType"
 	/// </summary>
 	[GeneratedCode("System.Xml", "2.0.50727.3053")]
-	[XmlRoot("ServiceReceiptMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceReceiptMessage-4.0", IsNullable=false, ElementName="ServiceReceiptMessageType")]
-	[XmlType(TypeName="ServiceReceiptMessageType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceReceiptMessage-4.0")]
+	[XmlRoot("ServiceReceiptMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceReceiptMessage-4.0", IsNullable=false, ElementName="ServiceReceiptMessageType")]
+	[XmlType(TypeName="ServiceReceiptMessageType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceReceiptMessage-4.0")]
 	[DebuggerStepThrough()]
 	public class ServiceReceiptMessageType : MessageReceiptMessageType
 	{
@@ -262,15 +262,15 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Service {
 	}
 }
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Service {
+namespace Oasis.LegalXml.CourtFiling.v40.Service {
 
     /// <summary>
     /// Substitution group member for StatusType
     /// Complex Type "ServiceRecipientStatusType", derived from NIEM "StatusType"
     /// </summary>
     [GeneratedCode("System.Xml", "2.0.50727.3053")]
-    [XmlRoot("ServiceRecipientStatus", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceReceiptMessage-4.0", IsNullable=false, ElementName="ServiceRecipientStatusType")]
-    [XmlType(TypeName="ServiceRecipientStatusType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceReceiptMessage-4.0")]
+    [XmlRoot("ServiceRecipientStatus", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceReceiptMessage-4.0", IsNullable=false, ElementName="ServiceRecipientStatusType")]
+    [XmlType(TypeName="ServiceRecipientStatusType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceReceiptMessage-4.0")]
     [DebuggerStepThrough()]
     public class ServiceRecipientStatusType : StatusType
     {
@@ -294,7 +294,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Service {
 		/// Substitution group
 		/// Type: IdentificationType
 		/// </remarks>
-		[XmlElement(ElementName="ServiceRecipientID", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
+		[XmlElement(ElementName="ServiceRecipientID", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=0)]
 		public IdentificationType ServiceRecipientID {
 			get {
 				return this.serviceRecipientIDField;

@@ -1,4 +1,4 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     using System.Collections.Generic;
     using System.Xml.Serialization;
     using Niem.NiemCore.v20;
@@ -21,15 +21,15 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
             namespaces.Add("s", "http://niem.gov/niem/structures/2.0");
             namespaces.Add("nc", "http://niem.gov/niem/niem-core/2.0");
             namespaces.Add("j", "http://niem.gov/niem/domains/jxdm/4.0");
-            namespaces.Add("ecf", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0");
-            namespaces.Add("core", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0");
-            namespaces.Add("civil", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0");
-            namespaces.Add("criminal", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0");
-            namespaces.Add("citation", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0");
-            namespaces.Add("domestic", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0");
-            namespaces.Add("juvenile", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0");
-            namespaces.Add("appellate", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0");
-            namespaces.Add("receipt", "urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:MessageReceiptMessage-4.0");
+            namespaces.Add("ecf", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0");
+            namespaces.Add("core", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0");
+            namespaces.Add("civil", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0");
+            namespaces.Add("criminal", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0");
+            namespaces.Add("citation", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0");
+            namespaces.Add("domestic", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0");
+            namespaces.Add("juvenile", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0");
+            namespaces.Add("appellate", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0");
+            namespaces.Add("receipt", "urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:MessageReceiptMessage-4.0");
         }
         
         /// <summary>
@@ -51,20 +51,20 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// NIEM case or anything else.
         /// </summary>
         public static Niem.Domains.Jxdm.v40.CaseAugmentationType GetCaseAugmentation(object filingCase) {
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)filingCase).CaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType)filingCase).CaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType)filingCase).CaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType)filingCase).CaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType)filingCase).CaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType)filingCase).CaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType)filingCase).CaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType)filingCase).CaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType)filingCase).CaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType)filingCase).CaseAugmentation;
             }
             if (filingCase is Niem.Domains.Jxdm.v40.AppellateCaseType) {
                 return ((Niem.Domains.Jxdm.v40.AppellateCaseType)filingCase).CaseAugmentation;
@@ -77,23 +77,23 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// for a plain NIEM case or anything else.
         /// </summary>
         public static CaseAugmentationType GetEcfCaseAugmentation(object filingCase) {
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)filingCase).EcfCaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType)filingCase).EcfCaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType)filingCase).EcfCaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType)filingCase).EcfCaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType)filingCase).EcfCaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType)filingCase).EcfCaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType)filingCase).EcfCaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType)filingCase).EcfCaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType)filingCase).EcfCaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType)filingCase).EcfCaseAugmentation;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType) {
-                return ((Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType)filingCase).EcfCaseAugmentation;
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType) {
+                return ((Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType)filingCase).EcfCaseAugmentation;
             }
             return null;
         }
@@ -125,7 +125,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// With resolveReferences, a party given as a reference (s:ref) is replaced by the case
         /// participant it points at (see ResolveParties).
         /// </summary>
-        public static List<EntityType> GetCaseInitiatingParties(object filingCase, bool resolveReferences, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
+        public static List<EntityType> GetCaseInitiatingParties(object filingCase, bool resolveReferences, Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
             Niem.Domains.Jxdm.v40.CaseAugmentationType augmentation = GetCaseAugmentation(filingCase);
             List<EntityType> parties = (augmentation == null) ? null : augmentation.CaseInitiatingParty;
             return ResolveParties(parties, resolveReferences, filingCase, coreFilingMessage);
@@ -136,7 +136,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// With resolveReferences, a party given as a reference (s:ref) is replaced by the case
         /// participant it points at (see ResolveParties).
         /// </summary>
-        public static List<EntityType> GetCaseRespondantParties(object filingCase, bool resolveReferences, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
+        public static List<EntityType> GetCaseRespondantParties(object filingCase, bool resolveReferences, Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
             Niem.Domains.Jxdm.v40.CaseAugmentationType augmentation = GetCaseAugmentation(filingCase);
             List<EntityType> parties = (augmentation == null) ? null : augmentation.CaseRespondentParty;
             return ResolveParties(parties, resolveReferences, filingCase, coreFilingMessage);
@@ -148,7 +148,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// organization carries that s:id: first among the participants of the case itself, then
         /// among those of the filing message's case. A reference that matches no participant is kept.
         /// </summary>
-        private static List<EntityType> ResolveParties(List<EntityType> parties, bool resolveReferences, object filingCase, Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
+        private static List<EntityType> ResolveParties(List<EntityType> parties, bool resolveReferences, object filingCase, Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage) {
             List<EntityType> result = new List<EntityType>();
             if (parties == null) {
                 return result;
@@ -183,7 +183,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// The content of the filing's lead or connected document whose s:id is documentId; null when
         /// the filing holds no such document.
         /// </summary>
-        public static byte[] GetDocumentImageById(Oasis.PelsaVex.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, string documentId) {
+        public static byte[] GetDocumentImageById(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, string documentId) {
             if (coreFilingMessage == null || string.IsNullOrEmpty(documentId)) {
                 return null;
             }
@@ -196,22 +196,22 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
         /// Unknown for null or anything else).
         /// </summary>
         internal static CaseTypeSelectionType SelectionOf(object filingCase) {
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType) {
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType) {
                 return CaseTypeSelectionType.CitationCase;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType) {
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType) {
                 return CaseTypeSelectionType.CivilCase;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType) {
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType) {
                 return CaseTypeSelectionType.CriminalCase;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType) {
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType) {
                 return CaseTypeSelectionType.DomesticCase;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType) {
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType) {
                 return CaseTypeSelectionType.JuvenileCase;
             }
-            if (filingCase is Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType || filingCase is Niem.Domains.Jxdm.v40.AppellateCaseType) {
+            if (filingCase is Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType || filingCase is Niem.Domains.Jxdm.v40.AppellateCaseType) {
                 return CaseTypeSelectionType.Appellate;
             }
             if (filingCase is CaseType) {

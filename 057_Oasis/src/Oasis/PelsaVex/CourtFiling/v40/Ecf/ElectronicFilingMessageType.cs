@@ -1,4 +1,4 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf
 {
     using System.Diagnostics;
     using System.Xml.Serialization;
@@ -11,8 +11,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf
     /// </summary>
     [DebuggerStepThroughAttribute()]
     [GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
-    [XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ElectronicFilingMessageType")]
-    [XmlRootAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=true, ElementName="ElectronicFilingMessageType")]
+    [XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ElectronicFilingMessageType")]
+    [XmlRootAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=true, ElementName="ElectronicFilingMessageType")]
     public abstract class ElectronicFilingMessageType : CaseFilingType
     {
         

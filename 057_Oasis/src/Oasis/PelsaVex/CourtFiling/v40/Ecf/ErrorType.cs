@@ -2,10 +2,10 @@ using System;
 using System.Xml.Serialization;
 using Niem.NiemCore.v20;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf   
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf   
 {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ErrorType")]
-    [System.Xml.Serialization.XmlRootAttribute("Error", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="ErrorType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ErrorType")]
+    [System.Xml.Serialization.XmlRootAttribute("Error", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="ErrorType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class ErrorType : Niem.Structures.v20.ComplexObjectType {

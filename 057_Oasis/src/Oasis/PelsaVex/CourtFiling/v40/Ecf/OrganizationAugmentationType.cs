@@ -2,10 +2,10 @@ using System;
 using System.Collections.Generic;
 using System.Xml.Serialization;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf   
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf   
 {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="OrganizationAugmentationType")]
-    [System.Xml.Serialization.XmlRootAttribute("OrganizationAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="OrganizationAugmentationType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="OrganizationAugmentationType")]
+    [System.Xml.Serialization.XmlRootAttribute("OrganizationAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="OrganizationAugmentationType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class OrganizationAugmentationType : Niem.Structures.v20.AugmentationType {

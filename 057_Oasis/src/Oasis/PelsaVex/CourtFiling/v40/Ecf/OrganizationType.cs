@@ -1,10 +1,10 @@
 using System;
 using System.Xml.Serialization;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf   
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf   
 {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="OrganizationType")]
-    [System.Xml.Serialization.XmlRootAttribute("EntityOrganization", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="OrganizationType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="OrganizationType")]
+    [System.Xml.Serialization.XmlRootAttribute("EntityOrganization", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="OrganizationType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class OrganizationType : Niem.NiemCore.v20.OrganizationType {

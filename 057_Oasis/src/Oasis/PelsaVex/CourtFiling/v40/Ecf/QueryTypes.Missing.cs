@@ -1,10 +1,10 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     using Niem.Structures.v20;
     using Niem.NiemCore.v20;
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="QueryMessageType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="QueryMessageType")]
     public class QueryMessageType : ComplexObjectType {
         
         private IdentificationType sendingMDELocationIDField;
@@ -73,7 +73,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="QueryResponseMessageType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="QueryResponseMessageType")]
     public class QueryResponseMessageType : CaseFilingType {
         
         private EntityType querySubmitterField;

@@ -5,10 +5,10 @@ using System.Xml.Serialization;
 using Niem.NiemCore.v20;
 using Niem.Structures.v20;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf   
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf   
 {
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ReviewedDocumentType")]
-    [System.Xml.Serialization.XmlRootAttribute("ReviewedLeadDocument", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="ReviewedDocumentType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="ReviewedDocumentType")]
+    [System.Xml.Serialization.XmlRootAttribute("ReviewedLeadDocument", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="ReviewedDocumentType")]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     public class ReviewedDocumentType : DocumentType {

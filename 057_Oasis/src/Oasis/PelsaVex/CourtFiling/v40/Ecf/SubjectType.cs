@@ -5,27 +5,27 @@ using System.Xml.Schema;
 using System.Runtime;
 using System.ServiceModel;
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
-    [System.Xml.Serialization.XmlRootAttribute("SubjectType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=true, ElementName="SubjectType")]
-    [System.Xml.Serialization.XmlTypeAttribute(TypeName="SubjectType", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0")]
+    [System.Xml.Serialization.XmlRootAttribute("SubjectType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=true, ElementName="SubjectType")]
+    [System.Xml.Serialization.XmlTypeAttribute(TypeName="SubjectType", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0")]
     public class SubjectType : Niem.Domains.Jxdm.v40.SubjectType {
         
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType personAugmentation;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType personAugmentation;
         
         private Niem.NiemCore.v20.IdentificationType subjectICEIdentification;
         
         public SubjectType() {
         }
         
-        public SubjectType(Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType personAugmentation, Niem.NiemCore.v20.IdentificationType subjectICEIdentification) {
+        public SubjectType(Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType personAugmentation, Niem.NiemCore.v20.IdentificationType subjectICEIdentification) {
             this.personAugmentation = personAugmentation;
             this.subjectICEIdentification = subjectICEIdentification;
         }
 
         [System.Xml.Serialization.XmlElementAttribute(Order=0, ElementName="PersonAugmentation")]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.PersonAugmentationType PersonAugmentation {
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType PersonAugmentation {
             get {
                 return this.personAugmentation;
             }

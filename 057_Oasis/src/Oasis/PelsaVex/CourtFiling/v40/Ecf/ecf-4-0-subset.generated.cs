@@ -1,10 +1,10 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.Ecf {
+namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
-    [System.Xml.Serialization.XmlRootAttribute("CourtEventActor", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventActorType")]
+    [System.Xml.Serialization.XmlRootAttribute("CourtEventActor", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", IsNullable=false, ElementName="CourtEventActorType")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CourtEventActorType")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", TypeName="CourtEventActorType")]
     public partial class CourtEventActorType : Niem.Structures.v20.ComplexObjectType {
         
         private Niem.Structures.v20.ReferenceType actorRole;

@@ -1,15 +1,15 @@
-namespace Oasis.PelsaVex.CourtFiling.v40.ServiceResponse {
+namespace Oasis.LegalXml.CourtFiling.v40.ServiceResponse {
     using System.Xml.Serialization;
     
     
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationResponseMessage-4" +
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationResponseMessage-4" +
         ".0", TypeName="ServiceInformationResponseMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("ServiceInformationResponseMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:ServiceInformationResponseMessag" +
+    [System.Xml.Serialization.XmlRootAttribute("ServiceInformationResponseMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:ServiceInformationResponseMessag" +
         "e-4.0", IsNullable=false, ElementName="ServiceInformationResponseMessageType")]
-    public class ServiceInformationResponseMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.QueryResponseMessageType {
+    public class ServiceInformationResponseMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.QueryResponseMessageType {
         
         private Niem.Proxy.xsd.v20.String caseTrackingIDField;
 

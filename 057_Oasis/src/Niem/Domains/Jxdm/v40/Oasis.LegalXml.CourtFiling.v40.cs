@@ -223,11 +223,11 @@ namespace Niem.Domains.Jxdm.v40 {
     }
 }
 
-namespace Oasis.PelsaVex.CourtFiling.v40.AppInfo {
+namespace Oasis.LegalXml.CourtFiling.v40.AppInfo {
    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppInfo-4.0", TypeName="CodeListReference")]
-    [System.Xml.Serialization.XmlRootAttribute("CodeListReference", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppInfo-4.0", IsNullable=false, ElementName="CodeListReference")]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppInfo-4.0", TypeName="CodeListReference")]
+    [System.Xml.Serialization.XmlRootAttribute("CodeListReference", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppInfo-4.0", IsNullable=false, ElementName="CodeListReference")]
     public class CodeListReference {
         
         private string canonicalURI;
@@ -283,36 +283,36 @@ namespace Oasis.PelsaVex.CourtFiling.v40.AppInfo {
     }
 }
 
-namespace Oasis.PelsaVex.CourtFiling.v40.Core {
+namespace Oasis.LegalXml.CourtFiling.v40.Core {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0", TypeName="CoreFilingMessageType")]
-    [System.Xml.Serialization.XmlRootAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CoreFilingMessage-4.0", IsNullable=false, ElementName="CoreFilingMessage")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0", TypeName="CoreFilingMessageType")]
+    [System.Xml.Serialization.XmlRootAttribute("CoreFilingMessage", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CoreFilingMessage-4.0", IsNullable=false, ElementName="CoreFilingMessage")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(Niem.NiemCore.v20.CaseType))]
-    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType))]
-    public class CoreFilingMessageType : Oasis.PelsaVex.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType))]
+    public class CoreFilingMessageType : Oasis.LegalXml.CourtFiling.v40.Ecf.ElectronicFilingMessageType {
         
         private object filingCase;
 
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelection;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelection;
 
         private Niem.Proxy.xsd.v20.Boolean filingConfidentialityIndicator;
 
-        private System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> filingLeadDocument;
+        private System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> filingLeadDocument;
 
-        private System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> filingConnectedDocument;
+        private System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> filingConnectedDocument;
         
         [System.NonSerializedAttribute()]
         [System.Xml.Serialization.XmlNamespaceDeclarationsAttribute()]
         public System.Xml.Serialization.XmlSerializerNamespaces namespaces = new System.Xml.Serialization.XmlSerializerNamespaces();
     
         public CoreFilingMessageType() {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
+            Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
         }
 
-        public CoreFilingMessageType(object filingCase, Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelection, Niem.Proxy.xsd.v20.Boolean filingConfidentialityIndicator, System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> filingLeadDocument, System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> filingConnectedDocument) {
-            Oasis.PelsaVex.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
+        public CoreFilingMessageType(object filingCase, Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType caseTypeSelection, Niem.Proxy.xsd.v20.Boolean filingConfidentialityIndicator, System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> filingLeadDocument, System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> filingConnectedDocument) {
+            Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.AddNameSpaces(this.namespaces);
             this.filingCase = filingCase;
             this.caseTypeSelection = caseTypeSelection;
             this.filingConfidentialityIndicator = filingConfidentialityIndicator;
@@ -321,12 +321,12 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Core {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Niem.NiemCore.v20.CaseType), Order=0, Namespace="http://niem.gov/niem/niem-core/2.0", IsNullable=true)]
-        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType), Order=0, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=true)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType), Order=0, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=true)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType), Order=0, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=true)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType), Order=0, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=true)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType), Order=0, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=true)]
-        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType), Order=0, Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=true)]
+        [System.Xml.Serialization.XmlElementAttribute("AppellateCase", typeof(Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType), Order=0, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:AppellateCase-4.0", IsNullable=true)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType), Order=0, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CitationCase-4.0", IsNullable=true)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType), Order=0, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=true)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType), Order=0, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CriminalCase-4.0", IsNullable=true)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType), Order=0, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:DomesticCase-4.0", IsNullable=true)]
+        [System.Xml.Serialization.XmlElementAttribute("Case", typeof(Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType), Order=0, Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:JuvenileCase-4.0", IsNullable=true)]
         [System.Xml.Serialization.XmlChoiceIdentifierAttribute("CaseTypeSelection")]
         public object Case {
             get {
@@ -334,44 +334,44 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Core {
             }
             set {
                 if ((this.filingCase != value)) {
-                    if ((value is Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType)) {
-                        this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CitationCase;
+                    if ((value is Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType)) {
+                        this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CitationCase;
                         this.filingCase = value;
                         this.RaisePropertyChanged("Case");
                     }
                     else {
-                        if ((value is Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType)) {
-                            this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CivilCase;
+                        if ((value is Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType)) {
+                            this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CivilCase;
                             this.filingCase = value;
                             this.RaisePropertyChanged("Case");
                         }
                         else {
-                            if ((value is Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType)) {
-                                this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase;
+                            if ((value is Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType)) {
+                                this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase;
                                 this.filingCase = value;
                                 this.RaisePropertyChanged("Case");
                             }
                             else {
-                                if ((value is Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType)) {
-                                    this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.DomesticCase;
+                                if ((value is Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType)) {
+                                    this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.DomesticCase;
                                     this.filingCase = value;
                                     this.RaisePropertyChanged("Case");
                                 }
                                 else {
-                                    if ((value is Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType)) {
-                                        this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.JuvenileCase;
+                                    if ((value is Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType)) {
+                                        this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.JuvenileCase;
                                         this.filingCase = value;
                                         this.RaisePropertyChanged("Case");
                                     }
                                     else {
-                                        if ((value is Oasis.PelsaVex.CourtFiling.v40.Appellate.AppellateCaseType)) {
-                                            this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.Appellate;
+                                        if ((value is Oasis.LegalXml.CourtFiling.v40.Appellate.AppellateCaseType)) {
+                                            this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.Appellate;
                                             this.filingCase = value;
                                             this.RaisePropertyChanged("Case");
                                         }
                                         else {
                                             if ((value is Niem.NiemCore.v20.CaseType)) {
-                                                this.caseTypeSelection = Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.NiemCase;
+                                                this.caseTypeSelection = Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.NiemCase;
                                                 this.filingCase = value;
                                                 this.RaisePropertyChanged("Case");
                                             }
@@ -387,7 +387,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Core {
 
         [System.Xml.Serialization.XmlElementAttribute("CaseTypeSelection", Order=1)]
         [System.Xml.Serialization.XmlIgnore()]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType CaseTypeSelection {
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType CaseTypeSelection {
             get {
                 return this.caseTypeSelection;
             }
@@ -416,7 +416,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Core {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("FilingLeadDocument", Order=3)]
-        public System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> FilingLeadDocument {
+        public System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> FilingLeadDocument {
             get {
                 return this.filingLeadDocument;
             }
@@ -429,7 +429,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Core {
         }
         
         [System.Xml.Serialization.XmlElementAttribute("FilingConnectedDocument", Order=4)]
-        public System.Collections.Generic.List<Oasis.PelsaVex.CourtFiling.v40.Ecf.DocumentType> FilingConnectedDocument {
+        public System.Collections.Generic.List<Oasis.LegalXml.CourtFiling.v40.Ecf.DocumentType> FilingConnectedDocument {
             get {
                 return this.filingConnectedDocument;
             }
@@ -442,67 +442,67 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Core {
         }
 
         [System.Xml.Serialization.XmlIgnore()] 
-        public Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType CitationCase {
+        public Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType CitationCase {
             get {
-                if (this.caseTypeSelection == Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CitationCase) {
-                    return this.filingCase as Oasis.PelsaVex.CourtFiling.v40.Citation.CitationCaseType;
+                if (this.caseTypeSelection == Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CitationCase) {
+                    return this.filingCase as Oasis.LegalXml.CourtFiling.v40.Citation.CitationCaseType;
                 }
                 return null;
             }
         }
 
         [System.Xml.Serialization.XmlIgnore()] 
-        public Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType CivilCase {
+        public Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType CivilCase {
             get {
-                if (this.caseTypeSelection == Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CivilCase) {
-                    return this.filingCase as Oasis.PelsaVex.CourtFiling.v40.Civil.CivilCaseType;
+                if (this.caseTypeSelection == Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CivilCase) {
+                    return this.filingCase as Oasis.LegalXml.CourtFiling.v40.Civil.CivilCaseType;
                 }
                 return null;
             }
         }
 
         [System.Xml.Serialization.XmlIgnore()] 
-        public Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType CriminalCase {
+        public Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType CriminalCase {
             get {
-                if (this.caseTypeSelection == Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase) {
-                    return this.filingCase as Oasis.PelsaVex.CourtFiling.v40.Criminal.CriminalCaseType;
+                if (this.caseTypeSelection == Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.CriminalCase) {
+                    return this.filingCase as Oasis.LegalXml.CourtFiling.v40.Criminal.CriminalCaseType;
                 }
                 return null;
             }
         }
 
         [System.Xml.Serialization.XmlIgnore()] 
-        public Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType DomesticCase {
+        public Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType DomesticCase {
             get {
-                if (this.caseTypeSelection == Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.DomesticCase) {
-                    return this.filingCase as Oasis.PelsaVex.CourtFiling.v40.Domestic.DomesticCaseType;
+                if (this.caseTypeSelection == Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.DomesticCase) {
+                    return this.filingCase as Oasis.LegalXml.CourtFiling.v40.Domestic.DomesticCaseType;
                 }
                 return null;
             }
         }
 
         [System.Xml.Serialization.XmlIgnore()] 
-        public Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType JuvenileCase {
+        public Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType JuvenileCase {
             get {
-                if (this.caseTypeSelection == Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseTypeSelectionType.JuvenileCase) {
-                    return this.filingCase as Oasis.PelsaVex.CourtFiling.v40.Juvenile.JuvenileCaseType;
+                if (this.caseTypeSelection == Oasis.LegalXml.CourtFiling.v40.Ecf.CaseTypeSelectionType.JuvenileCase) {
+                    return this.filingCase as Oasis.LegalXml.CourtFiling.v40.Juvenile.JuvenileCaseType;
                 }
                 return null;
             }
         }
     }
 }
-namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
+namespace Oasis.LegalXml.CourtFiling.v40.Civil {
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", TypeName="CivilCaseType")]
-    [System.Xml.Serialization.XmlRootAttribute("CivilCase", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="CivilCase")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", TypeName="CivilCaseType")]
+    [System.Xml.Serialization.XmlRootAttribute("CivilCase", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CivilCase-4.0", IsNullable=false, ElementName="CivilCase")]
     public class CivilCaseType : Niem.NiemCore.v20.CaseType {
         
         private Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentation;
 
-        private Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentation;
+        private Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfCaseAugmentation;
 
         private System.Collections.Generic.List<Niem.NiemCore.v20.TextType> causeOfActionCode;
 
@@ -521,7 +521,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
         public CivilCaseType() {
         }
         
-        public CivilCaseType(Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentation, Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType ecfcaseAugmentation, System.Collections.Generic.List<Niem.NiemCore.v20.TextType> causeOfActionCode, Niem.NiemCore.v20.AmountType amountInControversy, Niem.Proxy.xsd.v20.Boolean classActionIndicator, System.Collections.Generic.List<Niem.NiemCore.v20.TextType> jurisdictionalGroundsCode, Niem.Proxy.xsd.v20.Boolean juryDemandIndicator, System.Collections.Generic.List<Niem.NiemCore.v20.TextType> reliefTypeCode, Niem.Structures.v20.ComplexObjectType probateCase) {
+        public CivilCaseType(Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentation, Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType ecfcaseAugmentation, System.Collections.Generic.List<Niem.NiemCore.v20.TextType> causeOfActionCode, Niem.NiemCore.v20.AmountType amountInControversy, Niem.Proxy.xsd.v20.Boolean classActionIndicator, System.Collections.Generic.List<Niem.NiemCore.v20.TextType> jurisdictionalGroundsCode, Niem.Proxy.xsd.v20.Boolean juryDemandIndicator, System.Collections.Generic.List<Niem.NiemCore.v20.TextType> reliefTypeCode, Niem.Structures.v20.ComplexObjectType probateCase) {
             this.caseAugmentation = caseAugmentation;
             this.ecfCaseAugmentation = ecfcaseAugmentation;
             this.causeOfActionCode = causeOfActionCode;
@@ -549,8 +549,8 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
-        public Oasis.PelsaVex.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
+        [System.Xml.Serialization.XmlElementAttribute("CaseAugmentation", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=1)]
+        public Oasis.LegalXml.CourtFiling.v40.Ecf.CaseAugmentationType EcfCaseAugmentation {
             get {
                 return this.ecfCaseAugmentation;
             }
@@ -565,7 +565,7 @@ namespace Oasis.PelsaVex.CourtFiling.v40.Civil {
             }
         }
         
-        [System.Xml.Serialization.XmlElementAttribute("CauseOfActionCode", Namespace="urn:oasis:names:tc:pelsavex-courtfiling:schema:xsd:CommonTypes-4.0", Order=2)]
+        [System.Xml.Serialization.XmlElementAttribute("CauseOfActionCode", Namespace="urn:oasis:names:tc:legalxml-courtfiling:schema:xsd:CommonTypes-4.0", Order=2)]
         public System.Collections.Generic.List<Niem.NiemCore.v20.TextType> CauseOfActionCode {
             get {
                 return this.causeOfActionCode;
