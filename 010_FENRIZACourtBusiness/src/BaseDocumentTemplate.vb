@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Written for 010 from its callers (AsposeWordsProcessor, cDocumentTemplate): the field helpers
+''' Used by AsposeWordsProcessor and cDocumentTemplate: the field helpers
 ''' of the document templates. Parse evaluates one template field (a member path such as
 ''' "Location" or "Party.ProperName") against the parser's OwnerObject; GetJson stores the
 ''' template's field list as JSON.

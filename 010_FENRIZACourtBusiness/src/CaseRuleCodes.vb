@@ -1,6 +1,5 @@
-' Members and small types that the hand-written case, party, docket and compliance classes use but
-' that no file declares. Each is written from its callers; the code values follow the column
-' descriptions of the tables that store them.
+' Members and small types that the hand-written case, party, docket and compliance classes use. The
+' code values follow the column descriptions of the tables that store them.
 
 Partial Public Class cAutoFeeField
     ''' <summary>tblAutoFeeField.AddType: 0 = always add the fee; 2 = add it only when the case has no fee of that kind.</summary>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Written for 010 from its caller (cCaseFeeDisbursements): compares two items by the properties
+''' Used by cCaseFeeDisbursements: compares two items by the properties
 ''' named in SortString, e.g. "DisburseAmount DESC" or "Priority, DisburseAmount DESC" (ASC when
 ''' no direction is given). Nothing sorts before any value.
 ''' </summary>

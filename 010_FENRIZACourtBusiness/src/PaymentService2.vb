@@ -4,7 +4,7 @@ Imports SydeRen
 ''' Payment import and processing for one service (a tblService row): the service's own settings
 ''' (tblServiceSetting rows of that ServiceID) give the payment type and the cashier, in place of the
 ''' "Payment Service" settings that PaymentService reads; the import and the receipt are PaymentService's.
-''' Written from its caller (053 BMCreditCardSvc.PostPayment).
+''' Its caller is 053's BMCreditCardSvc.PostPayment.
 ''' </summary>
 Public Class PaymentService2
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Written for 010 from its callers (ProRataFeePriorityCollection, cCaseFee): the disbursements
+''' Used by ProRataFeePriorityCollection and cCaseFee: the disbursements
 ''' of one fee-priority level that share one disbursement priority. A payment is split over them
 ''' in proportion to what each still owes, within the room its fee and its case have left for
 ''' this payment (TrackerPrime holds what earlier levels of the same payment already took).

@@ -1,4 +1,4 @@
-' Members of cCase and cCaseBond that their callers use but no piece declares:
+' Members of cCase and cCaseBond that their callers use:
 ' the predicates CopyCase filters bonds and dockets with, the bond constructor RelatedBonds uses
 ' and cCase's IPurgeItem.CourtTypeID.
 

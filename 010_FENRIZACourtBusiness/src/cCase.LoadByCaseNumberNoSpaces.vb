@@ -1,4 +1,4 @@
-' Member of cCase that the e-filing site (013) calls but no piece declares.
+' Member of cCase that the e-filing site (013) calls.
 Partial Public Class cCase
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Collections.Specialized
 Imports System.Reflection
 
-' Members of cGlobal that its pieces and callers use but no piece declares: the backing fields of
+' Members of cGlobal that its pieces and callers use: the backing fields of
 ' the cached global collections (ClearGlobals finds each one by the name "_" & property name), the
 ' open-case registry, the session flags the hosts set, the due-date helpers and the lookups that
 ' go through the jail service provider.

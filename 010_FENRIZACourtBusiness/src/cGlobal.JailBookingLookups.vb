@@ -1,5 +1,5 @@
-' Members of cGlobal that the jail import and export of the citation data reader (050) call but no piece
-' declares: the case lookups by booking number (and the charge's jail reference number) and the staging
+' Members of cGlobal that the jail import and export of the citation data reader (050) call: the case
+' lookups by booking number (and the charge's jail reference number) and the staging
 ' bookings that are ready to process.
 Partial Public Class cGlobal
 

@@ -1,5 +1,5 @@
-' Members of cGlobal that the credit-card service (053) and the e-filing site (013) call but no piece
-' declares: the vendor lookups by case and citation number (after checking the vendor's login), the
+' Members of cGlobal that the credit-card service (053) and the e-filing site (013) call: the vendor
+' lookups by case and citation number (after checking the vendor's login), the
 ' case searches by name, by the digits of a citation, case or driver's licence number (optionally with
 ' the defendant's date of birth), and the case number checks.
 Partial Public Class cGlobal
