@@ -2,7 +2,7 @@
 
 // The image web service client (wsdl proxy of the Benchmark image service,
 // namespace http://benchmark.cyvotra.com): the calls ImageManagementService makes, and the
-// completed-event argument classes that the delegates of ImageManagementService.2.cs name.
+// completed-event argument classes that the delegates of wsImage.DelegatesAndEnums.cs name.
 // Same service contract as the wsImage proxies of 010 and 041.
 namespace Benchmark.Application.MainModule.ImageManagement {
     using System;
