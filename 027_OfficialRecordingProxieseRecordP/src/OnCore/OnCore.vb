@@ -49,7 +49,7 @@ Namespace OnCore
     ''' <summary>
     ''' The handler receives the outcome of the background verify call.
     ''' </summary>
-    ' The three handlers below are declared once, in Reference.2.vb (the other piece of this proxy).
+    ' The three handlers below are declared once, in Reference.CompletedEvents.vb (the other piece of this proxy).
     '     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")>  _
     '     Public Delegate Sub Verify_TransactionCompletedEventHandler(ByVal sender As Object, ByVal e As Verify_TransactionCompletedEventArgs)
     
