@@ -741,14 +741,14 @@ Public Class [Shared]
     End Function
 
 
-    Public Shared Function OpenQuaroToettings(sFile As String) As QuaroToettings
+    Public Shared Function OpenQuaroToSettings(sFile As String) As QuaroToSettings
 
-        Dim oAppSettings As QuaroToettings = Nothing
+        Dim oAppSettings As QuaroToSettings = Nothing
         If IO.File.Exists(sFile) Then
 
             ' If deserializing fails, the caller gets the fresh instance from below with default
             ' values, not Nothing. Only a missing file returns Nothing.
-            oAppSettings = New QuaroToettings
+            oAppSettings = New QuaroToSettings
             Dim x As XmlSerializer = Nothing
             Try
                 x = New XmlSerializer(oAppSettings.GetType())
@@ -760,8 +760,8 @@ Public Class [Shared]
                 If x IsNot Nothing Then
 
                     Dim r As TextReader = New StreamReader(sFile)
-                    oAppSettings = New QuaroToettings
-                    oAppSettings = CType(x.Deserialize(r), QuaroToettings)
+                    oAppSettings = New QuaroToSettings
+                    oAppSettings = CType(x.Deserialize(r), QuaroToSettings)
                     r.Close() : r.Dispose()
 
                 End If
@@ -784,7 +784,7 @@ Public Class [Shared]
     ''' Returns 1 only when the file exists and is read-only. Every other outcome returns 0,
     ''' including a logged failure or a serializer that could not be created.
     ''' </summary>
-    Public Shared Function SaveQuaroToettings(sFile As String, poSettings As QuaroToettings) As Long
+    Public Shared Function SaveQuaroToSettings(sFile As String, poSettings As QuaroToSettings) As Long
         Try
             If poSettings IsNot Nothing Then
 
