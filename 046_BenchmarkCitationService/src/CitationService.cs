@@ -80,7 +80,7 @@ namespace BenchmarkCitationService
             _mode = args[1];
             // Settings must be initialised before the timer starts, because every tick reads them
             // through the singleton.
-            CitationServiceSettingSingleton.Init(args, new QuaroToervicesSettingRepository(_serviceName, _mode, _serviceKey));
+            CitationServiceSettingSingleton.Init(args, new QuaroToServicesSettingRepository(_serviceName, _mode, _serviceKey));
             _settingGroup = args[2];
             int intv = 10000;
 
@@ -107,7 +107,7 @@ namespace BenchmarkCitationService
             _serviceName = args[0];
             _mode = args[1];
             _settingGroup = args[2];
-            CitationServiceSettingSingleton.Init(args, new QuaroToervicesSettingRepository(_serviceName, _mode, _serviceKey));
+            CitationServiceSettingSingleton.Init(args, new QuaroToServicesSettingRepository(_serviceName, _mode, _serviceKey));
             CheckCitations();
         }
  

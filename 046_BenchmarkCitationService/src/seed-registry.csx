@@ -1,5 +1,5 @@
 // Seed step of the start script (run by Mono's `csharp` with -r:FENRIZA.AppServices.dll): writes the SQL
-// connection values that 050's QuaroToervicesSettingRepository reads from HKLM\SOFTWARE\CyvoTra\<subkey>
+// connection values that 050's QuaroToServicesSettingRepository reads from HKLM\SOFTWARE\CyvoTra\<subkey>
 // (Mono keeps HKLM in /etc/mono/registry), encrypted with FENRIZA.AppServices' SymmetricEncryption as it expects.
 // Values come from the environment: SEED_SUBKEY, SEED_MODE (Live/Test), COURT_SQL_SERVER (default 127.0.0.1),
 // COURT_SQL_DATABASE (default Court), COURT_SQL_USER (default sa), COURT_SQL_PASSWORD (must be set).

@@ -9,7 +9,7 @@ namespace CitationDataReader
 	/// Reads the connection details from HKLM under the given subkey and the settings from the
 	/// database table for _serviceName.
 	/// </summary>
-	public class QuaroToervicesSettingRepository : ISettingRepository
+	public class QuaroToServicesSettingRepository : ISettingRepository
 	{
 		/// <summary>
 		/// From the App.Config
@@ -28,7 +28,7 @@ namespace CitationDataReader
 		/// <param name="serviceName">App.config serviceName parameter for the County service that is running</param>
 		/// <param name="mode">App.config mode parameter for this service</param>
 		/// <param name="serviceKey">The Registry Key for this service that is storing the Registry entries</param>
-		public QuaroToervicesSettingRepository(string serviceName, string mode, string serviceKey)
+		public QuaroToServicesSettingRepository(string serviceName, string mode, string serviceKey)
 		{
 			_serviceName = serviceName;
 			_mode = mode;

@@ -69,10 +69,10 @@ namespace NorteDex
 			// Each settings group is initialised under its own service name but with the same mode
 			// and key. Each pass later reads its "daoCount" and "<n>_dao" values from these
 			// groups.
-			CitationDataReader.CitationServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToervicesSettingRepository(_serviceName, _mode, _serviceKey));
-			CitationDataReader.JailServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToervicesSettingRepository("Jail Service", _mode, _serviceKey));
-			CitationDataReader.BondServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToervicesSettingRepository("Bond Service", _mode, _serviceKey));
-			CitationDataReader.ProcessPaymentsSettingSingleton.Init(args, new CitationDataReader.QuaroToervicesSettingRepository("Payment Service", _mode, _serviceKey));
+			CitationDataReader.CitationServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToServicesSettingRepository(_serviceName, _mode, _serviceKey));
+			CitationDataReader.JailServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToServicesSettingRepository("Jail Service", _mode, _serviceKey));
+			CitationDataReader.BondServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToServicesSettingRepository("Bond Service", _mode, _serviceKey));
+			CitationDataReader.ProcessPaymentsSettingSingleton.Init(args, new CitationDataReader.QuaroToServicesSettingRepository("Payment Service", _mode, _serviceKey));
 			_settingGroup = args[2];
 			// interval
 			int interval = 10000;
@@ -107,10 +107,10 @@ namespace NorteDex
 			_serviceName = args[0];
 			_mode = args[1];
 			_settingGroup = args[2];
-			CitationDataReader.CitationServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToervicesSettingRepository(_serviceName, _mode, _serviceKey));
+			CitationDataReader.CitationServiceSettingSingleton.Init(args, new CitationDataReader.QuaroToServicesSettingRepository(_serviceName, _mode, _serviceKey));
 			CheckCitations();
 
-			CitationDataReader.ProcessPaymentsSettingSingleton.Init(args, new CitationDataReader.QuaroToervicesSettingRepository("Payment Service", _mode, _serviceKey));
+			CitationDataReader.ProcessPaymentsSettingSingleton.Init(args, new CitationDataReader.QuaroToServicesSettingRepository("Payment Service", _mode, _serviceKey));
 			ProcessPayments();
 		}
 
