@@ -90,8 +90,8 @@ namespace CitationDataReader
                     if (newCharge.SendBackStatus == 1)
                     {
                         newCharge.SendBackStatus = 2;
-                        // The in-memory status is set first, but the file was already written at
-                        // step 76, so the saved XML holds status 1 for these charges; a crash
+                        // The in-memory status is set first, but the file was already written
+                        // above by SaveToXML, so the saved XML holds status 1 for these charges; a crash
                         // inside this loop leaves the rest at 1, and they are exported again in a
                         // new file next run.
                         Globals.Database.ExecuteNonQuery("update tbljailbookingcharge set SendBackStatus = 2 where jailbookingchargeID = " + newCharge.ChargeImportID.ToString());
