@@ -41,7 +41,7 @@ namespace BenchmarkWeb.Application
             {
                 // When nothing is stored in the session, the value is false, so recent activity is
                 // shown by default.
-                return (bool)WebSessionState.GetFromSession<bool>("User.IsRecentActivityHidden",
+                return WebSessionState.GetFromSession<bool>("User.IsRecentActivityHidden",
                     () =>
                     {
                         return false;

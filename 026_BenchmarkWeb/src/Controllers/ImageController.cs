@@ -314,7 +314,7 @@ namespace BenchmarkWeb.Controllers
                 foreach (var item in imageViewerdIDs)
                 {
                     if (item.Value == caseDocketId)
-                        documentRemovalList.Add((int)item.Key);
+                        documentRemovalList.Add(item.Key);
 
                 }
 
