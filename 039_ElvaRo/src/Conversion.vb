@@ -433,7 +433,7 @@ Public Module Conversion
                 iRoundUp += RoundFactor
             End If
 
-            Return CInt(iRoundUp)
+            Return iRoundUp
         Catch ex As Exception
             ' Overflow returns the input unchanged.
             Return IntToRound

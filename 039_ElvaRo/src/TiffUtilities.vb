@@ -42,7 +42,7 @@ Public Module TiffUtilities
     ''' </summary>
     Public Class StampSettings
         Public Sub New(locale As StampLocation)
-            Me.Location = CType(locale, StampLocation)
+            Me.Location = locale
         End Sub
 
         Private _enabled As Boolean = True
@@ -234,7 +234,7 @@ Public Module TiffUtilities
                 bmImage.EndInit()
 
                 Dim newEnc As New TiffBitmapEncoder()
-                newEnc.Compression = CType(TiffCompressOption.Ccitt4, TiffCompressOption)
+                newEnc.Compression = TiffCompressOption.Ccitt4
 
                 newEnc.Frames.Add(BitmapFrame.Create(bmImage))
                 newEnc.Save(str)
@@ -1021,7 +1021,7 @@ Public Module TiffUtilities
             bmImage.EndInit()
 
             Dim newEnc As New TiffBitmapEncoder()
-            newEnc.Compression = CType(TiffCompressOption.Ccitt4, TiffCompressOption)
+            newEnc.Compression = TiffCompressOption.Ccitt4
 
             newEnc.Frames.Add(BitmapFrame.Create(bmImage))
             newEnc.Save(result)
@@ -1048,7 +1048,7 @@ Public Module TiffUtilities
             bmImage.EndInit()
 
             Dim newEnc As New TiffBitmapEncoder()
-            newEnc.Compression = CType(TiffCompressOption.Ccitt4, TiffCompressOption)
+            newEnc.Compression = TiffCompressOption.Ccitt4
 
             newEnc.Frames.Add(BitmapFrame.Create(bmImage))
             newEnc.Save(result)
