@@ -242,7 +242,7 @@ Public Class SpeedPayProviderOld
 
 		Dim startPos As Integer = xml.IndexOf("<" & node & ">")
 		Dim stopPos As Integer = xml.IndexOf("</" & node & ">")
-		Dim nodelen As Integer = CStr("<" & node & ">").Length
+		Dim nodelen As Integer = ("<" & node & ">").Length
 
 		If stopPos - (startPos + nodelen) < 1 Then
 			Return String.Empty
