@@ -397,10 +397,10 @@ namespace FENRIZA.Utilities.Misc
                     //
 
                     // Green value in the source. It's the second byte of 4 bytes, meaning '+1'
-                    pbPixelColor = (byte*)(p + (y * SrcStride) + (x * 4)) + 1;
+                    pbPixelColor = p + (y * SrcStride) + (x * 4) + 1;
 
                     // The destination byte holding this pixel, 8 pixels per byte.
-                    pbPixelBitData = (byte*)(toReturn + (y * DesStride) + ((uint)(x / 8)));
+                    pbPixelBitData = toReturn + (y * DesStride) + (x / 8);
 
                     // Which bit of the 8 bits.
                     bPixelBitPosition = (byte)(0x80 >> (int)(x % 8));
