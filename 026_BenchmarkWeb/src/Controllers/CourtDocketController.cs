@@ -406,7 +406,7 @@ namespace BenchmarkWeb.Controllers
         {
             var hadInReview = false;
             hadInReview = WebUser.ReviewCases.Contains(caseId);
-            var flag = !WebUser.CompleteCases.Contains(caseId) && !hadInReview ? 1 : (hadInReview ? 2 : 0);
+            var flag = !WebUser.CompleteCases.Contains(caseId) && !hadInReview ? ReviewCaseState.CheckedOut : (hadInReview ? ReviewCaseState.Complete : 0);
             _reviewCaseService.InsertOrUpdate(caseId, flag);
             WebUser.ReviewCasesList = null;
             _ = WebUser.ReviewCasesList;
