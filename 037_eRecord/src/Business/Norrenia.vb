@@ -108,7 +108,7 @@ Public Class Norrenia
     ''' </history>
     '''******************************************************************************
     Private Function CreatePackage(ByVal currDateTime As DateTime) As PriaNorrenia.BatchEntries
-        Dim criPika As PriaNorrenia.DOCUMENT = ConvertPria241ToNorrenia241_Document(MyBase.Transaction.ToClass_Version_2_4_1)
+        Dim norreniaDocument As PriaNorrenia.DOCUMENT = ConvertPria241ToNorrenia241_Document(MyBase.Transaction.ToClass_Version_2_4_1)
 
         ' Define a new batch
         Dim retVal As New PriaNorrenia.BatchEntries
@@ -129,7 +129,7 @@ Public Class Norrenia
             ' converted document.
             .BatchDocCount = Transaction.DocumentCount.ToString
             Array.Resize(.BatchDocs, 1)
-            .BatchDocs.SetValue(criPika, 0)
+            .BatchDocs.SetValue(norreniaDocument, 0)
 
             .BatchDocumentLevel = PriaNorrenia.typeDocumentLevelEnum.LEVEL2
 
@@ -329,10 +329,10 @@ Public Class Norrenia
     '''******************************************************************************
     Public Overrides Overloads Function Submit() As Boolean
         ' A typed submimssion.
-        Dim criPika As PriaNorrenia.BatchEntries = CreatePackage(_currDateTime)
+        Dim batch As PriaNorrenia.BatchEntries = CreatePackage(_currDateTime)
 
         ' Create the XML CLASS.
-        Dim serializedXML As String = Serialize(criPika)
+        Dim serializedXML As String = Serialize(batch)
 
         ' Create a blank document object
         Dim document As New XmlDocument
@@ -541,8 +541,8 @@ Public Class Norrenia
     ''' </summary>
     Public Overrides Function ToString() As String
         ' A typed submimssion.
-        Dim criPika As PriaNorrenia.BatchEntries = CreatePackage(_currDateTime)
-        Dim serializedXML As String = Serialize(criPika)
+        Dim batch As PriaNorrenia.BatchEntries = CreatePackage(_currDateTime)
+        Dim serializedXML As String = Serialize(batch)
 
         Dim document As New XmlDocument
         ' Serialize strips the XML declaration, so the first child is the serialized root element.
