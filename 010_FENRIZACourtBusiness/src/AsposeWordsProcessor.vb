@@ -108,8 +108,8 @@ Public Class AsposeWordsProcessor
             parser.OwnerObject = caseEvent
             ' Strips the prefix, for example scheduledcaseevent.Location becomes Location, and
             ' evaluates the rest against the loaded event.
-            Dim exvneam As String = System.Text.RegularExpressions.Regex.Replace(field.Field, "scheduledcaseevent.", "", RegexOptions.IgnoreCase)
-            field.Value = BaseDocumentTemplate.Parse(exvneam, parser)
+            Dim fieldName As String = System.Text.RegularExpressions.Regex.Replace(field.Field, "scheduledcaseevent.", "", RegexOptions.IgnoreCase)
+            field.Value = BaseDocumentTemplate.Parse(fieldName, parser)
         End If
 
     End Sub
@@ -123,8 +123,8 @@ Public Class AsposeWordsProcessor
             If (String.Compare(field.Field, "signaturedate", True) = 0) Then
                 field.Value = signatureDate.ToShortDateString()
             Else
-                Dim exvneam As String = System.Text.RegularExpressions.Regex.Replace(field.Field, "signaturedate.", "", RegexOptions.IgnoreCase)
-                field.Value = BaseDocumentTemplate.Parse(exvneam, parser)
+                Dim fieldName As String = System.Text.RegularExpressions.Regex.Replace(field.Field, "signaturedate.", "", RegexOptions.IgnoreCase)
+                field.Value = BaseDocumentTemplate.Parse(fieldName, parser)
             End If
         End If
     End Sub
@@ -135,8 +135,8 @@ Public Class AsposeWordsProcessor
             ' Value stays unset when the id is 0 or the party does not load.
             If (party.Load(partyId) > 0) Then
                 parser.OwnerObject = party
-                Dim exvneam As String = System.Text.RegularExpressions.Regex.Replace(field.Field, "signatureparty.", "", RegexOptions.IgnoreCase)
-                field.Value = BaseDocumentTemplate.Parse(exvneam, parser)
+                Dim fieldName As String = System.Text.RegularExpressions.Regex.Replace(field.Field, "signatureparty.", "", RegexOptions.IgnoreCase)
+                field.Value = BaseDocumentTemplate.Parse(fieldName, parser)
             End If
         End If
     End Sub
