@@ -154,22 +154,22 @@ namespace FENRIZA.AppServices.Utility
         /// </summary>
         public static string NumberToRoman(Int64 arabic)
         {
-            Int64 nM, nD, nC, nL, nX, nV, nI, nArbalen;
+            Int64 nM, nD, nC, nL, nX, nV, nI, nArabic;
             string tmpval = string.Empty;
             string dummy = string.Empty;
-            nArbalen = arabic;
-            nM = nArbalen / 1000;
-            nArbalen = nArbalen - (nM * 1000);
-            nD = nArbalen / 500;
-            nArbalen = nArbalen - (nD * 500);
-            nC = nArbalen / 100;
-            nArbalen = nArbalen - (nC * 100);
-            nL = nArbalen / 50;
-            nArbalen = nArbalen - (nL * 50);
-            nX = nArbalen / 10;
-            nArbalen = nArbalen - (nX * 10);
-            nV = nArbalen / 5;
-            nArbalen = nArbalen - (nV * 5);
+            nArabic = arabic;
+            nM = nArabic / 1000;
+            nArabic = nArabic - (nM * 1000);
+            nD = nArabic / 500;
+            nArabic = nArabic - (nD * 500);
+            nC = nArabic / 100;
+            nArabic = nArabic - (nC * 100);
+            nL = nArabic / 50;
+            nArabic = nArabic - (nL * 50);
+            nX = nArabic / 10;
+            nArabic = nArabic - (nX * 10);
+            nV = nArabic / 5;
+            nArabic = nArabic - (nV * 5);
             // Thousands are written as a plain run of M. A negative input makes the count
             // negative, and PadRight throws ArgumentOutOfRangeException.
             tmpval = dummy.PadRight(Convert.ToInt32(nM), Convert.ToChar("M"));
@@ -197,7 +197,7 @@ namespace FENRIZA.AppServices.Utility
             else
                 tmpval = tmpval + dummy.PadRight(Convert.ToInt32(nL), Convert.ToChar("L")) + dummy.PadRight(Convert.ToInt32(nX), Convert.ToChar("X"));
 
-            if (nArbalen == 4)
+            if (nArabic == 4)
             {
                 if (nV == 1)
                     tmpval = tmpval + "IX";
@@ -206,7 +206,7 @@ namespace FENRIZA.AppServices.Utility
 
             }
             else
-                tmpval = tmpval + dummy.PadRight(Convert.ToInt32(nV), Convert.ToChar("V")) + dummy.PadRight(Convert.ToInt32(nArbalen), Convert.ToChar("I"));
+                tmpval = tmpval + dummy.PadRight(Convert.ToInt32(nV), Convert.ToChar("V")) + dummy.PadRight(Convert.ToInt32(nArabic), Convert.ToChar("I"));
 
             return tmpval;
         }
