@@ -1924,10 +1924,10 @@ Partial Public Class cCitation
         Dim dec As Integer = 0
 
         ' Periods, apostrophes and hyphens are stripped first, so they are always accepted.
-        Dim mapress As String = pAddress.Replace(".", "").Replace("'", "").Replace("-", "")
+        Dim strippedAddress As String = pAddress.Replace(".", "").Replace("'", "").Replace("-", "")
 
-        For i As Integer = 0 To mapress.Length - 1
-            dec = Char.ConvertToUtf32(mapress, i)
+        For i As Integer = 0 To strippedAddress.Length - 1
+            dec = Char.ConvertToUtf32(strippedAddress, i)
 
             ' After stripping, the code accepts upper-case A–Z, codes 48–58 ('0'–'9' and ':'),
             ' space, '#' and '/'.
