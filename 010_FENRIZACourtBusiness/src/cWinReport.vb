@@ -151,24 +151,24 @@ Public Class cWinReport
     Private Sub CleanGlobalEvents()
         'We don't care that the reports haven't finalized before the appdomain is pulled out from underneath us.
         Dim d As System.Delegate = GetType(System.AppDomain).GetField("_domainUnload", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(System.AppDomain.CurrentDomain)
-        Dim asdf As System.Delegate() = d.GetInvocationList
-        Dim qwer As System.Delegate
-        For i As Integer = 0 To asdf.Length - 1
-            qwer = asdf(i)
-            If Not (qwer.Target Is Nothing) Then
-                If qwer.Target.Equals(Me) Then
-                    RemoveHandler System.AppDomain.CurrentDomain.DomainUnload, CType(qwer, EventHandler)
+        Dim handlers As System.Delegate() = d.GetInvocationList
+        Dim handler As System.Delegate
+        For i As Integer = 0 To handlers.Length - 1
+            handler = handlers(i)
+            If Not (handler.Target Is Nothing) Then
+                If handler.Target.Equals(Me) Then
+                    RemoveHandler System.AppDomain.CurrentDomain.DomainUnload, CType(handler, EventHandler)
                 End If
             End If
         Next i
 
         Dim e As System.Delegate = GetType(System.AppDomain).GetField("_processExit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(System.AppDomain.CurrentDomain)
-        asdf = e.GetInvocationList
-        For i As Integer = 0 To asdf.Length - 1
-            qwer = asdf(i)
-            If Not (qwer.Target Is Nothing) Then
-                If qwer.Target.Equals(Me) Then
-                    RemoveHandler System.AppDomain.CurrentDomain.ProcessExit, CType(qwer, EventHandler)
+        handlers = e.GetInvocationList
+        For i As Integer = 0 To handlers.Length - 1
+            handler = handlers(i)
+            If Not (handler.Target Is Nothing) Then
+                If handler.Target.Equals(Me) Then
+                    RemoveHandler System.AppDomain.CurrentDomain.ProcessExit, CType(handler, EventHandler)
                 End If
             End If
         Next i
