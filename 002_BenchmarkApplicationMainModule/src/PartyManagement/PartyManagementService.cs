@@ -746,7 +746,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
                 if (int.TryParse(eFileParty.DriverLicenseExpirationYear, out year))
                 {
                     // An unparsable year is simply left out rather than stored as 0.
-                    ht.Add("DriversLicenseExpirationYear", (int)year);
+                    ht.Add("DriversLicenseExpirationYear", year);
                 }
             }
             if (!string.IsNullOrWhiteSpace(eFileParty.DriverLicenseState)) { ht.Add("DriversLicenseState", eFileParty.DriverLicenseState.ToUpper()); }
@@ -792,7 +792,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
                     // change for any parsed year.
                     if (year != party.DriversLicenseExpirationYear)
                     {
-                        ht.Add("DriversLicenseExpirationYear", (int)year);
+                        ht.Add("DriversLicenseExpirationYear", year);
                     }
                 }
             }

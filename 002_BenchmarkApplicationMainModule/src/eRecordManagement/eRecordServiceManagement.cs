@@ -108,7 +108,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
             // The cast is applied to the setting's value, so a missing or null setting fails here
             // before any package is touched.
-            Boolean prefixLegalDesc = (Boolean)_settingRepository.AsBoolean(new SettingsSpecification("eRecord", "PrefixLegalReference"));
+            Boolean prefixLegalDesc = _settingRepository.AsBoolean(new SettingsSpecification("eRecord", "PrefixLegalReference"));
 
             IRecordDocument rec = null;
 
@@ -263,7 +263,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
         /// </summary>
         private void UpdateImagesForErecord(cErecord e, RecordingEndorsement endorsement)
         {
-            if ((Boolean)_settingRepository.AsBoolean(new SettingsSpecification("eRecord", "CreateNewDocketEntry")))
+            if (_settingRepository.AsBoolean(new SettingsSpecification("eRecord", "CreateNewDocketEntry")))
             {
                 // Create new case record, then attach imaged documents to this record
                 Int32 newCaseDocketID = _eRecordRepository.CreateNewDocketEntryForRecording(e.ID, endorsement.NumberOfPages);
@@ -292,7 +292,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
         /// </summary>
         private void UpdateImages(cErecord e, RecordingEndorsement endorsement)
         {
-            Boolean bImageInDB = (Boolean)_settingRepository.AsBoolean(new SettingsSpecification("Documents", "StoreImagesInDB"));
+            Boolean bImageInDB = _settingRepository.AsBoolean(new SettingsSpecification("Documents", "StoreImagesInDB"));
 
             cDocument[] images = _documentRepository.DocumentsForErecord(e.eRecordID).ToArray();
             
@@ -430,7 +430,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
         private void SaveImages(Int32 caseDocketID, File[] files)
         {
             // Load settings
-            Boolean bImageInDB = (Boolean)_settingRepository.AsBoolean(new SettingsSpecification("Documents", "StoreImagesInDB"));
+            Boolean bImageInDB = _settingRepository.AsBoolean(new SettingsSpecification("Documents", "StoreImagesInDB"));
 
             // This routine assumes we're recording in Georgia.
             eFileType eType = eFileType.Tiff;
