@@ -684,7 +684,7 @@ static bool Compare(string pCompareString, Publisher pItem, cCase pCase, FENRIZA
                     if (Int32.TryParse(temp, out int1) == false
                         || Int32.TryParse(rghtType, out int2) == false)
                         return false;
-                    return CompareFields((int)int1, (int)int2, op);
+                    return CompareFields(int1, int2, op);
                 case "decimal":
                 case "dec":
                     decimal dec1, dec2;
