@@ -759,7 +759,7 @@ namespace Benchmark.Business
                             }
                             else
                             {
-                                fileStream.Write(fileBytes, 0, (int)fileBytes.Length);
+                                fileStream.Write(fileBytes, 0, fileBytes.Length);
                             }
                         }
                     }

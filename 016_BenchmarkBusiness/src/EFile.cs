@@ -1007,8 +1007,8 @@ namespace Benchmark.Business
         {
             var action = new EFileLogEntry();
             action.Action = "UPDATE NEW EFILE COURT CASE";
-            action.AddParam("CourtType", (int)courtType);
-            action.AddParam("CaseType", (int)caseType);
+            action.AddParam("CourtType", courtType);
+            action.AddParam("CaseType", caseType);
             long filingNumber = -1;
             long.TryParse(eFile.CrossRefNumber, out filingNumber);
             action.FilingNumber = filingNumber;
@@ -1031,7 +1031,7 @@ namespace Benchmark.Business
                         break;
                     }
                 }
-                CourtCaseTypes caseTypes = GetCaseTypes((int)courtType, eFile.CrossRefNumber);
+                CourtCaseTypes caseTypes = GetCaseTypes(courtType, eFile.CrossRefNumber);
                 foreach (var ct in caseTypes)
                 {
                     if (ct.CaseTypeId == caseType)
