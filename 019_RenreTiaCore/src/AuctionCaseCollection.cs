@@ -56,7 +56,7 @@ namespace RenreTia.Core
         /// </summary>
         public static object GetFieldValue(object obj, string fieldName)
         {
-            return (object)obj.GetType().GetProperty(fieldName).GetValue(obj, null);
+            return obj.GetType().GetProperty(fieldName).GetValue(obj, null);
         }
 
         public static void SetFieldValue(object obj, string fieldName, object value)
