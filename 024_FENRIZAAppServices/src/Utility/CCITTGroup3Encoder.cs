@@ -101,7 +101,7 @@ namespace FENRIZA.AppServices.Utility
 			
 			PrepareAllWhiteScanLine(Width, ByteWidth);
 
-			for (int i = 0; i < (int) Height; i++) 
+			for (int i = 0; i < Height; i++) 
 			{
 				byte* scanLineData = (bitmapData + i * Stride);
 				EncodeScanLine(scanLineData, i, ByteWidth, BitWidth, destination);
@@ -169,7 +169,7 @@ namespace FENRIZA.AppServices.Utility
 			int oldbit = 1;
 			for (bytenum = 0; bytenum <= ByteWidth; bytenum++) 
 			{
-				cur_char = (byte)scanLineData[bytenum];
+				cur_char = scanLineData[bytenum];
 				// Coding always starts with a white run, so a row starting with black first emits
 				// a zero-length white run.
 				if(bytenum == 0) 

@@ -428,7 +428,7 @@ namespace FENRIZA.AppServices.Utility
                 // starts at bit 64, which is byte 8.
                 int stride = Math.Abs(srcData.Stride) * 8;
                 byte* srcPtr = Tiff.GetBytePtrFromBitmap(srcData);
-                for (int y = 0; y < (int)srcData.Height; ++y)
+                for (int y = 0; y < srcData.Height; ++y)
                 {
                     Console.WriteLine("");
 

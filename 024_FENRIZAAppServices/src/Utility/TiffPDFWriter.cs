@@ -613,9 +613,9 @@ namespace FENRIZA.AppServices.Utility
             }
             
             // This offset is what "startxref" reports, so it is taken before "xref" is written.
-            this._startXrefPosition = (int)_streamPosition;
+            this._startXrefPosition = _streamPosition;
             
-            int previousObjectNumber = ((XrefEntry)_xrefTable[0]).ObjectNumber;
+            int previousObjectNumber = _xrefTable[0].ObjectNumber;
 
             WriteLine("xref");
             WriteLine("{0} {1}", previousObjectNumber, ObjectNumber + 1 );
@@ -626,7 +626,7 @@ namespace FENRIZA.AppServices.Utility
             // the list lines up with object numbers.
             for(int i = 0; i < this.ObjectNumber; i++)
             {
-                XrefEntry test = (XrefEntry)_xrefTable[i];
+                XrefEntry test = _xrefTable[i];
                 
                 if ( test.ObjectNumber != previousObjectNumber )
                 {
