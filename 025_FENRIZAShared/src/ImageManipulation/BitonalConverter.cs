@@ -90,7 +90,7 @@ namespace FENRIZA.Shared.ImageManipulation
                     if (rgbPixels[rgbi + 2] + rgbPixels[rgbi + 1]
                     + rgbPixels[rgbi + 0] > threshold)
                     {
-                        bitonalByte += (byte)bitmask;
+                        bitonalByte += bitmask;
                     }
                     if (bitmask == 0x01)
                     {
