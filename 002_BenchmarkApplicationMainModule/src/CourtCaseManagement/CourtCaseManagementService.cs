@@ -28,7 +28,7 @@ namespace Benchmark.Application.MainModule.CourtCaseManagement
     /// <summary>
     /// Case lookup and creation, case-number formatting, parties, charges, citations, process
     /// actions, dockets (with their images), notes and custody release, over the 004 repositories.
-    /// Written from its callers (003 services, the 002 bond, warrant, search and jail services).
+    /// Called by the 003 services and the 002 bond, warrant, search and jail services.
     /// </summary>
     public class CourtCaseManagementService : ICourtCaseManagementService
     {

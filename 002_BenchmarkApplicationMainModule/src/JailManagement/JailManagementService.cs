@@ -20,7 +20,7 @@ namespace Benchmark.Application.MainModule.JailManagement
     /// The jail side of court filing: an ECF 4.0 RecordFiling from the jail (a booking) becomes a
     /// case or is added to the booking's case; cases are read back as ECF case responses by id,
     /// case number or booking number; the cases changed since a date are listed; custody
-    /// releases are applied. Written from its callers (003 JailService and MainModuleService).
+    /// releases are applied. Called by 003 JailService and MainModuleService.
     /// </summary>
     public class JailManagementService : IJailManagementService
     {
