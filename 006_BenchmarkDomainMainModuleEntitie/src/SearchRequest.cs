@@ -5,8 +5,8 @@ namespace Benchmark.Domain.MainModule.Entities
 {
     /// <summary>
     /// A case search: the argument, what it is (case number, name, citation or booking number)
-    /// and the limits (court types, open/closed date ranges, party types shown). Written from
-    /// its callers (002 SearchManagementService, 003 services, 004 ISearchRepository).
+    /// and the limits (court types, open/closed date ranges, party types shown). Used by
+    /// 002 SearchManagementService, the 003 services and 004 ISearchRepository.
     /// </summary>
     [DataContract]
     public class SearchRequest

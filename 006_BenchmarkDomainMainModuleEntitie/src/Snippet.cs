@@ -2,7 +2,7 @@ namespace Benchmark.Domain.MainModule.Entities
 {
     /// <summary>
     /// A piece of an auto-docket/auto-task phrase: its text and where it starts and ends in the
-    /// phrase. Written from its callers (007 AutoHelper, 002 AutoDocketSubscriber).
+    /// phrase. Used by 007 AutoHelper and 002 AutoDocketSubscriber.
     /// </summary>
     public class Snippet
     {

@@ -7,7 +7,7 @@ namespace Benchmark.Domain.MainModule.Entities {
 
     // Classes of the warrant export schema (a set of NIEM 2.0 / Jxdm 4.0 warrants), in the form
     // xsd.exe gives them, beside ActivityDisposition, EntityOrganization and
-    // WarrantTypeCourtOrderRequestEntity. Written from their caller, 002 WarrantManagementService.
+    // WarrantTypeCourtOrderRequestEntity. Used by 002 WarrantManagementService.
 
     /// <remarks/>
     [XmlTypeAttribute(AnonymousType=true, Namespace="http://niem.gov/niem/domains/jxdm/4.0")]

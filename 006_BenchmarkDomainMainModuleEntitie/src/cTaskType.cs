@@ -5,8 +5,8 @@ namespace Benchmark.Domain.MainModule.Entities
     using System.Runtime.Serialization;
     using FENRIZA.Domain.Core.Entities;
 
-    // Self-tracking entity of tblTaskType, written from the columns of the EntityObject copy of the
-    // same table in 007 Model/ and from its callers, in the form of the other 006 entities.
+    // Self-tracking entity of tblTaskType, with the columns of the EntityObject copy of the same table
+    // in 007 Model/, in the form of the other 006 entities.
 
     [DataContract(IsReference = true)]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("STE-EF", ".NET 4.0")]
