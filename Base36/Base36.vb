@@ -1,5 +1,5 @@
 ' Base36 numbers (digits 0-9 then A-Z) for the suite's citation-number check (054
-' CourtFunctions.Citations) and error-report codes (039 ElvaRo). Written from those callers.
+' CourtFunctions.Citations) and error-report codes (039 ElvaRo).
 
 ''' <summary>
 ''' A whole number held as its Long value and written in base 36 ("0"-"9", "A"-"Z").

@@ -1,5 +1,5 @@
-// The suite's card-payment provider contract, written from its users: 010 (cTransaction, cCase),
-// 016 (EFile, WebPurchase) and the providers 022, 023, 049, 051, 055, 056 and CitePay.
+// The suite's card-payment provider contract, used by 010 (cTransaction, cCase) and
+// 016 (EFile, WebPurchase), and implemented by the providers 022, 023, 049, 051, 055, 056 and CitePay.
 using System;
 using System.Collections.Generic;
 

@@ -1,7 +1,7 @@
 namespace FENRIZA.Domain.Core
 {
     /// <summary>
-    /// Repository of one aggregate root. Written from its callers (004 contracts, 002 services).
+    /// Repository of one aggregate root. Used by the 004 contracts and the 002 services.
     /// </summary>
     public interface IRepository<TEntity> where TEntity : class
     {

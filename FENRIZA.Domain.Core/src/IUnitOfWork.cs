@@ -2,7 +2,7 @@ namespace FENRIZA.Domain.Core
 {
     /// <summary>
     /// A unit of work: the changes made through its repositories are saved together.
-    /// Written from its callers (002 services, 007 BenchmarkMainModuleUnitOfWork).
+    /// Used by the 002 services and implemented by 007 BenchmarkMainModuleUnitOfWork.
     /// </summary>
     public interface IUnitOfWork
     {

@@ -1,8 +1,8 @@
 namespace FENRIZA.Infrastructure.CrossCutting.Logging
 {
     /// <summary>
-    /// Trace output of the services and repositories. Written from its callers (003 services,
-    /// 007 repositories).
+    /// Trace output of the services and repositories. Used by the 003 services and the
+    /// 007 repositories.
     /// </summary>
     public interface ITraceManager
     {

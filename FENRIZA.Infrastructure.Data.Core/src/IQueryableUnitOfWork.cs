@@ -7,7 +7,7 @@ namespace FENRIZA.Infrastructure.Data.Core
 {
     /// <summary>
     /// A unit of work over an object context: it hands out object sets, applies the changes of
-    /// self-tracking entities and runs store SQL. Written from 007 BenchmarkMainModuleUnitOfWork
+    /// self-tracking entities and runs store SQL. Implemented by 007 BenchmarkMainModuleUnitOfWork
     /// and 008 FakeMainModuleUnitOfWork.
     /// </summary>
     public interface IQueryableUnitOfWork : IUnitOfWork
