@@ -200,7 +200,7 @@ Partial Public Class cCase
             ' create case charges
             '
             Dim newCaseCharge As cCaseCharge
-            ' bug 2698 variables for bond information
+            ' variables for bond information
             Dim oldCaseBond As cCaseBond
             Dim newCaseBond As cCaseBond
             newCaseCharge = Nothing
@@ -213,7 +213,7 @@ Partial Public Class cCase
             If c.ParentProbationCaseID = 0 Then
                 For z As Integer = 0 To Me.CaseCharges.Count - 1
                     If selectedCharges.IndexOf(Me.CaseCharges.Items(z).CaseChargeID) > -1 Then
-                        ' bug 2698 move the bonds with the charges
+                        ' move the bonds with the charges
                         Dim vNewCharge As Integer = Me.CaseCharges.Items(z).CaseChargeID
                         ' The predicate takes the source charge's ID, so bonds are matched
                         ' against the old charge before being re-pointed at the new one.
@@ -264,7 +264,7 @@ Partial Public Class cCase
                                 End If
                             Next
                         End If
-                        ' bug 2698 move the bonds with the charges
+                        ' move the bonds with the charges
                         'get the bonds
                         Dim boolBondStatuses As IEnumerable(Of cCaseBond)
                         boolBondStatuses = CaseBonds.Where(New Func(Of cCaseBond, Boolean)(AddressOf CopyOldCharge.CanMoveBond))
@@ -478,7 +478,7 @@ Partial Public Class cCase
         Dim icx As Char
 
         If Me.CaseNumber.Length > 0 Then
-            ' issue 3168: users with the ChangeCourtTypeAndCaseTypeOnChildCase right get the
+            ' users with the ChangeCourtTypeAndCaseTypeOnChildCase right get the
             ' next identifier from the related child cases instead
             If (Not GlobalClass.Database.CurrentUser.Rights.OnlyCanAccess("ChangeCourtTypeAndCaseTypeOnChildCase")) Then
                 ' Right-aligning to 50 characters sorts by length first, then alphabetically.
@@ -579,7 +579,7 @@ Partial Public Class cCase
         ' For longer case numbers the query returns every case sharing court type, open year
         ' and sequence number, including this one, ordered by CaseNumber.
         If Me.CaseNumber.Length > 2 Then
-            ' issue 1019: only cases with CaseID > 0
+            ' only cases with CaseID > 0
             cmd = MyBase._DB.GetCommand("SELECT CaseID FROM tblCase WITH (NOLOCK) WHERE CourtTypeID=@CourtTypeID AND CaseOpenYear=@CaseOpenYear AND CaseSequenceNumber=@CaseSequenceNumber AND CaseID>0 ORDER BY CaseNumber")
             cmd.Parameters.Add(MyBase._DB.Param("CourtTypeID", Me.CourtTypeID))
             cmd.Parameters.Add(MyBase._DB.Param("CaseOpenYear", Me.CaseOpenYear))

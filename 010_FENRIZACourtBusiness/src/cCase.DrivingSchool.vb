@@ -322,9 +322,9 @@ Partial Public Class cCase
             End If
         End If
 
-        'DEFECT 663 Only do this if there is a balance on the account to elect driving school for.
+        'Only do this if there is a balance on the account to elect driving school for.
         If Me.TotalAssessedAmountOutstanding > 0D Then
-            'DEFECT 2083  Need to assess ALL charges that will have the fineDiscount Applied to to the charge.
+            'Need to assess ALL charges that will have the fineDiscount Applied to to the charge.
             'in the Following procedural code will change the School Percentage
             '2-Check the School Checkbox and calculate School % at Statute Level
             For iCCEx As Integer = 0 To CaseCharges.Count - 1

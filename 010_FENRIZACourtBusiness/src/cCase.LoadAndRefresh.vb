@@ -221,7 +221,7 @@ Partial Public Class cCase
           Else
             'If the original judge and the new judge are the same person … then do not spin off another record
             If Me.JudgeID <> Me.JudgeIDFromLoad Then
-              'created for Bug 21993: changing judge twice doesn't update judge history twice
+              'created because changing judge twice didn't update judge history twice
               judgeHistory.Dispose()
               judgeHistory = Nothing
               judgeHistory = New cCaseJudgeAssignmentHistory(Nothing, Nothing)

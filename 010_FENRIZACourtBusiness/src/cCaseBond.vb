@@ -4476,7 +4476,6 @@ Public Class cCaseBond : Inherits cBaseCaseBond
         End If
 
         If lSB.Length = 0 Then
-            'bug 829
             If Me.SuretyBondBehavior Then
 
                 If Me.CheckID > 0 Then
@@ -4523,7 +4522,6 @@ Public Class cCaseBond : Inherits cBaseCaseBond
     ''' bond was RELEASEDMOTIONED.
     ''' </summary>
     Public Function UndoMotionToSetAside() As StringBuilder
-        'Bug 419
         Me.CanReleaseEstreated = False
         If Me.SuretyBondBehavior AndAlso Me.ForfeitDate <> Nothing Then
             If Me.CurrentBondStatus Is _GlobalClass.BondStatuses.GetByBondStatus("RELEASEDMOTIONED") Then

@@ -301,7 +301,7 @@ Partial Public Class cGlobal
                     ' The cached collection is disposed before its field is set to Nothing.
                     Dim value = CType(MemberInfo.GetValue(Me), IDisposable)
                     If value IsNot Nothing Then
-                        value.Dispose() 'Spark Redmine Issue #4473
+                        value.Dispose()
                     End If
                     MemberInfo.SetValue(Me, Nothing)
                 Catch e As Exception

@@ -132,7 +132,7 @@ Public Class cQuerySave
     End Property
 
 
-#Region "code to acomodate bug 10056" 'multi print with signatures
+#Region "code to acomodate multi print with signatures"
     ''' <summary>
     ''' if the query field type is signature, and the signeddate has not been set
     ''' define the signature prints to the signature defined by the querysavevalue
@@ -243,7 +243,6 @@ Public Class cQuerySave
     ''' A Nothing image writes nothing, so any stored signature is left in place.
     ''' </summary>
     Public Sub ImportSignature(ByVal pDrawingImage As Drawing.Image) Implements ISignatureObject.ImportSignature
-        'see bug 2326
         'convert Image to bitmap (because when you save a printing image as JPeg)
         'then draw it on the query form, you get a ton of imaging artifacts.
         'so, we convert to .bmp before saving to database.
@@ -487,7 +486,7 @@ Public Class cQuerySaveHeaders
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function HasQuerySaveHeader(ByVal pBaseItem As FENRIZABaseClassItem, ByVal pQueryID As Integer) As Boolean
-        'sort the query save in descending order on id to get the latest query entered first - BUG 9226
+        'sort the query save in descending order on id to get the latest query entered first
         Me.Sort("ID DESC")
         For Each oQSH As cQuerySaveHeader In Me
             If oQSH.SourceTableName = pBaseItem.GetTableName Then
@@ -573,7 +572,6 @@ Public Class cQuerySaveHeader
                     'if the query save header is for a case, then look in the case documents first for the document, use that reference instead
                     'of the doc - this is because you should reuse the docs (esp signatures) in the documents collection if it is there
                     'as there is only one signature for all instances of a signature
-                    'see item on notes bug 9802
                     If Not Me.ParentQuerySaveHeaders Is Nothing AndAlso Not Me.ParentQuerySaveHeaders.ParentCase Is Nothing Then
                         ' Builds the business type from the table name. For example,
                         ' "tblCaseParty" becomes "FENRIZA.Court.Business.cCaseParty". Replace
