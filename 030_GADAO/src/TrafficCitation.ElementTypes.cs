@@ -1,7 +1,7 @@
 namespace GADAO {
     using System.Xml.Serialization;
 
-    // The TrafficCitation classes that Serializable.cs refers to but does not hold, written from what
+    // The TrafficCitation classes that Serializable.cs refers to but does not hold, with the members
     // GADAL reads of them. Namespaces: nc = niem-core 2.0, j = jxdm 4.1, s = structures 2.0,
     // ext = the TrafficCitationExtensions 2.0 namespace of the root's extension elements.
 

@@ -1,6 +1,6 @@
 // The eCitation exchange model types that the xsd.exe pieces of this part (OH.DAO, EComplaint.XSD.NIEM.Citation)
-// refer to but do not hold, and the batch document and response that ZENLERIA reads and writes. Written from what
-// those pieces and ZENLERIA use of them; NIEM 3.0 proxy/core/jxdm namespaces, the exchange's own namespaces.
+// refer to but do not hold, and the batch document and response that ZENLERIA reads and writes, with the members
+// those pieces and ZENLERIA use; NIEM 3.0 proxy/core/jxdm namespaces, the exchange's own namespaces.
 using System.Xml.Serialization;
 
 namespace OH.DAO

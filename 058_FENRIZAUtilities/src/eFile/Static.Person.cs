@@ -7,7 +7,7 @@ namespace FENRIZA.Utilities.eFile
 
     /// <summary>
     /// The other half of Static: turns one ECF participant (submitter, respondent party or case
-    /// participant) into the internal Person. Written from its callers in Static.cs, with the
+    /// participant) into the internal Person. Used by Static.cs; it uses the
     /// person helpers there (driver license, phone "type|number", language) and the NIEM types'
     /// own ToSimpleType readers.
     /// </summary>

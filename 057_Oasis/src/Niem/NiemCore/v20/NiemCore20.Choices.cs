@@ -3,8 +3,8 @@ namespace Niem.NiemCore.v20 {
     
     /// <summary>
     /// Choice identifier of EntityType.EntityRepresentation: says which element the representation
-    /// is written as. The first six stand for the elements of the choice; the others are kept names
-    /// of the callers and stand for no element of their own.
+    /// is written as. The first six stand for the elements of the choice; the others are names the
+    /// callers use and stand for no element of their own.
     /// </summary>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://niem.gov/niem/niem-core/2.0", IncludeInSchema=false)]

@@ -286,7 +286,7 @@ namespace Oasis.LegalXml.CourtFiling.v40.Ecf {
     
     /// <summary>
     /// Choice identifier of the filing's case: which case element (by schema) the case object is written as.
-    /// The first seven stand for the elements; the others are kept names of the callers, which the
+    /// The first seven stand for the elements; the others are names the callers use, which the
     /// message classes read as the element they name.
     /// </summary>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")]
