@@ -261,10 +261,10 @@ namespace BMCMS
                                 spUseCode = EFileMapping.SpecialUseCodeForFilerCode(fccFilerType);
                                     int submittingPartyId = 0;
                                     int submittingPartyTypeId = 0;
-                                    // Special use code 3 never gets a submitting party type. Pro
+                                    // The Judge special use code never gets a submitting party type. Pro
                                     // se filers get the shared "PRO SE" party record instead of a
                                     // party type.
-                                    if ((spUseCode > 0 && spUseCode != 3) ||
+                                    if ((spUseCode > 0 && spUseCode != (int)PartySpecialUseCode.Judge) ||
                                         (fccFilerType == DRAVENORFilerRoleType.ProSe))
                                 {
                                     using (FENRIZA.Court.Business.cGlobal gbl = new FENRIZA.Court.Business.cGlobal())

@@ -210,7 +210,7 @@ namespace BMCMS
                                     int attorneyPartyTypeId = 0;
                                     int selfRepPartyTypeId = 0;
 
-                                    if ((spUseCode > 0 && spUseCode != 3) || filerType == DRAVENORFilerRoleType.ProSe)
+                                    if ((spUseCode > 0 && spUseCode != (int)PartySpecialUseCode.Judge) || filerType == DRAVENORFilerRoleType.ProSe)
                                     {
                                         using (cGlobal global = new cGlobal())
                                         {
