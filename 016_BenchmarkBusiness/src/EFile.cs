@@ -1847,7 +1847,7 @@ namespace Benchmark.Business
                     {
                         eParty.CasePartyType = file.PartyTypes.FirstOrDefault(t => t.CasePartyType == model.partyType ||
                             ((model.plaintiffsAttorney || model.defenseAttorney || !string.IsNullOrEmpty(model.barNumber)) &&
-                            t.SpecialUseCode == 4 /*ATT*/));
+                            t.SpecialUseCode == (int)CasePartyTypeSpecialUseCode.Attorney));
                     }
                     if (eParty.CasePartyType == null)
                     {
