@@ -641,7 +641,7 @@ namespace CitationDataReader
                 partyName.MiddleName = citation.OfficerMiddleName;
                 partyName.LastOrBusinessName = citation.OfficerParsedLastName();
                 partyName.SuffixName = "";
-                partyName.PartyNameType = 0;
+                partyName.PartyNameType = (short)ePartyNameType.Primary;
                 partyName.Save();
 
                 // The new officer is added to the cached officer lists so later lookups in this
@@ -733,7 +733,7 @@ namespace CitationDataReader
                 partyName.MiddleName = officerMiddleName;
                 partyName.LastOrBusinessName = officerLastName;
                 partyName.SuffixName = "";
-                partyName.PartyNameType = 0;
+                partyName.PartyNameType = (short)ePartyNameType.Primary;
                 partyName.Save();
 
 

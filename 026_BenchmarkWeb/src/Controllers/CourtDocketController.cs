@@ -112,9 +112,9 @@ namespace BenchmarkWeb.Controllers
                     foreach (var c in cases)
                     {
                         if (WebUser.ReviewCases.Contains(c.CaseId))
-                            c.JudgeFlag = 1;
+                            c.JudgeFlag = ReviewCaseState.CheckedOut;
                         if (WebUser.CompleteCases.Contains(c.CaseId))
-                            c.JudgeFlag = 2;
+                            c.JudgeFlag = ReviewCaseState.Complete;
                     }
                 }
                 else
@@ -146,9 +146,9 @@ namespace BenchmarkWeb.Controllers
                     foreach (var c in cases)
                     {
                         if (WebUser.ReviewCases.Contains(c.CaseId))
-                            c.JudgeFlag = 1;
+                            c.JudgeFlag = ReviewCaseState.CheckedOut;
                         if (WebUser.CompleteCases.Contains(c.CaseId))
-                            c.JudgeFlag = 2;
+                            c.JudgeFlag = ReviewCaseState.Complete;
                     }
                 }
                 else
@@ -245,9 +245,9 @@ namespace BenchmarkWeb.Controllers
                 foreach (var c in cases)
                 {
                     if (WebUser.ReviewCases.Contains(c.CaseId))
-                        c.JudgeFlag = 1;
+                        c.JudgeFlag = ReviewCaseState.CheckedOut;
                     if (WebUser.CompleteCases.Contains(c.CaseId))
-                        c.JudgeFlag = 2;
+                        c.JudgeFlag = ReviewCaseState.Complete;
                 }
 
                 cases = SetRecentCourtDockets(cases);
@@ -280,9 +280,9 @@ namespace BenchmarkWeb.Controllers
                 foreach (var c in cases)
                 {
                     if (WebUser.ReviewCases.Contains(c.CaseId))
-                        c.JudgeFlag = 1;
+                        c.JudgeFlag = ReviewCaseState.CheckedOut;
                     if (WebUser.CompleteCases.Contains(c.CaseId))
-                        c.JudgeFlag = 2;
+                        c.JudgeFlag = ReviewCaseState.Complete;
                 }
                 cases = SetRecentCourtDockets(cases);
 
