@@ -1170,21 +1170,21 @@ namespace BMCMS
                                 // restricted parties.
                                 switch (bmParty.PartySecurity)
                                 {
-                                    case 1:
+                                    case (int)global::CourtConstants.CaseSecurity.Sealed:
                                         if (!party.Rights.CanAccess("AllowViewSealedParty"))
                                         {
                                             partyName = "SEALED";
                                         }
                                         break;
-                                    case 2:
+                                    case (int)global::CourtConstants.CaseSecurity.Expunged:
                                         if (!party.Rights.CanAccess("AllowViewExpungedParty"))
                                         {
                                             partyName = "EXPUNGED";
                                         }
                                         break;
-                                    case 3:
+                                    case (int)global::CourtConstants.CaseSecurity.HideFromWeb:
                                         break;
-                                    case 4:
+                                    case (int)global::CourtConstants.CaseSecurity.Confidential:
                                         if (!party.Rights.CanAccess("AllowViewConfidentialParty"))
                                         {
                                             partyName = "CONFIDENTIAL";
@@ -1203,11 +1203,11 @@ namespace BMCMS
             Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType personData = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType(id, "", partyName, "", "", "", "");
 
             Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType personExtended = new Oasis.LegalXml.CourtFiling.v40.Ecf.PersonAugmentationType();
-            // Address, phone and email are blanked for security 1, 2 and 4 whatever the service
-            // party's rights are. The name above is masked only when that party lacks the matching
-            // right. Security 3 is in neither rule, so its name and contact data always go out as
-            // stored.
-            List<int> Restricted = new List<int>() { 1, 2, 4 }; //1=sealed,2=expunged,4=confidential has a record
+            // Address, phone and email are blanked for sealed, expunged and confidential parties
+            // whatever the service party's rights are. The name above is masked only when that party
+            // lacks the matching right. HideFromWeb is in neither rule, so its name and contact data
+            // always go out as stored.
+            List<int> Restricted = new List<int>() { (int)global::CourtConstants.CaseSecurity.Sealed, (int)global::CourtConstants.CaseSecurity.Expunged, (int)global::CourtConstants.CaseSecurity.Confidential };
             string address1 = (Restricted.Contains(bmParty.PartySecurity)) ? "" : bmParty.Address1;
             string address2 = (Restricted.Contains(bmParty.PartySecurity)) ? "" : bmParty.Address2;
             string city = (Restricted.Contains(bmParty.PartySecurity)) ? "" : bmParty.City;
