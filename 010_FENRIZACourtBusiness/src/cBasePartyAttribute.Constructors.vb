@@ -15,7 +15,7 @@ Partial Public MustInherit Class cBasePartyAttribute
 		If Not pGlobal Is Nothing AndAlso Not pGlobal Is GlobalsShared Then _GlobalClass = pGlobal
 		' Same rule for the database: only a non-shared, non-Nothing pDB is stored in _DB_,
 		' even though MyBase.New already received it.
-		If Not CBool(pDB Is DataBaseShared) AndAlso Not pDB Is Nothing Then _DB_ = pDB
+		If Not pDB Is DataBaseShared AndAlso Not pDB Is Nothing Then _DB_ = pDB
 		' Init runs after both fields are settled, so overrides of Init see the per-instance
 		' global and database.
 		Init()

@@ -215,7 +215,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         Get
             ' The primary key is the template ID field itself, so ID and _SentenceTemplateID
             ' always hold the same value.
-            Return CInt(_SentenceTemplateID)
+            Return _SentenceTemplateID
         End Get
         Set(ByVal value As Integer)
             ' The field is written directly here, so setting ID does not raise

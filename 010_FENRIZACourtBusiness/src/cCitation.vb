@@ -858,7 +858,7 @@ Partial Public Class cCitation
 
             ' A deleted citation that was never sent (TCATSLastID = 0) keeps its flag. Clearing
             ' IsDeleted after setting Delete means a later call no longer takes this branch.
-            If CBool(IsDeleted) Then
+            If IsDeleted Then
                 If TCATSLastID <> 0 Then
                     eTCATSFlag = enumTCATSFlag.Delete
                     TCATSErrors = String.Empty 'this way we don't break when flag is moved from addnew to delete

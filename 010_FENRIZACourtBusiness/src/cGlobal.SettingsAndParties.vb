@@ -757,7 +757,7 @@ Partial Public Class cGlobal
                   Where fds.FeeDisbursementID = feeDisbursementID).FirstOrDefault
 
 
-        Return CType(fd, Business.cFeeDisbursement)
+        Return fd
     End Function
 
 #End Region

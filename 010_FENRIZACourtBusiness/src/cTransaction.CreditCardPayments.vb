@@ -399,7 +399,7 @@ Partial Public Class cTransaction
                     ' sets gPayment.Processed to either the error text or "True".
                     Dim isNewTransaction As Boolean = gPayment.Processed.Length.Equals(0)
                     Dim Amt As Decimal = 0.0
-                    Amt = CType(gPayment.PaymentAmount, Decimal)
+                    Amt = gPayment.PaymentAmount
 
                     bResult = PayWithCreditCardProvider(pcMF, tPayment, gPayment, chargeSB, credit, Amt)
                     If isNewTransaction Then tPayment.Save()
@@ -615,7 +615,7 @@ Partial Public Class cTransaction
                     bResult = False
 
                     Dim Amt As Decimal = 0.0
-                    Amt = CType(tp.PaymentAmount, Decimal)
+                    Amt = tp.PaymentAmount
 
                     bResult = PayWithCreditCardProvider(pcase, tPayment, chargeSB, credit, Amt)
                     ' Unlike the master-financial overload, the record is saved after every

@@ -85,12 +85,12 @@ Partial Public Class cTransaction
                 ' after reversing a payment of 60, then -60 is passed to the compliance
                 ' amounts.
                 If ptd.CaseFee IsNot Nothing Then
-                    decOrig = DirectCast(ptd.CaseFee, cCaseFee).AmountOutstanding
+                    decOrig = ptd.CaseFee.AmountOutstanding
                 End If
                 ptd.ReverseEntries(dReverseDate, iByuser, Me.CashierDate, Me.PaymentPlan)
 
                 If ptd.CaseFee IsNot Nothing Then
-                    decModded = Decimal.Subtract(decOrig, DirectCast(ptd.CaseFee, cCaseFee).AmountOutstanding)
+                    decModded = Decimal.Subtract(decOrig, ptd.CaseFee.AmountOutstanding)
                     ptd.CaseFee.UpdateComplianceRequiredAmounts(decModded, "Reversal of receipt # " & Me.ReceiptNumber)
                 End If
 
@@ -271,7 +271,7 @@ Partial Public Class cTransaction
                             ' a later paying detail has the same related fee, it overwrites
                             ' MemoryCaseFee.
                             Dim deRelated As cTransactionDetail = (From cTransactionDetail As cTransactionDetail In TransactionDetails() _
-                                                                  Where CInt(cTransactionDetail.FeeID) = CInt(relFee.RelatedFeeID)).FirstOrDefault
+                                                                  Where cTransactionDetail.FeeID = relFee.RelatedFeeID).FirstOrDefault
                             If deRelated IsNot Nothing Then
 
                                 deRelated.IsRelatedFee = True

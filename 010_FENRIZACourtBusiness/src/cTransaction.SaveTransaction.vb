@@ -70,7 +70,7 @@ Partial Public Class cTransaction
         Dim Tran1 As cTransactionDetail = Nothing
 
         For lCounter As Integer = 0 To TransactionDetails.Count() - 1
-            Tran1 = DirectCast(TransactionDetails.Items(lCounter), cTransactionDetail)
+            Tran1 = TransactionDetails.Items(lCounter)
 
             iProgressCounter += 1
             RaiseEvent UpdateProgress(1)

@@ -647,7 +647,7 @@ Public Class cWinReport
                     ' user's party, whatever the case holds.
                     If String.Compare(oQueryField.FieldDefault, "loggedinuserpartyid", True) = 0 Then
                         oParty = New cParty(GlobalsShared.Database, GlobalsShared)
-                        oParty.Load(CInt(GlobalsShared.Database.CurrentUser.PartyID))
+                        oParty.Load(GlobalsShared.Database.CurrentUser.PartyID)
                         AddBaseItem(oParty.ToBaseItem, oQueryField.FieldName, True)
                     ElseIf String.Compare(oQueryField.FieldName, "JDGPartyID", True) = 0 AndAlso Not oQueryField.ParentQueryFields.HasMultiPrintQueryFieldID(oQueryField.ID) Then
                         'Use the judge's partyid who signed the most previous order that used this field (JDGPartyID), otherwise use the current judge on the case
@@ -1082,7 +1082,7 @@ Public Class cWinReport
             If pQF.SourceObject Is Nothing Then
                 If pQF.FieldDefault = "LoggedInUserPartyID" Then
                     Dim oParty As New cParty(GlobalsShared.Database, GlobalsShared)
-                    oParty.Load(CInt(GlobalsShared.Database.CurrentUser.PartyID))
+                    oParty.Load(GlobalsShared.Database.CurrentUser.PartyID)
                     AddBaseItem(oParty, pQF.FieldName, True)
                 End If
             End If
@@ -1383,7 +1383,7 @@ Public Class cWinReport
                         ' Every signature row still at Date.MinValue is filled with the blank
                         ' signature and dated now so the row counts as signed.
                         For i As Integer = QuerySaveHeader.QuerySaves.Count - 1 To 0 Step -1
-                            _oQuerySave = DirectCast(QuerySaveHeader.QuerySaves.Items(i), cQuerySave)
+                            _oQuerySave = QuerySaveHeader.QuerySaves.Items(i)
                             If String.Compare(_oQuerySave.QueryField.FieldType, "signature", True) = 0 AndAlso _oQuerySave.SignedDate = Date.MinValue Then
                                 _oQuerySave.ImportSignature(My.Resources.party_signature_blank)
                                 _oQuerySave.SignedDate = GlobalsShared.Database.GetCurrentDateTime
@@ -1399,7 +1399,7 @@ Public Class cWinReport
                         Dim _oQuerySave As cQuerySave = Nothing
                         QuerySaveHeader.QuerySaves.Sort("ID")
                         For i As Integer = QuerySaveHeader.QuerySaves.Count - 1 To 0 Step -1
-                            _oQuerySave = DirectCast(QuerySaveHeader.QuerySaves.Items(i), cQuerySave)
+                            _oQuerySave = QuerySaveHeader.QuerySaves.Items(i)
                             If String.Compare(_oQuerySave.QueryField.FieldType, "signature", True) = 0 AndAlso _oQuerySave.SignedDate = Date.MinValue Then
                                 _oQuerySave.ImportSignature(My.Resources.party_signature_blank)
                                 _oQuerySave.SignedDate = GlobalsShared.Database.GetCurrentDateTime
@@ -1561,7 +1561,7 @@ Public Class cWinReport
                 End With
                 ' A process action type whose code equals the query key ties this report to a
                 ' case process action.
-                Dim oPAT As cProcessActionType = GlobalsShared.ProcessActionTypes.GetByProcessActionTypeCode(DirectCast(Query, cQuery).QueryKey)
+                Dim oPAT As cProcessActionType = GlobalsShared.ProcessActionTypes.GetByProcessActionTypeCode(Query.QueryKey)
                 If Not oPAT Is Nothing Then
                     Dim oCaseProcessAction As cCaseProcessAction = Nothing
                     Dim oQueryField As cQueryField = Nothing
