@@ -83,7 +83,7 @@ Partial Public Class cCase
           .DocketCodeID = oPurgeDocketCode.DocketCodeID
           .DocketDate = DisplayDate
           .DocketText = oDocketingParseBuddy.Run()
-          .DocketIcon = 1     'All new Docket codes have this
+          .DocketIcon = eDocketIcon.AutoDocket     'All new Docket codes have this
 
           .Save()
         End With

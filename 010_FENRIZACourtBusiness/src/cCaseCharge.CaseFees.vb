@@ -134,7 +134,7 @@ Partial Public Class cCaseCharge
                                         .FeeID = oStatuteFee.FeeID
                                         .CaseChargeID = Me.CaseChargeID
 
-                                        If oCaseFee.Fee.FeeType = 1 Then
+                                        If oCaseFee.Fee.FeeType = CourtConstants.eFeeType.Fine Then
                                             Dim dtFineEffectiveDate As Date = Me._DB.GetCurrentDateTime.Date
                                             Select Case y.EffectiveDateCompareField
                                                 Case "OffenseDate"
@@ -275,7 +275,7 @@ Partial Public Class cCaseCharge
         For Each oCaseFee As cCaseFee In Me.ParentCase.CaseFees
             If oCaseFee.Assessed = False AndAlso oCaseFee.AmountPaid = 0D Then
                 If oCaseFee.CaseChargeID = Me.CaseChargeID Then
-                    If oCaseFee.Fee.FeeType = 0 Then
+                    If oCaseFee.Fee.FeeType = CourtConstants.eFeeType.CourtCost Then
                         If decTotalFeeLeftToAllocated < oCaseFee.TotalFee Then
                             oCaseFee.TotalFee = decTotalFeeLeftToAllocated
                         ElseIf decTotalFeeLeftToAllocated > oCaseFee.TotalFee Then
@@ -303,7 +303,7 @@ Partial Public Class cCaseCharge
         For Each oCaseFee As cCaseFee In Me.ParentCase.CaseFees
             For Each oCaseFeeDisbursement As cCaseFeeDisbursement In oCaseFee.CaseFeeDisbursements
                 If GlobalClass.Fees.Item(oCaseFee.FeeID).FeeDisbursements.Contains(oCaseFeeDisbursement.FeeDisbursementID) Then
-                    If GlobalClass.Fees.Item(oCaseFee.FeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType = 0 Then
+                    If GlobalClass.Fees.Item(oCaseFee.FeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType = CourtConstants.FeeDisbursementTypes.CourtCost Then
                         decTotalFeeAmount += oCaseFee.TotalFee
                     End If
                 End If
@@ -424,11 +424,11 @@ Partial Public Class cCaseCharge
         For Each baseCaseFee In Me.ParentCase.CaseFees
             If baseCaseFee.CaseChargeID = Me.CaseChargeID Then
                 foundCaseFee = True
-                ' Only fee types 0 and 1 take part. When the charge has several type 1 fees,
+                ' Only court costs and fines take part. When the charge has several fines,
                 ' the last one in the collection becomes the base fine fee.
                 Select Case baseCaseFee.Fee.FeeType
-                    Case 0, 1
-                        If baseCaseFee.Fee.FeeType = 1 Then
+                    Case CourtConstants.eFeeType.CourtCost, CourtConstants.eFeeType.Fine
+                        If baseCaseFee.Fee.FeeType = CourtConstants.eFeeType.Fine Then
                             oBaseCaseFee = baseCaseFee
                         End If
 
@@ -488,7 +488,7 @@ Partial Public Class cCaseCharge
 
         For Each oCaseFeeDisbursement In ocsDisburses
             If GlobalClass.Fees.Item(oCaseFeeDisbursement.MemoryFeeID).FeeDisbursements.Contains(oCaseFeeDisbursement.FeeDisbursementID) Then
-                If GlobalClass.Fees.Item(oCaseFeeDisbursement.MemoryFeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType = 0 Then
+                If GlobalClass.Fees.Item(oCaseFeeDisbursement.MemoryFeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType = CourtConstants.FeeDisbursementTypes.CourtCost Then
                     If oCaseFeeDisbursement.CalculatedAmount > pdecCourtCostsAndFine Then
                         oCaseFeeDisbursement.DisburseAmount = pdecCourtCostsAndFine
                     Else
@@ -506,7 +506,7 @@ Partial Public Class cCaseCharge
 
         For Each oCaseFeeDisbursement In ocsDisburses
             If GlobalClass.Fees.Item(oCaseFeeDisbursement.MemoryFeeID).FeeDisbursements.Contains(oCaseFeeDisbursement.FeeDisbursementID) Then
-                If GlobalClass.Fees.Item(oCaseFeeDisbursement.MemoryFeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType = 6 Then
+                If GlobalClass.Fees.Item(oCaseFeeDisbursement.MemoryFeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType = CourtConstants.FeeDisbursementTypes.CrimeStoppersTrustFund Then
                     If oCaseFeeDisbursement.CalculatedAmount > pdecCourtCostsAndFine Then
                         oCaseFeeDisbursement.DisburseAmount = pdecCourtCostsAndFine
                     Else
@@ -568,7 +568,7 @@ Partial Public Class cCaseCharge
             Dim caseFound As Boolean = False
             If Not Me.ParentCase Is Nothing AndAlso Not Me.ParentCase.CaseFees Is Nothing Then
                 For Each baseCaseFee In Me.ParentCase.CaseFees
-                    If baseCaseFee.CaseChargeID = Me.CaseChargeID AndAlso baseCaseFee.Fee.FeeType = 1 Then
+                    If baseCaseFee.CaseChargeID = Me.CaseChargeID AndAlso baseCaseFee.Fee.FeeType = CourtConstants.eFeeType.Fine Then
                         If baseCaseFee.Assessed = False OrElse OverrideFeeBaseFineAmount Then
                             caseFound = True
                             Exit For

@@ -291,11 +291,11 @@ Partial Public Class cCaseCharge
                 Case cCitation.eTCATSDiposition.NoAction
                     If Citation.ValidateCitationForTCATS Then
                         ' A nonzero TCATSLastID means the citation was reported before, so it
-                        ' is flagged as an update (2) rather than new (1).
+                        ' is flagged as an update rather than new.
                         If Citation.TCATSLastID <> 0 Then
-                            Citation.TCATSFlag = 2 'TCATS Update
+                            Citation.TCATSFlag = cCitation.enumTCATSFlag.Update 'TCATS Update
                         Else
-                            Citation.TCATSFlag = 1 'TCATS New
+                            Citation.TCATSFlag = cCitation.enumTCATSFlag.AddNew 'TCATS New
                         End If
                     End If
                     '*Circuit work.
