@@ -510,14 +510,14 @@ Partial Public Class cCase
                 Select Case oDefaultCitation.TCATSFlag
                     ' Codes 0 for citations, 0 and 2 for dispositions, and 0, 2 and 4 for
                     ' compliance actions add nothing. Unlisted codes add nothing either.
-                    Case 0  'Do not transmit
-                    Case 1  'ADD
+                    Case cCitation.enumTCATSFlag.NoAction  'Do not transmit
+                    Case cCitation.enumTCATSFlag.AddNew  'ADD
                         oSb.Append(", CITATION ADD")
-                    Case 2  'UPDATE
+                    Case cCitation.enumTCATSFlag.Update  'UPDATE
                         oSb.Append(", CITATION UPDATE")
-                    Case 3  'DELETE/ADD
+                    Case cCitation.enumTCATSFlag.DeleteAddNew  'DELETE/ADD
                         oSb.Append(", CITATION DELETE/ADD NEW")
-                    Case 4  'DELETE (before Adding)
+                    Case cCitation.enumTCATSFlag.Delete  'DELETE (before Adding)
                         oSb.Append(", CITATION DELETE")
                 End Select
 
@@ -528,12 +528,12 @@ Partial Public Class cCase
                 '	2 = UPDATE with no changes
                 '	3 = UPDATE with changes
                 Select Case oDefaultCitation.TCATSDisposition
-                    Case 0
-                    Case 1
+                    Case cCitation.eTCATSDiposition.NoAction
+                    Case cCitation.eTCATSDiposition.AddNew
                         oSb.Append(", DISPOSITION ADD")
-                    Case 2
+                    Case cCitation.eTCATSDiposition.Sent
                         'do nothing
-                    Case 3
+                    Case cCitation.eTCATSDiposition.Update
                         oSb.Append(", DISPOSITION UPDATE")
                 End Select
 

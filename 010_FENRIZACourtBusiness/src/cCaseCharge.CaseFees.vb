@@ -330,7 +330,7 @@ Partial Public Class cCaseCharge
                     For Each oCaseFeeDisbursement As cCaseFeeDisbursement In oCaseFee.CaseFeeDisbursements
                         If Not GlobalClass.Fees(oCaseFee.FeeID).FeeDisbursements(oCaseFeeDisbursement.FeeDisbursementID) Is Nothing AndAlso oCaseFeeDisbursement.FeeDisbursementID <> 0 Then
                             Select Case GlobalClass.Fees(oCaseFee.FeeID).FeeDisbursements(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType
-                                Case 1, 5, 6
+                                Case CourtConstants.FeeDisbursementTypes.Fine, CourtConstants.FeeDisbursementTypes.FineSurcharge, CourtConstants.FeeDisbursementTypes.CrimeStoppersTrustFund
                                     decTotalFine += oCaseFeeDisbursement.DisburseAmount
                                 Case Else
                                     'NOTHING
@@ -386,9 +386,9 @@ Partial Public Class cCaseCharge
                 For Each oCaseFeeDisbursement As cCaseFeeDisbursement In oCaseFee.CaseFeeDisbursements
                     If GlobalClass.Fees.Item(oCaseFee.FeeID).FeeDisbursements.Contains(oCaseFeeDisbursement.FeeDisbursementID) Then
                         Select Case GlobalClass.Fees.Item(oCaseFee.FeeID).FeeDisbursements.Item(oCaseFeeDisbursement.FeeDisbursementID).FeeDisbursementType
-                            Case 0 '-- Add Court Cost Fee Disbursements
+                            Case CourtConstants.FeeDisbursementTypes.CourtCost '-- Add Court Cost Fee Disbursements
                                 decNewCourtCosts = decNewCourtCosts + oCaseFeeDisbursement.DisburseAmount
-                            Case 5, 6
+                            Case CourtConstants.FeeDisbursementTypes.FineSurcharge, CourtConstants.FeeDisbursementTypes.CrimeStoppersTrustFund
                                 decNewCCAandFine = decNewCCAandFine + oCaseFeeDisbursement.DisburseAmount
                             Case Else
                                 'Nothing - not Court Cost
