@@ -136,13 +136,13 @@ Partial Public Class cCase
             ' The case type is checked before the court type. A party type on either one that
             ' allows disposition is enough.
             If Me.GlobalClass Is Nothing OrElse Me.CourtType Is Nothing Then Return False
-            Dim blnso As cCasePartyType = Nothing
+            Dim allowsDispositionPartyType As cCasePartyType = Nothing
             If Not Me.CaseType Is Nothing AndAlso Me.CaseType.CasePartyTypes.Count > 0 Then
-                blnso = Me.CaseType.CasePartyTypes.Where(Function(x) x.AllowDisposition = True).FirstOrDefault
-                If Not blnso Is Nothing Then Return True
+                allowsDispositionPartyType = Me.CaseType.CasePartyTypes.Where(Function(x) x.AllowDisposition = True).FirstOrDefault
+                If Not allowsDispositionPartyType Is Nothing Then Return True
             End If
-            blnso = Me.CourtType.CasePartyTypes.Where(Function(x) x.AllowDisposition = True).FirstOrDefault
-            If Not blnso Is Nothing Then Return True
+            allowsDispositionPartyType = Me.CourtType.CasePartyTypes.Where(Function(x) x.AllowDisposition = True).FirstOrDefault
+            If Not allowsDispositionPartyType Is Nothing Then Return True
             Return False
         End Get
     End Property

@@ -911,7 +911,7 @@ Partial Public Class cCitation
     Private Sub ValidateClassicTCATS(Optional bValidateTCATSDisposition As Boolean = False)
         Dim sb As New StringBuilder
         Dim tCase As cCase = Nothing
-        Dim bgcfwc As Boolean = False
+        Dim bCaseNeedsToBeClosed As Boolean = False
         Dim ccharge As cCaseCharge = Nothing
 
         Dim linkCaseID As Integer = 0
@@ -931,7 +931,7 @@ Partial Public Class cCitation
                     tCase = CType(GlobalClass.OpenCases(CaseID), cGlobal.OpenCaseInfo).CaseObject
                 Else
                     tCase = GlobalClass.OpenGlobalCase(CaseID)
-                    bgcfwc = True
+                    bCaseNeedsToBeClosed = True
                 End If
             Else
                 tCase = ParentCase
@@ -1594,7 +1594,7 @@ Partial Public Class cCitation
             errormessage = "Error Validating TCATS data" & String.Format("~frmCaseInformation({0}).ucCharges({1}).ucChargeDetails.citations", linkCaseID, linkChargeID)
             sb.AppendLine(String.Format("{0}: {1}", fieldName, errormessage))
         Finally
-            If bgcfwc Then
+            If bCaseNeedsToBeClosed Then
                 GlobalClass.CloseGlobalCase(tCase)
             End If
             tCase = Nothing
@@ -1611,7 +1611,7 @@ Partial Public Class cCitation
     Private Sub ValidateCustomTCATS(Optional bValidateTCATSDisposition As Boolean = False)
         Dim sb As New StringBuilder
         Dim tCase As cCase = Nothing
-        Dim bgcfwc As Boolean = False
+        Dim bCaseNeedsToBeClosed As Boolean = False
         Dim ccharge As cCaseCharge = Nothing
 
         Dim linkCaseID As Integer = 0
@@ -1628,7 +1628,7 @@ Partial Public Class cCitation
                         tCase = CType(GlobalClass.OpenCases(CaseID), cGlobal.OpenCaseInfo).CaseObject
                     Else
                         tCase = GlobalClass.OpenGlobalCase(CaseID)
-                        bgcfwc = True
+                        bCaseNeedsToBeClosed = True
                     End If
                 Else
                     tCase = ParentCase
@@ -1664,7 +1664,7 @@ Partial Public Class cCitation
             Dim errormessage As String = "Error Validating TCATS data" & String.Format("~frmCaseInformation({0}).ucCharges({1}).ucChargeDetails.citations", linkCaseID, linkChargeID)
             sb.AppendLine(String.Format("Custom Validation: {0}", errormessage))
         Finally
-            If bgcfwc Then
+            If bCaseNeedsToBeClosed Then
                 GlobalClass.CloseGlobalCase(tCase)
             End If
             tCase = Nothing
