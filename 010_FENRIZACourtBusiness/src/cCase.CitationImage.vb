@@ -357,7 +357,7 @@ Partial Public Class cCase
                         .DocketDate = GlobalClass.Database.GetCurrentDateTime
                     End If
                     progress = 20
-                    .DocketIcon = eDocketIcon.Images
+                    .DocketIcon = 3
                     progress = 21
                     .Save()
                     progress = 22

@@ -83,7 +83,7 @@ Partial Public Class cCase
           .DocketCodeID = oPurgeDocketCode.DocketCodeID
           .DocketDate = DisplayDate
           .DocketText = oDocketingParseBuddy.Run()
-          .DocketIcon = eDocketIcon.AutoDocket     'All new Docket codes have this
+          .DocketIcon = 1     'All new Docket codes have this
 
           .Save()
         End With

@@ -134,7 +134,7 @@ Partial Public Class cCaseCharge
                                         .FeeID = oStatuteFee.FeeID
                                         .CaseChargeID = Me.CaseChargeID
 
-                                        If oCaseFee.Fee.FeeType = CourtConstants.eFeeType.Fine Then
+                                        If oCaseFee.Fee.FeeType = 1 Then
                                             Dim dtFineEffectiveDate As Date = Me._DB.GetCurrentDateTime.Date
                                             Select Case y.EffectiveDateCompareField
                                                 Case "OffenseDate"
@@ -275,7 +275,7 @@ Partial Public Class cCaseCharge
         For Each oCaseFee As cCaseFee In Me.ParentCase.CaseFees
             If oCaseFee.Assessed = False AndAlso oCaseFee.AmountPaid = 0D Then
                 If oCaseFee.CaseChargeID = Me.CaseChargeID Then
-                    If oCaseFee.Fee.FeeType = CourtConstants.eFeeType.CourtCost Then
+                    If oCaseFee.Fee.FeeType = 0 Then
                         If decTotalFeeLeftToAllocated < oCaseFee.TotalFee Then
                             oCaseFee.TotalFee = decTotalFeeLeftToAllocated
                         ElseIf decTotalFeeLeftToAllocated > oCaseFee.TotalFee Then
@@ -424,11 +424,11 @@ Partial Public Class cCaseCharge
         For Each baseCaseFee In Me.ParentCase.CaseFees
             If baseCaseFee.CaseChargeID = Me.CaseChargeID Then
                 foundCaseFee = True
-                ' Only court costs and fines take part. When the charge has several fines,
+                ' Only fee types 0 and 1 take part. When the charge has several type 1 fees,
                 ' the last one in the collection becomes the base fine fee.
                 Select Case baseCaseFee.Fee.FeeType
-                    Case CourtConstants.eFeeType.CourtCost, CourtConstants.eFeeType.Fine
-                        If baseCaseFee.Fee.FeeType = CourtConstants.eFeeType.Fine Then
+                    Case 0, 1
+                        If baseCaseFee.Fee.FeeType = 1 Then
                             oBaseCaseFee = baseCaseFee
                         End If
 
@@ -568,7 +568,7 @@ Partial Public Class cCaseCharge
             Dim caseFound As Boolean = False
             If Not Me.ParentCase Is Nothing AndAlso Not Me.ParentCase.CaseFees Is Nothing Then
                 For Each baseCaseFee In Me.ParentCase.CaseFees
-                    If baseCaseFee.CaseChargeID = Me.CaseChargeID AndAlso baseCaseFee.Fee.FeeType = CourtConstants.eFeeType.Fine Then
+                    If baseCaseFee.CaseChargeID = Me.CaseChargeID AndAlso baseCaseFee.Fee.FeeType = 1 Then
                         If baseCaseFee.Assessed = False OrElse OverrideFeeBaseFineAmount Then
                             caseFound = True
                             Exit For

@@ -100,7 +100,7 @@ Partial Public Class cCitation
                                     .DocketDate = GlobalClass.Database.GetCurrentDateTime
                                 End If
                             End Using
-                            .DocketIcon = eDocketIcon.AutoDocket
+                            .DocketIcon = 1
                             .Save()
                         End With
 
@@ -818,7 +818,7 @@ Partial Public Class cCitation
                         .DocketText = "CITATION FILED"
                         .DocketDate = Me.GlobalClass.Database.GetCurrentDateTime
                     End If
-                    .DocketIcon = eDocketIcon.AutoDocket
+                    .DocketIcon = 1
                     .Save()
                 End With
 
