@@ -127,7 +127,7 @@ namespace BMCMS
                 string caseNumber = string.Empty;
 
                 EFileLogEntry a = new EFileLogEntry { Action = "listCaseTrackingId" };
-                { EFileLogEntry e = a; { EFileLog.WriteEntry(connection, user, e); }}
+                EFileLog.WriteEntry(connection, user, a);
 
                 string ucn = string.Empty;
                 // Only a tracking ID whose Id is exactly "ucn" is used. If several cases carry
@@ -145,8 +145,7 @@ namespace BMCMS
 
                 EFileLogEntry b = new EFileLogEntry { Action = "ucn = " + ucn }; 
                 
-                { EFileLogEntry e = b; 
-                { EFileLog.WriteEntry(connection, user, e); }}
+                EFileLog.WriteEntry(connection, user, b);
 
                 caseNumber = ucn;
                 // This overwrites the raw value assigned on the line above. GetUCNfromRequestData
@@ -157,7 +156,7 @@ namespace BMCMS
                 caseNumber = GetUCNfromRequestData(ucn);
 
                 EFileLogEntry c = new EFileLogEntry { Action = "Case Number", ActionResult = caseNumber.ToString() };
-                { EFileLogEntry e = c; { EFileLog.WriteEntry(connection, user, e); }}
+                EFileLog.WriteEntry(connection, user, c);
 
                 // An empty ucn reaches this branch. A null case number has already failed on the
                 // logging line above.
@@ -179,7 +178,7 @@ namespace BMCMS
                             count = caseIDResults.Count;
 
                         EFileLogEntry d = new EFileLogEntry { Action = "Get List of Cases" };
-                        { EFileLogEntry e = d; { e.AddParam("Count", count); EFileLog.WriteEntry(connection, user, e); }}
+                        d.AddParam("Count", count); EFileLog.WriteEntry(connection, user, d);
 
                         getCaseListResponse.CaseListResponseMessage.Case = new List<object>();
 
