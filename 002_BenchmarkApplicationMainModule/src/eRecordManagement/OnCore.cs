@@ -113,8 +113,8 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                     // returns false without touching Endorsement.
                     if (package_trans_status == enTransactionStatus.Completed && xmlNode != null)
                     {
-                        endorsementRetrieved = true;
                         CreateEndorsement(xmlNode, xmlNode.OuterXml);
+                        endorsementRetrieved = true;
                     }
                 }
                 catch (System.Net.WebException)
@@ -179,12 +179,14 @@ namespace Benchmark.Application.MainModule.eRecordManagement
             if (endorsement._VOLUME_PAGE == null) // Since we are not checking the validity of the document against the schema, volume pages are coming inside submission schema
             {
                 // Falls back to scanning the raw XML text for the first _VOLUME_PAGE _Number
-                // attribute; if it is absent, IndexOf returns -1 and the second IndexOf or
-                // Substring throws.
+                // attribute; if it is absent, the volume page stays empty.
                 var _indexStart = xml.IndexOf("_VOLUME_PAGE _Number=");
-                var _indexEnd = xml.IndexOf("/>", _indexStart);
-                // Quotes and spaces are stripped, so _Number="12 3" yields "123".
-                _volumePage = xml.Substring(_indexStart, _indexEnd - _indexStart).Replace("_VOLUME_PAGE _Number=", "").Replace("\"", "").Replace(" ", "");
+                if (_indexStart >= 0)
+                {
+                    var _indexEnd = xml.IndexOf("/>", _indexStart);
+                    // Quotes and spaces are stripped, so _Number="12 3" yields "123".
+                    _volumePage = xml.Substring(_indexStart, _indexEnd - _indexStart).Replace("_VOLUME_PAGE _Number=", "").Replace("\"", "").Replace(" ", "");
+                }
             }
             else
             {
