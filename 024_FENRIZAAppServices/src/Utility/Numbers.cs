@@ -81,9 +81,9 @@ namespace FENRIZA.AppServices.Utility
                 nNumeral = Convert.ToInt64(roman.Substring(Convert.ToInt32(i), 1));
                 if (i < nStrLen)
                 {
-                    // A one-character input has no following numeral, so the look-ahead rank stays
+                    // The last numeral has no following numeral, so the look-ahead rank stays
                     // 0 and GetTmpVal2 takes the plain-add branch.
-                    if (nStrLen == 1)
+                    if (i == nStrLen - 1)
                         nHighNum = 0;
 
                     else
@@ -92,7 +92,7 @@ namespace FENRIZA.AppServices.Utility
                     if (nStrLen == 1)
                         nHighNum = 0;
 
-                    else if (i < nStrLen - 1)
+                    else if (i < nStrLen - 2)
                     {
                         // This is the rank two places ahead. GetTmpVal2 uses it to refuse forms
                         // such as "IXX", where the larger numeral repeats after a subtractive
@@ -129,6 +129,10 @@ namespace FENRIZA.AppServices.Utility
                             nReturn = GetTmpVal2(nNumeral, nHighNum, nHighNum2, nReturn, i, 1);
                             break;
                     }
+
+                    // A subtractive pair also consumes the following numeral.
+                    if (nHighNum > nNumeral)
+                        i++;
 
                 }
 
@@ -314,7 +318,7 @@ namespace FENRIZA.AppServices.Utility
 
         /// <summary>
         /// Only the suffix decides 1st, 2nd and 3rd, so the number itself is not checked for those.
-        /// "TH" yields words only for 5 to 9. Every other combination returns an empty string.
+        /// "TH" yields words only for 4 to 9. Every other combination returns an empty string.
         /// </summary>
         internal static string ConvertSingleDigitsToLiterals(int number, string ext)
         {
@@ -334,6 +338,9 @@ namespace FENRIZA.AppServices.Utility
                     {
                         switch (number)
                         {
+                            case 4:
+                                result = "FOURTH";
+                                break;
                             case 5:
                                 result = "FIFTH";
                                 break;
@@ -480,6 +487,10 @@ namespace FENRIZA.AppServices.Utility
             string result = string.Empty;
             int h = Convert.ToInt32(number.ToString().Substring(0, 1));
             string v = number.ToString().Substring(1);
+            if (Convert.ToInt32(v) == 0)
+                return ConvertOnesToLiteral(h) + " HUNDREDTH";
+            if (Convert.ToInt32(v) < 10)
+                return ConvertOnesToLiteral(h) + " HUNDRED " + ConvertSingleDigitsToLiterals(Convert.ToInt32(v), ext);
             return ConvertOnesToLiteral(h) + " HUNDRED " + ConvertDoubleDigitsToLiterals(Convert.ToInt32(v), ext);
         }
 
@@ -755,6 +766,7 @@ namespace FENRIZA.AppServices.Utility
             "SEVENTEEN|17",
             "EIGHTEEN|18",
             "NINTEEN|19",
+            "NINETEEN|19",
             "TWENTY|20",
             "THIRTY|30",
             "FORTY|40",
@@ -795,8 +807,8 @@ namespace FENRIZA.AppServices.Utility
         /// <summary>
         /// Replaces a number followed by a multiplier word with their product. String.Replace
         /// rewrites every occurrence of that pair anywhere in the string, not just the one found at
-        /// i. The words array is split once, so later tokens are still read from the text before
-        /// any replacement.
+        /// i. After a replacement the string is split again from i, so the product can meet the
+        /// next multiplier.
         /// </summary>
         private static string MultiplyNumbersInString(string result, int index)
         {
@@ -843,7 +855,7 @@ namespace FENRIZA.AppServices.Utility
                     }
 
                     result = result.Replace(word + " " + nextword, number.ToString());
-                    MultiplyNumbersInString(result, i + 1);
+                    return MultiplyNumbersInString(result, i);
                 }
             }
 
@@ -949,8 +961,8 @@ namespace FENRIZA.AppServices.Utility
 
         /// <summary>
         /// Spells out a digit string according to its length. For example, "1234" gives "ONE
-        /// THOUSAND TWO HUNDRED THIRTY FOUR", and "40" gives "FOURTY ZERO" because a units digit of
-        /// 0 maps to "ZERO". Lengths above 5 give an empty string. Convert.ToInt32 throws
+        /// THOUSAND TWO HUNDRED THIRTY FOUR", and "40" gives "FOURTY". Lengths above 5 give an
+        /// empty string. Convert.ToInt32 throws
         /// FormatException for text that is not a number.
         /// </summary>
         public static string ConvertNumberToString(string word)
@@ -963,8 +975,12 @@ namespace FENRIZA.AppServices.Utility
                     result = ConvertOnesToLiteral(Convert.ToInt32(word));
                     break;
                 case 2:
-                    if (number < 20)
+                    if (number == 10)
+                        result = "TEN";
+                    else if (number < 20)
                         result = ConvertTeensToLiteral(number);
+                    else if (word.EndsWith("0"))
+                        result = ConvertTensToLiteral(number);
                     else
                         result = ConvertTensToLiteral(Convert.ToInt32(word.Substring(0, 1) + "0")) + " " + ConvertOnesToLiteral(Convert.ToInt32(word.Substring(1, 1)));
                     break;
@@ -973,19 +989,19 @@ namespace FENRIZA.AppServices.Utility
                     // A round hundred ends here. Without this check, the remainder "00" would be
                     // spelled as "ZERO".
                     if (!word.EndsWith("00"))
-                        result = result + " " + ConvertNumberToString(word.Substring(1));
+                        result = result + " " + ConvertNumberToString(Convert.ToInt32(word.Substring(1)).ToString());
                     break;
                 case 4:
                     result = ConvertOnesToLiteral(Convert.ToInt32(word.Substring(0, 1))) + " THOUSAND";
                     if (!word.EndsWith("000"))
-                        result = result + " " + ConvertNumberToString(word.Substring(1));
+                        result = result + " " + ConvertNumberToString(Convert.ToInt32(word.Substring(1)).ToString());
                     break;
                 case 5:
-                    // This reads the second digit, not the first, while the recursion below still
-                    // spells from the second digit onward.
-                    result = ConvertOnesToLiteral(Convert.ToInt32(word.Substring(1, 1))) + " MILLION";
-                    if (!word.EndsWith("0000"))
-                        result = result + " " + ConvertNumberToString(word.Substring(1));
+                    // The first two digits give the thousands, and the last three are spelled
+                    // after them.
+                    result = ConvertNumberToString(word.Substring(0, 2)) + " THOUSAND";
+                    if (!word.EndsWith("000"))
+                        result = result + " " + ConvertNumberToString(Convert.ToInt32(word.Substring(2)).ToString());
                     break;
                
             }
