@@ -36,6 +36,9 @@ namespace BenchmarkWeb.Controllers
         [AcceptVerbs(HttpVerbs.Get)]
         public string DeleteRequest(int storageItemId)
         {
+            if (!Application.Current.User.CanAccess("WebDeletePendingCaseFileRequests"))
+                return null;
+
             var csItem = _caseFileRequestService.GetCaseStorageItem(storageItemId);
             var sResult = "";
             var success = false;
