@@ -467,7 +467,7 @@ namespace Benchmark.Data.ElectronicServiceListService {
         }
         
         /// <remarks/>
-        [System.Xml.Serialization.XmlElementAttribute("UserOrganizationID ", Order=5)]
+        [System.Xml.Serialization.XmlElementAttribute("UserOrganizationID", Order=5)]
         public int UserOrganizationID {
             get {
                 return this.userOrganizationIDField;
