@@ -171,9 +171,9 @@ namespace Benchmark.Data
                 if (DataServiceSettings.ShouldUseBenchmarkDataService())
                 {
                     var bdsService = new BenchmarkDataServiceClass(DataServiceSettings.BenchmarkDataServiceURL, _user);
-                    // On the remote path the document id is sent to the same DeleteNoteDocument
-                    // call that takes a note document id.
-                    bdsService.DeleteNoteDocument(docId);
+                    // On the remote path the document id is sent to the matching delete by
+                    // document id.
+                    bdsService.DeleteNoteDocumentByDocumentId(docId);
                 }
                 else
                 {
