@@ -24,6 +24,24 @@ namespace FENRIZA.Utilities.Misc
         private const string cBenchMark = "BenchMark";
         private const string cDratarelExcise = "DratarelExcise";
         private const string cBenchDratarelExcise = "BenchDratarelExcise";
+
+        private static bool IsThisServer(string host, string localAddr)
+        {
+            IPAddress local;
+            if (!IPAddress.TryParse(localAddr ?? "", out local))
+                return false;
+            try
+            {
+                foreach (IPAddress a in Dns.GetHostAddresses(host))
+                {
+                    if (IPAddress.IsLoopback(a) || a.Equals(local))
+                        return true;
+                }
+            }
+            catch (Exception) { }
+            return false;
+        }
+
         private static string GetCallingAssemblyName()
         {
             // Despite its name, this method reads the code base of the assembly holding this
@@ -91,12 +109,14 @@ namespace FENRIZA.Utilities.Misc
                 Uri siteUri = context.Request.Url;
                 Uri requestedUri;
                 // A relative PageUrl resolves against the current request. Only http or https on
-                // this request's host and port is kept. Anything else is ignored, and any address
+                // this request's host, resolving to this server, and on the port the request
+                // arrived on is kept. Anything else is ignored, and any address
                 // from "s" stands.
                 if (Uri.TryCreate(siteUri, context.Request.QueryString["PageUrl"], out requestedUri)
                     && (requestedUri.Scheme == Uri.UriSchemeHttp || requestedUri.Scheme == Uri.UriSchemeHttps)
                     && string.Equals(requestedUri.Host, siteUri.Host, StringComparison.OrdinalIgnoreCase)
-                    && requestedUri.Port == siteUri.Port)
+                    && IsThisServer(requestedUri.Host, context.Request.ServerVariables["LOCAL_ADDR"])
+                    && requestedUri.Port.ToString() == context.Request.ServerVariables["SERVER_PORT"])
                 {
                     pageUrl = requestedUri.AbsoluteUri;
                 }
