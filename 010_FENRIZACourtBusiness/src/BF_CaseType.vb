@@ -168,7 +168,9 @@ Public Class cCaseType
                         ' cases whose conditions hold are added.
                         If cFee.CheckConditionals(pCase, pCase) Then
                             Dim gf As cFee = GlobalClass.Fees(cFee.FeeID)
-                            _NewCaseFees.Add(gf)
+                            If gf IsNot Nothing Then
+                                _NewCaseFees.Add(gf)
+                            End If
                         End If
                     End If
                 Next
