@@ -128,6 +128,7 @@ Public MustInherit Class cBaseEFileReRecording
             Return _ReRecordingNumber
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             ' VB string comparison treats Nothing as empty, so setting Nothing on an empty number
             ' changes nothing.
             If _ReRecordingNumber <> Value Then
