@@ -103,8 +103,9 @@ Public MustInherit Class cBaseApprovalLevel
       End Get
       Set(value As Int32)
          If value <> _ApprovalLevelID Then
-            ' Drops the cached child collection so the next read reloads it using the new key.
+            ' Drops the cached child collections so the next read reloads them using the new key.
             _FKT_CheckAccountApprovalLevels = Nothing
+            _FKT_ApprovalLevels = Nothing
             ' ValueChanged is called even while _bSuppressDirty is set; only the change event is
             ' suppressed.
             ValueChanged("ApprovalLevelID", _ApprovalLevelID, value)
@@ -286,9 +287,15 @@ Public MustInherit Class cBaseApprovalLevel
                ' concatenated into the SQL.
                Dim sSQL As String = "SELECT " & _FKT_CheckAccountApprovalLevels.GetCSVListofDBFields() & " FROM " & _FKT_CheckAccountApprovalLevels.GetTableName() & " WITH (NOLOCK) WHERE ApprovalLevelID = " & _DB.pWrite_Variable_String("ApprovalLevelID")
                Dim cmd As DbCommand = _DB.GetCommand(sSQL)
-               cmd.Parameters.Add(_DB.Param("ApprovalLevelID", Me.ApprovalLevelID))
-               _FKT_CheckAccountApprovalLevels.Load(cmd)
-               cmd.Dispose()
+               Try
+                  cmd.Parameters.Add(_DB.Param("ApprovalLevelID", Me.ApprovalLevelID))
+                  _FKT_CheckAccountApprovalLevels.Load(cmd)
+               Catch
+                  _FKT_CheckAccountApprovalLevels = Nothing
+                  Throw
+               Finally
+                  cmd.Dispose()
+               End Try
             End If
             ' The parent links are set even on an empty collection, so rows added later attach to
             ' this item.
@@ -317,9 +324,15 @@ Public MustInherit Class cBaseApprovalLevel
                ' Selects tblApprovalLevel rows whose ApprovalLevelID equals this row's ID.
                Dim sSQL As String = "SELECT " & _FKT_ApprovalLevels.GetCSVListofDBFields() & " FROM " & _FKT_ApprovalLevels.GetTableName() & " WITH (NOLOCK) WHERE ApprovalLevelID = " & _DB.pWrite_Variable_String("ApprovalLevelID")
                Dim cmd As DbCommand = _DB.GetCommand(sSQL)
-               cmd.Parameters.Add(_DB.Param("ApprovalLevelID", Me.ApprovalLevelID))
-               _FKT_ApprovalLevels.Load(cmd)
-               cmd.Dispose()
+               Try
+                  cmd.Parameters.Add(_DB.Param("ApprovalLevelID", Me.ApprovalLevelID))
+                  _FKT_ApprovalLevels.Load(cmd)
+               Catch
+                  _FKT_ApprovalLevels = Nothing
+                  Throw
+               Finally
+                  cmd.Dispose()
+               End Try
             End If
             _FKT_ApprovalLevels.ParentItem = Me
             ' The cast fails if this item is not a cApprovalLevel.
