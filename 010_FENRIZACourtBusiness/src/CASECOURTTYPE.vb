@@ -486,14 +486,15 @@ Public Class cCourtTypeJudges
                 ' This CourtType Judge may hear a recusal.
                 If .RecusalHearingJudge AndAlso .AllowAutoAssign Then
 
-                    Using aParty As New cParty(_DB_, _GlobalClass)
-                        ' Each qualifying judge is loaded separately by JudgeID to read its
-                        ' Active flag, one load per row.
-                        aParty.Load(.JudgeID)
-                        If aParty.Active Then 'Only display active judges.
-                            mcParties.Add(aParty)
-                        End If
-                    End Using
+                    Dim aParty As New cParty(_DB_, _GlobalClass)
+                    ' Each qualifying judge is loaded separately by JudgeID to read its
+                    ' Active flag, one load per row.
+                    aParty.Load(.JudgeID)
+                    If aParty.Active Then 'Only display active judges.
+                        mcParties.Add(aParty)
+                    Else
+                        aParty.Dispose()
+                    End If
 
                 End If
             End With
