@@ -80,7 +80,7 @@ Public Class cCaseLiens
            For Each cfee As cCaseFee In pSelectedFees
                liensum += cfee.TotalFee
                ' we need to add an interest source here as well before we save
-               cfee.AddInterestSource(pSelectedInterestType, pInterestStartDate, pPercentageRate, newLien.ID, False)
+               cfee.AddInterestSource(pSelectedInterestType, pInterestStartDate, pPercentageRate, newLien.ID, suspend)
                cfee.LienDate = newLien.LienDate
                cfee.LienPercentage = pPercentageRate
            Next
@@ -96,6 +96,8 @@ Public Class cCaseLiens
                End With
            Next
            newLien.CaseLienCaseFees.Save()
+           newLien.LienAmount = liensum
+           newLien.Save()
 
        End Sub
 
