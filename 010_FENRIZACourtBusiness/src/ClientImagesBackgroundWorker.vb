@@ -68,8 +68,11 @@ Public Class ConvertPDFToTiffsBackgroundWorker
     End Sub
 
     Private Sub HandleWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            Globals.LogMessage("CONVERT PDF TO TIFF: ", e.Error, TraceEventType.Error, False)
+        End If
         ' Sends the GUID so listeners can tell which worker finished.
-        RaiseEvent WorkCompleted(GUID, EventArgs.Empty)
+        RaiseEvent WorkCompleted(GUID, e)
     End Sub
 
     Private Property DocumentsCollection As cDocuments
@@ -132,6 +135,11 @@ Public Class ConvertPDFToTiffsBackgroundWorker
             ' This path returns without changing the document, so no revert is needed.
             If errormessage.Length > 0 Then
                 Globals.LogMessage("CONVERT PDF TO TIFF: " & errormessage, Nothing, TraceEventType.Error, False)
+                Return False
+            End If
+
+            If newtiffs.Count = 0 Then
+                Globals.LogMessage("CONVERT PDF TO TIFF: no pages found for DOCUMENTID= " & theDoc.DocumentID, Nothing, TraceEventType.Error, False)
                 Return False
             End If
 
