@@ -33,7 +33,7 @@ Public Class cCounties
 				If _myCounties Is Nothing Then
 					_myCounties = New cCounties(_DB, Me.GlobalClass)
 					Dim sSQL As StringBuilder = New StringBuilder
-					sSQL.Append("SELECT cty.* ")
+					sSQL.Append("SELECT DISTINCT cty.* ")
 					sSQL.Append("FROM")
 					sSQL.Append("  tblCounty cty WITH(NOLOCK)")
 					sSQL.Append("  INNER JOIN tblCourt crt WITH(NOLOCK)")
