@@ -284,6 +284,7 @@ Partial Public Class cCase
 					' row in each direction.
 					For Each chldCase As cRelatedCase In baseCase.RelatedCases
 						If chldCase.ChildCaseID <> Me.CaseID AndAlso chldCase.Relation = parentCodefendantRelationTypeCodeChildCaseCode Then 'CHILD CASE
+							siblingCase = Nothing
 							Try
 								siblingCase = GlobalClass.OpenGlobalCase(chldCase.ChildCaseID)
 								If siblingCase IsNot Nothing AndAlso siblingCase.CaseID > 0 Then
