@@ -28,12 +28,17 @@ Public Class CourtDataLayer
             Select Case dr.RowState
                 Case DataRowState.Added
                     Dim iDetNewKey As Integer = DataBase.CreateRecordReturnID(TableName)
-
-                    ds.Tables(0).Columns(TableName.Substring(3) & "ID").ReadOnly = False
+                    Dim sKeyCol As String = TableName & "ID"
+                    If TableName.Substring(0, 3).ToLower = "tbl" Then
+                        sKeyCol = TableName.Substring(3) & "ID"
+                    ElseIf ds.Tables(0).Columns.Contains("ID") Then
+                        sKeyCol = "ID"
+                    End If
+                    ds.Tables(0).Columns(sKeyCol).ReadOnly = False
                     dr.BeginEdit()
-                    dr(TableName.Substring(3) & "ID") = iDetNewKey
+                    dr(sKeyCol) = iDetNewKey
                     dr.EndEdit()
-                    ds.Tables(0).Columns(TableName.Substring(3) & "ID").ReadOnly = True
+                    ds.Tables(0).Columns(sKeyCol).ReadOnly = True
                 Case DataRowState.Deleted
                     Continue For
                 Case DataRowState.Modified
@@ -101,7 +106,7 @@ Public Class CourtDataLayer
                         If (IsDBNull(dr(dc.ColumnName))) Then
                             sColumns &= "NULL"
                         Else
-                            sColumns &= "'" & dr(dc.ColumnName).ToString & "'"
+                            sColumns &= "'" & CDate(dr(dc.ColumnName)).ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'"
                         End If
                 End Select
             Next
@@ -409,7 +414,7 @@ Public Class CourtDataLayer
         End If
         _ConnectionString = ConnectionString
         If _Multithreaded Then
-            _ptgdbMT = New FENRIZADataBase(_ConnectionString, 0, Nothing, True, 0)
+            _ptgdbMT = New FENRIZADataBase(_ConnectionString, 0, Nothing, True, partyId)
             If _ptgdbMT.DBVersion.AppName.Trim.ToLower <> "court" Then
                 Throw New ApplicationException("Connected Database is not an Court Database.  (Missing Court in AppName field in tblVersion!) -- Contains (" & _ptgdbMT.DBVersion.AppName & ")")
             End If
@@ -535,7 +540,7 @@ Public Class CourtDataLayer
     End Function
 
     Public Shared Function GetTypeInfoByName(ByVal psTypeName As String) As Type
-        Return GetType(CourtDataLayer).Assembly.GetModule(psTypeName).GetType
+        Return GetType(CourtDataLayer).Assembly.GetType(psTypeName)
     End Function
     Public Sub LogMessage(ByVal psMessage As String, ByVal pEx As Exception, Optional ByVal pErrorType As TraceEventType = TraceEventType.Error)
         Globals.LogMessage(psMessage, pEx, pErrorType, False)
@@ -593,19 +598,27 @@ Public Class CourtDataLayer
                 '   dispose managed state (managed objects).
             End If
 
-            If _ptgdb IsNot Nothing Then
-                _ptgdb.Dispose()
+            If _Multithreaded Then
+                If _ptgdbMT IsNot Nothing Then
+                    _ptgdbMT.Dispose()
+                End If
+                _ptgdbMT = Nothing
+            Else
+                If _ptgdb IsNot Nothing Then
+                    _ptgdb.Dispose()
+                End If
+                _ptgdb = Nothing
+                If _Globals IsNot Nothing Then
+                    _Globals.Disposing = True
+                    _Globals.Dispose()
+                End If
+                _Globals = Nothing
+                If _SecuritySharedMember IsNot Nothing Then
+                    _SecuritySharedMember.Dispose()
+                End If
+                _SecuritySharedMember = Nothing
+                _DLShared = Nothing
             End If
-            _ptgdb = Nothing
-            If _Globals IsNot Nothing Then
-                _Globals.Disposing = True
-                _Globals.Dispose()
-            End If
-            If _SecuritySharedMember IsNot Nothing Then
-                _SecuritySharedMember.Dispose()
-            End If
-            _SecuritySharedMember = Nothing
-            _DLShared = Nothing
         End If
         Me.disposedValue = True
     End Sub
@@ -678,7 +691,7 @@ Public Class CourtDataLayer
             sSQL = "SELECT  tblRight.RightID, tblRight.RightName, tblRole.Active As RoleActive, tblRight.RightCategory, tblRight.RightType, tblRight.RightDescription, " & _
                 "IsNull(tblRoleRight.RightPermission,0) As RightPermission, tblRole.RoleID, tblRole.RoleDescription, tblRole.RoleName " & _
                 " FROM tblRole WITH (NOLOCK)   left outer JOIN  tblRight WITH (NOLOCK) ON 1 = 1 " & _
-                " LEFT OUTER JOIN  tblRoleRight WITH (NOLOCK) ON tblRight.rightID = tblRoleRight.RightID  " & _
+                " LEFT OUTER JOIN  tblRoleRight WITH (NOLOCK) ON tblRight.rightID = tblRoleRight.RightID  AND tblRoleRight.RoleID = tblRole.RoleID " & _
                 " WHERE tblRole.RoleName = @RoleName"
             Dim dbCommand As System.Data.Common.DbCommand = DataBase.GetCommand(sSQL)
             dbCommand.Parameters.Add(DataBase.Param("@RoleName", psRoleName))
@@ -827,7 +840,6 @@ Public Class CourtDataLayer
             If _currentUserObject Is Nothing Then
                 _currentUserObject = GlobalsShared.PartyUsers.Item(CurrentUser.PartyID)
             ElseIf _currentUserObject.PartyID <> CurrentUser.PartyID Then
-                _currentUserObject.Dispose()
                 _currentUserObject = GlobalsShared.PartyUsers.Item(CurrentUser.PartyID)
             End If
             Return _currentUserObject
