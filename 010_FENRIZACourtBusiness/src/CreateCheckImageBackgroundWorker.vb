@@ -32,7 +32,7 @@ Public Class CreateCheckImageBackgroundWorker
         AddHandler RunWorkerCompleted, AddressOf HandleWorkCompleted
     End Sub
     Private Sub HandleWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        RaiseEvent WorkIsCompleted(GUID, EventArgs.Empty)
+        RaiseEvent WorkIsCompleted(GUID, e)
     End Sub
     Private Property Check As cCheck = Nothing
     Private Property CheckID As Integer = 0
@@ -137,7 +137,7 @@ Public Class CreateCheckImageBackgroundWorker
     ''' Returns one temp file path per page, in page order. The caller is responsible for deleting
     ''' the files.
     ''' </summary>
-    Public Function ConvertPdfToTiff(pdfstream As Stream, haserrors As String) As List(Of String)
+    Public Function ConvertPdfToTiff(pdfstream As Stream, ByRef haserrors As String) As List(Of String)
         Dim listofimages As New List(Of String)
         Try
 
