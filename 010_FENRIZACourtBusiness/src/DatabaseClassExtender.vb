@@ -113,6 +113,9 @@ Public Class cValidationRule
             Else
                 If i > 0 Then
                     If String.Compare(aryConjunctions(i), "OR", True) = 0 Then
+                        If bReturn = True Then
+                            Exit For
+                        End If
                         bReturn = True
                     Else
                         If bReturn = False Then
@@ -329,7 +332,7 @@ Public Class cValidationRule
             ' Without brackets, AND/OR are looked for only outside { }, so words inside
             ' template text do not split the clause.
             If Not bExpressionBuilderExpression AndAlso Not bLookingForClosingBrace Then
-                If iClauseLength >= x + 2 AndAlso String.Compare(pClause.Substring(x, 3), "AND", True) = 0 Then
+                If iClauseLength >= x + 2 AndAlso String.Compare(pClause.Substring(x, 3), "AND", True) = 0 AndAlso IsWhiteSpaceAt(pClause, x - 1) AndAlso IsWhiteSpaceAt(pClause, x + 3) Then
                     objSnippet = New Snippet
                     With objSnippet
                         .StartIndex = iStartIndex
@@ -337,9 +340,10 @@ Public Class cValidationRule
                         .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                     End With
                     lstSnippets.Add(objSnippet)
+                    iStartIndex = x + 3
                 End If
 
-                If Not bLookingForClosingBrace AndAlso iClauseLength >= x + 1 AndAlso String.Compare(pClause.Substring(x, 2), "OR", True) = 0 Then
+                If Not bLookingForClosingBrace AndAlso iClauseLength >= x + 1 AndAlso String.Compare(pClause.Substring(x, 2), "OR", True) = 0 AndAlso IsWhiteSpaceAt(pClause, x - 1) AndAlso IsWhiteSpaceAt(pClause, x + 2) Then
                     objSnippet = New Snippet
                     With objSnippet
                         .StartIndex = iStartIndex
@@ -347,9 +351,20 @@ Public Class cValidationRule
                         .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                     End With
                     lstSnippets.Add(objSnippet)
+                    iStartIndex = x + 2
                 End If
             End If
         Next
+
+        If Not bExpressionBuilderExpression AndAlso lstSnippets.Count > 0 Then
+            objSnippet = New Snippet
+            With objSnippet
+                .StartIndex = iStartIndex
+                .EndIndex = pClause.Length - 1
+                .Text = pClause.Substring(.StartIndex).Trim
+            End With
+            lstSnippets.Add(objSnippet)
+        End If
 
         ' A "[" that is never closed, or a stray "]", leaves the counts unequal. CompareClause
         ' then returns False before any comparison runs.
@@ -391,6 +406,10 @@ Public Class cValidationRule
         lstConjunctions.Clear()
 
     End Sub
+    ''' <summary>AND/OR join compares only with white space on both sides, as in the auto-field conditions, so a value such as "OR" or "floor" stays whole.</summary>
+    Private Shared Function IsWhiteSpaceAt(ByVal pText As String, ByVal pIndex As Integer) As Boolean
+        Return pIndex >= 0 AndAlso pIndex < pText.Length AndAlso Char.IsWhiteSpace(pText(pIndex))
+    End Function
     ''' <summary>
     ''' Replaces each {{...}} template with its parser value, one at a time, then parses the
     ''' result. On a parser error the error output is returned with bError set.
