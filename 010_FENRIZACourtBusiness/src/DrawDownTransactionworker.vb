@@ -92,11 +92,11 @@ Public Class DrawDownTransactionworker
 
     End Sub
     ''' <summary>
-    ''' Fires after every run, including one that threw. Only GUID is passed on, so e.Error and
-    ''' e.Cancelled never reach listeners.
+    ''' Fires after every run, including one that threw. GUID and the completion args are passed
+    ''' on, so listeners can check e.Error and e.Cancelled.
     ''' </summary>
     Private Sub HandleWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        RaiseEvent WorkIsCompleted(GUID, EventArgs.Empty)
+        RaiseEvent WorkIsCompleted(GUID, e)
     End Sub
 
     ''' <summary>
@@ -168,10 +168,10 @@ Public Class DrawDownVoidTransactionworker
 
     End Sub
     ''' <summary>
-    ''' Raised whether the void succeeded or failed, and carries only GUID.
+    ''' Raised whether the void succeeded or failed, and carries GUID and the completion args.
     ''' </summary>
     Private Sub HandleWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        RaiseEvent WorkIsCompleted(GUID, EventArgs.Empty)
+        RaiseEvent WorkIsCompleted(GUID, e)
     End Sub
 
     Public Overloads Sub Dispose() Implements IPTGBackGroundWorker.Dispose
