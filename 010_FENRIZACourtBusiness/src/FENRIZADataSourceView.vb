@@ -75,21 +75,37 @@ Public Class FENRIZADataSourceView
 		If owner.SelectParameters.Count > 0 Then InitializeParameters(tDL, cmd, owner.SelectParameters, Nothing)
 		' Selecting is raised before execution, so handlers can still change cmd. The override
 		' also records its parameters for GetCurrentSelectFilterExpression.
-		OnSelecting(New SqlDataSourceSelectingEventArgs(cmd, arguments))
+		Dim selectingArgs As New SqlDataSourceSelectingEventArgs(cmd, arguments)
+		OnSelecting(selectingArgs)
+		If selectingArgs.Cancel Then Return Nothing
+		mSelectCommand = cmd
+		selectException = Nothing
 		' DataSet mode buffers every row and returns a reader over the in-memory tables. The
 		' other mode returns the data layer's live reader.
-		If owner.DataSourceMode = SqlDataSourceMode.DataSet Then
-			Dim ds As DataSet = tDL.DataBase.GetDataSet(cmd, False)
-			Return ds.CreateDataReader()
-		Else
-			Return tDL.DataBase.GetDataReader(cmd)
-		End If
+		Dim oResult As IEnumerable
+		Dim iRows As Integer = -1
+		Try
+			If owner.DataSourceMode = SqlDataSourceMode.DataSet Then
+				Dim ds As DataSet = tDL.DataBase.GetDataSet(cmd, False)
+				If ds.Tables.Count > 0 Then iRows = ds.Tables(0).Rows.Count
+				oResult = ds.CreateDataReader()
+			Else
+				oResult = tDL.DataBase.GetDataReader(cmd)
+			End If
+		Catch ex As Exception
+			selectException = ex
+			If Not RaiseOnSelected(0) Then Throw
+			Return Nothing
+		End Try
+		RaiseOnSelected(iRows)
+		Return oResult
 	End Function
 
-	Private Sub RaiseOnSelected(ByVal rowCount As Integer)
+	Private Function RaiseOnSelected(ByVal rowCount As Integer) As Boolean
 		Dim args As New SqlDataSourceStatusEventArgs(mSelectCommand, rowCount, selectException)
 		MyBase.OnSelected(args)
-	End Sub
+		Return args.ExceptionHandled
+	End Function
 
 	''' <summary>
 	''' This override records the command and exception without calling the base, so Selected
@@ -158,6 +174,7 @@ Public Class FENRIZADataSourceView
 		Catch ex As Exception
 			Throw New ArgumentException("Check your FENRIZAClassName Property on the datasource, Could not create class """ & psName & """ by Name : " & ex.Message, "psName", ex)
 		End Try
+		If oRet Is Nothing Then Throw New ArgumentException("Check your FENRIZAClassName Property on the datasource, Could not create class """ & psName & """ by Name", "psName")
 		Return oRet
 	End Function
 
