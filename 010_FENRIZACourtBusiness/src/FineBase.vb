@@ -360,9 +360,9 @@ Public MustInherit Class cBaseFeeGroup
             Return _FeeGroupDescription
         End Get
         Set(ByVal Value As String)
-            ' Nothing compares equal to an empty string in Visual Basic, so Nothing over an empty
-            ' description is ignored; over a non-empty one it gets past this test and fails on
-            ' Value.Length.
+            ' Nothing is taken as an empty string, so clearing a non-empty description stores an
+            ' empty value and clearing an empty one is ignored.
+            If Value Is Nothing Then Value = String.Empty
             If _FeeGroupDescription <> Value Then
                 ' The limit matches the varchar(255) column and is checked before trimming, so 250
                 ' characters plus 6 trailing spaces (256) throws even though the trimmed text
@@ -645,8 +645,14 @@ Public MustInherit Class cBaseFeeGroup
                     ' FeeGroupID and ID read the same field, so this matches the ID > 0 test
                     ' above.
                     cmd.Parameters.Add(_DB.Param("@FeeGroupID", FeeGroupID))
-                    _FKT_FeeGroupFees.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_FeeGroupFees.Load(cmd)
+                    Catch
+                        _FKT_FeeGroupFees = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                     cmd = Nothing
                 End If
                 ' Both parent links are set after the load and before InitChildClass, so the child
