@@ -186,7 +186,7 @@ Public Class ImprintImageBackgroundWorker2
         If RemoveStamps Then
             returnValue = currentDocumentEndorsements.Count > 0
         Else
-            returnValue = Endorsements.Count > 0
+            returnValue = Endorsements IsNot Nothing AndAlso Endorsements.Count > 0
         End If
         Return returnValue
     End Function
@@ -336,7 +336,7 @@ Public Class ImprintImageBackgroundWorker2
         Dim stampedImageBytes() As Byte = Nothing
         Dim imageBytesToStamp() As Byte = Nothing
 
-        If currentDocumentEndorsements IsNot Nothing Then
+        If currentDocumentEndorsements IsNot Nothing AndAlso Endorsements IsNot Nothing Then
             For i As Integer = 0 To Endorsements.Count - 1
                 Dim endorsement As cEndorsement = Endorsements(i)
                 ' A first-page-only endorsement is skipped unless this document is the first
@@ -349,10 +349,10 @@ Public Class ImprintImageBackgroundWorker2
                     If endorsement.StampFirstPageOnly AndAlso page > 1 Then
                         Exit For
                     End If
-                    ' With PDFPage set, the loop stops at the first page number that differs
-                    ' from it. For example, PDFPage = 1 stamps page 1 and stops at page 2.
+                    ' With PDFPage set, every page number that differs from it is skipped.
+                    ' For example, PDFPage = 2 stamps page 2 only.
                     If Document.PDFPage > 0 AndAlso Not Document.PDFPage = page Then
-                        Exit For
+                        Continue For
                     End If
                     ' stampedImageBytes and imageBytesToStamp are passed ByRef, so each call
                     ' stamps on top of the previous result. All endorsements and pages end up
@@ -521,11 +521,12 @@ Public Class ImprintImageBackgroundWorker2
                                         ' ISNULL turns a missing party into 0. TryParse also
                                         ' leaves 0 when the value doesn't parse, and either
                                         ' way the signature lookup below is skipped.
-                                        Integer.TryParse(cmd.ExecuteScalar.ToString, endorsementPartyID)
+                                        Integer.TryParse(Convert.ToString(cmd.ExecuteScalar), endorsementPartyID)
                                     End Using
                                 End Using
                             End If
 
+                            Dim bytesBeforeRemoval() As Byte = stampedImageBytes
                             If endorsementPartyID > 0 Then
                                 Dim partImageBytes() As Byte = Nothing
                                 Dim sig As String = "SELECT SignatureFile FROM tblParty WITH(NOLOCK) WHERE PartyID = @PartyID"
@@ -546,8 +547,15 @@ Public Class ImprintImageBackgroundWorker2
                             End If
                             ' The in-memory entry and the database row are deleted before the
                             ' image is saved. A failed save afterwards leaves them deleted.
-                            Document.DocumentEndorsements.Remove(item.DocumentEndorsementID)
-                            DeleteDocumentEndorsement(item.DocumentEndorsementID)
+                            ' If the database row cannot be deleted, the stamp and the
+                            ' in-memory entry are kept.
+                            Try
+                                DeleteDocumentEndorsement(item.DocumentEndorsementID)
+                                Document.DocumentEndorsements.Remove(item.DocumentEndorsementID)
+                            Catch ex As Exception
+                                loglist.Add("Error deleting DocumentEndorsement record " & ex.Message)
+                                stampedImageBytes = bytesBeforeRemoval
+                            End Try
                         End If
                     Next
                 Next
@@ -569,8 +577,8 @@ Public Class ImprintImageBackgroundWorker2
     End Function
 
     ''' <summary>
-    ''' Errors from the procedure are caught and discarded, and RemoveEndorsements carries on
-    ''' with the next item either way.
+    ''' Errors from the procedure are rethrown to RemoveEndorsements, which keeps that stamp and
+    ''' carries on with the next item.
     ''' </summary>
     Private Sub DeleteDocumentEndorsement(ByVal id As Integer)
         Using cn As New SqlClient.SqlConnection(Me.ConnectionString)
@@ -594,7 +602,7 @@ Public Class ImprintImageBackgroundWorker2
 
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    Throw
                 End Try
             End Using
         End Using
@@ -892,6 +900,7 @@ Public Class ImprintImageBackgroundWorker2
                                 End Try
                             Else
                                 loglist.Add("Could not delete existing file")
+                                success = False
                             End If
                         Catch ex As Exception
                             success = False
