@@ -248,20 +248,37 @@ Public Class MultiResults
                 Dim DB As New SharedRemoting.FENRIZADataBase(_ConnString, _PlatForm)
                 DB.CommandTimeout = _TimeoutValue
                 Dim Command As Data.Common.DbCommand = DB.GetCommand(_Query)
-                ' Only statements whose text contains tblcase or view_case get the
-                ' CaseSecurity IN (0,3) filter appended, so any such query must end where one
-                ' more condition can be added.
-                If Command.CommandText.ToLower.IndexOf("tblcase") > 0 Or Command.CommandText.ToLower.IndexOf("view_case") > 0 Then
-                    ' If "where" appears anywhere after the start of the text, the filter is
-                    ' joined with AND; otherwise it opens a new WHERE clause.
-                    If Command.CommandText.ToLower.IndexOf("where") > 0 Then
-                        Command.CommandText &= " AND CaseSecurity IN (0,3) "
-                    Else
-                        Command.CommandText &= " WHERE CaseSecurity IN (0,3) "
+                Try
+                    ' Only statements whose text contains tblcase or view_case get the
+                    ' CaseSecurity IN (0,3) filter, placed before any trailing ORDER BY.
+                    If Command.CommandText.ToLower.IndexOf("tblcase") > 0 Or Command.CommandText.ToLower.IndexOf("view_case") > 0 Then
+                        Dim sText As String = Command.CommandText
+                        Dim iEnd As Integer = sText.ToLower.LastIndexOf("order by")
+                        ' An ORDER BY inside brackets, e.g. OVER (ORDER BY ...), is not the
+                        ' query's own.
+                        If iEnd >= 0 AndAlso sText.Substring(iEnd).Split(")"c).Length > sText.Substring(iEnd).Split("("c).Length Then iEnd = -1
+                        If iEnd < 0 Then iEnd = sText.Length
+                        ' If "where" appears anywhere after the start of the text, the existing
+                        ' conditions are bracketed and the filter is joined with AND; otherwise it
+                        ' opens a new WHERE clause.
+                        If sText.ToLower.IndexOf("where") > 0 Then
+                            Dim iWhere As Integer = sText.ToLower.IndexOf("where") + 5
+                            If iEnd < iWhere Then iEnd = sText.Length
+                            If sText.ToLower.IndexOf("union") > 0 Then
+                                ' The branches of a UNION cannot be bracketed as one condition, so
+                                ' the filter joins the last branch.
+                                Command.CommandText = sText.Substring(0, iEnd) & " AND CaseSecurity IN (0,3) " & sText.Substring(iEnd)
+                            Else
+                                Command.CommandText = sText.Substring(0, iWhere) & " (" & sText.Substring(iWhere, iEnd - iWhere) & ") AND CaseSecurity IN (0,3) " & sText.Substring(iEnd)
+                            End If
+                        Else
+                            Command.CommandText = sText.Substring(0, iEnd) & " WHERE CaseSecurity IN (0,3) " & sText.Substring(iEnd)
+                        End If
                     End If
-                End If
-                _DTResults = DB.GetDataSet(Command, False).Tables(0)
-                Command.Dispose()
+                    _DTResults = DB.GetDataSet(Command, False).Tables(0)
+                Finally
+                    Command.Dispose()
+                End Try
 
                 b = True
             Catch ex As Exception
