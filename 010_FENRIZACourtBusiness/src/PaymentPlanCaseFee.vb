@@ -106,7 +106,7 @@ Public Class cPaymentPlanCaseFee
             ' read loads that fee again.
             _CaseFee = value
             If Not _CaseFee Is Nothing Then
-                If _CaseFeeID <> Me.CaseFee.CaseFeeID Then
+                If _CaseFeeID <> _CaseFee.CaseFeeID Then
                     Me.CaseFeeID = _CaseFee.CaseFeeID
                 End If
             End If
@@ -173,7 +173,7 @@ Public Class cPaymentPlanCaseFee
     ''' </summary>
     Public Sub UpdatePercentageFromAmount()
         If Me.TotalAmount > 0 Then
-            If Not Me.CaseFee Is Nothing Then
+            If Not Me.CaseFee Is Nothing AndAlso Me.CaseFee.EffectiveAmountOutstanding <> 0D Then
                 Me.Percentage = Math.Round(Me.TotalAmount / Me.CaseFee.EffectiveAmountOutstanding * 100, 2, MidpointRounding.AwayFromZero)
             End If
         Else
