@@ -141,7 +141,10 @@ Public Class PaymentService
 
         Dim sql As String
         Dim primaryKeyName As String = GetTablePrimaryKeyName(globals, payment.Source)
-        sql = $"SELECT TOP 1 {primaryKeyName} FROM {payment.Source} WHERE ReferenceNumber = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY CreateDate DESC"
+        Dim isCollectionSource As Boolean = If(payment.Source, "").StartsWith("cvCollection_Recv", StringComparison.CurrentCultureIgnoreCase)
+        Dim referenceColumn As String = If(isCollectionSource, "chk_rte_num", "ReferenceNumber")
+        Dim createDateColumn As String = If(isCollectionSource, "ins_dttm", "CreateDate")
+        sql = $"SELECT TOP 1 {primaryKeyName} FROM {payment.Source} WHERE {referenceColumn} = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY {createDateColumn} DESC"
         result = Convert.ToInt32(
             globals.Database.ExecuteScalar(
                 sql
@@ -153,7 +156,10 @@ Public Class PaymentService
     Public Shared Function GetTransactionIdForPaymentRecordByReferenceNumber(ByVal globals As cGlobal, ByVal payment As PaymentDTO) As Integer
         Dim result As Integer = 0
 
-        Dim sql = $"SELECT TOP 1 TransactionID FROM {payment.Source} WHERE ReferenceNumber = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY CreateDate DESC"
+        Dim isCollectionSource As Boolean = If(payment.Source, "").StartsWith("cvCollection_Recv", StringComparison.CurrentCultureIgnoreCase)
+        Dim referenceColumn As String = If(isCollectionSource, "chk_rte_num", "ReferenceNumber")
+        Dim createDateColumn As String = If(isCollectionSource, "ins_dttm", "CreateDate")
+        Dim sql = $"SELECT TOP 1 TransactionID FROM {payment.Source} WHERE {referenceColumn} = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY {createDateColumn} DESC"
         result = Convert.ToInt32(
             globals.Database.ExecuteScalar(
              sql
@@ -199,7 +205,7 @@ Public Class PaymentService
             payment.PaymentTypeID = paymentTypeId
         End If
         Dim sql As String
-        If payment.Source = "cvCollection_Recv" Then
+        If String.Equals(payment.Source, "cvCollection_Recv", StringComparison.CurrentCultureIgnoreCase) Then
             Dim hasPaymentTypeColumn As Boolean = globals.TableNameColumnNameExists("cvCollection_Recv", "PaymentTypeId")
             sql = "INSERT INTO " + payment.Source
             sql += " (case_id"
@@ -240,7 +246,7 @@ Public Class PaymentService
             If hasPaymentTypeColumn Then sql &= "," & paymentTypeId
             sql &= "," & payment.TransactionID & ")"
 
-            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate}' AND tot_amt={payment.PaymentAmount}"
+            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt")}' AND tot_amt={payment.PaymentAmount}"
             Dim paymentExists As Integer = Convert.ToInt32(
                 globals.Database.ExecuteScalar(
                     countSql
@@ -252,7 +258,7 @@ Public Class PaymentService
                 globals.Database.ExecuteNonQuery(sql)
             End If
             Return True
-        ElseIf payment.Source = "cvCollection_Recv_CJ" Then
+        ElseIf String.Equals(payment.Source, "cvCollection_Recv_CJ", StringComparison.CurrentCultureIgnoreCase) Then
             Dim hasPaymentTypeColumn As Boolean = globals.TableNameColumnNameExists("cvCollection_Recv_CJ", "PaymentTypeId")
             sql = "INSERT INTO " + payment.Source
             sql += " (case_id"
@@ -300,7 +306,7 @@ Public Class PaymentService
             sql &= "," & payment.TransactionID & ")"
 
 
-            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv_CJ WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate}' AND tot_amt={payment.TotalPayment}"
+            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv_CJ WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt")}' AND tot_amt={payment.TotalPayment}"
             Dim paymentExists As Integer = Convert.ToInt32(
                 globals.Database.ExecuteScalar(
                     countSql
@@ -312,7 +318,7 @@ Public Class PaymentService
                 globals.Database.ExecuteNonQuery(sql)
             End If
             Return True
-        ElseIf payment.Source = "cvCollection_Recv_PP" Then
+        ElseIf String.Equals(payment.Source, "cvCollection_Recv_PP", StringComparison.CurrentCultureIgnoreCase) Then
             Dim hasPaymentTypeColumn As Boolean = globals.TableNameColumnNameExists("cvCollection_Recv_PP", "PaymentTypeId")
             sql = "INSERT INTO " + payment.Source
             sql += " (case_id"
@@ -354,7 +360,7 @@ Public Class PaymentService
             sql &= "," & payment.TransactionID & ")"
 
 
-            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv_PP WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate}' AND tot_amt={payment.PaymentAmount}"
+            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv_PP WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt")}' AND tot_amt={payment.PaymentAmount}"
             Dim paymentExists As Integer = Convert.ToInt32(
                 globals.Database.ExecuteScalar(
                     countSql
@@ -366,7 +372,7 @@ Public Class PaymentService
                 globals.Database.ExecuteNonQuery(sql)
             End If
             Return True
-        ElseIf payment.Source = "cvCollection_Recv_PPCIV" Then
+        ElseIf String.Equals(payment.Source, "cvCollection_Recv_PPCIV", StringComparison.CurrentCultureIgnoreCase) Then
             Dim hasPaymentTypeColumn As Boolean = globals.TableNameColumnNameExists("cvCollection_Recv_PPCIV", "PaymentTypeId")
             sql = "INSERT INTO " + payment.Source
             sql += " (case_id"
@@ -410,7 +416,7 @@ Public Class PaymentService
             sql &= "," & payment.TransactionID & ")"
 
 
-            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv_PPCIV WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate}' AND tot_amt={payment.PaymentAmount}"
+            Dim countSql = $"SELECT COUNT(*) FROM cvCollection_Recv_PPCIV WITH(NOLOCK) WHERE [case_number]='{payment.CaseNumber.Replace("'", "''")}' AND [cubs_number]='{payment.CollectionAgencyNumber}' AND [trans_date]='{payment.PaymentDate.ToString("MM/dd/yyyy hh:mm tt")}' AND tot_amt={payment.PaymentAmount}"
             Dim paymentExists As Integer = Convert.ToInt32(
                 globals.Database.ExecuteScalar(
                     countSql
@@ -431,7 +437,7 @@ Public Class PaymentService
             If Not String.IsNullOrWhiteSpace(tableName) Then payment.Source = tableName
 
             'Guard condition for legacy source code
-            If payment.Source <> "cvCollection_Recv" AndAlso payment.Source <> "cvCollection_Recv_CJ" AndAlso payment.Source <> "cvCollection_Recv_PP" AndAlso payment.Source <> "cvCollection_Recv_PPCIV" Then
+            If Not {"cvCollection_Recv", "cvCollection_Recv_CJ", "cvCollection_Recv_PP", "cvCollection_Recv_PPCIV"}.Contains(payment.Source, StringComparer.CurrentCultureIgnoreCase) Then
                 Dim tprcHasRequestIdColumn As Boolean = globals.TableNameColumnNameExists(payment.Source, "RequestID")
                 Dim tprcHasPendingPaymentRequestColumn As Boolean = globals.TableNameColumnNameExists(payment.Source, "PendingPaymentRequest")
                 Dim tprcHasPendingPaymentResponseColumn As Boolean = globals.TableNameColumnNameExists(payment.Source, "PendingPaymentResponse")
@@ -582,6 +588,7 @@ Public Class PaymentService
                     sql = "select cvcollection_RecvID PaymentID,case_number CaseNumber,'' CitationNumber, trans_date PaymentDate,payee_name DefendantName,tot_amt PaymentAmount,chk_rte_num ReferenceNumber,payee_name PayerName,'' PayerAddress1,'' PayerAddress2,'' PayerCity,'' PayerState,'' PayerZip,'' FileName,ins_dttm ImportDate,ins_by ImportByUserID,8 PaymentTypeID,case_id CaseID,TransactionID,ins_dttm CreateDate,'' ProcessErrors,0 SchoolElected,cubs_number CollectionAgencyNumber,tot_amt+col_fee TotalPayment,0 InterestAmount,0 FilingFee,col_fee CollectionFee,0 PaymentPlanID from cvCollection_Recv WITH(NOLOCK) Where ISNULL(TransactionID,0) = 0"
                     If globals.TableNameColumnNameExists("cvCollection_Recv", "PaymentTypeId") Then sql = sql.Replace("8 PaymentTypeID", "PaymentTypeID")
 
+                    If dr IsNot Nothing Then dr.Close()
                     dr = globals.Database.GetDataReader(
                         sql
                     )
@@ -603,6 +610,7 @@ Public Class PaymentService
                     sql = "select cvcollection_Recv_CJID PaymentID, case_id CaseID, case_number CaseNumber,'' CitationNumber, cubs_number CollectionAgencyNumber,trans_date PaymentDate,payee_name DefendantName,clerk_pmt PaymentAmount,chk_rte_num ReferenceNumber,payee_name PayerName,'' PayerAddress1,'' PayerAddress2,'' PayerCity,'' PayerState,'' PayerZip,'' FileName,ins_dttm ImportDate,ins_by ImportByUserID,8 PaymentTypeID,case_id CaseID,TransactionID,ins_dttm CreateDate,'' ProcessErrors,0 SchoolElected,cubs_number CollectionAgencyNumber,tot_amt TotalPayment,int_amt InterestAmount,filing_fee FilingFee,col_fee CollectionFee,clerk_pmt ClerkPayment,0 PaymentPlanID from cvCollection_Recv_CJ WITH(NOLOCK) Where ISNULL(TransactionID,0) = 0"
                     If globals.TableNameColumnNameExists("cvcollection_Recv_cj", "PaymentTypeId") Then sql = sql.Replace("8 PaymentTypeID", "PaymentTypeID")
 
+                    If dr IsNot Nothing Then dr.Close()
                     dr = globals.Database.GetDataReader(
                         sql
                     )
@@ -624,6 +632,7 @@ Public Class PaymentService
                     sql = "select cvcollection_Recv_ppID PaymentID,case_number CaseNumber,'' CitationNumber, trans_date PaymentDate,payee_name DefendantName,tot_amt PaymentAmount,chk_rte_num ReferenceNumber,payee_name PayerName,'' PayerAddress1,'' PayerAddress2,'' PayerCity,'' PayerState,'' PayerZip,'' FileName,ins_dttm ImportDate,ins_by ImportByUserID,8 PaymentTypeID,case_id CaseID,TransactionID,ins_dttm CreateDate,'' ProcessErrors,0 SchoolElected,cubs_number CollectionAgencyNumber,tot_amt+col_fee TotalPayment,0 InterestAmount,0 FilingFee,col_fee CollectionFee,0 PaymentPlanID from cvCollection_Recv_pp WITH(NOLOCK) Where ISNULL(TransactionID,0) = 0"
                     If globals.TableNameColumnNameExists("cvcollection_Recv_pp", "PaymentTypeId") Then sql = sql.Replace("8 PaymentTypeID", "PaymentTypeID")
 
+                    If dr IsNot Nothing Then dr.Close()
                     dr = globals.Database.GetDataReader(
                         sql
                     )
@@ -645,6 +654,7 @@ Public Class PaymentService
                     sql = "select cvcollection_Recv_PPCIVID PaymentID,case_number CaseNumber,'' CitationNumber, trans_date PaymentDate,payee_name DefendantName,tot_amt PaymentAmount,chk_rte_num ReferenceNumber,payee_name PayerName,'' PayerAddress1,'' PayerAddress2,'' PayerCity,'' PayerState,'' PayerZip,'' FileName,ins_dttm ImportDate,ins_by ImportByUserID,8 PaymentTypeID,case_id CaseID,TransactionID,ins_dttm CreateDate,'' ProcessErrors,0 SchoolElected,cubs_number CollectionAgencyNumber,tot_amt+col_fee TotalPayment,0 InterestAmount,0 FilingFee,col_fee CollectionFee,paymentplan_id PaymentPlanID from cvCollection_Recv_ppciv WITH(NOLOCK) Where ISNULL(TransactionID,0) = 0"
                     If globals.TableNameColumnNameExists("cvcollection_Recv_PPCIV", "PaymentTypeId") Then sql = sql.Replace("8 PaymentTypeID", "PaymentTypeID")
 
+                    If dr IsNot Nothing Then dr.Close()
                     dr = globals.Database.GetDataReader(
                         sql
                     )
@@ -867,7 +877,6 @@ Public Class PaymentService
                     End If
                 End If
             Next
-            casePartyType.Dispose()
             casePartyType = Nothing
 
             trans.Comment = "Payment From " & paymentDT.Source
@@ -1258,21 +1267,23 @@ Public Class PaymentService
                     tempFile = Path.GetTempPath & System.DateTime.Now.Ticks.ToString & ".tmp"
                     File.Copy(rp, tempFile)
 
-                    Using ds As DataSet = g.Database.GetDataSet(rptQuery, False)
-                        Dim dt As DataTable = ds.Tables(0)
-                        rd.Load(tempFile, OpenReportMethod.OpenReportByDefault)
-                        rd.SetDataSource(dt)
-                        Dim eft As New CrystalDecisions.Shared.ExportFormatType
-                        eft = ExportFormatType.PortableDocFormat
-                        rs = rd.ExportToStream(eft)
-                    End Using
-
                     Try
-                        If File.Exists(tempFile) Then
-                            File.Delete(tempFile)
-                        End If
-                    Catch ex As Exception
+                        Using ds As DataSet = g.Database.GetDataSet(rptQuery, False)
+                            Dim dt As DataTable = ds.Tables(0)
+                            rd.Load(tempFile, OpenReportMethod.OpenReportByDefault)
+                            rd.SetDataSource(dt)
+                            Dim eft As New CrystalDecisions.Shared.ExportFormatType
+                            eft = ExportFormatType.PortableDocFormat
+                            rs = rd.ExportToStream(eft)
+                        End Using
+                    Finally
+                        Try
+                            If File.Exists(tempFile) Then
+                                File.Delete(tempFile)
+                            End If
+                        Catch ex As Exception
 
+                        End Try
                     End Try
 
                 End Using
