@@ -77,15 +77,14 @@ Public Class ProRataCollection
 								f.SetTotalFee(If(includeInterest, f.AmountOutstanding, f.AmountOutstanding - (f.InterestAccrued - f.InterestPaid)))
 								f.AllocationAmount = f.TotalFee
 								outstanding += f.TotalFee
+								f.SetRestitutionPreviousPaid(Decimal.Zero)
+								f.SetRestitutionTotalFee(If(includeInterest, f.RestitutionAmountOutstanding, f.RestitutionAmountOutstanding - (f.InterestAccrued - f.InterestPaid)))
 								If Not includeInterest Then
 									' This must run after the totals above are set, because they
 									' read the interest before it is cleared.
 									f.InterestAccrued = Decimal.Zero
 									f.InterestPaid = Decimal.Zero
 								End If
-
-								f.SetRestitutionPreviousPaid(Decimal.Zero)
-								f.SetRestitutionTotalFee(If(includeInterest, f.RestitutionAmountOutstanding, f.RestitutionAmountOutstanding - (f.InterestAccrued - f.InterestPaid)))
 
 								For Each d In f.Disbursements
 									' Without interest, bail bond disbursements are set aside here
@@ -290,7 +289,7 @@ Public Class ProRataCollection
 
 			'OK, now for the cash part
 
-			For Each p In MasterFinancial.GlobalPayments.Where(Function(x) x.VoidDate = Date.MinValue AndAlso Not x.DoNotApply).ToList()
+			For Each p In MasterFinancial.GlobalPayments.Where(Function(x) String.Compare(x.PaymentType, "BOND", True) <> 0 AndAlso x.VoidDate = Date.MinValue AndAlso Not x.DoNotApply).ToList()
 
 				TrackerPrime.Clear()
 				p.CanPayFeeIDS.Clear()
