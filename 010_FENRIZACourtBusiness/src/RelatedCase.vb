@@ -337,6 +337,7 @@ Public MustInherit Class cBaseRelatedCase
          Return _Relation
       End Get
       Set(ByVal Value As String)
+         If Value IsNot Nothing Then Value = Value.Trim()
          If _Relation <> Value Then
             If Value.Length > 100 Then Throw New ElvaRo.MaxLengthExceededException(Value, 100, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("Relation", _Relation, Value)
