@@ -147,6 +147,7 @@ Namespace Services.Workflow
         End With
 
         pRetVal = APIJailBookingFromCourtJailBooking(b)
+        b.Dispose()
 
       End If
 
@@ -264,6 +265,10 @@ Namespace Services.Workflow
         End Using
       End If
 
+      If b IsNot Nothing Then
+        b.Dispose()
+      End If
+
       Return pRetVal
     End Function
 
@@ -282,6 +287,7 @@ Namespace Services.Workflow
       pRetVal.Load(String.Format("Select * from tblJailBooking with(nolock) where BookingNumber = '{0}'", safeBookingNumber))
 
       If pRetVal.JailBookingID = 0 Then
+        pRetVal.Dispose()
         pRetVal = Nothing
       End If
 
