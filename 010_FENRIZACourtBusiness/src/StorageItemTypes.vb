@@ -234,7 +234,7 @@ Public Class cFormatInfo
 			If currentpos > parsetext.Length - 1 Then
 				Values.Add(ptr, foundvalue)
 
-				Exit For
+				Continue For
 			End If
 			' we need to get our Seperator values in place
 			If Me.Startindex > 0 Then
@@ -257,7 +257,7 @@ Public Class cFormatInfo
 
 			' if we have a valid left between Seperator (not the start of the string) then
 			If leftbetween >= 0 AndAlso leftbetween <= Me.Between.Count - 1 Then
-				foundleft = parsetext.IndexOf(Between(leftbetween), currentpos) + Between(leftbetween).Length
+				foundleft = parsetext.IndexOf(Between(leftbetween), currentpos)
 
 				' if we could not find the left between Seperator, we're done for this value, so cont to the next one
 				If foundleft < 0 Then
@@ -266,7 +266,7 @@ Public Class cFormatInfo
 					Continue For
 				Else
 					' the start of the found value is at the left between + the length of the between string
-					startpos = foundleft
+					startpos = foundleft + Between(leftbetween).Length
 				End If
 			Else
 				' if we don't have a left between Seperator, then we start parsing from the Start of the string
@@ -289,7 +289,8 @@ Public Class cFormatInfo
 					Dim foundone As Boolean = False
 					For intern As Integer = rightbetween + 1 To Me.Between.Count - 1
 						If parsetext.IndexOf(Me.Between(intern), startpos) > 0 Then
-							endpos = parsetext.IndexOf(Me.Between(intern), startpos)
+							endpos = parsetext.IndexOf(Me.Between(intern), startpos) - 1
+							foundone = True
 							Exit For
 						End If
 					Next
