@@ -168,6 +168,7 @@ Imports FENRIZA.Court
 			Return _CheckName
 		End Get
 		Set(ByVal Value As String)
+			If Value Is Nothing Then Value = String.Empty
 			If _CheckName <> Value Then
 				' The 500 limit matches the varchar(500) column. It is checked before
 				' trimming, so a value longer than 500 only because of padding still throws.
