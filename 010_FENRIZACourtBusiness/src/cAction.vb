@@ -335,12 +335,12 @@ Public Class cAction
 
         Dim bResult As Boolean = True
 
-        ' The run is skipped when there is neither a case object nor any list column info.
-        If pListInfoItem.CaseObject Is Nothing AndAlso pListInfoItem.ListColumnInfo.Count = 0 Then Return bResult
-
         If initializevalues Then
             Initialize()
         End If
+
+        ' The run is skipped when there is neither a case object nor any list column info.
+        If pListInfoItem.CaseObject Is Nothing AndAlso pListInfoItem.ListColumnInfo.Count = 0 Then Return bResult
 
         If TypeOf pListInfoItem.BaseItem Is cCase Then
             _case = pListInfoItem.BaseItem
@@ -382,9 +382,8 @@ Public Class cAction
                             caseFee = cs.CaseFees.Item(id)
                             UpdatePreviousObject = Nothing
                             ValuePreviousObject = Nothing
-                            ' BaseItem is replaced by each child in turn and is left on the
-                            ' last child when the loop ends. The caller's cActionListInfo
-                            ' object itself is changed.
+                            ' BaseItem is replaced by each child in turn and is set back to
+                            ' the case once all children have run.
                             pListInfoItem.BaseItem = caseFee
                             bResult = PerformTasks(pListInfoItem, UpdatePreviousObject, ValuePreviousObject, lastInList)
                         Next
@@ -513,6 +512,8 @@ Public Class cAction
                         Next
 
                 End Select
+
+                pListInfoItem.BaseItem = cs
 
 #End Region
 
