@@ -67,6 +67,7 @@ Public Class cActionTask
     Private _listInfoItem As cActionListInfo = Nothing
     Private _tempPromptComboList As String = String.Empty
     Private _tempAddCode As Object = Nothing
+    Private _resolvedAddCode As String = Nothing
     Private _imageStream As Stream = Nothing
 
 #End Region
@@ -499,6 +500,8 @@ Public Class cActionTask
             Dim selParty As cParty = GlobalClass.ShowSearchParty(addCode)
             If selParty IsNot Nothing Then
                 AddPartyId = selParty.PartyID
+            Else
+                AddPartyId = 0
             End If
         End If
 
@@ -554,6 +557,7 @@ Public Class cActionTask
         End If
 
         _addCollection = updateObject.CaseProcessActions
+        _resolvedAddCode = addCode
 
         If Me.ShouldAddItem Then
             Dim newItem As cCaseProcessAction = updateObject.CaseProcessActions.CreateNew
@@ -701,6 +705,7 @@ Public Class cActionTask
         Dim col As New List(Of FENRIZABaseClassItem)
         col.Add(updateObject)
 
+        _resolvedAddCode = addCode
         If Me.ShouldAddItem Then
             ' The fee code must exist in GlobalClass.Fees, because the lookup result is used
             ' without a check.
@@ -754,6 +759,7 @@ Public Class cActionTask
         End If
 
         _addCollection = updateObject.CaseDockets
+        _resolvedAddCode = addCode
         If Me.ShouldAddItem Then
             ' The docket code must exist, because its ID is read from the lookup directly. The
             ' docket is stamped with the database server's current time.
@@ -806,6 +812,7 @@ Public Class cActionTask
         End If
 
         _addCollection = updateObject.CaseTasks
+        _resolvedAddCode = addCode
         If Me.ShouldAddItem Then
             Dim tt As New cTaskType(Me._DB, Me.GlobalClass)
             ' Single quotes are doubled so a code containing an apostrophe stays inside the
@@ -868,6 +875,7 @@ Public Class cActionTask
         End If
 
         _addCollection = updateObject.CaseCompliances
+        _resolvedAddCode = addCode
         If Me.ShouldAddItem Then
             _previousUpdateObject = updateObject.CaseCompliances.AddCompliance(addCode)
             ' When the previous value step produced a charge or fee, the new compliance is
@@ -988,6 +996,8 @@ Public Class cActionTask
     Private Sub PrintPDF(ByVal pdfStream As System.IO.Stream, ByVal documentName As String)
         If Me._DocPrinter Is Nothing Then
             Me._DocPrinter = New System.Drawing.Printing.PrintDocument
+            Dim reportPrinter As String = GlobalClass.GetPrinterName("Report")
+            If Not String.IsNullOrEmpty(reportPrinter) Then Me._DocPrinter.PrinterSettings.PrinterName = reportPrinter
         End If
 
         If Me._DocPrinter.PrinterSettings.PrinterName.Length = 0 Then
@@ -1011,6 +1021,9 @@ Public Class cActionTask
         Me._printBitMap = Nothing
         Const lice As String = "YOUR-ABCPDF-LICENSE-KEY"
 
+        If Me._printPDFDocument IsNot Nothing Then
+            Me._printPDFDocument.Dispose()
+        End If
         Me._printPDFDocument = New WebSupergoo.ABCpdf11.Doc()
         Me._printPDFDocument.SetInfo(0, "License", lice)
         Me._printPDFDocument.Read(pdfStream)
@@ -1135,6 +1148,8 @@ Public Class cActionTask
 
         If Me._DocPrinter Is Nothing Then
             Me._DocPrinter = New System.Drawing.Printing.PrintDocument
+            Dim reportPrinter As String = GlobalClass.GetPrinterName("Report")
+            If Not String.IsNullOrEmpty(reportPrinter) Then Me._DocPrinter.PrinterSettings.PrinterName = reportPrinter
         End If
 
         If Me._DocPrinter.PrinterSettings.PrinterName.Length = 0 Then
@@ -1164,6 +1179,9 @@ Public Class cActionTask
         Dim tmpImagingDocument As cDocument = Nothing
         ' Cleared so the PrintPage handler does not also render a PDF left over from an
         ' earlier RunReportPrint on this task.
+        If Me._printPDFDocument IsNot Nothing Then
+            Me._printPDFDocument.Dispose()
+        End If
         Me._printPDFDocument = Nothing
 
         For i As Integer = 0 To updateObject.Documents(0).Count - 1
@@ -1395,7 +1413,7 @@ Public Class cActionTask
 
     ''' <summary>
     ''' Decides per eAddType whether to add; None never adds. _addCollection must be set before
-    ''' the call. AddIfNotThere matches existing items against AddCode, or AddPartyId for
+    ''' the call. AddIfNotThere matches existing items against the resolved add code, or AddPartyId for
     ''' parties. Fee, docket, compliance and task codes ignore case, process action codes do
     ''' not, and events compare as integers, so AddCode must then be numeric. Task types not
     ''' listed below (alerts, programs, UCRs, court reports, documents) never find a match and
@@ -1413,7 +1431,7 @@ Public Class cActionTask
                     Select Case Me.eTaskType
                         Case enumTaskType.AddFee
                             Dim checkitem As cCaseFee = CType(item, cCaseFee)
-                            If String.Compare(checkitem.Fee.FeeCode, Me.AddCode, True) = 0 Then
+                            If String.Compare(checkitem.Fee.FeeCode, _resolvedAddCode, True) = 0 Then
                                 Return False
                             End If
                         Case enumTaskType.AddParty
@@ -1423,17 +1441,17 @@ Public Class cActionTask
                             End If
                         Case enumTaskType.AddDocket
                             Dim checkitem As cCaseDocket = CType(item, cCaseDocket)
-                            If String.Compare(checkitem.DocketCode, Me.AddCode, True) = 0 Then
+                            If String.Compare(checkitem.DocketCode, _resolvedAddCode, True) = 0 Then
                                 Return False
                             End If
                         Case enumTaskType.AddCompliance
                             Dim checkitem As cCaseCompliance = CType(item, cCaseCompliance)
-                            If String.Compare(checkitem.ComplianceType, Me.AddCode, True) = 0 Then
+                            If String.Compare(checkitem.ComplianceType, _resolvedAddCode, True) = 0 Then
                                 Return False
                             End If
                         Case enumTaskType.AddCaseTask
                             Dim checkitem As cCaseTask = CType(item, cCaseTask)
-                            If String.Compare(checkitem.TaskType, Me.AddCode, True) = 0 Then
+                            If String.Compare(checkitem.TaskType, _resolvedAddCode, True) = 0 Then
                                 Return False
                             End If
                         Case enumTaskType.AddEvent
@@ -1443,7 +1461,7 @@ Public Class cActionTask
                             End If
                         Case enumTaskType.AddActiveProcess
                             Dim item2 As cCaseProcessAction = CType(item, cCaseProcessAction)
-                            If item2.ProcessActionType IsNot Nothing AndAlso String.Equals(item2.ProcessActionType.ProcessActionTypeCode, Me.AddCode) Then
+                            If item2.ProcessActionType IsNot Nothing AndAlso String.Equals(item2.ProcessActionType.ProcessActionTypeCode, _resolvedAddCode) Then
                                 Return False
                             End If
                     End Select
@@ -1548,6 +1566,7 @@ Public Class cActionTask
             End If
         End If
 
+        Return doProcess
     End Function
 
 
@@ -1671,7 +1690,7 @@ Public Class cActionTask
                         Case "tblcaseucr"
                             relatedCount = newcase.CaseUCRs.Count
                         Case "tblevent"
-                            relatedCount = newlist.Count()
+                            relatedCount = If(newlist Is Nothing, 0, newlist.Count())
                     End Select
                     checkObject = Nothing
 
@@ -1786,7 +1805,7 @@ Public Class cActionTask
     ''' <summary>
     ''' Write order: resolve targets, then a fixed or evaluated UpdateValue (which ends the
     ''' step), then a prompted value, then a value copied from a value object. Returns True when
-    ''' no target resolves; returns False only when the prompt is cancelled.
+    ''' no target resolves; returns False when the prompt is cancelled or the UpdateValue write fails.
     ''' </summary>
     Private Function UpdateField() As Boolean
 
@@ -1864,13 +1883,13 @@ Public Class cActionTask
         End If
 
         Dim haserror As Boolean = False
-        ' A non-empty UpdateValue ends the step here. Any exception from it is swallowed, and
-        ' the step goes on to the prompt and value handling below.
+        ' A non-empty UpdateValue ends the step here. Any exception from it fails the step
+        ' without going on to the prompt and value handling below.
         If Me.UpdateValue.Trim.Length > 0 Then
             Try
                 Return ProcessUpdateValue(itemsToUpdate)
             Catch
-
+                Return False
             End Try
         End If
 
@@ -1943,7 +1962,7 @@ Public Class cActionTask
             Else
                 Dim ltemp As List(Of FENRIZABaseClassItem) = Me.ApplyMultipleResultsRule(tempValues, False)
 
-                If ltemp.Count > 0 Then
+                If ltemp IsNot Nothing AndAlso ltemp.Count > 0 Then
                     Me._valueObject = ltemp.Item(0)
                 Else
                     Me._valueObject = Nothing
@@ -1951,7 +1970,7 @@ Public Class cActionTask
             End If
             tempValues.Clear()
             tempValues = Nothing
-        ElseIf Me.ValueTableName.Trim.Length > 0 AndAlso Me.ValueFieldName.Trim.Length > 0 AndAlso Me._listInfoItem.GetListItemByTableNameFieldName(Me.ValueTableName, Me.ValueFieldName) IsNot Nothing Then
+        ElseIf Me.ValueTableName.Trim.Length > 0 AndAlso Me.ValueFieldName.Trim.Length > 0 AndAlso Me._listInfoItem IsNot Nothing AndAlso Me._listInfoItem.GetListItemByTableNameFieldName(Me.ValueTableName, Me.ValueFieldName) IsNot Nothing Then
             _valueObject = Me._listInfoItem.GetListItemByTableNameFieldName(Me.ValueTableName, Me.ValueFieldName)
         End If
 
@@ -1964,6 +1983,11 @@ Public Class cActionTask
         ' Recorded so that later steps with ValueUseObjectFromPreviousStep read the same value
         ' object.
         _previousValueObject = _valueObject
+
+        If itemsToUpdate Is Nothing Then
+            itemsToUpdate = New List(Of FENRIZABaseClassItem)
+            itemsToUpdate.Add(_updateObject)
+        End If
 
 
         If Me.UpdateValue.Trim.Length > 0 Then
@@ -2292,11 +2316,14 @@ Public Class cActionTask
 
 
     ''' <summary>
-    ''' Releases the printer document before the base cleanup.
+    ''' Releases the printer and PDF documents before the base cleanup.
     ''' </summary>
     Public Overrides Sub Dispose()
         If Me._DocPrinter IsNot Nothing Then
             Me._DocPrinter.Dispose()
+        End If
+        If Me._printPDFDocument IsNot Nothing Then
+            Me._printPDFDocument.Dispose()
         End If
 
         MyBase.Dispose()
