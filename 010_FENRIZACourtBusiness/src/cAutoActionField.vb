@@ -95,7 +95,8 @@ Public Class cAutoActionField
 
         ' Evaluation runs strictly left to right with no precedence. A True result before an
         ' OR ends the loop with True, and a False result before an AND ends it with False. For
-        ' example, with "[A] OR [B] AND [C]" and A True, B and C are never evaluated.
+        ' example, with "[A] OR [B] AND [C]" and A True, the loop ends at B and C is never
+        ' evaluated.
         Dim lCount As Integer = aryCompares.GetUpperBound(0)
         For i As Integer = 0 To lCount
             If Not Compare(aryCompares(i), Item, ParentCase, pGlobalClass, pParentItem, pParser) Then
@@ -121,7 +122,10 @@ Public Class cAutoActionField
             Else
                 If i > 0 Then
                     If String.Compare(aryConjunctions(i), "OR", True) = 0 Then
-                        bReturn = True
+                        ' The left side is already True, so the OR is satisfied.
+                        If bReturn Then
+                            Exit For
+                        End If
                     Else
                         If Not bReturn Then
                             Exit For
@@ -298,7 +302,7 @@ Public Class cAutoActionField
             End If
 
             If Not bHasBrackets Then
-                If Not bInBrace AndAlso lLen >= i + 2 AndAlso String.Compare(pClause.Substring(i, 3), "AND", True) = 0 Then
+                If Not bInBrace AndAlso i > 0 AndAlso lLen >= i + 3 AndAlso Char.IsWhiteSpace(pClause(i - 1)) AndAlso Char.IsWhiteSpace(pClause(i + 3)) AndAlso String.Compare(pClause.Substring(i, 3), "AND", True) = 0 Then
                     pSnippet = New Snippet
                     With pSnippet
                         .StartIndex = lStartIndex
@@ -306,9 +310,10 @@ Public Class cAutoActionField
                         .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                     End With
                     pSnippets.Add(pSnippet)
+                    lStartIndex = i + 3
                 End If
 
-                If Not bInBrace AndAlso lLen >= i + 1 AndAlso String.Compare(pClause.Substring(i, 2), "OR", True) = 0 Then
+                If Not bInBrace AndAlso i > 0 AndAlso lLen >= i + 2 AndAlso Char.IsWhiteSpace(pClause(i - 1)) AndAlso Char.IsWhiteSpace(pClause(i + 2)) AndAlso String.Compare(pClause.Substring(i, 2), "OR", True) = 0 Then
                     pSnippet = New Snippet
                     With pSnippet
                         .StartIndex = lStartIndex
@@ -316,6 +321,7 @@ Public Class cAutoActionField
                         .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                     End With
                     pSnippets.Add(pSnippet)
+                    lStartIndex = i + 2
                 End If
             End If
 
@@ -324,6 +330,16 @@ Public Class cAutoActionField
         If lOpenBrackets <> lCloseBrackets Then
             bReturn = False
             Exit Sub
+        End If
+        ' The text after the last joining word of a bracket-free clause is its final compare.
+        If Not bHasBrackets AndAlso pSnippets.Count > 0 Then
+            pSnippet = New Snippet
+            With pSnippet
+                .StartIndex = lStartIndex
+                .EndIndex = pClause.Length - 1
+                .Text = pClause.Substring(.StartIndex).Trim
+            End With
+            pSnippets.Add(pSnippet)
         End If
         ' A clause with no groups is treated as one single compare.
         If pSnippets.Count = 0 Then
