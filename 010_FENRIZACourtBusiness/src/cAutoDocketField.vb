@@ -119,8 +119,8 @@ Public Class cAutoDocketField
         ' no AND/OR, the whole string is the single clause.
         Dim aryLen As Integer = clauses.GetUpperBound(0)
 
-        ' Two conditions stop the loop early. An OR reaching a failing clause while the result so
-        ' far is True stops and returns True. An AND reached while the result so far is False
+        ' Two conditions stop the loop early. An OR reached while the result so far is True
+        ' stops and returns True. An AND reached while the result so far is False
         ' stops and returns False. Example: "[1|int|=|1] or [1|int|=|2] and [1|int|=|2]" stops at
         ' the second clause and returns True, so the third clause is never evaluated.
         For iClause = 0 To aryLen
@@ -151,7 +151,7 @@ Public Class cAutoDocketField
                     If String.Compare(conjunctions(iClause), "OR", True) = 0 Then
                         'Conditional is OR
                         'We already have a good condition, so we're done
-                        retbool = True
+                        If retbool = True Then Exit For
                     Else
                         'Conditional is AND
                         'We already have a bad condition, so we're done
@@ -381,7 +381,7 @@ FinishThis:
                 bInCurlyBrace = False
             End If
 
-            ' The path without any "[" splits on the letters AND/OR outside curly braces. Text
+            ' The path without any "[" splits on the words AND/OR outside curly braces. Text
             ' containing "[" never reaches this block.
             If Not bIsNew Then
                 'Since we are dealing with the Old way, these are the different cases
@@ -394,7 +394,7 @@ FinishThis:
                     '----------------------------------
 
                     'do we have to deal with an AND?
-                    If strLength >= i + 2 AndAlso String.Compare(pClause.Substring(i, 3), "AND", True) = 0 Then
+                    If i > 0 AndAlso strLength >= i + 3 AndAlso Char.IsWhiteSpace(pClause(i - 1)) AndAlso Char.IsWhiteSpace(pClause(i + 3)) AndAlso String.Compare(pClause.Substring(i, 3), "AND", True) = 0 Then
                         'we have an AND to deal with
                         oSnip = New Snippet
                         With oSnip
@@ -403,11 +403,12 @@ FinishThis:
                             .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim()
                         End With
                         lstSnip.Add(oSnip)
+                        openbracketindex = i + 3
                     End If
 
                     '----------------------------------
                     'Do we have an OR?
-                    If Not bInCurlyBrace AndAlso strLength >= i + 1 AndAlso String.Compare(pClause.Substring(i, 2), "OR", True) = 0 Then
+                    If Not bInCurlyBrace AndAlso i > 0 AndAlso strLength >= i + 2 AndAlso Char.IsWhiteSpace(pClause(i - 1)) AndAlso Char.IsWhiteSpace(pClause(i + 2)) AndAlso String.Compare(pClause.Substring(i, 2), "OR", True) = 0 Then
                         'We have an OR to deal with
                         oSnip = New Snippet
                         With oSnip
@@ -416,6 +417,7 @@ FinishThis:
                             .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim()
                         End With
                         lstSnip.Add(oSnip)
+                        openbracketindex = i + 2
                     End If
                     '-------------------------------------------------------------------
                 End If
@@ -426,6 +428,17 @@ FinishThis:
             'skip out here cause we failed somehow
             bReturn = False
         Else
+
+            If Not bIsNew AndAlso lstSnip.Count > 0 Then
+                'add the clause after the last AND/OR
+                oSnip = New Snippet
+                With oSnip
+                    .StartIndex = openbracketindex
+                    .EndIndex = pClause.Length - 1
+                    .Text = pClause.Substring(.StartIndex).Trim()
+                End With
+                lstSnip.Add(oSnip)
+            End If
 
             ' Only reached with no top-level bracket group and no AND/OR split.
             If lstSnip.Count = 0 Then
