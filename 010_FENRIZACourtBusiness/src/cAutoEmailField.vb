@@ -85,7 +85,7 @@ Public Class cAutoEmailField
 
     Public Shared Function CompareClause(pCompareClause As String, Item As FENRIZABaseClassItem, ParentCase As cCase, pGlobalClass As cGlobal, pParentItem As FENRIZABaseClassItem, pParser As ElvaRo.FENRIZAParser) As Boolean
         ' Clauses are combined left to right with no precedence between AND and OR, and the loop
-        ' can stop early. A true running result that meets a false OR clause returns true. A false
+        ' can stop early. A true running result that meets any OR returns true. A false
         ' running result that meets any AND returns false. For example, [A] OR [B] AND [C] with A
         ' true and B and C false returns true, because the loop exits at B and never reads C.
         Dim bReturn As Boolean = True
@@ -119,7 +119,7 @@ Public Class cAutoEmailField
             Else 'we have a true statement.. 
                 If iCompareClauseIndex > 0 Then
                     If String.Compare(aryConditionalBooleans(iCompareClauseIndex), "OR", True) = 0 Then
-                        bReturn = True 'we have at least 1 true clause and it is an Or statement
+                        If bReturn = True Then Exit For 'we have at least 1 true clause and it is an Or statement
                     Else 'we have a true statement but 
                         If bReturn = False Then Exit For
                     End If
@@ -316,7 +316,7 @@ Public Class cAutoEmailField
             End If
 
             If bContainsParenths = False AndAlso bInsideEscape = False Then
-                If iLastChar >= iCharCount + 2 Then
+                If iCharCount > 0 AndAlso iLastChar >= iCharCount + 3 AndAlso Char.IsWhiteSpace(pClause(iCharCount - 1)) AndAlso Char.IsWhiteSpace(pClause(iCharCount + 3)) Then
                     If String.Compare(pClause.Substring(iCharCount, 3), "AND", True) = 0 Then
 
                         Dim aSnippet As New Snippet
@@ -326,10 +326,11 @@ Public Class cAutoEmailField
                             .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                         End With
                         ObjectList.Add(aSnippet)
+                        iParenthSegmentStartIndex = iCharCount + 3
                     End If
                 End If
 
-                If bInsideEscape = False AndAlso iLastChar >= iCharCount + 1 Then
+                If bInsideEscape = False AndAlso iCharCount > 0 AndAlso iLastChar >= iCharCount + 2 AndAlso Char.IsWhiteSpace(pClause(iCharCount - 1)) AndAlso Char.IsWhiteSpace(pClause(iCharCount + 2)) Then
                     If String.Compare(pClause.Substring(iCharCount, 2), "OR", True) = 0 Then
 
                         Dim aSnippet As New Snippet
@@ -339,6 +340,7 @@ Public Class cAutoEmailField
                             .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                         End With
                         ObjectList.Add(aSnippet)
+                        iParenthSegmentStartIndex = iCharCount + 2
                     End If
                 End If
             End If
@@ -350,6 +352,16 @@ Public Class cAutoEmailField
             ' without logging.
             bReturn = False
             Exit Sub
+        End If
+
+        If bContainsParenths = False AndAlso ObjectList.Count > 0 Then
+            Dim aLastSnippet As New Snippet
+            With aLastSnippet
+                .StartIndex = iParenthSegmentStartIndex
+                .EndIndex = pClause.Length - 1
+                .Text = pClause.Substring(.StartIndex).Trim
+            End With
+            ObjectList.Add(aLastSnippet)
         End If
 
         ' With no groups and no AND or OR found, the whole text is taken as one clause.
