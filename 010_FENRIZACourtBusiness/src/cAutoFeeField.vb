@@ -107,7 +107,7 @@ Public Class cAutoFeeField
                 If i > 0 Then
 
                     If String.Compare(aryConjunctions(i), "OR", True) = 0 Then
-                        bReturn = True
+                        If bReturn = True Then Exit For
                     Else
                         'if this is an and then previous falses cascade
                         If bReturn = False Then Exit For
@@ -278,7 +278,7 @@ Public Class cAutoFeeField
                 bInsideConcatenate = False
             End If
             If bIsNested = False AndAlso bInsideConcatenate = False Then
-                If iLastIndex >= i + 2 AndAlso _
+                If i > 0 AndAlso iLastIndex >= i + 3 AndAlso Char.IsWhiteSpace(pClause(i - 1)) AndAlso Char.IsWhiteSpace(pClause(i + 3)) AndAlso _
                     String.Compare(pClause.Substring(i, 3), "AND", True) = 0 Then
                     currentSnippet = New Snippet
                     With currentSnippet
@@ -287,8 +287,9 @@ Public Class cAutoFeeField
                         .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                     End With
                     listSnippets.Add(currentSnippet)
+                    iStartBraceIndex = i + 3
                 End If
-                If bInsideConcatenate = False AndAlso iLastIndex >= i + 1 AndAlso _
+                If bInsideConcatenate = False AndAlso i > 0 AndAlso iLastIndex >= i + 2 AndAlso Char.IsWhiteSpace(pClause(i - 1)) AndAlso Char.IsWhiteSpace(pClause(i + 2)) AndAlso _
                     String.Compare(pClause.Substring(i, 2), "OR", True) = 0 Then
                     currentSnippet = New Snippet
                     With currentSnippet
@@ -297,9 +298,19 @@ Public Class cAutoFeeField
                         .Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
                     End With
                     listSnippets.Add(currentSnippet)
+                    iStartBraceIndex = i + 2
                 End If
             End If
         Next
+        If bIsNested = False AndAlso listSnippets.Count > 0 Then
+            currentSnippet = New Snippet
+            With currentSnippet
+                .StartIndex = iStartBraceIndex
+                .EndIndex = iLastIndex
+                .Text = pClause.Substring(.StartIndex).Trim
+            End With
+            listSnippets.Add(currentSnippet)
+        End If
 
         ' Counts that differ at the end mean a group never closed. bReturn False tells
         ' CompareClause to reject the clause.
