@@ -197,8 +197,8 @@ Public MustInherit Class cBaseAlertTypeDocketCode
 		Set(ByVal value As String)
 			' The comparison uses the untrimmed value. Setting "ABC " when "ABC" is stored
 			' counts as a change: ValueChanged is called, the event fires, and "ABC" is stored
-			' again. VB treats Nothing as an empty string here, so Nothing passes this test
-			' only when a non-empty code is stored, and then value.Length throws.
+			' again. Nothing is treated as an empty string, so it clears a stored code.
+			If value Is Nothing Then value = String.Empty
 			If _AlertTypeCode <> value Then
 				' The length limit applies before trimming. A 52-character value with two
 				' trailing spaces is rejected even though 50 characters would be stored.
