@@ -158,11 +158,13 @@ Public Overridable Property AppealID() As Integer
             Return _AppealID
         End Get
         Set(ByVal Value As Integer)
-            ' Drops the cached party collection so the next read of AppealPartys queries again
-            ' under the new key. The case and record entry collections are not touched here.
+            ' Drops the cached child collections so the next read of AppealPartys, AppealCases
+            ' or AppealRecordEntries queries again under the new key.
             If _AppealID <> Value Then
                 ' clear the FKT/FKP in a Primary Key Value changes
                 _FKT_AppealPartys = Nothing
+                _FKT_AppealCases = Nothing
+                _FKT_AppealRecordEntries = Nothing
                 ValueChanged("AppealID", _AppealID, Value)
                 _AppealID = Value
                 ' With _bSuppressDirty set, the change is still passed to ValueChanged; only
@@ -416,9 +418,15 @@ Public Overridable ReadOnly Property AppealPartys() As cAppealPartys
                       " WITH (NOLOCK) WHERE AppealID = @AppealID"
                     Dim cmd As DbCommand = _DB.GetCommand(csql)
                     cmd.Parameters.Add(_DB.Param("@AppealID", AppealID))
-                    ' The command is disposed only after Load returns normally.
-                    _FKT_AppealPartys.Load(cmd)
-                    cmd.Dispose()
+                    ' The command is disposed whether or not Load throws.
+                    Try
+                        _FKT_AppealPartys.Load(cmd)
+                    Catch
+                        _FKT_AppealPartys = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' set the parent Item within the child class
                 _FKT_AppealPartys.ParentItem = Me
@@ -439,8 +447,8 @@ Public Overridable ReadOnly Property AppealPartys() As cAppealPartys
 <Category("ForeignKeyChildProperty")> _
 Public Overridable ReadOnly Property AppealCases() As cAppealCases
         Get
-            ' Built and queried once, on first read, and then cached until the item is
-            ' disposed.
+            ' Built and queried once, on first read, and then cached until the key changes
+            ' through AppealID or the item is disposed.
             If _FKT_AppealCases Is Nothing Then
                 ' Lazy Load based on Parent Tables Primary Key Values in Child Table
                 _FKT_AppealCases = New cAppealCases(_DB_, _GlobalClass)
@@ -453,8 +461,14 @@ Public Overridable ReadOnly Property AppealCases() As cAppealCases
                       " WITH (NOLOCK) WHERE AppealID = @AppealID"
                     Dim cmd As DbCommand = _DB.GetCommand(csql)
                     cmd.Parameters.Add(_DB.Param("@AppealID", AppealID))
-                    _FKT_AppealCases.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_AppealCases.Load(cmd)
+                    Catch
+                        _FKT_AppealCases = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' set the parent Item within the child class
                 _FKT_AppealCases.ParentItem = Me
@@ -475,8 +489,8 @@ Public Overridable ReadOnly Property AppealCases() As cAppealCases
 <Category("ForeignKeyChildProperty")> _
 Public Overridable ReadOnly Property AppealRecordEntries() As cAppealRecordEntries
         Get
-            ' Built and queried once, on first read, and then cached until the item is
-            ' disposed.
+            ' Built and queried once, on first read, and then cached until the key changes
+            ' through AppealID or the item is disposed.
             If _FKT_AppealRecordEntries Is Nothing Then
                 ' Lazy Load based on Parent Tables Primary Key Values in Child Table
                 _FKT_AppealRecordEntries = New cAppealRecordEntries(_DB_, _GlobalClass)
@@ -489,8 +503,14 @@ Public Overridable ReadOnly Property AppealRecordEntries() As cAppealRecordEntri
                       " WITH (NOLOCK) WHERE AppealID = @AppealID"
                     Dim cmd As DbCommand = _DB.GetCommand(csql)
                     cmd.Parameters.Add(_DB.Param("@AppealID", AppealID))
-                    _FKT_AppealRecordEntries.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_AppealRecordEntries.Load(cmd)
+                    Catch
+                        _FKT_AppealRecordEntries = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' set the parent Item within the child class
                 _FKT_AppealRecordEntries.ParentItem = Me
