@@ -64,8 +64,12 @@ Public MustInherit Class cBaseAppealCases : Inherits SharedRemoting.FENRIZABaseC
 		cm.Parameters.Add(_DB.Param("@AppealCaseID", pAppealCaseID))
 		' Returns whatever Load reports for this command. The command is disposed only after Load
 		' has finished with it.
-		Dim ret As Integer = Load(cm)
-		cm.Dispose()
+		Dim ret As Integer
+		Try
+			ret = Load(cm)
+		Finally
+			cm.Dispose()
+		End Try
 		Return ret
 	End Function
 
@@ -78,8 +82,12 @@ Public MustInherit Class cBaseAppealCases : Inherits SharedRemoting.FENRIZABaseC
 		Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName() & " WITH (NOLOCK) " & "WHERE AppealID = @AppealID"
 		Dim cm As Common.DbCommand = _DB.GetCommand(sSQL)
 		cm.Parameters.Add(_DB.Param("@AppealID", pAppealID))
-		Dim ret As Integer = Load(cm)
-		cm.Dispose()
+		Dim ret As Integer
+		Try
+			ret = Load(cm)
+		Finally
+			cm.Dispose()
+		End Try
 		Return ret
 	End Function
 
@@ -90,8 +98,12 @@ Public MustInherit Class cBaseAppealCases : Inherits SharedRemoting.FENRIZABaseC
 		Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName() & " WITH (NOLOCK) " & "WHERE CaseID = @CaseID"
 		Dim cm As Common.DbCommand = _DB.GetCommand(sSQL)
 		cm.Parameters.Add(_DB.Param("@CaseID", pCaseID))
-		Dim ret As Integer = Load(cm)
-		cm.Dispose()
+		Dim ret As Integer
+		Try
+			ret = Load(cm)
+		Finally
+			cm.Dispose()
+		End Try
 		Return ret
 	End Function
 
