@@ -94,11 +94,14 @@ Public MustInherit Class cBaseAutoActionFields
         ' returned. The ID is sent as a parameter, never concatenated into the SQL text.
         sSQL = "SELECT " & Me.GetCSVListofDBFields & " FROM " & GetTableName & " WITH (NOLOCK) WHERE AutoActionFieldID = @AutoActionFieldID"
         myCommand = _DB.GetCommand(sSQL)
-        myCommand.Parameters.Add(_DB.Param("@AutoActionFieldID", pAutoActionFieldID))
-        ' The function returns whatever Load reports for this command. The command is disposed
-        ' only after Load has finished with it.
-        LoadByAutoActionFieldID = Load(myCommand)
-        myCommand.Dispose()
+        Try
+            myCommand.Parameters.Add(_DB.Param("@AutoActionFieldID", pAutoActionFieldID))
+            ' The function returns whatever Load reports for this command. The command is disposed
+            ' only after Load has finished with it.
+            LoadByAutoActionFieldID = Load(myCommand)
+        Finally
+            myCommand.Dispose()
+        End Try
     End Function
 
 #End Region
