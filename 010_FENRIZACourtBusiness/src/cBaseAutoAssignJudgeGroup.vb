@@ -338,7 +338,8 @@ Public MustInherit Class cBaseAutoAssignJudgeGroup _
       Set(ByVal Value As String)
             ' Visual Basic string comparison treats Nothing as an empty string. Assigning
             ' Nothing while the field is empty therefore counts as no change. Assigning Nothing
-            ' while the field holds text reaches Value.Length with a Nothing value.
+            ' while the field holds text stores an empty string.
+            If Value Is Nothing Then Value = String.Empty
             If _JudgeGroupCode <> Value Then
                ' The limit is checked on the untrimmed value. Forty-eight characters plus three
                ' trailing spaces gives 51 and throws, even though the trimmed text would fit in
@@ -384,6 +385,7 @@ Public MustInherit Class cBaseAutoAssignJudgeGroup _
       Set(ByVal Value As String)
             ' Same comparison rules as JudgeGroupCode: Nothing equals an empty string, and
             ' values differing only by outer spaces still count as a change.
+            If Value Is Nothing Then Value = String.Empty
             If _JudgeGroupDescription <> Value Then
                ' Checked before trimming. A 250-character description with six trailing spaces
                ' is 256 characters long and throws.
@@ -584,6 +586,7 @@ Public MustInherit Class cBaseAutoAssignJudgeGroup _
       End Get
       Set(ByVal Value As String)
             ' Same comparison rules as JudgeGroupCode, with Nothing treated as an empty string.
+            If Value Is Nothing Then Value = String.Empty
             If _AlphaValues <> Value Then
                ' The 50-character limit applies to the untrimmed text, before Trim.
                If Value.Length > 50 Then
