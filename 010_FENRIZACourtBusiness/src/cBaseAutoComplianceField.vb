@@ -215,6 +215,7 @@ Public MustInherit Class cBaseAutoComplianceField
             ' The equality test compares the incoming untrimmed text with the stored trimmed
             ' text. Assigning "abc " over "abc" therefore passes this test and raises
             ' ValueChanged and the event, while the stored value stays "abc".
+            If nValue Is Nothing Then nValue = String.Empty
             If _FieldTableName = nValue Then Exit Property
 
             ' The length is checked before trimming, so a 51-character value with a trailing
@@ -243,7 +244,8 @@ Public MustInherit Class cBaseAutoComplianceField
         End Get
         Set(ByVal nValue As String)
             ' The same rules as FieldTableName apply here: an untrimmed comparison, Nothing
-            ' reaching .Length, and the length limit (500) tested before trimming.
+            ' treated as empty text, and the length limit (500) tested before trimming.
+            If nValue Is Nothing Then nValue = String.Empty
             If _FieldName = nValue Then Exit Property
 
             If nValue.Length > 500 Then
@@ -273,6 +275,7 @@ Public MustInherit Class cBaseAutoComplianceField
             ' The column is varchar(max) (MaxLength -1), so there is no length check here. The
             ' value is still trimmed, with the same untrimmed comparison as the other string
             ' setters.
+            If nValue Is Nothing Then nValue = String.Empty
             If _ConditionalCompares = nValue Then Exit Property
             ValueChanged("ConditionalCompares", _ConditionalCompares, nValue)
             _ConditionalCompares = nValue.Trim()
