@@ -58,12 +58,12 @@ Partial Public MustInherit Class cBaseAutoEmailFields
                                 " WITH (NOLOCK) WHERE AutoEmailFieldID = @AutoEmailFieldID"
 
 
-        Dim dbCmd As Common.DbCommand = _DB.GetCommand(spSql)
+        Using dbCmd As Common.DbCommand = _DB.GetCommand(spSql)
 
-        dbCmd.Parameters.Add(_DB.Param("@AutoEmailFieldID", pAutoEmailFieldID))
-        Dim aR As Int32 = Load(dbCmd)
-        dbCmd.Dispose()
-        Return aR
+            dbCmd.Parameters.Add(_DB.Param("@AutoEmailFieldID", pAutoEmailFieldID))
+            Dim aR As Int32 = Load(dbCmd)
+            Return aR
+        End Using
 
     End Function
 
