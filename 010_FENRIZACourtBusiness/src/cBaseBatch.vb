@@ -295,18 +295,18 @@ Public MustInherit Class cBaseBatch
 		Set(ByVal value As String)
 			' In Visual Basic, <> treats Nothing and String.Empty as equal. Setting Nothing
 			' while the value is empty does nothing. Setting Nothing while the value is not
-			' empty reaches value.Length and throws a NullReferenceException.
+			' empty clears the field to String.Empty.
 			If _Agency <> value Then
 				' The limit is checked before trimming. A 52-character value with one leading
 				' and one trailing space is rejected, even though the trimmed 50 characters
 				' would fit.
-				If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod().Name)
+				If value IsNot Nothing AndAlso value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod().Name)
 				' ValueChanged receives the untrimmed value, while the field stores the
 				' trimmed one. Because the comparison also uses the untrimmed value, setting
 				' "ABC " over "ABC" raises AgencyChanged even though the stored text stays
 				' "ABC".
 				ValueChanged("Agency", _Agency, value)
-				_Agency = value.Trim()
+				_Agency = If(value, String.Empty).Trim()
 				If Not _bSuppressDirty Then RaiseEvent AgencyChanged(Me, EventArgs.Empty)
 			End If
 		End Set
@@ -403,12 +403,12 @@ Public MustInherit Class cBaseBatch
 		Set(ByVal value As String)
 			If _CreatedBy <> value Then
 				' The same rules as Agency apply. The limit of 50 is checked before trimming,
-				' and Nothing throws unless the current value is empty.
-				If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod().Name)
+				' and Nothing clears the field to String.Empty.
+				If value IsNot Nothing AndAlso value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod().Name)
 				ValueChanged("CreatedBy", _CreatedBy, value)
 				' The stored value is trimmed, so a later read can differ from the value that
 				' was set.
-				_CreatedBy = value.Trim()
+				_CreatedBy = If(value, String.Empty).Trim()
 				If Not _bSuppressDirty Then RaiseEvent CreatedByChanged(Me, EventArgs.Empty)
 			End If
 		End Set
@@ -598,13 +598,19 @@ Public MustInherit Class cBaseBatch
 					' changes another transaction has not committed.
 					Dim lstrSQL As String = "SELECT " & _FKT_Citations.GetCSVListofDBFields() & " FROM " & _FKT_Citations.GetTableName & " WITH (NOLOCK) WHERE BatchID = @BatchID"
 					Dim lobjCommand As System.Data.Common.DbCommand = MyBase._DB.GetCommand(lstrSQL)
-					' BatchID is read again here. It holds the same field as the ID checked
-					' above.
-					lobjCommand.Parameters.Add(MyBase._DB.Param("@BatchID", BatchID))
-					_FKT_Citations.Load(lobjCommand)
-					' The command is only needed for the Load call, so it is disposed right
-					' after.
-					lobjCommand.Dispose()
+					Try
+						' BatchID is read again here. It holds the same field as the ID checked
+						' above.
+						lobjCommand.Parameters.Add(MyBase._DB.Param("@BatchID", BatchID))
+						_FKT_Citations.Load(lobjCommand)
+					Catch
+						_FKT_Citations = Nothing
+						Throw
+					Finally
+						' The command is only needed for the Load call, so it is disposed right
+						' after.
+						lobjCommand.Dispose()
+					End Try
 				End If
 				' The parent links are set after Load and before InitChildClass, so the child
 				' is initialised already attached to this batch.
