@@ -60,9 +60,12 @@ Public MustInherit Class cBaseBondActions
 		' The ID is bound as a parameter, not concatenated into the SQL.
 		Dim lSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE BondActionID = @BondActionID"
 		Dim lDBCommand As System.Data.Common.DbCommand = _DB.GetCommand(lSQL)
-		lDBCommand.Parameters.Add(_DB.Param("@BondActionID", pBondActionID))
-		LoadByBondActionID = Load(lDBCommand)
-		lDBCommand.Dispose()
+		Try
+			lDBCommand.Parameters.Add(_DB.Param("@BondActionID", pBondActionID))
+			LoadByBondActionID = Load(lDBCommand)
+		Finally
+			lDBCommand.Dispose()
+		End Try
 	End Function
 
 	' </region>
