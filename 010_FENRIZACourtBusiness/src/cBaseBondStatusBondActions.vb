@@ -151,9 +151,12 @@ Public MustInherit Class cBaseBondStatusBondActions
         cmd.Parameters.Add(_DB.Param("@BondStatusBondActionID", pBondStatusBondActionID))
 
         'Load the collection and return
-        LoadByBondStatusBondActionID = Load(cmd)
-        ' The command is disposed only after Load has returned, so the result is taken first.
-        cmd.Dispose()
+        Try
+            LoadByBondStatusBondActionID = Load(cmd)
+        Finally
+            ' The command is disposed only after Load has returned, so the result is taken first.
+            cmd.Dispose()
+        End Try
     End Function
 #End Region ' ***** IndexInfo for PK_tblBondStatusBondAction *****
 
@@ -180,8 +183,11 @@ Public MustInherit Class cBaseBondStatusBondActions
         cmd.Parameters.Add(_DB.Param("@BondActionID", pBondActionID))
 
         'Load the collection and return
-        LoadByBondActionID = Load(cmd)
-        cmd.Dispose()
+        Try
+            LoadByBondActionID = Load(cmd)
+        Finally
+            cmd.Dispose()
+        End Try
     End Function
 #End Region ' ***** IndexInfo for IX_tblBondStatusBondAction_BondActionID *****
 
