@@ -260,12 +260,13 @@ Public MustInherit Class cBaseBondType
            End Get
            Set(ByVal Value As Integer)
              ' An equal value exits before any side effect, so reassigning the current key keeps
-             ' the schedule cache and raises nothing.
+             ' the child caches and raises nothing.
              If _BondTypeID = Value Then Exit Property
-             ' Drops the cached forfeiture schedules, so the next read of
-             ' BondTypeForfeitureRealizationSchedules queries again with the new key. The other
-             ' two child caches are not touched here.
+             ' Drops the cached child collections, so the next read of each child property
+             ' queries again with the new key.
              _FKT_BondTypeForfeitureRealizationSchedules = Nothing
+             _FKT_BondTypeBondStatuses = Nothing
+             _FKT_BondTypeFees = Nothing
              ' Called before the assignment so it still receives the old key alongside the new
              ' one. ValueChanged runs even while _bSuppressDirty is set; only the event below
              ' depends on that flag.
@@ -936,14 +937,19 @@ Public MustInherit Class cBaseBondType
              ' without taking shared locks, so the result can include rows from transactions that
              ' have not committed.
              Dim sSql As String = "SELECT " & _FKT_BondTypeBondStatuses.GetCSVListofDBFields & " FROM " & _FKT_BondTypeBondStatuses.GetTableName & " WITH (NOLOCK) WHERE BondTypeID = @BondTypeID"
-             Dim dbCmd As DbCommand = _DB.GetCommand(sSql)
-             ' The value comes from BondTypeID, which returns the same field that the ID check
-             ' above tested.
-             dbCmd.Parameters.Add(_DB.Param("@BondTypeID", Me.BondTypeID))
-             ' Load fills the collection from the command.
-             _FKT_BondTypeBondStatuses.Load(dbCmd)
-             ' The command is disposed here only when Load returns normally.
-             dbCmd.Dispose()
+             Using dbCmd As DbCommand = _DB.GetCommand(sSql)
+               ' The value comes from BondTypeID, which returns the same field that the ID check
+               ' above tested.
+               dbCmd.Parameters.Add(_DB.Param("@BondTypeID", Me.BondTypeID))
+               ' Load fills the collection from the command.
+               Try
+                 _FKT_BondTypeBondStatuses.Load(dbCmd)
+               Catch
+                 _FKT_BondTypeBondStatuses = Nothing
+                 Throw
+               End Try
+               ' The command is disposed when this block ends, even if Load throws.
+             End Using
            End If
            ' Parent links are set whether or not rows were loaded, so rows added to a new item's
            ' collection still point back to this bond type.
@@ -979,10 +985,15 @@ Public MustInherit Class cBaseBondType
            If (Me.ID > 0) Then
              ' Same parameterized NOLOCK select on tblBondTypeFee keyed by @BondTypeID.
              Dim sSql As String = "SELECT " & _FKT_BondTypeFees.GetCSVListofDBFields & " FROM " & _FKT_BondTypeFees.GetTableName & " WITH (NOLOCK) WHERE BondTypeID = @BondTypeID"
-             Dim dbCmd As DbCommand = _DB.GetCommand(sSql)
-             dbCmd.Parameters.Add(_DB.Param("@BondTypeID", Me.BondTypeID))
-             _FKT_BondTypeFees.Load(dbCmd)
-             dbCmd.Dispose()
+             Using dbCmd As DbCommand = _DB.GetCommand(sSql)
+               dbCmd.Parameters.Add(_DB.Param("@BondTypeID", Me.BondTypeID))
+               Try
+                 _FKT_BondTypeFees.Load(dbCmd)
+               Catch
+                 _FKT_BondTypeFees = Nothing
+                 Throw
+               End Try
+             End Using
            End If
            _FKT_BondTypeFees.ParentItem = Me
            ' Requires the instance to be a cBondType, as in the statuses getter.
@@ -996,7 +1007,7 @@ Public MustInherit Class cBaseBondType
      End Property
 
     ''' <summary>
-    ''' Cached forfeiture schedule collection. Unlike the other two child caches, it is also
+    ''' Cached forfeiture schedule collection. Like the other two child caches, it is also
     ''' cleared whenever BondTypeID changes through its setter.
     ''' </summary>
     Protected _FKT_BondTypeForfeitureRealizationSchedules As cBondTypeForfeitureRealizationSchedules
@@ -1014,10 +1025,15 @@ Public MustInherit Class cBaseBondType
              ' Same parameterized NOLOCK select on tblBondTypeForfeitureRealizationSchedule keyed
              ' by @BondTypeID.
              Dim sSql As String = "SELECT " & _FKT_BondTypeForfeitureRealizationSchedules.GetCSVListofDBFields & " FROM " & _FKT_BondTypeForfeitureRealizationSchedules.GetTableName & " WITH (NOLOCK) WHERE BondTypeID = @BondTypeID"
-             Dim dbCmd As DbCommand = _DB.GetCommand(sSql)
-             dbCmd.Parameters.Add(_DB.Param("@BondTypeID", Me.BondTypeID))
-             _FKT_BondTypeForfeitureRealizationSchedules.Load(dbCmd)
-             dbCmd.Dispose()
+             Using dbCmd As DbCommand = _DB.GetCommand(sSql)
+               dbCmd.Parameters.Add(_DB.Param("@BondTypeID", Me.BondTypeID))
+               Try
+                 _FKT_BondTypeForfeitureRealizationSchedules.Load(dbCmd)
+               Catch
+                 _FKT_BondTypeForfeitureRealizationSchedules = Nothing
+                 Throw
+               End Try
+             End Using
            End If
            _FKT_BondTypeForfeitureRealizationSchedules.ParentItem = Me
            ' Requires the instance to be a cBondType.
