@@ -485,11 +485,17 @@ Public MustInherit Class cBaseBondTypeBondStatus
                     ' return uncommitted rows.
                     Dim loSQL As String = "SELECT " & _FKT_BondStatusBondActions.GetCSVListofDBFields & " FROM " & _FKT_BondStatusBondActions.GetTableName & " WITH (NOLOCK) WHERE BondTypeBondStatusID = @BondTypeBondStatusID"
                     Dim loCmd As DbCommand = _DB.GetCommand(loSQL)
-                    ' Reads through the BondTypeBondStatusID property, which returns the same
-                    ' field that ID checked above.
-                    loCmd.Parameters.Add(_DB.Param("@BondTypeBondStatusID", BondTypeBondStatusID))
-                    _FKT_BondStatusBondActions.Load(loCmd)
-                    loCmd.Dispose()
+                    Try
+                        ' Reads through the BondTypeBondStatusID property, which returns the same
+                        ' field that ID checked above.
+                        loCmd.Parameters.Add(_DB.Param("@BondTypeBondStatusID", BondTypeBondStatusID))
+                        _FKT_BondStatusBondActions.Load(loCmd)
+                    Catch
+                        _FKT_BondStatusBondActions = Nothing
+                        Throw
+                    Finally
+                        loCmd.Dispose()
+                    End Try
                 End If
                 ' Parent links are set even when nothing was loaded, so items added to an
                 ' unsaved row's collection still point back to this row.
