@@ -81,9 +81,15 @@ Partial Public MustInherit Class cBaseCase
                 ' The case identifier is bound as the @CaseID parameter rather than joined
                 ' into the SQL text. The parameter name must match the placeholder in the
                 ' WHERE clause above.
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseBonds.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseBonds.Load(DBCmd)
+                Catch
+                    _FKT_CaseBonds = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             ' Both parent links point at this same object, because a case is both the generic
             ' parent item and the owning case. They are reassigned on every read, after any
@@ -112,9 +118,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseCharges.GetCSVListofDBFields, " FROM ", _FKT_CaseCharges.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseCharges.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseCharges.Load(DBCmd)
+                Catch
+                    _FKT_CaseCharges = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseCharges.ParentItem = Me
             _FKT_CaseCharges.ParentCase = Me
@@ -137,9 +149,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseCompliances.GetCSVListofDBFields, " FROM ", _FKT_CaseCompliances.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseCompliances.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseCompliances.Load(DBCmd)
+                Catch
+                    _FKT_CaseCompliances = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseCompliances.ParentItem = Me
             _FKT_CaseCompliances.ParentCase = Me
@@ -161,9 +179,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseCures.GetCSVListofDBFields, " FROM ", _FKT_CaseCures.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseCures.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseCures.Load(DBCmd)
+                Catch
+                    _FKT_CaseCures = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseCures.ParentItem = Me
             _FKT_CaseCures.ParentCase = Me
@@ -186,9 +210,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseDockets.GetCSVListofDBFields, " FROM ", _FKT_CaseDockets.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseDockets.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseDockets.Load(DBCmd)
+                Catch
+                    _FKT_CaseDockets = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseDockets.ParentItem = Me
             _FKT_CaseDockets.ParentCase = Me
@@ -210,9 +240,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseEmails.GetCSVListofDBFields, " FROM ", _FKT_CaseEmails.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseEmails.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseEmails.Load(DBCmd)
+                Catch
+                    _FKT_CaseEmails = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseEmails.ParentItem = Me
             _FKT_CaseEmails.ParentCase = Me
@@ -234,9 +270,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseEmailDocuments.GetCSVListofDBFields, " FROM ", _FKT_CaseEmailDocuments.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseEmailDocuments.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseEmailDocuments.Load(DBCmd)
+                Catch
+                    _FKT_CaseEmailDocuments = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseEmailDocuments.ParentItem = Me
             _FKT_CaseEmailDocuments.ParentCase = Me
@@ -258,9 +300,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseEvents.GetCSVListofDBFields, " FROM ", _FKT_CaseEvents.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseEvents.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseEvents.Load(DBCmd)
+                Catch
+                    _FKT_CaseEvents = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseEvents.ParentItem = Me
             _FKT_CaseEvents.ParentCase = Me
@@ -282,9 +330,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseEvidences.GetCSVListofDBFields, " FROM ", _FKT_CaseEvidences.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseEvidences.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseEvidences.Load(DBCmd)
+                Catch
+                    _FKT_CaseEvidences = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseEvidences.ParentItem = Me
             _FKT_CaseEvidences.ParentCase = Me
@@ -306,9 +360,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseFees.GetCSVListofDBFields, " FROM ", _FKT_CaseFees.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseFees.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseFees.Load(DBCmd)
+                Catch
+                    _FKT_CaseFees = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseFees.ParentItem = Me
             _FKT_CaseFees.ParentCase = Me
@@ -330,9 +390,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseFileTrails.GetCSVListofDBFields, " FROM ", _FKT_CaseFileTrails.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseFileTrails.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseFileTrails.Load(DBCmd)
+                Catch
+                    _FKT_CaseFileTrails = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseFileTrails.ParentItem = Me
             _FKT_CaseFileTrails.ParentCase = Me
@@ -354,9 +420,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseForeclosures.GetCSVListofDBFields, " FROM ", _FKT_CaseForeclosures.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseForeclosures.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseForeclosures.Load(DBCmd)
+                Catch
+                    _FKT_CaseForeclosures = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseForeclosures.ParentItem = Me
             _FKT_CaseForeclosures.ParentCase = Me
@@ -378,9 +450,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseHoldingAccounts.GetCSVListofDBFields, " FROM ", _FKT_CaseHoldingAccounts.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseHoldingAccounts.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseHoldingAccounts.Load(DBCmd)
+                Catch
+                    _FKT_CaseHoldingAccounts = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseHoldingAccounts.ParentItem = Me
             _FKT_CaseHoldingAccounts.ParentCase = Me
@@ -402,9 +480,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseLiens.GetCSVListofDBFields, " FROM ", _FKT_CaseLiens.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseLiens.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseLiens.Load(DBCmd)
+                Catch
+                    _FKT_CaseLiens = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseLiens.ParentItem = Me
             _FKT_CaseLiens.ParentCase = Me
@@ -426,9 +510,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseListPartyTrackers.GetCSVListofDBFields, " FROM ", _FKT_CaseListPartyTrackers.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseListPartyTrackers.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseListPartyTrackers.Load(DBCmd)
+                Catch
+                    _FKT_CaseListPartyTrackers = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseListPartyTrackers.ParentItem = Me
             _FKT_CaseListPartyTrackers.ParentCase = Me
@@ -450,9 +540,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseMarriages.GetCSVListofDBFields, " FROM ", _FKT_CaseMarriages.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseMarriages.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseMarriages.Load(DBCmd)
+                Catch
+                    _FKT_CaseMarriages = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseMarriages.ParentItem = Me
             _FKT_CaseMarriages.ParentCase = Me
@@ -474,9 +570,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseMotions.GetCSVListofDBFields, " FROM ", _FKT_CaseMotions.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseMotions.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseMotions.Load(DBCmd)
+                Catch
+                    _FKT_CaseMotions = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseMotions.ParentItem = Me
             _FKT_CaseMotions.ParentCase = Me
@@ -498,9 +600,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseNotes.GetCSVListofDBFields, " FROM ", _FKT_CaseNotes.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseNotes.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseNotes.Load(DBCmd)
+                Catch
+                    _FKT_CaseNotes = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseNotes.ParentItem = Me
             _FKT_CaseNotes.ParentCase = Me
@@ -522,9 +630,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseNotifications.GetCSVListofDBFields, " FROM ", _FKT_CaseNotifications.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseNotifications.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseNotifications.Load(DBCmd)
+                Catch
+                    _FKT_CaseNotifications = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseNotifications.ParentItem = Me
             _FKT_CaseNotifications.ParentCase = Me
@@ -546,9 +660,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseParcels.GetCSVListofDBFields, " FROM ", _FKT_CaseParcels.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseParcels.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseParcels.Load(DBCmd)
+                Catch
+                    _FKT_CaseParcels = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseParcels.ParentItem = Me
             _FKT_CaseParcels.ParentCase = Me
@@ -571,9 +691,15 @@ Partial Public MustInherit Class cBaseCase
             If Me.ID > 0 Then 'load it
                 Dim SQLWhereClause As String = String.Concat("SELECT ", _FKT_CaseParties.GetCSVListofDBFields, " FROM ", _FKT_CaseParties.GetTableName, " WITH (NOLOCK) WHERE CaseID = @CaseID")
                 Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(SQLWhereClause)
-                DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                _FKT_CaseParties.Load(DBCmd)
-                DBCmd.Dispose()
+                Try
+                    DBCmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
+                    _FKT_CaseParties.Load(DBCmd)
+                Catch
+                    _FKT_CaseParties = Nothing
+                    Throw
+                Finally
+                    DBCmd.Dispose()
+                End Try
             End If 'loaded
             _FKT_CaseParties.ParentItem = Me
             _FKT_CaseParties.ParentCase = Me
