@@ -82,8 +82,11 @@ Public MustInherit Class cBaseCaseAdditionalFields
         Dim _WithClauseStr As String = "SELECT " + Me.GetCSVListofDBFields + " FROM " + Me.GetTableName + " WITH (NOLOCK) WHERE CaseID = @CaseID"
         Dim _Cmd As Common.DbCommand = MyBase._DB.GetCommand(_WithClauseStr)
         _Cmd.Parameters.Add(MyBase._DB.Param("@CaseID", pCaseID))
-        LoadByCaseID = MyBase.Load(_Cmd)
-        _Cmd.Dispose()
+        Try
+            LoadByCaseID = MyBase.Load(_Cmd)
+        Finally
+            _Cmd.Dispose()
+        End Try
     End Function
 
     <FENRIZA.SharedRemoting.Attributes.IndexInfoItem("PK_tblCaseAdditionalField", "", True, True, True, "tblCaseAdditionalField", "CaseAdditionalFieldID")> _
@@ -93,8 +96,11 @@ Public MustInherit Class cBaseCaseAdditionalFields
         Dim _WithClauseStr As String = "SELECT " + Me.GetCSVListofDBFields + " FROM " + Me.GetTableName + " WITH (NOLOCK) WHERE CaseAdditionalFieldID = @CaseAdditionalFieldID"
         Dim _Cmd As Common.DbCommand = MyBase._DB.GetCommand(_WithClauseStr)
         _Cmd.Parameters.Add(MyBase._DB.Param("@CaseAdditionalFieldID", pCaseAdditionalFieldID))
-        LoadByCaseAdditionalFieldID = MyBase.Load(_Cmd)
-        _Cmd.Dispose()
+        Try
+            LoadByCaseAdditionalFieldID = MyBase.Load(_Cmd)
+        Finally
+            _Cmd.Dispose()
+        End Try
     End Function
 
     <System.ComponentModel.Description("Get an object in this collection based on the IX_tblCaseAdditionalField_CaseID index on the CaseID column")> _
