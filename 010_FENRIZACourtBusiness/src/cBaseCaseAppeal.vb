@@ -441,13 +441,19 @@ Public MustInherit Class cBaseCaseAppeal
 					Dim sSQL As String = "SELECT " & _FKT_CaseAppealDates.GetCSVListofDBFields & " FROM " & _FKT_CaseAppealDates.GetTableName & " WITH (NOLOCK) WHERE CaseAppealID = @CaseAppealID"
 					Dim cmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sSQL)
 
-					'-- Add the Argument for the CaseAppealID Field
-					cmd.Parameters.Add(_DB.Param("@CaseAppealID", CaseAppealID))
+					Try
+						'-- Add the Argument for the CaseAppealID Field
+						cmd.Parameters.Add(_DB.Param("@CaseAppealID", CaseAppealID))
 
-					'-- Load the Collection off the Foreign Key
-					_FKT_CaseAppealDates.Load(cmd)
-					' The command is released once Load has filled the collection.
-					cmd.Dispose()
+						'-- Load the Collection off the Foreign Key
+						_FKT_CaseAppealDates.Load(cmd)
+					Catch
+						_FKT_CaseAppealDates = Nothing
+						Throw
+					Finally
+						' The command is released whether or not Load succeeds.
+						cmd.Dispose()
+					End Try
 				End If
 
 				' The parent links are set after loading, so they apply both to the loaded
