@@ -142,16 +142,18 @@ Public MustInherit Class cBaseCaseAppealDates
                " WHERE CaseAppealDateID = @CaseAppealDateID"
 
         lDBCmd = _DB.GetCommand(lSQL)
-        ' The parameter name must match @CaseAppealDateID in the SQL text above, or the query
-        ' has no value to bind.
-        lDBCmd.Parameters.Add(_DB.Param("@CaseAppealDateID", pCaseAppealDateID))
+        Try
+            ' The parameter name must match @CaseAppealDateID in the SQL text above, or the query
+            ' has no value to bind.
+            lDBCmd.Parameters.Add(_DB.Param("@CaseAppealDateID", pCaseAppealDateID))
 
-        ' CaseAppealDateID is the primary key, so at most one row can match.
-        lReturn = Me.Load(lDBCmd)
-
-        ' The command is disposed once Load has returned and is not reused.
-        lDBCmd.Dispose()
-        lDBCmd = Nothing
+            ' CaseAppealDateID is the primary key, so at most one row can match.
+            lReturn = Me.Load(lDBCmd)
+        Finally
+            ' The command is disposed once Load has finished and is not reused.
+            lDBCmd.Dispose()
+            lDBCmd = Nothing
+        End Try
 
         Return lReturn
 
@@ -185,12 +187,14 @@ Public MustInherit Class cBaseCaseAppealDates
                " WHERE CaseAppealDateType = @CaseAppealDateType"
 
         lDBCmd = _DB.GetCommand(lSQL)
-        lDBCmd.Parameters.Add(_DB.Param("@CaseAppealDateType", pCaseAppealDateType))
+        Try
+            lDBCmd.Parameters.Add(_DB.Param("@CaseAppealDateType", pCaseAppealDateType))
 
-        lReturn = Me.Load(lDBCmd)
-
-        lDBCmd.Dispose()
-        lDBCmd = Nothing
+            lReturn = Me.Load(lDBCmd)
+        Finally
+            lDBCmd.Dispose()
+            lDBCmd = Nothing
+        End Try
 
         Return lReturn
 
@@ -222,12 +226,14 @@ Public MustInherit Class cBaseCaseAppealDates
                " WHERE CaseAppealID = @CaseAppealID"
 
         lDBCmd = _DB.GetCommand(lSQL)
-        lDBCmd.Parameters.Add(_DB.Param("@CaseAppealID", pCaseAppealID))
+        Try
+            lDBCmd.Parameters.Add(_DB.Param("@CaseAppealID", pCaseAppealID))
 
-        lReturn = Me.Load(lDBCmd)
-
-        lDBCmd.Dispose()
-        lDBCmd = Nothing
+            lReturn = Me.Load(lDBCmd)
+        Finally
+            lDBCmd.Dispose()
+            lDBCmd = Nothing
+        End Try
 
         Return lReturn
 
