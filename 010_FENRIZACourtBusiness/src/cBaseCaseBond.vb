@@ -173,7 +173,7 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
     End Property
     ''' <summary>
     ''' CaseBondID and ID read and write the same _CaseBondID field. Only this setter records the
-    ''' change, raises CaseBondIDChanged and clears the action-taken cache.
+    ''' change, raises CaseBondIDChanged and clears the child caches.
     ''' </summary>
     <DBColumn(False, DbType.Int32, PrimaryKey:=True, Description:="Primary key/identity field for tblCaseBond", MaxLength:=4, DefaultValue:="", NativeType:="int", OBTS:=False, ColumnName:="CaseBondID")> _
     <Description("Primary key/identity field for tblCaseBond")> _
@@ -190,6 +190,8 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
             ' CaseBondActionTakens query again with the new key. Without this, that property would
             ' keep returning the rows loaded for the previous key.
             Me._FKT_CaseBondActionTakens = Nothing
+            Me._FKT_CasebondForfeitureRealizations = Nothing
+            Me._FKT_RelatedCaseBonds = Nothing
             ' ValueChanged runs before the assignment so the field still holds the old value when
             ' it is passed in. Moving the assignment above this line would pass the new value
             ' twice.
@@ -1418,7 +1420,7 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
     ''' <summary>
     ''' This loads, on first read, the tblCasebondForfeitureRealization rows whose CaseBondID equals
     ''' this bond's key. The result is cached in _FKT_CasebondForfeitureRealizations; assigning
-    ''' CaseBondID does not clear this cache.
+    ''' a different CaseBondID clears this cache.
     ''' </summary>
     <ForeignKeyTable("tblCasebondForfeitureRealization", "CaseBondID", "tblCaseBond", "CaseBondID", CascadeSave:=True)> _
 <Description("Returns a Collection of rows from dbo.tblCaseBond (Primary storage for Bonds, desptie the name there is no Bond table, this contains all bond related information.) based on values of CaseBondID ")> _
@@ -1450,8 +1452,8 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
     End Property
     ''' <summary>
     ''' This loads, on first read, the tblRelatedCaseBond rows whose CaseBondID equals this bond's
-    ''' key. The result is cached in _FKT_RelatedCaseBonds; assigning CaseBondID does not clear this
-    ''' cache.
+    ''' key. The result is cached in _FKT_RelatedCaseBonds; assigning a different CaseBondID clears
+    ''' this cache.
     ''' </summary>
     <ForeignKeyTable("tblRelatedCaseBond", "CaseBondID", "tblCaseBond", "CaseBondID", CascadeSave:=True)> _
 <Description("Returns a Collection of rows from dbo.tblCaseBond (Primary storage for Bonds, desptie the name there is no Bond table, this contains all bond related information.) based on values of CaseBondID ")> _
