@@ -27,11 +27,12 @@ Partial Public MustInherit Class cBaseCaseCharge
 		End Get
 		Set(value as String)
 			' VB's <> treats Nothing and "" as equal, so assigning Nothing to an empty field
-			' does nothing. Any other value that differs must not be Nothing, because its
-			' Length and Trim are used below. The test uses the untrimmed value. With the
+			' does nothing. Assigning Nothing to a non-empty field clears it to an empty
+			' string. The test uses the untrimmed value. With the
 			' field holding "abc", setting "abc " passes the test, records a change and raises
 			' the event, yet the stored value stays "abc".
 			If _TextField17 <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The limit applies before trimming. A 501-character value ending in a space
 				' throws, although trimming would leave 500. Because the check comes first, a
 				' throw leaves the field and change tracking untouched.
@@ -61,6 +62,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' limit is checked before trimming, and the change is recorded with the untrimmed
 			' value.
 			If _TextField18 <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("TextField18", _TextField18, value)
 				_TextField18 = value.Trim()
@@ -82,6 +84,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' limit is checked before trimming, and the change is recorded with the untrimmed
 			' value.
 			If _TextField19 <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("TextField19", _TextField19, value)
 				_TextField19 = value.Trim()
@@ -103,6 +106,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' limit is checked before trimming, and the change is recorded with the untrimmed
 			' value.
 			If _TextField20 <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("TextField20", _TextField20, value)
 				_TextField20 = value.Trim()
@@ -121,9 +125,10 @@ Partial Public MustInherit Class cBaseCaseCharge
 		End Get
 		Set(value as String)
 			' No length check here, and the column attribute declares MaxLength -1. Otherwise
-			' the rules match TextField17: Nothing equals an empty field, a differing value
-			' must not be Nothing, and the comparison uses the untrimmed value.
+			' the rules match TextField17: Nothing equals an empty field, Nothing over text
+			' clears it, and the comparison uses the untrimmed value.
 			If _TextField21 <> value Then 
+				If value Is Nothing Then value = String.Empty
 				ValueChanged("TextField21", _TextField21, value)
 				_TextField21 = value.Trim()
 				if me._bSuppressDirty = false then RaiseEvent TextField21Changed(Me, EventArgs.Empty)
@@ -143,6 +148,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' No length check, as for TextField21. Comparison, change recording and the event
 			' follow TextField17.
 			If _TextField22 <> value Then 
+				If value Is Nothing Then value = String.Empty
 				ValueChanged("TextField22", _TextField22, value)
 				_TextField22 = value.Trim()
 				if me._bSuppressDirty = false then RaiseEvent TextField22Changed(Me, EventArgs.Empty)
@@ -162,6 +168,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' No length check, as for TextField21. Comparison, change recording and the event
 			' follow TextField17.
 			If _TextField23 <> value Then 
+				If value Is Nothing Then value = String.Empty
 				ValueChanged("TextField23", _TextField23, value)
 				_TextField23 = value.Trim()
 				if me._bSuppressDirty = false then RaiseEvent TextField23Changed(Me, EventArgs.Empty)
@@ -181,6 +188,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' No length check, as for TextField21. Comparison, change recording and the event
 			' follow TextField17.
 			If _TextField24 <> value Then 
+				If value Is Nothing Then value = String.Empty
 				ValueChanged("TextField24", _TextField24, value)
 				_TextField24 = value.Trim()
 				if me._bSuppressDirty = false then RaiseEvent TextField24Changed(Me, EventArgs.Empty)
@@ -200,6 +208,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' No length check, as for TextField21. Comparison, change recording and the event
 			' follow TextField17.
 			If _TextField25 <> value Then 
+				If value Is Nothing Then value = String.Empty
 				ValueChanged("TextField25", _TextField25, value)
 				_TextField25 = value.Trim()
 				if me._bSuppressDirty = false then RaiseEvent TextField25Changed(Me, EventArgs.Empty)
@@ -219,6 +228,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' Same rules as TextField17 with a limit of 255. A 256-character value throws even
 			' if it would trim to 255 or less.
 			If _CourtProvision <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("CourtProvision", _CourtProvision, value)
 				_CourtProvision = value.Trim()
@@ -248,8 +258,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeProbationConditions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeProbationConditions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeProbationConditions.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeProbationConditions.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeProbationConditions = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				' Parent links are set whether or not rows were loaded. Items added to the
 				' empty collection of a new charge still point back to this charge.
@@ -276,8 +292,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeProbationDosages.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeProbationDosages.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeProbationDosages.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeProbationDosages.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeProbationDosages = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeProbationDosages.ParentItem = me
 				_FKT_CaseChargeProbationDosages.ParentCaseCharge = Me
@@ -302,8 +324,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeProbationSanctions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeProbationSanctions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeProbationSanctions.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeProbationSanctions.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeProbationSanctions = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeProbationSanctions.ParentItem = me
 				_FKT_CaseChargeProbationSanctions.ParentCaseCharge = Me
@@ -328,8 +356,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeRecommendations.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeRecommendations.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeRecommendations.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeRecommendations.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeRecommendations = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeRecommendations.ParentItem = me
 				_FKT_CaseChargeRecommendations.ParentCaseCharge = Me
@@ -354,8 +388,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeSentences.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentences.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeSentences.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeSentences.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeSentences = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeSentences.ParentItem = me
 				_FKT_CaseChargeSentences.ParentCaseCharge = Me
@@ -380,8 +420,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeSentenceProvisions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceProvisions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeSentenceProvisions.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeSentenceProvisions.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeSentenceProvisions = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeSentenceProvisions.ParentItem = me
 				_FKT_CaseChargeSentenceProvisions.ParentCaseCharge = Me
@@ -406,8 +452,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeSentenceStatuses.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceStatuses.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeSentenceStatuses.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeSentenceStatuses.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeSentenceStatuses = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeSentenceStatuses.ParentItem = me
 				_FKT_CaseChargeSentenceStatuses.ParentCaseCharge = Me
@@ -432,8 +484,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_CaseChargeSpecialSentenceProvisions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSpecialSentenceProvisions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_CaseChargeSpecialSentenceProvisions.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CaseChargeSpecialSentenceProvisions.Load(cmdSelect)
+					Catch
+						_FKT_CaseChargeSpecialSentenceProvisions = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_CaseChargeSpecialSentenceProvisions.ParentItem = me
 				_FKT_CaseChargeSpecialSentenceProvisions.ParentCaseCharge = Me
@@ -459,8 +517,14 @@ Partial Public MustInherit Class cBaseCaseCharge
 					Dim strSQL as String = "SELECT " & _FKT_PartyImages.GetCSVListofDBFields & " FROM " & _FKT_PartyImages.GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 					Dim cmdSelect as DbCommand = _DB.GetCommand(strSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@CaseChargeID", Me.CaseChargeID))
-					_FKT_PartyImages.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_PartyImages.Load(cmdSelect)
+					Catch
+						_FKT_PartyImages = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If	
 				_FKT_PartyImages.ParentItem = me
 				_FKT_PartyImages.ParentCaseCharge = Me
