@@ -429,7 +429,8 @@ Public MustInherit Class cBaseCaseChargeProbationCondition
         Set(value As String)
             ' VB string comparison treats Nothing as equal to an empty string. Assigning Nothing
             ' while the code is empty is therefore ignored. Assigning Nothing while a code is
-            ' stored reaches value.Length.
+            ' stored clears it to an empty string.
+            If value Is Nothing Then value = String.Empty
             If Me._ProbationConditionCode <> value Then
                 ' This limit matches MaxLength:=50 on the column attribute, so change both
                 ' together.
