@@ -28,7 +28,7 @@ Public MustInherit Class cBaseCaseChargeProbationSanction
     Protected _ProbationOfficerID As Integer = 0
     ''' <summary>
     ''' Starts as an empty string. Through the Notes setter a Nothing value either compares
-    ''' equal to "" or reaches Value.Trim, so Nothing is never stored.
+    ''' equal to "" or is stored as an empty string, so Nothing is never stored.
     ''' </summary>
     Protected _Notes As String = String.Empty
     ''' <summary>
@@ -249,7 +249,7 @@ Public MustInherit Class cBaseCaseChargeProbationSanction
                 ' trimmed. Example: with the current value "ok" and a new value "ok  ", the
                 ' two differ, so ValueChanged and NotesChanged both run, yet the stored text
                 ' stays "ok".
-                _Notes = Value.Trim
+                _Notes = If(Value Is Nothing, String.Empty, Value.Trim)
                 If Me._bSuppressDirty = False Then
                     RaiseEvent NotesChanged(Me, EventArgs.Empty)
                 End If
