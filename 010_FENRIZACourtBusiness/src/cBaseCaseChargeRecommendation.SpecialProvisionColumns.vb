@@ -22,10 +22,10 @@ Partial Public Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal value As String)
             ' VB string <> treats Nothing and "" as equal, so assigning Nothing over an empty or
-            ' Nothing field is ignored. Assigning Nothing over a non-empty value passes this test,
-            ' and the next line then reads value.Length. To clear a slot, pass "" rather than
-            ' Nothing.
+            ' Nothing field is ignored. Assigning Nothing over a non-empty value passes this test
+            ' and clears the slot to an empty string.
             If _SpecialSentenceProvision3 <> value Then
+                If value Is Nothing Then value = ""
                 ' The limit is checked before trimming. A value of 48 characters plus 3 trailing
                 ' spaces is 51 long and is rejected, although it would be stored as 48. The check
                 ' comes before ValueChanged, so a rejected value reaches neither ValueChanged nor
@@ -65,6 +65,7 @@ Partial Public Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal value As String)
             If _SpecialSentenceProvision4 <> value Then
+                If value Is Nothing Then value = ""
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("SpecialSentenceProvision4", _SpecialSentenceProvision4, value)
                 ' Trimming here means a value with trailing spaces always reads back shorter than
@@ -91,6 +92,7 @@ Partial Public Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal value As String)
             If _SpecialSentenceProvision5 <> value Then
+                If value Is Nothing Then value = ""
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("SpecialSentenceProvision5", _SpecialSentenceProvision5, value)
                 _SpecialSentenceProvision5 = value.Trim
@@ -115,6 +117,7 @@ Partial Public Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal value As String)
             If _SpecialSentenceProvision6 <> value Then
+                If value Is Nothing Then value = ""
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("SpecialSentenceProvision6", _SpecialSentenceProvision6, value)
                 _SpecialSentenceProvision6 = value.Trim
@@ -139,6 +142,7 @@ Partial Public Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal value As String)
             If _SpecialSentenceProvision7 <> value Then
+                If value Is Nothing Then value = ""
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("SpecialSentenceProvision7", _SpecialSentenceProvision7, value)
                 _SpecialSentenceProvision7 = value.Trim
