@@ -65,12 +65,12 @@ Public MustInherit Class cBaseCaseChargeRecommendations
     ' parameter, not joined into the SQL.
     Dim SQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & Me.GetTableName & " WITH (NOLOCK)" _
              & " WHERE CaseChargeRecommendationID = @CaseChargeRecommendationID"
-    Dim Cmd As Common.DbCommand = _DB.GetCommand(SQL)
-    Cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", pCaseChargeRecommendationID))
-    ' Returns the number of rows loaded. Since the key is the primary key, this is 0 or 1.
-    Dim Ret As Integer = Load(Cmd)
-    Cmd.Dispose()
-    Return Ret
+    Using Cmd As Common.DbCommand = _DB.GetCommand(SQL)
+      Cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", pCaseChargeRecommendationID))
+      ' Returns the number of rows loaded. Since the key is the primary key, this is 0 or 1.
+      Dim Ret As Integer = Load(Cmd)
+      Return Ret
+    End Using
   End Function
 
   ''' <summary>
