@@ -259,6 +259,7 @@ Set(ByVal Value As String)
 ' over a stored "ABC" therefore counts as a change and raises the event, although
 ' the stored text stays "ABC".
 If _Commitment <> Value Then
+	If Value Is Nothing Then Value = String.Empty
 	' The limit is checked before trimming. A 48-character entry with three
 	' trailing spaces (51 characters) throws here, even though it would be 48
 	' characters after Trim. The throw leaves the field unchanged, records no
@@ -291,6 +292,7 @@ Return _FollowedBy
 End Get
 Set(ByVal Value As String)
 If _FollowedBy <> Value Then
+	If Value Is Nothing Then Value = String.Empty
 	' This uses the same untrimmed 50-character check as Commitment; a throw
 	' leaves FollowedBy unchanged.
 	If Value.Length > 50 Then
@@ -545,6 +547,7 @@ Return _BookingNumber
 End Get
 Set(ByVal Value As String)
 If _BookingNumber <> Value Then
+	If Value Is Nothing Then Value = String.Empty
 	' This uses the same untrimmed 50-character check as Commitment; a throw
 	' leaves BookingNumber unchanged.
 	If Value.Length > 50 Then
@@ -570,6 +573,7 @@ Return _CommunityControlLengthCode
 End Get
 Set(ByVal Value As String)
 If _CommunityControlLengthCode <> Value Then
+	If Value Is Nothing Then Value = String.Empty
 	' This uses the same untrimmed 50-character check as Commitment; a throw
 	' leaves CommunityControlLengthCode unchanged.
 	If Value.Length > 50 Then
