@@ -63,9 +63,9 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
     End Get
     Set(ByVal Value As String)
       ' `<>` treats Nothing and "" as equal, so switching between them is not a change. A
-      ' Nothing value that passes this test throws at Value.Length, so Nothing can only be
-      ' assigned over Nothing or "".
+      ' Nothing value that passes this test is stored as an empty string.
       If _DLModificationCode <> Value Then
+        If Value Is Nothing Then Value = String.Empty
         ' The limit is checked before trimming. A 48-character code with three trailing spaces
         ' (51) throws, even though the trimmed 48 characters would fit.
         If Value.Length > 50 Then
@@ -144,8 +144,14 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
           Dim Command As DbCommand = _DB.GetCommand(sSQL)
           ' The filter uses CaseChargeSentenceID, while the guard above tests ID.
           Command.Parameters.Add(_DB.Param("@CaseChargeSentenceID", Me.CaseChargeSentenceID))
-          _FKT_CaseChargeSentenceProbationConditions.Load(Command)
-          Command.Dispose()
+          Try
+            _FKT_CaseChargeSentenceProbationConditions.Load(Command)
+          Catch
+            _FKT_CaseChargeSentenceProbationConditions = Nothing
+            Throw
+          Finally
+            Command.Dispose()
+          End Try
         End If
         ' Both parent links are set whether or not rows were loaded, and before InitChildClass
         ' runs.
@@ -170,8 +176,14 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
           Dim sSQL As String = "SELECT " & _FKT_CaseChargeSentenceSentenceProvisions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceSentenceProvisions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeSentenceID = @CaseChargeSentenceID"
           Dim Command As DbCommand = _DB.GetCommand(sSQL)
           Command.Parameters.Add(_DB.Param("@CaseChargeSentenceID", Me.CaseChargeSentenceID))
-          _FKT_CaseChargeSentenceSentenceProvisions.Load(Command)
-          Command.Dispose()
+          Try
+            _FKT_CaseChargeSentenceSentenceProvisions.Load(Command)
+          Catch
+            _FKT_CaseChargeSentenceSentenceProvisions = Nothing
+            Throw
+          Finally
+            Command.Dispose()
+          End Try
         End If
         _FKT_CaseChargeSentenceSentenceProvisions.ParentItem = Me
         _FKT_CaseChargeSentenceSentenceProvisions.ParentCaseChargeSentence = Me
@@ -194,8 +206,14 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
           Dim sSQL As String = "SELECT " & _FKT_CaseChargeSentenceSentenceStatuses.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceSentenceStatuses.GetTableName & " WITH (NOLOCK) WHERE CaseChargeSentenceID = @CaseChargeSentenceID"
           Dim Command As DbCommand = _DB.GetCommand(sSQL)
           Command.Parameters.Add(_DB.Param("@CaseChargeSentenceID", Me.CaseChargeSentenceID))
-          _FKT_CaseChargeSentenceSentenceStatuses.Load(Command)
-          Command.Dispose()
+          Try
+            _FKT_CaseChargeSentenceSentenceStatuses.Load(Command)
+          Catch
+            _FKT_CaseChargeSentenceSentenceStatuses = Nothing
+            Throw
+          Finally
+            Command.Dispose()
+          End Try
         End If
         _FKT_CaseChargeSentenceSentenceStatuses.ParentItem = Me
         _FKT_CaseChargeSentenceSentenceStatuses.ParentCaseChargeSentence = Me
@@ -219,8 +237,14 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
           Dim sSQL As String = "SELECT " & _FKT_CaseChargeSentenceSpecialSentenceProvisions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceSpecialSentenceProvisions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeSentenceID = @CaseChargeSentenceID"
           Dim Command As DbCommand = _DB.GetCommand(sSQL)
           Command.Parameters.Add(_DB.Param("@CaseChargeSentenceID", Me.CaseChargeSentenceID))
-          _FKT_CaseChargeSentenceSpecialSentenceProvisions.Load(Command)
-          Command.Dispose()
+          Try
+            _FKT_CaseChargeSentenceSpecialSentenceProvisions.Load(Command)
+          Catch
+            _FKT_CaseChargeSentenceSpecialSentenceProvisions = Nothing
+            Throw
+          Finally
+            Command.Dispose()
+          End Try
         End If
         _FKT_CaseChargeSentenceSpecialSentenceProvisions.ParentItem = Me
         _FKT_CaseChargeSentenceSpecialSentenceProvisions.ParentCaseChargeSentence = Me
