@@ -282,6 +282,7 @@ Public MustInherit Class cBaseCaseChargeSentenceProvision
             ' String.Empty under =, so assigning Nothing while the field is empty returns here
             ' without touching Length.
             If _SentenceProvision = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             'Test Max Length If any
             If Value.Length > 50 Then
                 ' The 50-character limit is checked before trimming. For example, 48 characters
