@@ -77,12 +77,14 @@ Protected _FKP_CaseChargeSentence As cCaseChargeSentence = Nothing
                            " WHERE CaseChargeSentenceSentenceProvisionID = @CaseChargeSentenceSentenceProvisionID"
       Dim dbComm As DbCommand = Me._DB.GetCommand(sSQL)
 
-      dbComm.Parameters.Add(Me._DB.Param("@CaseChargeSentenceSentenceProvisionID", pCaseChargeSentenceSentenceProvisionID))
-      LoadByCaseChargeSentenceSentenceProvisionID = Me.Load(dbComm)
-
-      ' The command is disposed only after Load has finished reading through it. The function
-      ' returns whatever Load reports.
-      dbComm.Dispose()
+      Try
+          dbComm.Parameters.Add(Me._DB.Param("@CaseChargeSentenceSentenceProvisionID", pCaseChargeSentenceSentenceProvisionID))
+          LoadByCaseChargeSentenceSentenceProvisionID = Me.Load(dbComm)
+      Finally
+          ' The command is disposed only after Load has finished reading through it. The function
+          ' returns whatever Load reports.
+          dbComm.Dispose()
+      End Try
   End Function
   '''--- < Summary >
   ''' <summary>
@@ -97,10 +99,12 @@ Protected _FKP_CaseChargeSentence As cCaseChargeSentence = Nothing
                            " WHERE CaseChargeSentenceID = @CaseChargeSentenceID"
       Dim dbComm As DbCommand = Me._DB.GetCommand(sSQL)
 
-      dbComm.Parameters.Add(Me._DB.Param("@CaseChargeSentenceID", pCaseChargeSentenceID))
-      LoadByCaseChargeSentenceID = Me.Load(dbComm)
-
-      dbComm.Dispose()
+      Try
+          dbComm.Parameters.Add(Me._DB.Param("@CaseChargeSentenceID", pCaseChargeSentenceID))
+          LoadByCaseChargeSentenceID = Me.Load(dbComm)
+      Finally
+          dbComm.Dispose()
+      End Try
   End Function
   '''--- < Summary >
   ''' <summary>
@@ -117,10 +121,12 @@ Protected _FKP_CaseChargeSentence As cCaseChargeSentence = Nothing
                            " WHERE Sequence = @Sequence"
       Dim dbComm As DbCommand = Me._DB.GetCommand(sSQL)
 
-      dbComm.Parameters.Add(Me._DB.Param("@Sequence", pSequence))
-      LoadBySequence = Me.Load(dbComm)
-
-      dbComm.Dispose()
+      Try
+          dbComm.Parameters.Add(Me._DB.Param("@Sequence", pSequence))
+          LoadBySequence = Me.Load(dbComm)
+      Finally
+          dbComm.Dispose()
+      End Try
   End Function
   '''--- < Summary >
   ''' <summary>
@@ -137,10 +143,12 @@ Protected _FKP_CaseChargeSentence As cCaseChargeSentence = Nothing
                            " WHERE SentenceProvision = @SentenceProvision"
       Dim dbComm As DbCommand = Me._DB.GetCommand(sSQL)
 
-      dbComm.Parameters.Add(Me._DB.Param("@SentenceProvision", pSentenceProvision))
-      LoadBySentenceProvision = Me.Load(dbComm)
-
-      dbComm.Dispose()
+      Try
+          dbComm.Parameters.Add(Me._DB.Param("@SentenceProvision", pSentenceProvision))
+          LoadBySentenceProvision = Me.Load(dbComm)
+      Finally
+          dbComm.Dispose()
+      End Try
   End Function
 
 #End Region
