@@ -40,10 +40,13 @@ Public MustInherit Class cBaseCaseChargeSentenceSentenceStatuses
       ' itself.
       Dim lsql As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseChargeSentenceSentenceStatusID = @CaseChargeSentenceSentenceStatusID"
       Dim lCmd = _DB.GetCommand(lsql)
-      lCmd.Parameters.Add(_DB.Param("@CaseChargeSentenceSentenceStatusID", pCaseChargeSentenceSentenceStatusID))
-      ' The primary key makes at most one row match, so Load's result here is zero or one.
-      LoadByCaseChargeSentenceSentenceStatusID = Load(lCmd)
-      lCmd.Dispose()
+      Try
+        lCmd.Parameters.Add(_DB.Param("@CaseChargeSentenceSentenceStatusID", pCaseChargeSentenceSentenceStatusID))
+        ' The primary key makes at most one row match, so Load's result here is zero or one.
+        LoadByCaseChargeSentenceSentenceStatusID = Load(lCmd)
+      Finally
+        lCmd.Dispose()
+      End Try
 
     End Function
 
