@@ -238,6 +238,7 @@ Public MustInherit Class cBaseCaseChargeSpecialSentenceProvision
 			' compares equal to an empty string, so assigning Nothing while the field is empty
 			' exits here.
 			If _SpecialSentenceProvision = Value Then Exit Property
+			If Value Is Nothing Then Value = String.Empty
 			' The 50-character limit is checked before trimming. For example, 48 characters
 			' plus 3 trailing spaces (51) throws, even though the trimmed text would fit the
 			' varchar(50) column.
