@@ -62,14 +62,16 @@ Public MustInherit Class cBaseCaseChargeSpecialSentenceProvisions
     Dim cSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseChargeID = @CaseChargeID"
 
     Dim cmd As Common.DbCommand = _DB.GetCommand(cSQL)
-    cmd.Parameters.Add(_DB.Param("@CaseChargeID", pCaseChargeID))
+    Try
+      cmd.Parameters.Add(_DB.Param("@CaseChargeID", pCaseChargeID))
 
-    ' Load's result is returned unchanged: the record count, or -1 when cancelled. Callers that
-    ' add counts must check for -1 first.
-    LoadByCaseChargeID = Load(cmd)
-
-    ' The command is disposed only after Load returns normally.
-    cmd.Dispose()
+      ' Load's result is returned unchanged: the record count, or -1 when cancelled. Callers that
+      ' add counts must check for -1 first.
+      LoadByCaseChargeID = Load(cmd)
+    Finally
+      ' The command is disposed whether or not Load throws.
+      cmd.Dispose()
+    End Try
   End Function
 
   ''' <summary>
@@ -85,11 +87,13 @@ Public MustInherit Class cBaseCaseChargeSpecialSentenceProvisions
     Dim cSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseChargeRecommendationID = @CaseChargeRecommendationID"
 
     Dim cmd As Common.DbCommand = _DB.GetCommand(cSQL)
-    cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", pCaseChargeRecommendationID))
+    Try
+      cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", pCaseChargeRecommendationID))
 
-    LoadByCaseChargeRecommendationID = Load(cmd)
-
-    cmd.Dispose()
+      LoadByCaseChargeRecommendationID = Load(cmd)
+    Finally
+      cmd.Dispose()
+    End Try
   End Function
 
   ''' <summary>
@@ -107,11 +111,13 @@ Public MustInherit Class cBaseCaseChargeSpecialSentenceProvisions
     Dim cSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE Sequence = @Sequence"
 
     Dim cmd As Common.DbCommand = _DB.GetCommand(cSQL)
-    cmd.Parameters.Add(_DB.Param("@Sequence", pSequence))
+    Try
+      cmd.Parameters.Add(_DB.Param("@Sequence", pSequence))
 
-    LoadBySequence = Load(cmd)
-
-    cmd.Dispose()
+      LoadBySequence = Load(cmd)
+    Finally
+      cmd.Dispose()
+    End Try
   End Function
 
   ''' <summary>
@@ -129,11 +135,13 @@ Public MustInherit Class cBaseCaseChargeSpecialSentenceProvisions
     Dim cSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SpecialSentenceProvision = @SpecialSentenceProvision"
 
     Dim cmd As Common.DbCommand = _DB.GetCommand(cSQL)
-    cmd.Parameters.Add(_DB.Param("@SpecialSentenceProvision", pSpecialSentenceProvision))
+    Try
+      cmd.Parameters.Add(_DB.Param("@SpecialSentenceProvision", pSpecialSentenceProvision))
 
-    LoadBySpecialSentenceProvision = Load(cmd)
-
-    cmd.Dispose()
+      LoadBySpecialSentenceProvision = Load(cmd)
+    Finally
+      cmd.Dispose()
+    End Try
   End Function
 
   ''' <summary>
@@ -151,11 +159,13 @@ Public MustInherit Class cBaseCaseChargeSpecialSentenceProvisions
     Dim cSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseChargeSpecialSentenceProvisionID = @CaseChargeSpecialSentenceProvisionID"
 
     Dim cmd As Common.DbCommand = _DB.GetCommand(cSQL)
-    cmd.Parameters.Add(_DB.Param("@CaseChargeSpecialSentenceProvisionID", pCaseChargeSpecialSentenceProvisionID))
+    Try
+      cmd.Parameters.Add(_DB.Param("@CaseChargeSpecialSentenceProvisionID", pCaseChargeSpecialSentenceProvisionID))
 
-    LoadByCaseChargeSpecialSentenceProvisionID = Load(cmd)
-
-    cmd.Dispose()
+      LoadByCaseChargeSpecialSentenceProvisionID = Load(cmd)
+    Finally
+      cmd.Dispose()
+    End Try
   End Function
 
   ''' <summary>
