@@ -486,7 +486,7 @@ Public MustInherit Class cBaseCaseComplianceRequiredAmount
                 ' gets the untrimmed value while the field keeps the trimmed one. Setting " abc "
                 ' over a stored "abc" counts as a change and raises CommentChanged, even though
                 ' the stored text ends up the same.
-                _Comment = Value.Trim
+                If Value IsNot Nothing Then _Comment = Value.Trim Else _Comment = String.Empty
                 If Not _bSuppressDirty Then
                     RaiseEvent CommentChanged(Me, System.EventArgs.Empty)
                 End If
