@@ -9,7 +9,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 '''<remarks>
 '''</remarks>
 <Serializable()> _
-<SharedRemoting.Attributes.FENRIZATableInfo("tblCaseCompliance", "Keeps track of compliance information for various sentencing terms, between Case Fees and Charges/Sentencing.", SharedRemoting.Attributes.FENRIZATableInfo.eClassType.Table, SharedRemoting.Attributes.FENRIZATableInfo.eCollectionOrItem.Item, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCaseCompliance", CollectionClassName:="cCaseCompliances", HasGlobalPointer:=True, IsAdminClass:=False, IsSettingsClass:=False)> _
+<SharedRemoting.Attributes.FENRIZATableInfo("tblCaseCompliance", "Keeps track of compliance information for various sentencing terms, between Case Fees and Charges/Sentencing.", SharedRemoting.Attributes.FENRIZATableInfo.eClassType.Table, SharedRemoting.Attributes.FENRIZATableInfo.eCollectionOrItem.Collection, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCaseCompliance", CollectionClassName:="cCaseCompliances", HasGlobalPointer:=True, IsAdminClass:=False, IsSettingsClass:=False)> _
 <ComponentModel.Description("Collection of cCaseCompliance objects for tblCaseCompliance Table - Keeps track of compliance information for various sentencing terms, between Case Fees and Charges/Sentencing.")> _
 Public MustInherit Class cBaseCaseCompliances
 	Inherits FENRIZABaseClassCollection(Of cCaseCompliance)
