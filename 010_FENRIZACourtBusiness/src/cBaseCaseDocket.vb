@@ -1336,10 +1336,16 @@ Public MustInherit Class cBaseCaseDocket
 					' CaseDocketID and ID read the same field, so the key tested above is the
 					' key bound here.
 					dbcmd.Parameters.Add(_DB.Param("@CaseDocketID", CaseDocketID))
-					_FKT_CaseNotes.Load(dbcmd)
-					' The command is disposed right after Load returns, so Load has to finish
-					' reading from it before returning.
-					dbcmd.Dispose()
+					Try
+						_FKT_CaseNotes.Load(dbcmd)
+					Catch
+						_FKT_CaseNotes = Nothing
+						Throw
+					Finally
+						' The command is disposed right after Load returns, so Load has to finish
+						' reading from it before returning.
+						dbcmd.Dispose()
+					End Try
 				End If
 				' Both parent links are set only after Load. Nothing that runs inside Load can
 				' rely on ParentItem or ParentCaseDocket pointing at this row.
@@ -1375,8 +1381,14 @@ Public MustInherit Class cBaseCaseDocket
 								& " WHERE CaseDocketID = @CaseDocketID"
 					Dim dbcmd As DbCommand = _DB.GetCommand(sSQL)
 					dbcmd.Parameters.Add(_DB.Param("@CaseDocketID", CaseDocketID))
-					_FKT_CasePetitionCaseDockets.Load(dbcmd)
-					dbcmd.Dispose()
+					Try
+						_FKT_CasePetitionCaseDockets.Load(dbcmd)
+					Catch
+						_FKT_CasePetitionCaseDockets = Nothing
+						Throw
+					Finally
+						dbcmd.Dispose()
+					End Try
 				End If
 				' Parent links are set after Load, as in CaseNotes.
 				_FKT_CasePetitionCaseDockets.ParentItem = Me
@@ -1406,8 +1418,14 @@ Public MustInherit Class cBaseCaseDocket
 								& " WHERE CaseDocketID = @CaseDocketID"
 					Dim dbcmd As DbCommand = _DB.GetCommand(sSQL)
 					dbcmd.Parameters.Add(_DB.Param("@CaseDocketID", CaseDocketID))
-					_FKT_CaseTasks.Load(dbcmd)
-					dbcmd.Dispose()
+					Try
+						_FKT_CaseTasks.Load(dbcmd)
+					Catch
+						_FKT_CaseTasks = Nothing
+						Throw
+					Finally
+						dbcmd.Dispose()
+					End Try
 				End If
 				' Parent links are set after Load, as in CaseNotes.
 				_FKT_CaseTasks.ParentItem = Me
@@ -1435,8 +1453,14 @@ Public MustInherit Class cBaseCaseDocket
 								& " WHERE CaseDocketID = @CaseDocketID"
 					Dim dbcmd As DbCommand = _DB.GetCommand(sSQL)
 					dbcmd.Parameters.Add(_DB.Param("@CaseDocketID", CaseDocketID))
-					_FKT_PackageCaseDockets.Load(dbcmd)
-					dbcmd.Dispose()
+					Try
+						_FKT_PackageCaseDockets.Load(dbcmd)
+					Catch
+						_FKT_PackageCaseDockets = Nothing
+						Throw
+					Finally
+						dbcmd.Dispose()
+					End Try
 				End If
 				' Parent links are set after Load, as in CaseNotes.
 				_FKT_PackageCaseDockets.ParentItem = Me
@@ -1465,8 +1489,14 @@ Public MustInherit Class cBaseCaseDocket
 								& " WHERE CaseDocketID = @CaseDocketID"
 					Dim dbcmd As DbCommand = _DB.GetCommand(sSQL)
 					dbcmd.Parameters.Add(_DB.Param("@CaseDocketID", CaseDocketID))
-					_FKT_ViewOnRequests.Load(dbcmd)
-					dbcmd.Dispose()
+					Try
+						_FKT_ViewOnRequests.Load(dbcmd)
+					Catch
+						_FKT_ViewOnRequests = Nothing
+						Throw
+					Finally
+						dbcmd.Dispose()
+					End Try
 				End If
 				' Parent links are set after Load, as in CaseNotes.
 				_FKT_ViewOnRequests.ParentItem = Me
