@@ -66,10 +66,14 @@ Inherits FENRIZABaseClassCollection(Of cCaseDocumentService)
 		Dim mySql As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseDocumentServiceID = @CaseDocumentServiceID"
 		Dim myCmd As DbCommand = _DB.GetCommand(mySql)
 		myCmd.Parameters.Add(_DB.Param("@CaseDocumentServiceID", pCaseDocumentServiceID))
-		' The count from Load is returned as is; the command is disposed only after Load has
-		' finished reading.
-		Dim myReturn As Integer = Load(myCmd)
-		myCmd.Dispose()
+		' The count from Load is returned as is; the command is disposed once Load has
+		' finished, whether or not it succeeded.
+		Dim myReturn As Integer
+		Try
+			myReturn = Load(myCmd)
+		Finally
+			myCmd.Dispose()
+		End Try
 		Return myReturn
 	End Function
 
