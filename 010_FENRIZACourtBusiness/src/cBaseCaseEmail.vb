@@ -140,9 +140,11 @@ Public MustInherit Class cBaseCaseEmail
         Set(ByVal Value As Int32)
             ' Setting the current value again does nothing: no tracking call and no event.
             If _CaseEmailID <> Value Then
-                ' The cached CaseDocumentServices collection is dropped so that its next read
-                ' queries with the new key instead of returning rows loaded for the old one.
+                ' The cached CaseDocumentServices and CaseEmailDocuments collections are dropped so
+                ' that their next read queries with the new key instead of returning rows loaded
+                ' for the old one.
                 Me._FKT_CaseDocumentServices = Nothing
+                Me._FKT_CaseEmailDocuments = Nothing
                 ' ValueChanged runs before the assignment, so it still sees the old value in the
                 ' field alongside the new one.
                 ValueChanged("CaseEmailID", _CaseEmailID, Value)
@@ -428,8 +430,14 @@ Public MustInherit Class cBaseCaseEmail
                         "WHERE CaseEmailID = @CaseEmailID"
                     Dim cmd As DbCommand = Me._DB.GetCommand(SQL)
                     cmd.Parameters.Add(Me._DB.Param("@CaseEmailID", Me.CaseEmailID))
-                    _FKT_CaseDocumentServices.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseDocumentServices.Load(cmd)
+                    Catch
+                        _FKT_CaseDocumentServices = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set even when nothing was loaded, so rows added to an empty
                 ' collection still point back to this email.
@@ -465,8 +473,14 @@ Public MustInherit Class cBaseCaseEmail
                         "WHERE CaseEmailID = @CaseEmailID"
                     Dim cmd As DbCommand = Me._DB.GetCommand(SQL)
                     cmd.Parameters.Add(Me._DB.Param("@CaseEmailID", Me.CaseEmailID))
-                    _FKT_CaseEmailDocuments.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseEmailDocuments.Load(cmd)
+                    Catch
+                        _FKT_CaseEmailDocuments = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_CaseEmailDocuments.ParentItem = Me
                 _FKT_CaseEmailDocuments.ParentCaseEmail = DirectCast(Me, cCaseEmail)
