@@ -577,6 +577,7 @@ Public MustInherit Class cBaseCaseEvent
             ' Setting "ABC " while "ABC" is stored counts as a change and raises the event, even
             ' though the stored text ends up the same.
             If _CourtResult <> Value Then
+                If Value = Nothing Then Value = String.Empty
                 ' Length is checked before trimming. For example, 48 characters plus 3 trailing
                 ' spaces (51) throws, even though only 48 would be stored. The limit of 50 matches
                 ' the varchar(50) column in the attribute.
@@ -815,6 +816,7 @@ Public MustInherit Class cBaseCaseEvent
             If _CourtAppearanceLookupCodes <> Value Then
                 ValueChanged("CourtAppearanceLookupCodes", _CourtAppearanceLookupCodes, Value)
                 ' Stored trimmed, while ValueChanged above received the untrimmed value.
+                If Value = Nothing Then Value = String.Empty
                 _CourtAppearanceLookupCodes = Value.Trim
                 If Not _bSuppressDirty Then RaiseEvent CourtAppearanceLookupCodesChanged(Me, System.EventArgs.Empty)
 
@@ -844,6 +846,7 @@ Public MustInherit Class cBaseCaseEvent
                 ValueChanged("CourtAppearancePartyIDs", _CourtAppearancePartyIDs, Value)
                 ' Stored trimmed, like the other string columns, and no length limit is checked
                 ' (MaxLength -1).
+                If Value = Nothing Then Value = String.Empty
                 _CourtAppearancePartyIDs = Value.Trim
                 If Not _bSuppressDirty Then RaiseEvent CourtAppearancePartyIDsChanged(Me, System.EventArgs.Empty)
 
@@ -871,6 +874,7 @@ Public MustInherit Class cBaseCaseEvent
         Set(ByVal Value As String)
 
             If _JACSMotionDescription <> Value Then
+                If Value = Nothing Then Value = String.Empty
                 ' 100 matches the varchar(100) column. As with CourtResult, the length is measured
                 ' before trimming, so surrounding spaces count toward the limit.
                 If Value.Length > 100 Then
@@ -903,6 +907,7 @@ Public MustInherit Class cBaseCaseEvent
         Set(ByVal Value As String)
 
             If _CancelReason <> Value Then
+                If Value = Nothing Then Value = String.Empty
                 ' Limit of 100 for varchar(100), measured on the untrimmed value. For example, 99
                 ' characters plus 2 spaces (101) throws.
                 If Value.Length > 100 Then
@@ -1016,6 +1021,7 @@ Public MustInherit Class cBaseCaseEvent
         Set(ByVal Value As String)
 
             If _Routing <> Value Then
+                If Value = Nothing Then Value = String.Empty
                 ' Limit of 50 for varchar(50), measured before trimming as in CourtResult.
                 If Value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -1047,6 +1053,7 @@ Public MustInherit Class cBaseCaseEvent
         Set(ByVal Value As String)
 
             If _AppearanceReason <> Value Then
+                If Value = Nothing Then Value = String.Empty
                 ' Limit of 50 for varchar(50), measured before trimming as in CourtResult.
                 If Value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -1078,6 +1085,7 @@ Public MustInherit Class cBaseCaseEvent
         Set(ByVal Value As String)
 
             If _AppearanceDuration <> Value Then
+                If Value = Nothing Then Value = String.Empty
                 ' Limit of 50 for varchar(50), measured before trimming as in CourtResult.
                 If Value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -1126,9 +1134,15 @@ Public MustInherit Class cBaseCaseEvent
                     ' The key is passed as a parameter rather than joined into the SQL text.
                     ' CaseEventID and ID read the same field, so either gives the same value here.
                     cmd.Parameters.Add(Me._DB.Param("@CaseEventID", CaseEventID))
-                    _FKT_CaseEventCaseParties.Load(cmd)
-                    ' The command is no longer needed once Load has returned.
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseEventCaseParties.Load(cmd)
+                    Catch
+                        _FKT_CaseEventCaseParties = Nothing
+                        Throw
+                    Finally
+                        ' The command is no longer needed once Load has returned.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Both the generic and the typed parent link point back to this row. They are set
                 ' after Load, and before InitChildClass runs.
