@@ -26,8 +26,8 @@ Public MustInherit Class cBaseCaseEventMotion
     Protected _MotionByID As Int32 = 0 ' ID from tblMotionBy to which this record is related.
     Protected _MotionResultID As Int32 = 0 ' ID from tblMotionResult to which this record is related.
     ''' <summary>
-    ''' The text fields start empty rather than Nothing, so they hold a string until a Nothing
-    ''' is assigned over a non-empty value.
+    ''' The text fields start empty rather than Nothing, and their setters store a Nothing as
+    ''' an empty string, so they always hold a string.
     ''' </summary>
     Protected _Conditions As String = String.Empty ' Conditions placed on the motion by the judge.
     Protected _Comment As String = String.Empty ' Comment
@@ -264,9 +264,9 @@ Public MustInherit Class cBaseCaseEventMotion
             ' treats Nothing as equal to "", so Nothing over an empty field is ignored.
             If _Conditions <> value Then
                 ValueChanged("Conditions", _Conditions, value)
-                ' Trim is called on value directly, so the stored field never holds leading or
-                ' trailing white space set through this property.
-                _Conditions = value.Trim
+                ' Trim is called on value when it is not Nothing, so the stored field never holds
+                ' leading or trailing white space set through this property.
+                _Conditions = If(value Is Nothing, String.Empty, value.Trim)
                 If Not _bSuppressDirty Then RaiseEvent ConditionsChanged(Me, System.EventArgs.Empty)
             End If
         End Set
@@ -291,7 +291,7 @@ Public MustInherit Class cBaseCaseEventMotion
                 ValueChanged("Comment", _Comment, value)
                 ' As in Conditions, the stored comment never keeps leading or trailing white
                 ' space set through this property.
-                _Comment = value.Trim
+                _Comment = If(value Is Nothing, String.Empty, value.Trim)
                 If Not _bSuppressDirty Then RaiseEvent CommentChanged(Me, System.EventArgs.Empty)
             End If
         End Set
