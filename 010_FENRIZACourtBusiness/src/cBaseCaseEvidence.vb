@@ -11,7 +11,7 @@ Imports System
 ''' </summary>
 <Serializable(), FENRIZATableInfo("tblCaseEvidence", _
  "Relates evidence to cases and stores the exhibit information.", _
- FENRIZATableInfo.eClassType.Row, FENRIZATableInfo.eCollectionOrItem.Collection, _
+ FENRIZATableInfo.eClassType.Row, FENRIZATableInfo.eCollectionOrItem.Item, _
  ExcludeAudit:=False, ExcludeModify:=False, _
  SingleClassName:="cCaseEvidence", CollectionClassName:="cCaseEvidences", _
  IsAdminClass:=False, HasGlobalPointer:=True, IsSettingsClass:=False), _
