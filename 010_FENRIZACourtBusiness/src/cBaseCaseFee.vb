@@ -93,7 +93,7 @@ Public MustInherit Class cBaseCaseFee
         End Get
         Set(ByVal Value As Int32)
             ' This writes the key directly. Unlike the CaseFeeID setter, it records no change,
-            ' raises no CaseFeeIDChanged event and leaves the disbursement cache in place.
+            ' raises no CaseFeeIDChanged event and leaves the child caches in place.
             _CaseFeeID = Value
         End Set
     End Property
@@ -210,10 +210,12 @@ Public MustInherit Class cBaseCaseFee
             ' Assigning the current value does nothing: no change is recorded, no cache is cleared
             ' and no event fires.
             If _CaseFeeID <> Value Then
-                ' Only the disbursement cache is reset when the key changes. Interests, waivers
-                ' and transaction details keep whatever they loaded under the previous key until
-                ' Dispose clears them.
+                ' All four child caches are reset when the key changes, so they reload under the
+                ' new key.
                 _FKT_CaseFeeDisbursements = Nothing
+                _FKT_CaseFeeInterests = Nothing
+                _FKT_CaseFeeWaives = Nothing
+                _FKT_TransactionDetails = Nothing
                 ' ValueChanged is called before the assignment so it still sees the old value next
                 ' to the new one.
                 ValueChanged("CaseFeeID", _CaseFeeID, Value)
@@ -238,7 +240,7 @@ Public MustInherit Class cBaseCaseFee
         Set(ByVal Value As Int32)
             ' Setters from here on follow the CaseFeeID pattern: an unchanged value is ignored,
             ' the old value is recorded before the assignment, and the event is raised after it
-            ' unless suppressed. Only CaseFeeID also resets a child cache.
+            ' unless suppressed. Only CaseFeeID also resets the child caches.
             If _CaseID <> Value Then
                 ValueChanged("CaseID", _CaseID, Value)
                 _CaseID = Value
@@ -617,11 +619,11 @@ Public MustInherit Class cBaseCaseFee
             Return _WaivedReason
         End Get
         Set(ByVal Value As String)
+            ' Nothing is stored as an empty string.
+            If Value Is Nothing Then Value = String.Empty
             If _WaivedReason <> Value Then
                 ' The length check runs on the untrimmed value, so 51 characters are rejected even
-                ' if trailing spaces would trim them to 50 or less. A Nothing value reaches
-                ' Value.Length and throws NullReferenceException, unless the stored text is
-                ' already empty, because VB string comparison treats Nothing as equal to "".
+                ' if trailing spaces would trim them to 50 or less.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ' ValueChanged receives the untrimmed value, but the field stores the trimmed one.
                 ' For example, setting "abc " over a stored "abc" passes the inequality test,
@@ -931,10 +933,10 @@ Public MustInherit Class cBaseCaseFee
             Return _SourceTableName
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _SourceTableName <> Value Then
                 ' Same rules as WaivedReason. The 50-character limit applies before trimming,
-                ' Nothing throws unless the stored value is empty, and the value stored is
-                ' trimmed.
+                ' Nothing is stored as an empty string, and the value stored is trimmed.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("SourceTableName", _SourceTableName, Value)
                 ' The trimmed text is stored while ValueChanged saw the raw text, so the recorded
@@ -1004,9 +1006,15 @@ Public MustInherit Class cBaseCaseFee
                     ' check above used.
                     cmdFKT.Parameters.Add(_DB.Param("@CaseFeeID", CaseFeeID))
 
-                    _FKT_CaseFeeDisbursements.Load(cmdFKT)
-                    ' The command is needed only for the load.
-                    cmdFKT.Dispose()
+                    Try
+                        _FKT_CaseFeeDisbursements.Load(cmdFKT)
+                    Catch
+                        _FKT_CaseFeeDisbursements = Nothing
+                        Throw
+                    Finally
+                        ' The command is needed only for the load.
+                        cmdFKT.Dispose()
+                    End Try
 
                 End If
 
@@ -1022,7 +1030,8 @@ Public MustInherit Class cBaseCaseFee
 
 
     ''' <summary>
-    ''' This cache is filled on the first read of CaseFeeInterests and cleared only by Dispose.
+    ''' This cache is filled on the first read of CaseFeeInterests. It is cleared by the
+    ''' CaseFeeID setter and by Dispose.
     ''' </summary>
     Protected _FKT_CaseFeeInterests As cCaseFeeInterests = Nothing
     ''' <summary>
@@ -1036,8 +1045,8 @@ Public MustInherit Class cBaseCaseFee
     Public Overridable ReadOnly Property CaseFeeInterests() As cCaseFeeInterests
         Get
             If _FKT_CaseFeeInterests Is Nothing Then
-                ' Same lazy pattern as CaseFeeDisbursements. Unlike disbursements, this cache is
-                ' not reset when CaseFeeID changes.
+                ' Same lazy pattern as CaseFeeDisbursements. Like disbursements, this cache is
+                ' reset when CaseFeeID changes.
                 _FKT_CaseFeeInterests = New cCaseFeeInterests(_DB_, _GlobalClass)
 
                 'Don't query DB for an empty row.
@@ -1050,8 +1059,14 @@ Public MustInherit Class cBaseCaseFee
 
                     cmdFKT.Parameters.Add(_DB.Param("@CaseFeeID", CaseFeeID))
 
-                    _FKT_CaseFeeInterests.Load(cmdFKT)
-                    cmdFKT.Dispose()
+                    Try
+                        _FKT_CaseFeeInterests.Load(cmdFKT)
+                    Catch
+                        _FKT_CaseFeeInterests = Nothing
+                        Throw
+                    Finally
+                        cmdFKT.Dispose()
+                    End Try
 
                 End If
 
@@ -1065,7 +1080,8 @@ Public MustInherit Class cBaseCaseFee
 
 
     ''' <summary>
-    ''' This cache is filled on the first read of CaseFeeWaives and cleared only by Dispose.
+    ''' This cache is filled on the first read of CaseFeeWaives. It is cleared by the
+    ''' CaseFeeID setter and by Dispose.
     ''' </summary>
     Protected _FKT_CaseFeeWaives As cCaseFeeWaives = Nothing
     ''' <summary>
@@ -1079,8 +1095,8 @@ Public MustInherit Class cBaseCaseFee
     Public Overridable ReadOnly Property CaseFeeWaives() As cCaseFeeWaives
         Get
             If _FKT_CaseFeeWaives Is Nothing Then
-                ' Same lazy pattern as CaseFeeDisbursements. This cache also survives a change of
-                ' CaseFeeID.
+                ' Same lazy pattern as CaseFeeDisbursements. This cache is also reset when
+                ' CaseFeeID changes.
                 _FKT_CaseFeeWaives = New cCaseFeeWaives(_DB_, _GlobalClass)
 
                 'Don't query DB for an empty row.
@@ -1093,8 +1109,14 @@ Public MustInherit Class cBaseCaseFee
 
                     cmdFKT.Parameters.Add(_DB.Param("@CaseFeeID", CaseFeeID))
 
-                    _FKT_CaseFeeWaives.Load(cmdFKT)
-                    cmdFKT.Dispose()
+                    Try
+                        _FKT_CaseFeeWaives.Load(cmdFKT)
+                    Catch
+                        _FKT_CaseFeeWaives = Nothing
+                        Throw
+                    Finally
+                        cmdFKT.Dispose()
+                    End Try
 
                 End If
 
@@ -1108,7 +1130,8 @@ Public MustInherit Class cBaseCaseFee
 
 
     ''' <summary>
-    ''' This cache is filled on the first read of TransactionDetails and cleared only by Dispose.
+    ''' This cache is filled on the first read of TransactionDetails. It is cleared by the
+    ''' CaseFeeID setter and by Dispose.
     ''' </summary>
     Protected _FKT_TransactionDetails As cTransactionDetails = Nothing
     ''' <summary>
@@ -1122,8 +1145,8 @@ Public MustInherit Class cBaseCaseFee
     Public Overridable ReadOnly Property TransactionDetails() As cTransactionDetails
         Get
             If _FKT_TransactionDetails Is Nothing Then
-                ' Same lazy pattern as CaseFeeDisbursements. This cache also survives a change of
-                ' CaseFeeID.
+                ' Same lazy pattern as CaseFeeDisbursements. This cache is also reset when
+                ' CaseFeeID changes.
                 _FKT_TransactionDetails = New cTransactionDetails(_DB_, _GlobalClass)
 
                 'Don't query DB for an empty row.
@@ -1136,8 +1159,14 @@ Public MustInherit Class cBaseCaseFee
 
                     cmdFKT.Parameters.Add(_DB.Param("@CaseFeeID", CaseFeeID))
 
-                    _FKT_TransactionDetails.Load(cmdFKT)
-                    cmdFKT.Dispose()
+                    Try
+                        _FKT_TransactionDetails.Load(cmdFKT)
+                    Catch
+                        _FKT_TransactionDetails = Nothing
+                        Throw
+                    Finally
+                        cmdFKT.Dispose()
+                    End Try
 
                 End If
 
