@@ -465,6 +465,7 @@ Public MustInherit Class cBaseCaseFeeDisbursement
                 ' The 50-character limit matches the varchar(50) column and is checked on
                 ' Value as passed in, before trimming. For example, a 48-character reason
                 ' followed by three spaces is 51 characters long and is rejected.
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     ' The exception carries the rejected value, the limit, the table name and
                     ' the name of the current setter method.
@@ -768,8 +769,8 @@ Public MustInherit Class cBaseCaseFeeDisbursement
     Public Overridable ReadOnly Property GLDetails() As cGLDetails
         Get
             ' The collection is built once and then cached, including an empty one built while
-            ' ID is still zero. It is rebuilt only after the CaseFeeDisbursementID setter or
-            ' Dispose sets the field back to Nothing.
+            ' ID is still zero. It is rebuilt only after the CaseFeeDisbursementID setter,
+            ' Dispose or a failed load sets the field back to Nothing.
             If _FKT_GLDetails Is Nothing Then
                 _FKT_GLDetails = New cGLDetails(_DB_, _GlobalClass)
 
@@ -786,11 +787,17 @@ Public MustInherit Class cBaseCaseFeeDisbursement
                     Dim cmd As Common.DbCommand = _DB.GetCommand(sSQL)
                     ' The parameter reads CaseFeeDisbursementID, which holds the same value
                     ' that ID tested above.
-                    cmd.Parameters.Add(_DB.Param("@CaseFeeDisbursementID", CaseFeeDisbursementID))
-                    _FKT_GLDetails.Load(cmd)
-                    ' The command is disposed after Load returns, while the collection keeps
-                    ' the loaded rows.
-                    cmd.Dispose()
+                    Try
+                        cmd.Parameters.Add(_DB.Param("@CaseFeeDisbursementID", CaseFeeDisbursementID))
+                        _FKT_GLDetails.Load(cmd)
+                    Catch
+                        _FKT_GLDetails = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed after Load returns, while the collection keeps
+                        ' the loaded rows.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Both parent links are set after the load and before InitChildClass, so the
                 ' child setup runs on a collection already attached to this row, whether or
