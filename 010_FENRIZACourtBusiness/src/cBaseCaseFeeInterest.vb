@@ -264,12 +264,12 @@ Public MustInherit Class cBaseCaseFeeInterest
 		End Get
 		Set(ByVal value As Integer)
 			' Assigning the current value is a no-op. Nothing is reported, no event is raised and
-			' the disbursements cache is kept.
+			' both child caches are kept.
 			If (_CaseFeeInterestID <> value) Then
-				' Only the disbursements cache is dropped here, so its next read reloads for the
-				' new key. The accruals cache is left as it is and keeps the rows for the key it
-				' was first loaded with.
+				' Both child caches are dropped here, so their next read reloads for the
+				' new key.
 				_FKT_CaseFeeInterestDisbursements = Nothing
+				_FKT_CaseFeeInterestAccruals = Nothing
 				' ValueChanged gets the old and new value before the field is overwritten. It runs
 				' whether or not _bSuppressDirty is set, because that flag only gates the event
 				' below.
@@ -612,8 +612,14 @@ Public MustInherit Class cBaseCaseFeeInterest
 					' The key is passed as a parameter, not concatenated into the SQL text. Only
 					' the field list and table name come from the collection itself.
 					l_Command.Parameters.Add(_DB.Param("@CaseFeeInterestID",CaseFeeInterestID))
-					_FKT_CaseFeeInterestDisbursements.Load(l_Command)
-					l_Command.Dispose()
+					Try
+						_FKT_CaseFeeInterestDisbursements.Load(l_Command)
+					Catch
+						_FKT_CaseFeeInterestDisbursements = Nothing
+						Throw
+					Finally
+						l_Command.Dispose()
+					End Try
 				End If
 				
 				' The parent links are set even when nothing was loaded. Rows added later to an
@@ -641,11 +647,11 @@ Public MustInherit Class cBaseCaseFeeInterest
 	Category("ForeignKeyChildProperty")> _
 	Public Overridable ReadOnly Property CaseFeeInterestAccruals() As cCaseFeeInterestAccruals
 		Get
-			' Loaded on first access and kept until the record is disposed.
+			' Loaded on first access and kept until the key changes or the record is disposed.
 			If (_FKT_CaseFeeInterestAccruals Is Nothing) Then
 				_FKT_CaseFeeInterestAccruals = New cCaseFeeInterestAccruals(_DB_, _GlobalClass)
 				' Same rule as the disbursements: with ID 0 the empty collection is cached.
-				' Changing the key afterwards does not reset this cache.
+				' Only the CaseFeeInterestID setter resets this cache.
 				If (Me.ID > 0) Then
 					Dim l_SQL As String
 					l_SQL = "SELECT " & _FKT_CaseFeeInterestAccruals.GetCSVListofDBFields() & _
@@ -654,8 +660,14 @@ Public MustInherit Class cBaseCaseFeeInterest
 					Dim l_Command As DbCommand = _DB.GetCommand(l_SQL)
 					' CaseFeeInterestID reads the same field as ID, which was checked above.
 					l_Command.Parameters.Add(_DB.Param("@CaseFeeInterestID",CaseFeeInterestID))
-					_FKT_CaseFeeInterestAccruals.Load(l_Command)
-					l_Command.Dispose()
+					Try
+						_FKT_CaseFeeInterestAccruals.Load(l_Command)
+					Catch
+						_FKT_CaseFeeInterestAccruals = Nothing
+						Throw
+					Finally
+						l_Command.Dispose()
+					End Try
 				End If
 				
 				_FKT_CaseFeeInterestAccruals.ParentItem = Me
