@@ -468,10 +468,16 @@ Public MustInherit Class cBaseCaseFeeInterestAccrual
                                               " FROM " & _FKT_CaseFeeInterestAccrualDisbursements.GetTableName & _
                                               " WITH (NOLOCK) WHERE CaseFeeInterestAccrualID = @CaseFeeInterestAccrualID"
                     Dim lcmd As DbCommand = _DB.GetCommand(cmdSelect)
-                    lcmd.Parameters.Add(_DB.Param("@CaseFeeInterestAccrualID", CaseFeeInterestAccrualID))
+                    Try
+                        lcmd.Parameters.Add(_DB.Param("@CaseFeeInterestAccrualID", CaseFeeInterestAccrualID))
 
-                    _FKT_CaseFeeInterestAccrualDisbursements.Load(lcmd)
-                    lcmd.Dispose()
+                        _FKT_CaseFeeInterestAccrualDisbursements.Load(lcmd)
+                    Catch
+                        _FKT_CaseFeeInterestAccrualDisbursements = Nothing
+                        Throw
+                    Finally
+                        lcmd.Dispose()
+                    End Try
                 Else
                     'Don't even run the query if we have a new item.  This save a trip to the database.
                 End If
