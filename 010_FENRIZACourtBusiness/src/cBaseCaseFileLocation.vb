@@ -90,7 +90,7 @@ Public MustInherit Class cBaseCaseFileLocation
     End Get
     Set(ByVal Value As Integer)
       ' This setter writes the same field as CaseFileLocationID but skips ValueChanged, the
-      ' change event and clearing the cached trail collection.
+      ' change event and clearing the cached trail collections.
       _CaseFileLocationID = Value
     End Set
   End Property
@@ -132,9 +132,10 @@ Public MustInherit Class cBaseCaseFileLocation
     End Get
     Set(ByVal Value As Integer)
       If _CaseFileLocationID = Value Then Exit Property
-      ' Changing the key drops the cached From trail collection, so the next read of
-      ' CaseFileTrailsByFromCaseFileLocationID queries again under the new ID.
+      ' Changing the key drops the cached From and To trail collections, so the next read of
+      ' either collection queries again under the new ID.
       _FKT_CaseFileTrailsByFromCaseFileLocationID = Nothing
+      _FKT_CaseFileTrailsByToCaseFileLocationID = Nothing
       ' ValueChanged must run before the field is overwritten, because it is given the old
       ' value.
       ValueChanged("CaseFileLocationID", _CaseFileLocationID, Value)
@@ -310,8 +311,14 @@ Public MustInherit Class cBaseCaseFileLocation
           Dim strSQL As String = "SELECT " & _FKT_CaseFileTrailsByFromCaseFileLocationID.GetCSVListofDBFields() & " FROM " & _FKT_CaseFileTrailsByFromCaseFileLocationID.GetTableName & " WITH (NOLOCK) WHERE FromCaseFileLocationID = @FromCaseFileLocationID"
           Dim CMD As DbCommand = _DB.GetCommand(strSQL)
           CMD.Parameters.Add(_DB.Param("@FromCaseFileLocationID", Me.CaseFileLocationID))
-          _FKT_CaseFileTrailsByFromCaseFileLocationID.Load(CMD)
-          CMD.Dispose()
+          Try
+            _FKT_CaseFileTrailsByFromCaseFileLocationID.Load(CMD)
+          Catch
+            _FKT_CaseFileTrailsByFromCaseFileLocationID = Nothing
+            Throw
+          Finally
+            CMD.Dispose()
+          End Try
         End If
         ' The parent links are set before InitChildClass runs, and they are set even when no
         ' rows were loaded. New trails added to the empty collection still point back to this
@@ -338,8 +345,14 @@ Public MustInherit Class cBaseCaseFileLocation
           Dim strSQL As String = "SELECT " & _FKT_CaseFileTrailsByToCaseFileLocationID.GetCSVListofDBFields() & " FROM " & _FKT_CaseFileTrailsByToCaseFileLocationID.GetTableName & " WITH (NOLOCK) WHERE ToCaseFileLocationID = @ToCaseFileLocationID"
           Dim CMD As DbCommand = _DB.GetCommand(strSQL)
           CMD.Parameters.Add(_DB.Param("@ToCaseFileLocationID", Me.CaseFileLocationID))
-          _FKT_CaseFileTrailsByToCaseFileLocationID.Load(CMD)
-          CMD.Dispose()
+          Try
+            _FKT_CaseFileTrailsByToCaseFileLocationID.Load(CMD)
+          Catch
+            _FKT_CaseFileTrailsByToCaseFileLocationID = Nothing
+            Throw
+          Finally
+            CMD.Dispose()
+          End Try
         End If
         _FKT_CaseFileTrailsByToCaseFileLocationID.ParentItem = Me
         _FKT_CaseFileTrailsByToCaseFileLocationID.ParentCaseFileLocationFromToCaseFileLocationID = Me
