@@ -214,6 +214,7 @@ Public MustInherit Class cBaseCaseFileTrail: Inherits FENRIZABaseClassItem
       ' A Nothing value compares equal to String.Empty here, so it is a no-op while the comment is
       ' empty. The comparison uses the untrimmed value, so "abc " against a stored "abc" counts as
       ' a change.
+      If value Is Nothing Then value = String.Empty
       If _Comment <> value Then
         ' The length limit applies before trimming. For example, 250 characters plus 10 trailing
         ' spaces (260) throws even though 250 would be stored. GetCurrentMethod.Name reports the
@@ -237,6 +238,7 @@ Public MustInherit Class cBaseCaseFileTrail: Inherits FENRIZABaseClassItem
     Set(value As String)
       ' This follows the same rules as Comment: Nothing equals an empty string, the 255-character
       ' check is on the untrimmed text, and only the trimmed text is stored.
+      If value Is Nothing Then value = String.Empty
       If _CaseVolume <> value Then
         If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
         ValueChanged("CaseVolume", _CaseVolume, value)
