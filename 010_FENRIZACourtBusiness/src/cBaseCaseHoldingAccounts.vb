@@ -93,9 +93,11 @@ Public MustInherit Class cBaseCaseHoldingAccounts
         Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseHoldingAccountID = @CaseHoldingAccountID"
         Dim cm As DbCommand = _DB.GetCommand(strSQL)
         cm.Parameters.Add(_DB.Param("@CaseHoldingAccountID", pCaseHoldingAccountID))
-        Dim iResult As Integer = Load(cm)
-        cm.Dispose()
-        Return iResult
+        Try
+            Return Load(cm)
+        Finally
+            cm.Dispose()
+        End Try
     End Function
 #End Region
 #End Region
