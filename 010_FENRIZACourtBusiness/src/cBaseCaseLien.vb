@@ -319,6 +319,7 @@ Public MustInherit Class cBaseCaseLien
             Return _Description
         End Get
         Set(ByVal value As String)
+            If value Is Nothing Then value = String.Empty
             If _Description <> value Then
                 ' The 500 limit is checked before trimming, so a value that is 500 characters
                 ' or less only after trimming still throws. Because it throws before
@@ -495,9 +496,15 @@ Public MustInherit Class cBaseCaseLien
                     ' The command comes from _DB, while the collection above was built with
                     ' _DB_.
                     Dim cmd As Data.Common.DbCommand = _DB.GetCommand(strSQL)
-                    cmd.Parameters.Add(_DB.Param("@CaseLienID", CaseLienID))
-                    _FKT_CaseLienCaseFees.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        cmd.Parameters.Add(_DB.Param("@CaseLienID", CaseLienID))
+                        _FKT_CaseLienCaseFees.Load(cmd)
+                    Catch
+                        _FKT_CaseLienCaseFees = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 ' Parent links are set even when nothing was loaded, so fees added to an empty
