@@ -281,7 +281,7 @@ Public MustInherit Class cBaseCaseMotion
             ' event, while the stored value stays "abc".
             If _Conditions <> value Then
                 ValueChanged("Conditions", _Conditions, value)
-                _Conditions = value.Trim
+                _Conditions = If(value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent ConditionsChanged(Me, EventArgs.Empty)
                 End If
@@ -299,7 +299,7 @@ Public MustInherit Class cBaseCaseMotion
         Set(value As String)
             If _Comment <> value Then
                 ValueChanged("Comment", _Comment, value)
-                _Comment = value.Trim
+                _Comment = If(value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent CommentChanged(Me, EventArgs.Empty)
                 End If
@@ -401,8 +401,14 @@ Public MustInherit Class cBaseCaseMotion
                     ' SQL text. Only the field list and table name come from the collection
                     ' itself.
                     dbCmd.Parameters.Add(_DB.Param("@CaseMotionID", Me.CaseMotionID))
-                    _FKT_CaseMotionCaseCharges.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CaseMotionCaseCharges.Load(dbCmd)
+                    Catch
+                        _FKT_CaseMotionCaseCharges = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 ' The parent links and InitChildClass run whether or not rows were loaded, so
                 ' even an empty collection knows its owning motion.
