@@ -57,8 +57,12 @@ Public MustInherit Class cBaseCaseMotions
 		oDBCommand.Parameters.Add(_DB.Param("@MotionTypeID", pMotionTypeID))
 		oDBCommand.Parameters.Add(_DB.Param("@MotionByID", pMotionByID))
 		oDBCommand.Parameters.Add(_DB.Param("@MotionResultID", pMotionResultID))
-		Dim i As Integer = Me.Load(oDBCommand)
-		oDBCommand.Dispose()
+		Dim i As Integer
+		Try
+			i = Me.Load(oDBCommand)
+		Finally
+			oDBCommand.Dispose()
+		End Try
 		Return i
 	End Function
 	<FENRIZA.SharedRemoting.Attributes.IndexInfoItem("PK_tblCaseMotion", "", True, True, True, "tblCaseMotion", "CaseMotionID"), System.ComponentModel.Description("Load a collection based on the PK_tblCaseMotion index on the CaseMotionID column (PRIMARY KEY)"), System.ComponentModel.Category("IndexBasedLoadBy")>  _
@@ -67,8 +71,12 @@ Public MustInherit Class cBaseCaseMotions
 		Dim SQL As String = "SELECT " & Me.GetCSVListofDBFields() & " FROM " & Me.GetTableName & " WITH (NOLOCK) WHERE CaseMotionID = @CaseMotionID"
 		Dim oDBCommand As System.Data.Common.DbCommand = _DB.GetCommand(SQL)
 		oDBCommand.Parameters.Add(_DB.Param("@CaseMotionID", pCaseMotionID))
-		Dim i As Integer = Me.Load(oDBCommand)
-		oDBCommand.Dispose()
+		Dim i As Integer
+		Try
+			i = Me.Load(oDBCommand)
+		Finally
+			oDBCommand.Dispose()
+		End Try
 		Return i
 	End Function
 
