@@ -248,6 +248,7 @@ Public Overridable Property CaseNoteID As Integer
  Set(value As Integer)
  If Not value = _CaseNoteID Then
 		_FKT_CaseNoteParties = Nothing
+		_FKT_CaseNoteDocuments = Nothing
 
   ' internal code generated.  Do not edit
   ValueChanged("CaseNoteID", _CaseNoteID, value)
@@ -351,7 +352,7 @@ Public Overridable Property NoteText As String
  If Not value = _NoteText Then
   ' internal code generated.  Do not edit
   ValueChanged("NoteText", _NoteText, value)
-  _NoteText = value.Trim()
+  _NoteText = If(value Is Nothing, String.Empty, value.Trim())
   If Not _bSuppressDirty Then
    RaiseEvent NoteTextChanged(Me, EventArgs.Empty)
   End If
@@ -494,9 +495,15 @@ End Property
 				If Me.ID > 0 Then
 					Dim sSQL As String = "SELECT " & _FKT_CaseNoteParties.GetCSVListofDBFields() & " FROM " & _FKT_CaseNoteParties.GetTableName & " WITH (NOLOCK) WHERE CaseNoteID = @CaseNoteID"
 					Dim cmdCaseNoteParty As Common.DbCommand = _DB.GetCommand(sSQL)
-					cmdCaseNoteParty.Parameters.Add(_DB.Param("@CaseNoteID", Me.CaseNoteID))
-					_FKT_CaseNoteParties.Load(cmdCaseNoteParty)
-					cmdCaseNoteParty.Dispose()
+					Try
+						cmdCaseNoteParty.Parameters.Add(_DB.Param("@CaseNoteID", Me.CaseNoteID))
+						_FKT_CaseNoteParties.Load(cmdCaseNoteParty)
+					Catch
+						_FKT_CaseNoteParties = Nothing
+						Throw
+					Finally
+						cmdCaseNoteParty.Dispose()
+					End Try
 				End If
 				_FKT_CaseNoteParties.ParentItem = Me
 				_FKT_CaseNoteParties.ParentCaseNote = Me
@@ -517,9 +524,15 @@ End Property
 				If Me.ID > 0 Then
 					Dim sSQL As String = "SELECT " & _FKT_CaseNoteDocuments.GetCSVListofDBFields() & " FROM " & _FKT_CaseNoteDocuments.GetTableName & " WITH (NOLOCK) WHERE CaseNoteID = @CaseNoteID"
 					Dim cmdCaseNoteDocument As Common.DbCommand = _DB.GetCommand(sSQL)
-					cmdCaseNoteDocument.Parameters.Add(_DB.Param("@CaseNoteID", Me.CaseNoteID))
-					_FKT_CaseNoteDocuments.Load(cmdCaseNoteDocument)
-					cmdCaseNoteDocument.Dispose()
+					Try
+						cmdCaseNoteDocument.Parameters.Add(_DB.Param("@CaseNoteID", Me.CaseNoteID))
+						_FKT_CaseNoteDocuments.Load(cmdCaseNoteDocument)
+					Catch
+						_FKT_CaseNoteDocuments = Nothing
+						Throw
+					Finally
+						cmdCaseNoteDocument.Dispose()
+					End Try
 				End If
 				_FKT_CaseNoteDocuments.ParentItem = Me
 				_FKT_CaseNoteDocuments.ParentCaseNote = Me
