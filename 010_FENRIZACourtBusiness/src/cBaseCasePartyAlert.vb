@@ -157,6 +157,7 @@ Public MustInherit Class cBaseCasePartyAlert
     Set(ByVal Value As String)
       ' VB string equality treats Nothing as an empty string, so assigning Nothing changes
       ' nothing while the code is empty.
+      If Value Is Nothing Then Value = String.Empty
       If Not _PartyAlertCode = Value Then
         ' The limit is checked before trimming, so a 51-character value with a trailing space is
         ' rejected even though the trimmed text would fit in the varchar(50) column.
@@ -313,11 +314,14 @@ Public MustInherit Class cBaseCasePartyAttributes
     Dim lCmd As DbCommand = _DB.GetCommand(lSql)
     lCmd.Parameters.Add(_DB.Param("@CasePartyID", pCasePartyID))
 
-    Dim lRet = Load(lCmd)
-
-    ' The command is disposed only after Load has finished with it, and the result of Load is
-    ' passed straight back.
-    lCmd.Dispose()
+    Dim lRet As Integer
+    Try
+      lRet = Load(lCmd)
+    Finally
+      ' The command is disposed only after Load has finished with it, and the result of Load is
+      ' passed straight back.
+      lCmd.Dispose()
+    End Try
 
     Return lRet
 
@@ -334,9 +338,12 @@ Public MustInherit Class cBaseCasePartyAttributes
     Dim lCmd As DbCommand = _DB.GetCommand(lSql)
     lCmd.Parameters.Add(_DB.Param("@CasePartyAttributeID", pCasePartyAttributeID))
 
-    Dim lRet = Load(lCmd)
-
-    lCmd.Dispose()
+    Dim lRet As Integer
+    Try
+      lRet = Load(lCmd)
+    Finally
+      lCmd.Dispose()
+    End Try
 
     Return lRet
 
