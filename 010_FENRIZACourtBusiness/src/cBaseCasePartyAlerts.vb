@@ -67,8 +67,11 @@ Public MustInherit Class cBaseCasePartyAlerts
 		dbCmd.Parameters.Add(_DB.Param("@CasePartyAlertID",pCasePartyAlertID))
 		' Assigned to the function name so the command is disposed before the count is
 		' returned.
-		LoadByCasePartyAlertID = Me.Load(dbCmd)
-		dbCmd.Dispose()
+		Try
+			LoadByCasePartyAlertID = Me.Load(dbCmd)
+		Finally
+			dbCmd.Dispose()
+		End Try
 	End Function
 	''' <summary>
 	''' Get an object in this collection based on the PK_tblCasePartyAlert index on the CasePartyAlertID column (PRIMARY KEY)
