@@ -210,6 +210,7 @@ Public MustInherit Class cBaseCasePartyRelationship
             ' an empty field does nothing. The comparison is against the untrimmed value:
             ' assigning "A " when "A" is stored counts as a change and raises the event, yet
             ' stores "A" again.
+            If value Is Nothing Then value = String.Empty
             If _RelationshipType <> value Then
                 ' The length is checked on the untrimmed value, so 3 letters followed by 48
                 ' spaces (51 characters) are rejected even though only 3 characters would be
@@ -241,6 +242,7 @@ Public MustInherit Class cBaseCasePartyRelationship
         Set(ByVal value As String)
             ' Nothing compares equal to an empty string here, and an untrimmed value can count
             ' as a change even when the trimmed result equals what is stored.
+            If value Is Nothing Then value = String.Empty
             If _DispositionCode <> value Then
                 ' Same rules as RelationshipType: the 50-character limit is checked before
                 ' trimming, and the throw comes before any change record.
