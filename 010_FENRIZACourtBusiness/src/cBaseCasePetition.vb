@@ -103,7 +103,7 @@ Public MustInherit Class cBaseCasePetition
     End Get
     Set(ByVal Value As Integer)
       ' This writes the key field directly. It skips ValueChanged, the CasePetitionIDChanged
-      ' event and the reset of the attributes cache that the CasePetitionID setter performs.
+      ' event and the reset of the child caches that the CasePetitionID setter performs.
       _CasePetitionID = Value
     End Set
   End Property
@@ -156,11 +156,13 @@ Public MustInherit Class cBaseCasePetition
     End Get
     Set(ByVal Value As Integer)
       ' Clearing the cached attributes collection makes the next read of CasePetitionAttributes
-      ' reload its rows under the new key. The dockets and process actions caches are not
-      ' touched here.
+      ' reload its rows under the new key. The dockets and process actions caches are cleared
+      ' the same way.
       If _CasePetitionID <> Value Then
         'Reset the FK Properties
         _FKT_CasePetitionAttributes = Nothing
+        _FKT_CasePetitionCaseDockets = Nothing
+        _FKT_CasePetitionCaseProcessActions = Nothing
 
         ' ValueChanged runs before the field is assigned so it still receives the old value. It
         ' runs even when _bSuppressDirty is set; that flag only silences the Changed event.
@@ -360,8 +362,14 @@ Public MustInherit Class cBaseCasePetition
           Dim sSQL As String = "SELECT " & _FKT_CasePetitionAttributes.GetCSVListofDBFields & " FROM " & _FKT_CasePetitionAttributes.GetTableName & " WITH (NOLOCK) WHERE CasePetitionID = @CasePetitionID"
           Dim cmd As DbCommand = _DB.GetCommand(sSQL)
           cmd.Parameters.Add(_DB.Param("@CasePetitionID", CasePetitionID))
-          _FKT_CasePetitionAttributes.Load(cmd)
-          cmd.Dispose()
+          Try
+            _FKT_CasePetitionAttributes.Load(cmd)
+          Catch
+            _FKT_CasePetitionAttributes = Nothing
+            Throw
+          Finally
+            cmd.Dispose()
+          End Try
         End If
         _FKT_CasePetitionAttributes.ParentItem = Me
         ' This cast requires the runtime object to be a cCasePetition. Any other subclass of
@@ -385,8 +393,14 @@ Public MustInherit Class cBaseCasePetition
           Dim sSQL As String = "SELECT " & _FKT_CasePetitionCaseDockets.GetCSVListofDBFields & " FROM " & _FKT_CasePetitionCaseDockets.GetTableName & " WITH (NOLOCK) WHERE CasePetitionID = @CasePetitionID"
           Dim cmd As DbCommand = _DB.GetCommand(sSQL)
           cmd.Parameters.Add(_DB.Param("@CasePetitionID", CasePetitionID))
-          _FKT_CasePetitionCaseDockets.Load(cmd)
-          cmd.Dispose()
+          Try
+            _FKT_CasePetitionCaseDockets.Load(cmd)
+          Catch
+            _FKT_CasePetitionCaseDockets = Nothing
+            Throw
+          Finally
+            cmd.Dispose()
+          End Try
         End If
         _FKT_CasePetitionCaseDockets.ParentItem = Me
         ' This cast requires the runtime object to be a cCasePetition.
@@ -409,8 +423,14 @@ Public MustInherit Class cBaseCasePetition
           Dim sSQL As String = "SELECT " & _FKT_CasePetitionCaseProcessActions.GetCSVListofDBFields & " FROM " & _FKT_CasePetitionCaseProcessActions.GetTableName & " WITH (NOLOCK) WHERE CasePetitionID = @CasePetitionID"
           Dim cmd As DbCommand = _DB.GetCommand(sSQL)
           cmd.Parameters.Add(_DB.Param("@CasePetitionID", CasePetitionID))
-          _FKT_CasePetitionCaseProcessActions.Load(cmd)
-          cmd.Dispose()
+          Try
+            _FKT_CasePetitionCaseProcessActions.Load(cmd)
+          Catch
+            _FKT_CasePetitionCaseProcessActions = Nothing
+            Throw
+          Finally
+            cmd.Dispose()
+          End Try
         End If
         _FKT_CasePetitionCaseProcessActions.ParentItem = Me
         ' This cast requires the runtime object to be a cCasePetition.
