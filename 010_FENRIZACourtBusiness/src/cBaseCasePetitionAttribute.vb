@@ -323,9 +323,9 @@ Public MustInherit Class cBaseCasePetitionAttribute
         End Get
         Set(ByVal Value As String)
             ' VB string comparison treats Nothing and "" as equal, so assigning Nothing while the
-            ' field is empty does nothing. Assigning Nothing while the field holds text passes
-            ' this test and then throws a NullReferenceException on Value.Length. Pass "" to clear
-            ' the field.
+            ' field is empty does nothing. Nothing is taken as "", so assigning it while the field
+            ' holds text clears the field.
+            If Value Is Nothing Then Value = String.Empty
             If _Text1 <> Value Then
                 ' The limit is checked on the raw value before trimming, so 251 characters that
                 ' end in a space are rejected even though the trimmed text would fit. The throw
@@ -358,9 +358,10 @@ Public MustInherit Class cBaseCasePetitionAttribute
             Return _Text2
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Text2 <> Value Then
-                ' Same rule as Text1: 250 characters at most, measured before trimming. Assigning
-                ' Nothing throws here when the field holds text.
+                ' Same rule as Text1: 250 characters at most, measured before trimming. Nothing
+                ' is taken as "" and clears the field.
                 If Value.Length > 250 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 250, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -380,9 +381,10 @@ Public MustInherit Class cBaseCasePetitionAttribute
             Return _Text3
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Text3 <> Value Then
-                ' Same rule as Text1: 250 characters at most, measured before trimming. Assigning
-                ' Nothing throws here when the field holds text.
+                ' Same rule as Text1: 250 characters at most, measured before trimming. Nothing
+                ' is taken as "" and clears the field.
                 If Value.Length > 250 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 250, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -402,9 +404,10 @@ Public MustInherit Class cBaseCasePetitionAttribute
             Return _Text4
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Text4 <> Value Then
-                ' Same rule as Text1: 250 characters at most, measured before trimming. Assigning
-                ' Nothing throws here when the field holds text.
+                ' Same rule as Text1: 250 characters at most, measured before trimming. Nothing
+                ' is taken as "" and clears the field.
                 If Value.Length > 250 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 250, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -424,9 +427,10 @@ Public MustInherit Class cBaseCasePetitionAttribute
             Return _Text5
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Text5 <> Value Then
-                ' Same rule as Text1: 250 characters at most, measured before trimming. Assigning
-                ' Nothing throws here when the field holds text.
+                ' Same rule as Text1: 250 characters at most, measured before trimming. Nothing
+                ' is taken as "" and clears the field.
                 If Value.Length > 250 Then
                     Throw New ElvaRo.MaxLengthExceededException(Value, 250, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
