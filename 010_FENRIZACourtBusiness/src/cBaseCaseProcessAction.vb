@@ -294,10 +294,10 @@ Public MustInherit Class cBaseCaseProcessAction
 		End Get
 		Set(value As Int32)
 			If Not _CaseProcessActionID = value Then
-				' Changing the key drops the cached petition link collection, so its next read
-				' queries with the new ID. The charge collection is not dropped here and keeps
-				' whatever it loaded before.
+				' Changing the key drops the cached petition and charge link collections, so
+				' their next reads query with the new ID.
 				_FKT_CasePetitionCaseProcessActions = Nothing
+				_FKT_CaseProcessActionCaseCharges = Nothing
 				' ValueChanged runs before the assignment so it receives the old value from the
 				' field. Moving it below the assignment would pass the new value as both old and
 				' new.
@@ -1092,8 +1092,14 @@ Public MustInherit Class cBaseCaseProcessAction
 						Dim strSQL As String = "SELECT " & _FKT_CasePetitionCaseProcessActions.GetCSVListofDBFields() & " FROM " & _FKT_CasePetitionCaseProcessActions.GetTableName() & " WITH (NOLOCK) WHERE CaseProcessActionID = @CaseProcessActionID"
 						Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 						cmd.Parameters.Add(_DB.Param("@CaseProcessActionID", Me.CaseProcessActionID))
-						_FKT_CasePetitionCaseProcessActions.Load(cmd)
-						cmd.Dispose()
+						Try
+							_FKT_CasePetitionCaseProcessActions.Load(cmd)
+						Catch
+							_FKT_CasePetitionCaseProcessActions = Nothing
+							Throw
+						Finally
+							cmd.Dispose()
+						End Try
 					End If
 					' Parent references are set only when the collection is first built, after the
 					' rows are loaded. A cached collection keeps pointing at this instance.
@@ -1108,7 +1114,7 @@ Public MustInherit Class cBaseCaseProcessAction
 
 	''' <summary>
 	''' Cache for the charge link rows. It is filled on first read of CaseProcessActionCaseCharges
-	''' and cleared only by Dispose.
+	''' and cleared by the key setter and Dispose.
 	''' </summary>
 	Protected _FKT_CaseProcessActionCaseCharges As cCaseProcessActionCaseCharges = Nothing
 		<ForeignKeyTable("tblCaseProcessActionCaseCharge", "CaseProcessActionID", "tblCaseProcessAction", "CaseProcessActionID", CascadeSave:=True)> _
@@ -1121,16 +1127,22 @@ Public MustInherit Class cBaseCaseProcessAction
 					' when the shared globals are in use.
 					_FKT_CaseProcessActionCaseCharges = New cCaseProcessActionCaseCharges(_DB_, _GlobalClass)
 					' Same rule as for petitions: a key of 0 or less gives an empty, cached
-					' collection. In this class only Dispose clears this cache, so the charges
-					' stay as loaded for the key that was current at the first read.
+					' collection. The CaseProcessActionID setter and Dispose clear this cache, so
+					' a key change reloads the charges on the next read.
 					If ID > 0 Then
 						' Same query shape as the petition collection. NOLOCK applies here too,
 						' and the key goes in as the @CaseProcessActionID parameter.
 						Dim strSQL As String = "SELECT " & _FKT_CaseProcessActionCaseCharges.GetCSVListofDBFields() & " FROM " & _FKT_CaseProcessActionCaseCharges.GetTableName() & " WITH (NOLOCK) WHERE CaseProcessActionID = @CaseProcessActionID"
 						Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 						cmd.Parameters.Add(_DB.Param("@CaseProcessActionID", Me.CaseProcessActionID))
-						_FKT_CaseProcessActionCaseCharges.Load(cmd)
-						cmd.Dispose()
+						Try
+							_FKT_CaseProcessActionCaseCharges.Load(cmd)
+						Catch
+							_FKT_CaseProcessActionCaseCharges = Nothing
+							Throw
+						Finally
+							cmd.Dispose()
+						End Try
 					End If
 					' Parent references are set once, after loading, just as for the petition
 					' collection.
