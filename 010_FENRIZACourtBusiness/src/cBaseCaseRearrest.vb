@@ -344,6 +344,7 @@ Public MustInherit Class cBaseCaseRearrest
         End Get
         Set(ByVal value As String)
             If _RearrestCaseNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is checked before trimming. A 50-character number padded with two
                 ' spaces (52 characters) is rejected even though the stored trimmed value
                 ' would fit. VB string comparison treats Nothing as equal to String.Empty, so
@@ -369,6 +370,7 @@ Public MustInherit Class cBaseCaseRearrest
         End Get
         Set(ByVal value As String)
             If _RearrestOBTSNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rule as RearrestCaseNumber: at most 50 characters counted before
                 ' trimming, matching the varchar(50) column.
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodInfo.GetCurrentMethod().Name)
@@ -388,6 +390,7 @@ Public MustInherit Class cBaseCaseRearrest
         End Get
         Set(ByVal value As String)
             If _RearrestReasonCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' At most 50 characters counted before trimming, matching the varchar(50)
                 ' column.
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodInfo.GetCurrentMethod().Name)
@@ -479,6 +482,7 @@ Public MustInherit Class cBaseCaseRearrest
         End Get
         Set(ByVal value As String)
             If _RearrestBookingNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' This column allows 100 characters, not 50. For example, 101 characters
                 ' throws, while 100 characters are accepted and then trimmed.
                 If value.Length > 100 Then Throw New ElvaRo.MaxLengthExceededException(value, 100, GetTableName, MethodInfo.GetCurrentMethod().Name)
