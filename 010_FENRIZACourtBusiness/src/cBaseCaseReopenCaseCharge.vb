@@ -102,12 +102,15 @@ Imports FENRIZA.SharedRemoting.Attributes
 		' so a load can see data that is later rolled back.
 		Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseReopenCaseChargeID = @CaseReopenCaseChargeID"
 		Dim dbcmd As DbCommand = _DB.GetCommand(strSQL)
-		dbcmd.Parameters.Add(_DB.Param("@CaseReopenCaseChargeID", pCaseReopenCaseChargeID))
-		Dim i As Integer = Load(dbcmd)
-		' The command is disposed only after Load returns, so Load must finish reading its results
-		' before this line.
-		dbcmd.Dispose()
-		Return i
+		Try
+			dbcmd.Parameters.Add(_DB.Param("@CaseReopenCaseChargeID", pCaseReopenCaseChargeID))
+			Dim i As Integer = Load(dbcmd)
+			Return i
+		Finally
+			' The command is disposed once Load returns or throws, so Load must finish reading its results
+			' before this line.
+			dbcmd.Dispose()
+		End Try
 	End Function
 
 	'STANDARD INDEX : IX_tblCaseReopenCaseCharge_CaseReopenID
@@ -121,10 +124,13 @@ Imports FENRIZA.SharedRemoting.Attributes
 	Public Overridable Function LoadByCaseReopenID(ByVal pCaseReopenID As Int32) As Integer
 		Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseReopenID = @CaseReopenID"
 		Dim dbcmd As DbCommand = _DB.GetCommand(strSQL)
-		dbcmd.Parameters.Add(_DB.Param("@CaseReopenID", pCaseReopenID))
-		Dim i As Integer = Load(dbcmd)
-		dbcmd.Dispose()
-		Return i
+		Try
+			dbcmd.Parameters.Add(_DB.Param("@CaseReopenID", pCaseReopenID))
+			Dim i As Integer = Load(dbcmd)
+			Return i
+		Finally
+			dbcmd.Dispose()
+		End Try
 	End Function
 
 	'STANDARD INDEX : IX_tblCaseReopenCaseCharge_CaseReopenID_CaseChargeID
@@ -140,11 +146,14 @@ Imports FENRIZA.SharedRemoting.Attributes
 		' count returned is not limited to one row.
 		Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseReopenID = @CaseReopenID AND CaseChargeID = @CaseChargeID"
 		Dim dbcmd As DbCommand = _DB.GetCommand(strSQL)
-		dbcmd.Parameters.Add(_DB.Param("@CaseReopenID", pCaseReopenID))
-		dbcmd.Parameters.Add(_DB.Param("@CaseChargeID", pCaseChargeID))
-		Dim i As Integer = Load(dbcmd)
-		dbcmd.Dispose()
-		Return i
+		Try
+			dbcmd.Parameters.Add(_DB.Param("@CaseReopenID", pCaseReopenID))
+			dbcmd.Parameters.Add(_DB.Param("@CaseChargeID", pCaseChargeID))
+			Dim i As Integer = Load(dbcmd)
+			Return i
+		Finally
+			dbcmd.Dispose()
+		End Try
 	End Function
 
 	'*******************************************************************************************
