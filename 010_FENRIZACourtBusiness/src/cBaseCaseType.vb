@@ -146,7 +146,7 @@ Public MustInherit Class cBaseCaseType
 #Region "ID Property"
     ''' <summary>
     ''' Reads and writes _CaseTypeID directly. Setting ID therefore skips ValueChanged, the
-    ''' CaseTypeIDChanged event and the reset of the cached auto-dispositions that the CaseTypeID
+    ''' CaseTypeIDChanged event and the reset of the cached child collections that the CaseTypeID
     ''' setter performs.
     ''' </summary>
     Public Overrides Property ID() As Integer
@@ -250,9 +250,12 @@ Public MustInherit Class cBaseCaseType
         End Get
         Set(ByVal value As Int32)
             If Me._CaseTypeID <> value Then
-                ' A new key drops the cached auto-dispositions, so the next AutoDispositions read
+                ' A new key drops the cached child collections, so the next read of each
                 ' queries again with the new ID.
                 Me._FKT_AutoDispositions = Nothing
+                Me._FKT_CasePartyTypes = Nothing
+                Me._FKT_CaseTypeFees = Nothing
+                Me._FKT_CourtTypeDivisions = Nothing
                 ' Called before the field is overwritten, while the field still holds the old
                 ' value that is also passed as the second argument.
                 Me.ValueChanged("CaseTypeID", Me._CaseTypeID, value)
@@ -1032,8 +1035,14 @@ Public MustInherit Class cBaseCaseType
                     ' locks, so rows from uncommitted transactions can appear.
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@CaseTypeID", Me.CaseTypeID))
-                    _FKT_AutoDispositions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_AutoDispositions.Load(cmd)
+                    Catch
+                        _FKT_AutoDispositions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set after Load, on both the new and the loaded collection.
                 ' InitChildClass is called only once both links exist.
@@ -1046,7 +1055,8 @@ Public MustInherit Class cBaseCaseType
     End Property
 
     ''' <summary>
-    ''' Cache for CasePartyTypes; Nothing means not loaded yet. Dispose resets it.
+    ''' Cache for CasePartyTypes; Nothing means not loaded yet. The CaseTypeID setter and
+    ''' Dispose reset it.
     ''' </summary>
     Protected _FKT_CasePartyTypes As cCasePartyTypes = Nothing
 
@@ -1070,8 +1080,14 @@ Public MustInherit Class cBaseCaseType
                     ' read.
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@CaseTypeID", Me.CaseTypeID))
-                    _FKT_CasePartyTypes.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CasePartyTypes.Load(cmd)
+                    Catch
+                        _FKT_CasePartyTypes = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are assigned after loading and before InitChildClass, in the
                 ' same order as AutoDispositions.
@@ -1084,7 +1100,8 @@ Public MustInherit Class cBaseCaseType
     End Property
 
     ''' <summary>
-    ''' Cache for CaseTypeFees; Nothing means not loaded yet. Dispose resets it.
+    ''' Cache for CaseTypeFees; Nothing means not loaded yet. The CaseTypeID setter and
+    ''' Dispose reset it.
     ''' </summary>
     Protected _FKT_CaseTypeFees As cCaseTypeFees = Nothing
 
@@ -1108,8 +1125,14 @@ Public MustInherit Class cBaseCaseType
                     ' read.
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@CaseTypeID", Me.CaseTypeID))
-                    _FKT_CaseTypeFees.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseTypeFees.Load(cmd)
+                    Catch
+                        _FKT_CaseTypeFees = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are assigned after loading and before InitChildClass.
                 _FKT_CaseTypeFees.ParentItem = Me
@@ -1121,7 +1144,8 @@ Public MustInherit Class cBaseCaseType
     End Property
 
     ''' <summary>
-    ''' Cache for CourtTypeDivisions; Nothing means not loaded yet. Dispose resets it.
+    ''' Cache for CourtTypeDivisions; Nothing means not loaded yet. The CaseTypeID setter and
+    ''' Dispose reset it.
     ''' </summary>
     Protected _FKT_CourtTypeDivisions As cCourtTypeDivisions = Nothing
 
@@ -1145,8 +1169,14 @@ Public MustInherit Class cBaseCaseType
                     ' read.
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@CaseTypeID", Me.CaseTypeID))
-                    _FKT_CourtTypeDivisions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CourtTypeDivisions.Load(cmd)
+                    Catch
+                        _FKT_CourtTypeDivisions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are assigned after loading and before InitChildClass.
                 _FKT_CourtTypeDivisions.ParentItem = Me
