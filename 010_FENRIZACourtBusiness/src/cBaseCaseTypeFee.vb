@@ -254,7 +254,7 @@ Public MustInherit Class cBaseCaseTypeFee
             ' what is stored next.
             ValueChanged("ConditionalCompares", _ConditionalCompares, Value)
             ' The value is stored trimmed: "  abc " is kept as "abc".
-            _ConditionalCompares = Value.Trim
+            _ConditionalCompares = If(Value, String.Empty).Trim
             ' In the "abc " over "abc" case the event still fires, even though the stored text is
             ' unchanged.
             If Not _bSuppressDirty Then RaiseEvent ConditionalComparesChanged(Me, EventArgs.Empty)
