@@ -71,8 +71,12 @@ Public MustInherit Class cBaseCaseTypeTemplates
 		Dim sSql As String = String.Concat("SELECT ", Me.GetCSVListofDBFields, " FROM ", Me.GetTableName, " WHERE CaseTypeTemplateID = @CaseTypeTemplateID")
 		Dim oCmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
 		oCmd.Parameters.Add(_DB.Param("@CaseTypeTemplateID", pCaseTypeTemplateID))
-		Dim iResult As Integer = Me.Load(oCmd)
-		oCmd.Dispose()
+		Dim iResult As Integer
+		Try
+			iResult = Me.Load(oCmd)
+		Finally
+			oCmd.Dispose()
+		End Try
 		Return iResult
 	End Function
 
