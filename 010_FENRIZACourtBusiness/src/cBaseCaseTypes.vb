@@ -76,9 +76,12 @@ Imports FENRIZA.SharedRemoting.Attributes
 							" WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 
 		Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(mSQL)
-		cmd.Parameters.Add(_DB.Param("@CourtTypeID", pCourtTypeID))
-		LoadByCourtTypeID = Load(cmd)
-		cmd.Dispose()
+		Try
+			cmd.Parameters.Add(_DB.Param("@CourtTypeID", pCourtTypeID))
+			LoadByCourtTypeID = Load(cmd)
+		Finally
+			cmd.Dispose()
+		End Try
 
 	End Function
 
@@ -93,9 +96,12 @@ Imports FENRIZA.SharedRemoting.Attributes
 							" WITH (NOLOCK) WHERE CaseTypeID = @CaseTypeID"
 
 		Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(mSQL)
-		cmd.Parameters.Add(_DB.Param("@CaseTypeID", pCaseTypeID))
-		LoadByCaseTypeID = Load(cmd)
-		cmd.Dispose()
+		Try
+			cmd.Parameters.Add(_DB.Param("@CaseTypeID", pCaseTypeID))
+			LoadByCaseTypeID = Load(cmd)
+		Finally
+			cmd.Dispose()
+		End Try
 
 	End Function
 
