@@ -89,12 +89,14 @@ Public MustInherit Class cBaseCaseUCRs
 	' NOLOCK lets the read see uncommitted rows. The primary key allows at most one match.
 	Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseUCRID = @CaseUCRID"
 	Dim dbcmd As DbCommand = _DB.GetCommand(sSQL)
-	dbcmd.Parameters.Add(_DB.Param("@CaseUCRID", pCaseUCRID))
-	' Load the Collection
-	LoadByCaseUCRID = Me.Load(dbcmd)
-	' The command has been consumed by Load by this point and is released once loading
-	' returns.
-	dbcmd.Dispose()
+	Try
+		dbcmd.Parameters.Add(_DB.Param("@CaseUCRID", pCaseUCRID))
+		' Load the Collection
+		LoadByCaseUCRID = Me.Load(dbcmd)
+	Finally
+		' The command is released once loading returns or fails.
+		dbcmd.Dispose()
+	End Try
 End Function
 
 #End Region
