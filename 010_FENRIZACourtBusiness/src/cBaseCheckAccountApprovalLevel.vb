@@ -651,12 +651,18 @@ ForeignKeyTable("tblCheckApproval", "CheckAccountApprovalLevelID", "tblCheckAcco
                     ' and table name come from the collection itself.
                     Dim sSQL As String = "SELECT " & _FKT_CheckApprovals.GetCSVListofDBFields & " FROM " & _FKT_CheckApprovals.GetTableName & " WITH (NOLOCK) WHERE CheckAccountApprovalLevelID = @CheckAccountApprovalLevelID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
-                    ' Me.ID and CheckAccountApprovalLevelID both read
-                    ' _CheckAccountApprovalLevelID in this class. They can differ only if a
-                    ' subclass overrides one of them.
-                    cmd.Parameters.Add(_DB.Param("@CheckAccountApprovalLevelID", Me.CheckAccountApprovalLevelID))
-		_FKT_CheckApprovals.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        ' Me.ID and CheckAccountApprovalLevelID both read
+                        ' _CheckAccountApprovalLevelID in this class. They can differ only if a
+                        ' subclass overrides one of them.
+                        cmd.Parameters.Add(_DB.Param("@CheckAccountApprovalLevelID", Me.CheckAccountApprovalLevelID))
+                        _FKT_CheckApprovals.Load(cmd)
+                    Catch
+                        _FKT_CheckApprovals = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set after loading and also for an empty collection.
                 ' This way a child created on an unsaved row still points back to it.
