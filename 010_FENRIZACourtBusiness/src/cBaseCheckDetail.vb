@@ -745,9 +745,15 @@ Public MustInherit Class cBaseCheckDetail : Inherits SharedRemoting.FENRIZABaseC
 					' the read see uncommitted rows from other transactions.
 					Dim sSql As String = "SELECT " & _FKT_CheckDetailGLDetails.GetCSVListofDBFields() & " FROM " & _FKT_CheckDetailGLDetails.GetTableName & " WITH (NOLOCK) WHERE CheckDetailID = @CheckDetailID"
 					Dim oComm As Data.Common.DbCommand = _DB.GetCommand(sSql)
-					oComm.Parameters.Add(_DB.Param("@CheckDetailID", CheckDetailID))
-					_FKT_CheckDetailGLDetails.Load(oComm)
-					oComm.Dispose()
+					Try
+						oComm.Parameters.Add(_DB.Param("@CheckDetailID", CheckDetailID))
+						_FKT_CheckDetailGLDetails.Load(oComm)
+					Catch
+						_FKT_CheckDetailGLDetails = Nothing
+						Throw
+					Finally
+						oComm.Dispose()
+					End Try
 				End If
 				_FKT_CheckDetailGLDetails.ParentItem = Me
 				' The concrete object must be a cCheckDetail or derive from it. Otherwise this
