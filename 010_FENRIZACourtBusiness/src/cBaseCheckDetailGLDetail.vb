@@ -65,8 +65,12 @@ Public MustInherit Class cBaseCheckDetailGLDetails
         vCmd.Parameters.Add(_DB.Param("@CheckDetailGLDetailID", pCheckDetailGLDetailID))
         ' Load returns the number of rows loaded. Because CheckDetailGLDetailID is the primary
         ' key, this is 0 when no row matches and 1 otherwise.
-        Dim iRV As Integer = Load(vCmd)
-        vCmd.Dispose()
+        Dim iRV As Integer
+        Try
+            iRV = Load(vCmd)
+        Finally
+            vCmd.Dispose()
+        End Try
         Return iRV
     End Function
     ''' <summary>
