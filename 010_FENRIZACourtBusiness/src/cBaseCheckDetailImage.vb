@@ -194,7 +194,7 @@ Public MustInherit Class cBaseCheckDetailImage
             ValueChanged("SourceTableName", _SourceTableName, Value)
             ' Only the stored copy is trimmed; ValueChanged above got the untrimmed value. For
             ' example, " ABC " is reported as " ABC " and stored as "ABC".
-            _SourceTableName = Value.Trim
+            _SourceTableName = If(Value, String.Empty).Trim
             If Not _bSuppressDirty Then RaiseEvent SourceTableNameChanged(Me, System.EventArgs.Empty)
         End Set
     End Property
