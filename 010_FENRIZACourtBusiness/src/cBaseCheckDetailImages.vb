@@ -7,7 +7,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 ''' Collection of cCheckDetailImage objects for tblCheckDetailImage Table - (tblCheckDetailImage table has no MS_Description Extended Property)
 ''' </summary>
 <Serializable(), _
-FENRIZATableInfo("tblCheckDetailImage", "(tblCheckDetailImage table has no MS_Description Extended Property)", FENRIZATableInfo.eClassType.SingleItemClass, FENRIZATableInfo.eCollectionOrItem.Collection, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCheckDetailImage", CollectionClassName:="cCheckDetailImages", HasGlobalPointer:=True, IsAdminClass:=False, IsSettingsClass:=False), _
+FENRIZATableInfo("tblCheckDetailImage", "(tblCheckDetailImage table has no MS_Description Extended Property)", FENRIZATableInfo.eClassType.CollectionClass, FENRIZATableInfo.eCollectionOrItem.Collection, ExcludeAudit:=False, ExcludeModify:=False, SingleClassName:="cCheckDetailImage", CollectionClassName:="cCheckDetailImages", HasGlobalPointer:=True, IsAdminClass:=False, IsSettingsClass:=False), _
 Description("Collection of cCheckDetailImage objects for tblCheckDetailImage Table - (tblCheckDetailImage table has no MS_Description Extended Property)")> _
 Public MustInherit Class cBaseCheckDetailImages
     Inherits FENRIZABaseClassCollection(Of cCheckDetailImage)
