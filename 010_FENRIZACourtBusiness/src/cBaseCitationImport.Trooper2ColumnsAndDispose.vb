@@ -142,7 +142,7 @@ Partial Public MustInherit Class cBaseCitationImport
   ''' Until assigned, the field holds the default Date value. Assigning an equal date changes
   ''' nothing and raises no event.
   ''' </summary>
-  <DBColumn(True, DbType.DateTime, PrimaryKey:=False, Description:="Due date for the citation costs and fine", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="CitationDate")> _
+  <DBColumn(True, DbType.DateTime, PrimaryKey:=False, Description:="Due date for the citation costs and fine", MaxLength:=8, DefaultValue:="", NativeType:="datetime", OBTS:=False, ColumnName:="DueDate")> _
   <System.ComponentModel.Description("Due date for the citation costs and fine")> _
   <System.ComponentModel.Category("Database Fields")> _
   Public Overridable Property DueDate() As Date
