@@ -138,6 +138,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' over a stored "ABC" counts as a change: it is reported and the event fires,
             ' though the stored text stays the same.
             If _CitationNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is tested before trimming, so padding counts. For example, 250
                 ' characters plus 10 trailing spaces (260) throws, even though only 250 would
                 ' be stored. Inside a setter GetCurrentMethod().Name yields
@@ -169,6 +170,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Same rules as CitationNumber: Nothing equals "", and the comparison is made
             ' against untrimmed input.
             If _ViolationCountyName <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Surrounding spaces count toward the 255 limit because trimming happens
                 ' afterwards.
                 If value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -190,6 +192,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _ViolationCityName <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Surrounding spaces count toward the 255 limit because trimming happens
                 ' afterwards.
                 If value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -251,8 +254,9 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _Agency <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Surrounding spaces count toward the 255 limit because trimming happens
-                ' afterwards; a value of Nothing reaching this line has no Length to read.
+                ' afterwards.
                 If value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 ValueChanged("Agency", _Agency, value)
                 _Agency = value.Trim()
