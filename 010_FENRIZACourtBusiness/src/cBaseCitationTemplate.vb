@@ -194,9 +194,9 @@ Return _TemplateKey
 End Get
 Set(ByVal value As String)
 ' The stored value is trimmed but the incoming one is not. Setting "ABC " over a
-' stored "ABC" counts as a change and fires the event. Nothing compares equal to an
-' empty string here. Against a non-empty stored value, Nothing passes this check and
-' throws at value.Length.
+' stored "ABC" counts as a change and fires the event. Nothing is treated as an
+' empty string, so it clears a non-empty stored key.
+If value Is Nothing Then value = String.Empty
 If _TemplateKey <> value Then
 ' The length is checked before trimming. For example, a 48-character key with
 ' three trailing spaces (51 in all) is rejected, though it would fit once trimmed.
@@ -224,6 +224,7 @@ Get
 Return _TemplateDescription
 End Get
 Set(ByVal value As String)
+If value Is Nothing Then value = String.Empty
 If _TemplateDescription <> value Then
 ' Same rules as TemplateKey, with a limit of 255. The check runs on the untrimmed
 ' length, and ValueChanged sees the untrimmed value.
@@ -412,8 +413,14 @@ Public Overridable ReadOnly Property CitationTemplateFields() As cCitationTempla
                 Dim sSQL As String = "SELECT " & _FKT_CitationTemplateFields.GetCSVListofDBFields & " FROM " & _FKT_CitationTemplateFields.GetTableName & " WITH (NOLOCK) WHERE CitationTemplateID = @CitationTemplateID"
                 Dim loData As DbCommand = _DB.GetCommand(sSQL)
                 loData.Parameters.Add(_DB.Param("@CitationTemplateID", CitationTemplateID))
-                _FKT_CitationTemplateFields.Load(loData)
-                loData.Dispose()
+                Try
+                    _FKT_CitationTemplateFields.Load(loData)
+                Catch
+                    _FKT_CitationTemplateFields = Nothing
+                    Throw
+                Finally
+                    loData.Dispose()
+                End Try
             End If
             _FKT_CitationTemplateFields.ParentItem = Me
             ' Throws InvalidCastException if this instance is a subclass other than
