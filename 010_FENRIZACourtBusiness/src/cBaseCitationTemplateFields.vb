@@ -81,9 +81,12 @@ Public MustInherit Class cBaseCitationTemplateFields : Inherits FENRIZABaseClass
 		' goes in as a parameter.
 		Dim m_SQL As String = "SELECT " & Me.GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CitationTemplateFieldID = @CitationTemplateFieldID"
 		Dim m_Db As DbCommand = _DB.GetCommand(m_SQL)
-		m_Db.Parameters.Add(_DB.Param("@CitationTemplateFieldID", pCitationTemplateFieldID))
-		LoadByCitationTemplateFieldID = Load(m_Db)
-		m_Db.Dispose()
+		Try
+			m_Db.Parameters.Add(_DB.Param("@CitationTemplateFieldID", pCitationTemplateFieldID))
+			LoadByCitationTemplateFieldID = Load(m_Db)
+		Finally
+			m_Db.Dispose()
+		End Try
 	End Function
 
 	<Description("Get an object in this collection based on the PK_tblCitationTemplateField index on the CitationTemplateFieldID column (PRIMARY KEY)"),
@@ -108,9 +111,12 @@ Category("IndexBasedGetBy")>
 				pFieldName As String) As Int32
 		Dim m_SQL As String = "SELECT " & Me.GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE FieldName = @FieldName"
 		Dim m_Db As DbCommand = _DB.GetCommand(m_SQL)
-		m_Db.Parameters.Add(_DB.Param("@FieldName", pFieldName))
-		LoadByFieldName = Load(m_Db)
-		m_Db.Dispose()
+		Try
+			m_Db.Parameters.Add(_DB.Param("@FieldName", pFieldName))
+			LoadByFieldName = Load(m_Db)
+		Finally
+			m_Db.Dispose()
+		End Try
 	End Function
 
 	<Description("Get an object in this collection based on the IX_tblCitationTemplateField_FieldName index on the FieldName column"),
