@@ -807,11 +807,17 @@ Public MustInherit Class cBaseCloseout
           ' can be missed or read twice.
           Dim sSQL As String = String.Concat("SELECT ", _FKT_TransactionPayments.GetCSVListofDBFields(), " FROM ", _FKT_TransactionPayments.GetTableName, " WITH (NOLOCK) WHERE CloseoutID = @CloseoutID")
           Dim oCMD As Common.DbCommand = _DB.GetCommand(sSQL)
-          ' The key is bound as a parameter rather than placed in the SQL text. The text itself
-          ' is built only from the child's own field list and table name.
-          oCMD.Parameters.Add(_DB.Param("@CloseoutID", CloseoutID))
-          _FKT_TransactionPayments.Load(oCMD)
-          oCMD.Dispose()
+          Try
+            ' The key is bound as a parameter rather than placed in the SQL text. The text itself
+            ' is built only from the child's own field list and table name.
+            oCMD.Parameters.Add(_DB.Param("@CloseoutID", CloseoutID))
+            _FKT_TransactionPayments.Load(oCMD)
+          Catch
+            _FKT_TransactionPayments = Nothing
+            Throw
+          Finally
+            oCMD.Dispose()
+          End Try
         End If
         ' The parent links are set after loading, on both branches. An empty collection for an
         ' unsaved row is wired to this row just like a loaded one.
