@@ -136,13 +136,14 @@ Public MustInherit Class cBaseCommandMaps
             NewCommandMap.ShortCut = CInt(psDefault)
             NewCommandMap.DefaultShortCut = CInt(psDefault)
             NewCommandMap.CommandCategory = psCategory
-            ' An exception from Save is swallowed, and the row is still counted as added below, so
-            ' the caller reloads either way.
+            ' Only a row that Save reports as written is counted. A failed save (an exception,
+            ' logged here, or 0 when the client shows the error and rolls back) does not by
+            ' itself make the caller reload.
             Try
-                NewCommandMap.Save()
-            Catch
+                If NewCommandMap.Save() > 0 Then iReturn = 1
+            Catch ex As Exception
+                GlobalClass.LogMessage("Command Name " & psCommandName & " could not be saved: " & ex.Message, Nothing, TraceEventType.Error, False)
             End Try
-            iReturn = 1
         End If
         Return iReturn
     End Function
