@@ -416,10 +416,16 @@ Public MustInherit Class cBaseCountyBranch
                     Dim SQL As String = "SELECT " & _FKT_Divisions.GetCSVListofDBFields & " FROM " & _FKT_Divisions.GetTableName & " WITH (NOLOCK) WHERE CountyBranchID = @CountyBranchID"
                     ' The command comes from _DB, while the collection above was built with _DB_.
                     Dim cmdDivisions As System.Data.Common.DbCommand = _DB.GetCommand(SQL)
-                    cmdDivisions.Parameters.Add(_DB.Param("@CountyBranchID", CountyBranchID))
-                    _FKT_Divisions.Load(cmdDivisions)
-                    ' The command is released once the collection has read its rows.
-                    cmdDivisions.Dispose()
+                    Try
+                        cmdDivisions.Parameters.Add(_DB.Param("@CountyBranchID", CountyBranchID))
+                        _FKT_Divisions.Load(cmdDivisions)
+                    Catch
+                        _FKT_Divisions = Nothing
+                        Throw
+                    Finally
+                        ' The command is released once the collection has read its rows, or when the load fails.
+                        cmdDivisions.Dispose()
+                    End Try
                 End If
                 ' These steps run whether or not rows were loaded, so divisions added to an empty
                 ' collection still point back to this branch.
