@@ -108,13 +108,17 @@ Public MustInherit Class cBaseCourtTerms
 
         ' *** Get DB command. ***
         Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
-        ' *** Add parameters. ***
-        cmd.Parameters.Add(_DB.Param("@CourtTermID", pCourtTermID))
-        ' *** Load collection with matching row(s). ***
-        Dim iNumRowsLoaded As Integer = Load(cmd)
-        ' *** Clean up and reset objects. ***
-        cmd.Dispose()
-        cmd = Nothing
+        Dim iNumRowsLoaded As Integer
+        Try
+            ' *** Add parameters. ***
+            cmd.Parameters.Add(_DB.Param("@CourtTermID", pCourtTermID))
+            ' *** Load collection with matching row(s). ***
+            iNumRowsLoaded = Load(cmd)
+        Finally
+            ' *** Clean up and reset objects. ***
+            cmd.Dispose()
+            cmd = Nothing
+        End Try
 
         ' CourtTermID is the primary key, so the count is 0 when no row matches and at most 1
         ' otherwise.
@@ -399,9 +403,9 @@ Public MustInherit Class cBaseCourtTerm
             Return _TermDescription
         End Get
         Set(ByVal Value As String)
-            ' The comparison and the length check use Value as passed, but the stored value is
-            ' trimmed. For example, assigning "Spring " when "Spring" is stored counts as a
-            ' change, yet the stored text stays "Spring".
+            ' The comparison and the length check use the trimmed Value, matching the stored
+            ' value. For example, assigning "Spring " when "Spring" is stored is no change.
+            If Value IsNot Nothing Then Value = Value.Trim()
             If _TermDescription = Value Then Return
             ' 255 matches the varchar(255) column: a 255-character value is accepted, 256
             ' throws. Because the throw comes before ValueChanged, a rejected value leaves the
@@ -412,8 +416,7 @@ Public MustInherit Class cBaseCourtTerm
 
             MyBase.ValueChanged("TermDescription", _TermDescription, Value) ' *** FIRE Value Changed Event. ***
 
-            ' ValueChanged above was given the untrimmed Value, while the field keeps the
-            ' trimmed one.
+            ' ValueChanged above was given the trimmed Value, the same one the field keeps.
             _TermDescription = Value.Trim()
 
             If _bSuppressDirty Then Exit Property
