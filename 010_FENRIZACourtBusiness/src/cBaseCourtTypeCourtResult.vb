@@ -1071,10 +1071,16 @@ Public MustInherit Class cBaseCourtTypeCourtResult : Inherits FENRIZABaseClassIt
 					' rows from uncommitted transactions can appear.
 					Dim strSql As String = "SELECT " & _FKT_CourtTypeCourtResultReports.GetCSVListofDBFields & " FROM " & _FKT_CourtTypeCourtResultReports.GetTableName & " WITH (NOLOCK) WHERE CourtTypeCourtResultID = @CourtTypeCourtResultID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSql)
-					' The key is passed as a parameter, not concatenated into the SQL text.
-					cmd.Parameters.Add(_DB.Param("@CourtTypeCourtResultID", Me.CourtTypeCourtResultID))
-					_FKT_CourtTypeCourtResultReports.Load(cmd)
-					cmd.Dispose()
+					Try
+						' The key is passed as a parameter, not concatenated into the SQL text.
+						cmd.Parameters.Add(_DB.Param("@CourtTypeCourtResultID", Me.CourtTypeCourtResultID))
+						_FKT_CourtTypeCourtResultReports.Load(cmd)
+					Catch
+						_FKT_CourtTypeCourtResultReports = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 
 				' The parent links are set even on an empty collection, so rows added to it later
