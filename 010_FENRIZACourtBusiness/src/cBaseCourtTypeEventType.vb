@@ -240,6 +240,7 @@ Public MustInherit Class cBaseCourtTypeEventType
     Set(ByVal value As String)
       ' The VB <> operator treats Nothing as equal to String.Empty, so assigning Nothing while the
       ' field is empty changes nothing and raises no event.
+      If value Is Nothing Then value = String.Empty
       If _CaseClosedCourtResult <> value Then
         ' The length is checked before Trim, so padding counts. "ABC" followed by 48 spaces is 51
         ' characters and throws, even though only "ABC" would be stored.
@@ -368,6 +369,7 @@ Public MustInherit Class cBaseCourtTypeEventType
       Return _CourtDocketListKey
     End Get
     Set(ByVal value As String)
+      If value Is Nothing Then value = String.Empty
       If _CourtDocketListKey <> value Then
         ' This uses the same rule as CaseClosedCourtResult: the limit applies to the untrimmed
         ' value, and the stored value is trimmed.
