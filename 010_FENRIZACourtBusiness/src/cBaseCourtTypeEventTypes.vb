@@ -93,14 +93,17 @@ Public MustInherit Class cBaseCourtTypeEventTypes
         Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CourtTypeEventTypeID = @CourtTypeEventTypeID"
 
         Dim oDBCommand As DbCommand = _DB.GetCommand(sSQL)
+        Dim nRetval As Integer
 
-        oDBCommand.Parameters.Add(_DB.Param("@CourtTypeEventTypeID", pCourtTypeEventTypeID))
+        Try
+            oDBCommand.Parameters.Add(_DB.Param("@CourtTypeEventTypeID", pCourtTypeEventTypeID))
 
-        ' The value from Load is returned unchanged.
-        Dim nRetval As Integer = Load(oDBCommand)
-
-        ' The command is disposed only after Load has run on it.
-        oDBCommand.Dispose()
+            ' The value from Load is returned unchanged.
+            nRetval = Load(oDBCommand)
+        Finally
+            ' The command is disposed after Load has run on it, even if Load throws.
+            oDBCommand.Dispose()
+        End Try
 
         Return nRetval
 
