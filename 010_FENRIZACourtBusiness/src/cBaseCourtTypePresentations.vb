@@ -86,9 +86,13 @@ Public MustInherit Class cBaseCourtTypePresentations
         Dim cmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sql)
         cmd.Parameters.Add(MyBase._DB.Param("@CourtTypePresentationID", pCourtTypePresentationID))
         ' The method returns whatever Load reports for this command.
-        Dim count As Integer = Load(cmd)
-        ' The command is disposed once Load returns, before the count is handed back.
-        cmd.Dispose()
+        Dim count As Integer
+        Try
+            count = Load(cmd)
+        Finally
+            ' The command is disposed once Load returns or throws, before the count is handed back.
+            cmd.Dispose()
+        End Try
         Return count
     End Function
 
@@ -107,8 +111,12 @@ Public MustInherit Class cBaseCourtTypePresentations
         Dim sql As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
         Dim cmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sql)
         cmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", pCourtTypeID))
-        Dim count As Integer = Load(cmd)
-        cmd.Dispose()
+        Dim count As Integer
+        Try
+            count = Load(cmd)
+        Finally
+            cmd.Dispose()
+        End Try
         Return count
     End Function
     '''<summary>
@@ -122,8 +130,12 @@ Public MustInherit Class cBaseCourtTypePresentations
         Dim sql As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseTypeID = @CaseTypeID"
         Dim cmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sql)
         cmd.Parameters.Add(MyBase._DB.Param("@CaseTypeID", pCaseTypeID))
-        Dim count As Integer = Load(cmd)
-        cmd.Dispose()
+        Dim count As Integer
+        Try
+            count = Load(cmd)
+        Finally
+            cmd.Dispose()
+        End Try
         Return count
     End Function
     '''<summary>
@@ -140,8 +152,12 @@ Public MustInherit Class cBaseCourtTypePresentations
         Dim cmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sql)
         cmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", pCourtTypeID))
         cmd.Parameters.Add(MyBase._DB.Param("@CaseTypeID", pCaseTypeID))
-        Dim count As Integer = Load(cmd)
-        cmd.Dispose()
+        Dim count As Integer
+        Try
+            count = Load(cmd)
+        Finally
+            cmd.Dispose()
+        End Try
         Return count
     End Function
 
