@@ -102,8 +102,11 @@ Public MustInherit Class cBaseCourtTypeProcessActionTypeFees
         loCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeProcessActionTypeFeeID", pCourtTypeProcessActionTypeFeeID))
 
         ' The count from Load is returned as is. Zero means no row had this ID.
-        lValue = Load(loCmd)
-        loCmd.Dispose()
+        Try
+            lValue = Load(loCmd)
+        Finally
+            loCmd.Dispose()
+        End Try
         Return lValue
 
     End Function
