@@ -303,20 +303,17 @@ Public MustInherit Class cBaseCourtTypeProcessActionTypeStatus
     End Get
     Set(ByVal Value As String)
       ' VB string comparison treats Nothing as equal to "". Setting Nothing while the field is
-      ' empty therefore does nothing. When the field holds text, setting Nothing reaches
-      ' Value.Length and throws NullReferenceException.
+      ' empty therefore does nothing. When the field holds text, Nothing clears it to "", the
+      ' value a NULL column loads as (an update cannot send a field holding Nothing).
+      Value = If(Value, String.Empty).Trim()
       If Me._StatusCode <> Value Then
-        ' The limit is checked on the untrimmed value, so surrounding spaces count. For example,
-        ' 48 characters plus 3 trailing spaces is 51 and throws, even though the trimmed text
-        ' would fit the varchar(50) column.
+        ' The limit is checked on the trimmed value, so surrounding spaces do not count.
         If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
-        ' ValueChanged receives Value before trimming, so the recorded new value can differ from
-        ' what is stored on the next line.
+        ' ValueChanged receives the same trimmed value that is stored on the next line.
         Me.ValueChanged("StatusCode", Me._StatusCode, Value)
-        ' Only the trimmed text is stored. Setting "ABC " when "ABC" is stored still passes the
-        ' comparison above, so ValueChanged runs and StatusCodeChanged fires every time, even
-        ' though the stored value is unchanged.
-        Me._StatusCode = Value.Trim()
+        ' Only the trimmed text is stored. Setting "ABC " when "ABC" is stored fails the
+        ' comparison above, so nothing is recorded and no event fires.
+        Me._StatusCode = Value
         If Not Me._bSuppressDirty Then RaiseEvent StatusCodeChanged(Me, System.EventArgs.Empty)
       End If
     End Set
