@@ -66,10 +66,14 @@ Public MustInherit Class cBaseCourtTypeProcessActionTypeStatuss
 		' concatenated. NOLOCK lets this read return rows from uncommitted transactions.
 		Dim strSQL As String = "SELECT " & Me.GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CourtTypeProcessActionTypeStatusID = @CourtTypeProcessActionTypeStatusID"
 		Dim dbCmd As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
-		dbCmd.Parameters.Add(_DB.Param("@CourtTypeProcessActionTypeStatusID", pCourtTypeProcessActionTypeStatusID))
-		' The value Load returns is passed straight back to the caller.
-		Dim intRV As Integer = Me.Load(dbCmd)
-		dbCmd.Dispose()
+		Dim intRV As Integer
+		Try
+			dbCmd.Parameters.Add(_DB.Param("@CourtTypeProcessActionTypeStatusID", pCourtTypeProcessActionTypeStatusID))
+			' The value Load returns is passed straight back to the caller.
+			intRV = Me.Load(dbCmd)
+		Finally
+			dbCmd.Dispose()
+		End Try
 		Return intRV
 	End Function
 
