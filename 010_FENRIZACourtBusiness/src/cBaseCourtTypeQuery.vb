@@ -70,12 +70,14 @@ Public MustInherit Class cBaseCourtTypeQueries
 		' field list and table name are concatenated into the text.
 		Dim myCmd = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CourtTypeQueryID = @CourtTypeQueryID"
 		Dim myDBCommand As System.Data.Common.DbCommand = _DB.GetCommand(myCmd)
-		myDBCommand.Parameters.Add(_DB.Param("@CourtTypeQueryID", pCourtTypeQueryID))
-		' The count returned is the number of rows Load reports. The primary key allows at
-		' most one row per CourtTypeQueryID.
-		Dim nCnt As Integer = Load(myDBCommand)
-		myDBCommand.Dispose()
-		Return nCnt
+		Try
+			myDBCommand.Parameters.Add(_DB.Param("@CourtTypeQueryID", pCourtTypeQueryID))
+			' The count returned is the number of rows Load reports. The primary key allows at
+			' most one row per CourtTypeQueryID.
+			Return Load(myDBCommand)
+		Finally
+			myDBCommand.Dispose()
+		End Try
 	End Function
 
 	<IndexInfoItem("IX_tblCourtTypeQuery_CourtTypeID", "", False, False, False, "tblCourtTypeQuery", "CourtTypeID")> _
@@ -86,10 +88,12 @@ Public MustInherit Class cBaseCourtTypeQueries
 		' an unknown ID.
 		Dim myCmd = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 		Dim myDBCommand As System.Data.Common.DbCommand = _DB.GetCommand(myCmd)
-		myDBCommand.Parameters.Add(_DB.Param("@CourtTypeID", pCourtTypeID))
-		Dim nCnt As Integer = Load(myDBCommand)
-		myDBCommand.Dispose()
-		Return nCnt
+		Try
+			myDBCommand.Parameters.Add(_DB.Param("@CourtTypeID", pCourtTypeID))
+			Return Load(myDBCommand)
+		Finally
+			myDBCommand.Dispose()
+		End Try
 	End Function
 
 	<IndexInfoItem("IX_tblCourtTypeQuery_QueryID", "", False, False, False, "tblCourtTypeQuery", "QueryID")> _
@@ -99,10 +103,12 @@ Public MustInherit Class cBaseCourtTypeQueries
 		' Several court types may share one QueryID, so the count can be greater than one.
 		Dim myCmd = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE QueryID = @QueryID"
 		Dim myDBCommand As System.Data.Common.DbCommand = _DB.GetCommand(myCmd)
-		myDBCommand.Parameters.Add(_DB.Param("@QueryID", pQueryID))
-		Dim nCnt As Integer = Load(myDBCommand)
-		myDBCommand.Dispose()
-		Return nCnt
+		Try
+			myDBCommand.Parameters.Add(_DB.Param("@QueryID", pQueryID))
+			Return Load(myDBCommand)
+		Finally
+			myDBCommand.Dispose()
+		End Try
 	End Function
 
 	<System.ComponentModel.Description("Get an object in this collection based on the PK_tblCourtTypeQuery index on the " & _
