@@ -65,8 +65,11 @@ Public MustInherit Class cBaseCourts
         ' The key goes in as a parameter, never spliced into the SQL text.
         cmd.Parameters.Add(_DB.Param("@CourtID", pCourtID))
         ' Returns whatever Load reports for this command.
-        LoadByCourtID = Load(cmd)
-        cmd.Dispose()
+        Try
+            LoadByCourtID = Load(cmd)
+        Finally
+            cmd.Dispose()
+        End Try
     End Function
 
     <System.ComponentModel.Description("Get an object in this collection based on the PK_tblCourt index on the CourtID column (PRIMARY KEY)"), _
