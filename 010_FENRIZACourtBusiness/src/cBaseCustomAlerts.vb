@@ -94,12 +94,13 @@ Public MustInherit Class cBaseCustomAlerts
                 & " FROM " & GetTableName _
                 & " WITH (NOLOCK) WHERE CustomAlertID = @CustomAlertID"
 
-        Dim comm As Common.DbCommand = _DB.GetCommand(sSQL)
-        comm.Parameters.Add(_DB.Param("@CustomAlertID", pCustomAlertID))
-
-        Dim returnValue = Load(comm)
+        Dim returnValue As Integer
         ' The command is only needed until Load has run.
-        comm.Dispose()
+        Using comm As Common.DbCommand = _DB.GetCommand(sSQL)
+            comm.Parameters.Add(_DB.Param("@CustomAlertID", pCustomAlertID))
+
+            returnValue = Load(comm)
+        End Using
 
         Return returnValue
 
