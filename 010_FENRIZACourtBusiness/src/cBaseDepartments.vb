@@ -81,12 +81,14 @@ Public MustInherit Class cBaseDepartments
             "WHERE DepartmentID = @DepartmentID"
         Dim cmd As Common.DbCommand = MyBase._DB.GetCommand(strSQL)
 
-        cmd.Parameters.Add(MyBase._DB.Param("@DepartmentID", pDepartmentID))
-        ' The function returns whatever Load reports for this command.
-        LoadByDepartmentID = Load(cmd)
-
-        ' The command is disposed only after Load has run it.
-        cmd.Dispose()
+        Try
+            cmd.Parameters.Add(MyBase._DB.Param("@DepartmentID", pDepartmentID))
+            ' The function returns whatever Load reports for this command.
+            LoadByDepartmentID = Load(cmd)
+        Finally
+            ' The command is disposed once Load has run, whether or not it succeeded.
+            cmd.Dispose()
+        End Try
 
     End Function
 #End Region
@@ -260,8 +262,9 @@ Public MustInherit Class cBaseDepartment
         Set(ByVal Value As String)
             ' The incoming value is compared untrimmed against the trimmed stored value. So
             ' "AB " over a stored "AB" counts as a change and reaches ValueChanged, yet "AB"
-            ' is stored again. Nothing equals an empty stored code and is ignored. Against a
-            ' non-empty code, Nothing throws NullReferenceException at Value.Length.
+            ' is stored again. Nothing is treated as an empty string, so it is ignored against
+            ' an empty stored code and clears a non-empty one.
+            If Value Is Nothing Then Value = String.Empty
             If _DepartmentCode <> Value Then
                 ' Length is checked before trimming and before ValueChanged. A 51-character
                 ' value throws even if trailing spaces would bring it to 50, and nothing is
@@ -286,6 +289,7 @@ Public MustInherit Class cBaseDepartment
         Set(ByVal Value As String)
             ' The same rules as DepartmentCode apply here, with a 500-character limit on the
             ' untrimmed value.
+            If Value Is Nothing Then Value = String.Empty
             If _DepartmentDescription <> Value Then
                 If Value.Length > 500 Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Call ValueChanged("DepartmentDescription", _DepartmentDescription, Value)
