@@ -196,6 +196,7 @@ Set(ByVal Value As Integer)
 If _DivisionID <> Value Then
 	'If we have children classes we need to reset the foreign key value
 	Me._FKT_DivisionJudges = Nothing
+	Me._FKT_CourtTypeDivisions = Nothing
 	' ValueChanged runs before the field is assigned, so it receives both the old
 	' and the new value. It also runs when _bSuppressDirty is set; that flag only
 	' stops the event.
@@ -225,8 +226,9 @@ Set(ByVal Value As String)
 If _DivisionCode <> Value Then
 	' The length check uses the untrimmed value. For example, 48 characters plus 3
 	' trailing spaces (51) throws here, even though the stored value would only be
-	' 48. Passing Nothing when the stored code is not empty throws
-	' NullReferenceException at Value.Length.
+	' 48. Passing Nothing when the stored code is not empty clears the
+	' field to an empty string.
+	If Value Is Nothing Then Value = String.Empty
 	If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), MethodBase.GetCurrentMethod().Name)
 	Me.ValueChanged("DivisionCode", _DivisionCode, Value)
 	_DivisionCode = Value.Trim
@@ -249,6 +251,7 @@ Set(ByVal Value As String)
 If _DivisionName <> Value Then
 	' Same rule as DivisionCode: the untrimmed value must be no longer than 255
 	' characters, and the trim happens after the check.
+	If Value Is Nothing Then Value = String.Empty
 	If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, Me.GetTableName(), MethodBase.GetCurrentMethod().Name)
 	Me.ValueChanged("DivisionName", _DivisionName, Value)
 	_DivisionName = Value.Trim
@@ -446,9 +449,15 @@ End Property
                     Dim sSQL As String = "SELECT " & _FKT_DivisionJudges.GetCSVListofDBFields() & " FROM " & _FKT_DivisionJudges.GetTableName & " WITH (NOLOCK) WHERE DivisionID = @DivisionID"
 
                     Dim cmd As DbCommand = MyBase._DB.GetCommand(sSQL)
-                    cmd.Parameters.Add(MyBase._DB.Param("@DivisionID", Me.DivisionID))
-                    _FKT_DivisionJudges.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        cmd.Parameters.Add(MyBase._DB.Param("@DivisionID", Me.DivisionID))
+                        _FKT_DivisionJudges.Load(cmd)
+                    Catch
+                        _FKT_DivisionJudges = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Parent links are set whether or not a load ran, so children added to a new
                 ' record still point back here.
@@ -472,15 +481,20 @@ End Property
                 ' A record with ID 0 or less gets an empty, unqueried collection, and that
                 ' collection stays cached.
                 If Me.ID > 0 Then
-                    ' Same lazy load as DivisionJudges, but DivisionID's setter does not clear
-                    ' this cache, so a collection read before an ID change keeps the rows for
-                    ' the old ID.
+                    ' Same lazy load as DivisionJudges. DivisionID's setter clears this cache
+                    ' as well, so a read after a DivisionID change queries with the new ID.
                     Dim sSQL As String = "SELECT " & _FKT_CourtTypeDivisions.GetCSVListofDBFields() & " FROM " & _FKT_CourtTypeDivisions.GetTableName & " WITH (NOLOCK) WHERE DivisionID = @DivisionID"
 
                     Dim cmd As DbCommand = MyBase._DB.GetCommand(sSQL)
-                    cmd.Parameters.Add(MyBase._DB.Param("@DivisionID", Me.DivisionID))
-                    _FKT_CourtTypeDivisions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        cmd.Parameters.Add(MyBase._DB.Param("@DivisionID", Me.DivisionID))
+                        _FKT_CourtTypeDivisions.Load(cmd)
+                    Catch
+                        _FKT_CourtTypeDivisions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_CourtTypeDivisions.ParentItem = Me
                 _FKT_CourtTypeDivisions.ParentDivision = CType(Me, cDivision)
