@@ -47,11 +47,11 @@ Imports System.Linq
         ' changes that are later rolled back. Only the id goes in as a parameter; the field list
         ' and table name are joined into the text.
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCodeID = @DocketCodeID")
-        Dim dbc01 As DbCommand = _DB.GetCommand(str02)
-        dbc01.Parameters.Add(_DB.Param("@DocketCodeID", CObj(pDocketCodeID)))
-        ' The result of Load is passed straight back to the caller unchanged.
-        LoadByDocketCodeID = Load(dbc01)
-        dbc01.Dispose()
+        Using dbc01 As DbCommand = _DB.GetCommand(str02)
+            dbc01.Parameters.Add(_DB.Param("@DocketCodeID", CObj(pDocketCodeID)))
+            ' The result of Load is passed straight back to the caller unchanged.
+            LoadByDocketCodeID = Load(dbc01)
+        End Using
     End Function
     ''' <summary>
     ''' Load a collection based on the IX_tblDocketCode_DocketCode index on the DocketCode column
@@ -59,10 +59,10 @@ Imports System.Linq
     ''' 
     <IndexInfoItem("IX_tblDocketCode_DocketCode", "", False, False, False, "tblDocketCode", "DocketCode"), System.ComponentModel.Description("Load a collection based on the IX_tblDocketCode_DocketCode index on the DocketCode column"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByDocketCode(pDocketCode As String) As Integer
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode")
-        Dim dbc01 As DbCommand = _DB.GetCommand(str02)
-        dbc01.Parameters.Add(_DB.Param("@DocketCode", CObj(pDocketCode)))
-        LoadByDocketCode = Load(dbc01)
-        dbc01.Dispose()
+        Using dbc01 As DbCommand = _DB.GetCommand(str02)
+            dbc01.Parameters.Add(_DB.Param("@DocketCode", CObj(pDocketCode)))
+            LoadByDocketCode = Load(dbc01)
+        End Using
     End Function
     ''' <summary>
     ''' Load a collection based on the IX_tblDocketCode_DocketCode_DocketCodeGroup index on the DocketCode,DocketCodeGroup columns
@@ -71,11 +71,11 @@ Imports System.Linq
     <IndexInfoItem("IX_tblDocketCode_DocketCode_DocketCodeGroup", "", False, False, False, "tblDocketCode", "DocketCode,DocketCodeGroup"), System.ComponentModel.Description("Load a collection based on the IX_tblDocketCode_DocketCode_DocketCodeGroup index on the DocketCode,DocketCodeGroup columns"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByDocketCodeDocketCodeGroup(pDocketCode As String, pDocketCodeGroup As String) As Integer
         ' A row must match both the code and the group.
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode AND DocketCodeGroup = @DocketCodeGroup")
-        Dim dbc01 As DbCommand = _DB.GetCommand(str02)
-        dbc01.Parameters.Add(_DB.Param("@DocketCode", CObj(pDocketCode)))
-        dbc01.Parameters.Add(_DB.Param("@DocketCodeGroup", CObj(pDocketCodeGroup)))
-        LoadByDocketCodeDocketCodeGroup = Load(dbc01)
-        dbc01.Dispose()
+        Using dbc01 As DbCommand = _DB.GetCommand(str02)
+            dbc01.Parameters.Add(_DB.Param("@DocketCode", CObj(pDocketCode)))
+            dbc01.Parameters.Add(_DB.Param("@DocketCodeGroup", CObj(pDocketCodeGroup)))
+            LoadByDocketCodeDocketCodeGroup = Load(dbc01)
+        End Using
     End Function
     ''' <summary>
     ''' Load a collection based on the IX_CourtID_1 index on the CourtID column
@@ -83,10 +83,10 @@ Imports System.Linq
     ''' 
     <IndexInfoItem("IX_CourtID_1", "", False, False, False, "tblDocketCode", "CourtID"), System.ComponentModel.Description("Load a collection based on the IX_CourtID_1 index on the CourtID column"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByCourtID(pCourtID As Integer) As Integer
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE CourtID = @CourtID")
-        Dim dbc01 As DbCommand = _DB.GetCommand(str02)
-        dbc01.Parameters.Add(_DB.Param("@CourtID", CObj(pCourtID)))
-        LoadByCourtID = Load(dbc01)
-        dbc01.Dispose()
+        Using dbc01 As DbCommand = _DB.GetCommand(str02)
+            dbc01.Parameters.Add(_DB.Param("@CourtID", CObj(pCourtID)))
+            LoadByCourtID = Load(dbc01)
+        End Using
     End Function
     ''' <summary>
     ''' Get an object in this collection based on the PK_tblDocketCode index on the DocketCodeID column (PRIMARY KEY)
