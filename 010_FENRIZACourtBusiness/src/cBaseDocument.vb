@@ -231,11 +231,12 @@ Public MustInherit Class cBaseDocument
         End Get
         Set(ByVal Value As Int32)
             ' Assigning the value already held is a no-op: nothing is recorded, no event
-            ' fires, and the child cache is kept.
+            ' fires, and the child caches are kept.
             If _DocumentID <> Value Then
-                ' Dropping the cached signatures makes the next DocumentSignatures read query
-                ' under the new key instead of returning rows loaded for the old one.
+                ' Dropping the cached signatures and endorsements makes the next read of either
+                ' query under the new key instead of returning rows loaded for the old one.
                 _FKT_DocumentSignatures = Nothing
+                _FKT_DocumentEndorsements = Nothing
 
                 ' ValueChanged is called before the assignment, so it still sees the old value
                 ' alongside the new one.
@@ -1376,9 +1377,15 @@ Public MustInherit Class cBaseDocument
                     ' or read twice.
                     Dim oDBCommand As DbCommand = _DB.GetCommand(sSQL)
                     oDBCommand.Parameters.Add(_DB.Param("@DocumentID", DocumentID))
-                    _FKT_DocumentSignatures.Load(oDBCommand)
-                    ' The command is disposed as soon as Load returns.
-                    oDBCommand.Dispose()
+                    Try
+                        _FKT_DocumentSignatures.Load(oDBCommand)
+                    Catch
+                        _FKT_DocumentSignatures = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed as soon as Load returns or throws.
+                        oDBCommand.Dispose()
+                    End Try
                 End If
                 ' Parent links are set after loading, on both the empty and the loaded path.
                 ' Every returned collection therefore points back to this document.
@@ -1406,8 +1413,8 @@ Public MustInherit Class cBaseDocument
      ForeignKeyTable("tblDocumentEndorsement", "DocumentID", "tblDocument", "DocumentID", CascadeSave:=True)> _
     Public Overridable ReadOnly Property DocumentEndorsements() As cDocumentEndorsements
         Get
-            ' The same lazy-load rules as DocumentSignatures apply. In this class, only
-            ' Dispose clears this cache once it has been built.
+            ' The same lazy-load rules as DocumentSignatures apply. In this class, the
+            ' DocumentID setter and Dispose clear this cache once it has been built.
             If _FKT_DocumentEndorsements Is Nothing Then
                 _FKT_DocumentEndorsements = New cDocumentEndorsements(_DB_, _GlobalClass)
                 ' An unsaved row gets an empty, unqueried collection so endorsements can be
@@ -1419,8 +1426,14 @@ Public MustInherit Class cBaseDocument
                         " FROM " & _FKT_DocumentEndorsements.GetTableName & " WITH (NOLOCK) WHERE DocumentID = @DocumentID"
                     Dim oDBCommand As DbCommand = _DB.GetCommand(sSQL)
                     oDBCommand.Parameters.Add(_DB.Param("@DocumentID", DocumentID))
-                    _FKT_DocumentEndorsements.Load(oDBCommand)
-                    oDBCommand.Dispose()
+                    Try
+                        _FKT_DocumentEndorsements.Load(oDBCommand)
+                    Catch
+                        _FKT_DocumentEndorsements = Nothing
+                        Throw
+                    Finally
+                        oDBCommand.Dispose()
+                    End Try
                 End If
                 ' Both parent references are assigned whether or not a query ran.
                 _FKT_DocumentEndorsements.ParentItem = Me
