@@ -1010,11 +1010,16 @@ If _FKT_DocumentTemplateCourtTypes Is Nothing Then
 		' database the constructor kept.
 		Dim dbCmd As DbCommand = _DB.GetCommand(sSqlDTT)
 		dbCmd.Parameters.Add(_DB.Param("@DocumentTemplateID", ID))
-		' If Load throws, the field already holds the new collection. Later reads
-		' then return it as it stands and never query again. dbCmd.Dispose is also
-		' skipped in that case.
-		_FKT_DocumentTemplateCourtTypes.Load(dbCmd)
-		dbCmd.Dispose()
+		' If Load throws, the field is reset to Nothing so a later read queries
+		' again. dbCmd is disposed in either case.
+		Try
+			_FKT_DocumentTemplateCourtTypes.Load(dbCmd)
+		Catch
+			_FKT_DocumentTemplateCourtTypes = Nothing
+			Throw
+		Finally
+			dbCmd.Dispose()
+		End Try
 	End If
 	' Every freshly built collection gets its parent links and InitChildClass,
 	' whether or not it was loaded.
@@ -1046,8 +1051,14 @@ If _FKT_DocumentTemplatePartys Is Nothing Then
 		" WHERE DocumentTemplateID = @DocumentTemplateID"
 		Dim dbCmd As DbCommand = _DB.GetCommand(sSqlDTT)
 		dbCmd.Parameters.Add(_DB.Param("@DocumentTemplateID", ID))
-		_FKT_DocumentTemplatePartys.Load(dbCmd)
-		dbCmd.Dispose()
+		Try
+			_FKT_DocumentTemplatePartys.Load(dbCmd)
+		Catch
+			_FKT_DocumentTemplatePartys = Nothing
+			Throw
+		Finally
+			dbCmd.Dispose()
+		End Try
 	End If
 	_FKT_DocumentTemplatePartys.ParentItem = Me
 	_FKT_DocumentTemplatePartys.ParentDocumentTemplate = CType(Me, cDocumentTemplate)
@@ -1075,8 +1086,14 @@ If _FKT_DocumentTemplatePromptLinks Is Nothing Then
 		" WHERE DocumentTemplateID = @DocumentTemplateID"
 		Dim dbCmd As DbCommand = _DB.GetCommand(sSqlDTT)
 		dbCmd.Parameters.Add(_DB.Param("@DocumentTemplateID", ID))
-		_FKT_DocumentTemplatePromptLinks.Load(dbCmd)
-		dbCmd.Dispose()
+		Try
+			_FKT_DocumentTemplatePromptLinks.Load(dbCmd)
+		Catch
+			_FKT_DocumentTemplatePromptLinks = Nothing
+			Throw
+		Finally
+			dbCmd.Dispose()
+		End Try
 	End If
 	_FKT_DocumentTemplatePromptLinks.ParentItem = Me
 	_FKT_DocumentTemplatePromptLinks.ParentDocumentTemplate = CType(Me, cDocumentTemplate)
