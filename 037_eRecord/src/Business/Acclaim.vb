@@ -121,12 +121,14 @@ Namespace Business
             Dim document As XmlDocument = DirectCast(obj, XmlDocument)
             Dim endorsement As XmlElement = DirectCast(document.GetElementsByTagName("RECORDING_ENDORSEMENT").Item(0), XmlElement)
 
-            Dim pageNumber As String
+            Dim pageNumber As String = String.Empty
             Dim volumePage As XmlElement = TryCast(endorsement.GetElementsByTagName("VOLUME_PAGE").Item(0), XmlElement)
             If volumePage Is Nothing Then
                 Dim a As Integer = rawData.IndexOf("_VOLUME_PAGE _Number=")
-                Dim b As Integer = rawData.IndexOf("/>", a)
-                pageNumber = rawData.Substring(a, b - a).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+                If a >= 0 Then
+                    Dim b As Integer = rawData.IndexOf("/>", a)
+                    pageNumber = rawData.Substring(a, b - a).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+                End If
             Else
                 pageNumber = volumePage.GetAttribute("_NumberIdentifier")
             End If
