@@ -438,11 +438,13 @@ Namespace Business
                 If ._VOLUME_PAGE Is Nothing Then
                     ' Fallback for when _VOLUME_PAGE does not deserialize. The first match in the
                     ' raw text is read up to the next "/>", with quotes and spaces removed, so
-                    ' _VOLUME_PAGE _Number="123" /> gives 123. If the marker is absent, IndexOf
-                    ' returns -1 and the next IndexOf throws.
+                    ' _VOLUME_PAGE _Number="123" /> gives 123. If the marker is absent, the page
+                    ' stays empty.
                     Dim startPoint As Integer = rawData.IndexOf("_VOLUME_PAGE _Number=")
-                    Dim endPoint As Integer = rawData.IndexOf("/>", startPoint)
-                    pageName = rawData.Substring(startPoint, endPoint - startPoint).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+                    If startPoint >= 0 Then
+                        Dim endPoint As Integer = rawData.IndexOf("/>", startPoint)
+                        pageName = rawData.Substring(startPoint, endPoint - startPoint).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+                    End If
                 Else
                     pageName = ._VOLUME_PAGE(0)._Number
                 End If
@@ -515,11 +517,12 @@ Namespace Business
                 volumeName = ._Volume
 
                 If ._VOLUME_PAGE Is Nothing Then
-                    ' Same raw-text fallback as the string overload. The marker must be present in
-                    ' rawData.
+                    ' Same raw-text fallback as the string overload.
                     Dim startPoint As Integer = rawData.IndexOf("_VOLUME_PAGE _Number=")
-                    Dim endPoint As Integer = rawData.IndexOf("/>", startPoint)
-                    pageName = rawData.Substring(startPoint, endPoint - startPoint).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+                    If startPoint >= 0 Then
+                        Dim endPoint As Integer = rawData.IndexOf("/>", startPoint)
+                        pageName = rawData.Substring(startPoint, endPoint - startPoint).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+                    End If
                 Else
                     pageName = ._VOLUME_PAGE(0)._Number
                 End If
