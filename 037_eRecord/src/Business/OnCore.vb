@@ -212,11 +212,13 @@ Namespace Business
 				If ._VOLUME_PAGE Is Nothing Then
 					' This fallback applies when deserialization left _VOLUME_PAGE empty. It scans
 					' the raw XML for the first such attribute and strips quotes and spaces, so
-					' _VOLUME_PAGE _Number="123" becomes "123". If the text is absent, IndexOf
-					' returns -1 and the next IndexOf throws.
+					' _VOLUME_PAGE _Number="123" becomes "123". If the text is absent, the volume
+					' page stays empty.
 					Dim index As Integer = rawData.IndexOf("_VOLUME_PAGE _Number=")
-					Dim index2 As Integer = rawData.IndexOf("/>", index)
-					volumePage = rawData.Substring(index, index2 - index).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+					If index >= 0 Then
+						Dim index2 As Integer = rawData.IndexOf("/>", index)
+						volumePage = rawData.Substring(index, index2 - index).Replace("_VOLUME_PAGE _Number=", "").Replace("""", "").Replace(" ", "")
+					End If
 				Else
 					volumePage = ._VOLUME_PAGE(0)._Number
 				End If
