@@ -380,6 +380,7 @@ Public NotInheritable Class CourtFunctions
              "SEVENTEEN|17", _
              "EIGHTEEN|18", _
              "NINTEEN|19", _
+             "NINETEEN|19", _
              "TWENTY|20", _
              "THIRTY|30", _
              "FORTY|40", _
@@ -846,13 +847,15 @@ Public NotInheritable Class CourtFunctions
         End Function
 
         ''' <summary>
-        ''' The last two digits are passed on as a number, so they must be 10 to 99 for
-        ''' ConvertDoubleDigitsToLiterals to split them.
+        ''' The last two digits are passed on as a number: 0 gives HUNDREDTH, 1 to 9 a single-digit
+        ''' ordinal, and 10 to 99 go to ConvertDoubleDigitsToLiterals.
         ''' </summary>
         Friend Shared Function ConvertTripleDigitsToLiterals(ByVal number As Integer, ByVal ext As String) As String
             Dim result As String = String.Empty
             Dim hundreds As Integer = Convert.ToInt32(number.ToString.Substring(0, 1))
             Dim otherDigits As String = number.ToString.Substring(1)
+            If Convert.ToInt32(otherDigits) = 0 Then Return ConvertOnesToLiteral(hundreds) & " HUNDREDTH"
+            If Convert.ToInt32(otherDigits) < 10 Then Return ConvertOnesToLiteral(hundreds) & " HUNDRED " & ConvertSingleDigitsToLiterals(Convert.ToInt32(otherDigits), ext)
 
             result = ConvertOnesToLiteral(hundreds) & " HUNDRED " & ConvertDoubleDigitsToLiterals(Convert.ToInt32(otherDigits), ext)
 
@@ -1048,8 +1051,8 @@ Public NotInheritable Class CourtFunctions
                         End Select
                         ' replace words in string
                         result = result.Replace(word1 & " " & word2, tmpNum.ToString)
-                        ' and after the replacement is called recursively for the rest of the string.
-                        MultiplyNumbersInString(result, i + 1)
+                        ' and the new string is read again from the product, which may meet the next multiplier.
+                        Return MultiplyNumbersInString(result, i)
                     End If
                 End If
             Next
