@@ -3,7 +3,7 @@ Public Class Numbers
                                                          "FIVE|5", "SIX|6", "SEVEN|7", "EIGHT|8", "NINE|9", _
                                                          "TEN|10", "ELEVEN|11", "TWELVE|12", "THIRTEEN|13", _
                                                          "FOURTEEN|14", "FIFTEEN|15", "SIXTEEN|16", _
-                                                         "SEVENTEEN|17", "EIGHTEEN|18", "NINTEEN|19", _
+                                                         "SEVENTEEN|17", "EIGHTEEN|18", "NINTEEN|19", "NINETEEN|19", _
                                                          "TWENTY|20", "THIRTY|30", "FORTY|40", "FIFTY|50", _
                                                          "SIXTY|60", "SEVENTY|70", "EIGHTY|80", "NINETY|90"}
 
@@ -397,12 +397,14 @@ Fail:
     Return lit
   End Function
   ''' <summary>
-  ''' The first digit becomes "N HUNDRED" and the rest is read as a two-digit ordinal.
+  ''' The first digit becomes "N HUNDRED" and the rest is read as an ordinal: 0 gives HUNDREDTH.
   ''' </summary>
   Friend Shared Function ConvertTripleDigitsToLiterals(ByVal number As Integer, ByVal ext As String) As String
     Dim lit As String = String.Empty
     Dim one As Integer = Convert.ToInt32(number.ToString().Substring(0, 1))
     Dim remains As String = number.ToString().Substring(1)
+    If Convert.ToInt32(remains) = 0 Then Return ConvertOnesToLiteral(one) + " HUNDREDTH"
+    If Convert.ToInt32(remains) < 10 Then Return ConvertOnesToLiteral(one) + " HUNDRED " + ConvertSingleDigitsToLiterals(Convert.ToInt32(remains), ext)
     Return ConvertOnesToLiteral(one) + " HUNDRED " + ConvertDoubleDigitsToLiterals(Convert.ToInt32(remains), ext)
   End Function
   ''' <summary>
@@ -606,7 +608,7 @@ Fail:
             total = Convert.ToInt64(foundNumber) * 1000000000000
         End Select
         result = result.Replace(foundNumber + " " + foundMultiplier, total.ToString())
-        MultiplyNumbersInString(result, i + 1)
+        Return MultiplyNumbersInString(result, i)
       End If
     Next
     Return result
