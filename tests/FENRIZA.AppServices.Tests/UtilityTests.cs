@@ -13,6 +13,10 @@ namespace FENRIZA.AppServices.Tests
             Assert.Equal("MCMXCIV", Numbers.NumberToRoman(1994).ToUpper());
             Assert.Equal("25000", Numbers.ConvertLiteralToNumber("TWENTY FIVE THOUSAND"));
             Assert.Equal("ONE THOUSAND TWO HUNDRED THIRTY FOUR", Numbers.ConvertNumberToString("1234"));
+            Assert.Equal(1994, Numbers.RomanToNumber("MCMXCIV"));
+            Assert.Equal("200000", Numbers.ConvertLiteralToNumber("TWO HUNDRED THOUSAND"));
+            Assert.Equal("TWELVE THOUSAND THREE HUNDRED FIVE", Numbers.ConvertNumberToString("12305"));
+            Assert.Equal("ONE HUNDRED FOURTH", Numbers.ConvertOrdinalToString("104TH"));
             Assert.True(Numbers.IsOrdinal("21ST"));
         }
 
