@@ -120,6 +120,20 @@ namespace BenchmarkWeb.Tests
         }
 
         [Fact]
+        public void A_user_without_the_delete_right_cannot_delete_a_file_request()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 41))
+            {
+                Site.Cached("Role.41.WebDeletePendingCaseFileRequests", false);
+                var controller = db.Controller<CaseFileRequestsController>();
+
+                Assert.Null(controller.DeleteRequest(44));
+
+                Assert.DoesNotContain(db.Calls, c => c.Values.Values.Contains(44));
+            }
+        }
+
+        [Fact]
         public void A_docket_entry_without_documents_gets_one_empty_page_with_its_digest()
         {
             using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
