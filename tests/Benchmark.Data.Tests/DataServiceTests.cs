@@ -77,7 +77,7 @@ namespace Benchmark.Data.Tests
         }
 
         [Fact]
-        public void PromptDeleteGoesToTheDataService()
+        public void PromptAndNoteDocumentDeletesGoToTheDataService()
         {
             var service = new RecordingDataService { Answer = "" };
             string url = "http://127.0.0.1:" + FreePort() + "/DataService";
@@ -92,6 +92,11 @@ namespace Benchmark.Data.Tests
 
                 Assert.Equal("DeleteDocumentTemplatePrompt", service.Last.Method);
                 Assert.Equal(new object[] { 31 }, service.Last.Parameters);
+
+                new dalNotes(new ConnectionInfo(), new User { PartyId = 9 }, null).DeleteNoteDocumentByDocumentId(77);
+
+                Assert.Equal("DeleteNoteDocumentByDocumentId", service.Last.Method);
+                Assert.Equal(new object[] { 77 }, service.Last.Parameters);
             }
             finally
             {
