@@ -576,10 +576,12 @@ Partial Public Class cCase
 
         If (_DocPrinter Is Nothing) Then
             _DocPrinter = New PrintDocument
+            Dim reportPrinter As String = GlobalClass.GetPrinterName("Report")
+            If Not String.IsNullOrEmpty(reportPrinter) Then _DocPrinter.PrinterSettings.PrinterName = reportPrinter
         End If
 
-        ' The report printer from the settings is used only when no printer name is set yet. If it
-        ' is still empty, the user is warned and nothing prints.
+        ' A new document starts on the default printer, replaced above by the report printer from
+        ' the settings when one is set. With neither, the user is warned and nothing prints.
         If _DocPrinter.PrinterSettings.PrinterName.Length = 0 Then _DocPrinter.PrinterSettings.PrinterName = GlobalClass.GetPrinterName("Report")
         If _DocPrinter.PrinterSettings.PrinterName = "" Then
             GlobalClass.ShowMessageBox("The report printer has not been set.  Please set the report printer.",
@@ -601,6 +603,7 @@ Partial Public Class cCase
         key = "YOUR-ABCPDF-LICENSE-KEY"
 
 
+        If _printPDFDocument IsNot Nothing Then _printPDFDocument.Dispose()
         _printPDFDocument = New WebSupergoo.ABCpdf11.Doc()
         ' The license has to be set on the Doc before the stream is read.
         _printPDFDocument.SetInfo(0, "License", key)
