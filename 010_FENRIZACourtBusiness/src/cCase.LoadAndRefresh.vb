@@ -27,6 +27,8 @@ Partial Public Class cCase
     End If
     If _paymentPlans IsNot Nothing Then _paymentPlans.Dispose()
     _paymentPlans = Nothing
+    If _printPDFDocument IsNot Nothing Then _printPDFDocument.Dispose()
+    _printPDFDocument = Nothing
 
     Me.DocketCodeCollection.Clear()
 
