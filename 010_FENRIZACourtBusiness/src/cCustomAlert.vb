@@ -63,7 +63,7 @@ End Function
 
 ''' <summary>
 ''' Clauses are combined left to right, with no precedence of AND over OR. Once the result is True,
-''' a false clause after OR stops the loop with True. Once it is False, any clause after AND stops
+''' any clause after OR stops the loop with True. Once it is False, any clause after AND stops
 ''' it with False. Example: [A] AND [B] OR [C] with A true, B false and C true ends True.
 ''' </summary>
 Public Shared Function CompareClause(ByVal pCompareClause As String, ByVal Item As FENRIZABaseClassItem, ByVal ParentCase As cCase, ByVal pGlobalClass As cGlobal, ByVal pParentItem As FENRIZABaseClassItem, ByVal pParser As FENRIZAParser) As Boolean
@@ -96,7 +96,7 @@ Public Shared Function CompareClause(ByVal pCompareClause As String, ByVal Item 
         Else
             If cnt > 0 Then
                 If String.Compare(paryConjunctions(cnt), "OR", True) = 0 Then
-                    bReturn = True
+                    If bReturn Then Exit For
                 Else
                     If Not bReturn Then Exit For
                 End If
@@ -302,7 +302,7 @@ Private Shared Sub DetermineClauses(ByVal pClause As String, ByRef paryClause() 
 		If Not bClausesNotAllowed Then
 			If Not bInBrace Then
 
-				If (lend >= cnt + 2) AndAlso (String.Compare(pClause.Substring(cnt, 3), "AND", True) = 0) Then
+				If (cnt > 0) AndAlso (lend >= cnt + 3) AndAlso Char.IsWhiteSpace(pClause(cnt - 1)) AndAlso Char.IsWhiteSpace(pClause(cnt + 3)) AndAlso (String.Compare(pClause.Substring(cnt, 3), "AND", True) = 0) Then
 					snip = New Snippet
 					With snip
 						.StartIndex = start
@@ -310,9 +310,10 @@ Private Shared Sub DetermineClauses(ByVal pClause As String, ByRef paryClause() 
 						.Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
 					End With
 					lst.Add(snip)
+					start = cnt + 3
 				End If
 
-				If (Not bInBrace) AndAlso (lend >= cnt + 1) AndAlso (String.Compare(pClause.Substring(cnt, 2), "OR", True) = 0) Then
+				If (Not bInBrace) AndAlso (cnt > 0) AndAlso (lend >= cnt + 2) AndAlso Char.IsWhiteSpace(pClause(cnt - 1)) AndAlso Char.IsWhiteSpace(pClause(cnt + 2)) AndAlso (String.Compare(pClause.Substring(cnt, 2), "OR", True) = 0) Then
 					snip = New Snippet
 					With snip
 						.StartIndex = start
@@ -320,6 +321,7 @@ Private Shared Sub DetermineClauses(ByVal pClause As String, ByRef paryClause() 
 						.Text = pClause.Substring(.StartIndex, .EndIndex - .StartIndex + 1).Trim
 					End With
 					lst.Add(snip)
+					start = cnt + 2
 				End If
 
 			End If
@@ -329,6 +331,17 @@ Private Shared Sub DetermineClauses(ByVal pClause As String, ByRef paryClause() 
 	If Not (OpenCnt = CloseCnt) Then
 		bReturn = False
 	Else
+
+		' The text after the last AND/OR of a bracket-free clause is its final compare.
+		If Not bClausesNotAllowed AndAlso lst.Count > 0 Then
+			snip = New Snippet
+			With snip
+				.StartIndex = start
+				.EndIndex = pClause.Length - 1
+				.Text = pClause.Substring(.StartIndex).Trim
+			End With
+			lst.Add(snip)
+		End If
 
 		'this is a standalone field on its own
 		If lst.Count = 0 Then
