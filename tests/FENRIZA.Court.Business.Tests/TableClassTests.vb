@@ -83,6 +83,17 @@ Public Class TableClassTests
     Assert.Equal("Circuit Civil Division", ct.CourtTypeDescription)
   End Sub
 
+  <Fact>
+  Public Sub ASentenceCommitmentClearedWithNothingIsSavedEmpty()
+    AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable) From {{"FROM tblCaseChargeSentence ", RowOf(GetType(cCaseChargeSentence), New Dictionary(Of String, Object) From {{"CaseChargeSentenceID", 7}, {"Commitment", "JAIL"}})}})
+    Dim s As New cCaseChargeSentence(_db, Nothing)
+    Assert.Equal(1, s.Load(7))
+    ' A bound control clears the field with Nothing: the row is updated with the field empty.
+    s.Commitment = Nothing
+    Assert.Equal(1, s.Save())
+    Assert.Equal("", CallStarting("UPDATE tblCaseChargeSentence SET").Values("@Commitment"))
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _db.Dispose()
     _srv.Dispose()
