@@ -95,6 +95,22 @@ Public Class BondRulesTests
     Assert.Equal("prosecutor", phase)
   End Sub
 
+  <Fact>
+  Public Sub ABondGivenAnotherCaseBondIDReadsThatBondsForfeitureRealizations()
+    Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    g.Load("Court")
+    AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable))
+    Dim others = _srv.Answer
+    _srv.Answer = Function(c As FakeSqlServer.SqlCall) If(c.Text.Contains("FROM tblCasebondForfeitureRealization"), RowOf(GetType(cCaseBondForfeitureRealization), New Dictionary(Of String, Object) From {{"CaseBondForfeitureRealizationID", c.Values("@CaseBondID")}, {"CaseBondID", c.Values("@CaseBondID")}}), others(c))
+    Dim bond As New cCaseBond(g.Database, g)
+    bond.CaseBondID = 8
+    Assert.Equal(8, bond.CasebondForfeitureRealizations.Single().CaseBondID)
+    ' The rows read for bond 8 are not kept for bond 9.
+    bond.CaseBondID = 9
+    Assert.Equal(9, bond.CasebondForfeitureRealizations.Single().CaseBondID)
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _srv.Dispose()
   End Sub
