@@ -94,6 +94,37 @@ Public Class TableClassTests
     Assert.Equal("", CallStarting("UPDATE tblCaseChargeSentence SET").Values("@Commitment"))
   End Sub
 
+  <Fact>
+  Public Sub ACodeSetToNothingIsClearedAndSaved()
+    Dim d As New cDivision(_db, Nothing)
+    d.Load(3)
+    d.DivisionCode = Nothing
+    Assert.Equal("", d.DivisionCode)
+    Assert.Equal(1, d.Save())
+    Assert.Equal("", CallStarting("UPDATE tblDivision SET").Values("@DivisionCode"))
+  End Sub
+
+  <Fact>
+  Public Sub AStatusCodeSetToNothingIsClearedAndSaved()
+    _srv.AddResult("FROM tblCourtTypeProcessActionTypeStatus", RowOf(GetType(cCourtTypeProcessActionTypeStatus), New Dictionary(Of String, Object) From {{"CourtTypeProcessActionTypeStatusID", 7}, {"StatusCode", "OPEN"}}))
+    Dim s As New cCourtTypeProcessActionTypeStatus(_db, Nothing)
+    s.Load(7)
+    s.StatusCode = Nothing
+    Assert.Equal(1, s.Save())
+    Assert.Equal("", CallStarting("UPDATE tblCourtTypeProcessActionTypeStatus SET").Values("@StatusCode"))
+  End Sub
+
+  <Fact>
+  Public Sub CourtTypeDivisionsAreReadAgainForANewDivisionID()
+    _srv.AddResult("FROM tblCourtTypeDivision", RowOf(GetType(cCourtTypeDivision), New Dictionary(Of String, Object) From {{"CourtTypeDivisionID", 8}, {"DivisionID", 3}}))
+    Dim d As New cDivision(_db, Nothing)
+    d.Load(3)
+    Assert.Equal(1, d.CourtTypeDivisions.Count)
+    d.DivisionID = 4
+    d.CourtTypeDivisions.Count()
+    Assert.Equal(4, _srv.Calls.Last(Function(c) c.Text.Contains("FROM tblCourtTypeDivision")).Values("@DivisionID"))
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _db.Dispose()
     _srv.Dispose()
