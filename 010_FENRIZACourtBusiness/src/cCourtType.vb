@@ -152,7 +152,7 @@ Public Class cCourtType
           If liCType.AddToNewCase Then
             Dim lifee As cFee
             lifee = GlobalClass.Fees(liCType.FeeID)
-            _NewCaseFees.Add(lifee)
+            If lifee IsNot Nothing Then _NewCaseFees.Add(lifee)
           End If
         Next
       End If
