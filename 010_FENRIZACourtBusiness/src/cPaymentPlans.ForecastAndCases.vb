@@ -342,6 +342,7 @@ Public Class cPaymentPlanCases
 
         For Each item As cPaymentPlanCase In Me
 
+            casThisCase = Nothing
             Try
 
                 casThisCase = GlobalClass.OpenGlobalCase(item.CaseID)
