@@ -30,6 +30,7 @@ Public Class cRelatedCases
         For Each relatedCase As cRelatedCase In Me
             If String.Compare(relatedCase.Relation, childCode, True) = 0 Then
                 'update child case casestyle if child case casestyle has not been edited by the judge
+                childCase = Nothing
                 Try
                     childCase = Me.GlobalClass.OpenGlobalCase(relatedCase.ChildCaseID)
                     If Not childCase Is Nothing AndAlso childCase.ID > 0 AndAlso Not childCase.CaseStyleEdited Then
