@@ -59,6 +59,7 @@ Imports System.data.common
                 ' throws.
                 For Each cid As Integer In GetCaseIDs(EvidenceID)
 
+                    workCase = Nothing
                     Try
                         workCase = GlobalClass.OpenGlobalCase(cid)
                         If workCase.RetentionDate = Date.MinValue Then
