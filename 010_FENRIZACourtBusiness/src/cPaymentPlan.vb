@@ -1928,6 +1928,7 @@ Public Class cPaymentPlan
             If Integer.TryParse(arrcaseFeeIDs(I), curID) Then
                ' get the caseid
                nCaseID = cCaseFee.GetCaseIDFromCaseFeeID(curID)
+               pcase = Nothing
                Try
                   ' open the case
                   pcase = Me.GlobalClass.OpenGlobalCase(nCaseID)
