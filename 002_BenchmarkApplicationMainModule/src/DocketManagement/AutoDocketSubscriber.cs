@@ -862,7 +862,7 @@ namespace Benchmark.Application.MainModule.DocketManagement
                     // not run past the end of the string.
                     if (iEndOfClause >= iIndex + 2)
                     {
-                        if (string.Compare(pClause.Substring(iIndex, 3), "AND", true) == 0)
+                        if (string.Compare(pClause.Substring(iIndex, 3), "AND", true) == 0 && IsWhiteSpaceAt(pClause, iIndex - 1) && IsWhiteSpaceAt(pClause, iIndex + 3))
                         {
                             s = new Snippet();
                             s.StartIndex = iOpenBracketIndex;
@@ -874,9 +874,9 @@ namespace Benchmark.Application.MainModule.DocketManagement
                     }
                     if (!bIsContainerSignal && iEndOfClause >= iIndex + 1)
                     {
-                        // The match is a case-insensitive substring match with no word-boundary
-                        // check, so letters O and R inside a word also match.
-                        if (string.Compare(pClause.Substring(iIndex, 2), "OR", true) == 0)
+                        // The match is case-insensitive and only a whole word counts, so letters O
+                        // and R inside a word do not match.
+                        if (string.Compare(pClause.Substring(iIndex, 2), "OR", true) == 0 && IsWhiteSpaceAt(pClause, iIndex - 1) && IsWhiteSpaceAt(pClause, iIndex + 2))
                         {
                             s = new Snippet();
                             s.StartIndex = iOpenBracketIndex;
@@ -940,6 +940,11 @@ namespace Benchmark.Application.MainModule.DocketManagement
             snippets.Clear();
             clauseColl.Clear();
             coll.Clear();
+        }
+        /// <summary>AND/OR join compares only with white space on both sides, as in the court business layer's conditions, so a value such as "OR" or "floor" stays whole.</summary>
+        private static bool IsWhiteSpaceAt(string pText, int pIndex)
+        {
+            return pIndex >= 0 && pIndex < pText.Length && char.IsWhiteSpace(pText[pIndex]);
         }
         /// <summary>
         /// Resolves field expressions in one side of a compare clause. It finds the first "}}" and
