@@ -797,9 +797,9 @@ static void DetermineClauses(string pClause, ref string[] paryClause, ref string
         /*if not nested, and not within the text to parse phrase, then find snippets*/
         if (!bNested && !Quotes)
         {
-            // The word is matched case-insensitively and with no word boundary, so a field name
-            // containing "and" or "or" outside braces also splits the clause.
-            if (CharsLeft >= iStart + 2 && string.Compare(pClause.Substring(iStart, 3), "AND", true) == 0)
+            // The word is matched case-insensitively and only as a whole word, so a field name
+            // containing "and" or "or" outside braces does not split the clause.
+            if (CharsLeft >= iStart + 2 && string.Compare(pClause.Substring(iStart, 3), "AND", true) == 0 && IsWhiteSpaceAt(pClause, iStart - 1) && IsWhiteSpaceAt(pClause, iStart + 3))
             {
                 snippet = new Snippet();
                 snippet.StartIndex = iStartSnip;
@@ -809,7 +809,7 @@ static void DetermineClauses(string pClause, ref string[] paryClause, ref string
                 iStartSnip = iStart + 3;
             }
 
-            if (!Quotes && CharsLeft >= iStart + 1 && string.Compare(pClause.Substring(iStart, 2), "OR", true) == 0)
+            if (!Quotes && CharsLeft >= iStart + 1 && string.Compare(pClause.Substring(iStart, 2), "OR", true) == 0 && IsWhiteSpaceAt(pClause, iStart - 1) && IsWhiteSpaceAt(pClause, iStart + 2))
             {
                 snippet = new Snippet();
                 snippet.StartIndex = iStartSnip;
@@ -867,6 +867,12 @@ static void DetermineClauses(string pClause, ref string[] paryClause, ref string
     lstSnippets.Clear();
     lstClauses.Clear();
     lstConjunctions.Clear();
+}
+
+/// <summary>AND/OR join compares only with white space on both sides, as in the court business layer's conditions, so a value such as "OR" or "floor" stays whole.</summary>
+static bool IsWhiteSpaceAt(string pText, int pIndex)
+{
+    return pIndex >= 0 && pIndex < pText.Length && char.IsWhiteSpace(pText[pIndex]);
 }
 
 /// <summary>
