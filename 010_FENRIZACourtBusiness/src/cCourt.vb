@@ -27,7 +27,7 @@ Public Class cCourts
                 If _myCourts Is Nothing Then
                     _myCourts = New cCourts(_DB, GlobalClass)
                     Dim sb As New System.Text.StringBuilder
-                    sb.Append("SELECT crt.* ")
+                    sb.Append("SELECT DISTINCT crt.* ")
                     sb.Append("FROM")
                     sb.Append("  tblCourt crt WITH(NOLOCK)")
                     sb.Append("  INNER JOIN tblCourtType ct WITH(NOLOCK)")
