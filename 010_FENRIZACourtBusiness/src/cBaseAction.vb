@@ -454,8 +454,14 @@ Public MustInherit Class cBaseAction
                     ' into the SQL text. It reads the same _ActionID field as ID, so it holds
                     ' the value checked just above.
                     cmdLoad.Parameters.Add(_DB.Param("@ActionID", ActionID))
-                    _FKT_ActionTasks.Load(cmdLoad)
-                    cmdLoad.Dispose()
+                    Try
+                        _FKT_ActionTasks.Load(cmdLoad)
+                    Catch
+                        _FKT_ActionTasks = Nothing
+                        Throw
+                    Finally
+                        cmdLoad.Dispose()
+                    End Try
                 End If
                 ' Both parent links and InitChildClass are set for loaded and empty
                 ' collections alike. Tasks added to a new action are therefore already tied to
