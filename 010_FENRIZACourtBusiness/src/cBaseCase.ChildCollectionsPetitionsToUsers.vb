@@ -35,10 +35,15 @@ Partial Public MustInherit Class cBaseCase
                     ' The parameter name must match the @CaseID placeholder in the SQL text above.
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
                     ' The field already holds the new collection at this point. If Load throws,
-                    ' later reads return that collection as it stands and do not run the query
-                    ' again.
-                    _FKT_CasePetitions.Load(oCMD)
-                    oCMD.Dispose()
+                    ' it is reset, so a later read runs the query again.
+                    Try
+                        _FKT_CasePetitions.Load(oCMD)
+                    Catch
+                        _FKT_CasePetitions = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 ' Parent links are set after Load and also on the empty collection for a case with
                 ' ID 0 or less. Every collection returned here therefore points back to this case.
@@ -72,8 +77,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseProcessActions.GetCSVListofDBFields & " FROM " & _FKT_CaseProcessActions.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CaseProcessActions.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CaseProcessActions.Load(oCMD)
+                    Catch
+                        _FKT_CaseProcessActions = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 ' Parent links are set after Load, so they are present whether or not rows were
                 ' read.
@@ -104,8 +115,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CasePrograms.GetCSVListofDBFields & " FROM " & _FKT_CasePrograms.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CasePrograms.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CasePrograms.Load(oCMD)
+                    Catch
+                        _FKT_CasePrograms = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CasePrograms.ParentItem = Me
                 _FKT_CasePrograms.ParentCase = Me
@@ -134,8 +151,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CasePsis.GetCSVListofDBFields & " FROM " & _FKT_CasePsis.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CasePsis.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CasePsis.Load(oCMD)
+                    Catch
+                        _FKT_CasePsis = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CasePsis.ParentItem = Me
                 _FKT_CasePsis.ParentCase = Me
@@ -165,8 +188,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CasePublications.GetCSVListofDBFields & " FROM " & _FKT_CasePublications.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CasePublications.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CasePublications.Load(oCMD)
+                    Catch
+                        _FKT_CasePublications = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CasePublications.ParentItem = Me
                 _FKT_CasePublications.ParentCase = Me
@@ -194,10 +223,15 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseRearrests.GetCSVListofDBFields & " FROM " & _FKT_CaseRearrests.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    ' If Load throws, the field still holds the new collection and later reads do
-                    ' not retry.
-                    _FKT_CaseRearrests.Load(oCMD)
-                    oCMD.Dispose()
+                    ' If Load throws, the field is reset and a later read retries.
+                    Try
+                        _FKT_CaseRearrests.Load(oCMD)
+                    Catch
+                        _FKT_CaseRearrests = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CaseRearrests.ParentItem = Me
                 _FKT_CaseRearrests.ParentCase = Me
@@ -226,8 +260,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseRecordings.GetCSVListofDBFields & " FROM " & _FKT_CaseRecordings.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CaseRecordings.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CaseRecordings.Load(oCMD)
+                    Catch
+                        _FKT_CaseRecordings = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CaseRecordings.ParentItem = Me
                 _FKT_CaseRecordings.ParentCase = Me
@@ -255,8 +295,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseRedemptions.GetCSVListofDBFields & " FROM " & _FKT_CaseRedemptions.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CaseRedemptions.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CaseRedemptions.Load(oCMD)
+                    Catch
+                        _FKT_CaseRedemptions = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 ' Parent links are set after Load, on loaded and empty collections alike.
                 _FKT_CaseRedemptions.ParentItem = Me
@@ -287,8 +333,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseReopens.GetCSVListofDBFields & " FROM " & _FKT_CaseReopens.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CaseReopens.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CaseReopens.Load(oCMD)
+                    Catch
+                        _FKT_CaseReopens = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CaseReopens.ParentItem = Me
                 _FKT_CaseReopens.ParentCase = Me
@@ -317,8 +369,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseTasks.GetCSVListofDBFields & " FROM " & _FKT_CaseTasks.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CaseTasks.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CaseTasks.Load(oCMD)
+                    Catch
+                        _FKT_CaseTasks = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CaseTasks.ParentItem = Me
                 _FKT_CaseTasks.ParentCase = Me
@@ -347,8 +405,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_CaseUCRs.GetCSVListofDBFields & " FROM " & _FKT_CaseUCRs.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_CaseUCRs.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_CaseUCRs.Load(oCMD)
+                    Catch
+                        _FKT_CaseUCRs = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_CaseUCRs.ParentItem = Me
                 _FKT_CaseUCRs.ParentCase = Me
@@ -376,10 +440,15 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_Citations.GetCSVListofDBFields & " FROM " & _FKT_Citations.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    ' If Load throws, the field still holds the new collection and later reads do
-                    ' not retry.
-                    _FKT_Citations.Load(oCMD)
-                    oCMD.Dispose()
+                    ' If Load throws, the field is reset and a later read retries.
+                    Try
+                        _FKT_Citations.Load(oCMD)
+                    Catch
+                        _FKT_Citations = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_Citations.ParentItem = Me
                 _FKT_Citations.ParentCase = Me
@@ -409,8 +478,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_PartyImages.GetCSVListofDBFields & " FROM " & _FKT_PartyImages.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_PartyImages.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_PartyImages.Load(oCMD)
+                    Catch
+                        _FKT_PartyImages = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_PartyImages.ParentItem = Me
                 _FKT_PartyImages.ParentCase = Me
@@ -438,10 +513,15 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_PaymentPlanCases.GetCSVListofDBFields & " FROM " & _FKT_PaymentPlanCases.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    ' If Load throws, the field still holds the new collection and later reads do
-                    ' not retry.
-                    _FKT_PaymentPlanCases.Load(oCMD)
-                    oCMD.Dispose()
+                    ' If Load throws, the field is reset and a later read retries.
+                    Try
+                        _FKT_PaymentPlanCases.Load(oCMD)
+                    Catch
+                        _FKT_PaymentPlanCases = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlanCases.ParentItem = Me
                 _FKT_PaymentPlanCases.ParentCase = Me
@@ -471,8 +551,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_QuerySaveHeaders.GetCSVListofDBFields & " FROM " & _FKT_QuerySaveHeaders.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_QuerySaveHeaders.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_QuerySaveHeaders.Load(oCMD)
+                    Catch
+                        _FKT_QuerySaveHeaders = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_QuerySaveHeaders.ParentItem = Me
                 _FKT_QuerySaveHeaders.ParentCase = Me
@@ -506,8 +592,14 @@ Partial Public MustInherit Class cBaseCase
                     ' The @ParentCaseID placeholder is bound to this case's CaseID. For example, a
                     ' row with ParentCaseID 42 appears under the case whose CaseID is 42.
                     oCMD.Parameters.Add(_DB.Param("@ParentCaseID", CaseID))
-                    _FKT_RelatedCases.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_RelatedCases.Load(oCMD)
+                    Catch
+                        _FKT_RelatedCases = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 ' The parent links point to this case, which is the parent side of each
                 ' related-case row.
@@ -540,8 +632,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_RelatedCaseBonds.GetCSVListofDBFields & " FROM " & _FKT_RelatedCaseBonds.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_RelatedCaseBonds.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_RelatedCaseBonds.Load(oCMD)
+                    Catch
+                        _FKT_RelatedCaseBonds = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_RelatedCaseBonds.ParentItem = Me
                 _FKT_RelatedCaseBonds.ParentCase = Me
@@ -570,8 +668,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_StorageItems.GetCSVListofDBFields & " FROM " & _FKT_StorageItems.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_StorageItems.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_StorageItems.Load(oCMD)
+                    Catch
+                        _FKT_StorageItems = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_StorageItems.ParentItem = Me
                 _FKT_StorageItems.ParentCase = Me
@@ -599,10 +703,15 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_SupremeCourtReports.GetCSVListofDBFields & " FROM " & _FKT_SupremeCourtReports.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    ' If Load throws, the field still holds the new collection and later reads do
-                    ' not retry.
-                    _FKT_SupremeCourtReports.Load(oCMD)
-                    oCMD.Dispose()
+                    ' If Load throws, the field is reset and a later read retries.
+                    Try
+                        _FKT_SupremeCourtReports.Load(oCMD)
+                    Catch
+                        _FKT_SupremeCourtReports = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 _FKT_SupremeCourtReports.ParentItem = Me
                 _FKT_SupremeCourtReports.ParentCase = Me
@@ -632,8 +741,14 @@ Partial Public MustInherit Class cBaseCase
                     Dim strSQL As String = "SELECT " & _FKT_UserActiveCases.GetCSVListofDBFields & " FROM " & _FKT_UserActiveCases.GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
                     Dim oCMD As System.Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     oCMD.Parameters.Add(_DB.Param("@CaseID", CaseID))
-                    _FKT_UserActiveCases.Load(oCMD)
-                    oCMD.Dispose()
+                    Try
+                        _FKT_UserActiveCases.Load(oCMD)
+                    Catch
+                        _FKT_UserActiveCases = Nothing
+                        Throw
+                    Finally
+                        oCMD.Dispose()
+                    End Try
                 End If
                 ' Parent links are set after Load, so they are present whether or not rows were
                 ' read.
