@@ -510,8 +510,14 @@ End Property
                    Dim cmd As System.Data.Common.DbCommand
                    cmd = _DB.GetCommand(strSQL)
                    cmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                   _FKT_AppealCases.Load(cmd)
-                   cmd.Dispose()
+                   Try
+                       _FKT_AppealCases.Load(cmd)
+                   Catch
+                       _FKT_AppealCases = Nothing
+                       Throw
+                   Finally
+                       cmd.Dispose()
+                   End Try
                End If
                ' The parent links are set after loading and also on the empty collection, so
                ' children added to an unsaved case still point back to this case.
@@ -543,8 +549,14 @@ End Property
                    Dim cmd As System.Data.Common.DbCommand
                    cmd = _DB.GetCommand(strSQL)
                    cmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                   _FKT_CaseAdditionalFields.Load(cmd)
-                   cmd.Dispose()
+                   Try
+                       _FKT_CaseAdditionalFields.Load(cmd)
+                   Catch
+                       _FKT_CaseAdditionalFields = Nothing
+                       Throw
+                   Finally
+                       cmd.Dispose()
+                   End Try
                End If
                ' The parent links are set whether or not rows were loaded.
                _FKT_CaseAdditionalFields.ParentItem = Me
@@ -574,8 +586,14 @@ End Property
                    Dim cmd As System.Data.Common.DbCommand
                    cmd = _DB.GetCommand(strSQL)
                    cmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                   _FKT_CaseAlerts.Load(cmd)
-                   cmd.Dispose()
+                   Try
+                       _FKT_CaseAlerts.Load(cmd)
+                   Catch
+                       _FKT_CaseAlerts = Nothing
+                       Throw
+                   Finally
+                       cmd.Dispose()
+                   End Try
                End If
                ' The parent links are set after loading, including on an empty collection.
                _FKT_CaseAlerts.ParentItem = Me
@@ -605,8 +623,14 @@ End Property
                    Dim cmd As System.Data.Common.DbCommand
                    cmd = _DB.GetCommand(strSQL)
                    cmd.Parameters.Add(_DB.Param("@CaseID", Me.CaseID))
-                   _FKT_CaseBankruptcies.Load(cmd)
-                   cmd.Dispose()
+                   Try
+                       _FKT_CaseBankruptcies.Load(cmd)
+                   Catch
+                       _FKT_CaseBankruptcies = Nothing
+                       Throw
+                   Finally
+                       cmd.Dispose()
+                   End Try
                End If
                ' The parent links are set after loading, including on an empty collection.
                _FKT_CaseBankruptcies.ParentItem = Me
