@@ -552,9 +552,15 @@ Public MustInherit Class cBaseCaseBondActionTaken
 					' The value is read through the CaseBondActionTakenID property, which returns
 					' the same field that the ID check above tested.
 					cmdSelect.Parameters.Add(MyBase._DB.Param("@CaseBondActionTakenID", CaseBondActionTakenID))
-					' The command is disposed only after Load returns.
-					_FKT_CaseBondActionTakenTransactions.Load(cmdSelect)
-					cmdSelect.Dispose()
+					' The command is disposed whether or not Load throws.
+					Try
+						_FKT_CaseBondActionTakenTransactions.Load(cmdSelect)
+					Catch
+						_FKT_CaseBondActionTakenTransactions = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If
 				' The parent links are set on every newly built collection, whether it was loaded
 				' or left empty. This happens before InitChildClass so the child setup can see its
