@@ -302,8 +302,14 @@ Public MustInherit Class cBaseCaseEmailDocument
                     Dim strSQL As String = "SELECT " & _FKT_CaseDocumentServices.GetCSVListofDBFields & " FROM " & _FKT_CaseDocumentServices.GetTableName & " WITH (NOLOCK) WHERE CaseEmailDocumentID = @CaseEmailDocumentID"
                     Dim cmd As Data.Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@CaseEmailDocumentID", CaseEmailDocumentID))
-                    _FKT_CaseDocumentServices.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseDocumentServices.Load(cmd)
+                    Catch
+                        _FKT_CaseDocumentServices = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Parent links and InitChildClass are applied after Load, and only once, when
                 ' the collection is first created.
