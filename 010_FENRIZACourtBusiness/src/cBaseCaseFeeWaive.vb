@@ -477,9 +477,15 @@ Public MustInherit Class cBaseCaseFeeWaive
                     Dim cmd As DbCommand = _DB.GetCommand(strSQL)
                 
                     cmd.Parameters.Add(_DB.Param("@CaseFeeWaiveID", Me.CaseFeeWaiveID))
-                    _FKT_CaseFeeWaiveDisbursements.Load(cmd)
-                    ' The command is disposed only after Load has finished reading through it.
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseFeeWaiveDisbursements.Load(cmd)
+                    Catch
+                        _FKT_CaseFeeWaiveDisbursements = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed only after Load has finished reading through it.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set whether or not rows were loaded. Child rows added to an
                 ' unsaved waive are therefore still tied to it for the cascade save declared on
