@@ -710,8 +710,14 @@ Public MustInherit Class cBaseCaseParty
                     Dim strCommandText As String = "SELECT " + _FKT_CasePartyAlerts.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyAlerts.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
-                    _FKT_CasePartyAlerts.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CasePartyAlerts.Load(dbCmd)
+                    Catch
+                        _FKT_CasePartyAlerts = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CasePartyAlerts.ParentItem = Me
                 InitChildClass(_FKT_CasePartyAlerts)
@@ -732,8 +738,14 @@ Public MustInherit Class cBaseCaseParty
                     Dim strCommandText As String = "SELECT " + _FKT_CasePartyAddresses.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyAddresses.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
-                    _FKT_CasePartyAddresses.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CasePartyAddresses.Load(dbCmd)
+                    Catch
+                        _FKT_CasePartyAddresses = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CasePartyAddresses.ParentItem = Me
                 InitChildClass(_FKT_CasePartyAddresses)
@@ -754,8 +766,14 @@ Public MustInherit Class cBaseCaseParty
                     Dim strCommandText As String = "SELECT " + _FKT_CasePartyRelationshipsByCasePartyID.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyRelationshipsByCasePartyID.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
-                    _FKT_CasePartyRelationshipsByCasePartyID.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CasePartyRelationshipsByCasePartyID.Load(dbCmd)
+                    Catch
+                        _FKT_CasePartyRelationshipsByCasePartyID = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CasePartyRelationshipsByCasePartyID.ParentItem = Me
                 InitChildClass(_FKT_CasePartyRelationshipsByCasePartyID)
@@ -776,8 +794,14 @@ Public MustInherit Class cBaseCaseParty
                     Dim strCommandText As String = "SELECT " + _FKT_CasePartyRelationshipsByRelatedCasePartyID.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyRelationshipsByRelatedCasePartyID.GetTableName() + " WITH (NOLOCK) WHERE RelatedCasePartyID = @RelatedCasePartyID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@RelatedCasePartyID", _CasePartyID))
-                    _FKT_CasePartyRelationshipsByRelatedCasePartyID.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CasePartyRelationshipsByRelatedCasePartyID.Load(dbCmd)
+                    Catch
+                        _FKT_CasePartyRelationshipsByRelatedCasePartyID = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CasePartyRelationshipsByRelatedCasePartyID.ParentItem = Me
                 InitChildClass(_FKT_CasePartyRelationshipsByRelatedCasePartyID)
@@ -798,8 +822,14 @@ Public MustInherit Class cBaseCaseParty
                     Dim strCommandText As String = "SELECT " + _FKT_CasePartyEmailAddresss.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyEmailAddresss.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
-                    _FKT_CasePartyEmailAddresss.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CasePartyEmailAddresss.Load(dbCmd)
+                    Catch
+                        _FKT_CasePartyEmailAddresss = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CasePartyEmailAddresss.ParentItem = Me
                 InitChildClass(_FKT_CasePartyEmailAddresss)
@@ -820,8 +850,14 @@ Public MustInherit Class cBaseCaseParty
                     Dim strCommandText As String = "SELECT " + _FKT_CasePartyAttributes.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyAttributes.GetTableName() + " WITH (NOLOCK) WHERE CasePartyID = @CasePartyID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CasePartyID", _CasePartyID))
-                    _FKT_CasePartyAttributes.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CasePartyAttributes.Load(dbCmd)
+                    Catch
+                        _FKT_CasePartyAttributes = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CasePartyAttributes.ParentItem = Me
                 InitChildClass(_FKT_CasePartyAttributes)
