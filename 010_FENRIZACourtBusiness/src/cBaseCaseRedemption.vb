@@ -416,8 +416,14 @@ Public MustInherit Class cBaseCaseRedemption
                     Dim strCommandText As String = "SELECT " + _FKT_CaseRecordings.GetCSVListofDBFields() + " FROM " + _FKT_CaseRecordings.GetTableName() + " WITH (NOLOCK) WHERE CaseRedemptionID = @CaseRedemptionID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CaseRedemptionID", _CaseRedemptionID))
-                    _FKT_CaseRecordings.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CaseRecordings.Load(dbCmd)
+                    Catch
+                        _FKT_CaseRecordings = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CaseRecordings.ParentItem = Me
                 InitChildClass(_FKT_CaseRecordings)
@@ -438,8 +444,14 @@ Public MustInherit Class cBaseCaseRedemption
                     Dim strCommandText As String = "SELECT " + _FKT_CaseRedemptionHolderFees.GetCSVListofDBFields() + " FROM " + _FKT_CaseRedemptionHolderFees.GetTableName() + " WITH (NOLOCK) WHERE CaseRedemptionID = @CaseRedemptionID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CaseRedemptionID", _CaseRedemptionID))
-                    _FKT_CaseRedemptionHolderFees.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CaseRedemptionHolderFees.Load(dbCmd)
+                    Catch
+                        _FKT_CaseRedemptionHolderFees = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CaseRedemptionHolderFees.ParentItem = Me
                 InitChildClass(_FKT_CaseRedemptionHolderFees)
