@@ -464,9 +464,15 @@ Public MustInherit Class cBaseCaseReopen
                     ' The parameter takes the CaseReopenID property, which returns the same
                     ' field as ID above.
                     cmd.Parameters.Add(_DB.Param("@CaseReopenID", CaseReopenID))
-                    _FKT_CaseReopenCaseCharges.Load(cmd)
-                    ' The command is disposed once Load returns.
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseReopenCaseCharges.Load(cmd)
+                    Catch
+                        _FKT_CaseReopenCaseCharges = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed once Load returns or throws.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Both parent links are set after loading and before InitChildClass. This
                 ' holds whether or not rows were loaded.
