@@ -668,8 +668,14 @@ Public MustInherit Class cBaseCheck
                     Dim strCommandText As String = "SELECT " + _FKT_CheckApprovals.GetCSVListofDBFields() + " FROM " + _FKT_CheckApprovals.GetTableName() + " WITH (NOLOCK) WHERE CheckID = @CheckID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CheckID", _CheckID))
-                    _FKT_CheckApprovals.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CheckApprovals.Load(dbCmd)
+                    Catch
+                        _FKT_CheckApprovals = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CheckApprovals.ParentItem = Me
                 InitChildClass(_FKT_CheckApprovals)
@@ -690,8 +696,14 @@ Public MustInherit Class cBaseCheck
                     Dim strCommandText As String = "SELECT " + _FKT_CheckDetails.GetCSVListofDBFields() + " FROM " + _FKT_CheckDetails.GetTableName() + " WITH (NOLOCK) WHERE CheckID = @CheckID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@CheckID", _CheckID))
-                    _FKT_CheckDetails.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CheckDetails.Load(dbCmd)
+                    Catch
+                        _FKT_CheckDetails = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CheckDetails.ParentItem = Me
                 InitChildClass(_FKT_CheckDetails)
