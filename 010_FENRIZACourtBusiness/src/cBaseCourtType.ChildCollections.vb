@@ -28,10 +28,16 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_BondTypeBondStatuses.GetCSVListofDBFields() + " FROM " + _FKT_BondTypeBondStatuses.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_BondTypeBondStatuses.Load(dbCmd)
-					' Dispose is called only after Load has returned, so the command must stay
-					' alive for the whole load.
-					dbCmd.Dispose
+					Try
+						_FKT_BondTypeBondStatuses.Load(dbCmd)
+					Catch
+						_FKT_BondTypeBondStatuses = Nothing
+						Throw
+					Finally
+						' Dispose is called only after Load has ended, so the command stays alive
+						' for the whole load.
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				' Parent links are set on both paths, after any load. Even the empty
@@ -56,8 +62,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CasePartyTypes.GetCSVListofDBFields() + " FROM " + _FKT_CasePartyTypes.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CasePartyTypes.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CasePartyTypes.Load(dbCmd)
+					Catch
+						_FKT_CasePartyTypes = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CasePartyTypes.ParentItem = me
@@ -78,8 +90,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CaseTypes.GetCSVListofDBFields() + " FROM " + _FKT_CaseTypes.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CaseTypes.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CaseTypes.Load(dbCmd)
+					Catch
+						_FKT_CaseTypes = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CaseTypes.ParentItem = me
@@ -101,8 +119,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypeCourtResults.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypeCourtResults.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypeCourtResults.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypeCourtResults.Load(dbCmd)
+					Catch
+						_FKT_CourtTypeCourtResults = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypeCourtResults.ParentItem = me
@@ -123,8 +147,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypeDivisions.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypeDivisions.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypeDivisions.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypeDivisions.Load(dbCmd)
+					Catch
+						_FKT_CourtTypeDivisions = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypeDivisions.ParentItem = me
@@ -148,8 +178,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypeEventTypes.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypeEventTypes.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypeEventTypes.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypeEventTypes.Load(dbCmd)
+					Catch
+						_FKT_CourtTypeEventTypes = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypeEventTypes.ParentItem = me
@@ -170,8 +206,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypeFees.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypeFees.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypeFees.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypeFees.Load(dbCmd)
+					Catch
+						_FKT_CourtTypeFees = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypeFees.ParentItem = me
@@ -193,8 +235,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypePresentations.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypePresentations.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypePresentations.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypePresentations.Load(dbCmd)
+					Catch
+						_FKT_CourtTypePresentations = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypePresentations.ParentItem = me
@@ -215,8 +263,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypeQueries.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypeQueries.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypeQueries.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypeQueries.Load(dbCmd)
+					Catch
+						_FKT_CourtTypeQueries = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypeQueries.ParentItem = me
@@ -237,8 +291,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_CourtTypeStatutes.GetCSVListofDBFields() + " FROM " + _FKT_CourtTypeStatutes.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_CourtTypeStatutes.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_CourtTypeStatutes.Load(dbCmd)
+					Catch
+						_FKT_CourtTypeStatutes = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_CourtTypeStatutes.ParentItem = me
@@ -259,8 +319,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_DocketGroups.GetCSVListofDBFields() + " FROM " + _FKT_DocketGroups.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_DocketGroups.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_DocketGroups.Load(dbCmd)
+					Catch
+						_FKT_DocketGroups = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_DocketGroups.ParentItem = me
@@ -281,8 +347,14 @@ Partial Public MustInherit Class cBaseCourtType
 					Dim strCommandText as string = "SELECT " + _FKT_FeeGroups.GetCSVListofDBFields() + " FROM " + _FKT_FeeGroups.GetTableName() + " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
 					Dim dbCmd as DBCommand =  MyBase._DB.GetCommand(strCommandText)
 					dbCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", _CourtTypeID))
-					_FKT_FeeGroups.Load(dbCmd)
-					dbCmd.Dispose
+					Try
+						_FKT_FeeGroups.Load(dbCmd)
+					Catch
+						_FKT_FeeGroups = Nothing
+						Throw
+					Finally
+						dbCmd.Dispose
+					End Try
 				End If
 				
 				_FKT_FeeGroups.ParentItem = me
