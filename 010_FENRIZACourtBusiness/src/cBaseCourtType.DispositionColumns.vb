@@ -548,8 +548,14 @@ Partial Public MustInherit Class cBaseCourtType
 					' that other transactions have not committed. The filter value is passed as a
 					' parameter; only the table name and field list, both taken from the
 					' collection itself, are concatenated into the SQL.
-					_FKT_AutoDispositions.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_AutoDispositions.Load(cmd)
+					Catch
+						_FKT_AutoDispositions = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				' The parent links are set in both branches, including on the empty collection of
 				' an unsaved record, and before InitChildClass runs.
