@@ -376,8 +376,14 @@ Public MustInherit Class cBaseDocketGroup
                     Dim cm As Data.Common.DbCommand = _DB.GetCommand(sSQL)
                     ' The key is bound as a parameter rather than concatenated into the SQL text.
                     cm.Parameters.Add(_DB.Param("@DocketGroupID", Me.DocketGroupID))
-                    _FKT_DocketGroupDocketCodes.Load(cm)
-                    cm.Dispose()
+                    Try
+                        _FKT_DocketGroupDocketCodes.Load(cm)
+                    Catch
+                        _FKT_DocketGroupDocketCodes = Nothing
+                        Throw
+                    Finally
+                        cm.Dispose()
+                    End Try
                 End If
                 ' Parent links are set after loading and also on an empty collection. This way
                 ' rows added later know their group.
