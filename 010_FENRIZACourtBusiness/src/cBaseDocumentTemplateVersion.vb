@@ -964,10 +964,16 @@ Public MustInherit Class cBaseDocumentTemplateVersion
                     Dim Sql = "SELECT " & _FKT_DocumentTemplateOrders.GetCSVListofDBFields & " FROM " & _FKT_DocumentTemplateOrders.GetTableName & " WITH (NOLOCK) WHERE DocumentTemplateVersionID = @DocumentTemplateVersionID"
                     Dim cmd = _DB.GetCommand(Sql)
                     cmd.Parameters.Add(_DB.Param("@DocumentTemplateVersionID", Me.ID))
-                    _FKT_DocumentTemplateOrders.Load(cmd)
-                    ' The command is disposed as soon as Load returns. The loaded rows are held by
-                    ' the collection, not the command.
-                    cmd.Dispose()
+                    Try
+                        _FKT_DocumentTemplateOrders.Load(cmd)
+                    Catch
+                        _FKT_DocumentTemplateOrders = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed as soon as Load returns or throws. The loaded rows are held by
+                        ' the collection, not the command.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Both parent links are set even when nothing was loaded, so rows added to an
                 ' empty collection still point back to this version.
