@@ -1158,8 +1158,14 @@ Public Event DocumentMessageIDChanged As EventHandler
                ' The guard above reads ID and the parameter reads EfileID; in this class both
                ' return _EfileID.
                InfoCmd.Parameters.Add(_DB.Param("@EfileID", EfileID))
-               _FKT_EfileDocuments.Load(InfoCmd)
-               InfoCmd.Dispose()
+               Try
+                  _FKT_EfileDocuments.Load(InfoCmd)
+               Catch
+                  _FKT_EfileDocuments = Nothing
+                  Throw
+               Finally
+                  InfoCmd.Dispose()
+               End Try
             End If
             ' Both parent links are set whether or not any rows were loaded, so an empty
             ' collection for a new item still points back here.
@@ -1190,8 +1196,14 @@ Public Event DocumentMessageIDChanged As EventHandler
                Dim sSQL As String = "SELECT " & _FKT_EFileParcels.GetCSVListofDBFields & " FROM " & _FKT_EFileParcels.GetTableName & " WITH (NOLOCK) WHERE EFileID = @EFileID"
                Dim InfoCmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
                InfoCmd.Parameters.Add(_DB.Param("@EFileID", EfileID))
-               _FKT_EFileParcels.Load(InfoCmd)
-               InfoCmd.Dispose()
+               Try
+                  _FKT_EFileParcels.Load(InfoCmd)
+               Catch
+                  _FKT_EFileParcels = Nothing
+                  Throw
+               Finally
+                  InfoCmd.Dispose()
+               End Try
             End If
             _FKT_EFileParcels.ParentItem = Me
             _FKT_EFileParcels.ParentEfile = Me
@@ -1215,8 +1227,14 @@ Public Event DocumentMessageIDChanged As EventHandler
                Dim sSQL As String = "SELECT " & _FKT_EfilePartys.GetCSVListofDBFields & " FROM " & _FKT_EfilePartys.GetTableName & " WITH (NOLOCK) WHERE EfileID = @EfileID"
                Dim InfoCmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
                InfoCmd.Parameters.Add(_DB.Param("@EfileID", EfileID))
-               _FKT_EfilePartys.Load(InfoCmd)
-               InfoCmd.Dispose()
+               Try
+                  _FKT_EfilePartys.Load(InfoCmd)
+               Catch
+                  _FKT_EfilePartys = Nothing
+                  Throw
+               Finally
+                  InfoCmd.Dispose()
+               End Try
             End If
             _FKT_EfilePartys.ParentItem = Me
             _FKT_EfilePartys.ParentEfile = Me
@@ -1240,8 +1258,14 @@ Public Event DocumentMessageIDChanged As EventHandler
                Dim sSQL As String = "SELECT " & _FKT_EFileReRecordings.GetCSVListofDBFields & " FROM " & _FKT_EFileReRecordings.GetTableName & " WITH (NOLOCK) WHERE EFileID = @EFileID"
                Dim InfoCmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
                InfoCmd.Parameters.Add(_DB.Param("@EFileID", EfileID))
-               _FKT_EFileReRecordings.Load(InfoCmd)
-               InfoCmd.Dispose()
+               Try
+                  _FKT_EFileReRecordings.Load(InfoCmd)
+               Catch
+                  _FKT_EFileReRecordings = Nothing
+                  Throw
+               Finally
+                  InfoCmd.Dispose()
+               End Try
             End If
             _FKT_EFileReRecordings.ParentItem = Me
             _FKT_EFileReRecordings.ParentEfile = Me
