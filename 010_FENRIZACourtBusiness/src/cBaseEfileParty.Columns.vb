@@ -136,8 +136,14 @@ Partial Public MustInherit Class cBaseEfileParty
                     Dim loSQL As String = "SELECT " & _FKT_EFilePartyAddresss.GetCSVListofDBFields & " FROM " & _FKT_EFilePartyAddresss.GetTableName & " WITH (NOLOCK) WHERE EFilePartyID = @EFilePartyID"
                     Dim loCmd As System.Data.Common.DbCommand = _DB.GetCommand(loSQL)
                     loCmd.Parameters.Add(_DB.Param("@EFilePartyID", EfilePartyID))
-                    _FKT_EFilePartyAddresss.Load(loCmd)
-                    loCmd.Dispose()
+                    Try
+                        _FKT_EFilePartyAddresss.Load(loCmd)
+                    Catch
+                        _FKT_EFilePartyAddresss = Nothing
+                        Throw
+                    Finally
+                        loCmd.Dispose()
+                    End Try
                 End If
                 _FKT_EFilePartyAddresss.ParentItem = Me
                 _FKT_EFilePartyAddresss.ParentEfileParty = CType(Me, cEfileParty)
@@ -163,8 +169,14 @@ Partial Public MustInherit Class cBaseEfileParty
                     Dim loSQL As String = "SELECT " & _FKT_EFilePartyPhones.GetCSVListofDBFields & " FROM " & _FKT_EFilePartyPhones.GetTableName & " WITH (NOLOCK) WHERE EFilePartyID = @EFilePartyID"
                     Dim loCmd As System.Data.Common.DbCommand = _DB.GetCommand(loSQL)
                     loCmd.Parameters.Add(_DB.Param("@EFilePartyID", EfilePartyID))
-                    _FKT_EFilePartyPhones.Load(loCmd)
-                    loCmd.Dispose()
+                    Try
+                        _FKT_EFilePartyPhones.Load(loCmd)
+                    Catch
+                        _FKT_EFilePartyPhones = Nothing
+                        Throw
+                    Finally
+                        loCmd.Dispose()
+                    End Try
                 End If
                 _FKT_EFilePartyPhones.ParentItem = Me
                 _FKT_EFilePartyPhones.ParentEfileParty = CType(Me, cEfileParty)
