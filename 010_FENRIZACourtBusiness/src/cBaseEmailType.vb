@@ -407,8 +407,14 @@ Public MustInherit Class cBaseEmailType
                      _FKT_AutoEmailFields.GetTableName & " WITH (NOLOCK) WHERE EmailTypeID = @EmailTypeID"
                     Dim cmd As Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@EmailTypeID", EmailTypeID))
-                    _FKT_AutoEmailFields.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_AutoEmailFields.Load(cmd)
+                    Catch
+                        _FKT_AutoEmailFields = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set after the load, whether or not a query ran, so an empty
                 ' collection for a new row is still attached to this row.
@@ -435,8 +441,14 @@ Public MustInherit Class cBaseEmailType
                      _FKT_CaseEmails.GetTableName & " WITH (NOLOCK) WHERE EmailTypeID = @EmailTypeID"
                     Dim cmd As Common.DbCommand = _DB.GetCommand(strSQL)
                     cmd.Parameters.Add(_DB.Param("@EmailTypeID", EmailTypeID))
-                    _FKT_CaseEmails.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseEmails.Load(cmd)
+                    Catch
+                        _FKT_CaseEmails = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_CaseEmails.ParentItem = Me
                 _FKT_CaseEmails.ParentEmailType = DirectCast(Me, cEmailType)
