@@ -970,8 +970,14 @@ Imports ElvaRo
                        ' EndorsementID and ID read the same field, so the key used here is the
                        ' one tested above.
                        cmd.Parameters.Add(MyBase._DB.Param("@EndorsementID", EndorsementID))
-                       _FKT_DocumentEndorsements.Load(cmd)
-                       cmd.Dispose()
+                       Try
+                           _FKT_DocumentEndorsements.Load(cmd)
+                       Catch
+                           _FKT_DocumentEndorsements = Nothing
+                           Throw
+                       Finally
+                           cmd.Dispose()
+                       End Try
                    End If
 
                    ' The parent links are set whether or not rows were loaded, so the collection
