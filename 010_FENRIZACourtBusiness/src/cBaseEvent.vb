@@ -759,8 +759,14 @@ If _FKT_CaseEvents Is Nothing Then
 		' Me.EventID is the same field that ID returns, so the value checked above
 		' is the value used in the query.
 		dbCMD.Parameters.Add(_DB.Param("@EventID", Me.EventID))
-		_FKT_CaseEvents.Load(dbCMD)
-		dbCMD.Dispose()
+		Try
+			_FKT_CaseEvents.Load(dbCMD)
+		Catch
+			_FKT_CaseEvents = Nothing
+			Throw
+		Finally
+			dbCMD.Dispose()
+		End Try
 	End If
 	' Both back-references are set even when nothing was loaded, so the empty
 	' collection for a new event still points at its parent.
