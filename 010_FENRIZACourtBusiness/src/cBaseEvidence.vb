@@ -663,8 +663,14 @@ Public MustInherit Class cBaseEvidence
                     ' The parameter value is taken from EvidenceID, which reads the same field
                     ' as ID checked above.
                     cmd.Parameters.Add(_DB.Param("@EvidenceID", EvidenceID))
-                    _FKT_CaseEvidences.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseEvidences.Load(cmd)
+                    Catch
+                        _FKT_CaseEvidences = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Both parent links are set whether or not rows were loaded, so items added to
                 ' an empty collection still know their evidence.
@@ -695,8 +701,14 @@ Public MustInherit Class cBaseEvidence
                     Dim sSQL As String = "SELECT " & _FKT_StorageItems.GetCSVListofDBFields() & " FROM " & _FKT_StorageItems.GetTableName & " WITH (NOLOCK) WHERE EvidenceID = @EvidenceID"
                     Dim cmd As DbCommand = _DB.GetCommand(sSQL)
                     cmd.Parameters.Add(_DB.Param("@EvidenceID", EvidenceID))
-                    _FKT_StorageItems.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_StorageItems.Load(cmd)
+                    Catch
+                        _FKT_StorageItems = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Parent links are set before InitChildClass for the same reason as in
                 ' CaseEvidences.
