@@ -437,8 +437,14 @@ Public MustInherit Class cBaseInterestType
 					Dim sSQL As String = "SELECT " & _FKT_InterestTypeDisbursements.GetCSVListofDBFields & " FROM " & _FKT_InterestTypeDisbursements.GetTableName & " WITH (NOLOCK) WHERE InterestTypeID = @InterestTypeID"
 					Dim dbCommand As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
 					dbCommand.Parameters.Add(_DB.Param("@InterestTypeID", InterestTypeID))
-					_FKT_InterestTypeDisbursements.Load(dbCommand)
-					dbCommand.Dispose()
+					Try
+						_FKT_InterestTypeDisbursements.Load(dbCommand)
+					Catch
+						_FKT_InterestTypeDisbursements = Nothing
+						Throw
+					Finally
+						dbCommand.Dispose()
+					End Try
 				End If
 				' Parent links are set after Load, so the loaded rows and any added later see this
 				' item as their owner.
