@@ -239,8 +239,14 @@ Partial Public MustInherit Class cBaseJailBooking
                     Dim strCommandText As String = "SELECT " + _FKT_JailBookingPartys.GetCSVListofDBFields() + " FROM " + _FKT_JailBookingPartys.GetTableName() + " WITH (NOLOCK) WHERE JailBookingID = @JailBookingID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@JailBookingID", _JailBookingID))
-                    _FKT_JailBookingPartys.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_JailBookingPartys.Load(dbCmd)
+                    Catch
+                        _FKT_JailBookingPartys = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_JailBookingPartys.ParentItem = Me
                 InitChildClass(_FKT_JailBookingPartys)
