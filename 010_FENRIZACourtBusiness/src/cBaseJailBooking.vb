@@ -1193,8 +1193,14 @@ Partial Public MustInherit Class cBaseJailBooking
                     Dim strCommandText As String = "SELECT " + _FKT_JailBookingCharges.GetCSVListofDBFields() + " FROM " + _FKT_JailBookingCharges.GetTableName() + " WITH (NOLOCK) WHERE JailBookingID = @JailBookingID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@JailBookingID", _JailBookingID))
-                    _FKT_JailBookingCharges.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_JailBookingCharges.Load(dbCmd)
+                    Catch
+                        _FKT_JailBookingCharges = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_JailBookingCharges.ParentItem = Me
                 InitChildClass(_FKT_JailBookingCharges)
@@ -1215,8 +1221,14 @@ Partial Public MustInherit Class cBaseJailBooking
                     Dim strCommandText As String = "SELECT " + _FKT_JailBookingDocuments.GetCSVListofDBFields() + " FROM " + _FKT_JailBookingDocuments.GetTableName() + " WITH (NOLOCK) WHERE JailBookingID = @JailBookingID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@JailBookingID", _JailBookingID))
-                    _FKT_JailBookingDocuments.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_JailBookingDocuments.Load(dbCmd)
+                    Catch
+                        _FKT_JailBookingDocuments = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_JailBookingDocuments.ParentItem = Me
                 InitChildClass(_FKT_JailBookingDocuments)
@@ -1237,8 +1249,14 @@ Partial Public MustInherit Class cBaseJailBooking
                     Dim strCommandText As String = "SELECT " + _FKT_JailBookingPartyImages.GetCSVListofDBFields() + " FROM " + _FKT_JailBookingPartyImages.GetTableName() + " WITH (NOLOCK) WHERE JailBookingID = @JailBookingID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@JailBookingID", _JailBookingID))
-                    _FKT_JailBookingPartyImages.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_JailBookingPartyImages.Load(dbCmd)
+                    Catch
+                        _FKT_JailBookingPartyImages = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_JailBookingPartyImages.ParentItem = Me
                 InitChildClass(_FKT_JailBookingPartyImages)
