@@ -346,9 +346,14 @@ Public MustInherit Class cBaseMasterAccount
 
                     cmdGet.Parameters.Add(_DB.Param("@MasterAccountID", MasterAccountID))
 
-                    _FKT_MasterGLs.Load(cmdGet)
-
-                    cmdGet.Dispose()
+                    Try
+                        _FKT_MasterGLs.Load(cmdGet)
+                    Catch
+                        _FKT_MasterGLs = Nothing
+                        Throw
+                    Finally
+                        cmdGet.Dispose()
+                    End Try
                 End If
 
                 'set necessary properties on new collection object
