@@ -382,8 +382,14 @@ Public MustInherit Class cBaseMasterFund
 					cmd.Parameters.Add(_DB.Param("@MasterFundID", Me.MasterFundID))
 					' An ID with no ledger rows also leaves an empty collection cached. Rows
 					' added to the table afterwards are not seen until the cache is dropped.
-					_FKT_MasterGLs.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_MasterGLs.Load(cmd)
+					Catch
+						_FKT_MasterGLs = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				' Parent links are set whether or not any rows were loaded.
 				_FKT_MasterGLs.ParentItem = Me
