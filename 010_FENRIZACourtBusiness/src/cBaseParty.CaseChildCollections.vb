@@ -31,14 +31,18 @@ Partial Public MustInherit Class cBaseParty
 					' by concurrent changes. Only the key value is passed as a parameter; the
 					' column list and table name come from the collection itself.
 					Dim strSQL As String = "SELECT " & _FKT_CaseFeesByCheckPayeePartyID.GetCSVListofDBFields & " FROM " & _FKT_CaseFeesByCheckPayeePartyID.GetTableName & " WITH (NOLOCK) WHERE CheckPayeePartyID = @CheckPayeePartyID"
-					' The command is disposed only after Load returns normally.
+					' The command is disposed whether or not Load throws.
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@CheckPayeePartyID", PartyID))
-					' If Load throws, the field already holds the new collection. Later reads then
-					' return it without querying again, and without the parent links and
-					' InitChildClass call below.
-					_FKT_CaseFeesByCheckPayeePartyID.Load(cmd)
-					cmd.Dispose()
+					' If Load throws, the field is reset, so a later read queries again.
+					Try
+						_FKT_CaseFeesByCheckPayeePartyID.Load(cmd)
+					Catch
+						_FKT_CaseFeesByCheckPayeePartyID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				' The parent links are set whether or not a query ran, so the empty collection of
 				' an unsaved party still points back to it.
@@ -69,8 +73,14 @@ Partial Public MustInherit Class cBaseParty
 					cmd.Parameters.Add(_DB.Param("@PublisherPartyID", PartyID))
 					' Load runs on the command built just above. The collection is filled from the
 					' rows it returns, and the party keeps no reference to the command.
-					_FKT_CaseForeclosures.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseForeclosures.Load(cmd)
+					Catch
+						_FKT_CaseForeclosures = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseForeclosures.ParentItem = Me
 				_FKT_CaseForeclosures.ParentParty = Me
@@ -95,8 +105,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseListPartyTrackers.GetCSVListofDBFields & " FROM " & _FKT_CaseListPartyTrackers.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_CaseListPartyTrackers.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseListPartyTrackers.Load(cmd)
+					Catch
+						_FKT_CaseListPartyTrackers = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseListPartyTrackers.ParentItem = Me
 				_FKT_CaseListPartyTrackers.ParentParty = Me
@@ -121,8 +137,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseNoteParties.GetCSVListofDBFields & " FROM " & _FKT_CaseNoteParties.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_CaseNoteParties.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseNoteParties.Load(cmd)
+					Catch
+						_FKT_CaseNoteParties = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseNoteParties.ParentItem = Me
 				_FKT_CaseNoteParties.ParentParty = Me
@@ -147,8 +169,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseParties.GetCSVListofDBFields & " FROM " & _FKT_CaseParties.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_CaseParties.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseParties.Load(cmd)
+					Catch
+						_FKT_CaseParties = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseParties.ParentItem = Me
 				_FKT_CaseParties.ParentParty = Me
@@ -175,8 +203,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseProcessActionsByArrestPartyAgencyID.GetCSVListofDBFields & " FROM " & _FKT_CaseProcessActionsByArrestPartyAgencyID.GetTableName & " WITH (NOLOCK) WHERE ArrestPartyAgencyID = @ArrestPartyAgencyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@ArrestPartyAgencyID", PartyID))
-					_FKT_CaseProcessActionsByArrestPartyAgencyID.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseProcessActionsByArrestPartyAgencyID.Load(cmd)
+					Catch
+						_FKT_CaseProcessActionsByArrestPartyAgencyID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseProcessActionsByArrestPartyAgencyID.ParentItem = Me
 				' The back-link names the column used as the filter, so each child can tell which
@@ -205,8 +239,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseProcessActionsByPartyJudgeID.GetCSVListofDBFields & " FROM " & _FKT_CaseProcessActionsByPartyJudgeID.GetTableName & " WITH (NOLOCK) WHERE PartyJudgeID = @PartyJudgeID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyJudgeID", PartyID))
-					_FKT_CaseProcessActionsByPartyJudgeID.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseProcessActionsByPartyJudgeID.Load(cmd)
+					Catch
+						_FKT_CaseProcessActionsByPartyJudgeID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseProcessActionsByPartyJudgeID.ParentItem = Me
 				_FKT_CaseProcessActionsByPartyJudgeID.ParentPartyFromPartyJudgeID = Me
@@ -231,8 +271,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseProcessActionsByExecuteAgencyPartyID.GetCSVListofDBFields & " FROM " & _FKT_CaseProcessActionsByExecuteAgencyPartyID.GetTableName & " WITH (NOLOCK) WHERE ExecuteAgencyPartyID = @ExecuteAgencyPartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@ExecuteAgencyPartyID", PartyID))
-					_FKT_CaseProcessActionsByExecuteAgencyPartyID.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseProcessActionsByExecuteAgencyPartyID.Load(cmd)
+					Catch
+						_FKT_CaseProcessActionsByExecuteAgencyPartyID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseProcessActionsByExecuteAgencyPartyID.ParentItem = Me
 				_FKT_CaseProcessActionsByExecuteAgencyPartyID.ParentPartyFromExecuteAgencyPartyID = Me
@@ -257,8 +303,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseProcessActionsByIssuedToPartyID.GetCSVListofDBFields & " FROM " & _FKT_CaseProcessActionsByIssuedToPartyID.GetTableName & " WITH (NOLOCK) WHERE IssuedToPartyID = @IssuedToPartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@IssuedToPartyID", PartyID))
-					_FKT_CaseProcessActionsByIssuedToPartyID.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseProcessActionsByIssuedToPartyID.Load(cmd)
+					Catch
+						_FKT_CaseProcessActionsByIssuedToPartyID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseProcessActionsByIssuedToPartyID.ParentItem = Me
 				_FKT_CaseProcessActionsByIssuedToPartyID.ParentPartyFromIssuedToPartyID = Me
@@ -283,8 +335,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CasePublications.GetCSVListofDBFields & " FROM " & _FKT_CasePublications.GetTableName & " WITH (NOLOCK) WHERE PublisherPartyID = @PublisherPartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PublisherPartyID", PartyID))
-					_FKT_CasePublications.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CasePublications.Load(cmd)
+					Catch
+						_FKT_CasePublications = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CasePublications.ParentItem = Me
 				_FKT_CasePublications.ParentParty = Me
@@ -309,8 +367,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseRedemptions.GetCSVListofDBFields & " FROM " & _FKT_CaseRedemptions.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_CaseRedemptions.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseRedemptions.Load(cmd)
+					Catch
+						_FKT_CaseRedemptions = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseRedemptions.ParentItem = Me
 				_FKT_CaseRedemptions.ParentParty = Me
@@ -335,8 +399,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CaseTasks.GetCSVListofDBFields & " FROM " & _FKT_CaseTasks.GetTableName & " WITH (NOLOCK) WHERE AssignedToPartyID = @AssignedToPartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@AssignedToPartyID", PartyID))
-					_FKT_CaseTasks.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CaseTasks.Load(cmd)
+					Catch
+						_FKT_CaseTasks = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CaseTasks.ParentItem = Me
 				_FKT_CaseTasks.ParentParty = Me
@@ -362,8 +432,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CourtsByChiefJudgeID.GetCSVListofDBFields & " FROM " & _FKT_CourtsByChiefJudgeID.GetTableName & " WITH (NOLOCK) WHERE ChiefJudgeID = @ChiefJudgeID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@ChiefJudgeID", PartyID))
-					_FKT_CourtsByChiefJudgeID.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CourtsByChiefJudgeID.Load(cmd)
+					Catch
+						_FKT_CourtsByChiefJudgeID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CourtsByChiefJudgeID.ParentItem = Me
 				_FKT_CourtsByChiefJudgeID.ParentPartyFromChiefJudgeID = Me
@@ -388,8 +464,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_CourtsByClerkID.GetCSVListofDBFields & " FROM " & _FKT_CourtsByClerkID.GetTableName & " WITH (NOLOCK) WHERE ClerkID = @ClerkID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@ClerkID", PartyID))
-					_FKT_CourtsByClerkID.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_CourtsByClerkID.Load(cmd)
+					Catch
+						_FKT_CourtsByClerkID = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_CourtsByClerkID.ParentItem = Me
 				_FKT_CourtsByClerkID.ParentPartyFromClerkID = Me
@@ -414,8 +496,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_DocumentTemplatePartys.GetCSVListofDBFields & " FROM " & _FKT_DocumentTemplatePartys.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_DocumentTemplatePartys.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_DocumentTemplatePartys.Load(cmd)
+					Catch
+						_FKT_DocumentTemplatePartys = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_DocumentTemplatePartys.ParentItem = Me
 				_FKT_DocumentTemplatePartys.ParentParty = Me
@@ -440,8 +528,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_Efiles.GetCSVListofDBFields & " FROM " & _FKT_Efiles.GetTableName & " WITH (NOLOCK) WHERE FilingPartyId = @FilingPartyId"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@FilingPartyId", PartyID))
-					_FKT_Efiles.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_Efiles.Load(cmd)
+					Catch
+						_FKT_Efiles = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_Efiles.ParentItem = Me
 				_FKT_Efiles.ParentParty = Me
@@ -466,8 +560,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_PartyAddresses.GetCSVListofDBFields & " FROM " & _FKT_PartyAddresses.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_PartyAddresses.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_PartyAddresses.Load(cmd)
+					Catch
+						_FKT_PartyAddresses = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_PartyAddresses.ParentItem = Me
 				_FKT_PartyAddresses.ParentParty = Me
@@ -492,8 +592,14 @@ Partial Public MustInherit Class cBaseParty
 					Dim strSQL As String = "SELECT " & _FKT_PartyAttributes.GetCSVListofDBFields & " FROM " & _FKT_PartyAttributes.GetTableName & " WITH (NOLOCK) WHERE PartyID = @PartyID"
 					Dim cmd As DbCommand = _DB.GetCommand(strSQL)
 					cmd.Parameters.Add(_DB.Param("@PartyID", PartyID))
-					_FKT_PartyAttributes.Load(cmd)
-					cmd.Dispose()
+					Try
+						_FKT_PartyAttributes.Load(cmd)
+					Catch
+						_FKT_PartyAttributes = Nothing
+						Throw
+					Finally
+						cmd.Dispose()
+					End Try
 				End If
 				_FKT_PartyAttributes.ParentItem = Me
 				_FKT_PartyAttributes.ParentParty = Me
