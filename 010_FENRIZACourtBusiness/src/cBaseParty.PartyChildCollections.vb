@@ -35,8 +35,14 @@ Partial Public MustInherit Class cBaseParty
                     ' The parameter name must match the @PartyID placeholder in the query text.
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyEMails.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyEMails.Load(cmd)
+                    Catch
+                        _FKT_PartyEMails = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Parent links are set whether or not a query ran, so even the empty collection of
                 ' an unsaved party refers back to this object.
@@ -73,8 +79,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyEmployments.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyEmployments.Load(cmd)
+                    Catch
+                        _FKT_PartyEmployments = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyEmployments.ParentItem = Me
                 _FKT_PartyEmployments.ParentParty = Me
@@ -105,8 +117,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyImages.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyImages.Load(cmd)
+                    Catch
+                        _FKT_PartyImages = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyImages.ParentItem = Me
                 _FKT_PartyImages.ParentParty = Me
@@ -137,8 +155,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyMarriages.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyMarriages.Load(cmd)
+                    Catch
+                        _FKT_PartyMarriages = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyMarriages.ParentItem = Me
                 _FKT_PartyMarriages.ParentParty = Me
@@ -169,8 +193,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyNames.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyNames.Load(cmd)
+                    Catch
+                        _FKT_PartyNames = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyNames.ParentItem = Me
                 _FKT_PartyNames.ParentParty = Me
@@ -201,8 +231,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyNotifications.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyNotifications.Load(cmd)
+                    Catch
+                        _FKT_PartyNotifications = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyNotifications.ParentItem = Me
                 _FKT_PartyNotifications.ParentParty = Me
@@ -234,8 +270,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyPasswordHistorys.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyPasswordHistorys.Load(cmd)
+                    Catch
+                        _FKT_PartyPasswordHistorys = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyPasswordHistorys.ParentItem = Me
                 _FKT_PartyPasswordHistorys.ParentParty = Me
@@ -266,8 +308,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyPhones.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyPhones.Load(cmd)
+                    Catch
+                        _FKT_PartyPhones = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyPhones.ParentItem = Me
                 _FKT_PartyPhones.ParentParty = Me
@@ -298,8 +346,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyPrescriptions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyPrescriptions.Load(cmd)
+                    Catch
+                        _FKT_PartyPrescriptions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyPrescriptions.ParentItem = Me
                 _FKT_PartyPrescriptions.ParentParty = Me
@@ -330,8 +384,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyRelationships.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyRelationships.Load(cmd)
+                    Catch
+                        _FKT_PartyRelationships = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyRelationships.ParentItem = Me
                 _FKT_PartyRelationships.ParentParty = Me
@@ -363,8 +423,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyRoles.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyRoles.Load(cmd)
+                    Catch
+                        _FKT_PartyRoles = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyRoles.ParentItem = Me
                 _FKT_PartyRoles.ParentParty = Me
@@ -395,8 +461,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PartyTests.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyTests.Load(cmd)
+                    Catch
+                        _FKT_PartyTests = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyTests.ParentItem = Me
                 _FKT_PartyTests.ParentParty = Me
@@ -428,8 +500,14 @@ Partial Public MustInherit Class cBaseParty
 
                     cmd.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
 
-                    _FKT_PaymentPlansByPartyID.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PaymentPlansByPartyID.Load(cmd)
+                    Catch
+                        _FKT_PaymentPlansByPartyID = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlansByPartyID.ParentItem = Me
                 ' The parent link goes through ParentPartyFromPartyID rather than ParentParty.
@@ -466,8 +544,14 @@ Partial Public MustInherit Class cBaseParty
                     ' with the query text above.
                     cmd.Parameters.Add(_DB.Param("@DisplayPayeePartyID", Me.PartyID))
 
-                    _FKT_PaymentPlansByDisplayPayeePartyID.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PaymentPlansByDisplayPayeePartyID.Load(cmd)
+                    Catch
+                        _FKT_PaymentPlansByDisplayPayeePartyID = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlansByDisplayPayeePartyID.ParentItem = Me
                 ' The parent link is set through ParentPartyFromDisplayPayeePartyID so the
@@ -503,8 +587,14 @@ Partial Public MustInherit Class cBaseParty
                     ' is this party's PartyID.
                     cmd.Parameters.Add(_DB.Param("@CheckPayeePartyID", Me.PartyID))
 
-                    _FKT_PaymentPlansByCheckPayeePartyID.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PaymentPlansByCheckPayeePartyID.Load(cmd)
+                    Catch
+                        _FKT_PaymentPlansByCheckPayeePartyID = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlansByCheckPayeePartyID.ParentItem = Me
                 ' The parent link is set through ParentPartyFromCheckPayeePartyID, one of the
@@ -541,8 +631,14 @@ Partial Public MustInherit Class cBaseParty
                     ' this party's PartyID.
                     cmd.Parameters.Add(_DB.Param("@EditorPartyID", Me.PartyID))
 
-                    _FKT_PersonalEventPartyLinksByEditorPartyID.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PersonalEventPartyLinksByEditorPartyID.Load(cmd)
+                    Catch
+                        _FKT_PersonalEventPartyLinksByEditorPartyID = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PersonalEventPartyLinksByEditorPartyID.ParentItem = Me
                 ' The parent link is set through ParentPartyFromEditorPartyID, so the editor and
@@ -578,8 +674,14 @@ Partial Public MustInherit Class cBaseParty
                     ' this party's PartyID.
                     cmd.Parameters.Add(_DB.Param("@EditingPartyID", Me.PartyID))
 
-                    _FKT_PersonalEventPartyLinksByEditingPartyID.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PersonalEventPartyLinksByEditingPartyID.Load(cmd)
+                    Catch
+                        _FKT_PersonalEventPartyLinksByEditingPartyID = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PersonalEventPartyLinksByEditingPartyID.ParentItem = Me
                 ' The parent link is set through ParentPartyFromEditingPartyID rather than
@@ -616,8 +718,14 @@ Partial Public MustInherit Class cBaseParty
                     ' match the @JudgeID placeholder.
                     cmd.Parameters.Add(_DB.Param("@JudgeID", Me.PartyID))
 
-                    _FKT_QueueJudgeWarrants.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_QueueJudgeWarrants.Load(cmd)
+                    Catch
+                        _FKT_QueueJudgeWarrants = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_QueueJudgeWarrants.ParentItem = Me
                 ' Unlike the payment plan and event link collections, this one links back through
