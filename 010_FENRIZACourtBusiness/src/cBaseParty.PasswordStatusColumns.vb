@@ -580,8 +580,8 @@ Partial Public MustInherit Class cBaseParty
       ' The collection is loaded once per instance. Later reads return the cached collection
       ' without querying, even if the rows have changed in the database since.
       If _FKT_Breaches Is Nothing Then
-        ' The cache field is assigned before the query runs. If Load throws, the field stays set,
-        ' and later reads return this collection without the parent links or InitChildClass below.
+        ' The cache field is assigned before the query runs. If Load throws, the field is reset,
+        ' so a later read queries again.
         _FKT_Breaches = New cBreaches(_DB_, _GlobalClass)
 
         ' An unsaved party (ID 0 or less) gets an empty collection and no database call.
@@ -594,9 +594,15 @@ Partial Public MustInherit Class cBaseParty
            "WHERE PartyID = @PartyID"
           Dim cmdSelect As Common.DbCommand = _DB.GetCommand(sSQL)
           cmdSelect.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
-          _FKT_Breaches.Load(cmdSelect)
-          ' Dispose is reached only when Load returns normally.
-          cmdSelect.Dispose()
+          Try
+            _FKT_Breaches.Load(cmdSelect)
+          Catch
+            _FKT_Breaches = Nothing
+            Throw
+          Finally
+            ' Dispose is reached whether or not Load throws.
+            cmdSelect.Dispose()
+          End Try
         End If
 
         '** Set the Parent Item passing this Item and this Class as references
@@ -639,8 +645,14 @@ Partial Public MustInherit Class cBaseParty
            "WHERE PartyID = @PartyID"
           Dim cmdSelect As Common.DbCommand = _DB.GetCommand(sSQL)
           cmdSelect.Parameters.Add(_DB.Param("@PartyID", Me.PartyID))
-          _FKT_CaseDocumentServices.Load(cmdSelect)
-          cmdSelect.Dispose()
+          Try
+            _FKT_CaseDocumentServices.Load(cmdSelect)
+          Catch
+            _FKT_CaseDocumentServices = Nothing
+            Throw
+          Finally
+            cmdSelect.Dispose()
+          End Try
         End If
 
         '** Set the Parent Item passing this Item and this Class as references
@@ -666,8 +678,8 @@ Partial Public MustInherit Class cBaseParty
       Dim sSQL As String
       ' The collection is loaded once and cached, so later reads do not see new fee rows.
       If _FKT_CaseFeesByDisplayPayeePartyID Is Nothing Then
-        ' The field is set before Load. If Load throws, later reads return this collection
-        ' unparented.
+        ' The field is set before Load. If Load throws, it is reset, so a later read queries
+        ' again.
         _FKT_CaseFeesByDisplayPayeePartyID = New cCaseFees(_DB_, _GlobalClass)
 
         ' A party without a positive ID gets an empty fee collection and no query.
@@ -680,8 +692,14 @@ Partial Public MustInherit Class cBaseParty
           Dim cmdSelect As Common.DbCommand = _DB.GetCommand(sSQL)
           ' The parameter name follows the column, but the value bound is this party's PartyID.
           cmdSelect.Parameters.Add(_DB.Param("@DisplayPayeePartyID", Me.PartyID))
-          _FKT_CaseFeesByDisplayPayeePartyID.Load(cmdSelect)
-          cmdSelect.Dispose()
+          Try
+            _FKT_CaseFeesByDisplayPayeePartyID.Load(cmdSelect)
+          Catch
+            _FKT_CaseFeesByDisplayPayeePartyID = Nothing
+            Throw
+          Finally
+            cmdSelect.Dispose()
+          End Try
         End If
 
         '** Set the Parent Item passing this Item and this Class as references
