@@ -345,8 +345,14 @@ Public MustInherit Class cBasePartyEMail
                     ' parameter, and NOLOCK lets the read see uncommitted rows.
                     cmd.CommandText = "SELECT " & _FKT_CasePartyEmailAddresss.GetCSVListofDBFields & " FROM " & _FKT_CasePartyEmailAddresss.GetTableName & " WITH (NOLOCK) WHERE PartyEMailID = @PartyEMailID"
                     cmd.Parameters.Add(Me._DB.Param("@PartyEMailID", Me.PartyEMailID))
-                    _FKT_CasePartyEmailAddresss.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CasePartyEmailAddresss.Load(cmd)
+                    Catch
+                        _FKT_CasePartyEmailAddresss = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Parent links are set whether or not rows were loaded, so children added to an
                 ' empty collection still point back to this record.
