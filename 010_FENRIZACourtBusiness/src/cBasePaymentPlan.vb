@@ -458,8 +458,14 @@ Public MustInherit Class cBasePaymentPlan
                     Dim strCommandText As String = "SELECT " + _FKT_Transactions.GetCSVListofDBFields() + " FROM " + _FKT_Transactions.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
-                    _FKT_Transactions.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_Transactions.Load(dbCmd)
+                    Catch
+                        _FKT_Transactions = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_Transactions.ParentItem = Me
                 InitChildClass(_FKT_Transactions)
@@ -480,8 +486,14 @@ Public MustInherit Class cBasePaymentPlan
                     Dim strCommandText As String = "SELECT " + _FKT_PaymentPlanActionTakens.GetCSVListofDBFields() + " FROM " + _FKT_PaymentPlanActionTakens.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
-                    _FKT_PaymentPlanActionTakens.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_PaymentPlanActionTakens.Load(dbCmd)
+                    Catch
+                        _FKT_PaymentPlanActionTakens = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlanActionTakens.ParentItem = Me
                 InitChildClass(_FKT_PaymentPlanActionTakens)
@@ -502,8 +514,14 @@ Public MustInherit Class cBasePaymentPlan
                     Dim strCommandText As String = "SELECT " + _FKT_PaymentPlanCaseFees.GetCSVListofDBFields() + " FROM " + _FKT_PaymentPlanCaseFees.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
-                    _FKT_PaymentPlanCaseFees.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_PaymentPlanCaseFees.Load(dbCmd)
+                    Catch
+                        _FKT_PaymentPlanCaseFees = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlanCaseFees.ParentItem = Me
                 InitChildClass(_FKT_PaymentPlanCaseFees)
@@ -524,8 +542,14 @@ Public MustInherit Class cBasePaymentPlan
                     Dim strCommandText As String = "SELECT " + _FKT_PaymentPlanCases.GetCSVListofDBFields() + " FROM " + _FKT_PaymentPlanCases.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
-                    _FKT_PaymentPlanCases.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_PaymentPlanCases.Load(dbCmd)
+                    Catch
+                        _FKT_PaymentPlanCases = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlanCases.ParentItem = Me
                 InitChildClass(_FKT_PaymentPlanCases)
@@ -546,8 +570,14 @@ Public MustInherit Class cBasePaymentPlan
                     Dim strCommandText As String = "SELECT " + _FKT_PaymentPlanSchedules.GetCSVListofDBFields() + " FROM " + _FKT_PaymentPlanSchedules.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
-                    _FKT_PaymentPlanSchedules.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_PaymentPlanSchedules.Load(dbCmd)
+                    Catch
+                        _FKT_PaymentPlanSchedules = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_PaymentPlanSchedules.ParentItem = Me
                 InitChildClass(_FKT_PaymentPlanSchedules)
@@ -568,8 +598,14 @@ Public MustInherit Class cBasePaymentPlan
                     Dim strCommandText As String = "SELECT " + _FKT_CaseFees.GetCSVListofDBFields() + " FROM " + _FKT_CaseFees.GetTableName() + " WITH (NOLOCK) WHERE PaymentPlanID = @PaymentPlanID"
                     Dim dbCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(strCommandText)
                     dbCmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanID", _PaymentPlanID))
-                    _FKT_CaseFees.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_CaseFees.Load(dbCmd)
+                    Catch
+                        _FKT_CaseFees = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_CaseFees.ParentItem = Me
                 InitChildClass(_FKT_CaseFees)
