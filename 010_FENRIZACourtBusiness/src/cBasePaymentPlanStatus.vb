@@ -584,9 +584,15 @@ Public MustInherit Class cBasePaymentPlanStatus
                     ' PaymentPlanStatusID and ID read the same field, so this parameter
                     ' matches the ID checked above.
                     cmd.Parameters.Add(MyBase._DB.Param("@PaymentPlanStatusID", PaymentPlanStatusID))
-                    _FKT_PaymentPlanStatusActions.Load(cmd)
-                    ' The command is no longer needed once Load has filled the collection.
-                    cmd.Dispose()
+                    Try
+                        _FKT_PaymentPlanStatusActions.Load(cmd)
+                    Catch
+                        _FKT_PaymentPlanStatusActions = Nothing
+                        Throw
+                    Finally
+                        ' The command is no longer needed once Load has filled the collection.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set whether or not rows were loaded, so an empty
                 ' collection for a new item still points back to this status.
