@@ -711,8 +711,14 @@ Public MustInherit Class cBasePaymentType
 				Dim sql As String = "SELECT " & Me._FKT_PaymentTypeFeeTypes.GetCSVListofDBFields() & " FROM " & _FKT_PaymentTypeFeeTypes.GetTableName & " WITH (NOLOCK) WHERE PaymentTypeID = @PaymentTypeID"
 				Dim cmd As Common.DbCommand = Me._DB.GetCommand(sql)
 				cmd.Parameters.Add(Me._DB.Param("@PaymentTypeID", Me.PaymentTypeID))
-				_FKT_PaymentTypeFeeTypes.Load(cmd)
-				cmd.Dispose()
+				Try
+					_FKT_PaymentTypeFeeTypes.Load(cmd)
+				Catch
+					_FKT_PaymentTypeFeeTypes = Nothing
+					Throw
+				Finally
+					cmd.Dispose()
+				End Try
 				End If
 				' The parent links are set on both paths, loaded or empty, so rows added to a
 				' new item's collection still know their owner.
