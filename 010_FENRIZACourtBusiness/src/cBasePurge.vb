@@ -516,8 +516,14 @@ Public MustInherit Class cBasePurge
                         "WHERE PurgeID = @PurgeID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
                     cmd.Parameters.Add(_DB.Param("@PurgeID", Me.PurgeID))
-                    _FKT_Cases.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_Cases.Load(cmd)
+                    Catch
+                        _FKT_Cases = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set on every collection, whether loaded or empty. This
                 ' is what lets child rows reach this purge record.
@@ -552,8 +558,14 @@ Public MustInherit Class cBasePurge
                         "WHERE PurgeID = @PurgeID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
                     cmd.Parameters.Add(_DB.Param("@PurgeID", Me.PurgeID))
-                    _FKT_Evidences.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_Evidences.Load(cmd)
+                    Catch
+                        _FKT_Evidences = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set whether or not rows were loaded.
                 _FKT_Evidences.ParentItem = Me
