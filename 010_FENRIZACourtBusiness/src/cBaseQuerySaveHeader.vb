@@ -470,10 +470,16 @@ Imports ElvaRo
           Dim CMD As Common.DbCommand = _DB.GetCommand(sSQL)
           ' QuerySaveHeaderID reads the same field as ID, so this is the value tested above.
           CMD.Parameters.Add(_DB.Param("@QuerySaveHeaderID", QuerySaveHeaderID))
-          _FKT_QuerySaves.Load(CMD)
-          ' The command is disposed only when Load returns. If Load throws, the field already
-          ' holds the collection, so the next read returns it without running the query again.
-          CMD.Dispose()
+          Try
+            _FKT_QuerySaves.Load(CMD)
+          Catch
+            _FKT_QuerySaves = Nothing
+            Throw
+          Finally
+            ' The command is disposed whether or not Load throws. If Load throws, the field is
+            ' reset, so the next read runs the query again.
+            CMD.Dispose()
+          End Try
         End If
         ' The parent links and InitChildClass run whether or not rows were loaded. A new header
         ' therefore still gets a wired, empty child collection.
