@@ -837,9 +837,15 @@ Public MustInherit Class cBaseScanBatch
                     Dim sSql As String = "SELECT " & _FKT_CaseDockets.GetCSVListofDBFields & " FROM " & _FKT_CaseDockets.GetTableName & " WITH (NOLOCK) WHERE ScanBatchID = @ScanBatchID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
                     cmd.Parameters.Add(_DB.Param("@ScanBatchID", ScanBatchID))
-                    ' The command is disposed only after Load returns normally.
-                    _FKT_CaseDockets.Load(cmd)
-                    cmd.Dispose()
+                    ' The command is disposed whether or not Load throws.
+                    Try
+                        _FKT_CaseDockets.Load(cmd)
+                    Catch
+                        _FKT_CaseDockets = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Links the collection back to this batch both as a generic parent item and as
                 ' a typed scan batch. This lets child rows reach the batch they belong to.
@@ -877,8 +883,14 @@ Public MustInherit Class cBaseScanBatch
                     Dim sSql As String = "SELECT " & _FKT_ScanBatchQueues.GetCSVListofDBFields & " FROM " & _FKT_ScanBatchQueues.GetTableName & " WITH (NOLOCK) WHERE ScanBatchID = @ScanBatchID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
                     cmd.Parameters.Add(_DB.Param("@ScanBatchID", ScanBatchID))
-                    _FKT_ScanBatchQueues.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_ScanBatchQueues.Load(cmd)
+                    Catch
+                        _FKT_ScanBatchQueues = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' Links the queue collection back to this batch so its rows can reach their
                 ' parent.
