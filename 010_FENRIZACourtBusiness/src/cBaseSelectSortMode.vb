@@ -431,8 +431,14 @@ Public MustInherit Class cBaseSelectSortMode
                    " WITH (NOLOCK) WHERE SelectSortModeID = @SelectSortModeID"
           Dim mCmd As Common.DbCommand = _DB.GetCommand(mSelect)
           mCmd.Parameters.Add(_DB.Param("@SelectSortModeID", Me.SelectSortModeID))
-          _FKT_SelectSortModeFields.Load(mCmd)
-          mCmd.Dispose()
+          Try
+            _FKT_SelectSortModeFields.Load(mCmd)
+          Catch
+            _FKT_SelectSortModeFields = Nothing
+            Throw
+          Finally
+            mCmd.Dispose()
+          End Try
         End If
 
         _FKT_SelectSortModeFields.ParentItem = Me
