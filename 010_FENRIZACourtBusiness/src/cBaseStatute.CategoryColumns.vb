@@ -739,8 +739,14 @@ Inherits FENRIZA.SharedRemoting.FENRIZABaseClassItem
 					Dim cmdSelect As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
 					' The guard above tests ID, but the filter value passed here is StatuteID.
 					cmdSelect.Parameters.Add(_DB.Param("@StatuteID", StatuteID)	)
-					_FKT_CourtTypeStatutes.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_CourtTypeStatutes.Load(cmdSelect)
+					Catch
+						_FKT_CourtTypeStatutes = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If
 				
 				' Parents are assigned after Load, and this happens for both a loaded collection
@@ -772,8 +778,14 @@ Inherits FENRIZA.SharedRemoting.FENRIZABaseClassItem
 
 					Dim cmdSelect As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@StatuteID", StatuteID)	)
-					_FKT_StatuteEssentialFacts.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_StatuteEssentialFacts.Load(cmdSelect)
+					Catch
+						_FKT_StatuteEssentialFacts = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If
 				
 				_FKT_StatuteEssentialFacts.ParentItem = Me
@@ -803,8 +815,14 @@ Inherits FENRIZA.SharedRemoting.FENRIZABaseClassItem
 
 					Dim cmdSelect As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
 					cmdSelect.Parameters.Add(_DB.Param("@StatuteID", StatuteID)	)
-					_FKT_StatuteFees.Load(cmdSelect)
-					cmdSelect.Dispose()
+					Try
+						_FKT_StatuteFees.Load(cmdSelect)
+					Catch
+						_FKT_StatuteFees = Nothing
+						Throw
+					Finally
+						cmdSelect.Dispose()
+					End Try
 				End If
 				
 				_FKT_StatuteFees.ParentItem = Me
