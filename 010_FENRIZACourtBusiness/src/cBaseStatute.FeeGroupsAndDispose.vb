@@ -40,8 +40,14 @@ Partial Public MustInherit Class cBaseStatute
 					' name come from the collection itself.
 					objCommand.Parameters.Add(_DB.Param("@StatuteID", StatuteID))
 										
-					_FKT_StatuteFeeGroups.Load(objCommand)
-					objCommand.Dispose()
+					Try
+						_FKT_StatuteFeeGroups.Load(objCommand)
+					Catch
+						_FKT_StatuteFeeGroups = Nothing
+						Throw
+					Finally
+						objCommand.Dispose()
+					End Try
 				End If
 				' Parent links are set even when nothing was loaded, so groups added to a new
 				' statute still reach it.
