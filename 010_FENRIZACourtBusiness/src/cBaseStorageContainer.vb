@@ -470,8 +470,14 @@ Public MustInherit Class cBaseStorageContainer
                     ' read see uncommitted rows.
                     Dim dbCmd As DbCommand = _DB.GetCommand("SELECT " & _FKT_StorageItems.GetCSVListofDBFields() & " FROM " & _FKT_StorageItems.GetTableName() & " WITH (NOLOCK) " & "WHERE StorageContainerID = @StorageContainerID")
                     dbCmd.Parameters.Add(_DB.Param("@StorageContainerID", StorageContainerID))
-                    _FKT_StorageItems.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_StorageItems.Load(dbCmd)
+                    Catch
+                        _FKT_StorageItems = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 ' Parent links are set whether or not rows were loaded, and before InitChildClass
                 ' runs, so initialisation can already see this parent.
@@ -497,8 +503,14 @@ Public MustInherit Class cBaseStorageContainer
                 If ID > 0 Then 'only hit the database if I'm an existing parent item
                     Dim dbCmd As DbCommand = _DB.GetCommand("SELECT " & _FKT_ChildContainers.GetCSVListofDBFields() & " FROM " & _FKT_ChildContainers.GetTableName() & " WITH (NOLOCK) " & "WHERE StorageContainerID = @StorageContainerID")
                     dbCmd.Parameters.Add(_DB.Param("@StorageContainerID", StorageContainerID))
-                    _FKT_ChildContainers.Load(dbCmd)
-                    dbCmd.Dispose()
+                    Try
+                        _FKT_ChildContainers.Load(dbCmd)
+                    Catch
+                        _FKT_ChildContainers = Nothing
+                        Throw
+                    Finally
+                        dbCmd.Dispose()
+                    End Try
                 End If
                 _FKT_ChildContainers.ParentItem = Me
                 _FKT_ChildContainers.ParentStorageContainer = Me
