@@ -911,8 +911,14 @@ Public MustInherit Class cBaseStorageItemType
           Dim cmd As Common.DbCommand = _DB.GetCommand(strSQL)
           ' The parameter takes StorageItemTypeID, the same field that ID checked above.
           cmd.Parameters.Add(_DB.Param("@StorageItemTypeID", StorageItemTypeID))
-          _FKT_StorageItemTypePurgeDocumentations.Load(cmd)
-          cmd.Dispose()
+          Try
+            _FKT_StorageItemTypePurgeDocumentations.Load(cmd)
+          Catch
+            _FKT_StorageItemTypePurgeDocumentations = Nothing
+            Throw
+          Finally
+            cmd.Dispose()
+          End Try
         End If
         ' Both back-references are set whether or not rows were loaded, and they are in place
         ' before InitChildClass runs.
