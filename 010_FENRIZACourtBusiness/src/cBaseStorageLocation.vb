@@ -570,10 +570,15 @@ Public MustInherit Class cBaseStorageLocation
                     ' The key is read through StorageLocationID, which at this point equals ID,
                     ' since both return the same field.
                     lCMD.Parameters.Add(_DB.Param("@StorageLocationID", StorageLocationID))
-                    _FKT_StorageContainers.Load(lCMD)
-
-                    ' The command is only needed for the load and is released once Load returns.
-                    lCMD.Dispose()
+                    Try
+                        _FKT_StorageContainers.Load(lCMD)
+                    Catch
+                        _FKT_StorageContainers = Nothing
+                        Throw
+                    Finally
+                        ' The command is only needed for the load and is released once Load ends.
+                        lCMD.Dispose()
+                    End Try
                 End If
 
                 ' The parent links are set even when nothing was loaded, so children added later
