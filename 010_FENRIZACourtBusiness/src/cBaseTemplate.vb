@@ -392,8 +392,14 @@ Partial Public MustInherit Class cBaseTemplate
                     Dim sSQL As String = "SELECT " & _FKT_TemplateHighlights.GetCSVListofDBFields & " FROM " & _FKT_TemplateHighlights.GetTableName & " WITH (NOLOCK) WHERE TemplateID = @TemplateID"
                     Dim pCMD As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sSQL)
                     pCMD.Parameters.Add(MyBase._DB.Param("@TemplateID", TemplateID))
-                    _FKT_TemplateHighlights.Load(pCMD)
-                    pCMD.Dispose()
+                    Try
+                        _FKT_TemplateHighlights.Load(pCMD)
+                    Catch
+                        _FKT_TemplateHighlights = Nothing
+                        Throw
+                    Finally
+                        pCMD.Dispose()
+                    End Try
                 End If
                 _FKT_TemplateHighlights.ParentItem = Me
                 ' This cast requires the runtime object to be a cTemplate. Any other subclass of
@@ -422,8 +428,14 @@ Partial Public MustInherit Class cBaseTemplate
                     Dim sSQL As String = "SELECT " & _FKT_TemplateObjects.GetCSVListofDBFields & " FROM " & _FKT_TemplateObjects.GetTableName & " WITH (NOLOCK) WHERE TemplateID = @TemplateID"
                     Dim pCMD As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sSQL)
                     pCMD.Parameters.Add(MyBase._DB.Param("@TemplateID", TemplateID))
-                    _FKT_TemplateObjects.Load(pCMD)
-                    pCMD.Dispose()
+                    Try
+                        _FKT_TemplateObjects.Load(pCMD)
+                    Catch
+                        _FKT_TemplateObjects = Nothing
+                        Throw
+                    Finally
+                        pCMD.Dispose()
+                    End Try
                 End If
                 _FKT_TemplateObjects.ParentItem = Me
                 ' This cast requires the runtime object to be a cTemplate. Any other subclass of
