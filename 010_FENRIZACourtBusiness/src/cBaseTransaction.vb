@@ -1116,9 +1116,9 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
    <Category("ForeignKeyChildProperty"), Description("Returns a Collection of rows from dbo.tblTransaction (Stores Transaction information.   Any time motion is made in a GL it needs a transaction, if it goes to a customer it will contain a receipt number also.) based on values of TransactionID ")> _
    Public Overridable ReadOnly Property TransactionCases() As cTransactionCases
       Get
-         ' The collection is cached in the field before the query runs. If Load throws, later
-         ' reads return this same collection as it stands and never query again. Only setting
-         ' TransactionID clears this cache; assigning ID does not.
+         ' The collection is cached in the field before the query runs. If Load throws, the
+         ' field is reset and a later read queries again. Only setting TransactionID clears this
+         ' cache; assigning ID does not.
          If _FKT_TransactionCases Is Nothing Then
             ' The child receives _GlobalClass, not GlobalClass. When this instance uses the shared
             ' globals, the child is given Nothing, not the shared object.
@@ -1136,8 +1136,14 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
                ' The query uses the TransactionID property, while the guard above reads ID. Both
                ' return _TransactionID unless a subclass overrides one of them.
                dbcmd.Parameters.Add(Me._DB.Param("@TransactionID", Me.TransactionID))
-               _FKT_TransactionCases.Load(dbcmd)
-               dbcmd.Dispose()
+               Try
+                  _FKT_TransactionCases.Load(dbcmd)
+               Catch
+                  _FKT_TransactionCases = Nothing
+                  Throw
+               Finally
+                  dbcmd.Dispose()
+               End Try
             End If
 
             ' Both parent links are set whether or not any rows were loaded. InitChildClass then
@@ -1164,8 +1170,14 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
                Dim cql As String = "SELECT " & _FKT_TransactionDetails.GetCSVListofDBFields & " FROM " & _FKT_TransactionDetails.GetTableName & " WITH (NOLOCK) WHERE TransactionID = @TransactionID"
                Dim dbcmd As System.Data.Common.DbCommand = Me._DB.GetCommand(cql)
                dbcmd.Parameters.Add(Me._DB.Param("@TransactionID", Me.TransactionID))
-               _FKT_TransactionDetails.Load(dbcmd)
-               dbcmd.Dispose()
+               Try
+                  _FKT_TransactionDetails.Load(dbcmd)
+               Catch
+                  _FKT_TransactionDetails = Nothing
+                  Throw
+               Finally
+                  dbcmd.Dispose()
+               End Try
             End If
 
             _FKT_TransactionDetails.ParentItem = Me
@@ -1190,8 +1202,14 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
                Dim cql As String = "SELECT " & _FKT_TransactionPayments.GetCSVListofDBFields & " FROM " & _FKT_TransactionPayments.GetTableName & " WITH (NOLOCK) WHERE TransactionID = @TransactionID"
                Dim dbcmd As System.Data.Common.DbCommand = Me._DB.GetCommand(cql)
                dbcmd.Parameters.Add(Me._DB.Param("@TransactionID", Me.TransactionID))
-               _FKT_TransactionPayments.Load(dbcmd)
-               dbcmd.Dispose()
+               Try
+                  _FKT_TransactionPayments.Load(dbcmd)
+               Catch
+                  _FKT_TransactionPayments = Nothing
+                  Throw
+               Finally
+                  dbcmd.Dispose()
+               End Try
             End If
 
             _FKT_TransactionPayments.ParentItem = Me
