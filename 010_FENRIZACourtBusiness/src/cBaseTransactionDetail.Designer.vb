@@ -805,8 +805,14 @@ Public MustInherit Class cBaseTransactionDetail
 
                     cmd.Parameters.Add(_DB.Param("@TransactionDetailID", TransactionDetailID))
 
-                    _FKT_GLDetails.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_GLDetails.Load(cmd)
+                    Catch
+                        _FKT_GLDetails = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_GLDetails.ParentItem = Me
                 _FKT_GLDetails.ParentTransactionDetail = CType(Me, cTransactionDetail)
@@ -832,8 +838,14 @@ Public MustInherit Class cBaseTransactionDetail
 
                     cmd.Parameters.Add(_DB.Param("@TransactionDetailID", TransactionDetailID))
 
-                    _FKT_TransactionDetailFeeDisbursements.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_TransactionDetailFeeDisbursements.Load(cmd)
+                    Catch
+                        _FKT_TransactionDetailFeeDisbursements = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_TransactionDetailFeeDisbursements.ParentItem = Me
                 _FKT_TransactionDetailFeeDisbursements.ParentTransactionDetail = CType(Me, cTransactionDetail)
