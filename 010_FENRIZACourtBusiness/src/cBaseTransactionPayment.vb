@@ -869,10 +869,16 @@ Public MustInherit Class cBaseTransactionPayment
                     ' TransactionPaymentID and Me.ID read the same field, so the query key
                     ' matches the ID test above.
                     cmd.Parameters.Add(_DB.Param("@TransactionPaymentID", TransactionPaymentID))
-                    _FKT_NSFChecks.Load(cmd)
-                    ' The command is disposed once Load returns. The collection keeps the rows
-                    ' it loaded.
-                    cmd.Dispose()
+                    Try
+                        _FKT_NSFChecks.Load(cmd)
+                    Catch
+                        _FKT_NSFChecks = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed once Load returns or throws. The collection keeps the rows
+                        ' it loaded.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set on both the loaded and the empty path, so new
                 ' checks added to an unsaved row still point back to it.
