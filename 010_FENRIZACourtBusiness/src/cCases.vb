@@ -255,8 +255,14 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
                     SQL = "SELECT " & _FKT_CaseChargeProbationConditions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeProbationConditions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeRecommendationID = @CaseChargeRecommendationID"
                     cmd = _DB.GetCommand(SQL)
                     cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", CaseChargeRecommendationID))
-                    _FKT_CaseChargeProbationConditions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseChargeProbationConditions.Load(cmd)
+                    Catch
+                        _FKT_CaseChargeProbationConditions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 ' Parent links and InitChildClass run whether or not rows were loaded, so an
@@ -286,8 +292,14 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
                     SQL = "SELECT " & _FKT_CaseChargeSentenceProvisions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceProvisions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeRecommendationID = @CaseChargeRecommendationID"
                     cmd = _DB.GetCommand(SQL)
                     cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", CaseChargeRecommendationID))
-                    _FKT_CaseChargeSentenceProvisions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseChargeSentenceProvisions.Load(cmd)
+                    Catch
+                        _FKT_CaseChargeSentenceProvisions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 _FKT_CaseChargeSentenceProvisions.ParentItem = Me
@@ -315,8 +327,14 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
                     SQL = "SELECT " & _FKT_CaseChargeSentenceStatuses.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSentenceStatuses.GetTableName & " WITH (NOLOCK) WHERE CaseChargeRecommendationID = @CaseChargeRecommendationID"
                     cmd = _DB.GetCommand(SQL)
                     cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", CaseChargeRecommendationID))
-                    _FKT_CaseChargeSentenceStatuses.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseChargeSentenceStatuses.Load(cmd)
+                    Catch
+                        _FKT_CaseChargeSentenceStatuses = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 _FKT_CaseChargeSentenceStatuses.ParentItem = Me
@@ -344,8 +362,14 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
                     SQL = "SELECT " & _FKT_CaseChargeSpecialSentenceProvisions.GetCSVListofDBFields & " FROM " & _FKT_CaseChargeSpecialSentenceProvisions.GetTableName & " WITH (NOLOCK) WHERE CaseChargeRecommendationID = @CaseChargeRecommendationID"
                     cmd = _DB.GetCommand(SQL)
                     cmd.Parameters.Add(_DB.Param("@CaseChargeRecommendationID", CaseChargeRecommendationID))
-                    _FKT_CaseChargeSpecialSentenceProvisions.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_CaseChargeSpecialSentenceProvisions.Load(cmd)
+                    Catch
+                        _FKT_CaseChargeSpecialSentenceProvisions = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 _FKT_CaseChargeSpecialSentenceProvisions.ParentItem = Me
