@@ -294,8 +294,14 @@ Public Class cDocument
                     Dim sSQL As String = "SELECT " & _FKT_DocumentEndorsements.GetCSVListofDBFields & " FROM " & _FKT_DocumentEndorsements.GetTableName & " WITH (NOLOCK) WHERE DocumentID = @DocumentID"
                     Dim cmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand(sSQL)
                     cmd.Parameters.Add(MyBase._DB.Param("@DocumentID", Me.DocumentID))
-                    _FKT_DocumentEndorsements.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_DocumentEndorsements.Load(cmd)
+                    Catch
+                        _FKT_DocumentEndorsements = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_DocumentEndorsements.ParentItem = Me
                 _FKT_DocumentEndorsements.ParentDocument = Me
