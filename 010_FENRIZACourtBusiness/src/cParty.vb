@@ -3118,8 +3118,14 @@ Public Class cParty
                     Dim sSql As String = "SELECT " & _FKT_PartyRecusals.GetCSVListofDBFields & " FROM " & _FKT_PartyRecusals.GetTableName & " WITH (NOLOCK) WHERE JudgeID = @JudgeID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
                     cmd.Parameters.Add(_DB.Param("@JudgeID", Me.PartyID))
-                    _FKT_PartyRecusals.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_PartyRecusals.Load(cmd)
+                    Catch
+                        _FKT_PartyRecusals = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_PartyRecusals.ParentItem = Me
                 _FKT_PartyRecusals.ParentParty = Me
@@ -3137,8 +3143,14 @@ Public Class cParty
                     Dim sSql As String = "SELECT " & _FKT_DivisionJudges.GetCSVListofDBFields & " FROM " & _FKT_DivisionJudges.GetTableName & " WITH (NOLOCK) WHERE JudgeID = @JudgeID"
                     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
                     cmd.Parameters.Add(_DB.Param("@JudgeID", Me.PartyID))
-                    _FKT_DivisionJudges.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_DivisionJudges.Load(cmd)
+                    Catch
+                        _FKT_DivisionJudges = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 _FKT_DivisionJudges.ParentItem = Me
                 _FKT_DivisionJudges.ParentParty = Me
