@@ -371,9 +371,15 @@ End Property
                     ' transactions can be returned.
                     Dim pCMD As System.Data.Common.DbCommand = _DB.GetCommand(pSQL)
                     pCMD.Parameters.Add(_DB.Param("@PaymentProviderID", PaymentProviderID))
-                    _FKT_PaymentProviderSettings.Load(pCMD)
-                    ' The command is disposed only after Load returns normally.
-                    pCMD.Dispose()
+                    Try
+                        _FKT_PaymentProviderSettings.Load(pCMD)
+                    Catch
+                        _FKT_PaymentProviderSettings = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed whether or not Load throws.
+                        pCMD.Dispose()
+                    End Try
                 End If
                 'Set Child Table's Parent Item and Parent Collection Pointers
                 _FKT_PaymentProviderSettings.ParentItem = Me
