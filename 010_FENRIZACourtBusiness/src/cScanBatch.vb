@@ -351,8 +351,14 @@ End Class
                         Dim s As String = "SELECT " & _FKT_CaseDockets.GetCSVListofDBFields & " FROM " & _FKT_CaseDockets.GetTableName & " WITH (NOLOCK) WHERE AdditionalScanBatchID = @AdditionalScanBatchID"
                         Dim comm As System.Data.Common.DbCommand = _DB.GetCommand(s)
                         comm.Parameters.Add(_DB.Param("@AdditionalScanBatchID", Me.ScanBatchID))
-                        _FKT_CaseDockets.Load(comm)
-                        comm.Dispose()
+                        Try
+                            _FKT_CaseDockets.Load(comm)
+                        Catch
+                            _FKT_CaseDockets = Nothing
+                            Throw
+                        Finally
+                            comm.Dispose()
+                        End Try
                     End If
                     _FKT_CaseDockets.ParentItem = Me
                     _FKT_CaseDockets.ParentScanBatch = Me
