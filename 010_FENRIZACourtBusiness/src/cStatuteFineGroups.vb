@@ -452,8 +452,14 @@ Public MustInherit Class cBaseStatuteFineGroup
                     ' Reads the same field as ID, so the filter matches this item's own key.
                     c.Parameters.Add(_DB.Param("@StatuteFineGroupID", StatuteFineGroupID))
 
-                    _FKT_FeeAmountPossibles.Load(c)
-                    c.Dispose()
+                    Try
+                        _FKT_FeeAmountPossibles.Load(c)
+                    Catch
+                        _FKT_FeeAmountPossibles = Nothing
+                        Throw
+                    Finally
+                        c.Dispose()
+                    End Try
                 End If
                 ' -- Set the Matching Parent, since a child table probably has its parent class in the collection BUT not set in the item...
                 _FKT_FeeAmountPossibles.ParentItem = Me
