@@ -186,8 +186,14 @@ Public Class cStorageLocation
                         " AND 0 >= (SELECT COUNT(*) FROM tblChildContainer WHERE SubContainerID = a.StorageContainerID)"
                     Dim cmd As Common.DbCommand = _DB.GetCommand(sql)
                     cmd.Parameters.Add(_DB.Param("@StorageLocationID", StorageLocationID))
-                    _FKT_StorageContainers.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        _FKT_StorageContainers.Load(cmd)
+                    Catch
+                        _FKT_StorageContainers = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 _FKT_StorageContainers.ParentItem = Me
