@@ -561,8 +561,14 @@ Partial Public Class cTransaction
 
 					DBC.Parameters.Add(_DB.Param("@TransactionID", TransactionID))
 
-					_FKT_TransactionDetails.Load(DBC)
-					DBC.Dispose()
+					Try
+						_FKT_TransactionDetails.Load(DBC)
+					Catch
+						_FKT_TransactionDetails = Nothing
+						Throw
+					Finally
+						DBC.Dispose()
+					End Try
 				End If
 				_FKT_TransactionDetails.ParentItem = Me
 				_FKT_TransactionDetails.ParentTransaction = Me
@@ -596,8 +602,14 @@ Partial Public Class cTransaction
 
 					DBC.Parameters.Add(_DB.Param("@TransactionID", TransactionID))
 
-					_FKT_TransactionCases.Load(DBC)
-					DBC.Dispose()
+					Try
+										_FKT_TransactionCases.Load(DBC)
+					Catch
+										_FKT_TransactionCases = Nothing
+										Throw
+					Finally
+										DBC.Dispose()
+					End Try
 				End If
 
 				_FKT_TransactionCases.ParentItem = Me
