@@ -513,8 +513,14 @@ Public MustInherit Class cBaseRestitution
                     Dim strSQL As String = "SELECT " & _FKT_RestitutionDetails.GetCSVListofDBFields() & " FROM " & _FKT_RestitutionDetails.GetTableName() & " WITH (NOLOCK) WHERE RestitutionID = @RestitutionID"
                     Dim doCmd As System.Data.Common.DbCommand = _DB_.GetCommand(strSQL)
                     doCmd.Parameters.Add(_DB_.Param("@RestitutionID", RestitutionID))
-                    _FKT_RestitutionDetails.Load(doCmd)
-                    doCmd.Dispose()
+                    Try
+                        _FKT_RestitutionDetails.Load(doCmd)
+                    Catch
+                        _FKT_RestitutionDetails = Nothing
+                        Throw
+                    Finally
+                        doCmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set whether or not rows were loaded, so every detail
                 ' collection handed out points back to this record. InitChildClass runs last,
