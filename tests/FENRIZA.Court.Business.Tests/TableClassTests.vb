@@ -115,6 +115,17 @@ Public Class TableClassTests
   End Sub
 
   <Fact>
+  Public Sub CourtTypeDivisionsThatFailedToLoadAreReadAgain()
+    _srv.AddResult("FROM tblCourtTypeDivision", RowOf(GetType(cCourtTypeDivision), New Dictionary(Of String, Object) From {{"CourtTypeDivisionID", 8}, {"DivisionID", 3}}))
+    Dim d As New cDivision(_db, Nothing)
+    d.Load(3)
+    _srv.FailOn = "FROM tblCourtTypeDivision"
+    Assert.ThrowsAny(Of Exception)(Function() d.CourtTypeDivisions)
+    _srv.FailOn = Nothing
+    Assert.Equal(1, d.CourtTypeDivisions.Count)
+  End Sub
+
+  <Fact>
   Public Sub CourtTypeDivisionsAreReadAgainForANewDivisionID()
     _srv.AddResult("FROM tblCourtTypeDivision", RowOf(GetType(cCourtTypeDivision), New Dictionary(Of String, Object) From {{"CourtTypeDivisionID", 8}, {"DivisionID", 3}}))
     Dim d As New cDivision(_db, Nothing)
