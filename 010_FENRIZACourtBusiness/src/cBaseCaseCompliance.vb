@@ -625,8 +625,14 @@ Public MustInherit Class cBaseCaseCompliance
                     Dim sSQL As String = "SELECT " & _FKT_CaseComplianceRequiredAmounts.GetCSVListofDBFields() & " FROM " & _FKT_CaseComplianceRequiredAmounts.GetTableName & " WITH (NOLOCK) WHERE CaseComplianceID = @CaseComplianceID"
                     Dim cmdDB As DbCommand = _DB.GetCommand(sSQL)
                     cmdDB.Parameters.Add(_DB.Param("@CaseComplianceID", CaseComplianceID))
-                    _FKT_CaseComplianceRequiredAmounts.Load(cmdDB) ' Load Method will complete, Open, and Close the cmdDB Database Command
-                    cmdDB.Dispose()
+                    Try
+                        _FKT_CaseComplianceRequiredAmounts.Load(cmdDB) ' Load Method will complete, Open, and Close the cmdDB Database Command
+                    Catch
+                        _FKT_CaseComplianceRequiredAmounts = Nothing
+                        Throw
+                    Finally
+                        cmdDB.Dispose()
+                    End Try
                 End If
                 ' The parent links are set after loading and also on an empty collection, so
                 ' every collection returned here points back to this item.
