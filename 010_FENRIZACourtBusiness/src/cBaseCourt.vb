@@ -1048,7 +1048,12 @@ Imports ElvaRo
             .Parameters.Add(_DB.Param("@CourtID", Me.CourtID))
             ' The cloned command is the one executed; the parameter is added before cloning so
             ' it is carried into the copy.
-            _FKT_AgencyJurisdictions.Load(_DB.GetDataTable(CType(.Clone, System.Data.Common.DbCommand)))
+            Try
+              _FKT_AgencyJurisdictions.Load(_DB.GetDataTable(CType(.Clone, System.Data.Common.DbCommand)))
+            Catch
+              _FKT_AgencyJurisdictions = Nothing
+              Throw
+            End Try
           End With
         End If
         ' Parent links are set on both paths, empty or loaded, before InitChildClass runs.
