@@ -1088,9 +1088,15 @@ Public MustInherit Class cBaseFee
                     ' The guard above tests ID and the filter uses FeeID. In this class both
                     ' read _FeeID, but each is Overridable.
                     cmd.Parameters.Add(_DB.Param("@FeeID", Me.FeeID)) ' add the FeeID of this child to the where value
-                    _FKT_CourtTypeFees.Load(cmd) ' Call This Function to Populate the Collection
-                    ' The command is disposed only after Load has consumed it.
-                    cmd.Dispose()
+                    Try
+                        _FKT_CourtTypeFees.Load(cmd) ' Call This Function to Populate the Collection
+                    Catch
+                        _FKT_CourtTypeFees = Nothing
+                        Throw
+                    Finally
+                        ' The command is disposed only after Load has consumed it.
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 ' Every Collection, once created, must call initChildClass()
@@ -1132,8 +1138,14 @@ Public MustInherit Class cBaseFee
                     Dim dbsql As String = "SELECT " & _FKT_FeeAmountPossibles.GetCSVListofDBFields() & " FROM " & _FKT_FeeAmountPossibles.GetTableName & " WITH (NOLOCK) WHERE FeeID = @FeeID"
                     Dim cmd As DbCommand = _DB.GetCommand(dbsql) ' create the command
                     cmd.Parameters.Add(_DB.Param("@FeeID", Me.FeeID)) ' add the FeeID of this child to the where value
-                    _FKT_FeeAmountPossibles.Load(cmd) ' Call This Function to Populate the Collection
-                    cmd.Dispose()
+                    Try
+                        _FKT_FeeAmountPossibles.Load(cmd) ' Call This Function to Populate the Collection
+                    Catch
+                        _FKT_FeeAmountPossibles = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 ' Every Collection, once created, must call initChildClass()
@@ -1171,8 +1183,14 @@ Public MustInherit Class cBaseFee
                     Dim dbsql As String = "SELECT " & _FKT_FeeDisbursements.GetCSVListofDBFields() & " FROM " & _FKT_FeeDisbursements.GetTableName & " WITH (NOLOCK) WHERE FeeID = @FeeID"
                     Dim cmd As DbCommand = _DB.GetCommand(dbsql) ' create the command
                     cmd.Parameters.Add(_DB.Param("@FeeID", Me.FeeID)) ' add the FeeID of this child to the where value
-                    _FKT_FeeDisbursements.Load(cmd) ' Call This Function to Populate the Collection
-                    cmd.Dispose()
+                    Try
+                        _FKT_FeeDisbursements.Load(cmd) ' Call This Function to Populate the Collection
+                    Catch
+                        _FKT_FeeDisbursements = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
 
                 ' Every Collection, once created, must call initChildClass()
