@@ -135,16 +135,21 @@ Public Class PaymentService
         Return rval
     End Function
 
+    ''' <summary>The WHERE and ORDER BY that pick the newest row of the payment's source with its reference number; the collection receive tables name those columns chk_rte_num and ins_dttm.</summary>
+    Private Shared Function ReferenceNumberFilter(ByVal payment As PaymentDTO) As String
+        Dim isCollectionSource As Boolean = If(payment.Source, "").StartsWith("cvCollection_Recv", StringComparison.CurrentCultureIgnoreCase)
+        Dim referenceColumn As String = If(isCollectionSource, "chk_rte_num", "ReferenceNumber")
+        Dim createDateColumn As String = If(isCollectionSource, "ins_dttm", "CreateDate")
+        Return $"WHERE {referenceColumn} = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY {createDateColumn} DESC"
+    End Function
+
     Public Shared Function GetPaymentIdForPaymentRecordByReferenceNumber(ByVal globals As cGlobal, ByVal payment As PaymentDTO) As Integer
         Dim daoPrefix As String = payment.DAOPrefix
         Dim result As Integer = 0
 
         Dim sql As String
         Dim primaryKeyName As String = GetTablePrimaryKeyName(globals, payment.Source)
-        Dim isCollectionSource As Boolean = If(payment.Source, "").StartsWith("cvCollection_Recv", StringComparison.CurrentCultureIgnoreCase)
-        Dim referenceColumn As String = If(isCollectionSource, "chk_rte_num", "ReferenceNumber")
-        Dim createDateColumn As String = If(isCollectionSource, "ins_dttm", "CreateDate")
-        sql = $"SELECT TOP 1 {primaryKeyName} FROM {payment.Source} WHERE {referenceColumn} = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY {createDateColumn} DESC"
+        sql = $"SELECT TOP 1 {primaryKeyName} FROM {payment.Source} {ReferenceNumberFilter(payment)}"
         result = Convert.ToInt32(
             globals.Database.ExecuteScalar(
                 sql
@@ -156,10 +161,7 @@ Public Class PaymentService
     Public Shared Function GetTransactionIdForPaymentRecordByReferenceNumber(ByVal globals As cGlobal, ByVal payment As PaymentDTO) As Integer
         Dim result As Integer = 0
 
-        Dim isCollectionSource As Boolean = If(payment.Source, "").StartsWith("cvCollection_Recv", StringComparison.CurrentCultureIgnoreCase)
-        Dim referenceColumn As String = If(isCollectionSource, "chk_rte_num", "ReferenceNumber")
-        Dim createDateColumn As String = If(isCollectionSource, "ins_dttm", "CreateDate")
-        Dim sql = $"SELECT TOP 1 TransactionID FROM {payment.Source} WHERE {referenceColumn} = '{If(payment.ReferenceNumber, "").Replace("'", "''")}' ORDER BY {createDateColumn} DESC"
+        Dim sql = $"SELECT TOP 1 TransactionID FROM {payment.Source} {ReferenceNumberFilter(payment)}"
         result = Convert.ToInt32(
             globals.Database.ExecuteScalar(
              sql
