@@ -15,8 +15,8 @@ Public MustInherit Class cBaseEfile
    Protected _GlobalClass As cGlobal = Nothing
 
    ''' <summary>
-   ''' _EfileID backs both ID and EfileID. Only the EfileID setter clears the document cache and
-   ''' records the change.
+   ''' _EfileID backs both ID and EfileID. Only the EfileID setter clears the child collection
+   ''' caches and records the change.
    ''' </summary>
    Protected _EfileID As Integer = 0
    Protected _CourtTypeId As Integer = 0
@@ -336,13 +336,16 @@ Public Event DocumentMessageIDChanged As EventHandler
          Return _EfileID
       End Get
       Set(ByVal Value As Integer)
-         ' Assigning the current key again leaves here, so the document cache is kept and no
-         ' change is recorded.
+         ' Assigning the current key again leaves here, so the child collection caches are kept
+         ' and no change is recorded.
          If _EfileID = Value Then Exit Property
-         ' The cached document collection is dropped before the key changes. The next
-         ' EfileDocuments read then queries with the new key instead of returning rows loaded
+         ' The cached child collections are dropped before the key changes. The next read of
+         ' each then queries with the new key instead of returning rows loaded
          ' under the old one.
          _FKT_EfileDocuments = Nothing
+         _FKT_EFileParcels = Nothing
+         _FKT_EfilePartys = Nothing
+         _FKT_EFileReRecordings = Nothing
          ' ValueChanged is called while the field still holds the old value, and it runs even when
          ' _bSuppressDirty is set. Only the event below is suppressed.
          ValueChanged("EfileID", _EfileID, Value)
