@@ -403,6 +403,7 @@ Set(ByVal Value As String)
 ' VB string equality treats Nothing and "" as equal. Assigning Nothing while the
 ' stored code is empty is therefore a no-op.
 If _CourtRoomCode = Value Then Exit Property
+If Value Is Nothing Then Value = String.Empty
 ' The limit of 50 matches the varchar(50) column. A longer value throws
 ' MaxLengthExceededException, which carries the value, the limit, the table name
 ' and the current method name, and nothing is changed.
