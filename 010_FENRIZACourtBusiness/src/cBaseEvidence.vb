@@ -115,11 +115,12 @@ Public MustInherit Class cBaseEvidence
             Return _EvidenceID
         End Get
         Set(ByVal Value As Integer)
-            ' A change of key invalidates the cached child rows. Clearing the field here makes
-            ' the next CaseEvidences access create a new collection and query with the new
-            ' EvidenceID.
+            ' A change of key invalidates the cached child rows. Clearing the fields here makes
+            ' the next CaseEvidences or StorageItems access create a new collection and query
+            ' with the new EvidenceID.
             If _EvidenceID <> Value Then
                 _FKT_CaseEvidences = Nothing
+                _FKT_StorageItems = Nothing
                 ' Called before the assignment so the change record gets the old key as well
                 ' as the new one.
                 ValueChanged("EvidenceID", _EvidenceID, Value)
