@@ -364,9 +364,9 @@ Public Overridable Property Code() As String
       Return _Code
     End Get
     Set(Value As String)
-    ' Nothing compares equal to an empty string here, so assigning Nothing to an empty Code does
-    ' nothing. Assigning it to a non-empty Code reaches Value.Length and throws
-    ' NullReferenceException.
+    ' Nothing is treated as an empty string, so assigning Nothing to an empty Code does
+    ' nothing. Assigning it to a non-empty Code clears the field.
+    If Value Is Nothing Then Value = String.Empty
     If Not _Code = Value Then
       ' The limit is checked before trimming. A 52-character value with two trailing spaces
       ' throws even though only 50 characters would be stored.
@@ -395,6 +395,7 @@ Public Overridable Property Description() As String
     End Get
     Set(Value As String)
     ' Same Nothing handling as Code.
+    If Value Is Nothing Then Value = String.Empty
     If Not _Description = Value Then
       ' Checked before trimming, as in Code. 501 characters throw even if trailing spaces would
       ' bring the stored value under 500.
