@@ -78,8 +78,11 @@ Public MustInherit Class cBaseEvidences
 		Dim strSQl As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE EvidenceID = @EvidenceID"
 		Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(strSQl)
 		cmd.Parameters.Add(_DB.Param("@EvidenceID", pEvidenceID))
-		LoadByEvidenceID = Me.Load(cmd)
-		cmd.Dispose()
+		Try
+			LoadByEvidenceID = Me.Load(cmd)
+		Finally
+			cmd.Dispose()
+		End Try
 	End Function
 
 	''' **********************************************************************************************
