@@ -62,9 +62,11 @@ Public MustInherit Class cBaseFHPs
         Dim lDBCommand As Common.DbCommand = Me._DB.GetCommand(lSQLstr)
         lDBCommand.Parameters.Add(_DB.Param("@FHPID", pFHPID))
         ' Returns the row count reported by Load.
-        Dim lRows As Int32 = Load(lDBCommand)
-        lDBCommand.Dispose()
-        Return lRows
+        Try
+            Return Load(lDBCommand)
+        Finally
+            lDBCommand.Dispose()
+        End Try
     End Function
 	'---------------------------------------------------------------
 <IndexInfoItem("IX_CitationNumber_CheckDigit", "", False, False, False, "tblJALVEVIA", "CitationNumber,CheckDigit")> _
@@ -76,9 +78,11 @@ Public MustInherit Class cBaseFHPs
         Dim lDBCommand As Common.DbCommand = Me._DB.GetCommand(lSQLstr)
         lDBCommand.Parameters.Add(_DB.Param("@CitationNumber", pCitationNumber))
         lDBCommand.Parameters.Add(_DB.Param("@CheckDigit", pCheckDigit))
-        Dim lRows As Int32 = Load(lDBCommand)
-        lDBCommand.Dispose()
-        Return lRows
+        Try
+            Return Load(lDBCommand)
+        Finally
+            lDBCommand.Dispose()
+        End Try
     End Function
 
 #Region "IndexBasedGetByFunctions"
