@@ -89,11 +89,13 @@ Dim sSQL As String = "SELECT " & _
    " FROM " & GetTableName & _
    " WITH (NOLOCK) WHERE FeeAmountPossibleID = @FeeAmountPossibleID"
 Dim command As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+Try
 command.Parameters.Add(_DB.Param("@FeeAmountPossibleID", pFeeAmountPossibleID))
 ' The command is disposed only after Load has finished reading with it.
-Dim RetVal As Integer = Load(command)
+Return Load(command)
+Finally
 command.Dispose()
-Return RetVal
+End Try
 End Function
 
 ''' <summary>
@@ -107,10 +109,12 @@ Dim sSQL As String = "SELECT " & _
    " FROM " & GetTableName & _
    " WITH (NOLOCK) WHERE FeeID = @FeeID"
 Dim command As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+Try
 command.Parameters.Add(_DB.Param("@FeeID", pFeeID))
-Dim RetVal As Integer = Load(command)
+Return Load(command)
+Finally
 command.Dispose()
-Return RetVal
+End Try
 End Function
 
 ''' <summary>
@@ -126,12 +130,14 @@ Dim sSQL As String = "SELECT " & _
    " FROM " & GetTableName & _
    " WITH (NOLOCK) WHERE FeeID = @FeeID AND StartEffectiveDate = @StartEffectiveDate AND EndEffectiveDate = @EndEffectiveDate"
 Dim command As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+Try
 command.Parameters.Add(_DB.Param("@FeeID", pFeeID))
 command.Parameters.Add(_DB.Param("@StartEffectiveDate", pStartEffectiveDate))
 command.Parameters.Add(_DB.Param("@EndEffectiveDate", pEndEffectiveDate))
-Dim RetVal As Integer = Load(command)
+Return Load(command)
+Finally
 command.Dispose()
-Return RetVal
+End Try
 End Function
 
 ''' <summary>
@@ -145,10 +151,12 @@ Dim sSQL As String = "SELECT " & _
    " FROM " & GetTableName & _
    " WITH (NOLOCK) WHERE StatuteFineGroupID = @StatuteFineGroupID"
 Dim command As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+Try
 command.Parameters.Add(_DB.Param("@StatuteFineGroupID", pStatuteFineGroupID))
-Dim RetVal As Integer = Load(command)
+Return Load(command)
+Finally
 command.Dispose()
-Return RetVal
+End Try
 End Function
 
 #End Region
