@@ -189,6 +189,7 @@ Public MustInherit Class cBaseGL
 		Set(value As String)
 			' VB compares Nothing as equal to an empty string, so assigning Nothing to an
 			' empty GLNumber is ignored.
+			If value Is Nothing Then value = String.Empty
 			If _GLNumber <> value Then
 				' The limit matches the varchar(50) column and is checked on the value as
 				' passed, before trimming. For example, 51 characters ending in one space are
@@ -235,6 +236,7 @@ Public MustInherit Class cBaseGL
 			Return _GLDescription
 		End Get
 		Set(value As String)
+			If value Is Nothing Then value = String.Empty
 			If _GLDescription <> value Then
 				' Same rule as GLNumber, with the varchar(255) limit checked before trimming.
 				' For example, 256 characters ending in a space are rejected.
