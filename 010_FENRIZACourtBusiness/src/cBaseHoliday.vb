@@ -199,9 +199,9 @@ Public MustInherit Class cBaseHoliday
             Return _Holiday
         End Get
         Set(ByVal pValue As String)
-            ' VB string equality treats Nothing and "" as equal, so Nothing exits here while the
-            ' name is empty. Once a name is set, Nothing goes on to the Length check below, so
-            ' callers must pass a string.
+            ' Nothing is taken as an empty name, so it exits here while the name is empty and
+            ' clears the name once one is set.
+            If pValue Is Nothing Then pValue = String.Empty
             If _Holiday = pValue Then Exit Property
             ' The limit is checked before trimming. "Labor Day" with 247 trailing spaces is 256
             ' characters and throws, though the trimmed 9-character value would fit.
