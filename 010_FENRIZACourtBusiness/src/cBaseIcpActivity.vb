@@ -321,13 +321,13 @@ Public MustInherit Class cBaseIcpActivity
             If _ActionTaken <> Value Then
                 ' The length check runs on the untrimmed value, so 48 characters plus 3 trailing
                 ' spaces (51) throws even though only 48 would be stored.
-                If value.Length > 50 Then
+                If value IsNot Nothing AndAlso value.Length > 50 Then
                     Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ' ValueChanged gets the old value before it is overwritten, and the new value as
                 ' given, before trimming.
                 ValueChanged("ActionTaken", _ActionTaken, Value)
-                _ActionTaken = Value.Trim
+                _ActionTaken = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent ActionTakenChanged(Me, EventArgs.Empty)
                 End If
@@ -346,11 +346,11 @@ Public MustInherit Class cBaseIcpActivity
             ' Same rules as ActionTaken, with a limit of 100: compare against the trimmed stored
             ' value, check the untrimmed length, then trim.
             If _SourceTableName <> Value Then
-                If value.Length > 100 Then
+                If value IsNot Nothing AndAlso value.Length > 100 Then
                     Throw New MaxLengthExceededException(value, 100, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("SourceTableName", _SourceTableName, Value)
-                _SourceTableName = Value.Trim
+                _SourceTableName = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent SourceTableNameChanged(Me, EventArgs.Empty)
                 End If
@@ -391,7 +391,7 @@ Public MustInherit Class cBaseIcpActivity
             ' length is accepted, and the value is trimmed before storing.
             If _ActionInformation <> Value Then
                 ValueChanged("ActionInformation", _ActionInformation, Value)
-                _ActionInformation = Value.Trim
+                _ActionInformation = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent ActionInformationChanged(Me, EventArgs.Empty)
                 End If
