@@ -199,6 +199,7 @@ Public MustInherit Class cBaseIcpPresentation
         ' Drop the cached quick-link buttons because they were loaded for the old key. The next
         ' read of IcpPresentationQuickLinksButtons queries again with the new key.
         Me._FKT_IcpPresentationQuickLinksButtons = Nothing 'Reset when PK is changed 
+        Me._FKT_IcpPresentationSentencingButtons = Nothing
         ' ValueChanged is called before the field is assigned, so it still sees both the old and
         ' the new value.
         ValueChanged("IcpPresentationID", _IcpPresentationID, Value)
@@ -532,11 +533,16 @@ Public MustInherit Class cBaseIcpPresentation
           Dim sSQL As String = "SELECT " & _FKT_IcpPresentationQuickLinksButtons.GetCSVListofDBFields() _
                  & " FROM " & Me._FKT_IcpPresentationQuickLinksButtons.GetTableName() _
                  & " WITH (NOLOCK) WHERE IcpPresentationID = @IcpPresentationID"
-          Dim cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
-          cmd.Parameters.Add(Me._DB.Param("@IcpPresentationID", Me.IcpPresentationID))
-          Me._FKT_IcpPresentationQuickLinksButtons.Load(cmd)
-          ' The command is disposed once Load has read the rows.
-          cmd.Dispose()
+          Using cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
+            cmd.Parameters.Add(Me._DB.Param("@IcpPresentationID", Me.IcpPresentationID))
+            Try
+              Me._FKT_IcpPresentationQuickLinksButtons.Load(cmd)
+            Catch
+              Me._FKT_IcpPresentationQuickLinksButtons = Nothing
+              Throw
+            End Try
+            ' The command is disposed once Load has read the rows.
+          End Using
         End If
         ' The parent links are set after loading, so every child, loaded or added later, points
         ' back to this record.
@@ -550,8 +556,8 @@ Public MustInherit Class cBaseIcpPresentation
     End Get
   End Property    'IcpPresentationQuickLinksButtons
   ''' <summary>
-  ''' Cached sentencing buttons, Nothing until first read. Unlike the quick-link cache, the
-  ''' IcpPresentationID setter does not reset this one.
+  ''' Cached sentencing buttons, Nothing until first read. Like the quick-link cache, the
+  ''' IcpPresentationID setter resets this one.
   ''' </summary>
   Protected _FKT_IcpPresentationSentencingButtons As cIcpPresentationSentencingButtons = Nothing
   ''' <summary>Implements a 1 to M foreign key table with a Key on </summary>
@@ -570,10 +576,15 @@ Public MustInherit Class cBaseIcpPresentation
           Dim sSQL As String = "SELECT " & _FKT_IcpPresentationSentencingButtons.GetCSVListofDBFields() _
                  & " FROM " & Me._FKT_IcpPresentationSentencingButtons.GetTableName() _
                  & " WITH (NOLOCK) WHERE IcpPresentationID = @IcpPresentationID"
-          Dim cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
-          cmd.Parameters.Add(Me._DB.Param("@IcpPresentationID", Me.IcpPresentationID))
-          Me._FKT_IcpPresentationSentencingButtons.Load(cmd)
-          cmd.Dispose()
+          Using cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
+            cmd.Parameters.Add(Me._DB.Param("@IcpPresentationID", Me.IcpPresentationID))
+            Try
+              Me._FKT_IcpPresentationSentencingButtons.Load(cmd)
+            Catch
+              Me._FKT_IcpPresentationSentencingButtons = Nothing
+              Throw
+            End Try
+          End Using
         End If
         Me._FKT_IcpPresentationSentencingButtons.ParentItem = Me
         Me._FKT_IcpPresentationSentencingButtons.ParentIcpPresentation = Me
