@@ -200,11 +200,11 @@ Public MustInherit Class cBaseInterestType
 			Return _Description
 		End Get
 		Set(ByVal value As String)
+			If value Is Nothing Then value = String.Empty
 			If _Description <> value Then
 				' The limit is checked before trimming. A 98-character text with three trailing
-				' spaces (101 characters) throws even though the trimmed value would fit. If the
-				' current text is non-empty, value must not be Nothing, because .Length is read on
-				' it.
+				' spaces (101 characters) throws even though the trimmed value would fit. A value
+				' of Nothing is treated as an empty string.
 				If value.Length > 100 Then Throw New MaxLengthExceededException(value, 100, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
 				ValueChanged("Description", _Description, value)
 				' ValueChanged gets the untrimmed value, but the trimmed one is stored. Setting "
