@@ -198,6 +198,7 @@ Public MustInherit Class cBaseInterestTypeDisbursement
             ' The VB string operator treats Nothing and String.Empty as equal, so assigning
             ' Nothing while the code is empty is a no-op.
             If _DisbursementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The 50-character limit is checked against the value before trimming. For
                 ' example, 48 characters followed by 3 spaces (51 in total) throws, even
                 ' though the trimmed 48 characters would fit.
