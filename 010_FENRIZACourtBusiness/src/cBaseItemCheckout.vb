@@ -369,7 +369,7 @@ Public MustInherit Class cBaseItemCheckout
 			' string, so assigning Nothing to an empty field is a no-op.
 			If _FromLocation <> value Then
 			ValueChanged("FromLocation", _FromLocation, value)
-			_FromLocation = value.Trim
+			_FromLocation = If(value, String.Empty).Trim
 			If Not _bSuppressDirty Then RaiseEvent FromLocationChanged(Me, EventArgs.Empty)
 			End If
 		End Set
@@ -388,7 +388,7 @@ Public MustInherit Class cBaseItemCheckout
 			' raise ToLocationChanged without altering the stored text.
 			If _ToLocation <> value Then
 			ValueChanged("ToLocation", _ToLocation, value)
-			_ToLocation = value.Trim
+			_ToLocation = If(value, String.Empty).Trim
 			If Not _bSuppressDirty Then RaiseEvent ToLocationChanged(Me, EventArgs.Empty)
 			End If
 		End Set
@@ -458,7 +458,7 @@ Public MustInherit Class cBaseItemCheckout
 			' raise CheckInLocationChanged without altering the stored text.
 			If _CheckInLocation <> value Then
 			ValueChanged("CheckInLocation", _CheckInLocation, value)
-			_CheckInLocation = value.Trim
+			_CheckInLocation = If(value, String.Empty).Trim
 			If Not _bSuppressDirty Then RaiseEvent CheckInLocationChanged(Me, EventArgs.Empty)
 			End If
 		End Set
@@ -494,7 +494,7 @@ Public MustInherit Class cBaseItemCheckout
 			' raise RequestToLocationChanged without altering the stored text.
 			If _RequestToLocation <> value Then
 			ValueChanged("RequestToLocation", _RequestToLocation, value)
-			_RequestToLocation = value.Trim
+			_RequestToLocation = If(value, String.Empty).Trim
 			If Not _bSuppressDirty Then RaiseEvent RequestToLocationChanged(Me, EventArgs.Empty)
 			End If
 		End Set
@@ -581,7 +581,7 @@ Public MustInherit Class cBaseItemCheckout
 			' raise CommentChanged without altering the stored text.
 			If _Comment <> value Then
 			ValueChanged("Comment", _Comment, value)
-			_Comment = value.Trim
+			_Comment = If(value, String.Empty).Trim
 			If Not _bSuppressDirty Then RaiseEvent CommentChanged(Me, EventArgs.Empty)
 			End If
 		End Set
