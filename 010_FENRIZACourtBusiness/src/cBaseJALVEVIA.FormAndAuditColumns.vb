@@ -34,14 +34,14 @@ Partial Public MustInherit Class cBaseJALVEVIA
             ' and throws, even though only 24 would be stored.
             If Not _FormVersion = value Then
                 ' It has changed, see if its not too long first...
-                If value.Length > 25 Then Throw New MaxLengthExceededException(value, 25, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
+                If value IsNot Nothing AndAlso value.Length > 25 Then Throw New MaxLengthExceededException(value, 25, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
                 ' Otherwise continue on...
                 ValueChanged("FormVersion", _FormVersion, value)
                 ' The inequality test above used the untrimmed value, so assigning "abc " over
                 ' "abc" still reports a change. ValueChanged receives "abc " as the new value,
                 ' while the field ends up holding "abc".
-                _FormVersion = value.Trim
+                _FormVersion = If(value, String.Empty).Trim
                 ' ValueChanged has already run at this point, so a suppressed row still
                 ' records the change. Only the per-property event is skipped.
                 If Not _bSuppressDirty Then RaiseEvent FormVersionChanged(Me, System.EventArgs.Empty)
@@ -63,11 +63,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
             ' before trimming, and ValueChanged gets the untrimmed value.
             If Not _IssueDate = value Then
                 ' It has changed, see if its not too long first...
-                If value.Length > 25 Then Throw New MaxLengthExceededException(value, 25, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
+                If value IsNot Nothing AndAlso value.Length > 25 Then Throw New MaxLengthExceededException(value, 25, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
                 ' Otherwise continue on...
                 ValueChanged("IssueDate", _IssueDate, value)
-                _IssueDate = value.Trim
+                _IssueDate = If(value, String.Empty).Trim
                 If Not _bSuppressDirty Then RaiseEvent IssueDateChanged(Me, System.EventArgs.Empty)
             End If
         End Set
