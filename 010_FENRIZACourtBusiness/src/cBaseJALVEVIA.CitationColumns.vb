@@ -98,12 +98,12 @@ Partial Public MustInherit Class cBaseJALVEVIA
         End Get
         Set(ByVal Value As String)
             ' VB string comparison treats Nothing and "" as equal, so swapping one for the other
-            ' is no change. A Nothing that differs from a non-empty stored value goes on to
-            ' Value.Length and throws NullReferenceException.
+            ' is no change. A Nothing that differs from a non-empty stored value skips the length
+            ' check and is stored as an empty string.
             If _UpdateType <> Value Then
                 ' The limit is checked on the untrimmed value. "A " has length 2 and is rejected
                 ' for this one-character column, even though trimming would make it fit.
-                If Value.Length > 1 Then
+                If Value IsNot Nothing AndAlso Value.Length > 1 Then
                     ' The throw happens before ValueChanged and the assignment, so a rejected
                     ' value leaves both the field and the tracked changes as they were.
                     Throw New MaxLengthExceededException(Value, 1, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -113,7 +113,7 @@ Partial Public MustInherit Class cBaseJALVEVIA
                 ValueChanged("UpdateType", _UpdateType, Value)
                 ' Trimming happens after the guard. With "A" stored, assigning "A " passes the
                 ' comparison, records a change, stores "A" again and raises the event.
-                _UpdateType = value.Trim
+                _UpdateType = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent UpdateTypeChanged(Me, EventArgs.Empty)
                 End If
@@ -131,7 +131,7 @@ Partial Public MustInherit Class cBaseJALVEVIA
             If _CitationNumber <> Value Then
                 ' Leading or trailing spaces count toward the limit. " 1234567" is 8 characters
                 ' and throws, although its trimmed form is 7.
-                If Value.Length > 7 Then
+                If Value IsNot Nothing AndAlso Value.Length > 7 Then
                     ' Called inside a setter, GetCurrentMethod names the accessor
                     ' (set_CitationNumber) rather than the property.
                     Throw New MaxLengthExceededException(Value, 7, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -139,7 +139,7 @@ Partial Public MustInherit Class cBaseJALVEVIA
                 ValueChanged("CitationNumber", _CitationNumber, Value)
                 ' A value of only spaces is stored as "". Because "" compares equal to Nothing, a
                 ' later Nothing assignment is then treated as no change.
-                _CitationNumber = value.Trim
+                _CitationNumber = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent CitationNumberChanged(Me, EventArgs.Empty)
                 End If
@@ -155,11 +155,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
         End Get
         Set(ByVal Value As String)
             If _CheckDigit <> Value Then
-                If Value.Length > 1 Then
+                If Value IsNot Nothing AndAlso Value.Length > 1 Then
                     Throw New MaxLengthExceededException(Value, 1, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("CheckDigit", _CheckDigit, Value)
-                _CheckDigit = value.Trim
+                _CheckDigit = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent CheckDigitChanged(Me, EventArgs.Empty)
                 End If
@@ -213,11 +213,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
             ' The 20-character limit includes padding. A 22-character value with two trailing
             ' spaces throws, even though its trimmed form would fit.
             If _CityName <> Value Then
-                If Value.Length > 20 Then
+                If Value IsNot Nothing AndAlso Value.Length > 20 Then
                     Throw New MaxLengthExceededException(Value, 20, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("CityName", _CityName, Value)
-                _CityName = value.Trim
+                _CityName = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent CityNameChanged(Me, EventArgs.Empty)
                 End If
@@ -233,11 +233,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
         End Get
         Set(ByVal Value As String)
             If _IssueAgencyType <> Value Then
-                If Value.Length > 1 Then
+                If Value IsNot Nothing AndAlso Value.Length > 1 Then
                     Throw New MaxLengthExceededException(Value, 1, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("IssueAgencyType", _IssueAgencyType, Value)
-                _IssueAgencyType = value.Trim
+                _IssueAgencyType = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent IssueAgencyTypeChanged(Me, EventArgs.Empty)
                 End If
@@ -271,11 +271,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
         Set(ByVal Value As String)
             ' The same 20-character rule as CityName applies, counted before trimming.
             If _IssueAgencyName <> Value Then
-                If Value.Length > 20 Then
+                If Value IsNot Nothing AndAlso Value.Length > 20 Then
                     Throw New MaxLengthExceededException(Value, 20, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("IssueAgencyName", _IssueAgencyName, Value)
-                _IssueAgencyName = value.Trim
+                _IssueAgencyName = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent IssueAgencyNameChanged(Me, EventArgs.Empty)
                 End If
@@ -293,11 +293,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
             ' Up to 4 characters of any content are accepted. Nothing here checks that the text is
             ' a day name.
             If _DayofWeek <> Value Then
-                If Value.Length > 4 Then
+                If Value IsNot Nothing AndAlso Value.Length > 4 Then
                     Throw New MaxLengthExceededException(Value, 4, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("DayofWeek", _DayofWeek, Value)
-                _DayofWeek = value.Trim
+                _DayofWeek = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent DayofWeekChanged(Me, EventArgs.Empty)
                 End If
@@ -315,11 +315,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
             ' The offense date is kept as text, not a Date. Any string of up to 10 characters is
             ' accepted, and no date parsing or validation happens here.
             If _OffenseDate <> Value Then
-                If Value.Length > 10 Then
+                If Value IsNot Nothing AndAlso Value.Length > 10 Then
                     Throw New MaxLengthExceededException(Value, 10, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("OffenseDate", _OffenseDate, Value)
-                _OffenseDate = value.Trim
+                _OffenseDate = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent OffenseDateChanged(Me, EventArgs.Empty)
                 End If
@@ -337,11 +337,11 @@ Partial Public MustInherit Class cBaseJALVEVIA
             ' The offense time is also plain text with a 5-character limit. Its format is not
             ' checked.
             If _OffenseTime <> Value Then
-                If Value.Length > 5 Then
+                If Value IsNot Nothing AndAlso Value.Length > 5 Then
                     Throw New MaxLengthExceededException(Value, 5, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ValueChanged("OffenseTime", _OffenseTime, Value)
-                _OffenseTime = value.Trim
+                _OffenseTime = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent OffenseTimeChanged(Me, EventArgs.Empty)
                 End If
