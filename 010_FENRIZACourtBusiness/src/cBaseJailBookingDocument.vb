@@ -255,6 +255,7 @@ Public MustInherit Class cBaseJailBookingDocument
             ' check, reports "ABC " to ValueChanged, stores "ABC" again and still raises the
             ' event.
             If _DocketCode = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' The limit is checked on the untrimmed value, so a 258-character value that ends
             ' in three spaces throws even though it would be 255 after trimming. The 255 here
             ' must match MaxLength in the DBColumn attribute above.
@@ -280,6 +281,7 @@ Public MustInherit Class cBaseJailBookingDocument
         End Get
         Set(ByVal value As String)
             If _Description = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' The same rules as DocketCode apply: the length is checked before trimming, and
             ' the 255 limit must match the attribute.
             If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -323,6 +325,7 @@ Public MustInherit Class cBaseJailBookingDocument
         End Get
         Set(ByVal value As String)
             If _Extension = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' Extension has a 100-character limit, not 255. It must match MaxLength in its
             ' DBColumn attribute.
             If value.Length > 100 Then Throw New MaxLengthExceededException(value, 100, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
