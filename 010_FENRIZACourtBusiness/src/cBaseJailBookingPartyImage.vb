@@ -277,6 +277,7 @@ Public MustInherit Class cBaseJailBookingPartyImage
         Set(ByVal Value As String)
             ' VB string comparison treats Nothing as equal to an empty string. Assigning Nothing
             ' while the field is empty is therefore a no-op.
+            If Value Is Nothing Then Value = String.Empty
             If _ImageType <> Value Then
                 ' The limit matches varchar(255). It is checked before ValueChanged, so a rejected
                 ' value leaves both the field and the audit trail untouched.
@@ -301,6 +302,7 @@ Public MustInherit Class cBaseJailBookingPartyImage
             Return _Description
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Description <> Value Then
                 ' The limit matches varchar(150). It is checked on the untrimmed value and before
                 ' auditing, as in ImageType.
@@ -322,6 +324,7 @@ Public MustInherit Class cBaseJailBookingPartyImage
             Return _Extension
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Extension <> Value Then
                 ' The limit matches varchar(100). It is checked on the untrimmed value and before
                 ' auditing, as in ImageType.
