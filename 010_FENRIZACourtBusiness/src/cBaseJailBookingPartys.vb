@@ -78,9 +78,12 @@ Imports System.ComponentModel
         ' text.
         Dim dbSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName() & " WITH (NOLOCK) WHERE JailBookingPartyID = @JailBookingPartyID"
         Dim dbCmd As DbCommand = _DB.GetCommand(dbSQL)
-        dbCmd.Parameters.Add(_DB.Param("@JailBookingPartyID", pJailBookingPartyID))
-        LoadByJailBookingPartyID = Load(dbCmd)
-        dbCmd.Dispose()
+        Try
+            dbCmd.Parameters.Add(_DB.Param("@JailBookingPartyID", pJailBookingPartyID))
+            LoadByJailBookingPartyID = Load(dbCmd)
+        Finally
+            dbCmd.Dispose()
+        End Try
     End Function
 #End Region
 
