@@ -8,7 +8,7 @@ Imports FENRIZA.Core
 
 <Serializable()> _
 <FENRIZATableInfo("tblLookup", "Generic Code Lookup Table, designed for simple Code to Description displays", _
- 	FENRIZATableInfo.eClassType.Collection, FENRIZATableInfo.eCollectionOrItem.Item, ExcludeAudit:=False, ExcludeModify:=False, _
+ 	FENRIZATableInfo.eClassType.Collection, FENRIZATableInfo.eCollectionOrItem.Collection, ExcludeAudit:=False, ExcludeModify:=False, _
  	SingleClassName:="cLookup", CollectionClassName:="cLookups", HasGlobalPointer:=True, IsAdminClass:=True, _
  	IsSettingsClass:=False)> _
 <Description("Collection of cLookup objects for tblLookup Table - Generic Code Lookup Table, designed for simple Code to Description displays")> _
