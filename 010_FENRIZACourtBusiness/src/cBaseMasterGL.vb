@@ -257,9 +257,10 @@ Public MustInherit Class cBaseMasterGL
         Set(ByVal value As String)
             ' Visual Basic string comparison treats Nothing and an empty string as equal, so
             ' assigning Nothing while the field is empty is ignored. Assigning Nothing while
-            ' the field holds text passes this test, and value.Length on the next line then
-            ' throws a NullReferenceException. The other text setters follow the same rules.
+            ' the field holds text passes this test, and the field is then cleared to an empty
+            ' string. The other text setters follow the same rules.
             If _GLCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked on the value as given, before trimming, so a
                 ' 51-character string made of "ABC" and 48 trailing spaces is rejected even
                 ' though its trimmed form is only 3 characters. The method name passed to the
@@ -363,6 +364,7 @@ Public MustInherit Class cBaseMasterGL
             ' The limit is 255, which matches MaxLength in the column attribute above. The
             ' check happens before trimming, as in GLCode.
             If _GLDescription <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod().Name)
                 ValueChanged("GLDescription", _GLDescription, value)
                 _GLDescription = value.Trim
@@ -400,6 +402,7 @@ Public MustInherit Class cBaseMasterGL
         End Get
         Set(ByVal value As String)
             If _PayeeName <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The 255-character limit applies to the untrimmed text, the same as
                 ' GLDescription.
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -420,6 +423,7 @@ Public MustInherit Class cBaseMasterGL
         End Get
         Set(ByVal value As String)
             If _DORSection <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The same 255-character limit on untrimmed text, and the same null handling
                 ' as the other text setters.
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -440,6 +444,7 @@ Public MustInherit Class cBaseMasterGL
         End Get
         Set(ByVal value As String)
             If _DORLineItem <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The same 255-character limit on untrimmed text, and the same null handling
                 ' as the other text setters.
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -483,6 +488,7 @@ Public MustInherit Class cBaseMasterGL
             ' The description lists M and D, but any text of up to 50 characters is accepted.
             ' Values are not checked against that list or changed in case.
             If _MandatoryDiscretionary <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod().Name)
                 ValueChanged("MandatoryDiscretionary", _MandatoryDiscretionary, value)
                 _MandatoryDiscretionary = value.Trim
@@ -608,6 +614,7 @@ Public MustInherit Class cBaseMasterGL
         End Get
         Set(ByVal value As String)
             If _DORLineCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' A 50-character limit on untrimmed text, the same as GLCode.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod().Name)
                 ValueChanged("DORLineCode", _DORLineCode, value)
