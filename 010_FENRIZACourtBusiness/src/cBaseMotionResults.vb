@@ -97,10 +97,13 @@ Imports System.ComponentModel
       Dim sSql As String = "SELECT " & Me.GetCSVListofDBFields & _
                    " FROM " & GetTableName & " WITH (NOLOCK) WHERE MotionResultID = @MotionResultID"
       Dim dbcLoad As System.Data.Common.DbCommand = _DB.GetCommand(sSql)
-      dbcLoad.Parameters.Add(_DB.Param("@MotionResultID", pMotionResultID))
-      LoadByMotionResultID = Load(dbcLoad)
-      ' The command is disposed once Load has returned.
-      dbcLoad.Dispose()
+      Try
+         dbcLoad.Parameters.Add(_DB.Param("@MotionResultID", pMotionResultID))
+         LoadByMotionResultID = Load(dbcLoad)
+      Finally
+         ' The command is disposed once Load has returned or thrown.
+         dbcLoad.Dispose()
+      End Try
    End Function
 
    <DescriptionAttribute("Get an object in this collection based on the PK_tblMotionResult index on the MotionResultID column (PRIMARY KEY)"), _
