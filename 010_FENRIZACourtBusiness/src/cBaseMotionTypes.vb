@@ -82,8 +82,12 @@ Public MustInherit Class cBaseMotionTypes
         Dim vCmd As DbCommand = MyBase._DB.GetCommand(vSB)
         vCmd.Parameters.Add(MyBase._DB.Param("@MotionTypeID", pMotionTypeID))
         ' The count returned is whatever Load reports for this command.
-        Dim vReturnCount As Integer = Load(vCmd)
-        vCmd.Dispose()
+        Dim vReturnCount As Integer
+        Try
+            vReturnCount = Load(vCmd)
+        Finally
+            vCmd.Dispose()
+        End Try
         Return vReturnCount
     End Function
 
@@ -96,8 +100,12 @@ Public MustInherit Class cBaseMotionTypes
         vCmd.Parameters.Add(MyBase._DB.Param("@CourtTypeID", pCourtTypeID))
         ' Parameter names must match the placeholders in the SQL above.
         vCmd.Parameters.Add(MyBase._DB.Param("@CaseTypeID", pCaseTypeID))
-        Dim vReturnCount As Integer = Load(vCmd)
-        vCmd.Dispose()
+        Dim vReturnCount As Integer
+        Try
+            vReturnCount = Load(vCmd)
+        Finally
+            vCmd.Dispose()
+        End Try
         Return vReturnCount
     End Function
 
