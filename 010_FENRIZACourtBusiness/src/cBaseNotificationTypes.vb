@@ -48,10 +48,10 @@ Public MustInherit Class cBaseNotificationTypes
         ' uncommitted rows.
         Dim lSQL As String = "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName & " WITH (NOLOCK) " &
             "WHERE NotificationTypeID = @NotificationTypeID"
-        Dim lCMD As Common.DbCommand = _DB.GetCommand(lSQL)
-        lCMD.Parameters.Add(_DB.Param("@NotificationTypeID", pNotificationTypeID))
-        LoadByNotificationTypeID = Load(lCMD)
-        lCMD.Dispose()
+        Using lCMD As Common.DbCommand = _DB.GetCommand(lSQL)
+            lCMD.Parameters.Add(_DB.Param("@NotificationTypeID", pNotificationTypeID))
+            LoadByNotificationTypeID = Load(lCMD)
+        End Using
     End Function
     '---Get any of the PK by's
     <System.ComponentModel.Description("Get an object in this collection based on the PK_tblNotificationType index on the NotificationTypeID column (PRIMARY KEY)")>
