@@ -778,7 +778,7 @@ Public MustInherit Class cBasePackageCaseDocket
                 ' Values set through this property are stored without leading or trailing blanks.
                 ' The column is varchar, so characters outside its code page do not survive
                 ' storage.
-                Me._SignData = Value.Trim
+                Me._SignData = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent SignDataChanged(Me, EventArgs.Empty)
                 End If
@@ -806,7 +806,7 @@ Public MustInherit Class cBasePackageCaseDocket
                 ValueChanged("RejectReason", _RejectReason, Value)
                 ' Leading and trailing whitespace is removed before storage, so a reason made only
                 ' of blanks is stored as an empty string.
-                Me._RejectReason = Value.Trim
+                Me._RejectReason = If(Value, String.Empty).Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent RejectReasonChanged(Me, EventArgs.Empty)
                 End If
