@@ -89,11 +89,14 @@ Public MustInherit Class cBasePartyAttributes
         ' transactions can be returned.
         Dim pSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & Me.GetTableName & " WITH (NOLOCK) WHERE PartyAttributeID = @PartyAttributeID"
         Dim pCmdD As Common.DbCommand = Me._DB.GetCommand(pSQL)
-        pCmdD.Parameters.Add(Me._DB.Param("@PartyAttributeID", pPartyAttributeID))
-        ' Assigning to the function name sets the returned count. PartyAttributeID is the
-        ' primary key, so the count should be 0 or 1.
-        LoadByPartyAttributeID = Load(pCmdD)
-        pCmdD.Dispose()
+        Try
+            pCmdD.Parameters.Add(Me._DB.Param("@PartyAttributeID", pPartyAttributeID))
+            ' Assigning to the function name sets the returned count. PartyAttributeID is the
+            ' primary key, so the count should be 0 or 1.
+            LoadByPartyAttributeID = Load(pCmdD)
+        Finally
+            pCmdD.Dispose()
+        End Try
     End Function
 
 
