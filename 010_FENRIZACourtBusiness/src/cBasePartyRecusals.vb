@@ -52,10 +52,14 @@ Public MustInherit Class cBasePartyRecusals
 		' value goes in as a parameter.
 		Dim aSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE JudgeID = @JudgeID"
 		Dim cmd As Common.DbCommand = _DB.GetCommand(aSQL)
-		cmd.Parameters.Add(_DB.Param("@JudgeID",pJudgeID))
-		Dim mRecordCount As Integer = Load(cmd)
-		' The command is disposed only after Load returns, because Load reads through it.
-		cmd.dispose
+		Dim mRecordCount As Integer
+		Try
+			cmd.Parameters.Add(_DB.Param("@JudgeID",pJudgeID))
+			mRecordCount = Load(cmd)
+		Finally
+			' The command is disposed only after Load finishes, because Load reads through it.
+			cmd.dispose
+		End Try
 		return mRecordCount
 	End Function
 
@@ -67,8 +71,12 @@ Public MustInherit Class cBasePartyRecusals
 		Dim aSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE RecusalPartyID = @RecusalPartyID"
 		Dim cmd As Common.DbCommand = _DB.GetCommand(aSQL)
 		cmd.Parameters.Add(_DB.Param("@RecusalPartyID",pRecusalPartyID))
-		Dim mRecordCount As Integer = Load(cmd)
-		cmd.dispose
+		Dim mRecordCount As Integer
+		Try
+			mRecordCount = Load(cmd)
+		Finally
+			cmd.dispose
+		End Try
 		return mRecordCount
 	End Function
 
@@ -80,8 +88,12 @@ Public MustInherit Class cBasePartyRecusals
 		Dim aSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE PartyRecusalID = @PartyRecusalID"
 		Dim cmd As Common.DbCommand = _DB.GetCommand(aSQL)
 		cmd.Parameters.Add(_DB.Param("@PartyRecusalID",pPartyRecusalID))
-		Dim mRecordCount As Integer = Load(cmd)
-		cmd.dispose
+		Dim mRecordCount As Integer
+		Try
+			mRecordCount = Load(cmd)
+		Finally
+			cmd.dispose
+		End Try
 		return mRecordCount
 	End Function
 
