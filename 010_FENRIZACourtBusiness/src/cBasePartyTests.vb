@@ -72,9 +72,12 @@ Public MustInherit Class cBasePartyTests
         ' returned. The key goes in as a parameter, not as text.
         lSQL = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE PartyTestID = @PartyTestID"
         lCmd = _DB.GetCommand(lSQL)
-        lCmd.Parameters.Add(_DB.Param("@PartyTestID", pPartyTestID))
-        lReturn = Load(lCmd)
-        lCmd.Dispose()
+        Try
+            lCmd.Parameters.Add(_DB.Param("@PartyTestID", pPartyTestID))
+            lReturn = Load(lCmd)
+        Finally
+            lCmd.Dispose()
+        End Try
         Return lReturn
     End Function
 
