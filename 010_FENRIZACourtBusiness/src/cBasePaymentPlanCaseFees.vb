@@ -50,12 +50,15 @@ Public MustInherit Class cBasePaymentPlanCaseFees
     ' that have not committed. The key is passed as a parameter, not joined into the text.
     Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE PaymentPlanCaseFeeID = @PaymentPlanCaseFeeID"
     Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
-    cmd.Parameters.Add(_DB.Param("@PaymentPlanCaseFeeID", pPaymentPlanCaseFeeID))
-    ' The primary key allows at most one row. The result is whatever Load returns for this
-    ' command.
-    Dim RetVal As Integer = Load(cmd)
-    cmd.Dispose()
-    Return RetVal
+    Try
+      cmd.Parameters.Add(_DB.Param("@PaymentPlanCaseFeeID", pPaymentPlanCaseFeeID))
+      ' The primary key allows at most one row. The result is whatever Load returns for this
+      ' command.
+      Dim RetVal As Integer = Load(cmd)
+      Return RetVal
+    Finally
+      cmd.Dispose()
+    End Try
   End Function
 
 #End Region
