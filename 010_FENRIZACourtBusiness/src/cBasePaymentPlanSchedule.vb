@@ -372,6 +372,7 @@ Public MustInherit Class cBasePaymentPlanSchedule
 			Return _TermType
 		End Get
 		Set(value As String)
+			If value Is Nothing Then value = String.Empty
 			If _TermType <> value Then
 				' The 25-character limit is checked on the value as passed, before Trim, so
 				' "Weeks" followed by 21 spaces (26 characters) throws even though only
