@@ -56,9 +56,12 @@ Public MustInherit Class cBasePaymentPlanSchedules
         ' from uncommitted transactions.
         Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE PaymentPlanScheduleID = @PaymentPlanScheduleID"
         Dim cmdTemp As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
-        cmdTemp.Parameters.Add(_DB.Param("@PaymentPlanScheduleID", pPaymentPlanScheduleID))
-        LoadByPaymentPlanScheduleID = Load(cmdTemp)
-        cmdTemp.Dispose()
+        Try
+            cmdTemp.Parameters.Add(_DB.Param("@PaymentPlanScheduleID", pPaymentPlanScheduleID))
+            LoadByPaymentPlanScheduleID = Load(cmdTemp)
+        Finally
+            cmdTemp.Dispose()
+        End Try
     End Function
 
     ''' <summary>Get an object in this collection based on the PK_tblPaymentPlanPayment index on the PaymentPlanScheduleID column (PRIMARY KEY)</summary>
