@@ -174,6 +174,7 @@ FENRIZATableInfo("tblProduct", "Stores product information.  When a customer buy
             ' change even though the same text gets stored. A Nothing value equals an empty
             ' field here and exits.
             If _ProductName = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' Length is checked before trimming. Fifty letters plus one trailing space (51
             ' characters) throws, though the trimmed text would fit.
             If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
