@@ -209,6 +209,7 @@ Public MustInherit Class cBasePurge
             If _PurgeID <> Value Then
                 ' Set the Foreign Keys to Nothing so that it joins will work correctly
                 _FKT_Cases = Nothing
+                _FKT_Evidences = Nothing
                 ' ValueChanged must run before the field is assigned, because it reads the old
                 ' value straight from the field. If the two lines are swapped, the old and new
                 ' values passed in are the same.
@@ -547,8 +548,8 @@ Public MustInherit Class cBasePurge
     System.ComponentModel.Category("ForeignKeyChildProperty")> _
     Public Overridable ReadOnly Property Evidences() As cEvidences
         Get
-            ' Loaded on first access and cached in _FKT_Evidences. This class clears the cache
-            ' only in Dispose.
+            ' Loaded on first access and cached in _FKT_Evidences. The cache is cleared when
+            ' PurgeID changes through its setter and when the object is disposed.
             If _FKT_Evidences Is Nothing Then
                 _FKT_Evidences = New cEvidences(_DB_, _GlobalClass)
                 ' As with Cases, no query runs while the ID is 0 or less, and the result is an
