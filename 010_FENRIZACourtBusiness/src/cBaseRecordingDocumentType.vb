@@ -162,6 +162,7 @@ Public MustInherit Class cBaseRecordingDocumentType
             ' even though the same text gets stored. A Nothing value equals an empty field
             ' here and exits.
             If _RecordingDocumentTypeCode = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' Length is checked before trimming. Fifty characters plus one trailing space (51)
             ' throws, though the trimmed code would fit.
             If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -189,6 +190,7 @@ Public MustInherit Class cBaseRecordingDocumentType
             ' Compares the untrimmed list, so a copy with outer spaces counts as a change. A
             ' Nothing value equals an empty field and exits.
             If _GrantorCasePartyTypes = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' The 255 limit covers the whole delimited text, commas and spaces included. For
             ' example, "A, B" is 4 characters. The check runs before the trim.
             If value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(value, 255, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -219,6 +221,7 @@ Public MustInherit Class cBaseRecordingDocumentType
             ' Same rules as GrantorCasePartyTypes. The two lists are never compared, so one
             ' party type can appear in both.
             If _GranteeCasePartyTypes = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' The limit counts every character of the delimited text and is checked before the
             ' trim.
             If value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(value, 255, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
