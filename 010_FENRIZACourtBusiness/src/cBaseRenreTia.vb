@@ -203,6 +203,7 @@ Public MustInherit Class cBaseRenreTia
         Set(ByVal Value As String)
             ' VB compares Nothing as equal to an empty string, so assigning Nothing to an
             ' empty field is not treated as a change.
+            If Value Is Nothing Then Value = String.Empty
             If _CaseNumber <> Value Then
                 ' The length is checked before trimming, so a 52-character value with two
                 ' trailing spaces throws even though the stored 50-character result would fit.
@@ -228,6 +229,7 @@ Public MustInherit Class cBaseRenreTia
             Return _CaseType
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _CaseType <> Value Then
                 If Value.Length > 25 Then
                     Throw New MaxLengthExceededException(Value, 25, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -247,6 +249,7 @@ Public MustInherit Class cBaseRenreTia
             Return _EventStatus
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _EventStatus <> Value Then
                 ' With a one-character limit checked before trimming, a padded flag such as "A
                 ' " throws rather than being stored as "A".
@@ -306,6 +309,7 @@ Public MustInherit Class cBaseRenreTia
         Set(ByVal Value As String)
             ' SentComments has no length check because the column is unbounded varchar. It is
             ' still trimmed, and padding-only differences still count as a change.
+            If Value Is Nothing Then Value = String.Empty
             If _SentComments <> Value Then
                 ValueChanged("SentComments", _SentComments, Value)
                 _SentComments = Value.Trim
