@@ -375,10 +375,11 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _CaseNumber
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             ' The comparison uses the untrimmed input. Assigning "AB " over a stored "AB"
             ' counts as a change: "AB " is passed as the new value and the event is raised,
-            ' though the stored text stays "AB". A Nothing value passes this test only when
-            ' the field holds text, and then Value.Length throws NullReferenceException.
+            ' though the stored text stays "AB". A Nothing value is taken as empty text
+            ' before this test.
             If _CaseNumber <> Value Then
                 ' The limit is checked before trimming. Forty-eight characters plus three
                 ' trailing spaces (51) throws, even though the trimmed text would fit in 50.
@@ -403,6 +404,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _PropertyID
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _PropertyID <> Value Then
                 ' Same 50-character check on untrimmed input as CaseNumber. An empty string is
                 ' accepted, which matches the column holding a value only for multi-parcel
@@ -478,6 +480,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _Status
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Status <> Value Then
                 ' Up to 25 characters are allowed before trimming. The summary names Sale or
                 ' Cancelled, but the setter accepts any text within that length, in any case.
@@ -517,6 +520,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _DisableText
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _DisableText <> Value Then
                 ' The 150-character limit is checked before trimming, so trailing spaces count
                 ' toward it.
@@ -668,6 +672,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _BidderName
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _BidderName <> Value Then
                 ' Up to 500 characters before trimming. Leading and trailing spaces are
                 ' removed only after this check.
@@ -688,6 +693,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _BidderStreet
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _BidderStreet <> Value Then
                 ' Up to 100 characters before trimming.
                 If Value.Length > 100 Then Throw New MaxLengthExceededException(Value, 100, Me.GetTableName, MethodInfo.GetCurrentMethod.Name)
@@ -707,6 +713,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _BidderCity
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _BidderCity <> Value Then
                 ' Up to 50 characters before trimming.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodInfo.GetCurrentMethod.Name)
@@ -726,6 +733,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _BidderState
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _BidderState <> Value Then
                 ' Only two characters fit. "FL" passes, but "FL " (3 characters) throws, even
                 ' though it would trim to 2.
@@ -746,6 +754,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _BidderZip
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _BidderZip <> Value Then
                 ' Up to 25 characters before trimming. For example, "12345-6789" (10) passes,
                 ' and no format is checked.
@@ -766,6 +775,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _BidderPhoneNumber
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _BidderPhoneNumber <> Value Then
                 ' Up to 25 characters before trimming. Digits, punctuation and spaces are all
                 ' accepted.
@@ -862,6 +872,7 @@ Public MustInherit Class cBaseRenreTiaDetail
             Return _RawBidderNumber
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _RawBidderNumber <> Value Then
                 ' Up to 25 characters before trimming. Alphanumeric text is accepted, unlike
                 ' the numeric BidderNumber.
