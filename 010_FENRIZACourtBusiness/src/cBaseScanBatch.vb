@@ -279,6 +279,7 @@ Public MustInherit Class cBaseScanBatch
             ' old value next to the new one.
             If _ScanBatchID <> Value Then
                 _FKT_CaseDockets = Nothing
+                _FKT_ScanBatchQueues = Nothing
                 ValueChanged("ScanBatchID", _ScanBatchID, Value)
                 _ScanBatchID = Value
                 ' Change events are raised only when the value actually differs and dirty
