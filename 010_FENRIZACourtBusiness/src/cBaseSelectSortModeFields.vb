@@ -66,9 +66,12 @@ Public MustInherit Class cBaseSelectSortModeFields
 		cmd.Parameters.Add(_DB.Param("@SelectSortModeFieldID", pSelectSortModeFieldID))
 
 		' Returns the count from Load; zero means no row has this key.
-		LoadBySelectSortModeFieldID = Load(cmd)
-		' The command is disposed once Load returns.
-		cmd.Dispose()
+		Try
+			LoadBySelectSortModeFieldID = Load(cmd)
+		Finally
+			' The command is disposed once Load returns or throws.
+			cmd.Dispose()
+		End Try
 
 	End Function
 	''' <summary>
