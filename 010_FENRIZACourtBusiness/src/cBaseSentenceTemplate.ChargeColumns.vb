@@ -118,10 +118,11 @@ Partial Public MustInherit Class cBaseSentenceTemplate
     End Get
     Set(ByVal value As String)
       ' Visual Basic string comparison treats Nothing and "" as equal, so assigning Nothing to
-      ' an empty field is a no-op. Any other Nothing reaches value.Length and throws
-      ' NullReferenceException. The check compares the untrimmed input, so assigning "Smith "
+      ' an empty field is a no-op. Any other Nothing is stored as an empty string, which clears
+      ' the field. The check compares the untrimmed input, so assigning "Smith "
       ' over a stored "Smith" counts as a change every time.
       If _TemplateName <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The length limit applies before trimming. For example, 250 characters plus 10 trailing
         ' spaces is 260, which throws even though the trimmed 250 would fit. Inside a setter,
         ' GetCurrentMethod.Name returns "set_TemplateName", not the property name.
@@ -167,9 +168,10 @@ Partial Public MustInherit Class cBaseSentenceTemplate
       Return _CourtChargeStatus
     End Get
     Set(ByVal value As String)
-      ' This follows the same rules as TemplateName: Nothing throws unless the field is empty,
+      ' This follows the same rules as TemplateName: Nothing clears a field that holds text,
       ' and the comparison uses untrimmed text.
       If _CourtChargeStatus <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The limit of 50 is checked before Trim, so padded input that would fit after trimming
         ' still throws.
         If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -215,9 +217,10 @@ Partial Public MustInherit Class cBaseSentenceTemplate
       Return _CourtActionTaken
     End Get
     Set(ByVal value As String)
-      ' Nothing throws unless the field is already empty, and a value that differs only by
+      ' Nothing clears the field unless it is already empty, and a value that differs only by
       ' surrounding spaces still raises the event.
       If _CourtActionTaken <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The length limit is checked on the raw input, before Trim.
         If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
@@ -238,6 +241,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
     Set(ByVal value As String)
       ' The same untrimmed comparison applies: a trailing space alone makes this branch run.
       If _CourtStatuteDescription <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The limit of 255 matches the varchar size in the attribute above. Keep the two equal,
         ' because the check runs before trimming.
         If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -257,8 +261,9 @@ Partial Public MustInherit Class cBaseSentenceTemplate
       Return _CourtChargeLevel
     End Get
     Set(ByVal value As String)
-      ' Nothing throws here unless the stored level is empty.
+      ' Nothing clears the field here unless the stored level is empty.
       If _CourtChargeLevel <> value Then
+        If value Is Nothing Then value = String.Empty
         ' Padded input longer than 50 characters throws even if it would trim to 50 or fewer.
         If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
@@ -277,8 +282,9 @@ Partial Public MustInherit Class cBaseSentenceTemplate
       Return _CourtChargeDegree
     End Get
     Set(ByVal value As String)
-      ' Nothing throws here unless the stored degree is empty.
+      ' Nothing clears the field here unless the stored degree is empty.
       If _CourtChargeDegree <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The length is checked before Trim, with the same limit of 50 as the column.
         If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
@@ -297,8 +303,9 @@ Partial Public MustInherit Class cBaseSentenceTemplate
       Return _CourtGeneralOffenseCharacter
     End Get
     Set(ByVal value As String)
-      ' Nothing throws here unless the stored value is empty.
+      ' Nothing clears the field here unless the stored value is empty.
       If _CourtGeneralOffenseCharacter <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The length is checked before Trim, so the limit applies to the raw input.
         If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
