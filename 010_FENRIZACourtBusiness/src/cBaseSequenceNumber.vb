@@ -205,6 +205,7 @@ Public MustInherit Class cBaseSequenceNumber
             ' while the stored value is empty does nothing. The comparison is against the stored
             ' trimmed text, so " RECEIPT" differs from a stored "RECEIPT" and is handled as a
             ' change.
+            If Value Is Nothing Then Value = String.Empty
             If _SequenceType <> Value Then
                 ' The length check runs on the untrimmed value, so trailing spaces count toward
                 ' the 50-character limit even though they are trimmed before storing. Keep 50 in
