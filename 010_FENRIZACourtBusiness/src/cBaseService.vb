@@ -139,17 +139,17 @@ Public MustInherit Class cBaseService
         Set(ByVal value As String)
             ' The raw value is compared with the stored trimmed value, so " A" against a stored
             ' "A" still counts as a change. A Nothing value equals an empty stored name; against a
-            ' non-empty name, value.Length throws NullReferenceException.
+            ' non-empty name, an empty name is stored, clearing the column.
             If _ServiceName <> value Then
                 ' The length is checked before trimming. A 101-character value with a trailing
                 ' space throws even though the trimmed text would fit in 100.
-                If value.Length > 100 Then
+                If value IsNot Nothing AndAlso value.Length > 100 Then
                     Throw New MaxLengthExceededException(value, 100, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 ' ValueChanged receives the untrimmed value, while the field stores the trimmed
                 ' one.
                 Me.ValueChanged("ServiceName", _ServiceName, value)
-                _ServiceName = value.Trim
+                _ServiceName = If(value Is Nothing, String.Empty, value.Trim)
                 If Not _bSuppressDirty Then
                     RaiseEvent ServiceNameChanged(Me, EventArgs.Empty)
                 End If
@@ -172,13 +172,13 @@ Public MustInherit Class cBaseService
         Set(ByVal value As String)
             If _ServiceDescription <> value Then
                 ' Same rule as ServiceName with a limit of 255: the untrimmed length is checked,
-                ' and a Nothing value throws unless the stored description is empty.
-                If value.Length > 255 Then
+                ' and a Nothing value stores an empty description.
+                If value IsNot Nothing AndAlso value.Length > 255 Then
                     Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
                 Me.ValueChanged("ServiceDescription", _ServiceDescription, value)
                 ' Stored trimmed, so reading the property back can differ from what was assigned.
-                _ServiceDescription = value.Trim
+                _ServiceDescription = If(value Is Nothing, String.Empty, value.Trim)
                 If Not _bSuppressDirty Then
                     RaiseEvent ServiceDescriptionChanged(Me, EventArgs.Empty)
                 End If
@@ -362,8 +362,14 @@ Public MustInherit Class cBaseService
                          Me._FKT_ServiceSettings.GetTableName & " WITH (NOLOCK) WHERE ServiceID = @ServiceID"
                     Dim cmd As DbCommand = Me._DB.GetCommand(sSQL)
                     cmd.Parameters.Add(Me._DB.Param("@ServiceID", Me.ServiceID))
-                    Me._FKT_ServiceSettings.Load(cmd)
-                    cmd.Dispose()
+                    Try
+                        Me._FKT_ServiceSettings.Load(cmd)
+                    Catch
+                        Me._FKT_ServiceSettings = Nothing
+                        Throw
+                    Finally
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set even on an empty collection, so settings added later
                 ' belong to this service.
