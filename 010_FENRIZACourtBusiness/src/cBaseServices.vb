@@ -92,10 +92,13 @@ Public MustInherit Class cBaseServices
 		' bound parameter. NOLOCK lets SQL Server return rows from uncommitted transactions.
 		Dim TSQL As String = "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName & " WITH (NOLOCK)" & " WHERE ServiceID = @ServiceID"
 		Dim CMD As DbCommand = _DB.GetCommand(TSQL)
-		CMD.Parameters.Add(_DB.Param("@ServiceID", pServiceID))
-		LoadByServiceID = Load(CMD)
-		' Dispose is reached only when Load returns normally.
-		CMD.Dispose()
+		Try
+			CMD.Parameters.Add(_DB.Param("@ServiceID", pServiceID))
+			LoadByServiceID = Load(CMD)
+		Finally
+			' Dispose runs whether or not Load returns normally.
+			CMD.Dispose()
+		End Try
 	End Function
 
 	''' <summary>
@@ -113,9 +116,12 @@ Public MustInherit Class cBaseServices
 		' ServiceName has a non-unique index, so this can load more than one row.
 		Dim TSQL As String = "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName & " WITH (NOLOCK)" & " WHERE ServiceName = @ServiceName"
 		Dim CMD As DbCommand = _DB.GetCommand(TSQL)
-		CMD.Parameters.Add(_DB.Param("@ServiceName", pServiceName))
-		LoadByServiceName = Load(CMD)
-		CMD.Dispose()
+		Try
+			CMD.Parameters.Add(_DB.Param("@ServiceName", pServiceName))
+			LoadByServiceName = Load(CMD)
+		Finally
+			CMD.Dispose()
+		End Try
 	End Function
 
 #End Region
