@@ -487,7 +487,7 @@ Partial Public MustInherit Class cBaseSettings
     ''' built from the other. When the pattern changes, update the message by hand so that users see
     ''' the rule actually applied.
     ''' </summary>
-    <FENRIZA.SharedRemoting.Attributes.SettingsItem("([a-zA-Z0-9]{5,15})$", "The regular expression for field UserCode.")> _
+    <FENRIZA.SharedRemoting.Attributes.SettingsItem("^([a-zA-Z0-9]{6,15})$", "The regular expression for field UserCode.")> _
     <System.ComponentModel.Description("The regular expression for field UserCode.")> _
     <System.ComponentModel.Category("Security.Login")> _
     Public Overridable Property LoginRegEx() As String
