@@ -418,7 +418,7 @@ Partial Public MustInherit Class cBaseSettings
   ''' PasswordMaximumLength, PasswordDigitRequired and PasswordLetterRequired are separate settings,
   ''' and nothing here keeps them consistent with this expression.
   ''' </summary>
-  <SettingsItem("^.*(?=.{6,15})(?=.*\d)(?=.*[a-zA-Z]).*$", "The regular expression for field Password.")> _
+  <SettingsItem("^(?=.{6,15}$)(?=.*\d)(?=.*[a-zA-Z]).*$", "The regular expression for field Password.")> _
   <Description("The regular expression for field Password.")> _
   <Category("Security.Password")> _
   Public Overridable Property PasswordRegEx() As String
