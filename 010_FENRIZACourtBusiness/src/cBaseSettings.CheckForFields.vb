@@ -735,7 +735,7 @@ Partial Public MustInherit Class cBaseSettings
     iCount += CheckSetting("LastUsedAutoAgency", "Party Agency Identifier of the last agency that was automatically picked when an item is sent to collections", "", "Int32", "Case.Collections")
     iCount += CheckSetting("LogERecord", "Indicates if a log of all e-recordings should be written to tblErrorLog for troubleshooting purposes.  Entries will be tracked with ErrorType = ""Information"".", "False", "Boolean", "eRecord")
     iCount += CheckSetting("LogExceptionToService", "Enables logging of errors to FENRIZA", "True", "Boolean", "General")
-    iCount += CheckSetting("LoginRegEx", "The regular expression for field UserCode.", "([a-zA-Z0-9]{5,15})$", "String", "Security.Login")
+    iCount += CheckSetting("LoginRegEx", "The regular expression for field UserCode.", "^([a-zA-Z0-9]{6,15})$", "String", "Security.Login")
     iCount += CheckSetting("LoginSecurityRequirement", "The friendly message to display login security requirements.", "Login must be from 6-15 characters long and contain only letters or numbers.", "String", "Security.Login")
     iCount += CheckSetting("LowerTribunalTitle", "Controls the title placed before the Lower Tribunal Case Number on an appeal record", "L.T.", "String", "Appeals")
 
@@ -787,7 +787,7 @@ Partial Public MustInherit Class cBaseSettings
     iCount += CheckSetting("PasswordMaximumLength", "Determines the maximum number of password characters required", "50", "Int32", "Security.Password")
     ' Together with PasswordMaximumLength above, the default bounds are 1 to 50 characters.
     iCount += CheckSetting("PasswordMinimumLength", "Determines the minimum number of password characters required", "1", "Int32", "Security.Password")
-    iCount += CheckSetting("PasswordRegEx", "The regular expression for field Password.", "^.*(?=.{6,15})(?=.*\d)(?=.*[a-zA-Z]).*$", "String", "Security.Password")
+    iCount += CheckSetting("PasswordRegEx", "The regular expression for field Password.", "^(?=.{6,15}$)(?=.*\d)(?=.*[a-zA-Z]).*$", "String", "Security.Password")
     iCount += CheckSetting("PasswordSecurityRequirement", "The friendly message to display password security requirements.", "Password must be from 6-15 characters long and contain at least one number and one alpha character.", "String", "Security.Password")
     iCount += CheckSetting("PasswordSpecialCharacterRequired", "Determines whether or not password requires to have a special character.", "False", "Boolean", "Security.Password")
     iCount += CheckSetting("PaymentMethod", "Enumeration to denote which payment method should be used when applying money to disbursements in the cashier screen.  Valid Values are 0 = ORIGINAL,1 = PRORATA, 2 = Disburse Across Fees Based On Priority", "0", "Int32", "Cashiering")
