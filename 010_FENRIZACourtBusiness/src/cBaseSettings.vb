@@ -58,14 +58,19 @@ Partial Public MustInherit Class cBaseSettings
 		' Each call counts toward a cap of three, even one later rejected for a blank group;
 		' past that it returns 0 without querying, which ends the reload recursion below.
 		If _SettingsLoadCount > 3 Then Return 0
-		Dim proc As String = "SELECT * FROM " & GetTableName & " WHERE SettingGroup=@SettingGroup"
-		Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(proc)
 		' Blank or whitespace-only groups are rejected before _SettingGroup changes.
 		If StringUtils.GetString(psSettingGroup, "").Trim() = "" Then Throw New ArgumentNullException("Setting Group passed as Null or nothing, cannot load")
 		_SettingGroup = psSettingGroup
 
-		DBCmd.Parameters.Add(_DB.Param("SettingGroup", SettingGroup))
-		Dim cnt As Integer = MyBase.Load(DBCmd)
+		Dim proc As String = "SELECT * FROM " & GetTableName & " WHERE SettingGroup=@SettingGroup"
+		Dim DBCmd As System.Data.Common.DbCommand = _DB.GetCommand(proc)
+		Dim cnt As Integer
+		Try
+			DBCmd.Parameters.Add(_DB.Param("SettingGroup", SettingGroup))
+			cnt = MyBase.Load(DBCmd)
+		Finally
+			DBCmd.Dispose()		'clean up sql command object
+		End Try
 		htSettingsKeys = New Hashtable
 		For Each fc As cSetting In Items
 			' For a duplicate SettingKey the first row's SettingID stays indexed; later ones
@@ -82,7 +87,6 @@ Partial Public MustInherit Class cBaseSettings
 			cnt = Me.Load(psSettingGroup)
 		End If
 
-		DBCmd.Dispose()		'clean up sql command object
 		Return cnt
 	End Function
 
