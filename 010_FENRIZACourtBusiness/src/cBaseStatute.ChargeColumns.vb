@@ -70,13 +70,13 @@ Partial Public MustInherit Class cBaseStatute
             ' stored, assigning "ABC " counts as a change and runs ValueChanged and the event, yet
             ' the field stays "ABC".
             If _UserDefinedCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Length is checked before trimming, against the same 50 as MaxLength in the
                 ' DBColumn attribute, so keep the two in step. A value of 48 characters plus 3
                 ' trailing spaces is 51 long and throws here, even though it would be stored as
-                ' 48. If Value is Nothing while the field holds non-empty text, this line throws
-                ' NullReferenceException instead. Inside a setter, GetCurrentMethod.Name returns
-                ' "set_UserDefinedCode". Because the throw comes first, the field and the change
-                ' record are left as they were.
+                ' 48. Inside a setter, GetCurrentMethod.Name returns "set_UserDefinedCode".
+                ' Because the throw comes first, the field and the change record are left as they
+                ' were.
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ' The new value recorded is the one passed in, before Trim, so it can carry spaces
                 ' that the stored field does not.
@@ -105,6 +105,7 @@ Partial Public MustInherit Class cBaseStatute
             ' Same rules as UserDefinedCode. The comparison is against the untrimmed input, and
             ' Nothing matches "".
             If _StatuteNumber <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit of 255 matches MaxLength in the attribute. It is measured before
                 ' trimming, so trailing spaces count against it.
                 If Value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(Value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -131,6 +132,7 @@ Partial Public MustInherit Class cBaseStatute
             ' Same compare-then-check order as the other text setters. Nothing and "" are treated
             ' as equal.
             If _StatuteShortDescription <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The 255 limit is the column size, not the 46-character export length named in
                 ' the description. Nothing in this setter cuts the text to 46 characters.
                 If Value.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(Value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -156,9 +158,7 @@ Partial Public MustInherit Class cBaseStatute
         Set(ByVal Value As String)
             ' This text setter has no length check because MaxLength is -1 for this column.
             If _StatuteLongDescription <> Value Then
-                ' With no length check ahead of it, a Nothing value that differs from the stored
-                ' text reaches this call first. It then throws NullReferenceException at Trim,
-                ' after the change has already been recorded.
+                If Value Is Nothing Then Value = String.Empty
                 ValueChanged("StatuteLongDescription", _StatuteLongDescription, Value)
                 _StatuteLongDescription = Value.Trim
                 If Not _bSuppressDirty Then RaiseEvent StatuteLongDescriptionChanged(Me, EventArgs.Empty)
@@ -205,6 +205,7 @@ Partial Public MustInherit Class cBaseStatute
             ' The value is not checked against the letter codes in the description. Any text up to
             ' 50 characters is accepted, and its case is kept as given.
             If _ChargeLevel <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ChargeLevel", _ChargeLevel, Value)
                 ' Trimming means a code entered as " F" is stored as "F", while ValueChanged above
@@ -231,6 +232,7 @@ Partial Public MustInherit Class cBaseStatute
             ' As with ChargeLevel, the letter codes are not enforced here. Only length is checked,
             ' and it is checked before trimming.
             If _ChargeDegree <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ChargeDegree", _ChargeDegree, Value)
                 _ChargeDegree = Value.Trim
@@ -254,6 +256,7 @@ Partial Public MustInherit Class cBaseStatute
         Set(ByVal Value As String)
             ' Any text up to 50 characters is accepted, whatever letters the description lists.
             If _GeneralOffenseCharacter <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("GeneralOffenseCharacter", _GeneralOffenseCharacter, Value)
                 _GeneralOffenseCharacter = Value.Trim
@@ -278,6 +281,7 @@ Partial Public MustInherit Class cBaseStatute
             ' Chapter, Section and Subsection are set on their own. StatuteNumber is not rebuilt
             ' from them here, so changing one leaves StatuteNumber as it was.
             If _Chapter <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit of 50 applies to the untrimmed input, the same as for the other text
                 ' fields.
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -304,6 +308,7 @@ Partial Public MustInherit Class cBaseStatute
             ' Independent of Chapter and Subsection. No combined value is updated when this
             ' changes.
             If _Section <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Section", _Section, Value)
                 _Section = Value.Trim
@@ -327,6 +332,7 @@ Partial Public MustInherit Class cBaseStatute
         Set(ByVal Value As String)
             ' Independent of Chapter and Section. No combined value is updated when this changes.
             If _Subsection <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Subsection", _Subsection, Value)
                 _Subsection = Value.Trim
@@ -351,6 +357,7 @@ Partial Public MustInherit Class cBaseStatute
             ' No check ties this to StateStatute. An ordinance number can be set whichever way
             ' that flag is.
             If _OrdinanceNumber <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("OrdinanceNumber", _OrdinanceNumber, Value)
                 _OrdinanceNumber = Value.Trim
@@ -375,6 +382,7 @@ Partial Public MustInherit Class cBaseStatute
             ' Any text up to 50 characters is accepted. No lookup against a list of states is made
             ' here.
             If _StateCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("StateCode", _StateCode, Value)
                 _StateCode = Value.Trim
@@ -398,6 +406,7 @@ Partial Public MustInherit Class cBaseStatute
         Set(ByVal Value As String)
             ' The letter codes in the description are not enforced. Length is the only check.
             If _OffenseActivity <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("OffenseActivity", _OffenseActivity, Value)
                 _OffenseActivity = Value.Trim
@@ -422,6 +431,7 @@ Partial Public MustInherit Class cBaseStatute
             ' Same rules as the other text setters: the length check comes before trimming, and
             ' Nothing is treated as equal to "".
             If _ChargeCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ChargeCode", _ChargeCode, Value)
                 _ChargeCode = Value.Trim
@@ -447,6 +457,7 @@ Partial Public MustInherit Class cBaseStatute
             ' characters, including non-digits. "7" and "0007" are both stored as given, apart
             ' from trimming.
             If _ViolationCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ViolationCode", _ViolationCode, Value)
                 _ViolationCode = Value.Trim
