@@ -266,6 +266,7 @@ Public MustInherit Class cBaseStatuteFeeGroup : Inherits FENRIZABaseClassItem
             Return _CourtActionTaken
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             ' The comparison uses the stored, trimmed text. Assigning "ABC " while "ABC" is
             ' stored passes this check, reports a change and stores "ABC" again.
             If Not (_CourtActionTaken = Value) Then
