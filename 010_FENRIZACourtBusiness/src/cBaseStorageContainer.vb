@@ -228,10 +228,11 @@ Public MustInherit Class cBaseStorageContainer
         End Get
         Set(ByVal Value As Integer)
             If _StorageContainerID <> Value Then
-                ' Changing the key drops the cached StorageItems collection, so the next read of
-                ' StorageItems queries again with the new key instead of returning rows for the
-                ' old one.
+                ' Changing the key drops the cached StorageItems and ChildContainers collections,
+                ' so the next read of either queries again with the new key instead of returning
+                ' rows for the old one.
                 _FKT_StorageItems = Nothing
+                _FKT_ChildContainers = Nothing
                 ' ValueChanged is called before the field is assigned, so it receives both the old
                 ' and the new value.
                 ValueChanged("StorageContainerID", _StorageContainerID, Value)
@@ -278,6 +279,7 @@ Public MustInherit Class cBaseStorageContainer
             ' VB string comparison with <> treats Nothing and the empty string as equal. An
             ' unchanged value skips the length check, the ValueChanged call and the event.
             If _Description <> Value Then
+                If Value Is Nothing Then Value = [String].Empty
                 ' The length is checked before trimming. A 248-character name with three trailing
                 ' spaces is 251 characters long and throws, even though the trimmed 248 characters
                 ' would fit in the 250-character column.
