@@ -202,11 +202,12 @@ Public MustInherit Class cBaseStorageItem : Inherits FENRIZABaseClassItem
     End Get
     Set(ByVal Value As Int32)
       ' An unchanged value exits before ValueChanged or any event, so reassigning the same key
-      ' keeps the cached checkouts.
+      ' keeps the cached checkouts and groups.
       If Me._StorageItemID = Value Then Exit Property
-      ' The cached checkouts were loaded for the old key, so they are dropped here and the next
-      ' ItemCheckouts access reloads them for the new StorageItemID.
+      ' The cached checkouts and groups were loaded for the old key, so they are dropped here and
+      ' the next ItemCheckouts or StorageItemGroups access reloads them for the new StorageItemID.
       Me._FKT_ItemCheckouts = Nothing
+      Me._FKT_StorageItemGroups = Nothing
       ' ValueChanged must run before the field is overwritten, because it is handed the old
       ' value read from the field.
       Me.ValueChanged("StorageItemID", Me._StorageItemID, Value)
@@ -546,8 +547,14 @@ Public MustInherit Class cBaseStorageItem : Inherits FENRIZABaseClassItem
           Dim sSQL As String = "SELECT " & Me._FKT_ItemCheckouts.GetCSVListofDBFields & " FROM " & Me._FKT_ItemCheckouts.GetTableName & " WITH (NOLOCK) WHERE StorageItemID = @StorageItemID"
           Dim oCMD As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
           oCMD.Parameters.Add(Me._DB.Param("@StorageItemID", Me.StorageItemID))
-          Me._FKT_ItemCheckouts.Load(oCMD)
-          oCMD.Dispose()
+          Try
+            Me._FKT_ItemCheckouts.Load(oCMD)
+          Catch
+            Me._FKT_ItemCheckouts = Nothing
+            Throw
+          Finally
+            oCMD.Dispose()
+          End Try
         End If
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -594,8 +601,14 @@ Public MustInherit Class cBaseStorageItem : Inherits FENRIZABaseClassItem
           Dim sSQL As String = "SELECT " & Me._FKT_StorageItemGroups.GetCSVListofDBFields & " FROM " & Me._FKT_StorageItemGroups.GetTableName & " WITH (NOLOCK) WHERE StorageItemID = @StorageItemID"
           Dim oCMD As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
           oCMD.Parameters.Add(Me._DB.Param("@StorageItemID", Me.StorageItemID))
-          Me._FKT_StorageItemGroups.Load(oCMD)
-          oCMD.Dispose()
+          Try
+            Me._FKT_StorageItemGroups.Load(oCMD)
+          Catch
+            Me._FKT_StorageItemGroups = Nothing
+            Throw
+          Finally
+            oCMD.Dispose()
+          End Try
         End If
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
