@@ -251,14 +251,14 @@ Public MustInherit Class cBaseStorageItemGroup
 			MemberDescription = _MemberDescription
 		End Get
 		Set(ByVal Value As String)
+			If Value Is Nothing Then Value = String.Empty
+			Value = Value.Trim
 			If _MemberDescription <> Value Then
 				ValueChanged("MemberDescription", _MemberDescription, Value)
-				' The check compares the untrimmed new value with the stored trimmed one, so
-				' setting "Box " over a stored "Box" passes, logs "Box " through ValueChanged and
-				' raises the event, yet leaves "Box" stored. If Value is Nothing while the stored
-				' text is non-empty, Value.Trim throws after ValueChanged has already run. Nothing
-				' over an empty stored value is equal in VB string comparison and is ignored.
-				_MemberDescription = Value.Trim
+				' The new value is trimmed, with Nothing taken as empty, before the check, so
+				' only a real change to the stored text is logged through ValueChanged and
+				' raises the event.
+				_MemberDescription = Value
 				If Not _bSuppressDirty Then
 					RaiseEvent MemberDescriptionChanged(Me, EventArgs.Empty)
 				End If
