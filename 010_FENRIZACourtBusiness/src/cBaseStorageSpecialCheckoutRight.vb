@@ -376,9 +376,8 @@ Public MustInherit Class cBaseStorageSpecialCheckoutRight
         End Get
         Set(ByVal Value As String)
             ' VB string equality treats Nothing as equal to an empty string. Assigning Nothing
-            ' while the field is empty returns here. Otherwise Value must not be Nothing, because
-            ' Value.Trim() below would raise a NullReferenceException after ValueChanged has
-            ' already run.
+            ' while the field is empty returns here. Otherwise a Nothing Value is stored below as
+            ' an empty string.
             If _ParentDescription = Value Then Return
             ' This receives the untrimmed Value, while the field stores the trimmed one.
             ValueChanged("ParentDescription", _ParentDescription, Value)
@@ -386,7 +385,7 @@ Public MustInherit Class cBaseStorageSpecialCheckoutRight
             ' assigning "  Box 4 " stores "Box 4". Assigning "Box 4" next returns early. Assigning
             ' "  Box 4 " again does not match "Box 4", so ValueChanged and the event run again,
             ' though the stored text stays "Box 4".
-            _ParentDescription = Value.Trim()
+            _ParentDescription = If(Value, String.Empty).Trim()
             If _bSuppressDirty Then Return
             RaiseEvent ParentDescriptionChanged(Me, System.EventArgs.Empty)
         End Set
