@@ -501,11 +501,17 @@ Public MustInherit Class cBaseTemplateHighlight
                         ' field list and table name come from the child collection itself.
                         Dim cmd As DbCommand = _DB.GetCommand( _
                             "SELECT " & .GetCSVListofDBFields & " FROM " & .GetTableName & " WITH (NOLOCK) WHERE TemplateHighlightID = @TemplateHighlightID")
-                        cmd.Parameters.Add(_DB.Param("@TemplateHighlightID", Me.TemplateHighlightID))
-                        .Load(cmd)
-                        ' The command is disposed only after Load has finished filling the
-                        ' collection from it.
-                        cmd.Dispose()
+                        Try
+                            cmd.Parameters.Add(_DB.Param("@TemplateHighlightID", Me.TemplateHighlightID))
+                            .Load(cmd)
+                        Catch
+                            _FKT_TemplateHighlightTemplateObjects = Nothing
+                            Throw
+                        Finally
+                            ' The command is disposed only after Load has finished filling the
+                            ' collection from it.
+                            cmd.Dispose()
+                        End Try
                     End With
                 End If
                 ' The parent links and InitChildClass are applied to both loaded and empty
