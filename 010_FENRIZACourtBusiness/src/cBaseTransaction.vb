@@ -428,10 +428,11 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
       End Get
       Set(ByVal Value As Integer)
          If Not _TransactionID = Value Then
-            ' Only the cached TransactionCases is dropped when the key changes. TransactionDetails
-            ' and TransactionPayments keep whatever rows they loaded under the previous
-            ' TransactionID until this object is disposed.
+            ' All three cached child collections are dropped when the key changes, so the next
+            ' read reloads them under the new TransactionID.
             _FKT_TransactionCases = Nothing
+            _FKT_TransactionDetails = Nothing
+            _FKT_TransactionPayments = Nothing
             ' ValueChanged is called before the assignment, so it receives the old value while the
             ' field still holds it.
             ValueChanged("TransactionID", _TransactionID, Value)
@@ -1161,7 +1162,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
    Public Overridable ReadOnly Property TransactionDetails() As cTransactionDetails
       Get
          ' The cache is assigned before Load, so a failed load leaves an empty collection that
-         ' later reads return without retrying. Changing TransactionID does not clear this cache.
+         ' later reads return without retrying. Setting TransactionID clears this cache.
          If _FKT_TransactionDetails Is Nothing Then
             _FKT_TransactionDetails = New cTransactionDetails(_DB_, _GlobalClass)
             ' Same rule as TransactionCases: only a saved transaction, one with ID greater than 0,
@@ -1193,7 +1194,7 @@ Public MustInherit Class cBaseTransaction : Inherits FENRIZABaseClassItem
    Public Overridable ReadOnly Property TransactionPayments() As cTransactionPayments
       Get
          ' The cache is assigned before Load, so a failed load leaves an empty collection that
-         ' later reads return without retrying. Changing TransactionID does not clear this cache.
+         ' later reads return without retrying. Setting TransactionID clears this cache.
          If _FKT_TransactionPayments Is Nothing Then
             _FKT_TransactionPayments = New cTransactionPayments(_DB_, _GlobalClass)
             ' Unsaved transactions get an empty payment collection. Payments added to it before
