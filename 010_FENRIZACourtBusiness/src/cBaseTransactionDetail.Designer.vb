@@ -146,6 +146,7 @@ Public MustInherit Class cBaseTransactionDetail
         Set(ByVal Value As Integer)
             If _TransactionDetailID <> Value Then
                 _FKT_GLDetails = Nothing
+                _FKT_TransactionDetailFeeDisbursements = Nothing
                 ValueChanged("TransactionDetailID", _TransactionDetailID, Value)
                 _TransactionDetailID = Value
                 If Not _bSuppressDirty Then
