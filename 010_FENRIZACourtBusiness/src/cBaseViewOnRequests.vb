@@ -84,9 +84,13 @@ Public MustInherit Class cBaseViewOnRequests
     ' The id is sent as a parameter instead of being joined into the SQL text.
     cmdSelect.Parameters.Add(_DB.Param("@CaseDocketID", pCaseDocketID))
 
-    Dim i As Integer = Load(cmdSelect)
-    ' The command is disposed only after Load has finished reading from it.
-    cmdSelect.Dispose()
+    Dim i As Integer
+    Try
+      i = Load(cmdSelect)
+    Finally
+      ' The command is disposed only after Load has finished reading from it.
+      cmdSelect.Dispose()
+    End Try
 
     Return i
   End Function
@@ -105,8 +109,12 @@ Public MustInherit Class cBaseViewOnRequests
 
     cmdSelect.Parameters.Add(_DB.Param("@ViewOnRequestID", pViewOnRequestID))
 
-    Dim i As Integer = Load(cmdSelect)
-    cmdSelect.Dispose()
+    Dim i As Integer
+    Try
+      i = Load(cmdSelect)
+    Finally
+      cmdSelect.Dispose()
+    End Try
 
     Return i
   End Function
