@@ -104,8 +104,8 @@ Public Class cBatch
     End Function
 
     ''' <summary>
-    ''' Returns False when the column is null or empty, or when either query fails. Errors are
-    ''' caught here and not passed on, so the caller sees only False.
+    ''' Returns False when the column is null or empty. When either query fails, the error is
+    ''' wrapped and thrown to the caller.
     ''' </summary>
     Function GetMagistrateSignatureBytes() As Boolean
 
@@ -119,7 +119,7 @@ Public Class cBatch
             Return True
         Catch ex As Exception
             Dim e As New Exception("Could not retrieve MagistrateSignature for tblBatch = " & BatchID & ".  Error: " & ex.Message, ex)
-            Return False
+            Throw e
         End Try
 
     End Function
@@ -172,7 +172,7 @@ Public Class cBatch
             Return True
         Catch ex As Exception
             Dim e As New Exception("Could not retrieve OfficerSignature for tblBatch = " & BatchID & ".  Error: " & ex.Message, ex)
-            Return False
+            Throw e
         End Try
 
     End Function
