@@ -95,11 +95,11 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ' The new exception copies innerEx's message and takes innerEx.InnerException
-                ' as its inner exception, so innerEx itself is not chained.
-                ex = New Exception("Failed to get Post Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ' The new exception copies innerEx's message and takes innerEx
+                ' as its inner exception.
+                ex = New Exception("Failed to get Post Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Post Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Post Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -126,9 +126,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Hold Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Hold Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Hold Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Hold Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -153,9 +153,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Forfeit Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Forfeit Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Forfeit Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Forfeit Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -180,9 +180,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Realization Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Realization Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Realization Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Realization Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -206,9 +206,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -233,9 +233,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -260,9 +260,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -287,9 +287,9 @@ Public Class cBondType
         Catch innerEx As Exception
             Dim ex As Exception
             If pCB IsNot Nothing Then
-                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondnumber = " & pCB.BondNumber & ".  " & innerEx.Message, innerEx)
             Else
-                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx.InnerException)
+                ex = New Exception("Failed to get Check Fee for bondtype = " & BondTypeCode & " (passed bond was nothing).  " & innerEx.Message, innerEx)
             End If
             Throw ex
         Finally
@@ -359,6 +359,7 @@ Public Class cBondType
                 Next pBondTypeBondStatus
             Else
                 'If this particular bondtype isn't tied to a case type contained in this collection (i.e. it's a money order, currency, etc).  Load the base one
+                If pcourtTypeID = 0 Then Return New cBondTypeBondStatuses(_DB_, GlobalClass)
                 Return BondTypeBondStatusesByCourtTypeID(0)
             End If
             Return BondTypeBondStatusList
