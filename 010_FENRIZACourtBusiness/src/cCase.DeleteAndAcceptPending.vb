@@ -290,9 +290,9 @@ Partial Public Class cCase
                 End If
             Next
         End If
-        ' Unlike RequiredPartiesPresent, both lists are checked here. A type required by both
-        ' the case type and the court type is listed twice.
-        If CourtType IsNot Nothing AndAlso CourtType.CasePartyTypes.Count > 0 Then
+        ' As in RequiredPartiesPresent, the court type's list is checked only when there is no
+        ' case type or it lists no party types.
+        If Not (CaseType IsNot Nothing AndAlso CaseType.CasePartyTypes.Count > 0) AndAlso CourtType IsNot Nothing AndAlso CourtType.CasePartyTypes.Count > 0 Then
             For Each caseCasePartyType As cCasePartyType In CourtType.CasePartyTypes
                 If caseCasePartyType.Required Then
                     cp = CaseParties.GetByCasePartyType(caseCasePartyType.CasePartyType)
@@ -397,7 +397,7 @@ Partial Public Class cCase
                     CreateDate = _DB.GetCurrentDateTime()
                     For Each citation As cCitation In Citations
                         If citation.CaseDocketID > 0 Then
-                            GlobalClass.Database.ExecuteNonQuery("UPDATE tblDocument SET FileDate='" & CreateDate.ToString & "' WHERE SourceTableName='tblCaseDocket' AND SourceTableID=" & citation.CaseDocketID.ToString & " AND FileDate IS NULL")
+                            GlobalClass.Database.ExecuteNonQuery("UPDATE tblDocument SET FileDate='" & CreateDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "' WHERE SourceTableName='tblCaseDocket' AND SourceTableID=" & citation.CaseDocketID.ToString & " AND FileDate IS NULL")
                         End If
                     Next
                 End If
@@ -581,12 +581,12 @@ Partial Public Class cCase
                 If enableAutoLicRetCourtTypesList.Contains(CourtType.CourtType) Then
                     'now check the case type
                     Dim courtTypeCaseTypes As List(Of cCaseType) = Me.CourtType.CaseTypes?.ToList
-                    ' Every case type configured under the court type is checked, not just
-                    ' this case's own type. One listed match turns retrieval off.
+                    ' Only this case's own type, among those configured under the court type,
+                    ' is checked. A listed match turns retrieval off.
                     If courtTypeCaseTypes IsNot Nothing AndAlso disableAutoLicRetCaseTypes IsNot Nothing Then
                         Dim disableAutoLicRetCaseTypesList() As String = disableAutoLicRetCaseTypes.Split(","c)
                         For Each courtTypeCaseType As cCaseType In courtTypeCaseTypes
-                            If disableAutoLicRetCaseTypesList.Contains(courtTypeCaseType.CaseType) Then
+                            If Me.CaseType IsNot Nothing AndAlso courtTypeCaseType.CaseType = Me.CaseType.CaseType AndAlso disableAutoLicRetCaseTypesList.Contains(courtTypeCaseType.CaseType) Then
                                 Return False
                             End If
                         Next
