@@ -67,7 +67,7 @@ Partial Public Class cCase
 
             ' A name match is tried only when the recusal has a non-blank display name.
             If lRecusal.RecuseIfNameMatch AndAlso lRecusal.DisplayName.Trim.Length > 0 Then
-                If CaseParty.DisplayNameExists(CaseParty.DisplayName, lRecusal.NameMatchType) Then Return True
+                If CaseParty.DisplayNameExists(lRecusal.DisplayName, lRecusal.NameMatchType) Then Return True
             End If
         Next
 
