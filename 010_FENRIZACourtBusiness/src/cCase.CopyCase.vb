@@ -59,8 +59,9 @@ Partial Public Class cCase
                 c.CaseSequenceNumber = 0
                 c.BarcodeID = 0
                 ' This runs before the destination court type is assigned below.
-                If c.CourtType.UseDefendantExtension Then
-                    c.DefendantIdentifier = Me.CourtType.FirstDefendantIdentifier
+                Dim destCourtType As cCourtType = GlobalClass.CourtTypes.GetByCourtTypeID(pDestinationCourtTypeID)
+                If destCourtType IsNot Nothing AndAlso destCourtType.UseDefendantExtension Then
+                    c.DefendantIdentifier = destCourtType.FirstDefendantIdentifier
                 Else
                     c.DefendantIdentifier = String.Empty
                 End If
