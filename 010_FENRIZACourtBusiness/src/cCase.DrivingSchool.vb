@@ -334,9 +334,10 @@ Partial Public Class cCase
                         .CurrentPhaseStatute.AllowSchool AndAlso
                         .CurrentPhaseStatute.SchoolFineDiscount > 0D) Then
                         'Grab the Fine Fee so that it can be taken into account when calculating the Fine Amount
+                        tCaseFee = Nothing
                         For iCFFex As Integer = 0 To CaseFees.Count - 1
-                            tCaseFee = CaseFees.Items(iCFFex)
-                            If tCaseFee.Fee.FeeType = eFeeType.Fine Then
+                            If CaseFees.Items(iCFFex).Fee.FeeType = eFeeType.Fine Then
+                                tCaseFee = CaseFees.Items(iCFFex)
                                 Exit For
                             End If
                         Next iCFFex
@@ -662,9 +663,10 @@ Partial Public Class cCase
                                                2, MidpointRounding.AwayFromZero)
                     End If
                     ' The first fee of type Fine is the one updated.
+                    tCaseFee = Nothing
                     For iCFFex As Integer = 0 To CaseFees.Count - 1
-                        tCaseFee = CaseFees.Items(iCFFex)
-                        If tCaseFee.Fee.FeeType = eFeeType.Fine Then
+                        If CaseFees.Items(iCFFex).Fee.FeeType = eFeeType.Fine Then
+                            tCaseFee = CaseFees.Items(iCFFex)
                             Exit For
                         End If
                     Next iCFFex
@@ -732,7 +734,7 @@ Partial Public Class cCase
             Dim complianceType As String = "FS"
             If GlobalClass.Lookups.GetByLookupGroupLookupKey("ComplianceType", "fineschool") IsNot Nothing Then complianceType = GlobalClass.Lookups.GetByLookupGroupLookupKey("ComplianceType", "fineschool").Code.Trim
 
-            Me.SendD6Notice(complianceType)
+            Me.SendD6Notice(complianceType, AddFCSAndLateFee)
         End If
 
         'Auto_Dispose Case
@@ -780,7 +782,7 @@ Partial Public Class cCase
         'If the compliance type was not specified or the CMS.INI file says to auto-add a late fee...
         'then add the late fee so that it can be displayed in the resulting compliance screeen to serve
         'as a reminder for the user to enter a late fee if they forgot to do it.  (AUT-559/AUT-552 10/16/2003)
-        If psComplianceType = "" OrElse GlobalClass.Settings.FCSAddLateFee Then
+        If psComplianceType = "" OrElse GlobalClass.Settings.FCSAddLateFee OrElse AddLateFeeForFailureToCompleteSchool Then
             'Add late costs if late costs have been configured
             Dim tFine As cCourtTypeFee = Me.CourtType.CourtTypeFees.GetByCourtTypeIDSpecialUseCode(Me.CourtType.CourtTypeID,
                                                                                                    CourtConstants.eSpecialUse.LateFee)
