@@ -226,7 +226,7 @@ Partial Public Class cCase
     End Function
 
     Public Sub AutoDisposeCase(Optional ByVal RequireFeesPaid As Boolean = True, Optional ByVal fromWeb As Boolean = False, Optional ByVal autoDispositionType As String = "", Optional listCasechargeIDs As List(Of Integer) = Nothing)
-        If AutoDispositions.Count <= 0 Then Return
+        If AutoDispositions Is Nothing OrElse AutoDispositions.Count <= 0 Then Return
 
         Dim autoDispositionString = GetAutoDispositionTypeString(autoDispositionType)
 
@@ -509,7 +509,7 @@ Partial Public Class cCase
 
                 tcCaseCharge = caseFee.CaseCharge
 
-                If caseFee.WaivedAmount = Decimal.Zero Then
+                If caseFee.WaivedAmount = Decimal.Zero AndAlso tcCaseCharge.CurrentPhaseStatute IsNot Nothing Then
                     Dim stFee As cStatuteFee = Nothing
                     For j As Integer = 0 To tcCaseCharge.CurrentPhaseStatute.StatuteFees.Count - 1
                         stFee = tcCaseCharge.CurrentPhaseStatute.StatuteFees.ElementAt(j)
