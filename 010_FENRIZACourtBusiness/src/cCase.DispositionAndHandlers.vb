@@ -255,7 +255,7 @@ Partial Public Class cCase
             appeal.Load(appealIDs(iAppeal))
             If appeal.AppealID > 0 Then Me._Appeals.Add(appeal)
           Next iAppeal
-          If appeal IsNot Nothing Then appeal.Dispose()
+          If appeal IsNot Nothing AndAlso appeal.AppealID <= 0 Then appeal.Dispose()
         End If
         Me._Appeals.ParentItem = Me
       End If
