@@ -54,43 +54,43 @@ Partial Public Class cCase
     ' type names a docket code.
     If StorageItemType.Purge_DocketCodeID > 0 Then
       Dim oCaseDocket As cCaseDocket = Nothing
-      Dim oDocketingParseBuddy As New ElvaRo.FENRIZAParser(False, False)
-      Dim oPurgeDocketCode As cDocketCode = GlobalClass.DocketCodes.GetByDocketCodeID(StorageItemType.Purge_DocketCodeID)
-      If oPurgeDocketCode Is Nothing = False Then
+      Using oDocketingParseBuddy As New ElvaRo.FENRIZAParser(False, False)
+        Dim oPurgeDocketCode As cDocketCode = GlobalClass.DocketCodes.GetByDocketCodeID(StorageItemType.Purge_DocketCodeID)
+        If oPurgeDocketCode Is Nothing = False Then
 
-        'Because all of our docket codes now have the Justice, Client and User code in the DocketDateDefault field.
-        'We need to force the default ones it's a date... this should make for more consistent behaviour... 
-        'Since we are normally using the ParentItem in this code we want to use that as what drives the justice, client 
-        'or user code lookup if it's not on the CASE level in the doc code...because that is the case this is for.
-        'But they could have set a Justice or up the chain CLient code, so walk the level list for this windows code environment 
-        'so our defaults always work from here....
-        oDocketingParseBuddy.OwnerObject = Me
-        'Grab the level default code from above if it is there.
-        oDocketingParseBuddy.Text = oPurgeDocketCode.DocketDateDefault
-        Dim sDocketDateDefault As String = oDocketingParseBuddy.Run()
-        'then try to parse it as a date
-        Dim DisplayDate As DateTime = Nothing
-        ' If the parsed default is not a date, the docket falls back to the current database
-        ' time.
-        If Not DateTime.TryParse(sDocketDateDefault, DisplayDate) Then DisplayDate = _DB.GetCurrentDateTime()
+          'Because all of our docket codes now have the Justice, Client and User code in the DocketDateDefault field.
+          'We need to force the default ones it's a date... this should make for more consistent behaviour... 
+          'Since we are normally using the ParentItem in this code we want to use that as what drives the justice, client 
+          'or user code lookup if it's not on the CASE level in the doc code...because that is the case this is for.
+          'But they could have set a Justice or up the chain CLient code, so walk the level list for this windows code environment 
+          'so our defaults always work from here....
+          oDocketingParseBuddy.OwnerObject = Me
+          'Grab the level default code from above if it is there.
+          oDocketingParseBuddy.Text = oPurgeDocketCode.DocketDateDefault
+          Dim sDocketDateDefault As String = oDocketingParseBuddy.Run()
+          'then try to parse it as a date
+          Dim DisplayDate As DateTime = Nothing
+          ' If the parsed default is not a date, the docket falls back to the current database
+          ' time.
+          If Not DateTime.TryParse(sDocketDateDefault, DisplayDate) Then DisplayDate = _DB.GetCurrentDateTime()
 
-        ' The same parser and OwnerObject are reused, so the docket text resolves against this
-        ' case as well.
-        oDocketingParseBuddy.Text = oPurgeDocketCode.DocketText
+          ' The same parser and OwnerObject are reused, so the docket text resolves against this
+          ' case as well.
+          oDocketingParseBuddy.Text = oPurgeDocketCode.DocketText
 
-        oCaseDocket = CaseDockets.CreateNew()
-        With oCaseDocket
-          .DocketCodeID = oPurgeDocketCode.DocketCodeID
-          .DocketDate = DisplayDate
-          .DocketText = oDocketingParseBuddy.Run()
-          .DocketIcon = 1     'All new Docket codes have this
+          oCaseDocket = CaseDockets.CreateNew()
+          With oCaseDocket
+            .DocketCodeID = oPurgeDocketCode.DocketCodeID
+            .DocketDate = DisplayDate
+            .DocketText = oDocketingParseBuddy.Run()
+            .DocketIcon = 1     'All new Docket codes have this
 
-          .Save()
-        End With
-        oDocketingParseBuddy.Dispose()
-        oPurgeDocketCode = Nothing
-        oCaseDocket = Nothing
-      End If           'oDocketCode Is Nothing = false
+            .Save()
+          End With
+          oPurgeDocketCode = Nothing
+          oCaseDocket = Nothing
+        End If           'oDocketCode Is Nothing = false
+      End Using
     End If
 
   End Sub
@@ -404,10 +404,12 @@ Partial Public Class cCase
   Public Function AddressesByPartyTypeAndAddressType(ByVal partyType As String, ByVal addressType As String, Optional ByVal active As Boolean = True) As List(Of FENRIZA.Court.Business.cPartyAddress)
     ' Only the first non-judge party of that type is used; any others of the same type are
     ' ignored.
-    Return NonJudgeCaseParties.FirstOrDefault(
+    Dim oFirstParty As FENRIZA.Court.Business.cCaseParty = NonJudgeCaseParties.FirstOrDefault(
       Function(party)
         Return party.CasePartyTypeID = partyType
-      End Function).GetAddressesByType(addressType, active)
+      End Function)
+    If oFirstParty Is Nothing Then Return New List(Of FENRIZA.Court.Business.cPartyAddress)
+    Return oFirstParty.GetAddressesByType(addressType, active)
   End Function
 
   Public Function CasePartiesByPartyType(ByVal partyType As String) As List(Of FENRIZA.Court.Business.cCaseParty)
@@ -566,7 +568,7 @@ Partial Public Class cCase
         Using oStream As Stream = oReport.ExportToStream(ExportFormatType.PortableDocFormat)
           ' The docket text parses against the first list item, or against the case when the
           ' list is empty.
-          With Me.CaseDockets.AddDocketCodeWithParse(q.DocketCodeID, Me.GlobalClass.Database.GetCurrentDateTime(), IIf(pList.Count > 0, pList(0), Me))
+          With Me.CaseDockets.AddDocketCodeWithParse(q.DocketCodeID, Me.GlobalClass.Database.GetCurrentDateTime(), If(pList.Count > 0, pList(0), Me))
             .Documents.AddPDFStream(oStream, 1, True)
             .SetDocketIcon()
           End With
