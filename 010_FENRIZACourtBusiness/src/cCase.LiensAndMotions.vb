@@ -501,8 +501,8 @@ Partial Public Class cCase
 
     Public Shared Function GetCaseSecurity(ByVal caseID As Integer) As Integer
 
-        ' ISNULL makes a null CaseSecurity read as 0. A missing case or any error also yields 0,
-        ' because the exception is swallowed.
+        ' ISNULL makes a null CaseSecurity read as 0. A missing case also yields 0; a database
+        ' error is raised to the caller.
         Dim sql As String = "SELECT ISNULL(CaseSecurity,0) FROM tblCase WHERE CaseID = " & caseID.ToString
 
         Dim intReturnValue As Integer = 0
@@ -510,6 +510,7 @@ Partial Public Class cCase
         Try
             intReturnValue = ElvaRo.Conversion.CIntFromObj(DataBaseShared.ExecuteScalar(sql))
         Catch ex As Exception
+            Throw
         End Try
 
 
@@ -554,7 +555,7 @@ Partial Public Class cCase
         If bPrint Then
 
             Try
-                Using pdfStream As Stream = GlobalClass.PDFStreamFromReportAndAutoDocket(Me, tCaseEvent, tQuery, tObjects.ToArray)
+                Using pdfStream As Stream = GlobalClass.PDFStreamFromReportAndAutoDocket(Me, tCaseEvent, tQuery, If(tObjects, New List(Of FENRIZA.SharedRemoting.FENRIZABaseClassItem)()).ToArray)
 
                     PrintPDF(pdfStream, String.Format("PDF_{0}", tQuery.Description))
 
