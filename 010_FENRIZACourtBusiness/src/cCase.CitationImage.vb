@@ -48,6 +48,16 @@ Partial Public Class cCase
         If chrg Is Nothing Then
             'Search for court date result
             jBooking.Load("SELECT * FROM tblJailBooking WITH(NOLOCK) WHERE JailBookingID=(SELECT MAX(JailBookingID) FROM tblJailBookingCharge WITH(NOLOCK) WHERE CaseID=" & CaseID.ToString & ")")
+            Using cmd As Common.DbCommand = GlobalClass.Database.GetCommand("SELECT * FROM tblJailBookingCharge WITH(NOLOCK) WHERE JailBookingChargeID=(SELECT MAX(JailBookingChargeID) FROM tblJailBookingCharge WITH(NOLOCK) WHERE CaseID=@CaseID AND JailBookingID=@JailBookingID)")
+                cmd.Parameters.Add(GlobalClass.Database.Param("@CaseID", CaseID))
+                cmd.Parameters.Add(GlobalClass.Database.Param("@JailBookingID", jBooking.JailBookingID))
+                jBookingCharge.Load(cmd)
+            End Using
+            jBookingOriginalCase.Load(jBookingCharge.CaseChargeID)
+            Using cmd As Common.DbCommand = GlobalClass.Database.GetCommand("SELECT cco.* FROM tblCaseCharge cc WITH(NOLOCK) INNER JOIN tblCaseProcessActionCaseCharge cpacc WITH(NOLOCK) ON cc.CaseChargeID=cpacc.CaseChargeID INNER JOIN tblCaseProcessAction cpa WITH(NOLOCK) ON cpacc.CaseProcessActionID=cpa.CaseProcessActionID INNER JOIN tblCaseCharge cco WITH(NOLOCK) ON cpa.OriginatingCaseID=cco.CaseID WHERE cc.CaseChargeID=@CaseChargeID")
+                cmd.Parameters.Add(GlobalClass.Database.Param("@CaseChargeID", jBookingOriginalCase.CaseChargeID))
+                jBookingCase.Load(cmd)
+            End Using
         Else
             ' Takes only the most recent booking charge tied to this case charge, by highest
             ' JailBookingChargeID.
