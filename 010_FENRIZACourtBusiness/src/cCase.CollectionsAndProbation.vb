@@ -66,11 +66,12 @@ Partial Public Class cCase
 
         'If no match was found, then assume its the last open payment plan with an outstanding amount
         If MatchingPaymentPlanFound = False Then
-            For i = 0 To Me.PaymentPlans.Count - 1
+            For i = Me.PaymentPlans.Count - 1 To 0 Step -1
                 pp = Me.PaymentPlans.ElementAt(i)
                 If pp.AmountOutstanding > 0 AndAlso pp.PaymentPlanType.ToLower.Contains("judgment") = False Then
                     pp.AddFeeToOldestOutstandingPaymentPlanSchedule(paymentPlanCaseFee)
                     MatchingPaymentPlanFound = True
+                    Exit For
                 End If
             Next
         End If
@@ -137,7 +138,7 @@ Partial Public Class cCase
 
         Me.SentToCollectionDate = Me._DB.GetCurrentDateTime
         Dim newAmount As Decimal = Me.GeneralHeaderSendToCollectionAmount
-        If Me.CourtType.CollectionFeeID <= 0 Then
+        If Me.CourtType Is Nothing OrElse Me.CourtType.CollectionFeeID <= 0 Then
             ' nothing to do
         Else
             If shouldAllowTheCreationOfCaseFees Then
