@@ -119,7 +119,7 @@ Partial Public Class cCase
 
             ' This is interest for the days between now and the oldest due date, charged on the
             ' full principal.
-            OldInterest += (DateDiff(DateInterval.Day, startDate, mindate) * dblDaylyRate) * dblPrincipal
+            OldInterest += (DateDiff(DateInterval.Day, mindate, startDate) * dblDaylyRate) * dblPrincipal
 
             For intCtr As Integer = 1 To pNumberMonths
 
@@ -551,7 +551,7 @@ Partial Public Class cCase
                     ' We may need to update this list if anyone adds new fields to the case history.
                     If Not (" CaseID CaseNumber CasePartyType UserDefinedCode StatuteLongDescription CaseStatus " & _
                             "CourtActionTaken Fees EventInfo ActiveProcessNames SentToCollectionDate CitationNumber " & _
-                            "LastPaymentDate PaymentPlaneID ").Contains(dcField.ColumnName) Then
+                            "LastPaymentDate PaymentPlanID ").Contains(dcField.ColumnName) Then
                         ' Columns from a customized query are added as strings. The skip test is a
                         ' substring match on the space-padded list.
                         dtHistory.Columns.Add(dcField.ColumnName, GetType(String))
@@ -600,7 +600,7 @@ Partial Public Class cCase
                         If Not g.Database.CurrentUser.Rights.CanAccess(strViewSealedCaseRightWithMatrixCode) Then
                             bCanAccess = False
                         End If
-                        strCaseSecurtyType = "SELAED"
+                        strCaseSecurtyType = "SEALED"
                     Case CourtConstants.CaseSecurity.Expunged
                         If Not g.Database.CurrentUser.Rights.CanAccess(strViewExpungedCaseRightWithMatrixCode) Then
                             bCanAccess = False
