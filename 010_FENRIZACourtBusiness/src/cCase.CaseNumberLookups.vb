@@ -383,7 +383,7 @@ Partial Public Class cCase
             If year <> -2 Then
                 sql.AppendLine("  AND CaseOpenYear = " & year)
             End If
-            If sequenceNumber.Length > 0 Then sql.AppendLine("  AND CaseSequenceNumber = " & sequenceNumber)
+            If Not String.IsNullOrEmpty(sequenceNumber) Then sql.AppendLine("  AND CaseSequenceNumber = " & sequenceNumber)
             If courtTypeId > 0 Then sql.AppendLine("  AND CourtTypeID = " & courtTypeId)
             If caseTypeId > 0 Then sql.AppendLine("  AND CaseTypeID = " & caseTypeId.ToString)
             count = CIntFromObj(DataBaseShared.ExecuteScalar(sql.ToString))
@@ -479,13 +479,14 @@ Partial Public Class cCase
             sQuery = sQuery + " ORDER BY CaseNumber"
         End If
 
-        Dim dr As Common.DbDataReader = DB.GetDataReader(sQuery)
-        Dim caseId As String
+        Using dr As Common.DbDataReader = DB.GetDataReader(sQuery)
+            Dim caseId As String
 
-        While dr.Read
-            caseId = CStrFromObj(dr(0))
-            list.Add(caseId)
-        End While
+            While dr.Read
+                caseId = CStrFromObj(dr(0))
+                list.Add(caseId)
+            End While
+        End Using
 
         Return list
 
