@@ -124,8 +124,8 @@ Partial Public Class cCase
         If piCaseId > 0 Then
             ' The name comes from the database display-name function for the case's
             ' FirstDefendantID.
-            firstDefendName = DataBaseShared.ExecuteScalar(
-                "SELECT dbo.fnGetDisplayNameByPartyID(FirstDefendantID) FirstDefendantName FROM tblCase WITH (NOLOCK) WHERE CaseID = " & piCaseId.ToString).ToString
+            firstDefendName = Convert.ToString(DataBaseShared.ExecuteScalar(
+                "SELECT dbo.fnGetDisplayNameByPartyID(FirstDefendantID) FirstDefendantName FROM tblCase WITH (NOLOCK) WHERE CaseID = " & piCaseId.ToString))
             ' An empty name gets a readable placeholder; IDs of zero or less skip this and
             ' return an empty string.
             If String.IsNullOrEmpty(firstDefendName) Then
