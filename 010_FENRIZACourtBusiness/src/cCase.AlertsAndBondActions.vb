@@ -353,7 +353,7 @@ Public Class cCaseBondHistory
                 cp.Dispose()
             Else
                 Me.ClerkLogin = pbyUser.UserLogin
-                pbyUser.Dispose()
+                pbyUser = Nothing
             End If
         Else
             Me.ClerkLogin = "UNKNOWN"
