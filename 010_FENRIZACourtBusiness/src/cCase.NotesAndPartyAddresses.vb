@@ -352,9 +352,8 @@ Public Class cCaseNote
             Next
 
             For Each liPartyID As Integer In idList
-                ' Unlike ShareWithParty, IDs of zero or below are not filtered:
-                ' IsSharedWithParty returns False for them, so each gets a new link.
-                If IsSharedWithParty(liPartyID) = False Then
+                ' As in ShareWithParty, IDs of zero or below are skipped.
+                If liPartyID > 0 AndAlso IsSharedWithParty(liPartyID) = False Then
                     Dim loCaseNoteParty As cCaseNoteParty = CaseNoteParties.CreateNew
                     loCaseNoteParty.PartyID = liPartyID
                 End If
