@@ -610,7 +610,7 @@ Public Class cCaseReopenAndReopenCloseHistory
             End If
 
             If recReopen.ReopenCloseDate > Nothing Then ' case is closed so make 1 object concerning it
-                dcloseDate = recReopen.ReopenCloseDate
+                If recReopen.ReopenCloseDate > dcloseDate Then dcloseDate = recReopen.ReopenCloseDate
                 'now lets look at next reopen (if we have one)
 
                 If i + 1 <= imaxcount Then
@@ -671,7 +671,7 @@ Public Class cCaseReopenAndReopenCloseHistory
 
             If notclosedcount > 0 Then
                 'loop through desc on reopen date so that the most recent reopen not closed is used
-                pCaseReopens.Sort("ReopenDate DESC, CaseReopenID ASC")
+                pCaseReopens.Sort("ReopenDate DESC, CaseReopenID DESC")
 
                 For i As Integer = 0 To pCaseReopens.Count() - 1
                     reopen = pCaseReopens.Items(i)
