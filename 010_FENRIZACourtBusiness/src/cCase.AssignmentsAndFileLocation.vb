@@ -397,7 +397,7 @@ Partial Public Class cCase
         If existingAttorneyPartyID > 0 Then
             For Each cpt In attorneyCasePartyTypes
                 For Each atty In existingFirstAttorneyCaseParty.Attorneys
-                    If atty.PartyID = existingAttorneyPartyID Then
+                    If atty.PartyID = existingAttorneyPartyID AndAlso atty.CasePartyType = cpt Then
                         existingAttorney = atty
                         If existingAttorney IsNot Nothing Then
                             casePartyTypeForCaseParty = cpt
@@ -405,6 +405,7 @@ Partial Public Class cCase
                         End If
                     End If
                 Next
+                If existingAttorney IsNot Nothing Then Exit For
             Next
         End If
 
@@ -693,7 +694,7 @@ Partial Public Class cCase
     Public Function GetLowestVolumeNumberForCase() As String
         Dim ret As String = String.Empty
         Dim tmpNum As Integer = 0
-        Dim lowestVol As Integer = 1
+        Dim lowestVol As Integer = Integer.MaxValue
         For Each cft As cCaseFileTrail In Me.CaseFileTrails
             ' Entries that are not numeric, or that are 0 or below, are skipped. An empty
             ' string is returned when no volume qualifies.
