@@ -645,12 +645,12 @@ Partial Public Class cCase
 
                 bJuvenile = False
                 If Me.FirstDefendant IsNot Nothing AndAlso Me.FirstDefendant.Party IsNot Nothing AndAlso Me.FirstDefendant.Party.DOB > Date.MinValue Then
-                    ' Age is whole years of 365.25 days up to the database's current time,
-                    ' truncated by Int. For example, 6574 days gives 17.998, which truncates
-                    ' to 17 and counts as juvenile. 6575 days gives 18.001 and does not.
-                    If VB.Int(DateDiff(DateInterval.Day, Me.FirstDefendant.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) / 365.25) < 18 Then bJuvenile = True
-                ElseIf Me.FirstPlaintiff IsNot Nothing AndAlso Me.FirstPlaintiff.ParentCaseParties IsNot Nothing AndAlso Me.FirstPlaintiff.Party.DOB > Date.MinValue Then
-                    If VB.Int(DateDiff(DateInterval.Day, Me.FirstPlaintiff.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) / 365.25) < 18 Then bJuvenile = True
+                    ' Age is whole years, counted by the birthdays reached by the database's
+                    ' current time. A party counts as juvenile up to the day before the 18th
+                    ' birthday.
+                    If cCaseParty.WholeYears(Me.FirstDefendant.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) < 18 Then bJuvenile = True
+                ElseIf Me.FirstPlaintiff IsNot Nothing AndAlso Me.FirstPlaintiff.Party IsNot Nothing AndAlso Me.FirstPlaintiff.Party.DOB > Date.MinValue Then
+                    If cCaseParty.WholeYears(Me.FirstPlaintiff.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) < 18 Then bJuvenile = True
                 End If
 
             End If
@@ -669,7 +669,7 @@ Partial Public Class cCase
             If (CourtType Is Nothing OrElse CourtType.ConsiderJuvenile) Then
 
                 If Me.FirstDefendant IsNot Nothing AndAlso Me.FirstDefendant.Party IsNot Nothing AndAlso Me.FirstDefendant.Party.DOB > Date.MinValue Then
-                    If VB.Int(DateDiff(DateInterval.Day, Me.FirstDefendant.Party.DOB, Me.CaseOpenDate) / 365.25) < 18 Then
+                    If cCaseParty.WholeYears(Me.FirstDefendant.Party.DOB, Me.CaseOpenDate) < 18 Then
                         bJuvenile = True
                     End If
                 End If
@@ -725,29 +725,28 @@ Partial Public Class cCase
                         End If
 
                         ' Same whole-year rule as IsJuvenile, but measured at considerDate
-                        ' against the configured age. With age 16 and 5843 days to the
-                        ' offense, 5843 / 365.25 = 15.997, which truncates to 15, so the case
-                        ' is juvenile.
-                        If VB.Int(DateDiff(DateInterval.Day, FirstDefendant.Party.DOB, considerDate) / 365.25) < considerAgeJuv Then
+                        ' against the configured age. With age 16, a party whose 16th
+                        ' birthday falls after considerDate makes the case juvenile.
+                        If cCaseParty.WholeYears(FirstDefendant.Party.DOB, considerDate) < considerAgeJuv Then
                             bJuvenile = True
                         End If
 
                     ElseIf FirstDefendant IsNot Nothing AndAlso FirstDefendant.Party IsNot Nothing AndAlso FirstDefendant.Party.DOB > Date.MinValue Then
-                        If VB.Int(DateDiff(DateInterval.Day, FirstDefendant.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) / 365.25) < 18 Then bJuvenile = True
+                        If cCaseParty.WholeYears(FirstDefendant.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) < 18 Then bJuvenile = True
                     End If
 
                     ' This plaintiff check runs regardless of how the defendant was judged and
                     ' can only turn the result on. It always uses 18 and the current time, not
                     ' the configured age or base date.
                     If FirstPlaintiff IsNot Nothing AndAlso FirstPlaintiff.Party IsNot Nothing AndAlso FirstPlaintiff.Party.DOB > Date.MinValue Then
-                        If VB.Int(DateDiff(DateInterval.Day, FirstPlaintiff.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) / 365.25) < 18 Then
+                        If cCaseParty.WholeYears(FirstPlaintiff.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) < 18 Then
                             bJuvenile = True
                         End If
                     End If
                 End If
 
             ElseIf FirstDefendant IsNot Nothing AndAlso FirstDefendant.Party IsNot Nothing AndAlso FirstDefendant.Party.DOB > Date.MinValue Then
-                If VB.Int(DateDiff(DateInterval.Day, FirstDefendant.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) / 365.25) < 18 Then bJuvenile = True
+                If cCaseParty.WholeYears(FirstDefendant.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) < 18 Then bJuvenile = True
             End If
 
             Return bJuvenile
@@ -758,7 +757,7 @@ Partial Public Class cCase
     Public ReadOnly Property IsJuvenileWindowsPlaintiff() As Boolean
         Get
             If CourtType IsNot Nothing AndAlso CourtType.ConsiderJuvenileWindows AndAlso FirstPlaintiff IsNot Nothing AndAlso FirstPlaintiff.Party IsNot Nothing AndAlso FirstPlaintiff.Party.DOB > Date.MinValue Then
-                If VB.Int(DateDiff(DateInterval.Day, FirstPlaintiff.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) / 365.25) < 18 Then
+                If cCaseParty.WholeYears(FirstPlaintiff.Party.DOB, GlobalClass.Database.GetCurrentDateTime()) < 18 Then
                     Return True
                 End If
             End If
