@@ -430,10 +430,11 @@ Partial Public Class cCase
         End Get
     End Property
     Public Function FirstDefendantNameByType(ByVal partyNameType As Integer) As String
-        ' Starts from FirstDefendantName, so that text is returned when there is no defendant or
-        ' no name of the requested type. The first name of the matching type wins.
+        ' Starts from FirstDefendantName, so that text is returned when there is no defendant, no
+        ' name of the requested type, or the name is masked. The first name of the matching type
+        ' wins.
         Dim sReturn As String = FirstDefendantName
-        If FirstDefendant IsNot Nothing AndAlso FirstDefendant.Party IsNot Nothing Then
+        If FirstDefendant IsNot Nothing AndAlso FirstDefendant.Party IsNot Nothing AndAlso sReturn = FirstDefendant.DisplayName Then
             For Each oPartyName As cPartyName In FirstDefendant.Party.PartyNames
                 If oPartyName.PartyNameType = partyNameType Then
                     sReturn = oPartyName.DisplayName
@@ -447,7 +448,7 @@ Partial Public Class cCase
 
     Public Function FirstPlaintiffNameByType(ByVal partyNameType As Integer) As String
         Dim sReturn As String = FirstPlaintiffName
-        If FirstPlaintiff IsNot Nothing AndAlso FirstPlaintiff.Party IsNot Nothing Then
+        If FirstPlaintiff IsNot Nothing AndAlso FirstPlaintiff.Party IsNot Nothing AndAlso (sReturn = FirstPlaintiff.DisplayName OrElse sReturn = FirstPlaintiff.Party.PartyCode) Then
             For Each oPartyName As cPartyName In FirstPlaintiff.Party.PartyNames
                 If oPartyName.PartyNameType = partyNameType Then
                     sReturn = oPartyName.DisplayName
