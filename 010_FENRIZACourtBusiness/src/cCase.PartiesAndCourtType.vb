@@ -160,12 +160,11 @@ Partial Public Class cCase
                         FirstPlaintiff.PartyID = value
                         FirstPlaintiff.Save()
                     Else
-                        Using lcpPlaintiff As cCaseParty = CaseParties.GetByCasePartyType("PLTF")
-                            If Not lcpPlaintiff Is Nothing Then
-                                lcpPlaintiff.PartyID = value
-                                lcpPlaintiff.Save()
-                            End If
-                        End Using
+                        Dim lcpPlaintiff As cCaseParty = CaseParties.GetByCasePartyType("PLTF")
+                        If Not lcpPlaintiff Is Nothing Then
+                            lcpPlaintiff.PartyID = value
+                            lcpPlaintiff.Save()
+                        End If
                     End If
                 End If
             End If
@@ -325,15 +324,14 @@ Partial Public Class cCase
             ' every read.
             If _lfParty Is Nothing Then
                 ' The firm is the default parent party of the first FATT or ATT case party.
-                Using lcp As cCaseParty = Me.CaseParties.Where(Function(x) x.CasePartyType = "FATT" OrElse x.CasePartyType = "ATT").FirstOrDefault
-                    If Not lcp Is Nothing Then
-                        If Not lcp.Party Is Nothing Then
-                            If Not lcp.Party.DefaultParentParty Is Nothing Then
-                                _lfParty = lcp.Party.DefaultParentParty
-                            End If
+                Dim lcp As cCaseParty = Me.CaseParties.Where(Function(x) x.CasePartyType = "FATT" OrElse x.CasePartyType = "ATT").FirstOrDefault
+                If Not lcp Is Nothing Then
+                    If Not lcp.Party Is Nothing Then
+                        If Not lcp.Party.DefaultParentParty Is Nothing Then
+                            _lfParty = lcp.Party.DefaultParentParty
                         End If
                     End If
-                End Using
+                End If
 
 
             End If
