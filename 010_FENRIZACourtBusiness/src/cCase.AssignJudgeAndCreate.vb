@@ -552,9 +552,11 @@ Partial Public Class cCase
         ' Default the CaseOpenDate if it was not passed.
         If (openDate = Nothing) Then
 
-            ' The parameterless overload runs a complete creation with default options; this call
-            ' then carries on below with its own arguments.
-            CreateNewCase()
+            ' An unset open date on the case defaults to the current date and time.
+            If (Me.CaseOpenDate = Nothing) Then
+                Me.CaseOpenDate = _DB.GetCurrentDateTime()
+            End If
+            openDate = Me.CaseOpenDate
 
         Else
             ' An open date already on the case is kept; openDate only fills a blank one.
@@ -640,6 +642,7 @@ Partial Public Class cCase
         If (Not isEfile) AndAlso (Not DelayAssingingCaseNumber) AndAlso ((Me.CaseNumber = String.Empty) OrElse (Me.CaseSequenceNumber = 0)) AndAlso (Not isPending) Then
             ' The sequence number and open year are set before the numbers are generated, since
             ' both generators are passed the case itself.
+            If (iNewSN = 0) Then iNewSN = Me.CaseSequenceNumber
             Me.CaseSequenceNumber = iNewSN
             ' The year comes from the database's current date, not from openDate. Setting it also
             ' updates CaseOpenYearDate.
@@ -827,6 +830,7 @@ Partial Public Class cCase
                 End If
             End If
 
+            If (iNewSN = 0) Then iNewSN = Me.CaseSequenceNumber
             Me.CaseSequenceNumber = iNewSN
             If (Me.CaseOpenYear = 0) Then Me.CaseOpenYear = Me.GlobalClass.Database.GetCurrentDateTime().Year
             Me.CaseNumber = Me.GenerateCaseNumberString(iNewSN, Me.CaseOpenDate)
