@@ -1988,7 +1988,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
 
         If Not Me.Blanket = False Then
             'check each case as well for disposition
-            If bCheckSiblings Then
+            If bCheckSiblings AndAlso lBool Then
                 For Each bond As cCaseBond In Me.BondNumberSiblings
                     ' Siblings are checked with False so they do not walk their own siblings in
                     ' turn.
@@ -3900,7 +3900,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                             checkDisposed = False
                         Else
                             tempCheck = New cCheck(_DB_, _GlobalClass)
-                            tempCheck.Load(Me.CheckID)
+                            tempCheck.Load(tBatrans.CheckID)
                             checkDisposed = True
                         End If
                         ' Only unprinted checks (number 0) are invalidated here; printed checks
@@ -3926,10 +3926,10 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                                         casesToMonitor.Add(offCase, _GlobalClass.OpenGlobalCase(offCase))
                                         If casesToMonitor.Item(offCase) Is Nothing Then
                                             casesToMonitor.Remove(offCase)
-                                            caseOrder.Remove(caseOrder.Count - 1)
+                                            caseOrder.RemoveAt(caseOrder.Count - 1)
                                         End If
                                     End If
-                                    tDetail.CaseFee = casesToMonitor.Item(offCase).CaseFees.Item(tDetail.CaseFeeID)
+                                    If casesToMonitor.ContainsKey(offCase) Then tDetail.CaseFee = casesToMonitor.Item(offCase).CaseFees.Item(tDetail.CaseFeeID)
                                 End If
                             End If
                             tDetail.ReverseEntries(undo_date, _DB.CurrentUser.PartyID, tTrans.CashierDate, Nothing)
@@ -4195,6 +4195,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
         Dim lSB As New StringBuilder
         Dim reverse As Boolean = True
         Dim tempcasedocket As cCaseDocket = Nothing
+        Dim postTrans As cTransaction = Nothing
         If Me.CashBondBehavior Then
             ' Without a hold fee, a cash post can be reversed only while its first payment has not
             ' been closed out (CloseoutID 0). Posts with a hold fee are always reversed.
@@ -4214,6 +4215,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                 Me.PostTransaction.ReverseTransaction(tdte, _DB.CurrentUser.PartyID, False)
                 Me.PostTransaction.TransactionPayments.VoidPayments(tdte)
                 Me.PostTransaction.SaveTransaction(True, eTransactionStatus.NOTSET, Nothing)
+                postTrans = Me.PostTransaction
                 Me.BondAmountPaid = 0D
                 Me.BondAmountAvailable = 0D
                 Me.PostTransactionID = 0
@@ -4229,11 +4231,11 @@ Public Class cCaseBond : Inherits cBaseCaseBond
         Me.Save()
 
 
-        If Not ParentCase Is Nothing AndAlso Not Me.PostTransaction Is Nothing AndAlso reverse Then
+        If Not ParentCase Is Nothing AndAlso Not postTrans Is Nothing AndAlso reverse Then
             tempcasedocket = Me.ParentCase.CaseDockets.FindAutoDocket(Me.ToBaseItem, _GlobalClass.AutoDocketFields.GetByProgramKey("cCaseBond.UndoPost"))
 
             If Not tempcasedocket Is Nothing Then
-                Using reportStream As IO.Stream = Me.PostTransaction.GetReceiptStream
+                Using reportStream As IO.Stream = postTrans.GetReceiptStream
                     tempcasedocket.Documents.AddPDFStream(reportStream, 1, True)
                 End Using
             End If
@@ -4434,6 +4436,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                         docDocument = Nothing
 
                         newPostcasedocket = Nothing
+                        repor.Dispose()
                         repor = Nothing
                         _query = Nothing
                     End With
