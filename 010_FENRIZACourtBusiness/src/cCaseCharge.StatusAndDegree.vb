@@ -321,7 +321,7 @@ Partial Public Class cCaseCharge
 			Dim totalmonths As Integer = 0
 			Dim totaldays As Integer = 0
 			If ye.Contains(".") Then
-				If ye.Substring(ye.IndexOf(".")).Length > 1 Then finalmonths += (12 * ElvaRo.Conversion.CDecFromObj(ye.Substring(ye.IndexOf(".") + 1)))
+				If ye.Substring(ye.IndexOf(".")).Length > 1 Then finalmonths += (12 * (years - Math.Floor(years)))
 			End If
 			' Whole years and months are floored. Leftover days are rounded up, then carried
 			' at 30 days to a month and 12 months to a year. Example: 0 years, 14 months, 45
@@ -329,7 +329,7 @@ Partial Public Class cCaseCharge
 			' result is 1 year, 3 months, 15 days.
 			totalyears = CInt(Math.Floor(finalyears))
 			If mo.Contains(".") Then
-				If mo.Substring(mo.IndexOf(".")).Length > 1 Then finaldays += (30 * ElvaRo.Conversion.CDecFromObj(mo.Substring(mo.IndexOf(".") + 1)))
+				If mo.Substring(mo.IndexOf(".")).Length > 1 Then finaldays += (30 * (months - Math.Floor(months)))
 			End If
 			totalmonths = CInt(Math.Floor(finalmonths))
 			Dim extrayears As Integer = 0
@@ -558,9 +558,11 @@ Partial Public Class cCaseCharge
 	Public Sub GetPropertyInfoByPropertyName(ByVal pPropertyName As String, ByRef pType As Type, ByRef pValue As String)
 		'Retrieve the property descriptor for the selected item 
 		Try
-			If PropertyInfoLock Is Nothing Then
-				PropertyInfoLock = New ReaderWriterLockSlim
-			End If
+			SyncLock Me
+				If PropertyInfoLock Is Nothing Then
+					PropertyInfoLock = New ReaderWriterLockSlim
+				End If
+			End SyncLock
 			' The write lock serializes callers on this instance.
 			PropertyInfoLock.EnterWriteLock()
 
