@@ -48,7 +48,7 @@ Partial Public Class cCaseCharge
 
             If ChargeDateDoNotAllowFuture.Contains(pfieldName) = True Then
 
-                If CDateFromObj(pcharge.FieldByName(pfieldName)) > pcharge.GlobalClass.Database.GetCurrentDateTime() Then
+                If dateValue > pcharge.GlobalClass.Database.GetCurrentDateTime() Then
                     sb.AppendFormat("{0} cannot be a future date.{1}", pfieldName, vbCrLf)
                 End If
             End If
@@ -126,12 +126,12 @@ Partial Public Class cCaseCharge
                         Dim s() As String = Split(RequiredDependantFieldName, "|") ' i.e. HearingDate|AppealDisposeDate
 
                         If s(0) = pfieldName Then
-                            If CDateFromObj(pcharge.FieldByName(s(0))) > DateTime.MinValue Then
+                            If CDateFromObj(pcharge.FieldByName(dependantFieldName2)) > DateTime.MinValue Then
                                 sb.AppendFormat("{0} will need to be cleared before {1} can be cleared.{2}", dependantFieldName2, pfieldName, vbCrLf)
                             End If
                         End If
                         If s(1) = pfieldName Then
-                            If CDateFromObj(pcharge.FieldByName(s(1))) > DateTime.MinValue Then
+                            If CDateFromObj(pcharge.FieldByName(dependantFieldName2)) > DateTime.MinValue Then
                                 sb.AppendFormat("{0} will need to be cleared before {1} can be cleared.{2}", dependantFieldName2, pfieldName, vbCrLf)
                             End If
                         End If
