@@ -82,10 +82,10 @@ Partial Public Class cCaseCharge
 
                 ' The status line is written only when the numeric status, turned into its
                 ' text code, is found in the SentenceStatus table. Otherwise only the header
-                ' line above appears. The line prints the raw status charge count and case
-                ' number, including a zero count.
+                ' line above appears. The line prints the case number and charge count built
+                ' above, leaving out either part that is not set.
                 If ParentCase.GlobalClass.Lookups.GetByCode(SentenceStatus.ToString, "SentenceStatus") IsNot Nothing Then
-                    myValue.Append(String.Format("CHRG {0} {1} W/ CHARGE {2} {3}{4}", stChargeCount, ParentCase.GlobalClass.Lookups.GetByCode(SentenceStatus.ToString, "SentenceStatus").Description, SentenceStatusChargeCount.ToString, SentenceStatusCaseNumber, vbNewLine))
+                    myValue.Append(String.Format("CHRG {0} {1} W/ {2}{3}", stChargeCount, ParentCase.GlobalClass.Lookups.GetByCode(SentenceStatus.ToString, "SentenceStatus").Description, _SSCN, vbNewLine))
                 End If
 
             End If
@@ -419,10 +419,11 @@ Partial Public Class cCaseCharge
                     'If we are dealing with a JUVENILE case, set the lookup table to load
                     'descriptions from.
                     If Me.ParentCase IsNot Nothing Then
-                        ' This chain guards only ParentCase and CourtType.
-                        ' CourtTypePresentation and SentencingFormat are read directly once
-                        ' CourtType exists.
+                        ' This chain guards ParentCase, CourtType and CourtTypePresentation.
+                        ' SentencingFormat is read directly once CourtTypePresentation
+                        ' exists.
                         If Me.ParentCase.CourtType IsNot Nothing _
+                                AndAlso Me.ParentCase.CourtType.CourtTypePresentation IsNot Nothing _
                                 AndAlso Me.ParentCase.CourtType.CourtTypePresentation.SentencingFormat.ToLower() = "juvenile" Then
                             dt = "JuvenileProbation"
                         End If
