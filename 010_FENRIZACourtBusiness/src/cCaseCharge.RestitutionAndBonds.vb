@@ -580,6 +580,7 @@ Partial Public Class cCaseCharge
                     If iCaseID <> Me.CaseID Then
                         oCourtCase = Me.GlobalClass.OpenGlobalCase(iCaseID)
                         oCourtCase.CaseCharges.GetByRestitutionID(Me.RestitutionID)._Restitution_PropertyChanged(sender, e)
+                        oCourtCase.CaseCharges.Save()
                         Me.GlobalClass.CloseGlobalCase(oCourtCase, False)
                     End If
                 Next
@@ -852,7 +853,7 @@ Partial Public Class cCaseCharge
                 _Citation.Load(CitationID)
 
                 If _Citation.CitationID = 0 Then
-                    _Citation.CaseID = Me.ParentCase.CaseID
+                    _Citation.CaseID = If(Me.ParentCase IsNot Nothing, Me.ParentCase.CaseID, Me.CaseID)
                     _Citation.StatuteID = Me.InitialStatuteID
                     _Citation.Save()
 
