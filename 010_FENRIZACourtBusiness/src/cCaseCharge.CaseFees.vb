@@ -15,10 +15,9 @@ Partial Public Class cCaseCharge
         If Me.ParentCase Is Nothing Then Return
 
         _UpdatingCaseFees = True
-        ' Once a full pass has finished, every later call returns here and adds nothing more.
-        ' The finished flag is only set at the end of the method, so the early return at 103
-        ' leaves the pass open to run again.
-        If _FinishedUpdatingCaseFees Then Return
+        ' Once a full pass has finished, every later call returns here and adds nothing more,
+        ' unless a fee still waits for the offense date.
+        If _FinishedUpdatingCaseFees AndAlso Not _UpdateCaseFees Then Return
 
         If Me.SuppressDirty = False Then
             If GlobalClass.Statutes.Contains(CurrentPhaseStatuteID) = True Then
@@ -102,15 +101,12 @@ Partial Public Class cCaseCharge
                                         Select Case y.EffectiveDateCompareField
                                             Case "OffenseDate"
                                                 ' A fine fee whose effective date is the offense
-                                                ' date cannot be priced without one. The whole
-                                                ' method returns here: the remaining statute fees
-                                                ' and the fee group steps are skipped.
-                                                ' _UpdateCaseFees is left True and the finished flag
-                                                ' stays unset, so a later call repeats the full
-                                                ' pass.
+                                                ' date cannot be priced without one. This fee is
+                                                ' skipped and the pass moves on to the remaining
+                                                ' statute fees and the fee group steps.
                                                 If Me.OffenseDate = Nothing Then
                                                     Me._UpdateCaseFees = True
-                                                    Return
+                                                    Continue For
                                                 End If
                                             ' Any other compare field adds the fee without a
                                             ' date check.
