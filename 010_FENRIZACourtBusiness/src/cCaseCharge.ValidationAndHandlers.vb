@@ -83,11 +83,12 @@ Partial Public Class cCaseCharge
         'This code link NoteorSentence to CaseReopenID based on Different CloseDate
         Dim reOpens As IEnumerable(Of cCaseReopen) = Me.ParentCase.CaseReopens.Where(Function(reopen) (reopen.ReopenCloseDate = Date.MinValue) AndAlso reopen.CaseReopenCaseCharges.Where(Function(reopencharge) (reopencharge.CaseChargeID = Me.CaseChargeID) AndAlso (Not Me.CaseChargeSentences.GetByCaseChargeSentenceId(reopencharge.CaseChargeSentenceID).Active)).Count > 0)
         For Each reopen As cCaseReopen In reOpens
-          ' Every charge row on a matching reopen is moved to the new sentence, not only the row
-          ' for this charge.
+          ' Only the row for this charge on a matching reopen is moved to the new sentence.
           For Each cr As cCaseReopenCaseCharge In reopen.CaseReopenCaseCharges
-            cr.CaseChargeSentenceID = newCaseChargeSentence.ID
-            cr.Save()
+            If cr.CaseChargeID = Me.CaseChargeID Then
+              cr.CaseChargeSentenceID = newCaseChargeSentence.ID
+              cr.Save()
+            End If
           Next
         Next
       End If
