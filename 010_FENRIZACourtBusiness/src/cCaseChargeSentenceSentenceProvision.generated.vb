@@ -273,8 +273,10 @@ Public MustInherit Class cBaseCaseChargeSentenceSentenceProvision
 	  End Get
 	  Set (value As String)
 
+	    ' Nothing is taken as an empty string, so assigning Nothing clears the field.
+	    If value Is Nothing Then value = String.Empty
 	    ' VB's <> treats Nothing and an empty string as equal, so assigning Nothing while the
-	    ' field is empty does nothing. Any other Nothing assignment reaches value.Length.
+	    ' field is empty does nothing.
 	    If _SentenceProvision <> value Then
 	      ' The limit matches MaxLength:=50 on the varchar column. It is tested on the
 	      ' untrimmed value, so 48 characters plus 3 trailing spaces (51) throws even though
