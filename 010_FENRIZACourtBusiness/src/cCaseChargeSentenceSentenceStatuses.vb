@@ -35,6 +35,7 @@ Public Class cCaseChargeSentenceSentenceStatuses
       dSentStatus = Me.Where(Function(x) x.CaseChargeID = dCCSStat.CaseChargeID AndAlso (x.CaseNumber = dCCSStat.CaseNumber OrElse x.CaseID = dCCSStat.CaseID) AndAlso x.ChargeCount = dCCSStat.ChargeCount AndAlso x.SentenceStatusType = dCCSStat.SentenceStatusType).FirstOrDefault()
       If dSentStatus Is Nothing Then
         dSentStatus = Me.CreateNew
+        dSentStatus.SentenceStatusType = dCCSStat.SentenceStatusType
       End If
       dSentStatus.ExistsInCaseChargeSentenceStatuses = True
       dSentStatus.Synchronize(dCCSStat)
