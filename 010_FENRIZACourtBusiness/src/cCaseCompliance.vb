@@ -32,11 +32,11 @@ Public Class cCaseCompliance
     ''' This function ensures that all fields necessary to be sent to TCATS are filled in.
     ''' </summary>
     Public Function VerifyTCATSRequiredFields(ByRef errors As String) As Boolean
-        ' Any text passed in through errors adds a closing prompt. The result is False
-        ' whenever anything was collected, and errors is replaced with the collected text.
+        ' Collected problems get a closing prompt and are added after any text passed in
+        ' through errors. The result is False whenever anything was collected.
         Dim s As New Text.StringBuilder
-        ' Checks run only for a compliance tied to a charge. Without a charge, only the
-        ' incoming errors text can fail this check.
+        ' Checks run only for a compliance tied to a charge. Without a charge, this check
+        ' always passes.
         If CaseChargeID > 0 Then
             Using c = New cCaseCharge(Nothing, Nothing)
                 c.Load(CaseChargeID)
@@ -48,11 +48,11 @@ Public Class cCaseCompliance
                 s.AppendLine("Compliance Type is not set")
             End If
         End If
-        If errors.Length > 0 Then
+        If s.Length > 0 Then
             s.AppendLine("Please Complete the necessary fields.")
         End If
-        errors = s.ToString
-        If errors.Length > 0 Then Return False
+        errors &= s.ToString
+        If s.Length > 0 Then Return False
         Return True
     End Function
     ''' <summary>
@@ -375,11 +375,12 @@ Public Class cCaseCompliance
                 End If
             End If
             If Not bFound Then
-                Dim cf As New cCaseFee(_DB_, GlobalClass)
-                cf.Load(CaseFeeID)
-                If cf.ID > 0 Then
-                    RequiredAmount = cf.TotalFee
-                End If
+                Using cf As New cCaseFee(_DB_, GlobalClass)
+                    cf.Load(CaseFeeID)
+                    If cf.ID > 0 Then
+                        RequiredAmount = cf.TotalFee
+                    End If
+                End Using
             End If
             ' Units are set to the code of the "fee" entry in ComplianceUnits, if that entry
             ' exists.
