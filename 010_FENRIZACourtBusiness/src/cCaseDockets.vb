@@ -255,7 +255,7 @@ Public Class cCaseDockets
     ''' Purpose: Remove a cCaseDocket objec in the collection based on it's ID
     Public Shadows Function Remove(ByVal pID As Integer) As Boolean
 
-        MyBase.Remove(pID)
+        Return MyBase.Remove(pID)
 
     End Function
 
@@ -391,6 +391,7 @@ Public Class cCaseDockets
 
                         .Save()
                     End With
+                    addedcasedocket = casedocket
                 End If
             End If
         Next
