@@ -114,16 +114,17 @@ Public Class cCaseEmail
             If Not String.IsNullOrEmpty(vEmail) Then ToAddresses.Add(vEmail)
         Next
         Dim vSmtpConfig As SMTPConfig = GlobalClass.GetSMTPConfig
-        Dim vFrom As New System.Net.Mail.MailAddress(GlobalClass.Settings.SmtpFromAddress)
+        Dim vFrom As System.Net.Mail.MailAddress = Nothing
+        If Not String.IsNullOrEmpty(GlobalClass.Settings.SmtpFromAddress) Then vFrom = New System.Net.Mail.MailAddress(GlobalClass.Settings.SmtpFromAddress)
         Dim vReplyTo As System.Net.Mail.MailAddress = Nothing
         ' A from address that differs from the configured one (case-insensitive) always becomes
         ' Reply-To. It becomes the sender only when SmtpAllowCustomEmailFrom is on.
-        If String.Compare(FromAddress, GlobalClass.Settings.SmtpFromAddress, True) <> 0 Then
+        If Not String.IsNullOrEmpty(FromAddress) AndAlso String.Compare(FromAddress, GlobalClass.Settings.SmtpFromAddress, True) <> 0 Then
             If GlobalClass.Settings.SmtpAllowCustomEmailFrom = True Then vFrom = New System.Net.Mail.MailAddress(FromAddress)
             vReplyTo = New System.Net.Mail.MailAddress(FromAddress)
         End If
 
-        If vSmtpConfig.IsValid AndAlso Not String.IsNullOrEmpty(vFrom.Address) Then
+        If vSmtpConfig.IsValid AndAlso vFrom IsNot Nothing AndAlso Not String.IsNullOrEmpty(vFrom.Address) Then
             For Each vTOAddress As String In ToAddresses
                 ' With an override address set, every message goes to that one address, still one
                 ' message per resolved recipient.
@@ -156,6 +157,9 @@ Public Class cCaseEmail
         Else
             Delete(True)
         End If
+        For Each vAtt In vAttachmentList
+            vAtt.Dispose()
+        Next
     End Sub
 
     ''' <summary>
@@ -213,7 +217,7 @@ Public Class cCaseEmail
                                     Dim vAttachement As New System.Net.Mail.Attachment(New System.IO.MemoryStream(colDocs.GetPDF), New System.Net.Mime.ContentType("application/pdf"))
                                     vAttachement.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
                                     vRtn.Add(vAttachement)
-                                    For ict As Integer = 0 To colDocs.Count - 1
+                                    For ict As Integer = colDocs.Count - 1 To 0 Step -1
                                         Dim orec As cDocument = colDocs.ByIndex(ict)
                                         colDocs.RemoveNoEvent(orec.DocumentID)
                                     Next
@@ -259,7 +263,7 @@ Public Class cCaseEmail
     ''' </summary>
     Public Function GetCasePartiesToSendTo() As List(Of cCaseParty)
         Dim vRtn As List(Of cCaseParty) = Nothing
-        If Me.EmailTypeID > 0 AndAlso Me.ParentCaseEmails.ParentCase IsNot Nothing Then
+        If Me.EmailTypeID > 0 AndAlso Me.ParentCase IsNot Nothing Then
             Dim vEmailType As cEmailType = GlobalClass.EmailTypes.GetByID(Me.EmailTypeID)
             If vEmailType IsNot Nothing Then
                 Dim vSendTo As String = vEmailType.SendToCasePartyTypes
@@ -267,9 +271,9 @@ Public Class cCaseEmail
                 ' Split on a blank string still yields one empty entry, so the string check is
                 ' what selects the all-parties branch.
                 If vSendToList IsNot Nothing AndAlso vSendToList.Count > 0 AndAlso Not String.IsNullOrEmpty(vSendTo) Then
-                    vRtn = (From x In Me.ParentCaseEmails.ParentCase.CaseParties Where vSendToList.Contains(x.CasePartyType)).ToList
+                    vRtn = (From x In Me.ParentCase.CaseParties Where vSendToList.Contains(x.CasePartyType)).ToList
                 Else
-                    vRtn = Me.ParentCaseEmails.ParentCase.CaseParties.ToList
+                    vRtn = Me.ParentCase.CaseParties.ToList
                 End If
 
                 'Check to see if we should only send to active parties
