@@ -245,7 +245,7 @@ Public Class cCaseEvent
 
       Dim courtTypeResult As cCourtTypeCourtResult = Nothing
 
-      If _courtTypeID > 0 Then
+      If _courtTypeID > 0 AndAlso Not GlobalClass.CourtTypes(_courtTypeID) Is Nothing Then
         ' Returns False when the court type is unknown or the trimmed result is not listed.
         courtTypeResult = GlobalClass.CourtTypes(_courtTypeID).CourtTypeCourtResults.GetByCourtResult(Me.CourtResult.Trim())
       End If
@@ -378,7 +378,7 @@ Public Class cCaseEvent
             caseCompliance = ParentCase.CaseCompliances.Items(i)
             lookup = GlobalClass.Lookups.GetByCodeLookupGroup(caseCompliance.ComplianceType, "ComplianceType")
             If Not lookup Is Nothing Then
-              If lookup.LookupKey.Contains("completeonaddevent") Then
+              If lookup.LookupKey.Contains("completeonaddevent") AndAlso Not caseCompliance.Complete Then
                 caseCompliance.Complete = True
                 caseCompliance.CompleteDate = MyBase._DB.GetCurrentDateTime
                 caseCompliance.Save()
@@ -426,15 +426,15 @@ Public Class cCaseEvent
   End Sub
 
   Public Overrides Sub Dispose()
-    ' Parents are released only when there is an owning collection whose ParentItem is of another
-    ' type. With no collection, neither cached parent is released, only dropped.
+    ' The event is released only when there is an owning collection whose ParentItem is of another
+    ' type. The case is released unless the owning collection's ParentItem is a cCase.
     If Not Me._ParentEvent Is Nothing AndAlso Not Me.ParentCollection Is Nothing AndAlso Not Me.ParentCollection.ParentItem Is Nothing Then
       If Not TypeOf Me.ParentCollection.ParentItem Is FENRIZA.Court.Business.cEvent Then
         Me._ParentEvent.Dispose()
       End If
     End If
-    If Not Me._ParentCase Is Nothing AndAlso Not Me.ParentCollection Is Nothing AndAlso Not Me.ParentCollection.ParentItem Is Nothing Then
-      If Not TypeOf Me.ParentCollection.ParentItem Is cCase Then
+    If Not Me._ParentCase Is Nothing Then
+      If Me.ParentCollection Is Nothing OrElse Me.ParentCollection.ParentItem Is Nothing OrElse Not TypeOf Me.ParentCollection.ParentItem Is cCase Then
         GlobalClass.CloseGlobalCase(Me._ParentCase, False)
       End If
     End If
@@ -444,6 +444,11 @@ Public Class cCaseEvent
   End Sub
 
   Public Overrides Sub Refresh()
+    If Not Me._ParentCase Is Nothing Then
+      If Me.ParentCollection Is Nothing OrElse Me.ParentCollection.ParentItem Is Nothing OrElse Not TypeOf Me.ParentCollection.ParentItem Is cCase Then
+        GlobalClass.CloseGlobalCase(Me._ParentCase, False)
+      End If
+    End If
     Me._ParentEvent = Nothing
     Me._ParentCase = Nothing
     MyBase.Refresh()
