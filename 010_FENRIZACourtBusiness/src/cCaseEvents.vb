@@ -74,9 +74,9 @@ Public Class cCaseEvents
     Public Function NextEvent(ptStartTime As Date) As cCaseEvent
         Dim rtnEvt As cCaseEvent = Nothing
         Try
-            ' Keeps events starting at or after ptStartTime, compared as culture-formatted text,
+            ' Keeps events starting at or after ptStartTime, compared as an invariant date literal,
             ' and takes the first row. It returns Nothing if there are none.
-            Dim dtble As DataTable = GetDataViewSorted("CaseStartDateTime", "CaseStartDateTime >= '" & ptStartTime.ToString & "'", False).ToTable
+            Dim dtble As DataTable = GetDataViewSorted("CaseStartDateTime", "CaseStartDateTime >= #" & ptStartTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#", False).ToTable
             If dtble.Rows.Count > 0 Then rtnEvt = Me.Item(CInt(dtble.Rows(0).Item(IDFieldName)))
             dtble.Dispose()
             dtble = Nothing
