@@ -411,7 +411,7 @@ Public Class cCaseFee
     Set(ByVal value As cFee)
       _Fee = value
       ' When the new fee differs, this goes through the FeeID setter with all its side effects.
-      If _Fee IsNot Nothing AndAlso _FeeID <> Fee.FeeID Then FeeID = _Fee.FeeID
+      If _Fee IsNot Nothing AndAlso _FeeID <> _Fee.FeeID Then FeeID = _Fee.FeeID
     End Set
   End Property
 
@@ -1310,7 +1310,8 @@ Public Class cCaseFee
   Public Function DetermineDueDate() As DateTime
     Dim calculatedDate As DateTime = DateTime.MinValue
     If ParentCaseFees IsNot Nothing AndAlso ParentCaseFees.ParentCase IsNot Nothing Then
-      Dim complianceDays As Integer = GlobalClass.CourtTypeFees.GetByCourtTypeIDFeeID(ParentCaseFees.ParentCase.CourtTypeID, FeeID).DefaultComplianceDays
+      Dim courtTypeFee As cCourtTypeFee = GlobalClass.CourtTypeFees.GetByCourtTypeIDFeeID(ParentCaseFees.ParentCase.CourtTypeID, FeeID)
+      Dim complianceDays As Integer = If(courtTypeFee IsNot Nothing, courtTypeFee.DefaultComplianceDays, 0)
       If complianceDays > 0 Then
         If ParentCaseFees.ParentCase.CaseCharges.Contains(CaseChargeID) Then calculatedDate = ParentCaseFees.ParentCase.CaseCharges(CaseChargeID).OffenseDate
         If calculatedDate = DateTime.MinValue Then calculatedDate = _DB.GetCurrentDateTime()
@@ -1903,22 +1904,23 @@ Public Class cCaseFee
   ''' the same way. Nothing happens if the plan does not load.
   ''' </summary>
   Private Sub UpdatePaymentPlan(ByVal targetPaymentPlanID As Integer, ByVal amount As Decimal)
-    Dim plan As New cPaymentPlan(GlobalClass.Database, GlobalClass)
-    If plan.Load(targetPaymentPlanID) > 0 Then
-      plan.TotalAmount -= amount
-      If amount > 0 Then
-        plan.PaymentPlanSchedules.RemoveAmount(amount)
-      Else
-        plan.PaymentPlanSchedules.AddAmount(Math.Abs(amount), plan.PaymentPlanID)
-      End If
-      If plan.PaymentPlanCaseFees IsNot Nothing Then
-        Dim planCaseFee As cPaymentPlanCaseFee = plan.PaymentPlanCaseFees.FirstOrDefault(Function(x) x.CaseFeeID = CaseFeeID)
-        If planCaseFee IsNot Nothing Then
-          planCaseFee.TotalAmount -= amount
+    Using plan As New cPaymentPlan(GlobalClass.Database, GlobalClass)
+      If plan.Load(targetPaymentPlanID) > 0 Then
+        plan.TotalAmount -= amount
+        If amount > 0 Then
+          plan.PaymentPlanSchedules.RemoveAmount(amount)
+        Else
+          plan.PaymentPlanSchedules.AddAmount(Math.Abs(amount), plan.PaymentPlanID)
         End If
+        If plan.PaymentPlanCaseFees IsNot Nothing Then
+          Dim planCaseFee As cPaymentPlanCaseFee = plan.PaymentPlanCaseFees.FirstOrDefault(Function(x) x.CaseFeeID = CaseFeeID)
+          If planCaseFee IsNot Nothing Then
+            planCaseFee.TotalAmount -= amount
+          End If
+        End If
+        plan.Save()
       End If
-      plan.Save()
-    End If
+    End Using
   End Sub
 
   ''' <summary>
@@ -2062,7 +2064,7 @@ Public Class cCaseFee
             Case "WaiveAmount"
               Dim originalAmount As Decimal = ElvaRo.Conversion.CDecFromObj(waive.GetFieldOriginalValue("WaiveAmount"))
               SetWaivedAmount()
-              If originalAmount <> waive.WaiveAmount Then CaseFeeInterests.AdjustAccrualsPerPrincipal(originalAmount - WaivedAmount, waive.WaiveDate, DateTime.MaxValue)
+              If originalAmount <> waive.WaiveAmount Then CaseFeeInterests.AdjustAccrualsPerPrincipal(originalAmount - waive.WaiveAmount, waive.WaiveDate, DateTime.MaxValue)
             Case "WaivedReason"
             Case "WaiveDate"
               ' Moving a waive later adds its amount back to the principal for the days between
@@ -3144,6 +3146,7 @@ Public Class cCaseFee
         End If
       End If
     Catch ex As Exception
+      Throw
     End Try
   End Sub
 
