@@ -46,12 +46,12 @@ Public Class cCaseFeeInterest
     Public Function CurrentPerDiemRate(ByVal pTotalFee As Decimal, ByVal pAmountPaid As Decimal, ByVal pWaivedAmount As Decimal, ByVal pInterestAccrued As Decimal, ByVal pInterestPaid As Decimal) As Decimal
         Dim loutstandingFee As New Decimal
 
-        ' Requires an InterestType; InterestType returns Nothing when InterestTypeID is zero
-        ' or less, and this line dereferences it directly.
-        If Me.InterestType.eInterestType = cCaseFee.eInterestType.Compound Then
+        ' InterestType returns Nothing when InterestTypeID is zero or less; that case takes the
+        ' else branch.
+        If Me.InterestType IsNot Nothing AndAlso Me.InterestType.eInterestType = cCaseFee.eInterestType.Compound Then
             'The interest is compounded so include accrued, unpayed interest in the angle
             loutstandingFee = (pTotalFee - pWaivedAmount) - pAmountPaid + (pInterestAccrued - pInterestPaid)
-        ElseIf Me.InterestType.eInterestType = cCaseFee.eInterestType.Simple Then
+        ElseIf Me.InterestType IsNot Nothing AndAlso Me.InterestType.eInterestType = cCaseFee.eInterestType.Simple Then
             'The interest is just based on the base casefee
             loutstandingFee = (pTotalFee - pWaivedAmount) - pAmountPaid
         Else
@@ -233,9 +233,9 @@ Public Class cCaseFeeInterest
         ' Accrual always starts from LastAccrualDate, which is never earlier than
         ' InterestStartDate.
         Dim lldate As Date = Me.LastAccrualDate
-        ' Compared against the database clock. Once accruals reach today, an empty list is
-        ' returned and its TotalAccrual is 0.
-        If lldate.Date >= Me._DB.GetCurrentDateTime.Date Then Return laccruals
+        ' Compared against the database clock. Once accruals reach today, nothing more is
+        ' saved and an empty list is returned; its TotalAccrual is 0. A forecast still runs.
+        If AddAccruals AndAlso lldate.Date >= Me._DB.GetCurrentDateTime.Date Then Return laccruals
 
         If Not Me.InterestType Is Nothing AndAlso Me.InterestType.DoNotAccrueInterest = True Then Return laccruals
         If (Me.Suspend) OrElse _
@@ -253,8 +253,9 @@ Public Class cCaseFeeInterest
         ' saved.
         If litd Is Nothing Then Return laccruals
         ' Calculate must run before ProcessAccruals, which copies InterestAccrued into the
-        ' saved rows.
-        laccruals.Calculate()
+        ' saved rows. A run that starts where an earlier accrual ends leaves out its own end
+        ' day, because that accrual already counted the shared day.
+        laccruals.Calculate(Me.CaseFeeInterestAccruals.GetLastAccrualDate.Date <> lldate)
 
         'note: the interest paid is calculated and pulled if this is the payoff (by using forecastinterest true false)
         If AddAccruals Then
@@ -338,7 +339,7 @@ Public Class cCaseFeeInterest
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function TotalInterestAccruedByDate(ByVal pdate As Date) As Decimal
-        Me.CaseFeeInterestAccruals.TotalInterestAccruedByDate(pdate)
+        Return Me.CaseFeeInterestAccruals.TotalInterestAccruedByDate(pdate)
     End Function
 
     ''' <summary>
@@ -409,13 +410,15 @@ Public Class cCaseFeeInterest
         Me.ProcessAccruals(laccruals) 'save them
 
         If lbCreateStartThruFirst Then
-            ' Fills from the new start date up to the earliest accrual start. When no accruals
-            ' exist, it fills up to the current database time.
+            ' Fills from the new start date up to the earliest accrual start, leaving out that
+            ' day, which the earliest accrual counts. When no accruals exist, it fills up to the
+            ' current database time.
             Dim ldatethru As Date = Me.CaseFeeInterestAccruals.MinStartDate
+            Dim lbCountEndDay As Boolean = (ldatethru = Nothing)
             If ldatethru = Nothing Then ldatethru = Me._DB.GetCurrentDateTime
             If Me.InterestStartDate.Date < ldatethru.Date Then
                 Dim laccruals1 As cInterestAccruals = lcasefee.DetermineAccrualRangesPerPrincipalAndPercentageRates(Me.InterestStartDate, ldatethru, Me)
-                laccruals1.Calculate()
+                laccruals1.Calculate(lbCountEndDay)
                 Me.ProcessAccruals(laccruals1) 'save them
                 laccruals1.Clear()
                 laccruals1 = Nothing
@@ -485,6 +488,7 @@ Public Class cCaseFeeInterest
                             .Principal = laccrual.Principal
                             .Percentage = Me.PercentageRate
                         End With
+                        laccruals.Add(lai)
                     End If
                 Next 'laccrual
 
@@ -794,16 +798,17 @@ End Class
 Public Class cInterestAccruals
     Inherits System.Collections.Generic.List(Of cInterestAccrual)
 
-    Public Sub Calculate()
+    Public Sub Calculate(Optional ByVal countEndDay As Boolean = True)
         ' Sort by EndDate first, so the range flagged as last is the one ending latest,
         ' whatever order the ranges were added in.
         Me.Sort(Function(x, y) x.EndDate.CompareTo(y.EndDate))
         For i As Integer = 0 To Me.Count - 1
             ' Ranges share boundary dates (one range's EndDate is the next range's StartDate),
             ' so every range counts days without its end day and only the latest range counts
-            ' its end day as well. Example: Jan 1 to Jan 10 and Jan 10 to Jan 20 give 9 + 11 =
-            ' 20 days, which is Jan 1 through Jan 20 with no day counted twice.
-            Me(i).Calculate(i = Me.Count - 1)
+            ' its end day as well, unless countEndDay is False. Example: Jan 1 to Jan 10 and
+            ' Jan 10 to Jan 20 give 9 + 11 = 20 days, which is Jan 1 through Jan 20 with no day
+            ' counted twice.
+            Me(i).Calculate(countEndDay AndAlso i = Me.Count - 1)
         Next
     End Sub
 
