@@ -31,6 +31,9 @@ Public Class cCaseFeeInterestAccrual
             Not ParentCaseFeeInterestAccruals.ParentCaseFeeInterest.ParentCaseFeeInterests Is Nothing Then
             PCF = ParentCaseFeeInterestAccruals.ParentCaseFeeInterest.ParentCaseFeeInterests.ParentCaseFee
         End If
+        If PCF Is Nothing Then
+            Throw New InvalidOperationException("The interest accrual is not attached to a case fee.")
+        End If
 
         Dim dTotalInterest As Decimal = PCFIA.AccrualAmount
         Dim dTotalDisbursed As Decimal = 0D
