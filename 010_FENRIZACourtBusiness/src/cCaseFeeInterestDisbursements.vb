@@ -44,12 +44,12 @@ Public Class cCaseFeeInterestDisbursements
         End With
     End Sub
     ''' <summary>
-    ''' Compares pcfdID with each row's ID property; returns Nothing when no row matches.
+    ''' Compares pcfdID with each row's CaseFeeDisbursementID property; returns Nothing when no row matches.
     ''' </summary>
     Public Function GetByCaseFeeDisbursementID(pcfdID As Integer) As cCaseFeeInterestDisbursement
 
         For Each pcfid As cCaseFeeInterestDisbursement In Me
-            If pcfid.ID = pcfdID Then
+            If pcfid.CaseFeeDisbursementID = pcfdID Then
                 Return pcfid
             End If
         Next
