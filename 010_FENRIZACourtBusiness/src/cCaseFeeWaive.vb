@@ -180,7 +180,7 @@ Public Class cCaseFeeWaives
     Public Overrides Function Save() As Integer
         Save = 0
         For num As Integer = Count() - 1 To 0 Step -1
-            Save += Items(0).Save()
+            Save += Items(num).Save()
         Next
     End Function
 
