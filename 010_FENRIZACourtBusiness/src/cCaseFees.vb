@@ -70,10 +70,13 @@ Public Class cCaseFees
         ' Loads the child fees of a parent case fee and returns how many were loaded.
         Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE ParentCaseFeeID = @ParentCaseFeeID"
         Dim cmd As Common.DbCommand = _DB.GetCommand(strSQL)
-        cmd.Parameters.Add(_DB.Param("@ParentCaseFeeID", pCaseFeeID))
-        Dim iCnt As Integer = Me.Load(cmd)
-        cmd.Dispose()
-        Return iCnt
+        Try
+            cmd.Parameters.Add(_DB.Param("@ParentCaseFeeID", pCaseFeeID))
+            Dim iCnt As Integer = Me.Load(cmd)
+            Return iCnt
+        Finally
+            cmd.Dispose()
+        End Try
     End Function
     Public Function CurrentPerdiemRate() As Decimal
         Dim dAmt As Decimal = Decimal.Zero
@@ -435,6 +438,7 @@ Public Class cCaseFees
                     Next
                 End If
             Next
+            dRemaining = dAmountToApplyToCaseFee
         End If
 
 
@@ -1326,7 +1330,7 @@ Public Class cCaseFees
             fee = GlobalClass.Fees(ElvaRo.Conversion.CIntFromObj(item.Value))
             If fee IsNot Nothing Then
                 ' Fees not set up for the case's court type are skipped without notice.
-                If ParentCase.CourtType IsNot Nothing AndAlso ParentCase.CourtType.CourtTypeFees.GetByFeeID(fee.FeeID) IsNot Nothing Then
+                If ParentCase IsNot Nothing AndAlso ParentCase.CourtType IsNot Nothing AndAlso ParentCase.CourtType.CourtTypeFees.GetByFeeID(fee.FeeID) IsNot Nothing Then
                     If ParentCase IsNot Nothing Then
                         'need to add all fee based on items
                         For Each fDisb As cFeeDisbursement In fee.FeeDisbursements
