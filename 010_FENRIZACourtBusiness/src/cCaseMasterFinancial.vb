@@ -923,6 +923,7 @@ Public Class cCaseMasterFinancial
                 ' payment plan, the plan's amount to pay replaces it further down.
                 MaxAmountCanPayOnCaseSilent = TotalOutstanding(pcCase.GlobalClass)
 
+                BondAmountAvailable = 0
                 Dim bondamount As cPayment = Nothing
                 If pcCase.CaseBonds.Count > 0 Then
                     For Each cb As cCaseBond In pcCase.CaseBonds
