@@ -212,6 +212,7 @@ Partial Public Class cCaseMotion
 			End If
 		Next
 		lc = Nothing
+		Me.Conditions = String.Join("|", llist.ToArray())
            ' Each non-blank display is passed to AddCondition, which skips values already stored.
            For Each ci As FENRIZA.Court.Business.cComboItem In plist
 			If ci.Display.Trim.Length > 0 Then
