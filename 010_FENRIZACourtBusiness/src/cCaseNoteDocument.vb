@@ -175,6 +175,7 @@ Public Class cCaseNoteDocument
                         str.Close()
                         str.Dispose()
                     End If
+                    bi.Dispose()
                 End Try
             Next
         End If
