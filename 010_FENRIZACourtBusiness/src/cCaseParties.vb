@@ -870,7 +870,7 @@ Public Class cCaseParties
               secondList = firstList.ToList
             End If
             If secondList.Count() > 0 Then
-              casePartyInt = secondList.Item(0).CasePartyID
+              casePartyInt = secondList.Item(0).PartyID
               If secondList.Item(0).Attorneys.Count > 0 Then
                 partyKey = secondList.Item(0).Attorneys.Item(0).PartyID
               End If
@@ -899,7 +899,7 @@ Public Class cCaseParties
               secondList = firstList.ToList
             End If
             If secondList.Count() > 0 Then
-              casePartyInt = secondList.Item(0).CasePartyID
+              casePartyInt = secondList.Item(0).PartyID
               If secondList.Item(0).Attorneys.Count > 0 Then
                 partyKey = secondList.Item(0).Attorneys.Item(0).PartyID
               End If
