@@ -79,15 +79,18 @@ Public Class cCaseParty
             Return String.Empty
         End Get
     End Property
-    Private Const _DaysInYear As Double = 365.25
+    Friend Shared Function WholeYears(ByVal fromDate As Date, ByVal toDate As Date) As Int32
+        Dim years As Int32 = toDate.Year - fromDate.Year
+        If toDate.Date < fromDate.Date.AddYears(years) Then years -= 1
+        Return years
+    End Function
     Public ReadOnly Property CurrentAge() As Int32
         Get
             Dim nCurrentAge As Int32 = 0
             If Party IsNot Nothing AndAlso Party.DOB > Date.MinValue Then
-                ' Whole years are computed as days divided by 365.25, truncated, against the
-                ' database clock. 7305 days gives 20.0, so 20; 7304 days gives 19.997, so 19. An
-                ' unset DOB gives 0.
-                nCurrentAge = CInt(Microsoft.VisualBasic.Int(DateDiff(DateInterval.Day, Party.DOB, GlobalClass.Database.GetCurrentDateTime) / _DaysInYear))
+                ' Whole years are counted by calendar birthdays reached, against the database
+                ' clock. An unset DOB gives 0.
+                nCurrentAge = WholeYears(Party.DOB, GlobalClass.Database.GetCurrentDateTime)
             End If
             Return nCurrentAge
         End Get
@@ -100,7 +103,7 @@ Public Class cCaseParty
             ' Uses the case open date instead of today. It returns 0 if either date is unset or
             ' the case is not reachable.
             If Party IsNot Nothing AndAlso Party.DOB > Date.MinValue AndAlso c IsNot Nothing AndAlso c.CaseOpenDate > Date.MinValue Then
-                nCaseOpenAge = CInt(Microsoft.VisualBasic.Int(DateDiff(DateInterval.Day, Party.DOB, c.CaseOpenDate) / _DaysInYear))
+                nCaseOpenAge = WholeYears(Party.DOB, c.CaseOpenDate)
             End If
             Return nCaseOpenAge
         End Get
@@ -119,8 +122,7 @@ Public Class cCaseParty
             ' assigned. Reassigning the same object must not close it out from under this case
             ' party.
             If _Party IsNot Nothing AndAlso _Party IsNot value Then
-                GlobalClass.CloseGlobalParty(_Party)
-                _Party = Nothing
+                ClearParty()
             End If
             _Party = value
             ' When the ID changes, the PartyID setter below calls ClearParty. That closes and
