@@ -980,12 +980,11 @@ Public Class cCaseProcessAction
         If Not _case Is Nothing Then
             GlobalClass.CloseGlobalCase(_case)
             _case = Nothing
+        End If
 
-            If Not _OriginatingCase Is Nothing Then
-                _OriginatingCase.Dispose()
-                _OriginatingCase = Nothing
-            End If
-
+        If Not _OriginatingCase Is Nothing Then
+            _OriginatingCase.Dispose()
+            _OriginatingCase = Nothing
         End If
 
         MyBase.Dispose()
@@ -1457,7 +1456,7 @@ Public Class cCaseProcessAction
                                         Dim splitDefaultImages = docketcode.DefaultImage.Split(",")
                                         If splitDefaultImages IsNot Nothing AndAlso splitDefaultImages.Count > 0 Then
                                             For Each splitImage As String In splitDefaultImages
-                                                If Not (String.IsNullOrEmpty(splitImage)) AndAlso String.Compare(splitImage, ProcessActionType.ProcessActionTypeCode, True) = 0 Then
+                                                If Not (String.IsNullOrEmpty(splitImage)) AndAlso String.Compare(splitImage.Trim, ProcessActionType.ProcessActionTypeCode.Trim, True) = 0 Then
                                                     ' Associate CurrentStatusDocket and the master Docket so that the image in the master ( lying in the issued directory) is attached to the current docket
                                                     If Not dock.Documents(0) Is Nothing AndAlso dock.Documents(0).Count > 0 Then
                                                         Dim currentDoc As cDocument = Nothing
@@ -1545,7 +1544,7 @@ Public Class cCaseProcessAction
 
             If CurrentStatusDocket.Documents(0) IsNot Nothing AndAlso CurrentStatusDocket.Documents(0).Count > 0 Then
                 ' ProcessSingleSave stays True while documents are stamped and is turned off
-                ' just before the docket is saved.
+                ' once stamping ends, before any docket save.
                 CurrentStatusDocket.ProcessSingleSave = True
                 For Each doc As cDocument In CurrentStatusDocket.Documents(0).ToList
                     If doc.HasImage Then
@@ -1558,15 +1557,15 @@ Public Class cCaseProcessAction
 
                 Next
 
+                CurrentStatusDocket.ProcessSingleSave = False
                 If saveRequired Then
-                    CurrentStatusDocket.ProcessSingleSave = False
                     CurrentStatusDocket.Save()
                 End If
 
             End If
 
             If GlobalClass.Settings.StoreDocumentsAsPdfA Then
-                CurrentStatusDocket.Documents(0).CheckConvertForPDFA()
+                If CurrentStatusDocket.Documents(0) IsNot Nothing Then CurrentStatusDocket.Documents(0).CheckConvertForPDFA()
 
                 'see if need to save for multi-case
                 If GlobalClass.Settings.AllowMultiCaseActiveProcesses AndAlso WarrantNumber.Trim.Length > 0 Then
@@ -1623,6 +1622,7 @@ Public Class cCaseProcessAction
             For Each parsestring As String In list
                 Dim prop As String = Nothing
                 valueString = Nothing
+                value = Nothing
                 If Not [String].IsNullOrEmpty(parsestring) AndAlso parsestring.First() = "{"c AndAlso parsestring.Last() = "}"c Then
                     prop = parsestring.Trim(breakChar)
                     If Not [String].IsNullOrEmpty(prop) Then
@@ -1769,7 +1769,7 @@ Public Class cCaseProcessAction
 
                             End If
                             'update fees
-                            If (transferredcase.CaseCharges.Count > 0) Then
+                            If transferredcase IsNot Nothing AndAlso (transferredcase.CaseCharges.Count > 0) Then
                                 If (CType(transferredcase.CaseCharges.GetFirstItemInCollection(), cCaseCharge).ArrestDate = DateTime.MinValue) Then
                                     CType(transferredcase.CaseCharges.GetFirstItemInCollection(), cCaseCharge).ArrestDate = Now()
                                 End If
@@ -1780,8 +1780,10 @@ Public Class cCaseProcessAction
                             ' Recorded here so SaveSingleCaseCPA raises
                             ' ProcessActionTriggeredCaseTransfer once its other steps are
                             ' done.
-                            _caseWasTransferred = True
-                            _caseIDTransferredTo = transferredcase.CaseID
+                            If transferredcase IsNot Nothing Then
+                                _caseWasTransferred = True
+                                _caseIDTransferredTo = transferredcase.CaseID
+                            End If
                         Catch ex As Exception
                             Throw
                         Finally
