@@ -64,15 +64,10 @@ Public Class cCaseProcessActions
                     With lcCPA
                         If Me.ParentItem IsNot Nothing AndAlso TypeOf (Me.ParentItem) Is cCase Then .CaseID = Me.ParentItem.ID
 
-                        ' A blank reason leaves the reason code from SetDefaultValues. A
-                        ' reason found in the "ProcessActionReason" lookup group is stored as
-                        ' its description, and any other reason is stored as given.
+                        ' A blank reason leaves the reason code from SetDefaultValues; any other
+                        ' reason code is stored as given.
                         If psReasonCode.Trim <> String.Empty Then
-                            If GlobalClass.Lookups.GetByCodeLookupGroup(psReasonCode, "ProcessActionReason") Is Nothing Then
-                                .ProcessActionReasonCode = psReasonCode
-                            Else
-                                .ProcessActionReasonCode = GlobalClass.Lookups.GetByCodeLookupGroup(psReasonCode, "ProcessActionReason").Description
-                            End If
+                            .ProcessActionReasonCode = psReasonCode
                         End If
 
                         .ProcessActionTypeID = pcProcessActionType.ProcessActionTypeID
