@@ -49,13 +49,15 @@ Public Class cCaseProgram
             ' description stays Nothing and the lookup repeats on every read.
             If String.IsNullOrEmpty(_programTypeDescription) OrElse _prevProgramnType <> ProgramType Then
 
-                ' An empty ProgramType skips the lookup and returns whatever was cached before.
+                ' An empty ProgramType skips the lookup and returns Nothing.
+                _prevProgramnType = ProgramType
+                _programTypeDescription = Nothing
                 If String.IsNullOrEmpty(ProgramType) = False Then
-                    _prevProgramnType = ProgramType
                     ' The group specific to the court type is tried first, then the plain
-                    ' "ProgramType" group. This needs ParentCasePrograms and its ParentCase to be
-                    ' set.
-                    Dim pt1 As cLookup = Me.GlobalClass.Lookups.GetByCodeLookupGroup(ProgramType, "ProgramType" & Me.ParentCasePrograms.ParentCase.CourtTypeCode)
+                    ' "ProgramType" group. The first is skipped when ParentCasePrograms or its
+                    ' ParentCase is not set.
+                    Dim pt1 As cLookup = Nothing
+                    If Me.ParentCasePrograms IsNot Nothing AndAlso Me.ParentCasePrograms.ParentCase IsNot Nothing Then pt1 = Me.GlobalClass.Lookups.GetByCodeLookupGroup(ProgramType, "ProgramType" & Me.ParentCasePrograms.ParentCase.CourtTypeCode)
                     If pt1 Is Nothing Then pt1 = Me.GlobalClass.Lookups.GetByCodeLookupGroup(ProgramType, "ProgramType")
 
                     _programTypeDescription = If(pt1 Is Nothing, Nothing, pt1.Description)
