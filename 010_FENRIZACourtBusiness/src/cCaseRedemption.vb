@@ -331,15 +331,15 @@ Public Class cCaseRedemption
     End Sub
 
     ''' <summary>
-    ''' Recursion ends at the first redeemer with no prior redeemer. Each step adds this
-    ''' redemption's day count, from its most recent prior payment date to its end date, times
+    ''' Recursion ends at the first redeemer with no prior redeemer. Each step adds the current
+    ''' prior redeemer's day count, from its most recent prior payment date to its end date, times
     ''' the earlier redeemer's per-diem. The running total is passed down as resultValue.
     ''' </summary>
     Private Function OtherPriorRedeemerInterest_Rec(ByVal priorRedeemer As cCaseRedemption, ByVal previousPriorRedeemer As cCaseRedemption, ByVal resultValue As Decimal) As Decimal
         If IsNothing(previousPriorRedeemer) Then
             Return resultValue
         Else
-            resultValue += (GlobalClass.GetDateDiff(Me.MostRecentPriorRedeemer.RedemptionPaymentReceivedDate, Me.RedemptionEndDate) * previousPriorRedeemer.InterestPerDiem)
+            resultValue += (GlobalClass.GetDateDiff(previousPriorRedeemer.RedemptionPaymentReceivedDate, priorRedeemer.RedemptionEndDate) * previousPriorRedeemer.InterestPerDiem)
             Return Me.OtherPriorRedeemerInterest_Rec(previousPriorRedeemer, previousPriorRedeemer.MostRecentPriorRedeemer, resultValue)
         End If
     End Function
