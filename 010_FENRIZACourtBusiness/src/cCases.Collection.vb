@@ -31,7 +31,7 @@ Public Class cCases
 
             ' Rows with a null or zero CaseID are excluded, so only bonds already assigned to
             ' a case yield cases.
-            Dim sSQL As String = "SELECT DISTINCT cb.CaseID FROM tblCaseBond WITH (NOLOCK) cb WHERE cb.BondID = @BondID  AND ISNULL(cb.CaseID,0) <> 0"
+            Dim sSQL As String = "SELECT DISTINCT cb.CaseID FROM tblCaseBond cb WITH (NOLOCK) WHERE cb.BondID = @BondID  AND ISNULL(cb.CaseID,0) <> 0"
 
             Using lcmd As DbCommand = _DB.GetCommand(sSQL)
                 lcmd.Parameters.Add(_DB.Param("BondID", piBondId))
