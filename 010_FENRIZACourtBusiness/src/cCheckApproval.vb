@@ -189,6 +189,7 @@ Public MustInherit Class cBaseCheckApproval
 			Return _Status
 		End Get
 		Set(Value As String)
+			If Value Is Nothing Then Value = String.Empty
 			If _Status <> Value Then
 				' The comparison uses the untrimmed value, but the field keeps the trimmed
 				' one. Setting "Hold " over a stored "Hold" counts as a change: ValueChanged
@@ -219,6 +220,7 @@ Public MustInherit Class cBaseCheckApproval
 			' Works the same way as Status, with a 500 limit matching varchar(500). The
 			' untrimmed comparison, the check before trimming and the handling of Nothing all
 			' apply here too.
+			If Value Is Nothing Then Value = String.Empty
 			If _Comment <> Value Then
 				If Value.Length > 500 Then
 					Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
