@@ -30,6 +30,7 @@ Public Class cCheckDetailImages
             SQLcmd.Parameters.Add(_DB.Param("@CheckDetailID", pCheckDetailID))
             Load(SQLcmd)
             SQLcmd.Dispose()
+            Return Me.Count
         End If
     End Function
 
