@@ -55,7 +55,7 @@ Public Class cChecks
 
         Dim oCMD As DbCommand = _DB.GetCommand(strSQL)
         oCMD.Parameters.Add(_DB.Param("@CaseBondID", pCaseBondID))
-        Load(oCMD)
+        LoadByCaseBondID = Load(oCMD)
         oCMD.Dispose()
     End Function
 
@@ -67,7 +67,7 @@ Public Class cChecks
 
         Dim oCMD As DbCommand = _DB.GetCommand(strSQL)
         oCMD.Parameters.Add(_DB.Param("@TransactionID", pTransactionID))
-        Load(oCMD)
+        LoadByTransactionID = Load(oCMD)
         oCMD.Dispose()
     End Function
 
