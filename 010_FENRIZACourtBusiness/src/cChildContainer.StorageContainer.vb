@@ -58,7 +58,11 @@ Public Class cChildContainer
             _storageContainer = pStorageContainer
             _storageContainer.ParentCollection = ParentCollection
         Else
-            _storageContainer.Dispose()
+            If Not _storageContainer Is pStorageContainer Then
+                _storageContainer.Dispose()
+            End If
+            _storageContainer = pStorageContainer
+            _storageContainer.ParentCollection = ParentCollection
         End If
     End Sub
 
@@ -67,6 +71,10 @@ Public Class cChildContainer
     ''' </summary>
     Public Function FindContainer(ByVal pID As Integer) As cStorageContainer
         Dim lcontainer As cStorageContainer
+
+        If Container Is Nothing Then
+            Return Nothing
+        End If
 
         If Container.ChildContainers Is Nothing OrElse Not Container.ChildContainers.Count > 0 Then
             If Container.StorageContainerID = pID Then
