@@ -36,10 +36,13 @@ Public Class cCloseout
 		' load whatever their location.
 		Dim lDBCmd As System.Data.Common.DbCommand = MyBase._DB.GetCommand("SELECT * FROM tblTransactionPayment A WITH (NOLOCK) INNER JOIN tblTransaction T WITH (NOLOCK) ON A.TransactionID = T.TransactionID  WHERE " &
 									 IIf(CloseoutID > 0, "A.CloseoutID=" & CloseoutID.ToString() & " OR ", "").ToString & "(A.CashierByUserID=" & CashierByUserID.ToString & " AND A.CashierDate>='" & CloseoutDate.ToString("MM/dd/yyyy") & "' AND A.CashierDate<'" & CloseoutDate.AddDays(1).ToString("MM/dd/yyyy") & "' AND A.CloseoutID=0 AND A.PaymentTypeID IN (SELECT PaymentTypeID FROM tblPaymentType WITH (NOLOCK) WHERE IncludeInCloseout=1) AND T.PaymentLocation = @PaymentLocation )")
-		' A Nothing location is sent as an empty string.
-		lDBCmd.Parameters.Add(MyBase._DB.Param("@PaymentLocation", If(payloc, "")))
-		TransactionPayments.Load(lDBCmd)
-		lDBCmd.Dispose()
+		Try
+			' A Nothing location is sent as an empty string.
+			lDBCmd.Parameters.Add(MyBase._DB.Param("@PaymentLocation", If(payloc, "")))
+			TransactionPayments.Load(lDBCmd)
+		Finally
+			lDBCmd.Dispose()
+		End Try
 		SetSystemPayments()
 		UpdateOverShort()
 	End Sub
