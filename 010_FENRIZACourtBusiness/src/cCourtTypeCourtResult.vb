@@ -196,7 +196,7 @@ Public Class cCourtTypeCourtResult
                 ' The case's judge takes priority. The current event's judge is used only when
                 ' the case has none.
                 If pcase.Judge Is Nothing Then
-                    ShowSelectNextEvent(pcase, pcurrentevent.Judge, pcurrentevent, selectedEvents, continuedCases)
+                    ShowSelectNextEvent(pcase, If(pcurrentevent Is Nothing, Nothing, pcurrentevent.Judge), pcurrentevent, selectedEvents, continuedCases)
                 Else
                     ShowSelectNextEvent(pcase, pcase.Judge, pcurrentevent, selectedEvents, continuedCases)
                 End If
@@ -468,7 +468,7 @@ Public Class cCourtTypeCourtResult
 
                     ' With no new case, the action, its event link and the active-process flag
                     ' all go on the original case, which is then saved.
-                    pcaseProcessAction.CaseEventID = thCaseEvent.CaseEventID
+                    If thCaseEvent IsNot Nothing Then pcaseProcessAction.CaseEventID = thCaseEvent.CaseEventID
                     pcase.SetActiveProcessFlag()
                     pcase.Save()
 
