@@ -71,11 +71,11 @@ Public Class cCourtTypeDivisions
 			Next
 			For Each ct As cCourtTypeDivision In Me
 				If iSum > 0 Then
-					iCalc = CInt(Math.Ceiling(ct.AssignmentCounter / iSum - ct.CaseLoadPercent) * 100)
+					iCalc = CInt(Math.Ceiling((ct.AssignmentCounter / iSum - ct.CaseLoadPercent) * 100))
 				Else
-					' When no row has been assigned yet, the row with the smallest CaseLoadPercent
+					' When no row has been assigned yet, the row with the largest CaseLoadPercent
 					' wins.
-					iCalc = (ct.CaseLoadPercent * 100)
+					iCalc = -(ct.CaseLoadPercent * 100)
 				End If
 				If iCalc < iMinVal Then
 					ctd = ct
