@@ -139,9 +139,13 @@ Public Class cDMSFile : Implements IDisposable
     Public Function WriteOutTiff(ByVal psFileName As String, ByVal piTiffIndex As Integer) As Integer
         ' FileMode.Create replaces any existing file of that name.
         Dim fs As New IO.FileStream(psFileName, IO.FileMode.Create)
-        Dim iReturn As Integer = WriteOutTiff(fs, piTiffIndex)
-        fs.Close()
-        fs.Dispose()
+        Dim iReturn As Integer
+        Try
+            iReturn = WriteOutTiff(fs, piTiffIndex)
+        Finally
+            fs.Close()
+            fs.Dispose()
+        End Try
         Return iReturn
     End Function
 
