@@ -157,6 +157,7 @@ Public Class cDisbursementManager
         End If
 
         ' The leftover is the global payment balances minus the check amounts, floored at zero.
+        If mf Is Nothing Then Exit Sub
         mTotalDisbursements = mf.GlobalPayments.Sum(Function(x) x.Balance)
         mTotalChecks = 0.0
         For i As Integer = 0 To _checks.Count - 1
@@ -164,6 +165,7 @@ Public Class cDisbursementManager
         Next
 
         If Not _claimRemainder Then
+            _claimRemainderAmount = 0.0
             _depositorAmount = mTotalDisbursements
             If _depositorAmount < 0.0 Then _depositorAmount = 0.0
         Else
@@ -191,7 +193,7 @@ Public Class cDisbursementManager
             ndx += 1
         Next
 
-        FeeMaxUser.Item(ndx) = CDec(amount)
+        If ndx < FeeMaxUser.Count Then FeeMaxUser.Item(ndx) = CDec(amount)
     End Sub
     ''' <summary>
     ''' Moves money from the refund to a check the manager already holds. For example, a refund of
@@ -389,6 +391,7 @@ Public Class cDisbursementManager
     Next
 
     If Not _claimRemainder Then
+      _claimRemainderAmount = 0.0
       _depositorAmount = mRemainderAmount
       If _depositorAmount < 0.0 Then _depositorAmount = 0.0
     Else
@@ -427,6 +430,7 @@ Public Class cDisbursementManager
     Next
 
     If Not _claimRemainder Then
+      _claimRemainderAmount = 0.0
       _depositorAmount = mRemainderAmount
       If _depositorAmount < 0.0 Then _depositorAmount = 0.0
     Else
