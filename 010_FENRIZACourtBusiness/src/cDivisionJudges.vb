@@ -162,9 +162,9 @@ Public Class cDivisionJudges
     For Each judge As cDivisionJudge In Me.DivisionJudgesNotRecused
       'get the percent count
       If countSum <= 0 Then
-        ' Convert.ToInt32 rounds half to even: a CaseLoadPercent of 0.125 gives 12, 0.25 gives
-        ' 25.
-        judgePercent = Convert.ToInt32(judge.CaseLoadPercent * 100D)
+        ' Convert.ToInt32 rounds half to even and the result is negated so the largest share scores
+        ' lowest: a CaseLoadPercent of 0.125 gives -12, 0.25 gives -25.
+        judgePercent = -Convert.ToInt32(judge.CaseLoadPercent * 100D)
       Else
         'Use the count for the judge to calculate the count sum percentage the judge contributes
         'and then subtract the percentage that the judge represents which is the load percent
