@@ -29,6 +29,7 @@ Imports CourtFunctions = FENRIZA.Court.Business.cCourtFunctions
   ''' time. The collection is then reloaded with 0.
   ''' </summary>
   Private Sub cDocketCode_DeleteParentComplete(row As IPTGRow) Handles Me.DeleteParentComplete
+    If PartyDocketCodes Is Nothing Then Exit Sub
     For Each ChildRow In PartyDocketCodes
       ChildRow.DocketCodeID = Me.DocketCodeID
       ChildRow.Save()
