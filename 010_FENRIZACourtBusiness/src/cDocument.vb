@@ -410,6 +410,8 @@ Public Class cDocument
                 _eRecordObject.Load(Me.eRecordID)
                 If _eRecordObject.ID <= 0 Then
                     MyBase._GlobalClass.LogMessage("Document ID# " & Me.ID & " for " & Me.SourceTableName & " (" & Me.SourceTableID.ToString & ") was linking to nonexisting tblERecord record ID# " & Me.eRecordID, Nothing, TraceEventType.Warning, False)
+                    _eRecordObject.Dispose()
+                    _eRecordObject = Nothing
                     Return Nothing
                 End If
             End If
@@ -775,7 +777,7 @@ Public Class cDocument
     Public Property ImageStream() As System.IO.Stream
         Get
             Dim UseImageWebService As Boolean = False
-            If Me._ImageStream Is Nothing OrElse Not Me._ImageStream.CanRead OrElse Me._ImageStream.Length = 0 Then
+            If Me._ImageStream Is Nothing OrElse Not Me._ImageStream.CanRead OrElse Me._ImageStream.Length = 0 OrElse System.Reflection.Assembly.GetEntryAssembly Is Nothing Then
                 If System.Reflection.Assembly.GetEntryAssembly IsNot Nothing Then
                     ' Desktop application, so we can access appSettings Setting
                     If Me._GlobalClass.Settings.DesktopUseImageWebService Then
@@ -824,7 +826,7 @@ Public Class cDocument
     Public Sub StreamGetImage()
         ' The temporary name is created once and reused by later calls.
         If Me.MediaFileName.Length = 0 Then
-            Me.GetMediaFileName()
+            _mediaFileName = Me.GetMediaFileName()
         End If
 
         ' These settings and the connection string are copied on the calling thread. The worker
@@ -980,6 +982,7 @@ Public Class cDocument
                                         End If
                                     Loop
                                 Catch exStreamToFile As Exception
+                                    Throw
                                 End Try
                             End If
 
@@ -1083,8 +1086,8 @@ Public Class cDocument
             Dim lowestPageSequence = 10000
             For Each d In MyBase.ParentDocuments
                 If String.Equals(d.DocumentDescription, Me.DocumentDescription, StringComparison.OrdinalIgnoreCase) Then
-                    If d.PageSequence < lowestPageSequence Then
-                        lowestPageSequence = d.PageSequence
+                    If d.PageSequenceWithoutOffset() < lowestPageSequence Then
+                        lowestPageSequence = d.PageSequenceWithoutOffset()
                     End If
                 End If
             Next
@@ -1867,13 +1870,10 @@ Public Class cDocument
         Catch ex As Exception
             Throw New ApplicationException("Could not save image: " + ex.Message, ex)
         Finally
-            ' The FileStream opened here is disposed only when closeStream is True; this overload
-            ' defaults it to False.
+            ' The FileStream opened here is always disposed once the save is done.
             If Not fs Is Nothing Then
-                If closeStream Then
-                    fs.Dispose()
-                    fs = Nothing
-                End If
+                fs.Dispose()
+                fs = Nothing
             End If
         End Try
 
@@ -2370,10 +2370,10 @@ Public Class cDocument
         End If
         Dim customTopStampLocation As String = GlobalClass.Settings.CustomTopStampLocation
         If Not String.IsNullOrEmpty(customTopStampLocation) Then
-            ' Enum.Parse is case-sensitive here and throws for a name that is not a StampLocation
-            ' member.
-            Dim StampLocation As ElvaRo.TiffUtilities.StampLocation = CType([Enum].Parse(GetType(ElvaRo.TiffUtilities.StampLocation), customTopStampLocation), ElvaRo.TiffUtilities.StampLocation)
-            topstampsetting.Location = StampLocation
+            ' The name is matched case-sensitively; a name that is not a StampLocation member
+            ' leaves the location as it is.
+            Dim StampLocation As ElvaRo.TiffUtilities.StampLocation
+            If [Enum].TryParse(Of ElvaRo.TiffUtilities.StampLocation)(customTopStampLocation, StampLocation) Then topstampsetting.Location = StampLocation
         End If
 
         Dim dataString As String = "Warrant # {{WarrantNumber}}"
@@ -2558,7 +2558,14 @@ Public Class cDocument
             sourceStream.Dispose()
         End If
 
-        Return StreamSaveimage(path, Me.DocumentFullPath, forceoverwrite)
+        Try
+            Return StreamSaveimage(path, Me.DocumentFullPath, forceoverwrite)
+        Finally
+            Try
+                IO.File.Delete(path)
+            Catch
+            End Try
+        End Try
 
     End Function
 
@@ -2685,7 +2692,7 @@ Public Class cDocument
         ' The field is switched, not the property, so the original stream just loaded is kept and
         ' saved as the current image.
         Me._eImageAccessType = eImageAccessType.Current
-        Me.DocumentExtension = Me.DocumentExtension
+        Me.DocumentExtension = Me.OriginalDocumentExtension
         Dim newStream As New MemoryStream(CType(stream.Length, Integer))
         ElvaRo.[Shared].CopyStream(stream, newStream)
         ' Saved with force so the existing current image is replaced.
@@ -2895,8 +2902,13 @@ Public Class cDocument
                     DBCmd.Parameters.Add(Me._DB.Param("ID", Me.ID))
                     ' SequentialAccess lets GetBytes read a range without loading the whole blob.
                     Dim FileDataReader As System.Data.Common.DbDataReader = Me._DB.GetDataReader(DBCmd, System.Data.CommandBehavior.SequentialAccess)
-                    bytesRead = FileDataReader.GetBytes(0, offset, buffer, 0, length)
-                    Me._DB.CloseDataReader(FileDataReader, DBCmd)
+                    Try
+                        If FileDataReader.Read() Then
+                            bytesRead = FileDataReader.GetBytes(0, offset, buffer, 0, length)
+                        End If
+                    Finally
+                        Me._DB.CloseDataReader(FileDataReader, DBCmd)
+                    End Try
                     DBCmd.Dispose()
 
             End Select
@@ -3418,12 +3430,13 @@ Public Class cDocument
                                                 fmt.LineAlignment = StringAlignment.Near
                                                 Using txtBitMap As New Bitmap(renderWidth, renderHeight)
                                                     Using textCanvas As Graphics = Graphics.FromImage(txtBitMap)
-                                                        Dim f As New System.Drawing.Font("Arial", _cFontWidthPixels, System.Drawing.GraphicsUnit.Point)
-                                                        Dim theSize As System.Drawing.SizeF = textCanvas.MeasureString(sDateToStamp, f)
-                                                        Dim sizeArea As New RectangleF(New Point(0, 0), theSize)
+                                                        Using f As New System.Drawing.Font("Arial", _cFontWidthPixels, System.Drawing.GraphicsUnit.Point)
+                                                            Dim theSize As System.Drawing.SizeF = textCanvas.MeasureString(sDateToStamp, f)
+                                                            Dim sizeArea As New RectangleF(New Point(0, 0), theSize)
 
-                                                        textCanvas.FillRectangle(Brushes.White, sizeArea)
-                                                        textCanvas.DrawString(sDateToStamp, f, Brushes.Black, sizeArea, fmt)
+                                                            textCanvas.FillRectangle(Brushes.White, sizeArea)
+                                                            textCanvas.DrawString(sDateToStamp, f, Brushes.Black, sizeArea, fmt)
+                                                        End Using
                                                     End Using
                                                     Using stampCanvas As Graphics = Graphics.FromImage(colorConversionPicture)
                                                         stampCanvas.DrawImage(txtBitMap, New Point(x1, y1))
@@ -3442,7 +3455,14 @@ Public Class cDocument
                                             ' ImageStamped is set after SaveImage has already
                                             ' saved, so Save runs again to store it.
                                             Save()
+                                            Try
+                                                File.Delete(filename2)
+                                            Catch
+                                            End Try
                                         Finally
+                                            If colorConversionPicture IsNot Nothing Then
+                                                colorConversionPicture.Dispose()
+                                            End If
                                         End Try
                                     Finally
                                         If gp IsNot Nothing Then
@@ -3450,6 +3470,10 @@ Public Class cDocument
                                         End If
                                     End Try
                                 End Using
+                                Try
+                                    File.Delete(filename)
+                                Catch
+                                End Try
                             End Using
                         End Using
                     End Using
@@ -3703,8 +3727,8 @@ Public Class cDocument
 
             Dim customTopStampLocation As String = MyBase._GlobalClass.Settings.CustomTopStampLocation
             If Not String.IsNullOrEmpty(customTopStampLocation) Then
-                Dim StampLocation As ElvaRo.TiffUtilities.StampLocation = CType([Enum].Parse(GetType(ElvaRo.TiffUtilities.StampLocation), customTopStampLocation), ElvaRo.TiffUtilities.StampLocation)
-                topstampsetting.Location = StampLocation
+                Dim StampLocation As ElvaRo.TiffUtilities.StampLocation
+                If [Enum].TryParse(Of ElvaRo.TiffUtilities.StampLocation)(customTopStampLocation, StampLocation) Then topstampsetting.Location = StampLocation
             End If
 
             lResultList.Add(topstampsetting)
@@ -4026,21 +4050,19 @@ Public Class cDocument
 
             Me.DocumentEndorsements.Refresh()
             For Each endorse In endorsements
-                ' A document with PageCount 0 is treated as one page. Because j starts at 1, j > 0
-                ' always holds, so the first-page-only test below reduces to j > 1. Such
-                ' endorsements therefore go on page 1 of every document, whatever its
-                ' PageSequence.
+                ' A document with PageCount 0 is treated as one page. First-page-only
+                ' endorsements go only on page 1 of the document whose PageSequence is 1.
                 For j = 1 To If(Me.PageCount = 0, 1, PageCount)
                     'apply the stamp to the page
 
-                    If endorse.StampFirstPageOnly AndAlso (Not (Me.PageSequence = 1 OrElse j > 0) OrElse j > 1) Then
+                    If endorse.StampFirstPageOnly AndAlso (Me.PageSequence <> 1 OrElse j > 1) Then
                         'skip stampfirstonly endorsement for subsequent pages
                         Continue For
                     End If
 
                     ' An endorsement already recorded for this page is not applied a second time.
                     Dim existingStamp As cDocumentEndorsement = DocumentEndorsements.Where(Function(x) x.EndorsementID = endorse.ID AndAlso
-                               x.Page = j).FirstOrDefault
+                               x.Page = If(eDocumentExtension = eImageType.PDF, j, 0)).FirstOrDefault
                     If Not existingStamp Is Nothing Then
                         Continue For 'skip if exists
                     End If
@@ -4150,8 +4172,8 @@ Public Class cDocument
 
             Dim customTopStampLocation As String = MyBase._GlobalClass.Settings.CustomTopStampLocation
             If Not String.IsNullOrEmpty(customTopStampLocation) Then
-                Dim StampLocation As ElvaRo.TiffUtilities.StampLocation = CType([Enum].Parse(GetType(ElvaRo.TiffUtilities.StampLocation), customTopStampLocation), ElvaRo.TiffUtilities.StampLocation)
-                topstampsetting.Location = StampLocation
+                Dim StampLocation As ElvaRo.TiffUtilities.StampLocation
+                If [Enum].TryParse(Of ElvaRo.TiffUtilities.StampLocation)(customTopStampLocation, StampLocation) Then topstampsetting.Location = StampLocation
             End If
             lResultList.Add(topstampsetting)
 
