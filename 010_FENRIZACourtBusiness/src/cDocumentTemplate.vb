@@ -579,7 +579,7 @@ Public Class cDocumentTemplateVersion
     Public Sub LoadSignatures(q As cQuery)
         If Not _signaturesLoaded Then
             Dim qsHeaders As New cQuerySaveHeaders(_DB, GlobalClass)
-            qsHeaders.LoadBySourceTableNameSourceTableIDQueryID("DocumentTemplateVersion", _Template.ID, q.QueryID)
+            qsHeaders.LoadBySourceTableNameSourceTableIDQueryID("DocumentTemplateVersion", ID, q.QueryID)
             QuerySaveHeader = qsHeaders.FirstOrDefault
 
             If QuerySaveHeader IsNot Nothing Then
