@@ -69,12 +69,15 @@ Public MustInherit Class cBaseDocumentTemplateOrders
         " WHERE DocumentTemplateOrderID = @DocumentTemplateOrderID"
 
         Dim thisCommand = _DB.GetCommand(Sql)
-        thisCommand.Parameters.Add(_DB.Param("@DocumentTemplateOrderID", pDocumentTemplateOrderID))
-        ' Load returns the number of rows read. On a primary key this is 0 or 1, for example 0
-        ' when no row has that ID.
-        Dim Count As Int32 = Load(thisCommand)
-        thisCommand.Dispose()
-        Return Count
+        Try
+            thisCommand.Parameters.Add(_DB.Param("@DocumentTemplateOrderID", pDocumentTemplateOrderID))
+            ' Load returns the number of rows read. On a primary key this is 0 or 1, for example 0
+            ' when no row has that ID.
+            Dim Count As Int32 = Load(thisCommand)
+            Return Count
+        Finally
+            thisCommand.Dispose()
+        End Try
     End Function
 
     <Description("Get an object in this collection based on the PK_tblDocumentTemplateOrder index on the DocumentTemplateOrderID column (PRIMARY KEY)"), Category("IndexBasedGetBy")> _
