@@ -397,6 +397,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _CaseNumber
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _CaseNumber <> Value Then
                 ' The 100-character limit is tested before trimming. For example, 98 characters
                 ' plus three trailing spaces (101 in all) throws, even though only 98 would be
@@ -448,6 +449,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
         Set(ByVal Value As String)
             ' This column has no length limit here (MaxLength -1), so any length is accepted and
             ' then trimmed.
+            If Value Is Nothing Then Value = String.Empty
             If _FieldList <> Value Then
                 ValueChanged("FieldList", _FieldList, Value)
                 ' Each of the free-text columns (FieldList, FieldValues, Description,
@@ -470,6 +472,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _FieldValues
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _FieldValues <> Value Then
                 ValueChanged("FieldValues", _FieldValues, Value)
                 _FieldValues = Value.Trim()
@@ -570,6 +573,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _Title
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Title <> Value Then
                 ' The limit is checked on the untrimmed text, the same as CaseNumber: leading or
                 ' trailing spaces count toward the 100.
@@ -592,6 +596,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _Description
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _Description <> Value Then
                 ValueChanged("Description", _Description, Value)
                 _Description = Value.Trim()
@@ -649,6 +654,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _DocumentType
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _DocumentType <> Value Then
                 ' The 50-character limit counts leading and trailing spaces, because trimming
                 ' happens only after the check.
@@ -752,6 +758,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _PromptSelection
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _PromptSelection <> Value Then
                 ValueChanged("PromptSelection", _PromptSelection, Value)
                 _PromptSelection = Value.Trim()
@@ -771,6 +778,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
             Return _FilingResponse
         End Get
         Set(ByVal Value As String)
+            If Value Is Nothing Then Value = String.Empty
             If _FilingResponse <> Value Then
                 ValueChanged("FilingResponse", _FilingResponse, Value)
                 _FilingResponse = Value.Trim()
@@ -934,7 +942,7 @@ Public MustInherit Class cBaseDocumentTemplateVersion
     Protected _CreateByUserId As Integer = 0
 
     ''' <summary>
-    ''' This holds the cache for DocumentTemplateOrders. Only the ID setter and Dispose clear it.
+    ''' This holds the cache for DocumentTemplateOrders. The ID setter, Dispose and a failed load clear it.
     ''' </summary>
     Protected _FKT_DocumentTemplateOrders As cDocumentTemplateOrders = Nothing
 
@@ -948,8 +956,8 @@ Public MustInherit Class cBaseDocumentTemplateVersion
     Public Overridable ReadOnly Property DocumentTemplateOrders() As cDocumentTemplateOrders
         Get
             ' The order rows are loaded once, on first read, and the same collection is returned
-            ' after that. It is rebuilt only after the ID setter or Dispose clears the cached
-            ' field.
+            ' after that. It is rebuilt only after the ID setter, Dispose or a failed load clears
+            ' the cached field.
             If _FKT_DocumentTemplateOrders Is Nothing Then
                 ' The collection gets the _GlobalClass field rather than the GlobalClass property.
                 ' When the shared globals are in use, that field is Nothing.
