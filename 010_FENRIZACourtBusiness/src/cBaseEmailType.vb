@@ -124,6 +124,10 @@ Public MustInherit Class cBaseEmailType
     Category("Field Change Events")> Public Event BodyChanged As EventHandler
     <Description("Event fired when the value in the ""Description"" property changes."), _
     Category("Field Change Events")> Public Event DescriptionChanged As EventHandler
+    <Description("Event fired when the value in the ""ProgramControl"" property changes."), _
+    Category("Field Change Events")> Public Event ProgramControlChanged As EventHandler
+    <Description("Event fired when the value in the ""ToAddress"" property changes."), _
+    Category("Field Change Events")> Public Event ToAddressChanged As EventHandler
     <Description("Event fired when the value in the ""CreateByUserID"" property changes."), _
     Category("Field Change Events")> Public Event CreateByUserIDChanged As EventHandler
     <Description("Event fired when the value in the ""CreateDate"" property changes."), _
@@ -230,10 +234,10 @@ Public MustInherit Class cBaseEmailType
         End Get
         Set(ByVal pValue As String)
             If Not _ProgramControl = pValue Then
-                If pValue.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(pValue, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
+                If pValue.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(pValue, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("ProgramControl", _ProgramControl, pValue)
                 _ProgramControl = pValue.Trim
-                If Not _bSuppressDirty Then RaiseEvent DescriptionChanged(Me, EventArgs.Empty)
+                If Not _bSuppressDirty Then RaiseEvent ProgramControlChanged(Me, EventArgs.Empty)
             End If
         End Set
     End Property
@@ -249,7 +253,7 @@ Public MustInherit Class cBaseEmailType
                 If pValue.Length > 255 Then Throw New ElvaRo.MaxLengthExceededException(pValue, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("ToAddress", _ToAddress, pValue)
                 _ToAddress = pValue.Trim
-                If Not _bSuppressDirty Then RaiseEvent DescriptionChanged(Me, EventArgs.Empty)
+                If Not _bSuppressDirty Then RaiseEvent ToAddressChanged(Me, EventArgs.Empty)
             End If
         End Set
     End Property
