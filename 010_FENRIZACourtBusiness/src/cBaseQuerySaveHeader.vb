@@ -176,9 +176,10 @@ Imports ElvaRo
     End Get
     Set(ByVal Value As String)
       ' VB string comparison treats Nothing as equal to an empty string. Assigning Nothing while
-      ' the field is empty does nothing; assigning it while the field holds text reaches
-      ' value.Length and raises NullReferenceException.
+      ' the field is empty does nothing; assigning it while the field holds text clears the
+      ' field.
       If _SourceTableName <> value Then
+        If value Is Nothing Then value = String.Empty
         ' The length is checked before trimming. A 48-character name with 3 trailing spaces is
         ' 51 characters long and throws, even though only 48 would be stored.
         If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -391,10 +392,11 @@ Imports ElvaRo
     End Get
     Set(ByVal Value As String)
       If _RejectedReason <> value Then
+        If value Is Nothing Then value = String.Empty
         ValueChanged("RejectedReason", _RejectedReason, value)
         ' This setter has no length check, unlike SourceTableName; the column is declared with
         ' MaxLength -1. As with SourceTableName, ValueChanged sees the untrimmed value and
-        ' Nothing is only accepted while the field is empty.
+        ' Nothing clears the field.
         _RejectedReason = Value.Trim
         If Not _bSuppressDirty Then RaiseEvent RejectedReasonChanged(Me, EventArgs.Empty)
       End If
