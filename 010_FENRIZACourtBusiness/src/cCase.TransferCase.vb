@@ -61,10 +61,11 @@ Partial Public Class cCase
                 newCase.CaseOpenYear = If(caseOpenYear <= 0, newCase.CaseOpenDate.Year, caseOpenYear)
                 newCase.CaseSequenceNumber = 0
 
-                ' The court type is not switched until later, so this still reads the source court
-                ' type's settings.
-                If (newCase.CourtType.UseDefendantExtension) Then
-                    newCase.DefendantIdentifier = Me.CourtType.FirstDefendantIdentifier
+                ' The court type is not switched until later, so the destination court type's
+                ' settings are looked up.
+                Dim destCourtType As cCourtType = GlobalClass.CourtTypes.GetByCourtTypeID(pDestinationCourtTypeID)
+                If destCourtType IsNot Nothing AndAlso destCourtType.UseDefendantExtension Then
+                    newCase.DefendantIdentifier = destCourtType.FirstDefendantIdentifier
                 Else
                     newCase.DefendantIdentifier = String.Empty
                 End If
