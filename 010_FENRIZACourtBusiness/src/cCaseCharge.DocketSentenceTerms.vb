@@ -29,9 +29,8 @@ Partial Public Class cCaseCharge
                 Dim sChargeCount As String = Me.ChargeCount.ToString.PadLeft(3, Convert.ToChar("0"))
 
                 ' The status text comes from the SentenceStatus lookup, keyed by the status
-                ' number as text. The second line prints the related charge count and case
-                ' number as stored, so a count of zero appears as "CHARGE 0" and an empty case
-                ' number leaves only a trailing space.
+                ' number as text. The second line prints the related case number and charge
+                ' count built below, leaving out either part that is not set.
                 If Me.SentenceStatus > 0 Then
                     'We have a sentence status
 
@@ -51,7 +50,7 @@ Partial Public Class cCaseCharge
                     End If
 
                     'This one here is the second part showing Case in addition to charge
-                    sbReturn.Append(String.Format("CHRG {0} {1} W/ CHARGE {2} {3}{4}", sChargeCount, Me.ParentCase.GlobalClass.Lookups.GetByCode(Me.SentenceStatus.ToString, "SentenceStatus").Description, Me.SentenceStatusChargeCount.ToString, Me.SentenceStatusCaseNumber, vbCrLf))
+                    sbReturn.Append(String.Format("CHRG {0} {1} W/ {2}{3}", sChargeCount, Me.ParentCase.GlobalClass.Lookups.GetByCode(Me.SentenceStatus.ToString, "SentenceStatus").Description, sSentenceStatusFinder, vbCrLf))
 
                 End If
 
@@ -191,10 +190,10 @@ Partial Public Class cCaseCharge
                     sYears = IIf(Me.MaxConfinementYears > 0, Me.MaxConfinementYears.ToString & " YEARS ", "").ToString.Replace(".00", "")
 
                     ' The lookup category switches to JuvenileCommitment when the court type's
-                    ' sentencing format is juvenile in any letter case. Without a parent case
-                    ' or court type, the ConfinementType category is used.
+                    ' sentencing format is juvenile in any letter case. Without a parent case,
+                    ' court type or presentation, the ConfinementType category is used.
                     Dim sConfinementType As String = "ConfinementType"
-                    If Me.ParentCase IsNot Nothing AndAlso Me.ParentCase.CourtType IsNot Nothing Then
+                    If Me.ParentCase IsNot Nothing AndAlso Me.ParentCase.CourtType IsNot Nothing AndAlso Me.ParentCase.CourtType.CourtTypePresentation IsNot Nothing Then
                         If Me.ParentCase.CourtType.CourtTypePresentation.SentencingFormat.ToLower = "juvenile" Then
                             sConfinementType = "JuvenileCommitment"
                         End If
@@ -290,7 +289,7 @@ Partial Public Class cCaseCharge
                     sYears = IIf(Me.MinConfinementYears > 0, Me.MinConfinementYears.ToString & " YEARS ", "").ToString.Replace(".00", "")
 
                     Dim sConfinementType As String = "ConfinementType"
-                    If Me.ParentCase IsNot Nothing AndAlso Me.ParentCase.CourtType IsNot Nothing Then
+                    If Me.ParentCase IsNot Nothing AndAlso Me.ParentCase.CourtType IsNot Nothing AndAlso Me.ParentCase.CourtType.CourtTypePresentation IsNot Nothing Then
                         If Me.ParentCase.CourtType.CourtTypePresentation.SentencingFormat.ToLower = "juvenile" Then
                             sConfinementType = "JuvenileCommitment"
                         End If
@@ -589,7 +588,7 @@ Partial Public Class cCaseCharge
                     ' The probation category switches to JuvenileProbation under the same
                     ' juvenile test used for confinement.
                     Dim sProbationType As String = "ProbationType"
-                    If Me.ParentCase IsNot Nothing AndAlso Me.ParentCase.CourtType IsNot Nothing Then
+                    If Me.ParentCase IsNot Nothing AndAlso Me.ParentCase.CourtType IsNot Nothing AndAlso Me.ParentCase.CourtType.CourtTypePresentation IsNot Nothing Then
                         If Me.ParentCase.CourtType.CourtTypePresentation.SentencingFormat.ToLower = "juvenile" Then
                             sProbationType = "JuvenileProbation"
                         End If
