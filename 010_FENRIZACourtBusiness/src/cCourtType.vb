@@ -264,19 +264,19 @@ Public Class cCourtType
   ''' <remarks>>Returns a collection of docket code that are available to transfer to  ICP to support that is in this codes docket code group</remarks>
   Public ReadOnly Property ICPDocketCodes() As cDocketCodes
     Get
-      If _docketCodes Is Nothing Then
-        _docketCodes = New cDocketCodes(_DB_, _GlobalClass)
+      If _ICPdocketCodes Is Nothing Then
+        _ICPdocketCodes = New cDocketCodes(_DB_, _GlobalClass)
         RemoveHandler Me.GlobalClass.DocketCodes.Disposed, AddressOf Me.DocketCodesDisposed
         AddHandler Me.GlobalClass.DocketCodes.Disposed, AddressOf Me.DocketCodesDisposed
         For Each item As cDocketCode In GlobalClass.DocketCodes
           ' ICPEnabled applies only to codes in a matching group. A code with a blank group is
           ' included whatever its ICPEnabled value.
           If (item.ICPEnabled AndAlso String.Compare(item.DocketCodeGroup, DocketCodeGroup, True) = 0) Or item.DocketCodeGroup.Trim.Length = 0 Then
-            _docketCodes.Add(item)
+            _ICPdocketCodes.Add(item)
           End If
         Next
       End If
-      Return _docketCodes
+      Return _ICPdocketCodes
     End Get
   End Property
 
@@ -733,7 +733,7 @@ Public Class cCourtType
 #Region "Case Party Type Requests"
 
   ''' <summary>
-  ''' Returns the Case Party Type of PLTF or any other defined as "x responds"
+  ''' Returns the Case Party Type of PLTF or any other defined as "x files"
   ''' </summary>
   ''' <returns>CasePartyType as a string of PLTF if no other type found.</returns>
   ''' <remarks></remarks>
@@ -743,7 +743,7 @@ Public Class cCourtType
       ' type is required and meets the flags below. Otherwise it returns the literal "PLTF",
       ' even when the argument names some other type.
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If CaseParty = lObject.CasePartyType AndAlso lObject.Required AndAlso (lObject.RespondingParty OrElse lObject.SpecialUseCode = 2) Then
+        If CaseParty = lObject.CasePartyType AndAlso lObject.Required AndAlso (lObject.FilingParty OrElse lObject.SpecialUseCode = 2) Then
           Return lObject.CasePartyType
         End If
       Next
@@ -1232,9 +1232,12 @@ Public Class cCourtType
     End If
     If GlobalClass.IsGlobalLoaded("CourtTypeJudges") Then RemoveHandler GlobalClass.CourtTypeJudges.Disposed, AddressOf Me.CourtTypeJudgeDisposed
     If GlobalClass.IsGlobalLoaded("Statutes") Then RemoveHandler GlobalClass.Statutes.Disposed, AddressOf Me.StatutesDisposed
+    If GlobalClass.IsGlobalLoaded("DocketCodes") Then RemoveHandler GlobalClass.DocketCodes.Disposed, AddressOf Me.DocketCodesDisposed
+    If GlobalClass.IsGlobalLoaded("Divisions") Then RemoveHandler GlobalClass.Divisions.Disposed, AddressOf Me.DivisionsDisposed
+    If GlobalClass.IsGlobalLoaded("AutoAssignJudgeGroups") Then RemoveHandler GlobalClass.AutoAssignJudgeGroups.Disposed, AddressOf Me.AutoAssignJudgeGroupsDisposed
 
     If _ICPdocketCodes IsNot Nothing Then
-      _ICPdocketCodes.Dispose()
+      _ICPdocketCodes.Clear()
     End If
     MyBase.Dispose()
   End Sub
@@ -1274,6 +1277,10 @@ Public Class cCourtType
     If _docketCodes IsNot Nothing Then
       _docketCodes.Clear()
       _docketCodes = Nothing
+    End If
+    If _ICPdocketCodes IsNot Nothing Then
+      _ICPdocketCodes.Clear()
+      _ICPdocketCodes = Nothing
     End If
   End Sub
   ''' <summary>
