@@ -229,10 +229,9 @@ Partial Public Class cGlobal
             ' A DOB greater than Nothing means one is set; without it the age check is skipped.
             If CaseObject.FirstDefendant IsNot Nothing AndAlso CaseObject.FirstDefendant.Party IsNot Nothing AndAlso CaseObject.FirstDefendant.Party.DOB > Nothing Then
                 For Each charge As cCaseCharge In CaseObject.CaseCharges
-                    ' Whole years are the day count divided by 365.25, truncated. For example,
-                    ' 6574 days gives 17.998, so 17. Every charge's offense date is tested, not
-                    ' only the earliest.
-                    If CInt(Int(DateDiff(Microsoft.VisualBasic.DateInterval.Day, CaseObject.FirstDefendant.Party.DOB, charge.OffenseDate) / 365.25)) < Settings.BCCSExcludeMinimumAge Then
+                    ' Whole years are counted by calendar birthdays reached by the offense date.
+                    ' Every charge's offense date is tested, not only the earliest.
+                    If cCaseParty.WholeYears(CaseObject.FirstDefendant.Party.DOB, charge.OffenseDate) < Settings.BCCSExcludeMinimumAge Then
                         Message = $"Case Number: {CaseObject.CaseNumber} has a defendant under the minimum age."
                         Return True
                     End If
