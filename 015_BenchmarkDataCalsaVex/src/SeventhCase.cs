@@ -1091,9 +1091,9 @@ namespace Benchmark.Data.CalsaVex
         }
 
         /// <summary>
-        /// A party counts as a juvenile when under 18 on the clerk file date, using 365.25-day
-        /// years; for example 6500 days / 365.25 is about 17.8. Either the first defendant or the
-        /// first plaintiff can trigger it. CaseParties must be filled in.
+        /// A party counts as a juvenile when the clerk file date is before the party's 18th
+        /// birthday. Either the first defendant or the first plaintiff can trigger it. CaseParties
+        /// must be filled in.
         /// </summary>
         public static bool IsJuvenile(CourtCase Case)
         {
@@ -1101,14 +1101,14 @@ namespace Benchmark.Data.CalsaVex
             Benchmark.Core.CourtCaseParty plaintiff = Case.CaseParties.FirstOrDefault(x => x.Plaintiff);
             if (Case.FirstDefendantId > 0 && Case.FirstDefendantParty.Party.DOB > DateTime.MinValue)
             {
-                if ((Case.ClerkFileDate - Case.FirstDefendantParty.Party.DOB).Days / 365.25 < 18)
+                if (Case.ClerkFileDate.Date < Case.FirstDefendantParty.Party.DOB.Date.AddYears(18))
                 {
                     juvenile = true;
                 }
             }
             if (plaintiff != null && plaintiff.Party.DOB > DateTime.MinValue)
             {
-                if ((Case.ClerkFileDate - plaintiff.Party.DOB).Days / 365.25 < 18)
+                if (Case.ClerkFileDate.Date < plaintiff.Party.DOB.Date.AddYears(18))
                 {
                     juvenile = true;
                 }
