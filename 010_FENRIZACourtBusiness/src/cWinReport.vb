@@ -1489,10 +1489,9 @@ Public Class cWinReport
                                         If Not String.IsNullOrEmpty(sLineLocation) Then
                                             Dim ePlacement As ElvaRo.TiffUtilities.StampLocation = Nothing
                                             ' The CustomTopStampLocation setting must name a
-                                            ' member of StampLocation exactly, since Enum.Parse
-                                            ' is given the raw text.
-                                            ePlacement = CType([Enum].Parse(GetType(ElvaRo.TiffUtilities.StampLocation), sLineLocation), ElvaRo.TiffUtilities.StampLocation)
-                                            oSettingsTop.Location = ePlacement
+                                            ' member of StampLocation exactly; any other text
+                                            ' leaves the top stamp where it is.
+                                            If [Enum].TryParse(Of ElvaRo.TiffUtilities.StampLocation)(sLineLocation, ePlacement) Then oSettingsTop.Location = ePlacement
                                         End If
 
                                         ' With ImprintStampFirstPageOnly only the page at
