@@ -370,7 +370,7 @@ namespace Benchmark.Business.Config {
             "The regular expression for field Password.",
             "Security.Password",
             "String",
-            "^.*(?=.{6,15})(?=.*\\d)(?=.*[a-zA-Z]).*$")]
+            "^(?=.{6,15}$)(?=.*\\d)(?=.*[a-zA-Z]).*$")]
         PasswordRegEx,
 
         [Setting(
