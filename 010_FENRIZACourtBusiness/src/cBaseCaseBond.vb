@@ -1400,9 +1400,15 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
                     ' CaseBondID reads the same field as the ID checked above, so the parameter
                     ' always matches the key that passed the ID > 0 test.
                     cmd.Parameters.Add(Me._DB.Param("@CaseBondID", Me.CaseBondID))
-                    Me._FKT_CaseBondActionTakens.Load(cmd)
-                    ' The command is released once Load returns.
-                    cmd.Dispose()
+                    Try
+                        Me._FKT_CaseBondActionTakens.Load(cmd)
+                    Catch
+                        Me._FKT_CaseBondActionTakens = Nothing
+                        Throw
+                    Finally
+                        ' The command is released once Load returns.
+                        cmd.Dispose()
+                    End Try
                 End If
                 ' The parent links are set whether or not a query ran, so the collection of an
                 ' unsaved bond is linked the same way as a loaded one.
@@ -1437,9 +1443,15 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
 " FROM " & Me._FKT_CasebondForfeitureRealizations.GetTableName & " WITH (NOLOCK) WHERE CaseBondID = @CaseBondID"
                     Dim cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
                     cmd.Parameters.Add(Me._DB.Param("@CaseBondID", Me.CaseBondID))
-                    Me._FKT_CasebondForfeitureRealizations.Load(cmd)
-                    ' The command is released once Load returns.
-                    cmd.Dispose()
+                    Try
+                        Me._FKT_CasebondForfeitureRealizations.Load(cmd)
+                    Catch
+                        Me._FKT_CasebondForfeitureRealizations = Nothing
+                        Throw
+                    Finally
+                        ' The command is released once Load returns.
+                        cmd.Dispose()
+                    End Try
                 End If
                 Me._FKT_CasebondForfeitureRealizations.ParentItem = Me
                 ' This cast has the same requirement: the runtime object must be a cCaseBond or a
@@ -1470,9 +1482,15 @@ Public MustInherit Class cBaseCaseBond : Inherits FENRIZABaseClassItem
 " FROM " & Me._FKT_RelatedCaseBonds.GetTableName & " WITH (NOLOCK) WHERE CaseBondID = @CaseBondID"
                     Dim cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
                     cmd.Parameters.Add(Me._DB.Param("@CaseBondID", Me.CaseBondID))
-                    Me._FKT_RelatedCaseBonds.Load(cmd)
-                    ' The command is released once Load returns.
-                    cmd.Dispose()
+                    Try
+                        Me._FKT_RelatedCaseBonds.Load(cmd)
+                    Catch
+                        Me._FKT_RelatedCaseBonds = Nothing
+                        Throw
+                    Finally
+                        ' The command is released once Load returns.
+                        cmd.Dispose()
+                    End Try
                 End If
                 Me._FKT_RelatedCaseBonds.ParentItem = Me
                 ' This cast has the same requirement: the runtime object must be a cCaseBond or a
