@@ -361,9 +361,15 @@ Public MustInherit Class cBasePackage
 
 					cmd.Parameters.Add(_DB.Param("@PackageID", PackageID))
 
-					Call _FKT_PackageCaseDockets.Load(cmd)
-					' The command is disposed only after Load returns.
-					cmd.Dispose()
+					Try
+						Call _FKT_PackageCaseDockets.Load(cmd)
+					Catch
+						_FKT_PackageCaseDockets = Nothing
+						Throw
+					Finally
+						' The command is disposed only after Load returns.
+						cmd.Dispose()
+					End Try
 				End If
 
 				' Parent links are set whether or not rows were loaded. The cast requires this
