@@ -1572,10 +1572,16 @@ Public MustInherit Class cBaseQuery
           Dim strSQL As String = "SELECT " & Me._FKT_CourtTypeQueries.GetCSVListofDBFields & " FROM " & Me._FKT_CourtTypeQueries.GetTableName & " WITH (NOLOCK) WHERE " & "QueryID = @QueryID"
           Dim cmdSelect As Common.DbCommand = Me._DB.GetCommand(strSQL)
           cmdSelect.Parameters.Add(Me._DB.Param("@QueryID", Me.QueryID))
-          Me._FKT_CourtTypeQueries.Load(cmdSelect)
-          ' The command is disposed as soon as Load returns, so it must not be kept or reused
-          ' past this point.
-          cmdSelect.Dispose()
+          Try
+            Me._FKT_CourtTypeQueries.Load(cmdSelect)
+          Catch
+            Me._FKT_CourtTypeQueries = Nothing
+            Throw
+          Finally
+            ' The command is disposed as soon as Load returns, so it must not be kept or reused
+            ' past this point.
+            cmdSelect.Dispose()
+          End Try
         End If
         ' The parent links and InitChildClass are applied whether or not rows were loaded. A new
         ' item therefore still hands out a collection tied to this query.
@@ -1605,8 +1611,14 @@ Public MustInherit Class cBaseQuery
           Dim strSQL As String = "SELECT " & Me._FKT_QueryActions.GetCSVListofDBFields & " FROM " & Me._FKT_QueryActions.GetTableName & " WITH (NOLOCK) WHERE " & "QueryID = @QueryID"
           Dim cmdSelect As Common.DbCommand = Me._DB.GetCommand(strSQL)
           cmdSelect.Parameters.Add(Me._DB.Param("@QueryID", Me.QueryID))
-          Me._FKT_QueryActions.Load(cmdSelect)
-          cmdSelect.Dispose()
+          Try
+            Me._FKT_QueryActions.Load(cmdSelect)
+          Catch
+            Me._FKT_QueryActions = Nothing
+            Throw
+          Finally
+            cmdSelect.Dispose()
+          End Try
         End If
         ' Parent links are set even when nothing was loaded.
         Me._FKT_QueryActions.ParentItem = Me
@@ -1634,8 +1646,14 @@ Public MustInherit Class cBaseQuery
           Dim strSQL As String = "SELECT " & Me._FKT_QueryFields.GetCSVListofDBFields & " FROM " & Me._FKT_QueryFields.GetTableName & " WITH (NOLOCK) WHERE " & "QueryID = @QueryID"
           Dim cmdSelect As Common.DbCommand = Me._DB.GetCommand(strSQL)
           cmdSelect.Parameters.Add(Me._DB.Param("@QueryID", Me.QueryID))
-          Me._FKT_QueryFields.Load(cmdSelect)
-          cmdSelect.Dispose()
+          Try
+            Me._FKT_QueryFields.Load(cmdSelect)
+          Catch
+            Me._FKT_QueryFields = Nothing
+            Throw
+          Finally
+            cmdSelect.Dispose()
+          End Try
         End If
         ' Parent links and InitChildClass are applied on both paths, loaded or empty.
         Me._FKT_QueryFields.ParentItem = Me
