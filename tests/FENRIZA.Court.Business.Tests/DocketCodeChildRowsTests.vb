@@ -3,7 +3,8 @@ Imports FENRIZA.Court.Business
 
 ''' <summary>
 ''' The party docket codes of a docket code (tblPartyDocketCode), read and re-read through
-''' cDocketCode against the FakeSqlServer on 127.0.0.1.
+''' cDocketCode against the FakeSqlServer on 127.0.0.1, and a docket code (tblDocketCode) deleted
+''' before they were ever read.
 ''' </summary>
 Public Class DocketCodeChildRowsTests
   Implements IDisposable
@@ -23,6 +24,7 @@ Public Class DocketCodeChildRowsTests
     t.Rows.Add(11, 100, 5, 1, 1, New Date(2020, 1, 2), New Date(2020, 1, 2))
     t.Rows.Add(12, 200, 5, 1, 1, New Date(2020, 1, 2), New Date(2020, 1, 2))
     _srv.AddResult("FROM tblPartyDocketCode", t)
+    _srv.AddResult("FROM tblDocketCode", RowOf(GetType(cDocketCode), New Dictionary(Of String, Object) From {{"DocketCodeID", 5}, {"DocketCode", "ANS"}}))
   End Sub
 
   <Fact>
@@ -44,6 +46,17 @@ Public Class DocketCodeChildRowsTests
     Assert.Equal(12, _srv.Calls.First(Function(c) c.Text.StartsWith("DELETE FROM tblPartyDocketCode")).Values("@ID"))
     Dim reread = _srv.Calls.Last(Function(c) c.Text.Contains("FROM tblPartyDocketCode"))
     Assert.Equal(0, reread.Values("@DocketCodeID"))
+  End Sub
+
+  <Fact>
+  Public Sub ADocketCodeWhosePartyRowsWereNeverReadIsDeleted()
+    Dim dc As New cDocketCode(_db, Nothing)
+    Assert.Equal(1, dc.Load(5))
+
+    dc.Delete()
+    Assert.Equal(1, dc.Save())
+
+    Assert.Equal(5, _srv.Calls.Single(Function(c) c.Text.StartsWith("DELETE FROM tblDocketCode")).Values("@ID"))
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose

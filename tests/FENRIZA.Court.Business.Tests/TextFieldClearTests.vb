@@ -3,7 +3,10 @@ Imports FENRIZA.Court.Business
 
 ''' <summary>
 ''' Clearing a text field that holds text (assigning Nothing, as a cleared bound field or a null
-''' column does) and saving the row: the field reads and is saved as an empty string.
+''' column does) on a row saved through the FakeSqlServer on 127.0.0.1: the field reads empty and
+''' the row saves again with the column set to an empty string, instead of throwing
+''' NullReferenceException.
+''' Each generated setter is its own code, so every class (and each field group) has its own row.
 ''' </summary>
 Public Class TextFieldClearTests
   Implements IDisposable
@@ -14,9 +17,14 @@ Public Class TextFieldClearTests
   Public Sub New()
     _db = New FENRIZADataBase(_srv.ConnectionString, FENRIZADataBase.PTGDBPlatform.dbPlatformMSSQL)
     _db.CurrentUser.PartyID = 9
+    RowTables.AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable))
   End Sub
 
   <Theory>
+  <InlineData(GetType(cCheckApproval), "Comment", "Status")>
+  <InlineData(GetType(cDocumentTemplateVersion), "Title")>
+  <InlineData(GetType(cJailBookingDocument), "DocketCode")>
+  <InlineData(GetType(cJALVEVIA), "CitationNumber")>
   <InlineData(GetType(cMasterGL), "GLCode")>
   <InlineData(GetType(cPackageCaseDocket), "RejectReason")>
   <InlineData(GetType(cPaymentPlanSchedule), "TermType")>
@@ -27,17 +35,28 @@ Public Class TextFieldClearTests
   <InlineData(GetType(cRenreTiaDetail), "BidderName")>
   <InlineData(GetType(cSentenceTemplate), "CourtChargeLevel")>
   <InlineData(GetType(cSequenceNumber), "SequenceType")>
-  Public Sub AFieldClearedWithNothingIsSavedEmpty(ByVal rowType As Type, ByVal field As String)
+  <InlineData(GetType(cService), "ServiceName", "ServiceDescription")>
+  <InlineData(GetType(cStatute), "StatuteLongDescription", "Chapter")>
+  Public Sub TextFieldsHoldingTextClearedWithNothingReadEmptyAndAreSavedEmpty(ByVal rowType As Type, ByVal ParamArray fields As String())
     Dim row As FENRIZABaseClassItem = CType(Activator.CreateInstance(rowType, _db, CType(Nothing, cGlobal)), FENRIZABaseClassItem)
-    Dim text = rowType.GetProperty(field)
-    text.SetValue(row, "ABC")
-    row.Save()
+    For Each field In fields
+      rowType.GetProperty(field).SetValue(row, "ABC")
+    Next
+    Assert.Equal(1, row.Save())
     _srv.ClearCalls()
 
-    text.SetValue(row, Nothing)
-    Assert.Equal("", text.GetValue(row))
-    row.Save()
-    Assert.Equal("", _srv.Calls.First(Function(c) c.Text.Contains("UPDATE ")).Values("@" & field))
+    For Each field In fields
+      rowType.GetProperty(field).SetValue(row, Nothing)
+    Next
+    For Each field In fields
+      Assert.Equal("", rowType.GetProperty(field).GetValue(row))
+    Next
+    Assert.Equal(1, row.Save())
+
+    Dim update = _srv.Calls.First(Function(c) c.Text.Contains("UPDATE " & row.GetTableName & " SET"))
+    For Each field In fields
+      Assert.Equal("", update.Values("@" & field))
+    Next
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
