@@ -2561,10 +2561,7 @@ Public Class cDocument
         Try
             Return StreamSaveimage(path, Me.DocumentFullPath, forceoverwrite)
         Finally
-            Try
-                IO.File.Delete(path)
-            Catch
-            End Try
+            GlobalClass.DeleteFile(path, 0)
         End Try
 
     End Function
@@ -3455,10 +3452,7 @@ Public Class cDocument
                                             ' ImageStamped is set after SaveImage has already
                                             ' saved, so Save runs again to store it.
                                             Save()
-                                            Try
-                                                File.Delete(filename2)
-                                            Catch
-                                            End Try
+                                            GlobalClass.DeleteFile(filename2, 0)
                                         Finally
                                             If colorConversionPicture IsNot Nothing Then
                                                 colorConversionPicture.Dispose()
@@ -3470,10 +3464,7 @@ Public Class cDocument
                                         End If
                                     End Try
                                 End Using
-                                Try
-                                    File.Delete(filename)
-                                Catch
-                                End Try
+                                GlobalClass.DeleteFile(filename, 0)
                             End Using
                         End Using
                     End Using
