@@ -433,25 +433,29 @@ Public Class cCaseEvent
         Me._ParentEvent.Dispose()
       End If
     End If
-    If Not Me._ParentCase Is Nothing Then
-      If Me.ParentCollection Is Nothing OrElse Me.ParentCollection.ParentItem Is Nothing OrElse Not TypeOf Me.ParentCollection.ParentItem Is cCase Then
-        GlobalClass.CloseGlobalCase(Me._ParentCase, False)
-      End If
-    End If
+    CloseOpenedParentCase()
     Me._ParentEvent = Nothing
     Me._ParentCase = Nothing
     MyBase.Dispose()
   End Sub
 
   Public Overrides Sub Refresh()
+    CloseOpenedParentCase()
+    Me._ParentEvent = Nothing
+    Me._ParentCase = Nothing
+    MyBase.Refresh()
+  End Sub
+
+  ''' <summary>
+  ''' Closes the parent case when ParentCase opened it through the global case cache, that is
+  ''' unless the owning collection's ParentItem is a cCase.
+  ''' </summary>
+  Private Sub CloseOpenedParentCase()
     If Not Me._ParentCase Is Nothing Then
       If Me.ParentCollection Is Nothing OrElse Me.ParentCollection.ParentItem Is Nothing OrElse Not TypeOf Me.ParentCollection.ParentItem Is cCase Then
         GlobalClass.CloseGlobalCase(Me._ParentCase, False)
       End If
     End If
-    Me._ParentEvent = Nothing
-    Me._ParentCase = Nothing
-    MyBase.Refresh()
   End Sub
 
   Public Function GetRecordings() As FENRIZA.Court.Business.cDocuments
