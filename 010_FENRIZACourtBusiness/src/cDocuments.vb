@@ -32,6 +32,11 @@ Public Class cDocuments
     ''' </summary>
     Private ImprintDocuments As Queue(Of cDocument)
 
+    ''' <summary>
+    ''' When above 0, FromTiffsToPDF renders only rows of this document sequence.
+    ''' </summary>
+    Private _pdfDocumentSequence As Integer = 0
+
 #End Region
 
     Public Sub New(ByVal pDB As FENRIZA.SharedRemoting.FENRIZADataBase, pGlobal As cGlobal)
@@ -169,6 +174,7 @@ Public Class cDocuments
                     Select Case actionMode
                         Case eDocActionMode.NewDocument
                             DeleteEndorsements(ParentDoc, 1, eDocActionMode.NewDocument)
+                            myDoc.Clear()
                             ReadPDFOrWord(sourceStream, sourceDocumentExtension, myDoc)
                         Case eDocActionMode.Append
                             Using tDoc As New Doc
@@ -244,6 +250,7 @@ Public Class cDocuments
                             Else
                                 ' delete existing endorsements
                                 DeleteEndorsements(ParentDoc, 1, eDocActionMode.NewDocument)
+                                myDoc.Clear()
                                 ReadPDFOrWord(sourceStream, sourceDocumentExtension, myDoc)
                             End If
                     End Select
@@ -318,11 +325,10 @@ Public Class cDocuments
 
     Public Shared Sub ReadPDFOrWord(ByVal sourceStream As Stream(), ByVal sourceDocumentExtension As String, ByVal doc1 As Doc)
         ' Word and text files convert only the first stream. TIFF adds every stream as a page.
-        ' Anything else reads the first stream as a PDF. The match is case-sensitive, so
-        ' upper-case extensions fall through to the PDF branch.
-        If Not String.IsNullOrWhiteSpace(sourceDocumentExtension) AndAlso " doc docx txt ".Contains(sourceDocumentExtension) Then
+        ' Anything else reads the first stream as a PDF. The match ignores case.
+        If Not String.IsNullOrWhiteSpace(sourceDocumentExtension) AndAlso " doc docx txt ".Contains(sourceDocumentExtension.ToLowerInvariant()) Then
             doc1.Read(_wordProcessor.WordToPDFA(sourceStream(0)))
-        ElseIf Not String.IsNullOrWhiteSpace(sourceDocumentExtension) AndAlso " tif tiff ".Contains(sourceDocumentExtension) Then
+        ElseIf Not String.IsNullOrWhiteSpace(sourceDocumentExtension) AndAlso " tif tiff ".Contains(sourceDocumentExtension.ToLowerInvariant()) Then
             For Each str As Stream In sourceStream
                 FENRIZA.Shared.ImageManipulation.PDFHelper.AddImageToPdf(doc1, Sub(img) img.SetStream(str), 0)
             Next
@@ -789,7 +795,7 @@ Public Class cDocuments
                     If Document.eDocumentExtension = eImageType.PDF OrElse Document.DocumentExtension = "pdfconverting" Then
                         ' A log file is only written when a ConvertToPDF folder exists beside
                         ' the application.
-                        If System.IO.Directory.Exists(String.Format("{0}\ConvertToPDF", My.Application.Info.DirectoryPath)) Then
+                        If writer Is Nothing AndAlso System.IO.Directory.Exists(String.Format("{0}\ConvertToPDF", My.Application.Info.DirectoryPath)) Then
                             writer = New System.IO.StreamWriter(String.Format("{0}\ConvertToPDF\{1}.txt", My.Application.Info.DirectoryPath, DateTime.Now.ToString("yyyyMMdd_hh_mm_ss")))
                         End If
                         WriteEntry(writer, String.Format("CONVERT_PDF: Preparing to convert documents of {0} with id = {1}", sourceName, sourceId))
@@ -839,10 +845,13 @@ Public Class cDocuments
                                         End If
                                     End If
                                 Catch ex As Exception
-                                    ' A failure on one page is logged and skipped, and Page
+                                    ' A failure on one page is logged, passed back through
+                                    ' errors with a False result, and skipped, and Page
                                     ' still advances, so the remaining pages keep their
                                     ' intended positions.
                                     WriteEntry(writer, String.Format("CONVERT_PDF: ConvertToPdf return errors for documentid = {0} : {1}", Me.Items(i).ID, ex.ToString()))
+                                    success = False
+                                    errors = ex.Message
                                 Finally
                                     If tiffStream IsNot Nothing Then
                                         tiffStream.Dispose()
@@ -890,6 +899,7 @@ Public Class cDocuments
         Dim originalAccessType As eImageAccessType = pDocument1.ImageAccessType
         Dim firstTempFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName)
         Dim secondTempFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName)
+        Dim swapFailed As Boolean = False
 
         Try
             pDocument1.ImageAccessType = imageAccessType
@@ -933,14 +943,19 @@ Public Class cDocuments
             pDocument1.ImageAccessType = originalAccessType
             pDocument2.ImageAccessType = originalAccessType
         Catch ex As Exception
-            ' Errors are logged and not rethrown.
-            pDocument1.GlobalClass.LogMessage("Error saving document images while swapping order!", ex, TraceEventType.[Error], False)
+            ' Errors are logged and not rethrown. The temp files are kept and their paths logged.
+            swapFailed = True
+            pDocument1.GlobalClass.LogMessage(String.Format("Error saving document images while swapping order! Temp files: {0}, {1}", firstTempFile, secondTempFile), ex, TraceEventType.[Error], False)
         Finally
+            pDocument1.ImageAccessType = originalAccessType
+            pDocument2.ImageAccessType = originalAccessType
             Try
-                ' Temp files are removed whether or not the swap succeeded. Delete failures
+                ' Temp files are removed only when the swap succeeded. Delete failures
                 ' are ignored.
-                System.IO.File.Delete(firstTempFile)
-                System.IO.File.Delete(secondTempFile)
+                If Not swapFailed Then
+                    System.IO.File.Delete(firstTempFile)
+                    System.IO.File.Delete(secondTempFile)
+                End If
             Catch
             End Try
         End Try
@@ -1083,6 +1098,7 @@ Public Class cDocuments
         Using pdf = New Doc()
 
             For Each sourceDoc In Me
+                If _pdfDocumentSequence > 0 AndAlso sourceDoc.DocumentSequence <> _pdfDocumentSequence Then Continue For
                 Using imgPG = New XImage()
 
                     Dim ImgExt As String = String.Empty
@@ -1200,11 +1216,12 @@ Public Class cDocuments
             If tDoc.DocumentSequence = pDocumentSequence Then
                 'Grab current image.
                 Dim bmp As Bitmap = Nothing
+                Dim myTempFile As String = Nothing
                 Try
                     'Grab the state of the Document's image stream
                     keepModeOpen = Not tDoc.StreamIsOpen
 
-                    Dim myTempFile As String = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
+                    myTempFile = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
 
                     File.WriteAllBytes(myTempFile, tDoc.DocumentBytes)
 
@@ -1228,6 +1245,7 @@ Public Class cDocuments
 
                 bmp.Dispose()
                 bmp = Nothing
+                If myTempFile IsNot Nothing Then File.Delete(myTempFile)
 
                 'Restore the document to the state it was in.
                 If keepModeOpen Then
@@ -1283,7 +1301,7 @@ Public Class cDocuments
     Public Shared Function ExportFileTransactionIDs(ByVal dStartDate As Date, ByVal dEndDate As Date) As Integer()
         Dim transactionIds As New List(Of Integer)
         ' The end date is inclusive, as in LoadCheckReconcileDocuments.
-        Dim strSQL = $"SELECT SourceTableID FROM tblDocument WITH (NOLOCK) WHERE CreateDate >= '{dStartDate.ToShortDateString()}' AND CreateDate < DATEADD(day,1,'{dEndDate.ToShortDateString()}') AND SourceTableName = 'tblTransaction' AND DocumentExtension like '%PaymentFile%' "
+        Dim strSQL = $"SELECT SourceTableID FROM tblDocument WITH (NOLOCK) WHERE CreateDate >= '{dStartDate.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture)}' AND CreateDate < DATEADD(day,1,'{dEndDate.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture)}') AND SourceTableName = 'tblTransaction' AND DocumentExtension like '%PaymentFile%' "
         Using reader = CourtDataLayer.DataBaseShared.GetDataReader(strSQL)
             While reader.Read()
                 transactionIds.Add(reader.GetInt32(0))
@@ -1771,14 +1789,21 @@ Public Class cDocuments
     Public Sub ConvertToPDFA(Optional ByVal overrideSetting As Boolean = False)
         If Not (overrideSetting OrElse GlobalClass.Settings.StoreDocumentsAsPdfA) Then Return
         If Count(1) <= 0 Then Return
-        ' Every row is rendered into one PDF. The original images are rendered too when any
-        ' row has an original path.
-        Dim bytes As Byte() = Me.FromTiffsToPDF()
+        ' Every row of document sequence 1 is rendered into one PDF in page order. The original
+        ' images are rendered too when any such row has an original path.
+        Me.Sort("DocumentSequence, PageSequence")
+        _pdfDocumentSequence = 1
+        Dim bytes As Byte() = Nothing
         Dim origbytes As Byte() = Nothing
+        Try
+            bytes = Me.FromTiffsToPDF()
 
-        If (From doc In Me Where Not doc.OriginalDocumentPath = "").FirstOrDefault IsNot Nothing Then
-            origbytes = Me.FromTiffsToPDF(True)
-        End If
+            If (From doc In Me Where doc.DocumentSequence = 1 AndAlso Not doc.OriginalDocumentPath = "").FirstOrDefault IsNot Nothing Then
+                origbytes = Me.FromTiffsToPDF(True)
+            End If
+        Finally
+            _pdfDocumentSequence = 0
+        End Try
 
         If bytes Is Nothing AndAlso origbytes Is Nothing Then Return
         ' A row with DocumentSequence 1 and PageSequence 1 must exist. Count(1) > 0 does not
