@@ -77,12 +77,16 @@ Public MustInherit Class cBaseEFilePartyPhones
 		' transactions can be returned.
 		Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE EFilePartyPhoneID = @EFilePartyPhoneID"
 		Dim cmdSelect As DbCommand = _DB.GetCommand(strSQL)
-		cmdSelect.Parameters.Add(_DB.Param("@EFilePartyPhoneID", pEFilePartyPhoneID))
+		Dim iNumRecords As Integer
+		Try
+			cmdSelect.Parameters.Add(_DB.Param("@EFilePartyPhoneID", pEFilePartyPhoneID))
 
-		' Load returns the number of rows read; because the filter is on the primary key this
-		' is 0 or 1.
-		Dim iNumRecords As Integer = Load(cmdSelect)
-		cmdSelect.Dispose()
+			' Load returns the number of rows read; because the filter is on the primary key this
+			' is 0 or 1.
+			iNumRecords = Load(cmdSelect)
+		Finally
+			cmdSelect.Dispose()
+		End Try
 
 		Return iNumRecords
 
