@@ -495,10 +495,12 @@ Public Class cEvent
             Dim dtEndTime As DateTime = ElvaRo.Conversion.CDateFromObj(sEndTime)
             Me.StartDateTime = dtStartTime
             Me.EndDateTime = dtEndTime
-            ' CourtRoomCode and EventTypeID are set directly, so a CourtRoom or EventType object
-            ' cached earlier is not replaced by these assignments.
+            ' CourtRoomCode and EventTypeID are set directly, and any CourtRoom or EventType object
+            ' cached earlier is cleared so that it is resolved again from the new values.
             Me.CourtRoomCode = pcREAT.sRoomCode
+            _CourtRoom = Nothing
             Me.EventTypeID = pcREAT.iEvenTypeID
+            _EventType = Nothing
             Me.EventCountMax = pcREAT.EventCountMax
         Catch ex As Exception
             ' Any parse or assignment failure is rethrown as an ApplicationException, with the
