@@ -87,6 +87,7 @@ Imports System.data.common
                 _purgeDocManager.Dispose()
             End If
             If _purgeDocumentations IsNot Nothing Then _purgeDocumentations.Dispose()
+            If _documents IsNot Nothing Then _documents.Dispose()
             MyBase.Dispose()
         End Sub
 
@@ -165,49 +166,53 @@ Imports System.data.common
                 ' code's default date template, and the current server time is used when the
                 ' result is not a date.
                 Dim par As New ElvaRo.FENRIZAParser(False, False)
-                Dim dockCode As cDocketCode = GlobalClass.DocketCodes.GetByDocketCodeID(StorageItemType.Purge_DocketCodeID)
+                Try
+                    Dim dockCode As cDocketCode = GlobalClass.DocketCodes.GetByDocketCodeID(StorageItemType.Purge_DocketCodeID)
 
-                If dockCode IsNot Nothing Then
-                    par.OwnerObject = Me
-                    par.Text = dockCode.DocketDateDefault
-                    Dim docketDateString As String = par.Run(False, True)
-                    Dim docketDate As Date = Nothing
-                    ' parse the date to make sure we got something
-                    If Not Date.TryParse(docketDateString, docketDate) Then
-                        docketDate = _DB.GetCurrentDateTime
+                    If dockCode IsNot Nothing Then
+                        par.OwnerObject = Me
+                        par.Text = dockCode.DocketDateDefault
+                        Dim docketDateString As String = par.Run(False, True)
+                        Dim docketDate As Date = Nothing
+                        ' parse the date to make sure we got something
+                        If Not Date.TryParse(docketDateString, docketDate) Then
+                            docketDate = _DB.GetCurrentDateTime
+                        End If
+                        ' The docket text template is set once. It is run again for each case, so
+                        ' every case gets its own parsed text.
+                        par.Text = dockCode.DocketText
+                        ' add the docket list to all the cases using the evidence
+                        For Each cid As Integer In GetCaseIDs(EvidenceID)
+                            Try
+                                workCase = GlobalClass.OpenGlobalCase(cid)
+                                ' Cases that fail to open or have no ID get no docket entry.
+                                If workCase IsNot Nothing AndAlso
+                                    workCase.CaseID > 0 Then
+
+                                    caseDocket = workCase.CaseDockets.CreateNew
+
+                                    With caseDocket
+                                        .DocketCodeID = dockCode.DocketCodeID
+                                        .DocketDate = docketDate
+                                        .DocketText = par.Run(False, True)
+                                        'automatically adds it as an auto image (a 1 icon) until we change it 
+                                        .DocketIcon = 1
+                                        .Save()
+                                    End With
+
+                                End If
+
+                            Finally
+                                If workCase IsNot Nothing Then GlobalClass.CloseGlobalCase(workCase, False)
+                                workCase = Nothing
+                            End Try
+                        Next
+                        dockCode = Nothing
+                        caseDocket = Nothing
                     End If
-                    ' The docket text template is set once. It is run again for each case, so
-                    ' every case gets its own parsed text.
-                    par.Text = dockCode.DocketText
-                    ' add the docket list to all the cases using the evidence
-                    For Each cid As Integer In GetCaseIDs(EvidenceID)
-                        Try
-                            workCase = GlobalClass.OpenGlobalCase(cid)
-                            ' Cases that fail to open or have no ID get no docket entry.
-                            If workCase IsNot Nothing AndAlso
-                                workCase.CaseID > 0 Then
-
-                                caseDocket = workCase.CaseDockets.CreateNew
-
-                                With caseDocket
-                                    .DocketCodeID = dockCode.DocketCodeID
-                                    .DocketDate = docketDate
-                                    .DocketText = par.Run(False, True)
-                                    'automatically adds it as an auto image (a 1 icon) until we change it 
-                                    .DocketIcon = 1
-                                    .Save()
-                                End With
-
-                            End If
-
-                        Finally
-                            If workCase IsNot Nothing Then GlobalClass.CloseGlobalCase(workCase, False)
-                        End Try
-                    Next
+                Finally
                     par.Dispose()
-                    dockCode = Nothing
-                    caseDocket = Nothing
-                End If
+                End Try
             End If
         End Sub
 
