@@ -857,6 +857,9 @@ Public MustInherit Class cExport
       miReadTotal = 0
       miWriteTotal = 0
 
+      ' Return Success
+      Return True
+
     Catch
       ' ... Pass Exception To Calling Procedure
       Throw
@@ -873,6 +876,9 @@ Public MustInherit Class cExport
       ' Closing the writer also closes the underlying FileStream held in fs.
       sw.Close()
       sw.Dispose()
+
+      ' Return Success
+      Return True
 
     Catch
       ' ... Pass Exception To Calling Procedure
@@ -894,6 +900,9 @@ Public MustInherit Class cExport
 
       ' Increment The Counter
       miWriteTotal += 1
+
+      ' Return Success
+      Return True
 
     Catch
       ' ... Pass Exception To Calling Procedure
