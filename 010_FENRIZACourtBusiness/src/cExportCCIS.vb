@@ -25,12 +25,13 @@ Inherits cExport
     Private Const CCISAttorneyFile As String = "CCIS11021"
 
     ''' <summary>
-    ''' Every load query returns audit rows for a single source table, oldest first by CreateDate,
-    ''' so entries queued for one key keep the order of their changes.
+    ''' Every load query returns audit rows for its source tables (the case-name query for four,
+    ''' the others for one), oldest first by CreateDate, so entries queued for one key keep the
+    ''' order of their changes.
     ''' </summary>
     Private Const QueryCCISLoadCaseNameFileData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate " & _
             "FROM tblAudit " & _
-            "WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCaseParty') " & _
+            "WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCaseParty','tblParty','tblPartyName','tblCase') " & _
             "ORDER BY CreateDate;"
 
     Private Const QueryCCISLoadCaseDataFileData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate " & _
@@ -78,6 +79,7 @@ Inherits cExport
     ''' </summary>
     Private Const QueryGetCasePartyIDByParty As String = "SELECT cp.CasePartyID FROM tblCaseParty cp INNER JOIN tblParty p WITH (NOLOCK) ON cp.PartyID=p.PartyID INNER JOIN tblPartyName pn WITH (NOLOCK) ON p.PartyID=pn.PartyID WHERE p.PartyID=@PartyID"
     Private Const QueryGetCasePartyIDByCaseParty As String = "SELECT cp.CasePartyID FROM tblCaseParty cp INNER JOIN tblParty p WITH (NOLOCK) ON cp.PartyID=p.PartyID INNER JOIN tblPartyName pn WITH (NOLOCK) ON p.PartyID=pn.PartyID WHERE cp.CasePartyID=@CasePartyID"
+    Private Const QueryGetCasePartyIDByCase As String = "SELECT cp.CasePartyID FROM tblCaseParty cp INNER JOIN tblParty p WITH (NOLOCK) ON cp.PartyID=p.PartyID INNER JOIN tblPartyName pn WITH (NOLOCK) ON p.PartyID=pn.PartyID WHERE cp.CaseID=@CaseID"
 
     ''' <summary>
     ''' Pipe-separated field names handed to CheckIfContentExists together with an audit row's new
@@ -482,10 +484,12 @@ Inherits cExport
         ' restricted (43-45), license suspended (35-37), credit time served (23-25) and drug
         ' trafficking term (38-40). Every record also carries columns 0-3, 7-11 and 46.
         Try
-            '' if min confinement is greater than zero, write out row
+            '' if min confinement is greater than zero or life or death, write out row
             If Convert.ToInt16(pRow(13)) <> 0 Or _
                Convert.ToInt16(pRow(14)) <> 0 Or _
-               Convert.ToInt16(pRow(15)) <> 0 Then
+               Convert.ToInt16(pRow(15)) <> 0 Or _
+               pRow(12).ToString = "LIF" Or _
+               pRow(12).ToString = "DEA" Then
 
                 ' The charge phase is empty for minimum, maximum and drug trafficking terms, and
                 ' empty writes an empty field.
@@ -538,7 +542,9 @@ Inherits cExport
 
             If Convert.ToInt16(pRow(17)) <> 0 Or _
                Convert.ToInt16(pRow(18)) <> 0 Or _
-               Convert.ToInt16(pRow(19)) <> 0 Then
+               Convert.ToInt16(pRow(19)) <> 0 Or _
+               pRow(16).ToString = "LIF" Or _
+               pRow(16).ToString = "DEA" Then
 
                 sChargePhase = String.Empty
                 iSequence += 1
@@ -578,10 +584,11 @@ Inherits cExport
 
             End If
 
-            '' if probation length greater than zero, write out row
+            '' if probation length greater than zero or life, write out row
             If Convert.ToInt16(pRow(28)) <> 0 Or _
                Convert.ToInt16(pRow(29)) <> 0 Or _
-               Convert.ToInt16(pRow(30)) <> 0 Then
+               Convert.ToInt16(pRow(30)) <> 0 Or _
+               pRow(27).ToString = "LIF" Then
 
                 ' Probation rows carry charge phase 01. Only LIF replaces the digits here.
                 sChargePhase = "01"
@@ -1270,10 +1277,23 @@ Inherits cExport
                             Select Case pAuditData.sAction.ToUpper
                                 Case "UPDATE"
                                     ' Only updates count here, and only when CheckIfContentExists
-                                    ' accepts the new XML against CCISCaseNameCaseFields. The
-                                    ' queued key is the audit row's own ID.
+                                    ' accepts the new XML against CCISCaseNameCaseFields. One
+                                    ' entry is queued for each case party of the case.
                                     If CheckIfContentExists(CCISCaseNameCaseFields, pAuditData.sNewXml) Then
-                                        AddExportReportData(CCISCaseNameFile, pAuditData.iSourceTableID, "", pAuditData.sAction, pAuditData.dCreateDate, "tblCase|" & pAuditData.iAuditID.ToString)
+                                        cmSelect = mpDB.GetCommand(QueryGetCasePartyIDByCase)
+                                        cmSelect.Parameters.Add(mpDB.Param("@CaseID", pAuditData.iSourceTableID))
+                                        drSelect = mpDB.GetDataReader(cmSelect)
+
+                                        If drSelect.HasRows Then
+                                            Do While drSelect.Read
+                                                AddExportReportData(CCISCaseNameFile, drSelect.GetInt32(0), "", pAuditData.sAction, pAuditData.dCreateDate, "tblCase|" & pAuditData.iAuditID.ToString)
+                                            Loop
+                                        End If
+
+                                        '' close DataReader
+                                        mpDB.CloseDataReader(drSelect, cmSelect)
+
+                                        cmSelect.Dispose()
 
                                     End If
 
@@ -1419,6 +1439,8 @@ Inherits cExport
                 drSelect.Read()
                 sCaseNumber = drSelect.GetString(0)
             End If
+
+            mpDB.CloseDataReader(drSelect, cmSelect)
 
             cmSelect.Dispose()
 
