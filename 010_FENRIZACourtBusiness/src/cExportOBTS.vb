@@ -265,7 +265,7 @@ Public Class cExportOBTS
             If prow.Item(11).ToString = "N" Then
                 sbRecord.Append("8") '15::109-109::US Citizen:String:1= US Citizen; 2= Lawful Alien; 3= Citizen Unknown; 4=Not born in US; 8= Not Known::R
             Else
-                If prow.Item(11).ToString.Trim.Length = 0 Then
+                If prow.Item(15).ToString.Trim.Length = 0 Then
                     sbRecord.Append("3")
                 Else
                     sbRecord.Append(FormatField(prow.Item(15), 1, "L", "0")) '15::109-109::US Citizen:String:1= US Citizen; 2= Lawful Alien; 3= Citizen Unknown; 4=Not born in US; 8= Not Known::R
@@ -597,12 +597,16 @@ Public Class cExportOBTS
                 Loop
             End If
 
-            mpDB.CloseDataReader(drExportData, cmQuery)
-            cmQuery.Dispose()
-
             Return True
         Catch ex As Exception
             Throw
+        Finally
+            If drExportData IsNot Nothing Then
+                mpDB.CloseDataReader(drExportData, cmQuery)
+            End If
+            If cmQuery IsNot Nothing Then
+                cmQuery.Dispose()
+            End If
         End Try
     End Function
     ''' <summary>
@@ -825,6 +829,13 @@ Public Class cExportOBTS
             End Select
         Catch ex As Exception
             Throw
+        Finally
+            If drQuery IsNot Nothing AndAlso Not drQuery.IsClosed Then
+                mpDB.CloseDataReader(drQuery, cmQuery)
+            End If
+            If cmQuery IsNot Nothing Then
+                cmQuery.Dispose()
+            End If
         End Try
     End Sub
     ''' <summary>
