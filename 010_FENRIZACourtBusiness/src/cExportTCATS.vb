@@ -29,12 +29,12 @@ Public Class cExportTCATS
   ''' The upper bound is exclusive. LoadExportReportData passes the day after the thru date, so
   ''' the whole last day is included. Rows come back oldest first.
   ''' </summary>
-  Private Const QueryTCATSLoadCitationInterfaceData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate FROM tblAudit WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCase','tblCaseCharge',',tblCitation','tblCaseParty','tblParty','tblPartyName') ORDER BY CreateDate;"
-  Private Const QueryTCATSLoadDispositionInterfaceData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate FROM tblAudit WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCase','tblCaseCharge',',tblCitation','tblCaseParty','tblParty','tblPartyName') ORDER BY CreateDate;"
+  Private Const QueryTCATSLoadCitationInterfaceData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate FROM tblAudit WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCase','tblCaseCharge','tblCitation','tblCaseParty','tblParty','tblPartyName') ORDER BY CreateDate;"
+  Private Const QueryTCATSLoadDispositionInterfaceData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate FROM tblAudit WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCase','tblCaseCharge','tblCitation','tblCaseParty','tblParty','tblPartyName') ORDER BY CreateDate;"
   ''' <summary>
   ''' Only the D6 scan also picks up tblCaseCompliance changes.
   ''' </summary>
-  Private Const QueryTCATSLoadD6InterfaceData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate FROM tblAudit WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCase','tblCaseCharge',',tblCitation','tblCaseParty','tblParty','tblPartyName','tblCaseCompliance') ORDER BY CreateDate;"
+  Private Const QueryTCATSLoadD6InterfaceData As String = "SELECT AuditID,SourceTableName,SourceTableID,ParentTableName,ParentTableID,[Action],OldXml,NewXml,OBTS,CreateDate FROM tblAudit WHERE CreateDate >= @FromDate AND CreateDate < @ThruDate AND SourceTableName IN ('tblCase','tblCaseCharge','tblCitation','tblCaseParty','tblParty','tblPartyName','tblCaseCompliance') ORDER BY CreateDate;"
 
   ''' <summary>
   ''' This only confirms that the citation in the audit row still exists and returns its ID.
@@ -973,20 +973,20 @@ Public Class cExportTCATS
         'DispositionAmount / ActualFine
         pRow(30) = "5"  'CourtSentence
         Return True
-      ElseIf (CType(pRow(67), String)).Contains("2|4") Or
-             (CType(pRow(68), String)).Contains("2|4") Or
-             (CType(pRow(69), String)).Contains("2|4") Or
-             (CType(pRow(70), String)).Contains("2|4") Or
-             (CType(pRow(71), String)).Contains("2|4") Then
+      ElseIf System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(67), String), "2|4") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(68), String), "2|4") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(69), String), "2|4") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(70), String), "2|4") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(71), String), "2|4") Then
         pRow(30) = "4"  'CourtSentence
         Return True
       ElseIf CType(pRow(51), String) <> "" Or CType(pRow(50), String) <> "" Or
              CType(pRow(52), Int32) <> 0 Or CType(pRow(53), Int32) <> 0 Or CType(pRow(54), Int32) <> 0 Or
-             (CType(pRow(67), String)).Contains("PE|PR") Or
-             (CType(pRow(68), String)).Contains("PE|PR") Or
-             (CType(pRow(69), String)).Contains("PE|PR") Or
-             (CType(pRow(70), String)).Contains("PE|PR") Or
-             (CType(pRow(71), String)).Contains("PE|PR") Then
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(67), String), "PE|PR") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(68), String), "PE|PR") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(69), String), "PE|PR") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(70), String), "PE|PR") Or
+             System.Text.RegularExpressions.Regex.IsMatch(CType(pRow(71), String), "PE|PR") Then
         'ProbationLengthCode ProbationTypeCode / ProbationLengthYears ProbationLengthMonths ProbationLengthDays
         'SentenceProvision1 - SentenceProvision5
         pRow(30) = "3"  'CourtSentence
