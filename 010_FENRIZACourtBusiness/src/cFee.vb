@@ -419,8 +419,8 @@ Public Overrides Function Validate(Optional ByVal parser As ElvaRo.FENRIZAParser
                 For i As Integer = 0 To effectiveDates.Count - 1
                     dteffective = effectiveDates(i)
 
-                    Dim disbs = FeeDisbursements.Where(Function(x) x.StartEffectiveDate >= dteffective AndAlso
-                                                  x.EndEffectiveDate <= dteffective AndAlso
+                    Dim disbs = FeeDisbursements.Where(Function(x) x.StartEffectiveDate <= dteffective AndAlso
+                                                  x.EndEffectiveDate >= dteffective AndAlso
                                                   x.FeeCalculationType = cFeeDisbursement.eFeeCalculationType.PercentDisburseFromBaseFineAmountRemainder AndAlso
                                                   x.JurisdictionID = lJurisdictionID AndAlso x.AgencyID = lAgencyID).ToList
                     If disbs.Count > 0 Then
