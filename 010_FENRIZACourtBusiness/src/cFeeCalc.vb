@@ -144,11 +144,11 @@ Public Class cFeeCalc
             If include = True Then ' this breaks out of processing this record if it needs to
                 If Fee.AddBasedOnEffectiveDates Then
                     ' An unset date (Nothing) is not checked. The start date is compared by its
-                    ' date part only, and the end date by its full value.
+                    ' date part only, and the end date by its date part against the compare date's.
                     If (feedisb.StartEffectiveDate > Nothing AndAlso feedisb.StartEffectiveDate.Date > DummyDate) Then
                         include = False
                     End If
-                    If (feedisb.EndEffectiveDate > Nothing AndAlso feedisb.EndEffectiveDate < DummyDate) Then
+                    If (feedisb.EndEffectiveDate > Nothing AndAlso feedisb.EndEffectiveDate.Date < DummyDate.Date) Then
                         include = False
                     End If
                 Else
