@@ -45,7 +45,7 @@ Public Class cFeeDisbursements
     Public Function GetByDisbursementCode(pCode As String) As cFeeDisbursement
         If Me.DisbursementCodeCount(pCode) = 1 Then
             For Each fDisb As cFeeDisbursement In Me
-                If fDisb.DisbursementCode = pCode Then Return fDisb
+                If String.Compare(fDisb.DisbursementCode, pCode, True) = 0 Then Return fDisb
             Next
         End If
         Return Nothing
@@ -130,7 +130,7 @@ Public Class cFeeDisbursements
                 cintType.SetFeeDisbursementValues(cFeeDisb)
             Next
         Catch ex As Exception
-            Throw New ApplicationException(ex.Message, ex.InnerException)
+            Throw New ApplicationException(ex.Message, ex)
         Finally
             pinterestType.InterestTypeDisbursements.ClearFoundInFeeDisbursements()
         End Try
@@ -265,6 +265,7 @@ Public Class cFeeDisbursement
                         End If
                     Next
                 End If
+                Return tbaseamount
             Case Else
                 Return Me.FeeBaseAmount
         End Select
@@ -339,7 +340,7 @@ Public Class cFeeDisbursement
             Case FeeBaseOptions.BaseFeeAmount
                 tFeeAmount = tFeeBaseAmount
             Case FeeBaseOptions.BaseFeePercentCurrentOutstandingAmount
-                tFeeAmount = tFeeBaseAmount
+                tFeeAmount = Me.FeePercentage * tFeeBaseAmount
             Case FeeBaseOptions.BaseFeePercentEncumberedAmount
                 tFeeAmount = Me.FeePercentage * tFeeBaseAmount
             Case FeeBaseOptions.BaseFeePercentTotalAmount
