@@ -517,14 +517,17 @@ Public MustInherit Class cBaseFeeGroupFees
         Dim l_sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WHERE FeeGroupFeeID = @FeeGroupFeeID"
 
         Dim rCMD As DbCommand = _DB.GetCommand(l_sSQL)
+        Try
 
-        rCMD.Parameters.Add(_DB.Param("@FeeGroupFeeID", pFeeGroupFeeID))
+            rCMD.Parameters.Add(_DB.Param("@FeeGroupFeeID", pFeeGroupFeeID))
 
-        ' The function returns whatever Load returns for this command. The command is disposed
-        ' only after Load has finished with it.
-        LoadByFeeGroupFeeID = Load(rCMD)
+            ' The function returns whatever Load returns for this command. The command is disposed
+            ' only after Load has finished with it, or has thrown.
+            LoadByFeeGroupFeeID = Load(rCMD)
 
-        rCMD.Dispose()
+        Finally
+            rCMD.Dispose()
+        End Try
     End Function
 
 #End Region 'LOAD BY FEE GROUP FEE ID... PK_TBLFEEGROUPFEE
