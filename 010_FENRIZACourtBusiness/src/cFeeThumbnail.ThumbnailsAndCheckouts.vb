@@ -149,14 +149,14 @@ Public Class cFeeThumbnails
 
         'Number Per Case
         If pRelatedFee.NumberPerCase <> 0 Then
-            If nNumberOfFees = pRelatedFee.NumberPerCase Then
+            If nNumberOfFees >= pRelatedFee.NumberPerCase Then
                 nResult = False
             End If
         End If
 
         'Number Per Receipt
         If pRelatedFee.NumberPerReceipt <> 0 Then
-            If nNumberOfFees = pRelatedFee.NumberPerReceipt Then
+            If nNumberOfFees >= pRelatedFee.NumberPerReceipt Then
                 nResult = False
             End If
         End If
@@ -204,6 +204,9 @@ Public Class cFeeThumbnails
 
     Protected Overrides Sub RemoveItem(index As Integer)
 
+        Dim cFT As cFeeThumbnail = Items(index)
+        RemoveHandler cFT.AmountAplliedToFee, AddressOf HandleAmountAppliedToFee
+        RemoveHandler cFT.Refactor, AddressOf HandleRefactor
         MyBase.RemoveItem(index)
 
     End Sub
