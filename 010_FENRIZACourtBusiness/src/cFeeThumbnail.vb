@@ -60,6 +60,8 @@ Public Class cFeeThumbnail
 
     Private _escrowAccountID As Integer = 0
 
+    Private _DrawdownNegated As Boolean = False
+
 #End Region
 
 #Region " Constructor "
@@ -134,6 +136,7 @@ Public Class cFeeThumbnail
                 ' EffectiveAmountOutstanding is already negative here, so the allocation amount
                 ' comes out positive, matching the balance.
                 _AllocationAmount = -EffectiveAmountOutstanding
+                _DrawdownNegated = True
             Else
                 _TotalFee = pcCaseFee.TotalFee + pcCaseFee.InterestAccrued
                 _PreviousPaid = pcCaseFee.AmountPaid + pcCaseFee.InterestPaid
@@ -269,7 +272,7 @@ Public Class cFeeThumbnail
 
         _AllocationAmount = pcTDetail.AllocationAmount
         ' Only lines built from a cCaseFee have CaseFee set. PercentagePaid reads
-        ' CaseFee.AmountPaid.
+        ' PreviousPaid on this line instead of CaseFee.AmountPaid.
         _CaseFee = Nothing
 
         If pcTDetail.GlobalClass.PaymentTypes.IsRefundOrOverageFee(pcTDetail.FeeID) Then
@@ -318,9 +321,11 @@ Public Class cFeeThumbnail
         Get
             Dim PrevPaidFromDisbursements As Decimal = Me.Disbursements.Sum(Function(x) (x.Payments.Sum(Function(y) y.Amount)))
             ' Adds what this session's disbursement payments hold to the case fee's saved
-            ' AmountPaid. For example, 40 saved plus 10 now over a total of 100 gives 0.5. A total
-            ' of zero or below, including drawdown lines, returns 0 instead of dividing.
-            Return If(Me.TotalFee > 0, (Me.CaseFee.AmountPaid + PrevPaidFromDisbursements) / Me.TotalFee, 0)
+            ' AmountPaid, or to PreviousPaid on lines without a case fee. For example, 40 saved
+            ' plus 10 now over a total of 100 gives 0.5. A total of zero or below, including
+            ' drawdown lines, returns 0 instead of dividing.
+            Dim SavedPaid As Decimal = If(Me.CaseFee Is Nothing, Me.PreviousPaid, Me.CaseFee.AmountPaid)
+            Return If(Me.TotalFee > 0, (SavedPaid + PrevPaidFromDisbursements) / Me.TotalFee, 0)
         End Get
     End Property
 
@@ -724,9 +729,14 @@ Public Class cFeeThumbnail
         Set(ByVal value As Decimal)
             _AmountApplied = value
             ' Every write through this setter recomputes Balance against the restitution or plain
-            ' outstanding amount. The constructors write the field directly and set Balance
-            ' themselves. For example, 80 outstanding with 30 applied leaves 50.
-            _Balance = Me.EffectiveAmountOutstanding - _AmountApplied
+            ' outstanding amount, negated back on drawdown lines. The constructors write the field
+            ' directly and set Balance themselves. For example, 80 outstanding with 30 applied
+            ' leaves 50.
+            If _DrawdownNegated Then
+                _Balance = -Me.EffectiveAmountOutstanding - _AmountApplied
+            Else
+                _Balance = Me.EffectiveAmountOutstanding - _AmountApplied
+            End If
         End Set
     End Property
 
