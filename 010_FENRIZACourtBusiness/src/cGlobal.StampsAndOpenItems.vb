@@ -162,7 +162,7 @@ Partial Public Class cGlobal
             ' ignoring case.
             If pcase.CaseType IsNot Nothing AndAlso pcase.CaseType.CasePartyTypes.Count > 0 Then
                 partytype = (From x In pcase.CaseType.CasePartyTypes Where x.Description.ToUpper = casePartyTypeDescription.ToUpper).FirstOrDefault
-            Else
+            ElseIf pcase.CourtType IsNot Nothing Then
                 partytype = (From x In pcase.CourtType.CasePartyTypes Where x.Description.ToUpper = casePartyTypeDescription.ToUpper).FirstOrDefault
             End If
             ' An unmatched description leaves isPrimary False. A party with a primary party
