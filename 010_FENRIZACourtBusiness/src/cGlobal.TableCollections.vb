@@ -20,22 +20,27 @@ Partial Public Class cGlobal
             ' yields an empty collection that is loaded once, not on every access.
             If (_CheckAccountApprovalLevels Is Nothing) Then
                 ' PreGlobalLoad runs before the collection is built, and PostGlobalLoad runs
-                ' only after Load returns normally. Each property keeps this pair around its
-                ' load. The hooks therefore fire once per table on its first read and never on
-                ' cached reads.
+                ' after Load finishes, whether or not it succeeds. Each property keeps this pair
+                ' around its load. The hooks therefore fire once per table on its first read and
+                ' never on cached reads.
                 Me.PreGlobalLoad()
-                ' The field is assigned before Load runs. If Load throws, the field still
-                ' holds the partly filled collection and PostGlobalLoad is skipped. Every
-                ' later read then returns that same collection without trying to load again. A
-                ' read of this same property from inside Load also gets the partly filled
-                ' object rather than starting a second load.
-                _CheckAccountApprovalLevels = New cCheckAccountApprovalLevels(Database, Me)
-                ' Load is called with no argument here. FeeStatuteChangeSchedules is the only
-                ' table that passes its own SQL to filter rows.
-                _CheckAccountApprovalLevels.Load()
-                ' This line is reached only when Load completes without an exception. That is
-                ' what keeps the pre-load and post-load hooks paired for a successful load.
-                Me.PostGlobalLoad()
+                Try
+                    ' The field is assigned before Load runs. If Load throws, the field is
+                    ' cleared again so a later read tries to load once more. A read of this
+                    ' same property from inside Load gets the partly filled object rather than
+                    ' starting a second load.
+                    _CheckAccountApprovalLevels = New cCheckAccountApprovalLevels(Database, Me)
+                    ' Load is called with no argument here. FeeStatuteChangeSchedules is the only
+                    ' table that passes its own SQL to filter rows.
+                    _CheckAccountApprovalLevels.Load()
+                Catch
+                    _CheckAccountApprovalLevels = Nothing
+                    Throw
+                Finally
+                    ' This runs whether Load completes or throws. That is what keeps the
+                    ' pre-load and post-load hooks paired.
+                    Me.PostGlobalLoad()
+                End Try
             End If
             ' Every call after the first returns this same instance, so all callers share one
             ' collection object.
@@ -48,9 +53,15 @@ Partial Public Class cGlobal
         Get
             If (_CitationTemplates Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CitationTemplates = New cCitationTemplates(Database, Me)
-                _CitationTemplates.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CitationTemplates = New cCitationTemplates(Database, Me)
+                    _CitationTemplates.Load()
+                Catch
+                    _CitationTemplates = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CitationTemplates
         End Get
@@ -61,9 +72,15 @@ Partial Public Class cGlobal
         Get
             If (_CommandMaps Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CommandMaps = New cCommandMaps(Database, Me)
-                _CommandMaps.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CommandMaps = New cCommandMaps(Database, Me)
+                    _CommandMaps.Load()
+                Catch
+                    _CommandMaps = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CommandMaps
         End Get
@@ -74,11 +91,17 @@ Partial Public Class cGlobal
         Get
             If (_Counties Is Nothing) Then
                 Me.PreGlobalLoad()
-                ' Counties and CountyBranches load independently. A branch lookup can trigger
-                ' its own load without the county table being loaded first.
-                _Counties = New cCounties(Database, Me)
-                _Counties.Load()
-                Me.PostGlobalLoad()
+                Try
+                    ' Counties and CountyBranches load independently. A branch lookup can trigger
+                    ' its own load without the county table being loaded first.
+                    _Counties = New cCounties(Database, Me)
+                    _Counties.Load()
+                Catch
+                    _Counties = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Counties
         End Get
@@ -89,9 +112,15 @@ Partial Public Class cGlobal
         Get
             If (_CountyBranches Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CountyBranches = New cCountyBranches(Database, Me)
-                _CountyBranches.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CountyBranches = New cCountyBranches(Database, Me)
+                    _CountyBranches.Load()
+                Catch
+                    _CountyBranches = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CountyBranches
         End Get
@@ -102,11 +131,17 @@ Partial Public Class cGlobal
         Get
             If (_Courts Is Nothing) Then
                 Me.PreGlobalLoad()
-                ' Courts and CourtTypes have separate backing fields. Reading one of these
-                ' properties loads only that table.
-                _Courts = New cCourts(Database, Me)
-                _Courts.Load()
-                Me.PostGlobalLoad()
+                Try
+                    ' Courts and CourtTypes have separate backing fields. Reading one of these
+                    ' properties loads only that table.
+                    _Courts = New cCourts(Database, Me)
+                    _Courts.Load()
+                Catch
+                    _Courts = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Courts
         End Get
@@ -117,9 +152,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTerms Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTerms = New cCourtTerms(Database, Me)
-                _CourtTerms.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTerms = New cCourtTerms(Database, Me)
+                    _CourtTerms.Load()
+                Catch
+                    _CourtTerms = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTerms
         End Get
@@ -130,9 +171,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeDivisions Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeDivisions = New cCourtTypeDivisions(Database, Me)
-                _CourtTypeDivisions.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeDivisions = New cCourtTypeDivisions(Database, Me)
+                    _CourtTypeDivisions.Load()
+                Catch
+                    _CourtTypeDivisions = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeDivisions
         End Get
@@ -143,9 +190,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeDocketCodes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeDocketCodes = New cCourtTypeDocketCodes(Database, Me)
-                _CourtTypeDocketCodes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeDocketCodes = New cCourtTypeDocketCodes(Database, Me)
+                    _CourtTypeDocketCodes.Load()
+                Catch
+                    _CourtTypeDocketCodes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeDocketCodes
         End Get
@@ -158,9 +211,15 @@ Partial Public Class cGlobal
                 ' Docket code fees are cached apart from DocketCodes and CourtTypeDocketCodes.
                 ' Each property triggers only its own table's load.
                 Me.PreGlobalLoad()
-                _CourtTypeDocketCodeFees = New cCourtTypeDocketCodeFees(Database, Me)
-                _CourtTypeDocketCodeFees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeDocketCodeFees = New cCourtTypeDocketCodeFees(Database, Me)
+                    _CourtTypeDocketCodeFees.Load()
+                Catch
+                    _CourtTypeDocketCodeFees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeDocketCodeFees
         End Get
@@ -171,9 +230,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeDocketCodeRedacts Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeDocketCodeRedacts = New cCourtTypeDocketCodeRedacts(Database, Me)
-                _CourtTypeDocketCodeRedacts.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeDocketCodeRedacts = New cCourtTypeDocketCodeRedacts(Database, Me)
+                    _CourtTypeDocketCodeRedacts.Load()
+                Catch
+                    _CourtTypeDocketCodeRedacts = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeDocketCodeRedacts
         End Get
@@ -184,9 +249,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeEventTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeEventTypes = New cCourtTypeEventTypes(Database, Me)
-                _CourtTypeEventTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeEventTypes = New cCourtTypeEventTypes(Database, Me)
+                    _CourtTypeEventTypes.Load()
+                Catch
+                    _CourtTypeEventTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeEventTypes
         End Get
@@ -197,9 +268,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeFees Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeFees = New cCourtTypeFees(Database, Me)
-                _CourtTypeFees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeFees = New cCourtTypeFees(Database, Me)
+                    _CourtTypeFees.Load()
+                Catch
+                    _CourtTypeFees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeFees
         End Get
@@ -210,9 +287,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeJudges Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeJudges = New cCourtTypeJudges(Database, Me)
-                _CourtTypeJudges.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeJudges = New cCourtTypeJudges(Database, Me)
+                    _CourtTypeJudges.Load()
+                Catch
+                    _CourtTypeJudges = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeJudges
         End Get
@@ -223,9 +306,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeQueries Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeQueries = New cCourtTypeQueries(Database, Me)
-                _CourtTypeQueries.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeQueries = New cCourtTypeQueries(Database, Me)
+                    _CourtTypeQueries.Load()
+                Catch
+                    _CourtTypeQueries = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeQueries
         End Get
@@ -236,9 +325,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypes = New cCourtTypes(Database, Me)
-                _CourtTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypes = New cCourtTypes(Database, Me)
+                    _CourtTypes.Load()
+                Catch
+                    _CourtTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypes
         End Get
@@ -249,9 +344,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypePresentations Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypePresentations = New cCourtTypePresentations(Database, Me)
-                _CourtTypePresentations.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypePresentations = New cCourtTypePresentations(Database, Me)
+                    _CourtTypePresentations.Load()
+                Catch
+                    _CourtTypePresentations = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypePresentations
         End Get
@@ -262,9 +363,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeProcessActionTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeProcessActionTypes = New cCourtTypeProcessActionTypes(Database, Me)
-                _CourtTypeProcessActionTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeProcessActionTypes = New cCourtTypeProcessActionTypes(Database, Me)
+                    _CourtTypeProcessActionTypes.Load()
+                Catch
+                    _CourtTypeProcessActionTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeProcessActionTypes
         End Get
@@ -275,9 +382,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeProcessActionTypeFees Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeProcessActionTypeFees = New cCourtTypeProcessActionTypeFees(Database, Me)
-                _CourtTypeProcessActionTypeFees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeProcessActionTypeFees = New cCourtTypeProcessActionTypeFees(Database, Me)
+                    _CourtTypeProcessActionTypeFees.Load()
+                Catch
+                    _CourtTypeProcessActionTypeFees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeProcessActionTypeFees
         End Get
@@ -288,9 +401,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeProcessActionTypeStatuss Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeProcessActionTypeStatuss = New cCourtTypeProcessActionTypeStatuss(Database, Me)
-                _CourtTypeProcessActionTypeStatuss.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeProcessActionTypeStatuss = New cCourtTypeProcessActionTypeStatuss(Database, Me)
+                    _CourtTypeProcessActionTypeStatuss.Load()
+                Catch
+                    _CourtTypeProcessActionTypeStatuss = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeProcessActionTypeStatuss
         End Get
@@ -301,9 +420,15 @@ Partial Public Class cGlobal
         Get
             If (_CourtTypeStatutes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CourtTypeStatutes = New cCourtTypeStatutes(Database, Me)
-                _CourtTypeStatutes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CourtTypeStatutes = New cCourtTypeStatutes(Database, Me)
+                    _CourtTypeStatutes.Load()
+                Catch
+                    _CourtTypeStatutes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CourtTypeStatutes
         End Get
@@ -314,9 +439,15 @@ Partial Public Class cGlobal
         Get
             If (_CustomAlerts Is Nothing) Then
                 Me.PreGlobalLoad()
-                _CustomAlerts = New cCustomAlerts(Database, Me)
-                _CustomAlerts.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _CustomAlerts = New cCustomAlerts(Database, Me)
+                    _CustomAlerts.Load()
+                Catch
+                    _CustomAlerts = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _CustomAlerts
         End Get
@@ -327,9 +458,15 @@ Partial Public Class cGlobal
         Get
             If (_Departments Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Departments = New cDepartments(Database, Me)
-                _Departments.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Departments = New cDepartments(Database, Me)
+                    _Departments.Load()
+                Catch
+                    _Departments = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Departments
         End Get
@@ -340,9 +477,15 @@ Partial Public Class cGlobal
         Get
             If (_Divisions Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Divisions = New cDivisions(Database, Me)
-                _Divisions.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Divisions = New cDivisions(Database, Me)
+                    _Divisions.Load()
+                Catch
+                    _Divisions = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Divisions
         End Get
@@ -353,9 +496,15 @@ Partial Public Class cGlobal
         Get
             If (_DocketCodes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _DocketCodes = New cDocketCodes(Database, Me)
-                _DocketCodes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _DocketCodes = New cDocketCodes(Database, Me)
+                    _DocketCodes.Load()
+                Catch
+                    _DocketCodes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _DocketCodes
         End Get
@@ -366,9 +515,15 @@ Partial Public Class cGlobal
         Get
             If (_EmailTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _EmailTypes = New cEmailTypes(Database, Me)
-                _EmailTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _EmailTypes = New cEmailTypes(Database, Me)
+                    _EmailTypes.Load()
+                Catch
+                    _EmailTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _EmailTypes
         End Get
@@ -379,9 +534,15 @@ Partial Public Class cGlobal
         Get
             If (_Endorsements Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Endorsements = New cEndorsements(Database, Me)
-                _Endorsements.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Endorsements = New cEndorsements(Database, Me)
+                    _Endorsements.Load()
+                Catch
+                    _Endorsements = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Endorsements
         End Get
@@ -392,9 +553,15 @@ Partial Public Class cGlobal
         Get
             If (_EscrowAccounts Is Nothing) Then
                 Me.PreGlobalLoad()
-                _EscrowAccounts = New cEscrowAccounts(Database, Me)
-                _EscrowAccounts.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _EscrowAccounts = New cEscrowAccounts(Database, Me)
+                    _EscrowAccounts.Load()
+                Catch
+                    _EscrowAccounts = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _EscrowAccounts
         End Get
@@ -405,9 +572,15 @@ Partial Public Class cGlobal
         Get
             If (_EventTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _EventTypes = New cEventTypes(Database, Me)
-                _EventTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _EventTypes = New cEventTypes(Database, Me)
+                    _EventTypes.Load()
+                Catch
+                    _EventTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _EventTypes
         End Get
@@ -418,9 +591,15 @@ Partial Public Class cGlobal
         Get
             If (_EventTypeFees Is Nothing) Then
                 Me.PreGlobalLoad()
-                _EventTypeFees = New cEventTypeFees(Database, Me)
-                _EventTypeFees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _EventTypeFees = New cEventTypeFees(Database, Me)
+                    _EventTypeFees.Load()
+                Catch
+                    _EventTypeFees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _EventTypeFees
         End Get
@@ -431,9 +610,15 @@ Partial Public Class cGlobal
         Get
             If (_EvidenceTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _EvidenceTypes = New cEvidenceTypes(Database, Me)
-                _EvidenceTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _EvidenceTypes = New cEvidenceTypes(Database, Me)
+                    _EvidenceTypes.Load()
+                Catch
+                    _EvidenceTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _EvidenceTypes
         End Get
@@ -444,9 +629,15 @@ Partial Public Class cGlobal
         Get
             If (_FeeGroupFees Is Nothing) Then
                 Me.PreGlobalLoad()
-                _FeeGroupFees = New cFeeGroupFees(Database, Me)
-                _FeeGroupFees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _FeeGroupFees = New cFeeGroupFees(Database, Me)
+                    _FeeGroupFees.Load()
+                Catch
+                    _FeeGroupFees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _FeeGroupFees
         End Get
@@ -457,11 +648,17 @@ Partial Public Class cGlobal
         Get
             If (_FeeGroups Is Nothing) Then
                 Me.PreGlobalLoad()
-                ' FeeGroups, FeeGroupFees and Fees each load on first access to their own
-                ' property. Reading one does not populate the others.
-                _FeeGroups = New cFeeGroups(Database, Me)
-                _FeeGroups.Load()
-                Me.PostGlobalLoad()
+                Try
+                    ' FeeGroups, FeeGroupFees and Fees each load on first access to their own
+                    ' property. Reading one does not populate the others.
+                    _FeeGroups = New cFeeGroups(Database, Me)
+                    _FeeGroups.Load()
+                Catch
+                    _FeeGroups = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _FeeGroups
         End Get
@@ -472,9 +669,15 @@ Partial Public Class cGlobal
         Get
             If (_Fees Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Fees = New cFees(Database, Me)
-                _Fees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Fees = New cFees(Database, Me)
+                    _Fees.Load()
+                Catch
+                    _Fees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Fees
         End Get
@@ -485,16 +688,22 @@ Partial Public Class cGlobal
         Get
             If (_FeeStatuteChangeSchedules Is Nothing) Then
                 Me.PreGlobalLoad()
-                _FeeStatuteChangeSchedules = New cFeeStatuteChangeSchedules(Database, Me)
-                ' Unlike the other tables, this one loads through an explicit query. It keeps
-                ' only schedule rows whose StartDateTime is at or after GETDATE(), which is
-                ' the database server's clock at the moment of first access. The result is
-                ' cached like the rest, so the filter is not re-applied later. For example, on
-                ' a first read at 09:00, a row starting at 10:00 is included and is still in
-                ' the collection at 11:00. A row starting at 08:59 is left out for the life of
-                ' this object.
-                Call _FeeStatuteChangeSchedules.Load("SELECT * FROM tblFeeStatuteChangeSchedule WHERE StartDateTime >= GETDATE()")
-                Me.PostGlobalLoad()
+                Try
+                    _FeeStatuteChangeSchedules = New cFeeStatuteChangeSchedules(Database, Me)
+                    ' Unlike the other tables, this one loads through an explicit query. It keeps
+                    ' only schedule rows whose StartDateTime is at or after GETDATE(), which is
+                    ' the database server's clock at the moment of first access. The result is
+                    ' cached like the rest, so the filter is not re-applied later. For example, on
+                    ' a first read at 09:00, a row starting at 10:00 is included and is still in
+                    ' the collection at 11:00. A row starting at 08:59 is left out for the life of
+                    ' this object.
+                    Call _FeeStatuteChangeSchedules.Load("SELECT * FROM tblFeeStatuteChangeSchedule WHERE StartDateTime >= GETDATE()")
+                Catch
+                    _FeeStatuteChangeSchedules = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _FeeStatuteChangeSchedules
         End Get
@@ -512,9 +721,15 @@ Partial Public Class cGlobal
         Get
             If (_GLs Is Nothing) Then
                 Me.PreGlobalLoad()
-                _GLs = New cGLs(Database, Me)
-                _GLs.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _GLs = New cGLs(Database, Me)
+                    _GLs.Load()
+                Catch
+                    _GLs = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _GLs
         End Get
@@ -529,9 +744,15 @@ Partial Public Class cGlobal
             ' collection use the rows present at that moment.
             If (_Holidays Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Holidays = New cHolidays(Database, Me)
-                _Holidays.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Holidays = New cHolidays(Database, Me)
+                    _Holidays.Load()
+                Catch
+                    _Holidays = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Holidays
         End Get
@@ -544,9 +765,15 @@ Partial Public Class cGlobal
         Get
             If (_IcpPresentations Is Nothing) Then
                 Me.PreGlobalLoad()
-                _IcpPresentations = New cIcpPresentations(Database, Me)
-                _IcpPresentations.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _IcpPresentations = New cIcpPresentations(Database, Me)
+                    _IcpPresentations.Load()
+                Catch
+                    _IcpPresentations = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _IcpPresentations
         End Get
@@ -561,9 +788,15 @@ Partial Public Class cGlobal
             ' after first access is seen only by a newly created cGlobal.
             If (_InterestRates Is Nothing) Then
                 Me.PreGlobalLoad()
-                _InterestRates = New cInterestRates(Database, Me)
-                _InterestRates.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _InterestRates = New cInterestRates(Database, Me)
+                    _InterestRates.Load()
+                Catch
+                    _InterestRates = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _InterestRates
         End Get
@@ -576,9 +809,15 @@ Partial Public Class cGlobal
         Get
             If (_InterestTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _InterestTypes = New cInterestTypes(Database, Me)
-                _InterestTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _InterestTypes = New cInterestTypes(Database, Me)
+                    _InterestTypes.Load()
+                Catch
+                    _InterestTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _InterestTypes
         End Get
@@ -591,9 +830,15 @@ Partial Public Class cGlobal
         Get
             If (_JudgeDocketHighlights Is Nothing) Then
                 Me.PreGlobalLoad()
-                _JudgeDocketHighlights = New cJudgeDocketHighlights(Database, Me)
-                _JudgeDocketHighlights.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _JudgeDocketHighlights = New cJudgeDocketHighlights(Database, Me)
+                    _JudgeDocketHighlights.Load()
+                Catch
+                    _JudgeDocketHighlights = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _JudgeDocketHighlights
         End Get
@@ -604,9 +849,15 @@ Partial Public Class cGlobal
         Get
             If (_Jurisdictions Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Jurisdictions = New cJurisdictions(Database, Me)
-                _Jurisdictions.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Jurisdictions = New cJurisdictions(Database, Me)
+                    _Jurisdictions.Load()
+                Catch
+                    _Jurisdictions = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Jurisdictions
         End Get
@@ -617,9 +868,15 @@ Partial Public Class cGlobal
         Get
             If (_Lookups Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Lookups = New cLookups(Database, Me)
-                _Lookups.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Lookups = New cLookups(Database, Me)
+                    _Lookups.Load()
+                Catch
+                    _Lookups = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Lookups
         End Get
@@ -630,9 +887,15 @@ Partial Public Class cGlobal
         Get
             If (_MasterAccounts Is Nothing) Then
                 Me.PreGlobalLoad()
-                _MasterAccounts = New cMasterAccounts(Database, Me)
-                _MasterAccounts.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _MasterAccounts = New cMasterAccounts(Database, Me)
+                    _MasterAccounts.Load()
+                Catch
+                    _MasterAccounts = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _MasterAccounts
         End Get
@@ -645,9 +908,15 @@ Partial Public Class cGlobal
         Get
             If (_MasterFunds Is Nothing) Then
                 Me.PreGlobalLoad()
-                _MasterFunds = New cMasterFunds(Database, Me)
-                _MasterFunds.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _MasterFunds = New cMasterFunds(Database, Me)
+                    _MasterFunds.Load()
+                Catch
+                    _MasterFunds = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _MasterFunds
         End Get
@@ -660,9 +929,15 @@ Partial Public Class cGlobal
         Get
             If (_MasterGLs Is Nothing) Then
                 Me.PreGlobalLoad()
-                _MasterGLs = New cMasterGLs(Database, Me)
-                _MasterGLs.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _MasterGLs = New cMasterGLs(Database, Me)
+                    _MasterGLs.Load()
+                Catch
+                    _MasterGLs = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _MasterGLs
         End Get
@@ -675,14 +950,20 @@ Partial Public Class cGlobal
         Get
             If (_MotionTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _MotionTypes = New cMotionTypes(Database, Me)
-                _MotionTypes.Load()
-                ' This sort runs once, right after Load and before PostGlobalLoad. The
-                ' post-load hook and every later caller see rows ordered by CourtTypeID, then
-                ' CaseTypeID, then DisplaySequence. Callers rely on this order already being
-                ' in place, so the sort must stay inside the load block and ahead of the hook.
-                _MotionTypes.Sort("CourtTypeID,CaseTypeID,DisplaySequence")
-                Me.PostGlobalLoad()
+                Try
+                    _MotionTypes = New cMotionTypes(Database, Me)
+                    _MotionTypes.Load()
+                    ' This sort runs once, right after Load and before PostGlobalLoad. The
+                    ' post-load hook and every later caller see rows ordered by CourtTypeID, then
+                    ' CaseTypeID, then DisplaySequence. Callers rely on this order already being
+                    ' in place, so the sort must stay inside the load block and ahead of the hook.
+                    _MotionTypes.Sort("CourtTypeID,CaseTypeID,DisplaySequence")
+                Catch
+                    _MotionTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _MotionTypes
         End Get
@@ -695,15 +976,21 @@ Partial Public Class cGlobal
         Get
             If (_MotionBys Is Nothing) Then
                 Me.PreGlobalLoad()
-                ' MotionBys is loaded separately from MotionTypes. Touching one does not sort
-                ' or load the other.
-                _MotionBys = New cMotionBys(Database, Me)
-                _MotionBys.Load()
-                ' This uses the same three-key order as MotionTypes, applied before the
-                ' post-load hook runs. The sort happens only on the first load, so cached
-                ' reads keep whatever order the collection holds afterwards.
-                _MotionBys.Sort("CourtTypeID,CaseTypeID,DisplaySequence")
-                Me.PostGlobalLoad()
+                Try
+                    ' MotionBys is loaded separately from MotionTypes. Touching one does not sort
+                    ' or load the other.
+                    _MotionBys = New cMotionBys(Database, Me)
+                    _MotionBys.Load()
+                    ' This uses the same three-key order as MotionTypes, applied before the
+                    ' post-load hook runs. The sort happens only on the first load, so cached
+                    ' reads keep whatever order the collection holds afterwards.
+                    _MotionBys.Sort("CourtTypeID,CaseTypeID,DisplaySequence")
+                Catch
+                    _MotionBys = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _MotionBys
         End Get
@@ -716,14 +1003,20 @@ Partial Public Class cGlobal
         Get
             If (_MotionResults Is Nothing) Then
                 Me.PreGlobalLoad()
-                _MotionResults = New cMotionResults(Database, Me)
-                _MotionResults.Load()
-                ' Motion results sort on DisplaySequence alone, with no court type or case
-                ' type key. Rows with equal DisplaySequence values end up next to each other
-                ' whatever their other columns. For example, sequences 2, 1, 1 load and come
-                ' back as 1, 1, 2.
-                _MotionResults.Sort("DisplaySequence")
-                Me.PostGlobalLoad()
+                Try
+                    _MotionResults = New cMotionResults(Database, Me)
+                    _MotionResults.Load()
+                    ' Motion results sort on DisplaySequence alone, with no court type or case
+                    ' type key. Rows with equal DisplaySequence values end up next to each other
+                    ' whatever their other columns. For example, sequences 2, 1, 1 load and come
+                    ' back as 1, 1, 2.
+                    _MotionResults.Sort("DisplaySequence")
+                Catch
+                    _MotionResults = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _MotionResults
         End Get
@@ -734,9 +1027,15 @@ Partial Public Class cGlobal
         Get
             If (_NotificationTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _NotificationTypes = New cNotificationTypes(Database, Me)
-                _NotificationTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _NotificationTypes = New cNotificationTypes(Database, Me)
+                    _NotificationTypes.Load()
+                Catch
+                    _NotificationTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _NotificationTypes
         End Get
@@ -747,9 +1046,15 @@ Partial Public Class cGlobal
         Get
             If (_PaymentPlanActions Is Nothing) Then
                 Me.PreGlobalLoad()
-                _PaymentPlanActions = New cPaymentPlanActions(Database, Me)
-                _PaymentPlanActions.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PaymentPlanActions = New cPaymentPlanActions(Database, Me)
+                    _PaymentPlanActions.Load()
+                Catch
+                    _PaymentPlanActions = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentPlanActions
         End Get
@@ -760,9 +1065,15 @@ Partial Public Class cGlobal
         Get
             If (_PaymentPlanStatuses Is Nothing) Then
                 Me.PreGlobalLoad()
-                _PaymentPlanStatuses = New cPaymentPlanStatuses(Database, Me)
-                _PaymentPlanStatuses.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PaymentPlanStatuses = New cPaymentPlanStatuses(Database, Me)
+                    _PaymentPlanStatuses.Load()
+                Catch
+                    _PaymentPlanStatuses = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentPlanStatuses
         End Get
@@ -773,9 +1084,15 @@ Partial Public Class cGlobal
         Get
             If (_PaymentPlanStatusActions Is Nothing) Then
                 Me.PreGlobalLoad()
-                _PaymentPlanStatusActions = New cPaymentPlanStatusActions(Database, Me)
-                _PaymentPlanStatusActions.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PaymentPlanStatusActions = New cPaymentPlanStatusActions(Database, Me)
+                    _PaymentPlanStatusActions.Load()
+                Catch
+                    _PaymentPlanStatusActions = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentPlanStatusActions
         End Get
@@ -786,9 +1103,15 @@ Partial Public Class cGlobal
         Get
             If (_PaymentPlanTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _PaymentPlanTypes = New cPaymentPlanTypes(Database, Me)
-                _PaymentPlanTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PaymentPlanTypes = New cPaymentPlanTypes(Database, Me)
+                    _PaymentPlanTypes.Load()
+                Catch
+                    _PaymentPlanTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentPlanTypes
         End Get
@@ -799,11 +1122,17 @@ Partial Public Class cGlobal
         Get
             If (_PaymentProviders Is Nothing) Then
                 Me.PreGlobalLoad()
-                ' Provider rows and provider settings are separate cached tables. Reading
-                ' PaymentProviders does not load PaymentProviderSettings.
-                _PaymentProviders = New cPaymentProviders(Database, Me)
-                _PaymentProviders.Load()
-                Me.PostGlobalLoad()
+                Try
+                    ' Provider rows and provider settings are separate cached tables. Reading
+                    ' PaymentProviders does not load PaymentProviderSettings.
+                    _PaymentProviders = New cPaymentProviders(Database, Me)
+                    _PaymentProviders.Load()
+                Catch
+                    _PaymentProviders = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentProviders
         End Get
@@ -814,9 +1143,15 @@ Partial Public Class cGlobal
         Get
             If (_PaymentProviderSettings Is Nothing) Then
                 Me.PreGlobalLoad()
-                _PaymentProviderSettings = New cPaymentProviderSettings(Database, Me)
-                _PaymentProviderSettings.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PaymentProviderSettings = New cPaymentProviderSettings(Database, Me)
+                    _PaymentProviderSettings.Load()
+                Catch
+                    _PaymentProviderSettings = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentProviderSettings
         End Get
@@ -827,9 +1162,15 @@ Partial Public Class cGlobal
         Get
             If (_PaymentTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _PaymentTypes = New cPaymentTypes(Database, Me)
-                _PaymentTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PaymentTypes = New cPaymentTypes(Database, Me)
+                    _PaymentTypes.Load()
+                Catch
+                    _PaymentTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PaymentTypes
         End Get
@@ -842,9 +1183,15 @@ Partial Public Class cGlobal
                 ' Persisted text rows are cached after the first read. Text changed in the
                 ' table afterwards is not picked up by this instance.
                 Me.PreGlobalLoad()
-                _PersistTexts = New cPersistTexts(Database, Me)
-                _PersistTexts.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _PersistTexts = New cPersistTexts(Database, Me)
+                    _PersistTexts.Load()
+                Catch
+                    _PersistTexts = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _PersistTexts
         End Get
@@ -855,9 +1202,15 @@ Partial Public Class cGlobal
         Get
             If (_ProcessActionTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _ProcessActionTypes = New cProcessActionTypes(Database, Me)
-                _ProcessActionTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _ProcessActionTypes = New cProcessActionTypes(Database, Me)
+                    _ProcessActionTypes.Load()
+                Catch
+                    _ProcessActionTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _ProcessActionTypes
         End Get
@@ -868,9 +1221,15 @@ Partial Public Class cGlobal
         Get
             If (_ProsecutorFinalActions Is Nothing) Then
                 Me.PreGlobalLoad()
-                _ProsecutorFinalActions = New cProsecutorFinalActions(Database, Me)
-                _ProsecutorFinalActions.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _ProsecutorFinalActions = New cProsecutorFinalActions(Database, Me)
+                    _ProsecutorFinalActions.Load()
+                Catch
+                    _ProsecutorFinalActions = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _ProsecutorFinalActions
         End Get
@@ -881,9 +1240,15 @@ Partial Public Class cGlobal
         Get
             If (_Queries Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Queries = New cQueries(Database, Me)
-                _Queries.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Queries = New cQueries(Database, Me)
+                    _Queries.Load()
+                Catch
+                    _Queries = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Queries
         End Get
@@ -894,9 +1259,15 @@ Partial Public Class cGlobal
         Get
             If (_Abbreviations Is Nothing) Then
                 Me.PreGlobalLoad()
-                _Abbreviations = New cAbbreviations(Database, Me)
-                _Abbreviations.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Abbreviations = New cAbbreviations(Database, Me)
+                    _Abbreviations.Load()
+                Catch
+                    _Abbreviations = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Abbreviations
         End Get
@@ -907,9 +1278,15 @@ Partial Public Class cGlobal
         Get
             If (_RelatedFees Is Nothing) Then
                 Me.PreGlobalLoad()
-                _RelatedFees = New cRelatedFees(Database, Me)
-                _RelatedFees.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _RelatedFees = New cRelatedFees(Database, Me)
+                    _RelatedFees.Load()
+                Catch
+                    _RelatedFees = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _RelatedFees
         End Get
@@ -922,9 +1299,15 @@ Partial Public Class cGlobal
                 ' Rights load once and stay cached alongside Roles. Each has its own backing
                 ' field, so reading one does not load the other here.
                 Me.PreGlobalLoad()
-                _Rights = New cRights(Database, Me)
-                _Rights.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Rights = New cRights(Database, Me)
+                    _Rights.Load()
+                Catch
+                    _Rights = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Rights
         End Get
@@ -937,9 +1320,15 @@ Partial Public Class cGlobal
                 ' Roles are cached after the first read. A role added or edited in the
                 ' database later does not appear until a new cGlobal is built.
                 Me.PreGlobalLoad()
-                _Roles = New cRoles(Database, Me)
-                _Roles.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _Roles = New cRoles(Database, Me)
+                    _Roles.Load()
+                Catch
+                    _Roles = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _Roles
         End Get
@@ -950,9 +1339,15 @@ Partial Public Class cGlobal
         Get
             If (_ScanBatchTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _ScanBatchTypes = New cScanBatchTypes(Database, Me)
-                _ScanBatchTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _ScanBatchTypes = New cScanBatchTypes(Database, Me)
+                    _ScanBatchTypes.Load()
+                Catch
+                    _ScanBatchTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _ScanBatchTypes
         End Get
@@ -963,9 +1358,15 @@ Partial Public Class cGlobal
         Get
             If (_ScanBatchQueueTypes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _ScanBatchQueueTypes = New cScanBatchQueueTypes(Database, Me)
-                _ScanBatchQueueTypes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _ScanBatchQueueTypes = New cScanBatchQueueTypes(Database, Me)
+                    _ScanBatchQueueTypes.Load()
+                Catch
+                    _ScanBatchQueueTypes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _ScanBatchQueueTypes
         End Get
@@ -976,9 +1377,15 @@ Partial Public Class cGlobal
         Get
             If (_SelectSortModes Is Nothing) Then
                 Me.PreGlobalLoad()
-                _SelectSortModes = New cSelectSortModes(Database, Me)
-                _SelectSortModes.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _SelectSortModes = New cSelectSortModes(Database, Me)
+                    _SelectSortModes.Load()
+                Catch
+                    _SelectSortModes = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _SelectSortModes
         End Get
@@ -989,9 +1396,15 @@ Partial Public Class cGlobal
         Get
             If (_SentencingPresentations Is Nothing) Then
                 Me.PreGlobalLoad()
-                _SentencingPresentations = New cSentencingPresentations(Database, Me)
-                _SentencingPresentations.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _SentencingPresentations = New cSentencingPresentations(Database, Me)
+                    _SentencingPresentations.Load()
+                Catch
+                    _SentencingPresentations = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _SentencingPresentations
         End Get
@@ -1002,9 +1415,15 @@ Partial Public Class cGlobal
         Get
             If (_SentenceTemplates Is Nothing) Then
                 Me.PreGlobalLoad()
-                _SentenceTemplates = New cSentenceTemplates(Database, Me)
-                _SentenceTemplates.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _SentenceTemplates = New cSentenceTemplates(Database, Me)
+                    _SentenceTemplates.Load()
+                Catch
+                    _SentenceTemplates = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _SentenceTemplates
         End Get
@@ -1018,9 +1437,15 @@ Partial Public Class cGlobal
             ' updates made afterwards do not appear here.
             If (_SequenceNumbers Is Nothing) Then
                 Me.PreGlobalLoad()
-                _SequenceNumbers = New cSequenceNumbers(Database, Me)
-                _SequenceNumbers.Load()
-                Me.PostGlobalLoad()
+                Try
+                    _SequenceNumbers = New cSequenceNumbers(Database, Me)
+                    _SequenceNumbers.Load()
+                Catch
+                    _SequenceNumbers = Nothing
+                    Throw
+                Finally
+                    Me.PostGlobalLoad()
+                End Try
             End If
             Return _SequenceNumbers
         End Get
