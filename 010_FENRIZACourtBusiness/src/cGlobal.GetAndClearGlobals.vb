@@ -48,9 +48,9 @@ Partial Public Class cGlobal
             Case "CheckAccounts"
                 Return CheckAccounts
             Case "CommandMaps"
-                Return AgencyJurisdictions
-            Case "Counties"
                 Return CommandMaps
+            Case "Counties"
+                Return Counties
             Case "CountyBranches"
                 Return CountyBranches
             Case "CourtTerms"
@@ -256,7 +256,7 @@ Partial Public Class cGlobal
             ' "" compare equal here, so switching between them keeps the cache.
             If _sSettingGroup <> value Then
                 _sSettingGroup = value
-                _Settings = Nothing
+                ClearSettings()
             End If
         End Set
     End Property
