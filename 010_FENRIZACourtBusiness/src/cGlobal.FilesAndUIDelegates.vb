@@ -246,7 +246,10 @@ Partial Public Class cGlobal
         Catch ex As Exception
             lsMessage = ex.Message
         Finally
-
+            If pbCloseStream AndAlso pFromStream IsNot Nothing Then
+                pFromStream.Dispose()
+                pFromStream = Nothing
+            End If
         End Try
 
         Return lsMessage
@@ -274,6 +277,7 @@ Partial Public Class cGlobal
             'move 2 to 1
             lsMessage = MoveFile(pFilePath2, pFilePath1, 0)
             If lsMessage.Length > 0 Then
+                MoveFile(lsFile3, pFilePath1, 0, False)
                 Return lsMessage
             End If
             'move temp to 2
