@@ -153,7 +153,7 @@ Partial Public Class cGlobal
                 If ucnSearch Then
                     Dim ndx As Integer = data.IndexOf("%")
                     Dim ucn As String = data
-                    If ndx > 0 Then ucn = ucn.Substring(ndx - 12, 12)
+                    If ndx > 0 Then ucn = ucn.Substring(Math.Max(0, ndx - 12), Math.Min(ndx, 12))
                     If eFileSearch Then
                         caseCount = cCase.CaseNumberCountEfile(ucn, Database, restrictStatus)
                     Else
@@ -636,8 +636,8 @@ Partial Public Class cGlobal
 
         For Each ct As cCourtType In CourtTypes
             If ct.CourtType.Trim.Length < data.Trim.Length Then
-                If ct.CourtType.Trim.ToLower = data.Trim.ToLower.Substring(0, ct.CourtType.Length) Then
-                    extra = data.Trim.ToUpper.Substring(ct.CourtType.Length)
+                If ct.CourtType.Trim.ToLower = data.Trim.ToLower.Substring(0, ct.CourtType.Trim.Length) Then
+                    extra = data.Trim.ToUpper.Substring(ct.CourtType.Trim.Length)
                     Return ct
                 End If
             End If
