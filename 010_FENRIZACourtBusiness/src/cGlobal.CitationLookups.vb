@@ -198,7 +198,7 @@ Partial Public Class cGlobal
 
         If Settings.BCCSExcludeCitationInjury Then
             For Each Citation As cCitation In CaseObject.Citations
-                If Citation.Crash Then
+                If Citation.Injury Then
                     Message = $"Case Number: {CaseObject.CaseNumber} has citation(s) with injury."
                     Return True
                 End If
