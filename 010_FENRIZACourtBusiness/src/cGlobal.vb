@@ -353,7 +353,7 @@ Partial Public Class cGlobal
 
                         If cAutoAlertFields.PertainsToCourtTypeCaseType(lcField, lcCourtCase) Then
                             If cAutoAlertFields.ShouldAdd(lcField, lcCourtCase) Then
-                                If lcCourtCase.AlertTypeCollection.Contains(lcField.AlertTypeCode) = False AndAlso _
+                                If lcCourtCase.AlertTypeCollection.Contains(lcField.AlertTypeCode & "|" & lcField.DefaultActivationDateFieldName) = False AndAlso _
                                         lcField.CheckConditionals(pcItem, lcCourtCase) = True Then
 
                                     lcCourtCase.AlertTypeCollection.Add(lcField.AlertTypeCode & "|" & lcField.DefaultActivationDateFieldName,
@@ -489,7 +489,7 @@ Partial Public Class cGlobal
                                         lcField.CheckConditionals(pcItem, lcCourtCase) = True Then
 
                                     lcCourtCase.FeeCollection.Add(lcField.FeeID.ToString,
-                                                                        Nothing, Nothing, Nothing)
+                                                                        lcField.FeeID.ToString, Nothing, Nothing)
                                     lanAutoFieldIDs.Add(lcField.AutoFeeFieldID)
                                 End If
                             End If
