@@ -405,7 +405,7 @@ Partial Public Class cGlobal
                 If pi.CanRead Then
                     Try
                         xr.ReadToFollowing(pi.Name)
-                        pBaseItem.FieldByName(pi.Name) = xr.Value
+                        pBaseItem.FieldByName(pi.Name) = xr.ReadElementContentAsString()
                     Catch
 
                     End Try
@@ -604,7 +604,11 @@ Partial Public Class cGlobal
                 For Each caseid As Integer In pcItem.AutoDocketCaseIDs
                     pcCase = OpenGlobalCase(caseid)
                     If Not (pcCase Is Nothing) Then
-                        If Not pcCase.IsReadOnly AndAlso Not pcCollection.Contains(pcCase) Then pcCollection.Add(pcCase)
+                        If Not pcCase.IsReadOnly AndAlso Not pcCollection.Contains(pcCase) Then
+                            pcCollection.Add(pcCase)
+                        Else
+                            CloseGlobalCase(pcCase)
+                        End If
                     End If
                 Next
             End If
