@@ -178,64 +178,64 @@ Public Class cIcpPresentations
         ' it was.
         Select Case tcase.CourtTypePresentation.SentencingFormat.ToLower()
             Case "Juvenile".ToLower()
-                ' Each tab named in this block must exist in the defaults. FirstOrDefault returns
-                ' Nothing for a missing one, and setting Visible on it then throws.
+                ' A tab named in this block that is missing from the defaults is skipped.
+                ' FirstOrDefault returns Nothing for a missing one.
                 Dim sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Confinement (Max)".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Confinement (Min)".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Suspended".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Drug Term".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Community Control".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "DL Restriction".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
             Case "Traffic".ToLower()
                 Dim sentencingButton = (From t In list
                      Where t.TabName.ToLower() = "Probation".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                      Where t.TabName.ToLower() = "Confinement (Max)".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Confinement (Min)".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                      Where t.TabName.ToLower() = "Suspended".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                         Where t.TabName.ToLower() = "Credit Time Served".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                      Where t.TabName.ToLower() = "Drug Term".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                      Where t.TabName.ToLower() = "Community Control".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
 
                 sentencingButton = (From t In list
                      Where t.TabName.ToLower() = "Provisions".ToLower()).FirstOrDefault()
-                sentencingButton.Visible = False
+                If sentencingButton IsNot Nothing Then sentencingButton.Visible = False
         End Select
     End Sub
 
