@@ -95,6 +95,7 @@ Public Class cImportFile
                     sValueSql = String.Empty
 
                     For Each qf As cQueryField In _Query.QueryFields
+                        If String.Compare(qf.FieldQuestion, "skip", True) = 0 Then Continue For
                         sPart = qf.FieldName.Split(CChar(":"))
                         sFieldName = sPart(0)
 
