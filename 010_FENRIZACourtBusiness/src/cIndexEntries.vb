@@ -130,7 +130,6 @@ Public Class cIndexEntries
             RaiseEvent HideChanged(pEntry)
         Else
             Me.RemoveEntry(pEntry.Index, False)
-            RaiseEvent EntryRemoved(pEntry.Index)
         End If
 
     End Sub
@@ -182,7 +181,7 @@ Public Class cIndexEntries
         End If
         If pentryType = cIndexEntry.enumRecordEntryType.Document AndAlso caseNumber.Trim.Length = 0 Then
             If Not pindex - 1 < 1 Then
-                caseNumber = Me.Item(pindex - 1).CaseNumber
+                caseNumber = Me.Item(pindex - 2).CaseNumber
             End If
         End If
         newEntry.VolNumber = volNumber
@@ -197,7 +196,7 @@ Public Class cIndexEntries
     Public Sub AddCaseNumberEntry(pindex As Integer)
         Dim entry As New cIndexEntry(cIndexEntry.enumRecordEntryType.CaseNumber, Me.UseArabic)
         Dim lVolNumber = 1
-        If pindex >= 0 Then
+        If pindex >= 0 AndAlso pindex < Me.Count Then
             lVolNumber = Me.Item(pindex).VolNumber
         End If
         entry.VolNumber = lVolNumber
@@ -270,6 +269,7 @@ Public Class cIndexEntries
             MyBase.Insert(pIndex, pEntry)
         Else
             MyBase.Add(pEntry)
+            pIndex = Me.Count - 1
         End If
         Me.Reindex(pIndex)
         RaiseEvent EntryAdded(pEntry, pIndex)
@@ -288,7 +288,7 @@ Public Class cIndexEntries
                         ' before existing entries dated later on the same day, except those at
                         ' exactly midnight.
                         If Me.Item(i).ItemDate > pindexEntry.ItemDate.Date Then
-                            Me.Insert(i, pindexEntry)
+                            MyBase.Insert(i, pindexEntry)
                             lIndex = i
                             lAdded = True
                             Exit For
@@ -301,7 +301,7 @@ Public Class cIndexEntries
                         If Me.Item(i).ItemCaseNumber = pindexEntry.ItemCaseNumber AndAlso Me.Item(i).ItemDate <> Date.MinValue Then
                             caseFound = True
                             If Me.Item(i).ItemDate > pindexEntry.ItemDate.Date Then
-                                Me.Insert(i, pindexEntry)
+                                MyBase.Insert(i, pindexEntry)
                                 lIndex = i
                                 lAdded = True
                                 Exit For
@@ -312,7 +312,7 @@ Public Class cIndexEntries
                                 'number is higher for the inserted document.  This allows the documents to display in the correct (re-sorted)
                                 'order without changing the date/time.
                                 If Me.Item(i).CaseDocketSequence > pindexEntry.CaseDocketSequence Then
-                                    Me.Insert(i, pindexEntry)
+                                    MyBase.Insert(i, pindexEntry)
                                     lIndex = i
                                     lAdded = True
                                     Exit For
@@ -325,14 +325,14 @@ Public Class cIndexEntries
                             '*********we've processed all dates on the same case, and the compare date is older
                             '**********************************look back for closest volume in front of old date and set volnum old date and before = volume
                             lAdded = True
-                            For j = i To 0 Step -1
+                            For j = i - 1 To 0 Step -1
                                 If Me.Item(j).EntryType = cIndexEntry.enumRecordEntryType.Volume Then
                                     lAdded = True
                                     MyBase.Insert(j, pindexEntry)
                                     lIndex = j
                                     Reindex(j)
                                     Exit For
-                                ElseIf Me.Item(i).EntryType = cIndexEntry.enumRecordEntryType.Document Then
+                                ElseIf Me.Item(j).EntryType = cIndexEntry.enumRecordEntryType.Document Then
                                     lAdded = True
                                     MyBase.Insert(j + 1, pindexEntry)
                                     lIndex = j + 1
@@ -577,7 +577,7 @@ Public Class cIndexEntries
                                 Case cIndexEntry.enumRecordEntryType.Document
                                     ' The first document reached before any volume exists gets
                                     ' a volume ahead of it.
-                                    If _firstPass AndAlso currPage = 1 AndAlso lLastVolumeEntry < 0 Then
+                                    If _firstPass AndAlso currPage = Me.StartingPageNumber AndAlso lLastVolumeEntry < 0 Then
                                         Me.AddVolumeEntry(item, currVolume, lLastVolumeEntry, currPage)
                                     End If
                                     ' In the first pass, with separate cases, a change of case
@@ -701,7 +701,7 @@ Public Class cIndexEntries
                                                     Next 'documents
                                                     currIndexEntry.EndPage = currPage - 1
                                                 Else
-                                                    lStoppingPoint = 199
+                                                    lStoppingPoint = AppealVolumeSize - 1
                                                 End If
                                                 If lNextEntryNeedsSplit Then
                                                     Dim originalentry = Me.Item(item + increments)
@@ -777,10 +777,11 @@ Public Class cIndexEntries
                                         Me.Item(item).EndPage = transcriptend
                                         transcriptcopycount -= AppealVolumeSize
                                         While transcriptcopycount > 0
-                                            If lLastVolumeEntry >= 0 AndAlso item - 1 = lLastVolumeEntry Then
+                                            Dim lContinuedIndex As Integer = item + 1
+                                            If lLastVolumeEntry >= 0 AndAlso lContinuedIndex - 1 = lLastVolumeEntry Then
                                                 'item is already 1 past volume entry
                                             Else
-                                                Me.AddVolumeEntry(item, currVolume, lLastVolumeEntry, transcriptend + 1)
+                                                Me.AddVolumeEntry(lContinuedIndex, currVolume, lLastVolumeEntry, transcriptend + 1)
                                             End If
                                             transcriptstart = transcriptstart + AppealVolumeSize
                                             If transcriptcopycount >= AppealVolumeSize Then
@@ -795,10 +796,10 @@ Public Class cIndexEntries
                                             newentry.StartPage = transcriptstart
                                             newentry.EndPage = transcriptend
                                             Me.AddHandlers(newentry)
-                                            MyBase.Insert(item + 1, newentry)
-                                            Me.Reindex(item + 1)
-                                            RaiseEvent EntryAdded(newentry, item + 1)
-                                            item += 1
+                                            MyBase.Insert(lContinuedIndex, newentry)
+                                            Me.Reindex(lContinuedIndex)
+                                            RaiseEvent EntryAdded(newentry, lContinuedIndex)
+                                            item = lContinuedIndex
                                             transcriptcopycount -= AppealVolumeSize
                                         End While
                                         currPage = transcriptend + 1
@@ -813,6 +814,7 @@ Public Class cIndexEntries
                                     volumes.Add(currVolume.ToString, 0)
                                     Me.Item(item).VolNumber = currVolume
                                     Me.Item(lLastVolumeEntry).StartPage = currPage
+                                    startingpagethisvolume = currPage
                                     item = item + 1
                             End Select
                         Else
