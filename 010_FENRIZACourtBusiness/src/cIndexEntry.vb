@@ -278,12 +278,12 @@ Public Class cIndexEntry
             Return _CaseNumber
         End Get
         Set(value As String)
-            _CaseNumber = value
             ' ItemCaseNumber follows CaseNumber while it is empty or still equal to it. Once
             ' it has been set to a different value, it is kept.
             If _ItemCaseNumber.Length = 0 OrElse _ItemCaseNumber = _CaseNumber Then
                 _ItemCaseNumber = value
             End If
+            _CaseNumber = value
         End Set
     End Property
     Public Property ItemDate As Date
