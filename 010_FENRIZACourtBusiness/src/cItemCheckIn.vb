@@ -141,7 +141,7 @@ Public Class cItemCheckouts
                                         ParentStorageItem.StorageItemID, _
                                         ParentStorageItem.StorageItemID, _
                                         pcheckoutByPartyID, _
-                                        pcheckoutDate, _
+                                        pcheckoutDate.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture), _
                                         _DB.CurrentUser.PartyID, _
                                         pfromLocation.Replace("'", "''"), ptoLocation.Replace("'", "''"), _
                                         _DB.CurrentUser.PartyID, _
