@@ -27,7 +27,7 @@ Public Class cJailBookings
     Public Function LoadByCaseID(ByVal caseID As Int32) As Integer
         ' NOLOCK reads without taking shared locks, so rows from uncommitted transactions can
         ' appear.
-        Load("SELECT " & GetCSVListofDBFields() & " FROM tblJailBooking WITH (NOLOCK) WHERE CaseID = " & caseID.ToString)
+        Return Load("SELECT " & GetCSVListofDBFields() & " FROM tblJailBooking WITH (NOLOCK) WHERE CaseID = " & caseID.ToString)
     End Function
 
 End Class
