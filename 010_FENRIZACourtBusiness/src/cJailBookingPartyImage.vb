@@ -77,7 +77,7 @@ Public Class cJailBookingPartyImage
             Return True
 
         Catch ex As Exception
-            Dim X As New Exception("Could not retrieve ImageBlob for tblJailBookingPartyImage = " & JailBookingPartyImageID & ".  Error: " & ex.Message, ex)
+            GlobalClass.LogMessage("Could not retrieve ImageBlob for tblJailBookingPartyImage = " & JailBookingPartyImageID & ".  Error: " & ex.Message, ex)
             Return False
         End Try
     End Function
