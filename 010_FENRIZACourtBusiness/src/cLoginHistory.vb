@@ -30,7 +30,7 @@ Public Class cLoginHistory
             sReturn.Append("The Party ID# " & UserId & " is unknown or deleted, however the record was modified.")
         End If
         ' CreateDate.ToString uses the current culture's date format.
-        sReturn.Append("They logged on from " & HostAddress & " with " & LoginSource & " at " & CreateDate.ToString)
+        sReturn.Append(" They logged on from " & HostAddress & " with " & LoginSource & " at " & CreateDate.ToString)
         Return sReturn.ToString
 
     End Function
