@@ -172,7 +172,7 @@ Public Class cMasterFinancial
             For Each pymt As cPayment In cf.BondPayments
                 If pymt.CaseBondID = pcPayment.CaseBondID AndAlso Not pymt.Equals(pcPayment) Then
                     pymt.AmountUsedSilent = pymt.AmountUsed + pcPayment.TempAmountUsed
-                    cf.BondAmountAvailable -= pymt.TempAmountUsed
+                    cf.BondAmountAvailable -= pcPayment.TempAmountUsed
                 End If
             Next
         Next
@@ -563,7 +563,7 @@ Public Class cMasterFinancial
             ' 5.00, a total of 3.50 becomes overage and 7.00 becomes a refund.
             If tSumChanges < OverageAmount AndAlso Not ApplyOverageAsRefund Then
                 For Each cPayment As cPayment In Me.GlobalPayments
-                    If cPayment.VoidDate = Date.MinValue AndAlso Not cPayment.DoNotApply Then
+                    If cPayment.Balance > 0 AndAlso cPayment.Balance - cPayment.Change > 0 AndAlso cPayment.VoidDate = Date.MinValue AndAlso Not cPayment.DoNotApply Then
                         Dim tpayType As cPaymentType = pGlobals.PaymentTypes.GetByPaymentTypeID(cPayment.PaymentTypeID)
                         If tpayType.OverageFeeID > 0 OrElse (tpayType.OverageFeeID <= 0 AndAlso FirstCourtType(pGlobals).AllOverageFeeIDs.Count > 0) Then
                             cPayment.Overage = cPayment.Balance
@@ -982,7 +982,7 @@ Public Class cMasterFinancial
                         Dim tMin As Int32 = cCase.MinFeePaymentPriority
                         Dim tMax As Int32 = cCase.MaxFeePaymentPriority
                         For cnt As Int32 = tMin To tMax
-                            cCase.ApplyPayments2(GlobalPayments, pGlobals, cnt, Mode, PaymentPlan, FromBondRelease)
+                            cCase.ApplyPayments2(GlobalPayments, pGlobals, cnt, Mode, Nothing, False)
                         Next
                     Next
             End Select
@@ -1751,7 +1751,7 @@ Public Class cMasterFinancial
             RaiseEvent UpdateMessage(String.Format("Adding case {0} of {1}", tCounter, tMax))
             If pCase IsNot Nothing Then
                 'case must exist to apply payment so do not check here...
-                If pCase.CaseID > 1 Then
+                If pCase.CaseID > 0 Then
                     Dim tFirstDefName As String = String.Empty
                     If pCase.FirstDefendantID > 0 AndAlso pCase.FirstDefendant IsNot Nothing Then
                         tFirstDefName = pCase.FirstDefendant.DisplayName
