@@ -350,14 +350,14 @@ Public Class cFeeDisbursementThumbnails
     ''' </summary>
     Public Function DivideWithCommonSense(numerator As Decimal, divisor As Decimal) As Decimal
         Dim rval = Math.Round(numerator / divisor, 3, MidpointRounding.AwayFromZero)
-        Dim s As String = rval.ToString()
+        Dim s As String = rval.ToString(System.Globalization.CultureInfo.InvariantCulture)
         If Not s.Contains(".") Then s += ".000"
         Dim i As Integer = s.LastIndexOf(".")
         Dim digitsAfterDecimal As Integer = 3 - ((s.Length - 1) - i)
         For z As Integer = 1 To digitsAfterDecimal
             s += "0"
         Next
-        rval = Convert.ToDecimal(s.Substring(0, s.Length - 1))
+        rval = Convert.ToDecimal(s.Substring(0, s.Length - 1), System.Globalization.CultureInfo.InvariantCulture)
         Return rval
     End Function
     ''' <summary>
@@ -401,10 +401,10 @@ Public Class cFeeDisbursementThumbnails
                     ElseIf PayAmount >= tTotalOutstanding Then
                         amt = cdft.AmountOutstanding
                     Else
-                        ' Divides by 1 / PayAmount, so the share is this item's TotalAmount
+                        ' Divides by 1 / PayAmount, so the share is this item's AmountOutstanding
                         ' over the group's total outstanding, times PayAmount. For example,
                         ' 100 / 300 with PayAmount 60 gives 20.00.
-                        amt = DivideWithCommonSense((cdft.TotalAmount / tTotalOutstanding), 1 / PayAmount)
+                        amt = DivideWithCommonSense((cdft.AmountOutstanding / tTotalOutstanding), 1 / PayAmount)
                     End If
                     amt = Math.Max(0, amt)
                     amt = Math.Min(amt, cdft.AmountOutstanding)
