@@ -104,6 +104,7 @@ Public Class cMultiReport
 
         _selectcol.Clear()
         _selectedcol.Clear()
+        _itemsselected = False
         If factors IsNot Nothing Then
             factors.Clear()
             factors = Nothing
@@ -140,16 +141,16 @@ Public Class cMultiReport
             ' Text containing "{{" is evaluated as an expression against SourceObject; a result
             ' that is not a collection leaves the list empty.
             If pqueryField.MultiPrintGlobalProperty.Contains("{{") Then
-                Dim lParser As New ElvaRo.FENRIZAParser(False, False)
-                lParser.OwnerObject = pqueryField.SourceObject
-                lParser.Text = pqueryField.MultiPrintGlobalProperty
-                lParentChildCollection = TryCast(lParser.Eval(), IPTGBaseClassCollection)
-                If Not lParentChildCollection Is Nothing Then
-                    For Each litem As FENRIZABaseClassItem In lParentChildCollection.InnerList
-                        llist.Add(litem)
-                    Next
-                End If
-                lParser.Dispose()
+                Using lParser As New ElvaRo.FENRIZAParser(False, False)
+                    lParser.OwnerObject = pqueryField.SourceObject
+                    lParser.Text = pqueryField.MultiPrintGlobalProperty
+                    lParentChildCollection = TryCast(lParser.Eval(), IPTGBaseClassCollection)
+                    If Not lParentChildCollection Is Nothing Then
+                        For Each litem As FENRIZABaseClassItem In lParentChildCollection.InnerList
+                            llist.Add(litem)
+                        Next
+                    End If
+                End Using
             Else
                 lParentChildCollection = pqueryField.GlobalClass.GetGlobalCollection(pqueryField.MultiPrintGlobalProperty)
                 For Each litem As FENRIZABaseClassItem In lParentChildCollection.InnerList
