@@ -219,11 +219,11 @@ Public Class cParty
                             If pe1.EmployerID > 0 Then
                                 pe2 = PartyEmployments.FirstOrDefault(Function(x) x.EmployerID = pe1.EmployerID AndAlso
                                                                                    x.ActivityType = pe1.ActivityType AndAlso
-                                                                                   x.StartDate.Date = pe1.StartDate)
+                                                                                   x.StartDate.Date = pe1.StartDate.Date)
                             Else
                                 pe2 = PartyEmployments.FirstOrDefault(Function(x) x.Name.ToLower = pe1.Name.ToLower AndAlso
                                                                                    x.ActivityType = pe1.ActivityType AndAlso
-                                                                                   x.StartDate.Date = pe1.StartDate)
+                                                                                   x.StartDate.Date = pe1.StartDate.Date)
                             End If
 
                             If pe2 Is Nothing Then
@@ -310,6 +310,8 @@ Public Class cParty
                     SetPercentDone("MergeFrom", 50, 100, "Saving Changes - " & tFromParty.PINWithName & " to " & PINWithName)
                     ' Everything from here to PopTrans is saved inside one "Party Merging"
                     ' transaction scope. Any exception rolls it all back.
+                    Dim bFromPartyActive As Boolean = tFromParty.Active
+                    Dim iFromMergedToPartyID As Integer = tFromParty.MergedToPartyID
                     _DB.PushTrans("Party Merging")
 
                     Try
@@ -417,6 +419,9 @@ Public Class cParty
                         ' is sent a rollback message. The source party stays active.
                         _DB.RollbackTransNow()
                         _DB.SendRollBackMessage(New FENRIZA.SharedRemoting.cRollBackException(FENRIZA.SharedRemoting.enumRollBackExceptionType.BLLValidationError, ex, True))
+                        tFromParty.Active = bFromPartyActive
+                        tFromParty.MergedToPartyID = iFromMergedToPartyID
+                        hasError = True
                     End Try
 
 
@@ -442,6 +447,7 @@ Public Class cParty
 
         ' Restores the auto-docketing setting saved at the start.
         GlobalClass.EnableAutoDocketing = bPreviousEnableAutoDocketing
+        Return Not hasError
     End Function
     ''' <summary>
     ''' A variant of the child-table merge that saves each copied row immediately. For every
@@ -889,9 +895,11 @@ Public Class cParty
             Try
                 mi.SetDataTo(tFromParty.ID, ID)
             Catch ex As Exception
+                iErrorCount += 1
                 SetPercentDone("MergeFrom", 50, 100, "Problem Setting Data: " & ex.ToString)
             End Try
         Next
+        Return iErrorCount
     End Function
 
     ''' <summary>
@@ -1039,10 +1047,14 @@ Public Class cParty
         Dim timeout As Integer = _DB.CommandTimeout
         ' The database command timeout is raised to 1000 seconds for the load.
         _DB.CommandTimeout = 1000
-        Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql.ToString)
-        cmd.Parameters.Add(_DB.Param("FromPartyID", tFromParty.ID))
-        rval += tCol.Load(cmd)
-        cmd.Dispose()
+        Try
+            Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSql.ToString)
+            cmd.Parameters.Add(_DB.Param("FromPartyID", tFromParty.ID))
+            rval += tCol.Load(cmd)
+            cmd.Dispose()
+        Finally
+            _DB.CommandTimeout = timeout
+        End Try
         Return rval
     End Function
 
@@ -1086,7 +1098,7 @@ Public Class cParty
         mergeList.Add(New cMergeField() With {.TableName = "tblEvent", .Fieldname = "SecondaryClerkID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
         mergeList.Add(New cMergeField() With {.TableName = "tblJudgeDocketHighlight", .Fieldname = "JudgeID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
         mergeList.Add(New cMergeField() With {.TableName = "tblParty", .Fieldname = "DefaultParentPartyID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
-        mergeList.Add(New cMergeField() With {.TableName = "tblPartyNotification", .Fieldname = "DefaultParentPartyID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
+        mergeList.Add(New cMergeField() With {.TableName = "tblPartyNotification", .Fieldname = "PartyID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
         mergeList.Add(New cMergeField() With {.TableName = "tblQueueJudgeWarrant", .Fieldname = "JudgeID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
         mergeList.Add(New cMergeField() With {.TableName = "tblRestitutionDetail", .Fieldname = "PartyID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
         mergeList.Add(New cMergeField() With {.TableName = "tblTransaction", .Fieldname = "AgentID", .ChangedFromPartyID = ChangedFromPartyID, .ChangedToPartyID = ChangedToPartyID})
@@ -1285,7 +1297,7 @@ Public Class cParty
                             pty.GlobalClass.CloseGlobalParty(pty)
                         Next
                         Me.Collection.Clear()
-                    ElseIf TypeOf (Me.Collection) Is cCase Then
+                    ElseIf TypeOf (Me.Collection) Is cCases Then
                         For Each cse As cCase In Me.Collection.InnerList
                             cse.GlobalClass.CloseGlobalCase(cse, False)
                         Next
@@ -2091,9 +2103,11 @@ Public Class cParty
             '...and create the file there
             System.IO.File.WriteAllBytes(filepath, img2Return)
 
-            ' Image.FromFile keeps the file open for as long as the image lives. A failed
+            ' The image is copied so the file is released before the delete below. A failed
             ' delete below is ignored.
-            rval = System.Drawing.Image.FromFile(filepath)
+            Using tmpImg As System.Drawing.Image = System.Drawing.Image.FromFile(filepath)
+                rval = New System.Drawing.Bitmap(tmpImg)
+            End Using
 
             Try
                 'delete the temp file...
@@ -2562,7 +2576,9 @@ Public Class cParty
             ElseIf courtTypes.Length = 1 AndAlso courtTypes(0) <> "" Then
                 ' The `<> ""` check above sends the no-rights case, a single empty entry, to
                 ' the loop below.
-                Return GlobalClass.CourtTypes.GetByCourtType(courtTypes(0).Replace("'", "")).CourtID
+                Dim singleCourtType As cCourtType = GlobalClass.CourtTypes.GetByCourtType(courtTypes(0).Replace("'", ""))
+                If singleCourtType Is Nothing Then Return 0
+                Return singleCourtType.CourtID
             Else
                 Dim courtIDs As New List(Of Integer)
                 Dim currentCourtID As Integer = 0
@@ -2791,19 +2807,15 @@ Public Class cParty
 
 
     ''' <summary>
-    ''' Moves PasswordLastModified to the last change date plus PasswordExpiredDays, at
-    ''' 23:59:59. For example, a change on day D with 30 days gives day D+30 at 23:59:59.
+    ''' Moves PasswordLastModified back to PasswordExpiredDays + 1 days before today, at
+    ''' 23:59:59. For example, on day D with 30 days it gives day D-31 at 23:59:59.
     ''' Nothing changes when PasswordExpiredDays is 0 or below.
     ''' </summary>
     Public Sub ExpirePassword()
         'Expires a password by modifing the password modify date to the expire days before current date.
         'This date is set to one second before midnight
         Dim daysBeforeExpire As Integer = Me.PasswordExpiredDays
-        Dim dtLastModifiedDate As DateTime = PasswordLastModified
-        If dtLastModifiedDate = DateTime.MinValue Then
-            dtLastModifiedDate = GlobalClass.Database.GetCurrentDateTime
-        End If
-        Dim newPasswordDate As DateTime = dtLastModifiedDate.AddDays(daysBeforeExpire)
+        Dim newPasswordDate As DateTime = GlobalClass.Database.GetCurrentDateTime.AddDays(-(daysBeforeExpire + 1))
         newPasswordDate = New DateTime(newPasswordDate.Year, newPasswordDate.Month, newPasswordDate.Day, 23, 59, 59)
         If PasswordExpiredDays > 0 Then
             PasswordLastModified = newPasswordDate
@@ -2820,8 +2832,8 @@ Public Class cParty
         Dim enumerator As IEnumerator = CType(OldPasswords.GetEnumerator, IEnumerator)
 
         'compact the stack of old passwords to add a new one at the bottom to push the last one off as required.
-        If OldPasswords.Count > 0 AndAlso OldPasswords.Count > 32 Then
-            ' When the queue holds more than 32 entries, the oldest entry, at the front of the
+        If OldPasswords.Count > 0 AndAlso OldPasswords.Count >= 32 Then
+            ' When the queue holds 32 or more entries, the oldest entry, at the front of the
             ' queue, is dropped once before the current password is added.
             OldPasswords.Dequeue()
         End If
