@@ -112,15 +112,16 @@ Public Class cPartyAddress
         Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(Sql)
         Dim DT As String = String.Empty
         Dim ToReturnList As New List(Of String)
-        Dim dr As System.Data.Common.DbDataReader = _DB.GetDataReader(cmd, CommandBehavior.Default)
-        While dr.Read
-            If Not dr.IsDBNull(0) Then
-                DT = dr.GetString(0)
-                If Not ToReturnList.Contains(DT) Then
-                    ToReturnList.Add(DT)
+        Using dr As System.Data.Common.DbDataReader = _DB.GetDataReader(cmd, CommandBehavior.Default)
+            While dr.Read
+                If Not dr.IsDBNull(0) Then
+                    DT = dr.GetString(0)
+                    If Not ToReturnList.Contains(DT) Then
+                        ToReturnList.Add(DT)
+                    End If
                 End If
-            End If
-        End While
+            End While
+        End Using
         Return ToReturnList
     End Function
 
