@@ -79,9 +79,11 @@ End Sub
                            " FROM " & GetTableName() & " WITH (NOLOCK)" & _
                            " WHERE PartyId = " & pPartyID.ToString & _
                            " AND CourtID IN (" & String.Join(",", sCourtIDs.ToArray) & " )"
-      Using dbCmd As Common.DbCommand = _DB.GetCommand(sSQL)
-         Load(dbCmd)
-      End Using
+      If sCourtIDs.Count > 0 Then
+         Using dbCmd As Common.DbCommand = _DB.GetCommand(sSQL)
+            Load(dbCmd)
+         End Using
+      End If
 
       'if no address is located with a court parameter
       'do a secondary search for the party for a court addrule with no court specified.
