@@ -29,9 +29,7 @@ Public Class cPartyCounties
 	End Function
 
 	Public Overrides Function Load() As Integer Implements ISubPartyCollectionClass.Load
-		' NOLOCK reads without shared locks, so uncommitted rows may appear.
-		Dim result As Integer = MyBase.Load("SELECT * FROM view_PartyAttorney WITH (NOLOCK)")
-		Return result
+		Return MyBase.LoadByPrimaryPartyType(Me.AssociatedPartyType)
 	End Function
 
 	Public Overrides Sub Dispose()
