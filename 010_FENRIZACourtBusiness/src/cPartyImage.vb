@@ -179,7 +179,8 @@ Partial Public Class cPartyImage
             .DocumentDescription = desc
             .Save()
             Dim sTempFile As String = IO.Path.GetTempPath & Me.ID.ToString & "." & Ext.ToLower
-            img.Save(sTempFile)
+            Dim oFormat As System.Drawing.Imaging.ImageFormat = GetSaveFormat(Ext)
+            If oFormat Is Nothing Then img.Save(sTempFile) Else img.Save(sTempFile, oFormat)
             .SaveImage(sTempFile, False, False)
             .Save()
             Try
@@ -210,5 +211,19 @@ Partial Public Class cPartyImage
             End With
         Next
     End Sub
+
+    ''' <summary>
+    ''' Maps a file extension to the image format to write, or Nothing when it is not known.
+    ''' </summary>
+    Private Shared Function GetSaveFormat(ByVal ext As String) As System.Drawing.Imaging.ImageFormat
+        Select Case ext.Trim.ToUpper
+            Case "JPG", "JPEG" : Return System.Drawing.Imaging.ImageFormat.Jpeg
+            Case "PNG" : Return System.Drawing.Imaging.ImageFormat.Png
+            Case "BMP" : Return System.Drawing.Imaging.ImageFormat.Bmp
+            Case "GIF" : Return System.Drawing.Imaging.ImageFormat.Gif
+            Case "TIF", "TIFF" : Return System.Drawing.Imaging.ImageFormat.Tiff
+            Case Else : Return Nothing
+        End Select
+    End Function
 
 End Class
