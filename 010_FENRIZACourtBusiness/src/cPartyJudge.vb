@@ -94,7 +94,7 @@ Public Class cPartyJudges
         End If
         ' The date range runs from 1 January of this year, inclusive, to 1 January of next
         ' year, exclusive. The LEFT JOIN keeps judges that have no case rows.
-        Return CIntFromObj(Me._DB.ExecuteScalar("SELECT PartyID,COUNT(*) FROM tblParty p WITH (NOLOCK) LEFT OUTER JOIN tblCase c WITH (NOLOCK) ON p.PartyID=c.JudgeID WHERE p.PartyID IN (" + sJudgeList + ") AND (c.CaseID IS NULL OR (c.CaseOpenDate >= '01/01/" + Now.Year.ToString + "' AND c.CaseOpenDate < '01/01/" + (Now.Year + 1).ToString + "')) GROUP BY PartyID ORDER BY COUNT(*)"))
+        Return CIntFromObj(Me._DB.ExecuteScalar("SELECT PartyID,COUNT(c.CaseID) FROM tblParty p WITH (NOLOCK) LEFT OUTER JOIN tblCase c WITH (NOLOCK) ON p.PartyID=c.JudgeID AND c.CaseOpenDate >= '01/01/" + Now.Year.ToString + "' AND c.CaseOpenDate < '01/01/" + (Now.Year + 1).ToString + "' WHERE p.PartyID IN (" + sJudgeList + ") GROUP BY PartyID ORDER BY COUNT(c.CaseID)"))
     End Function
 End Class
 
