@@ -25,10 +25,13 @@ Public Class cPartyPasswordHistory
                "WHERE PartyID = @PartyID"
 
       Dim _Command As Common.DbCommand = _DB.GetCommand(strSQL)
-      ' partyID is sent as a parameter instead of being concatenated into the SQL text.
-      _Command.Parameters.Add(_DB.Param("@PartyID", partyID))
-      Me.Load(_Command)
-      _Command.Dispose()
+      Try
+        ' partyID is sent as a parameter instead of being concatenated into the SQL text.
+        _Command.Parameters.Add(_DB.Param("@PartyID", partyID))
+        Me.Load(_Command)
+      Finally
+        _Command.Dispose()
+      End Try
     Catch ex As Exception
       ' A bare Throw rethrows with the original stack trace.
       Throw
