@@ -103,6 +103,7 @@ Public Class cPaymentInfo
             _billToFirstName = value
         End Set
     End Property
+    <XmlIgnore()>
     Public Property CardNumber() As String
         Get
             Return _cardNumber
