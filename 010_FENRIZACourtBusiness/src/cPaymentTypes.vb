@@ -41,7 +41,7 @@ Public Sub New()
 	''' </summary>
 	Public Function IsRefundOrOverageFee(ByVal pcFee As cFee) As Boolean
 		Dim isRefundFee As Boolean = False
-		If pcFee Is Nothing = False Then
+		If pcFee Is Nothing = False AndAlso pcFee.FeeID > 0 Then
 			'first check if this payment type can make the fee payable, otherwise we have no corresponding refund fee
 			For Each lPT As cPaymentType In Me
 				If lPT.RefundFeeID = pcFee.FeeID OrElse lPT.OverageFeeID = pcFee.FeeID Then
