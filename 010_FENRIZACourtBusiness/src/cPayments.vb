@@ -63,6 +63,7 @@ Public Class cPayments
         If String.Compare(item.PaymentType, "BOND", True) = 0 Then
             For Each lPayment As cPayment In Me
                 If lPayment.CaseBondID = item.CaseBondID AndAlso lPayment.VoidOnly = False Then
+                    If lPayment IsNot item Then RemoveHandler item.BondAmountUsed_Up, AddressOf Me.HandleBondAmountUsed_Up
                     Exit Sub
                 End If
             Next
