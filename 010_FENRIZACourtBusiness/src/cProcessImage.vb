@@ -18,23 +18,28 @@ Public Class cProcessImage
         ' the image is alive.
         Dim img As Image = Image.FromStream(ms, True)
         Dim bitmap As Bitmap = CType(img, Bitmap)
+        Try
 
-        ' Create an EncoderParameters object.
-        ' An EncoderParameters object has an array of EncoderParameter
-        ' objects. In this case, there is only one
-        ' EncoderParameter object in the array.
-        Dim myEncoderParameters As EncoderParameters = New EncoderParameters
-        ' Quality 50 is passed to whatever encoder the MIME type selects. The default
-        ' EncoderParameters constructor provides exactly one slot for it.
-        myEncoderParameters.Param(0) = New EncoderParameter(Encoder.Quality, 50)
+            ' Create an EncoderParameters object.
+            ' An EncoderParameters object has an array of EncoderParameter
+            ' objects. In this case, there is only one
+            ' EncoderParameter object in the array.
+            Dim myEncoderParameters As EncoderParameters = New EncoderParameters
+            ' Quality 50 is passed to whatever encoder the MIME type selects. The default
+            ' EncoderParameters constructor provides exactly one slot for it.
+            myEncoderParameters.Param(0) = New EncoderParameter(Encoder.Quality, 50)
 
-        ' Nothing comes back when no installed encoder matches mimeType exactly.
-        Dim myImageCodecInfo As ImageCodecInfo = GetEncoderInfo(mimeType)
+            ' Nothing comes back when no installed encoder matches mimeType exactly.
+            Dim myImageCodecInfo As ImageCodecInfo = GetEncoderInfo(mimeType)
 
-        Dim newStream As System.IO.MemoryStream = New System.IO.MemoryStream ' New stream to place image to after converting.
-        bitmap.Save(newStream, myImageCodecInfo, myEncoderParameters)
-        newContent = newStream.ToArray
-        Return newContent
+            Dim newStream As System.IO.MemoryStream = New System.IO.MemoryStream ' New stream to place image to after converting.
+            bitmap.Save(newStream, myImageCodecInfo, myEncoderParameters)
+            newContent = newStream.ToArray
+            Return newContent
+        Finally
+            img.Dispose()
+            ms.Dispose()
+        End Try
     End Function
 
     ' Converts an image to a bitonal TIFF stream
