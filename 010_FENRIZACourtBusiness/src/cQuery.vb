@@ -30,6 +30,7 @@ Public Class cQuery
                 lsValue = Strings.Right(ls, ls.Length - lsKey.Length - 1)
             Else
                 lsKey = ls
+                lsValue = ""
             End If
 
             If lsKey.ToLower = psProgramControlKey.ToLower Then
@@ -130,6 +131,7 @@ Public Class cQuery
     End Function
     Public Function RunQuery(Optional ByVal multiPrintAllItems As SortedList(Of Integer, List(Of FENRIZABaseClassItem)) = Nothing, Optional ByVal multiPrintSingleItems As SortedList(Of Integer, FENRIZABaseClassItem) = Nothing) As System.Data.DataSet
         Dim lsSQL = GetQueryText()
+        Dim lcmd As DbCommand = Nothing
 
         'Create the command object using the current default database.
         If lsSQL.Trim = "" Then
@@ -137,8 +139,6 @@ Public Class cQuery
                                        Me.QueryKey, Me.ID, Me.QueryText, Nothing)
         End If
         Try
-
-            Dim lcmd As DbCommand
 
             If lsSQL.StartsWith("~") Then
                 lcmd = _DB.GetCommand(lsSQL.Replace("~", ""))
@@ -153,11 +153,14 @@ Public Class cQuery
                     If String.Compare(qf.FieldType, "signature", True) = 0 Then
                         lcmd.Parameters.Add(_DB.Param(qf.FieldName, ElvaRo.Conversion.StringToTypedObject("int32", qf.FieldValue), qf.FieldDBType))
                     ElseIf String.Compare(qf.FieldType, "multiprint", True) = 0 AndAlso qf.MultiPrintOption = eMultiPrintOptions.AllAsCommaDelimitedString AndAlso multiPrintAllItems IsNot Nothing AndAlso qf.MultiPrintQueryFieldID > 0 AndAlso Me.QueryFields.Contains(qf.MultiPrintQueryFieldID) Then
+                        Dim lMultiReplace As cQueryReplace
                         If multiPrintAllItems.ContainsKey(qf.QueryFieldID) = False OrElse multiPrintAllItems.Item(qf.QueryFieldID).Count = 0 Then
-                            Me.AddTextReplacement(New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, "0", False))
+                            lMultiReplace = New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, "0", False)
                         Else
-                            Me.AddTextReplacement(New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, String.Join(",", multiPrintAllItems.Item(qf.QueryFieldID).Select(Function(x) x.ID.ToString).ToArray), False))
+                            lMultiReplace = New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, String.Join(",", multiPrintAllItems.Item(qf.QueryFieldID).Select(Function(x) x.ID.ToString).ToArray), False)
                         End If
+                        Me.AddTextReplacement(lMultiReplace)
+                        If lMultiReplace.IsValid = True Then lsSQL = lsSQL.Replace(lMultiReplace.VariableName, lMultiReplace.ReplacementText)
                     ElseIf String.Compare(qf.FieldType, "multiprint", True) = 0 AndAlso qf.MultiPrintOption = eMultiPrintOptions.SingleValuesInCurrentQuery AndAlso multiPrintSingleItems IsNot Nothing AndAlso multiPrintSingleItems.ContainsKey(qf.QueryFieldID) AndAlso multiPrintSingleItems(qf.QueryFieldID) IsNot Nothing AndAlso qf.MultiPrintQueryFieldID > 0 AndAlso Me.QueryFields.Contains(qf.MultiPrintQueryFieldID) Then
                         Dim aMultiQF As cQueryField = Me.QueryFields(qf.MultiPrintQueryFieldID)
                         If (aMultiQF IsNot Nothing) Then
@@ -180,6 +183,7 @@ Public Class cQuery
             Return lds
 
         Catch ex As Exception
+            If lcmd IsNot Nothing Then lcmd.Dispose()
             Throw New QueryFailedException("Query " & Me.QueryKey & " (" & Me.ID & ") Failed. " & ex.Message, Me.QueryKey, Me.ID, Me.QueryText, ex)
         End Try
     End Function
@@ -210,11 +214,14 @@ Public Class cQuery
                     If String.Compare(qf.FieldType, "signature", True) = 0 Then
                         lcmd.Parameters.Add(_DB.Param(qf.FieldName, ElvaRo.Conversion.StringToTypedObject("int32", qf.FieldValue), qf.FieldDBType))
                     ElseIf String.Compare(qf.FieldType, "multiprint", True) = 0 AndAlso qf.MultiPrintOption = eMultiPrintOptions.AllAsCommaDelimitedString AndAlso multiPrintAllItems IsNot Nothing AndAlso qf.MultiPrintQueryFieldID > 0 AndAlso Me.QueryFields.Contains(qf.MultiPrintQueryFieldID) Then
+                        Dim lMultiReplace As cQueryReplace
                         If multiPrintAllItems.ContainsKey(qf.QueryFieldID) = False OrElse multiPrintAllItems.Item(qf.QueryFieldID).Count = 0 Then
-                            Me.AddTextReplacement(New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, "0", False))
+                            lMultiReplace = New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, "0", False)
                         Else
-                            Me.AddTextReplacement(New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, String.Join(",", multiPrintAllItems.Item(qf.QueryFieldID).Select(Function(x) x.ID.ToString).ToArray), False))
+                            lMultiReplace = New cQueryReplace("@" & Me.QueryFields.Item(qf.MultiPrintQueryFieldID).FieldName, String.Join(",", multiPrintAllItems.Item(qf.QueryFieldID).Select(Function(x) x.ID.ToString).ToArray), False)
                         End If
+                        Me.AddTextReplacement(lMultiReplace)
+                        If lMultiReplace.IsValid = True Then lsSQL = lsSQL.Replace(lMultiReplace.VariableName, lMultiReplace.ReplacementText)
                     ElseIf String.Compare(qf.FieldType, "multiprint", True) = 0 AndAlso qf.MultiPrintOption = eMultiPrintOptions.SingleValuesInCurrentQuery AndAlso multiPrintSingleItems IsNot Nothing AndAlso multiPrintSingleItems.ContainsKey(qf.QueryFieldID) AndAlso multiPrintSingleItems(qf.QueryFieldID) IsNot Nothing AndAlso qf.MultiPrintQueryFieldID > 0 AndAlso Me.QueryFields.Contains(qf.MultiPrintQueryFieldID) Then
                         Dim aMultiQF As cQueryField = Me.QueryFields(qf.MultiPrintQueryFieldID)
                         If aMultiQF IsNot Nothing Then
@@ -328,15 +335,17 @@ storeLP:
 
                 End If
 
-                Select Case lQueryField.GetWildCardSearch
-                    Case eWildCardSearch.Contains
-                        lQueryField.FieldValue = "%" & lQueryField.FieldValue.ToString & "%"
-                    Case eWildCardSearch.EndsWith
-                        lQueryField.FieldValue = "%" & lQueryField.FieldValue.ToString
-                    Case eWildCardSearch.StartsWith
-                        lQueryField.FieldValue = lQueryField.FieldValue.ToString & "%"
-                    Case eWildCardSearch.None
-                End Select
+                If lQueryField.FieldValue IsNot Nothing Then
+                    Select Case lQueryField.GetWildCardSearch
+                        Case eWildCardSearch.Contains
+                            lQueryField.FieldValue = "%" & lQueryField.FieldValue.ToString & "%"
+                        Case eWildCardSearch.EndsWith
+                            lQueryField.FieldValue = "%" & lQueryField.FieldValue.ToString
+                        Case eWildCardSearch.StartsWith
+                            lQueryField.FieldValue = lQueryField.FieldValue.ToString & "%"
+                        Case eWildCardSearch.None
+                    End Select
+                End If
 
             Next
             Return lsSQL
