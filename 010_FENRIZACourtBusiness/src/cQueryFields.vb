@@ -139,7 +139,7 @@ Public Class cQueryFields
 
     Public Function GetQueryFieldByFieldObjectType(pType As Type) As cQueryField
         For Each qf As cQueryField In Me
-            If qf.FieldObject.Trim.Length > 0 AndAlso pType.FullName = Type.GetType(qf.FieldObject).FullName Then Return qf
+            If qf.FieldObject.Trim.Length > 0 AndAlso (pType.Name = qf.FieldObject OrElse (Type.GetType(qf.FieldObject) IsNot Nothing AndAlso pType.FullName = Type.GetType(qf.FieldObject).FullName)) Then Return qf
         Next
         Return Nothing
     End Function
@@ -160,7 +160,7 @@ Public Class cQueryFields
                 For Each qf As cQueryField In Me
                     If String.Compare(qf.FieldType, "subreport", True) = 0 Then
                         qSub = GlobalClass.Queries.GetQueryByKey(qf.FieldName)
-                        qfield = qSub.QueryFields.GetByQueryFieldID(qs.QueryFieldID)
+                        If qSub IsNot Nothing Then qfield = qSub.QueryFields.GetByQueryFieldID(qs.QueryFieldID)
                         If qfield IsNot Nothing Then Exit For
                     End If
                 Next
@@ -191,7 +191,7 @@ Public Class cQueryFields
                 For Each qfCheck As cQueryField In Me
                     If String.Compare(qfCheck.FieldType, "subreport", True) = 0 Then
                         qSub = GlobalClass.Queries.GetQueryByKey(qfCheck.FieldName)
-                        qf = qSub.QueryFields.GetByQueryFieldID(qs.QueryFieldID)
+                        If qSub IsNot Nothing Then qf = qSub.QueryFields.GetByQueryFieldID(qs.QueryFieldID)
                         If qf IsNot Nothing Then Exit For
                     End If
                 Next
