@@ -233,7 +233,7 @@ Public Class cQuerySave
             End If
         End Get
         Set(ByVal value As String)
-            Me._SignatureDescription = value
+            Me._ExpectedSignature = value
 
         End Set
     End Property
@@ -280,7 +280,7 @@ Public Class cQuerySave
             ' be stored through this path.
             Dim stLen As Integer = CIntFromObj(pStream.Length)
             Using reader As New IO.BinaryReader(pStream)
-                ReDim byteArray(stLen)
+                ReDim byteArray(stLen - 1)
                 'read the data into memory:
                 reader.Read(byteArray, 0, stLen)
                 'send the data to database:
@@ -364,9 +364,9 @@ Public Class cQuerySave
         Dim result As Drawing.Image = Nothing
         Dim bytes() As Byte = GetSignatureBytes()
         If Not bytes Is Nothing Then
-            Using ms As New System.IO.MemoryStream(bytes)
-                result = Drawing.Image.FromStream(ms)
-            End Using
+            'the image reads from its source stream for its whole lifetime, so the stream stays open
+            Dim ms As New System.IO.MemoryStream(bytes)
+            result = Drawing.Image.FromStream(ms)
         End If
         Return result
     End Function
@@ -400,7 +400,7 @@ Public Class cQuerySave
                                                    " WHERE QuerySaveID" & _
                                                    " = " & Me.QuerySaveID)
             Dim obj As Object = Me._DB.ExecuteScalar(cmd)
-            If Not IsDBNull(obj) Then
+            If Not IsDBNull(obj) AndAlso Not obj Is Nothing Then
                 result = CType(obj, Byte())
                 Using ms As New System.IO.MemoryStream(result)
                     Using img As Drawing.Image = Drawing.Image.FromStream(ms)
