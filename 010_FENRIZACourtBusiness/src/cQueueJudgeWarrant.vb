@@ -135,6 +135,10 @@ Public Class cQueueJudgeWarrant
             Me._query.Dispose()
             Me._query = Nothing
         End If
+        If Not Me._createdBy Is Nothing Then
+            Me._createdBy.Dispose()
+            Me._createdBy = Nothing
+        End If
         MyBase.Dispose()
     End Sub
 
