@@ -623,7 +623,7 @@ Public Class cRecord
                                 If ccDoc.DocumentSequence = 1 AndAlso cie.Documents.GetByDocumentID(ccDoc.DocumentID) Is Nothing AndAlso Not (cie.IsSplit OrElse cie.IsMerge) Then
                                     ' The last argument marks the document as coming from
                                     ' evidence.
-                                    cie.Documents.AddAnItem(New cRecordDocument(ccDoc, cie.CaseDocketDate, cie.CaseNumber, cie.CaseDocketSequence, Not cde Is Nothing), True)
+                                    cie.Documents.AddAnItem(New cRecordDocument(ccDoc, cie.CaseDocketDate, cie.CaseNumber, cie.CaseDocketSequence, cie.IsEvidenceEntry()), True)
                                     ' Adding a document also sets the flag, so the return
                                     ' value signals any change.
                                     deletedDocuments = True
