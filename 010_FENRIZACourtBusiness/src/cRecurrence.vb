@@ -211,15 +211,15 @@ Public Class cRecurrence
                         Dim previousdate As Date = Date.MinValue
                         For Each t As Date In intdates
                             previousdate = t
-                            ' Records the last day of each month too short for DayOfMonth, once
-                            ' per month; DayOfMonth 31 in April gives April 30.
-                            If (Date.DaysInMonth(t.Year, t.Month) < r.DayOfMonth) AndAlso (otherNeeded.Where(Function(x) x.Year = previousdate.Year AndAlso x.Month = previousdate.Month).ToList.Count = 0) Then
+                            ' Records the last day of each month in the interval too short for
+                            ' DayOfMonth, once per month; DayOfMonth 31 in April gives April 30.
+                            If (Date.DaysInMonth(t.Year, t.Month) < r.DayOfMonth) AndAlso (((t.Year - r.StartDate.Year) * 12 + t.Month - r.StartDate.Month) Mod r.NumberMonths = 0) AndAlso (otherNeeded.Where(Function(x) x.Year = previousdate.Year AndAlso x.Month = previousdate.Month).ToList.Count = 0) Then
                                 otherNeeded.Add(New Date(t.Year, t.Month, Date.DaysInMonth(t.Year, t.Month)))
                             End If
                         Next
                         ' Keeps exact day matches in months whose distance from the start month is
                         ' a multiple of NumberMonths, which must be at least 1 here.
-                        intdates = (From x In intdates Where (x.Day = r.DayOfMonth) AndAlso (Math.Abs(x.Month - r.StartDate.Month) Mod r.NumberMonths = 0)).ToList
+                        intdates = (From x In intdates Where (x.Day = r.DayOfMonth) AndAlso (((x.Year - r.StartDate.Year) * 12 + x.Month - r.StartDate.Month) Mod r.NumberMonths = 0)).ToList
                         If otherNeeded.Count > 0 Then
                             ' This asks the user during date calculation, so the first read of
                             ' AllDates can show a message box; substitute dates are added only on
@@ -251,7 +251,7 @@ Public Class cRecurrence
                                 myFunction = Function(x) x.DayOfWeek = CType([Enum].Parse(GetType(DayOfWeek), r.enumRecurrenceMonthDayType.ToString), DayOfWeek) _
                             AndAlso GetNthDayOfNthWeek(x.Year, x.Month, [Enum].Parse(GetType(DayOfWeek), r.enumRecurrenceMonthDayType.ToString), r.enumRecurrenceMonthDay).Day = x.Day
                         End Select
-                        intdates = (From x In intdates Where myFunction(x) AndAlso (x.Month - r.StartDate.Month) Mod r.NumberMonths = 0).ToList
+                        intdates = (From x In intdates Where myFunction(x) AndAlso ((x.Year - r.StartDate.Year) * 12 + x.Month - r.StartDate.Month) Mod r.NumberMonths = 0).ToList
                 End Select
         End Select
         ' ensure proper date ordering and proper total passes
