@@ -31,9 +31,9 @@ Public Class cRelatedCaseBond
     Private _CaseBond As cCaseBond = Nothing
     Public ReadOnly Property CaseBond() As cCaseBond
         Get
-            ' A cached bond whose CaseBondID has dropped to 0 is disposed and dropped so it can be
-            ' reloaded.
-            If _CaseBond IsNot Nothing AndAlso _CaseBond.CaseBondID = 0 Then
+            ' A cached bond whose CaseBondID has dropped to 0 or no longer matches this row's
+            ' CaseBondID is disposed and dropped so it can be reloaded.
+            If _CaseBond IsNot Nothing AndAlso (_CaseBond.CaseBondID = 0 OrElse _CaseBond.CaseBondID <> Me.CaseBondID) Then
                 _CaseBond.Dispose()
                 _CaseBond = Nothing
             End If
