@@ -43,11 +43,10 @@ Public Class cRestitutionDetail
             ' While dirty tracking is suppressed, an assignment is ignored entirely, including
             ' the cached value.
             If Not _bSuppressDirty Then
-                ' Replacing a cached victim closes the old one in the global cache and copies
-                ' the new PartyID, or 0 for Nothing. When no victim was cached yet, PartyID is
-                ' left as it is.
-                If Not _Victim Is Nothing AndAlso value IsNot _Victim Then
-                    GlobalClass.CloseGlobalParty(_Victim)
+                ' Replacing a cached victim closes the old one in the global cache. The new
+                ' PartyID, or 0 for Nothing, is copied whether or not a victim was cached yet.
+                If _Victim Is Nothing OrElse value IsNot _Victim Then
+                    If Not _Victim Is Nothing Then GlobalClass.CloseGlobalParty(_Victim)
                     If Not value Is Nothing Then
                         Me.PartyID = value.PartyID
                     Else
