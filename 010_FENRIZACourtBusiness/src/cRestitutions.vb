@@ -75,7 +75,7 @@ Public Class cRestitution
                 Case1 = GlobalClass.OpenGlobalCase(caseid)
                 ' Each opened case is tracked once so its fees are saved once and it is closed
                 ' once.
-                If Not ClosewhenDone.Contains(Case1) Then ClosewhenDone.Add(Case1)
+                If Case1 IsNot Nothing AndAlso Not ClosewhenDone.Contains(Case1) Then ClosewhenDone.Add(Case1)
                 If Case1 IsNot Nothing Then
                     Fee = Case1.CaseFees.GetByRestIDandRestDetailID(RestitutionDetail.RestitutionID, RestitutionDetail.RestitutionDetailID)
                     If Fee IsNot Nothing Then
