@@ -67,33 +67,36 @@ Public Class cRunReport
         End If
 
         Dim objReport As cWinReport = If(destObject Is Nothing, New cWinReport(objQuery), New cWinReport(objQuery, destObject, Nothing))
-        objReport.BypassCaseReadOnly = True
-        AddCaseReportObjects(objReport, objCase)
-        objReport.AddBaseItem(objCase.ToBaseItem, False)
+        Try
+            objReport.BypassCaseReadOnly = True
+            AddCaseReportObjects(objReport, objCase)
+            objReport.AddBaseItem(objCase.ToBaseItem, False)
 
-        'object param values
-        If Not items Is Nothing Then
-            For Each curItem As FENRIZABaseClassItem In items
-                'add to report builder
-                objReport.AddBaseItem(curItem, False)
-            Next
-        End If
+            'object param values
+            If Not items Is Nothing Then
+                For Each curItem As FENRIZABaseClassItem In items
+                    'add to report builder
+                    objReport.AddBaseItem(curItem, False)
+                Next
+            End If
 
-        'run
-        objReport.RunReport(objCase, objEvent, objJudgeParty, paramValues, judgeSignatureCondition)
-        objReport.RefillReport(Nothing)
+            'run
+            objReport.RunReport(objCase, objEvent, objJudgeParty, paramValues, judgeSignatureCondition)
+            objReport.RefillReport(Nothing)
 
-        objReport.ForceIOStream = forceIOStreamOutput
-        Dim bytes As Stream = objReport.ExportToStream(exportFormat)
+            objReport.ForceIOStream = forceIOStreamOutput
+            Dim bytes As Stream = objReport.ExportToStream(exportFormat)
 
-        ' Force always finalizes; SignaturesComplete finalizes only when a save header with
-        ' complete saves exists, otherwise the report is left unfinalized.
-        If finalizeCondition = FinalizeConditions.Force OrElse (finalizeCondition = FinalizeConditions.SignaturesComplete AndAlso objReport.QuerySaveHeader IsNot Nothing AndAlso objReport.QuerySaveHeader.QuerySaves IsNot Nothing AndAlso objReport.QuerySaveHeader.QuerySaves.IsComplete) Then
-            objReport.FinalizeReport(True, True, False)
-        End If
+            ' Force always finalizes; SignaturesComplete finalizes only when a save header with
+            ' complete saves exists, otherwise the report is left unfinalized.
+            If finalizeCondition = FinalizeConditions.Force OrElse (finalizeCondition = FinalizeConditions.SignaturesComplete AndAlso objReport.QuerySaveHeader IsNot Nothing AndAlso objReport.QuerySaveHeader.QuerySaves IsNot Nothing AndAlso objReport.QuerySaveHeader.QuerySaves.IsComplete) Then
+                objReport.FinalizeReport(True, True, False)
+            End If
 
-        objReport.Dispose()
-        Return bytes
+            Return bytes
+        Finally
+            objReport.Dispose()
+        End Try
     End Function
 
     ''' <summary>
