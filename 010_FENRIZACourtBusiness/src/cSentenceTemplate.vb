@@ -307,11 +307,15 @@ FENRIZATableInfo("tblSentenceTemplate", "(tblSentenceTemplate table has no MS_De
            ' that are not yet committed.
            sql = "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName & " WITH (NOLOCK) WHERE TemplateName = @TemplateName"
            Dim cmd As Common.DbCommand = _DB.GetCommand(sql)
-           cmd.Parameters.Add(_DB.Param("@TemplateName", pTemplateName))
-           ' Load returns the number of records read, and this method passes that count back to
-           ' the caller.
-           Dim recs As Integer = Load(cmd)
-           cmd.Dispose()
+           Dim recs As Integer
+           Try
+               cmd.Parameters.Add(_DB.Param("@TemplateName", pTemplateName))
+               ' Load returns the number of records read, and this method passes that count back to
+               ' the caller.
+               recs = Load(cmd)
+           Finally
+               cmd.Dispose()
+           End Try
            Return recs
        End Function
 
@@ -323,9 +327,13 @@ FENRIZATableInfo("tblSentenceTemplate", "(tblSentenceTemplate table has no MS_De
            ' The ID is a primary key, so this loads at most one row.
            sql = "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName & " WITH (NOLOCK) WHERE SentenceTemplateID = @SentenceTemplateID"
            Dim cmd As Common.DbCommand = _DB.GetCommand(sql)
-           cmd.Parameters.Add(_DB.Param("@SentenceTemplateID", pSentenceTemplateID))
-           Dim recs As Integer = Load(cmd)
-           cmd.Dispose()
+           Dim recs As Integer
+           Try
+               cmd.Parameters.Add(_DB.Param("@SentenceTemplateID", pSentenceTemplateID))
+               recs = Load(cmd)
+           Finally
+               cmd.Dispose()
+           End Try
            Return recs
        End Function
 
