@@ -520,7 +520,7 @@ Public Class cSentencingInfo
       Me.FailureTermCreditTimeServed = 0
       Me.GuidelinesWaived = False
       Me.DLReExam = False
-      Me.SentencingJudgeID = Me.SentencingJudgeID
+      Me.SentencingJudgeID = 0
       Me.Commitment = String.Empty
       Me.FollowedBy = String.Empty
       Me.JudicialWarning = False
@@ -602,9 +602,9 @@ Public Class cSentencingInfo
          Case "ConfinementMax"
             Select Case pLookupGroup
                Case "ConfinementLengthCode"
-                  Return ConfinementTypeCode
-               Case "ConfinementType"
                   Return MaxConfinementCode
+               Case "ConfinementType"
+                  Return ConfinementTypeCode
                Case Else
                   Select Case pterm
                      Case "Y"
