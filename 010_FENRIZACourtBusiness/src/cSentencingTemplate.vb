@@ -55,9 +55,9 @@ Public Class cSentencingTemplate
             Using strWriter As MemoryStream = New MemoryStream
                 xmlSerializer = New XmlSerializer(GetType(cSentencingInfo))
                 xmlSerializer.Serialize(strWriter, psi)
-                ' Decoding as ASCII turns any byte above 127 into a question mark in the stored
+                ' The serializer writes UTF-8 bytes, so they are decoded as UTF-8 for the stored
                 ' text.
-                xml = System.Text.Encoding.ASCII.GetString(strWriter.ToArray())
+                xml = System.Text.Encoding.UTF8.GetString(strWriter.ToArray())
             End Using
             ' When psi is Nothing the function returns Nothing.
             Return xml
