@@ -89,10 +89,14 @@ Public MustInherit Class cBaseServiceLogs
 		Dim sSQL As String = "SELECT " & Me.GetCSVListofDBFields & " FROM " & Me.GetTableName & " WITH (NOLOCK) " & _
 				"WHERE ServiceLogID = @ServiceLogID"
 		Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
-		cmd.Parameters.Add(_DB.Param("@ServiceLogID", pServiceLogID))
-		' Because ServiceLogID is the primary key, the row count returned is 0 or 1.
-		Dim iRowCount As Integer = Load(cmd)
-		cmd.Dispose()
+		Dim iRowCount As Integer
+		Try
+			cmd.Parameters.Add(_DB.Param("@ServiceLogID", pServiceLogID))
+			' Because ServiceLogID is the primary key, the row count returned is 0 or 1.
+			iRowCount = Load(cmd)
+		Finally
+			cmd.Dispose()
+		End Try
 		Return iRowCount
 	End Function
 
