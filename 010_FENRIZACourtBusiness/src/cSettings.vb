@@ -60,11 +60,12 @@ Partial Public Class cSettings
                             If ips2.Length >= 2 Then
                                 ' The mask is taken as the number after the separator, so "/24"
                                 ' gives 24.
-                                nummask = ElvaRo.Conversion.CIntFromObj(ips2(1))
-                                Try
-                                    _AllowedPublicWebIPsList.Add(ips2(0), nummask)
-                                Catch ex As Exception
-                                End Try
+                                If Integer.TryParse(ips2(1), nummask) Then
+                                    Try
+                                        _AllowedPublicWebIPsList.Add(ips2(0), nummask)
+                                    Catch ex As Exception
+                                    End Try
+                                End If
                             End If
                         ElseIf (ip.Contains(" ")) Then  'means a range of IPs seperated by a space
                             ' Only reached when there is no dash, slash or backslash. A space
