@@ -95,9 +95,9 @@ Public Class cSplitCheck
             Return _check
         End Get
         Set(value As cCheck)
-            ' Each assignment appends the new check's details to Details without clearing the ones
-            ' already there.
+            ' Each assignment replaces the contents of Details with the new check's details.
             _check = value
+            Details.Clear()
             CreateDetails()
         End Set
     End Property
