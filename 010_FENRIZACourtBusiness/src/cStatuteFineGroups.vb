@@ -295,6 +295,7 @@ Public MustInherit Class cBaseStatuteFineGroup
             ' field is empty does nothing. The compare uses the untrimmed value: assigning
             ' "ABC " when the field holds "ABC" records a change and raises the event, yet the
             ' stored value stays "ABC".
+            If Value Is Nothing Then Value = String.Empty
             If _FineGroup <> Value Then
                 ' The limit is checked before trimming. A value of 248 characters plus 3
                 ' trailing spaces is 251 long and throws, even though it would fit once
@@ -324,6 +325,7 @@ Public MustInherit Class cBaseStatuteFineGroup
         Set(ByVal Value As String)
             ' Same comparison rules as FineGroup. Nothing is ignored while the field is empty,
             ' and untrimmed input is compared as given.
+            If Value Is Nothing Then Value = String.Empty
             If _FineGroupDescription <> Value Then
                 ' Checked before trimming against the 500-character limit, so trailing spaces
                 ' count toward it.
