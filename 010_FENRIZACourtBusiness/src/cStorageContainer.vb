@@ -100,7 +100,7 @@ Public Class cStorageContainer
             .StorageContainerID = StorageContainerID
             'Update the location [string field on the storagecontainer form] so that we can use it in other areas.
             'Without this they would need to manually change it to be correct
-            .Location = String.Format("{0}/{1}", HomePath, Me.Description).Replace("/", "~~")
+            .Location = String.Format("{0}{1}{2}", HomePath.Replace(" / ", "~~"), IIf(HomePath.Trim.Length > 0, "~~", String.Empty), Me.Description)
             .Save()
         End With
 
@@ -327,7 +327,7 @@ Public Class cStorageContainer
 
         StorageItems.Save()
 
-        MyBase.Save()
+        Return MyBase.Save()
     End Function
 
 
