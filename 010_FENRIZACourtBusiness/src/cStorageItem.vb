@@ -67,6 +67,7 @@ Public Class cStorageItem
             Me.GroupType = ElvaRo.Conversion.CInt16FromObj(value)
             Select Case value
                 Case enumGroupType.GROUP
+                    RemoveHandlers()
                     AddEventHandlers()
                 Case Else
                     RemoveHandlers()
@@ -143,6 +144,9 @@ Public Class cStorageItem
             If Me.EvidenceID > 0 Then
                 ' Every read loads the evidence again from the database. A load that leaves
                 ' EvidenceID at 0 counts as not found and returns Nothing.
+                If Not _evidenceobject Is Nothing Then
+                    _evidenceobject.Dispose()
+                End If
                 _evidenceobject = New cEvidence(_DB_, GlobalClass)
                 _evidenceobject.Load(Me.EvidenceID)
                 If _evidenceobject.EvidenceID > 0 Then
@@ -536,7 +540,9 @@ Public Class cStorageItem
     Public Sub AddInheritedRights()
         Dim rightsToAdd As New List(Of cStorageSpecialCheckoutRight)
         Dim iss As IStorage = Nothing
-        iss = TryCast(Me.ParentCollection.ParentItem, IStorage)
+        If Not Me.ParentCollection Is Nothing Then
+            iss = TryCast(Me.ParentCollection.ParentItem, IStorage)
+        End If
         While Not iss Is Nothing
             For Each scr As cStorageSpecialCheckoutRight In iss.SpecialCheckoutRights
                 If scr.ParentStorageID = 0 Then
@@ -578,6 +584,13 @@ Public Class cStorageItem
             Return MyBase.CaseID
         End Get
         Set(value As Integer)
+            If value <> MyBase.CaseID AndAlso Not _caseobject Is Nothing Then
+                If _disposecaseobject Then
+                    _caseobject.Dispose()
+                End If
+                _caseobject = Nothing
+                _disposecaseobject = False
+            End If
             MyBase.CaseID = value
             ' The description is rebuilt only while SuppressDirty is off and the other half of
             ' the description, the type or the case/evidence link, is present.
