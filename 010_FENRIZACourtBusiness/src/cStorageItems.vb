@@ -116,8 +116,8 @@ Public Class cStorageItems
                 Else
                     ' An item can arrive on several rows; each new identifier is appended
                     ' comma-separated, e.g. "E-5" then "C-9" gives "E-5,C-9". An empty identifier
-                    ' never appends, since every string contains "".
-                    If Not _ItemCaseNumber(itemId).Contains(ident) Then
+                    ' never appends.
+                    If ident.Length > 0 AndAlso Array.IndexOf(_ItemCaseNumber(itemId).Split(","c), ident) < 0 Then
                         _ItemCaseNumber(itemId) = String.Format("{0},{1}", _ItemCaseNumber(itemId), ident)
                     End If
                 End If
