@@ -236,7 +236,7 @@ Public ReadOnly Property HomePath As String Implements IStorage.HomePath
 End Property
 
 Public Overrides Function Save() As Integer Implements IStorage.Save
-  MyBase.Save()
+  Return MyBase.Save()
 End Function
 
 Public ReadOnly Property StorageDescription As String Implements IStorage.StorageDescription
