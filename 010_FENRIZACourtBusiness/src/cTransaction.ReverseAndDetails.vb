@@ -420,6 +420,7 @@ Partial Public Class cTransaction
         If ptd Is Nothing OrElse Not ptd.eEntryType = eEntryType.NORMAL Then Return SplitPaymentForDetail
         Dim iCheckNumber As String = String.Empty, bInvalid As Boolean = False
         Using chk As cCheck = cTransactionDetail.CheckRecordThatContainsCheckDetailCreatedByTransactionDetail(ptd)
+            If chk Is Nothing Then Return SplitPaymentForDetail
             iCheckNumber = chk.CheckNumber.ToString
             bInvalid = Not chk.Valid
         End Using
@@ -587,6 +588,7 @@ Partial Public Class cTransaction
                     End If
                 Next
             End If
+            If chk IsNot Nothing Then chk.Dispose()
         ElseIf GlobalClass.CourtTypes.IsRegistryFee(ptd.FeeID) Then
             Dim cf As cCaseFee = ptd.CaseFee
             Dim decImpact As Decimal = 0
@@ -741,13 +743,12 @@ Partial Public Class cTransaction
         ' Each entry in the list maps a fee disbursement id to its amount on this detail.
         If pDisbursementAmountList IsNot Nothing AndAlso pDisbursementAmountList.Count > 0 Then
             For Each keyvalue As KeyValuePair(Of Integer, Decimal) In pDisbursementAmountList
-                Using ptdfd As New cTransactionDetailFeeDisbursement(MyBase._DB, _GlobalClass)
-                    ptdfd.Amount = keyvalue.Value
-                    ptdfd.TransactionDetailID = cTemp.TransactionDetailID
-                    ptdfd.FeeDisbursementID = keyvalue.Key
+                Dim ptdfd As New cTransactionDetailFeeDisbursement(MyBase._DB, _GlobalClass)
+                ptdfd.Amount = keyvalue.Value
+                ptdfd.TransactionDetailID = cTemp.TransactionDetailID
+                ptdfd.FeeDisbursementID = keyvalue.Key
 
-                    cTemp.TransactionDetailFeeDisbursements.Add(ptdfd)
-                End Using
+                cTemp.TransactionDetailFeeDisbursements.Add(ptdfd)
             Next
         End If
 
