@@ -192,6 +192,7 @@ Partial Public Class cTransaction
                         ' For bond entries, the payment with the same CaseBondID is preferred,
                         ' and the last match in the collection wins. The temporary-ID lookup
                         ' is used only when no payment is found this way.
+                        tempPayment = Nothing
                         For Each lPayment As cTransactionPayment In TransactionPayments
                             If lPayment.CaseBondID = Tran3.CaseBondID Then
                                 tempPayment = lPayment
@@ -399,6 +400,8 @@ Partial Public Class cTransaction
                             extraTransaction.Load(String.Format("SELECT * FROM tblCheckDetail WHERE OriginatingTransactionID = {0} AND  InvoiceAmount = {1}", Detail.TransactionID, Detail.AmountPaid.ToString()))
                             If DirectCast(extraTransaction, cBaseCheck).ID <= 0 Then
                                 'we have not created this check here before
+                                extraTransaction.Dispose()
+                                extraTransaction = Nothing
 
                                 'These items need to come from the payee party
                                 Dim payee As New cParty(_DB, GlobalClass)
