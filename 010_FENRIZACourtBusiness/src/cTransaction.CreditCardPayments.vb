@@ -99,6 +99,7 @@ Partial Public Class cTransaction
                             Dim oHTP As New SortedList(Of Integer, Decimal)
 
                             ' The first transaction detail with a matching CaseFeeID is used.
+                            tDtl = Nothing
                             For Each dtl As cTransactionDetail In Me.TempTransactionDetails
                                 If dtl.CaseFeeID = tMF.CaseFeeID Then
                                     tDtl = dtl
@@ -287,6 +288,7 @@ Partial Public Class cTransaction
                                     tCFD = Nothing
                                 End If
                             Next	'for Each  cFeeDisbursementThumbnail 
+                            If tDtl.CaseFee Is Nothing Then tCF.Save()
                             ' oHTP is never Nothing here. A fee is recorded only when at least
                             ' one adjustment was captured.
                             If bPaymentAdjustment AndAlso oHTP IsNot Nothing AndAlso oHTP.Count > 0 Then
@@ -402,7 +404,7 @@ Partial Public Class cTransaction
                     Amt = gPayment.PaymentAmount
 
                     bResult = PayWithCreditCardProvider(pcMF, tPayment, gPayment, chargeSB, credit, Amt)
-                    If isNewTransaction Then tPayment.Save()
+                    If isNewTransaction OrElse bResult Then tPayment.Save()
 
                     ' Processing stops at the first failed charge, and the remaining payments
                     ' are not attempted. The builder then holds the success lines so far,
@@ -540,7 +542,7 @@ Partial Public Class cTransaction
 
             ' The Save runs before CardName, CardNumberLast4, CardType and ReferenceNumber are
             ' set. Those fields reach the database only through a later Save, such as the one
-            ' the caller makes for a newly created record.
+            ' the caller makes for a newly created record or after a successful charge.
             With TransPayment
                 .Processed = True
                 .eStatus = eTransactionStatus.OK
