@@ -488,7 +488,7 @@ Partial Public Class cTransaction
                 paytypeid = tPayType.PaymentTypeID
             End If
 
-            oPayment = Me.TransactionPayments.CreateNew
+            oPayment = oTrans.TransactionPayments.CreateNew
             With oPayment
                 .TransactionID = oTrans.TransactionID
                 .VoidDate = Nothing
@@ -512,7 +512,7 @@ Partial Public Class cTransaction
                 .AmountOutstanding = amount
                 .AmountPaid = 0D
                 .FeeID = newfeeid
-                .EntryType = "NORNAL"
+                .EntryType = "NORMAL"
                 .Save()
             End With
             oDetail = oTrans.TransactionDetails.CreateNew
@@ -590,11 +590,11 @@ Partial Public Class cTransaction
             If oReport IsNot Nothing Then
                 oReport.Dispose()
             End If
+            ' Clearing the field values stops this transaction's values from carrying over to the
+            ' next use of the shared query object.
+            q.ClearQueryFieldValues(False)
         End Try
 
-        ' Clearing the field values stops this transaction's values from carrying over to the
-        ' next use of the shared query object.
-        q.ClearQueryFieldValues(False)
         q = Nothing
         Return s
     End Function
