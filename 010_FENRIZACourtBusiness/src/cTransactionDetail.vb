@@ -323,7 +323,7 @@ Public Class cTransactionDetail
                     CR = CR - GLD.DebitAmount
                 End If
             Next
-            Return DR
+            Return CR
 
         End Get
     End Property
@@ -766,8 +766,8 @@ Public Class cTransactionDetail
 
 
                         End With
+                        Me.TempGLDetails.Add(GL)
                     End If
-                    Me.TempGLDetails.Add(GL)
                 Next
                 fd = Nothing
                 GL = Nothing
@@ -1102,7 +1102,7 @@ Public Class cTransactionDetail
             Me.CaseFeeID = -1
         End If
         Me.CaseBondID = pcPayment.CaseBondID
-        If CaseBondID > 0 Then Me.CaseBond = pcPayment.CaseBond
+        If CaseBondID > 0 AndAlso Not pcPayment.CaseBond Is Nothing Then Me.CaseBond = pcPayment.CaseBond
 
         Me.Quantity = 1
         Me.FeeBaseAmount = pcPayment.AmountUsed
