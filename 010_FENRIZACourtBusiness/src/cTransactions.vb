@@ -72,8 +72,11 @@ Public Class cTransactions
         cmd.Parameters.Add(_DB.Param("@CashierByUserID", piCashierByUserID))
         cmd.Parameters.Add(_DB.Param("@CloseoutDateStart", pdCloseoutDate))
         cmd.Parameters.Add(_DB.Param("@CloseoutDateEnd", pdCloseoutDate.AddDays(1)))
-        Load(cmd)
-        cmd.Dispose()
+        Try
+            Load(cmd)
+        Finally
+            cmd.Dispose()
+        End Try
     End Sub
 #End Region 'Methods
 
