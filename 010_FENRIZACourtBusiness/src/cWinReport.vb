@@ -331,10 +331,9 @@ Public Class cWinReport
                         cGlobal.SetImageBlobsInDataSet(oDS)
                         SetDataSource(oDS.Tables.Item(0))
                     Catch ex1 As Exception
-                        ' If binding the retried result still fails the method returns
-                        ' quietly, leaving the report without data and without its subreports
-                        ' filled.
-                        Return
+                        ' If binding the retried result still fails the error is passed on,
+                        ' so the report is not used without data.
+                        Throw
                     End Try
 
                 Else
@@ -662,9 +661,9 @@ Public Class cWinReport
                             ' The judge who signed this field on the last matching order is
                             ' reused only when that id differs from the current case judge;
                             ' otherwise the case judge is loaded.
-                            If iPrevJudgePartyID > 0 AndAlso iPrevJudgePartyID <> pCase.JudgeID Then
+                            If iPrevJudgePartyID > 0 AndAlso (pCase Is Nothing OrElse iPrevJudgePartyID <> pCase.JudgeID) Then
                                 oParty.Load(iPrevJudgePartyID)
-                            Else
+                            ElseIf pCase IsNot Nothing Then
                                 oParty.Load(pCase.JudgeID)
                             End If
                             AddBaseItem(oParty.ToBaseItem, oQueryField.FieldName, True)
@@ -1219,10 +1218,11 @@ Public Class cWinReport
     Private Function GetCrystalExportMemoryStream(ByVal ft As CrystalDecisions.Shared.ExportFormatType) As MemoryStream
 
         ' The engine's stream is closed when this Using block ends, so callers only ever hold
-        ' the memory copy; CopyTo leaves that copy's position at the end of the data.
+        ' the memory copy; that copy is rewound to the start of the data.
         Using s As System.IO.Stream = MyBase.ExportToStream(ft)
             Dim ms As New MemoryStream
             s.CopyTo(ms)
+            ms.Position = 0
             Return ms
         End Using
     End Function
@@ -1330,9 +1330,9 @@ Public Class cWinReport
         Dim oParty As cParty = Nothing
         Dim bbJudgeSignature As Byte() = Nothing
         oParty = New cParty(GlobalsShared.Database, GlobalsShared)
-        If iJudgePartyID > 0 AndAlso iJudgePartyID <> pCase.JudgeID Then
+        If iJudgePartyID > 0 AndAlso (pCase Is Nothing OrElse iJudgePartyID <> pCase.JudgeID) Then
             oParty.Load(iJudgePartyID)
-        Else
+        ElseIf pCase IsNot Nothing Then
             oParty.Load(pCase.JudgeID)
         End If
         If Not OverrideJudgeParty Is Nothing Then
@@ -1434,7 +1434,7 @@ Public Class cWinReport
                     End With
                 End If
                 With QuerySaveHeader.document
-                    If String.Compare(.DocumentExtension, "pdf", True) = 0 Then
+                    If Not QuerySaveHeader.document Is Nothing AndAlso String.Compare(.DocumentExtension, "pdf", True) = 0 Then
                         'Only do the save when all the data is finalized and the order is not being edited
                         Using s As System.IO.Stream = ExportToStream(ExportFormatType.PortableDocFormat)
                             If bIsERecord OrElse bDoesRequireWarrantStampImaging OrElse bConvertAllGeneratedDocuments Then
@@ -1455,7 +1455,7 @@ Public Class cWinReport
                         _DestinationDocket.Documents.Refresh()
                         ' The refreshed list may not yet hold the header's document, so it is
                         ' attached here before counting.
-                        If Not _DestinationDocket.Documents.Contains(QuerySaveHeader.document) Then
+                        If Not QuerySaveHeader.document Is Nothing AndAlso Not _DestinationDocket.Documents.Contains(QuerySaveHeader.document) Then
                             _DestinationDocket.Documents.Add(QuerySaveHeader.document)
                             QuerySaveHeader.document.ParentCollection = _DestinationDocket.Documents
                         End If
