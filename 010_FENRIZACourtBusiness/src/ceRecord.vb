@@ -53,9 +53,11 @@ Public Class ceRecord
             ' Follows document to docket entry to case. With several linked dockets, TOP 1 has
             ' no ORDER BY, so any one of their cases may be returned.
             Dim sql As String = "select top 1 caseid from tblcasedocket with(nolock) where casedocketid in (select sourcetableid from tbldocument with(nolock) where erecordid = " & Me.eRecordID.ToString & ")"
-            ' With no matching row CInt(Nothing) gives 0, so case 0 is loaded. Every read runs
+            ' With no matching row Nothing is returned and no case is loaded. Every read runs
             ' this query again and loads a new cCase.
-            Dim lngCaseID As Integer = CInt(_DB.ExecuteScalar(sql))
+            Dim objCaseID As Object = _DB.ExecuteScalar(sql)
+            If objCaseID Is Nothing OrElse IsDBNull(objCaseID) Then Return Nothing
+            Dim lngCaseID As Integer = CInt(objCaseID)
             Dim c As New cCase(GlobalClass.Database, GlobalClass)
             c.Load(lngCaseID)
             Return c
