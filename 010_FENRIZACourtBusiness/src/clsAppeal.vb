@@ -103,7 +103,7 @@ Private Function SerializeResponse(ByVal response As Object, ByVal type As Type)
 	''' <summary>
 	''' DTDs are prohibited and no resolver is set, so documents that declare a DTD or reference
 	''' external entities are rejected. Any failure, including malformed XML or a root that is not a
-	''' cRecord, is caught, and the function returns Nothing.
+	''' cRecord, is raised as an InvalidOperationException that wraps the original error.
 	''' </summary>
 	Private Function DeserializeResponse(ByVal xml As String) As cRecord
 		Dim serializer As System.Xml.Serialization.XmlSerializer = Nothing
@@ -125,6 +125,7 @@ Private Function SerializeResponse(ByVal response As Object, ByVal type As Type)
 				result.InsertApostrophes()
 			End If
 		Catch ex As Exception
+			Throw New InvalidOperationException("The stored record text could not be read as a cRecord.", ex)
 		End Try
 		Return result
 	End Function
