@@ -64,8 +64,12 @@ Public MustInherit Class cBaseDORWorksheets
 
 		' The caller receives whatever Load returns; the command is released only after Load has
 		' finished with it.
-		Dim iReturn As Integer = Load(cmd)
-        cmd.Dispose()
+		Dim iReturn As Integer
+		Try
+			iReturn = Load(cmd)
+		Finally
+			cmd.Dispose()
+		End Try
 		Return iReturn
     End Function
 
@@ -213,8 +217,9 @@ Public MustInherit Class cBaseDORWorksheet
 				' The limit matches varchar(50) and is tested before trimming. For example, 48
 				' characters plus three trailing spaces throws, although the trimmed 48 would fit.
 				' A Nothing value equals an empty stored string under VB comparison and is
-				' ignored. Against a non-empty stored string it reaches Value.Length and throws
-				' NullReferenceException.
+				' ignored. Against a non-empty stored string it is taken as an empty string and
+				' clears the field.
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				ValueChanged("DORSection", _DORSection, Value)
 				' The stored value is trimmed, but the comparison and ValueChanged use the
@@ -247,7 +252,8 @@ Public MustInherit Class cBaseDORWorksheet
         Set(ByVal Value As String)
 			If _DORLineItem <> Value Then
 				' Same rules as DORSection: the 50-character limit is tested on the untrimmed
-				' text, and Nothing throws unless the stored value is empty.
+				' text, and Nothing is taken as an empty string.
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				ValueChanged("DORLineItem", _DORLineItem, Value)
 				_DORLineItem = Value.Trim
@@ -277,7 +283,8 @@ Public MustInherit Class cBaseDORWorksheet
         Set(ByVal Value As String)
 			If _StatuteNumber <> Value Then
 				' Same rules as DORSection: the 50-character limit is tested on the untrimmed
-				' text, and Nothing throws unless the stored value is empty.
+				' text, and Nothing is taken as an empty string.
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				ValueChanged("StatuteNumber", _StatuteNumber, Value)
 				_StatuteNumber = Value.Trim
@@ -309,6 +316,7 @@ Public MustInherit Class cBaseDORWorksheet
 				' The limit here is 500 to match varchar(500). As with the other text fields,
 				' length is tested before trimming, and trailing spaces alone can count as a
 				' change.
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 500 Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				ValueChanged("Description", _Description, Value)
 				_Description = Value.Trim
