@@ -125,7 +125,7 @@ Public Class cTransactionPayment
       Return _processed
     End Get
     Set(ByVal value As Boolean)
-      _processed = True
+      _processed = value
     End Set
   End Property
 
