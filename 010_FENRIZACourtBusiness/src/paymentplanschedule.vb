@@ -181,10 +181,12 @@ Public Class cPaymentPlanSchedules
                     ' DateAdd clips to month end, so 31 Jan plus 1 month falls at the end of
                     ' February. Setting this also recalculates PaymentDueDate.
                     .BaseDueDate = DateAdd(DateInterval.Month, monthCount, mybasedate)
-                    .Save()
-                    .InterestRate = ParentPaymentPlan.InterestRate
-                    .PerDiem = ParentPaymentPlan.PerDiem
+                    If ParentPaymentPlan IsNot Nothing Then
+                        .InterestRate = ParentPaymentPlan.InterestRate
+                        .PerDiem = ParentPaymentPlan.PerDiem
+                    End If
                     .TermType = "M"
+                    .Save()
                 End With
             End If
 
