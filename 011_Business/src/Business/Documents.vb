@@ -421,7 +421,7 @@ Public NotInheritable Class Documents
 			Else
 				Dim extension As String = eRecord.Main.eRecordPackage.eFileTypeToFileExtension(eRecord.Main.eRecordPackage.MIMEStringToFileType(file.EncodingType)).Replace(".", "")
 				With doc
-					.DocumentImage = file.GetFramesAsPages()(i)
+					.DocumentImage = pages(index)
 					' A path that pointed at the ".bak" copy is renamed to the "_Recorded" name
 					' with the new extension.
 					.DocumentPath = .DocumentPath.Replace(".bak." & .DocumentExtension, "_Recorded." & extension)
@@ -468,10 +468,10 @@ Public NotInheritable Class Documents
 
 					Dim sb As New StringBuilder
 					Dim imageName As String = String.Empty
-					' When DocumentID is 0, the current clock ticks name the file instead of the
+					' When DocumentID is 0, a new unique value names the file instead of the
 					' id.
 					If .DocumentID = 0 Then
-						imageName = String.Format("{0}_Recorded.{1}", DateTime.Now.Ticks.ToString(), .DocumentExtension)
+						imageName = String.Format("{0}_Recorded.{1}", Guid.NewGuid().ToString("N"), .DocumentExtension)
 					Else
 						imageName = String.Format("{0}_Recorded.{1}", .DocumentID.ToString(), .DocumentExtension)
 					End If
@@ -502,7 +502,7 @@ Public NotInheritable Class Documents
 				file.ToFile(dName)
 			Else
 				d.DocumentExtension = eRecord.Main.eRecordPackage.eFileTypeToFileExtension(eRecord.Main.eRecordPackage.MIMEStringToFileType(file.EncodingType)).Replace(".", "")
-				d.DocumentImage = file.GetFramesAsPages()(i)
+				d.DocumentImage = imageFiles(i)
 				d.DocumentPath = ""
 				d.DocumentShare = ApplicationSettings.AsString("Documents.ImageUNC")
 				d.ModifyDate = DateTime.Now()
