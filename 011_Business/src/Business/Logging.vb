@@ -60,11 +60,14 @@ Public NotInheritable Class Logging
 			' Writing to the event log can fail, for example when the source does not exist and
 			' the service lacks the administrative rights needed to create it, so the entry and
 			' the failure go to a local text file instead.
-			Using fs As New StreamWriter("C:\erecord.txt", True)
-				fs.WriteLine(ex.ToString())
-				fs.WriteLine("=============================================================")
-				fs.WriteLine(message)
-			End Using
+			Try
+				Using fs As New StreamWriter("C:\erecord.txt", True)
+					fs.WriteLine(ex.ToString())
+					fs.WriteLine("=============================================================")
+					fs.WriteLine(message)
+				End Using
+			Catch
+			End Try
 		End Try
 	End Sub
 End Class
