@@ -669,46 +669,45 @@ Namespace Business
                 'Login user
                 Call LoginERecordUser(g)
 
-                Dim er As New FENRIZA.Court.Business.ceRecord(g.Database, g)
-                er.Load(e.eRecordID)
+                Using er As New FENRIZA.Court.Business.ceRecord(g.Database, g)
+                    er.Load(e.eRecordID)
 
-                'Save info
-                With er
-                    .BookNumber = e.BookNumber
-                    .BookType = e.BookType
-                    .ClerkNumber = e.ClerkNumber
-                    .Errors = e.Errors
+                    'Save info
+                    With er
+                        .BookNumber = e.BookNumber
+                        .BookType = e.BookType
+                        .ClerkNumber = e.ClerkNumber
+                        .Errors = e.Errors
 
-                    Dim sys As String = g.Settings.RecordingSystem.ToLower
-                    ' Only this exact declaration text is removed, so one with other quoting,
-                    ' encoding name or case is kept. The setting is lowercased, so "Acclaim" also
-                    ' matches.
-                    If sys = "acclaim" Then
-                        .PackageRecorded = e.PackageRecorded.ToString().Replace("<?xml version=""1.0"" encoding=""utf-8""?>", "")
-                    Else
-                        .PackageRecorded = e.PackageRecorded
+                        Dim sys As String = g.Settings.RecordingSystem.ToLower
+                        ' Only this exact declaration text is removed, so one with other quoting,
+                        ' encoding name or case is kept. The setting is lowercased, so "Acclaim" also
+                        ' matches.
+                        If sys = "acclaim" Then
+                            .PackageRecorded = e.PackageRecorded.ToString().Replace("<?xml version=""1.0"" encoding=""utf-8""?>", "")
+                        Else
+                            .PackageRecorded = e.PackageRecorded
+                        End If
+
+                        .PageNumber = e.PageNumber
+                        .NumberOfPages = e.NumberOfPages
+                        .ReceiptNumber = e.ReceiptNumber
+                        .RecordDate = e.RecordDate
+                        .RecordingFees = e.RecordingFees
+                        .Status = e.Status
+                    End With
+                    ' TransactionID from the endorsement is saved only for Landmark.
+                    If My.Settings.eRecordSystem = "Landmark" Then
+                        er.TransactionID = e.TransactionID
                     End If
-
-                    .PageNumber = e.PageNumber
-                    .NumberOfPages = e.NumberOfPages
-                    .ReceiptNumber = e.ReceiptNumber
-                    .RecordDate = e.RecordDate
-                    .RecordingFees = e.RecordingFees
-                    .Status = e.Status
-                End With
-                ' TransactionID from the endorsement is saved only for Landmark.
-                If My.Settings.eRecordSystem = "Landmark" Then
-                    er.TransactionID = e.TransactionID
-                End If
-                er.Save()
+                    er.Save()
+                End Using
             End Using
         End Sub
         Private Shared Function ProcessEndorsement(transport As eRecord.Business.Recording, e As Common.eRecord, dalPackages As Data.Packages) As Boolean
             Dim success As Boolean = False
             Try
-                If SuppressRetrievalDueToMatchingImage(transport, e) Then
-                    success = False
-                End If
+                Dim suppress As Boolean = SuppressRetrievalDueToMatchingImage(transport, e)
                 ' The record is saved before the docket is touched. A failure while updating
                 ' documents or the docket is then logged with the endorsement already stored.
                 UpdateErecordObjectFieldsFromEndorsement(e, transport.RecordingPackage)
@@ -716,7 +715,9 @@ Namespace Business
 
                 ' eRecord.CreateNewDocketEntry chooses between updating the existing docket entry
                 ' and adding a new one. Only one of them runs.
-                If Not ApplicationSettings.AsBoolean("eRecord.CreateNewDocketEntry") Then
+                If suppress Then
+                    ' The recorded image matches the saved one, so documents and docket are left as they are.
+                ElseIf Not ApplicationSettings.AsBoolean("eRecord.CreateNewDocketEntry") Then
                     UpdateDocumentsAndDocket_DL(e, transport)
                 Else
                     CreateDocket_DL(e, transport)
