@@ -310,11 +310,11 @@ Public Class Documents
         sql.AppendLine("")
         sql.AppendLine("UPDATE tblCaseDocket SET ")
         ' The docket text is the caller's text plus the recording details from tblErecord.
-        sql.AppendLine("DocketText = (SELECT @DocketText + ' - Recorded (' + BookType + '.' + BookNumber + '.' + PageNumber + ' / ' + ClerkNumber + ')' ")
+        sql.AppendLine("DocketText = (SELECT @DocketText + ' - Recorded (' + ISNULL(BookType,'') + '.' + ISNULL(BookNumber,'') + '.' + ISNULL(PageNumber,'') + ' / ' + ClerkNumber + ')' ")
         sql.AppendLine("FROM tblErecord WITH (NOLOCK) WHERE erecordid = @eRecordId ),")
         ' The next sequence number is taken from the case's dockets dated within the last day,
-        ' which includes the row just inserted.
-        sql.AppendLine("DocketSequenceNumber = (SELECT MAX(DocketSequenceNumber) + 1 FROM tblCaseDocket where CaseId = @CaseID AND DocketDate > getdate()-1)")
+        ' which includes the row just inserted; it is 1 when none of them has a sequence yet.
+        sql.AppendLine("DocketSequenceNumber = (SELECT ISNULL(MAX(DocketSequenceNumber), 0) + 1 FROM tblCaseDocket where CaseId = @CaseID AND DocketDate > getdate()-1)")
         ' @@IDENTITY is read right after the INSERT, before any other statement can change it in
         ' this batch.
         sql.AppendLine("WHERE CaseDocketID = @@IDENTITY")
