@@ -388,12 +388,11 @@ Public Class DataReader : Implements IDisposable
             ' Make sure the reader is open
             If Not m_reader.IsClosed Then
                 Dim dateInt As Integer = 0
-                ' Null falls through as 0, which DateTimeFromInt turns into DateTime.MinValue.
+                ' Null leaves the default in place.
                 If m_reader.Item(columnName) IsNot DBNull.Value Then
                     dateInt = Convert.ToInt32(m_reader(columnName), CultureInfo.CurrentCulture)
+                    value = DateTimeFromInt(dateInt)
                 End If
-
-                value = DateTimeFromInt(dateInt)
             Else
                 Throw New ApplicationException("Datareader Not Open")
             End If
@@ -471,9 +470,9 @@ Public Class DataReader : Implements IDisposable
                     End If
 
                 Case GetType(System.Decimal)
-                    value = 0
+                    value = 0D
                     If m_reader.Item(columnName) IsNot DBNull.Value Then
-                        value = Convert.ToInt32(m_reader(columnName), CultureInfo.CurrentCulture)
+                        value = Convert.ToDecimal(m_reader(columnName), CultureInfo.CurrentCulture)
                     End If
 
                 Case GetType(System.Double)
@@ -536,9 +535,9 @@ Public Class DataReader : Implements IDisposable
                     End If
 
                 Case GetType(System.Decimal)
-                    value = 0
+                    value = 0D
                     If m_reader.Item(columnIndex) IsNot DBNull.Value Then
-                        value = Convert.ToInt32(m_reader(columnIndex), CultureInfo.CurrentCulture)
+                        value = Convert.ToDecimal(m_reader(columnIndex), CultureInfo.CurrentCulture)
                     End If
 
                 Case GetType(System.Double)
