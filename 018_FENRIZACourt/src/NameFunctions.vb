@@ -41,8 +41,8 @@ Public Class NameFunctions
        Private Shared Function Compute(ByVal Word As String, ByVal Length As Integer) As String
            Dim Result As String = ""
            Dim Index As Integer = Word.Length
-           ' A surname of zero or one character gives an empty code, not a padded one.
-           If Index <= 1 Then
+           ' An empty surname gives an empty code, not a padded one.
+           If Index < 1 Then
                Return Result
            End If
            Word = Word.ToUpper
@@ -58,10 +58,10 @@ Public Class NameFunctions
            Letter = Convert.ToChar(" ")
            For I = 1 To Index - 1
                Letter = Letters(I)
-               ' Only identical adjacent letters collapse. Different letters with the same digit
-               ' are each appended, so "JACKSON" gives "J222".
+               ' Adjacent letters with the same digit collapse, so "JACKSON" gives "J250".
                If Letter <> PreviousLetter Then
                    PreviousLetter = Letter
+                   Dim PriorDigit As Integer = LastDigit
                    Select Case Letter
                        Case Convert.ToChar("A"), _
                             Convert.ToChar("E"), _
@@ -99,7 +99,7 @@ Public Class NameFunctions
                        Case Convert.ToChar("R")
                            LastDigit = 6
                    End Select
-                   If LastDigit <> 0 Then
+                   If LastDigit <> 0 AndAlso LastDigit <> PriorDigit Then
                        Output.Append(LastDigit)
                    End If
                    ' Stops once the letter and three digits are collected.
