@@ -262,10 +262,15 @@ Public Class selroVioSecureProvider
       Dim convenienceFee As Double = 0.0R
       Using soo As New PWS.PartnerWebSvcs()
         soo.Url = _endpoint
-        ' The fee is computed from the pay amount and the login, and rounded to cents, for
+        ' The fee is computed from the pay amount and the login, or from the citations when no
+        ' payment details were given, and rounded to cents, for
         ' example 3.4567 becomes 3.46. This client keeps its default timeout rather than the
         ' 120000 ms used elsewhere.
-        convenienceFee = Math.Round(soo.CalcConvenienceFeeByAmount(paysubmit.Pay.PayAmount, _username, _password), 2)
+        If paysubmit.Pay IsNot Nothing Then
+          convenienceFee = Math.Round(soo.CalcConvenienceFeeByAmount(paysubmit.Pay.PayAmount, _username, _password), 2)
+        ElseIf paysubmit.CaseDetails IsNot Nothing Then
+          convenienceFee = Math.Round(soo.CalcConvenienceFee(GetCitationArrayFromList(paysubmit.CaseDetails)), 2)
+        End If
       End Using
       ret.Amount = convenienceFee
       ret.AuthorizationInvoice = respObj.ApprovalCode
