@@ -435,7 +435,7 @@ Namespace SQL
                             'Get the methods to set
                             Dim setMethod As MethodInfo = myProperty.GetSetMethod()
                             If (setMethod Is Nothing) Then
-                                Throw New ApplicationException(String.Format(CultureInfo.CurrentUICulture, "Property '{1}' for type '{0}' is read-only.  Must have set component.", New Object() {columnName, type.ToString()}))
+                                Throw New ApplicationException(String.Format(CultureInfo.CurrentUICulture, "Property '{1}' for type '{0}' is read-only.  Must have set component.", New Object() {type.ToString(), columnName}))
                             End If
 
                             ' Temporary work-around to ADO's lack of UInt32 values. 
