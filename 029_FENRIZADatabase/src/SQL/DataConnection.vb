@@ -54,7 +54,7 @@ Namespace SQL
 
             Me.m_connectionString = connectionString
 
-            ' Connect reads m_connectionString, so that field must be assigned before this call.
+            ' Connect stores the string it is given in m_connectionString.
             Call Connect(m_connectionString, connectStart = 1)
 
             'Start transaction (default)
@@ -81,6 +81,10 @@ Namespace SQL
             ' connection.
             Try
 
+                If Me.m_connection IsNot Nothing Then
+                    Me.m_connection.Dispose()
+                End If
+                Me.m_connectionString = connection
                 Me.m_connection = New SqlConnection(Me.m_connectionString)
 
                 Dim index As Integer = -1
