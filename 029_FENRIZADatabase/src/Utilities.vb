@@ -23,10 +23,13 @@ Public Module Utilities
                 If reader.Read = True Then
                     coreObject = builder.Build(reader.Reader)
                 End If
-                reader.Close()
             End If
         Catch
             'no-op
+        Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
         End Try
         Return coreObject
     End Function
@@ -46,16 +49,17 @@ Public Module Utilities
                 ' The builder is created from the reader once, before the loop, and reused for
                 ' every row.
                 Dim builder As DynamicBuilder(Of T) = (DynamicBuilder(Of T).CreateBuilder(reader.Reader, Nothing, Nothing))
-                ' Objects added before an exception stay in the returned list, since the catch
-                ' below swallows it and returns objectList.
+                ' An exception while building a row is passed on to the caller, so no partial
+                ' list is returned.
                 Do While reader.Reader.Read = True
                     coreObject = builder.Build(reader.Reader)
                     objectList.Add(coreObject)
                 Loop
+            End If
+        Finally
+            If reader IsNot Nothing Then
                 reader.Close()
             End If
-        Catch
-            'no-op
         End Try
         Return objectList
     End Function
