@@ -105,7 +105,7 @@ Namespace ACS
                         Dim fileNode As Xml.XmlNode = fileNodes(i)
                         documentType = eRecord.Main.eRecordPackage.MIMEStringToFileType(fileNode.Attributes("_MIMEType").Value)
                         fileExt = eRecord.Main.eRecordPackage.eFileTypeToFileExtension(documentType)
-                        filename = String.Format("{0}_{1}", documentIdentifier, pageNumber.ToString)
+                        filename = String.Format("{0}_{1}_{2}.{3}", documentIdentifier, pageNumber.ToString, i + 1, fileExt.TrimStart("."c))
                         bytes = Convert.FromBase64String(fileNode.ChildNodes(0).InnerText)
                         file = New Main.File(bytes, documentType, filename)
                         returnedFiles.Add(file)
@@ -244,9 +244,9 @@ Namespace ACS
                 End Using
             Catch ex As Exception
                 Errors = ex.ToString()
+                Return False
             End Try
-            ' Returns True even when the call throws, so callers must check Errors to detect
-            ' failure.
+            ' Returns False when the call throws, with the exception text in Errors.
             Return True
         End Function
 
