@@ -109,19 +109,20 @@ Namespace Business
             ' is rethrown as a plain Exception carrying the path and the original text.
             Try
                 ' Define a fileStream object which will be taking the file located at the path and set it to open.
-                Dim FS As New IO.FileStream(psFilespec, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                Using FS As New IO.FileStream(psFilespec, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
-                ' Create a binary array to hold the file once it is streamed into memory
-                Dim ba(CInt(FS.Length) - 1) As Byte
+                    ' Create a binary array to hold the file once it is streamed into memory
+                    Dim ba(CInt(FS.Length) - 1) As Byte
 
-                ' Stream the file into the memory
-                FS.Read(ba, 0, ba.Length)
+                    ' Stream the file into the memory
+                    FS.Read(ba, 0, ba.Length)
 
-                'close the file
-                FS.Close()
+                    'close the file
+                    FS.Close()
 
-                'populating the memory with the file from the disk-- now when we do this process again we will get the updated file
-                Return ba
+                    'populating the memory with the file from the disk-- now when we do this process again we will get the updated file
+                    Return ba
+                End Using
             Catch ex As Exception
                 Throw New Exception("ByteArray.FromFile() failed: [" & psFilespec & "]  " & ex.ToString)
             End Try
@@ -137,13 +138,14 @@ Namespace Business
 
             Try
                 ' If file already exists, new file will overwrite the old one
-                Dim FS As New FileStream(psFilespec, IO.FileMode.Create, IO.FileAccess.Write)
+                Using FS As New FileStream(psFilespec, IO.FileMode.Create, IO.FileAccess.Write)
 
-                'writes the number of bytes exactly equal to the size of the byte array into the file
-                FS.Write(pba, 0, pba.Length)
+                    'writes the number of bytes exactly equal to the size of the byte array into the file
+                    FS.Write(pba, 0, pba.Length)
 
-                'close the file
-                FS.Close()
+                    'close the file
+                    FS.Close()
+                End Using
 
                 ' Only True is ever returned, since any failure throws instead. An existing file
                 ' is replaced because of FileMode.Create.
