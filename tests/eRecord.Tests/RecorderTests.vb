@@ -13,12 +13,6 @@ Public Class RecorderFixture
     Public Const Port As Integer = 47037
     Public ReadOnly Server As New RecorderStandIn(Port)
 
-    Public Sub New()
-        ' Landmark keeps each retrieved package in C:\erecord.txt; under Mono that is C:/erecord.txt below the
-        ' working folder.
-        IO.Directory.CreateDirectory(IO.Path.Combine(Environment.CurrentDirectory, "C:"))
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         Server.Dispose()
     End Sub

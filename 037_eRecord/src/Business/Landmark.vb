@@ -122,6 +122,7 @@ Namespace Business
                     ' The certificate and the service's error text come back through the ByRef
                     ' arguments.
                     client.Get_County_Certificate(Me.Username, Me.Password, certificate, Me.Errors)
+                    returnVal = certificate IsNot Nothing
                 End Using
 
             Catch ex As System.Net.WebException
@@ -235,9 +236,8 @@ Namespace Business
             End Try
             If setatus = "POSTED" Then
 
-                If erecStatus IsNot Nothing Then
+                If erecStatus IsNot Nothing AndAlso Trim(erecStatus) <> "" AndAlso erecStatus <> "Error" Then
                     returnFlag = True
-                    System.IO.File.WriteAllText("C:\erecord.txt", erecStatus)
                     ' The raw string overload is used, so the retrieved package must follow the
                     ' payment / transaction info / document layout counted from the end.
                     Me.Transaction.Endorsement = CreateEndorsement(erecStatus)
@@ -272,9 +272,11 @@ Namespace Business
         ''' <remarks></remarks>
         Public Overloads Overrides Function Submit() As Boolean
 
-            Dim tempPackage As New XmlDocument
-            tempPackage.LoadXml(Me.Transaction.ToPriaString_Version_1_2)
-            _packageNode = tempPackage.ChildNodes(0)
+            If _packageNode Is Nothing Then
+                Dim tempPackage As New XmlDocument
+                tempPackage.LoadXml(Me.Transaction.ToPriaString_Version_1_2)
+                _packageNode = tempPackage.ChildNodes(0)
+            End If
 
             Dim xmlDoc As New XmlDocument
             Dim XmlDec As XmlDeclaration
@@ -304,7 +306,7 @@ Namespace Business
                 ' The endorsement is built only for Recorded. Any other status returns False with
                 ' Status and Reference already set.
                 If _status = Proxies.OnCore.enTransactionStatus.Recorded Then
-                    Me.CreateEndorsement(xml_Document, xml_Document.OuterXml)
+                    Me.Transaction.Endorsement = Me.CreateEndorsement(xml_Document, xml_Document.OuterXml)
                     Return True
                 End If
 
