@@ -48,7 +48,7 @@ Namespace Business
             Dim statusPackage As PriaPropertyInfo.RESPONSE_GROUP = Nothing
 
             'Convert string to byte() to Memory Stream
-            Dim byteArray As Byte() = Text.Encoding.ASCII.GetBytes(xml)
+            Dim byteArray As Byte() = Text.Encoding.UTF8.GetBytes(xml)
             Using mStream As New IO.MemoryStream(byteArray)
                 statusPackage = TryCast(serializer.Deserialize(mStream), PriaPropertyInfo.RESPONSE_GROUP)
             End Using
@@ -255,6 +255,9 @@ Namespace Business
                 Dim xml As String = Transaction.GeneratePropertyInfoStatusRequest(referenceNumber.ToString(), Me.Username, Me.Password, Me.CountyFIPSCode, Me.StateFIPSCode)
 
                 Using serviceClient As New Proxies.PropertyInfo.ServiceSoapClient
+                    If Not String.IsNullOrEmpty(Me.URL) Then
+                        serviceClient.Endpoint.Address = New ServiceModel.EndpointAddress(Me.URL)
+                    End If
                     statusResponse = serviceClient.SubmitRequest(xml)
                 End Using
 
@@ -336,6 +339,9 @@ Namespace Business
                 Dim submitResponse As String = Nothing
 
                 Using serviceClient As New Proxies.PropertyInfo.ServiceSoapClient
+                    If Not String.IsNullOrEmpty(Me.URL) Then
+                        serviceClient.Endpoint.Address = New ServiceModel.EndpointAddress(Me.URL)
+                    End If
                     submitResponse = serviceClient.SubmitRequest(document.OuterXml)
                 End Using
 
