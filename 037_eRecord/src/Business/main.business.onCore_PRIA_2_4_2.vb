@@ -145,6 +145,7 @@ Public Class OnCore_PRIA_2_4_2
                 proxy.Timeout = 300000
 
                 proxy.Get_County_Certificate(Username, Password, certificate, MyBase.Errors)
+                rc = True
             End Using
         Catch ex As System.Net.WebException
             MyBase.Errors = ex.Message
@@ -269,7 +270,7 @@ Public Class OnCore_PRIA_2_4_2
             Dim response As Pria242.Response_OnCore.PRIA_RESPONSE_GROUP_Type = Nothing
             Dim pollAgain As Boolean = False
 
-            Dim byteArray As Byte() = Encoding.ASCII.GetBytes(wsResponse)
+            Dim byteArray As Byte() = Encoding.UTF8.GetBytes(wsResponse)
             Using stream As New IO.MemoryStream(byteArray)
 
                 ' A response that fails to deserialize is ignored. response stays Nothing, rc
@@ -400,8 +401,10 @@ Public Class OnCore_PRIA_2_4_2
             instrumentNumber = ._InstrumentNumberIdentifier
             volumeOther = ._VolumeTypeOtherDescription
             volume = ._Volume
-            ' Requires at least one VOLUME_PAGE entry; only the first page number is used.
-            page = ._VOLUME_PAGE(0)._NumberIdentifier
+            ' Only the first page number is used; page stays empty without VOLUME_PAGE entries.
+            If ._VOLUME_PAGE IsNot Nothing AndAlso ._VOLUME_PAGE.Length > 0 AndAlso ._VOLUME_PAGE(0) IsNot Nothing Then
+                page = ._VOLUME_PAGE(0)._NumberIdentifier
+            End If
 
             If pDoc.EMBEDDED_FILE IsNot Nothing AndAlso pDoc.EMBEDDED_FILE.Length > 0 Then
                 For Each ef In pDoc.EMBEDDED_FILE
@@ -434,7 +437,7 @@ Public Class OnCore_PRIA_2_4_2
         Dim ser As New System.Xml.Serialization.XmlSerializer(GetType(Pria242.Response_OnCore.PRIA_RESPONSE_GROUP_Type))
         Dim response As Pria242.Response_OnCore.PRIA_RESPONSE_GROUP_Type = Nothing
 
-        Dim byteArray As Byte() = Encoding.ASCII.GetBytes(rawData)
+        Dim byteArray As Byte() = Encoding.UTF8.GetBytes(rawData)
         Using stream As New IO.MemoryStream(byteArray)
 
             Try
@@ -469,6 +472,8 @@ Public Class OnCore_PRIA_2_4_2
 
     Public Overrides Function Submit(document As System.Xml.XmlDocument) As Boolean
         Dim rc As Boolean
+        MyBase.Reference = String.Empty
+        MyBase.Status = String.Empty
 
         'submit to the vendor
         Dim csvr As String = Nothing
@@ -478,14 +483,15 @@ Public Class OnCore_PRIA_2_4_2
         End Using
         Dim response As New Pria242.Response.PRIA_RESPONSE_GROUP_Type()
         Dim ser As New System.Xml.Serialization.XmlSerializer(response.GetType())
-        Dim byteArray As Byte() = Encoding.ASCII.GetBytes(csvr)
+        Dim byteArray As Byte() = Encoding.UTF8.GetBytes(csvr)
         Using stream As New IO.MemoryStream(byteArray)
             Using sr As New IO.StreamReader(stream)
                 Try
                     response = DirectCast(ser.Deserialize(sr), Pria242.Response.PRIA_RESPONSE_GROUP_Type)
 
                 Catch ex As Exception
-
+                    MyBase.Errors = ex.Message
+                    Return False
                 End Try
             End Using
         End Using
@@ -495,13 +501,13 @@ Public Class OnCore_PRIA_2_4_2
         ' Takes the first PRIA_RESPONSE element in the raw reply and deserializes it separately so
         ' it can replace RESPONSE_DATA.
         Dim pf = xmlDoc.GetElementsByTagName("PRIA_RESPONSE").Item(0)
-        Dim packageXML = pf.OuterXml
+        Dim packageXML = If(pf IsNot Nothing, pf.OuterXml, String.Empty)
 
         Dim response1 As Pria242.Response.PRIA_RESPONSE_Type = New Pria242.Response.PRIA_RESPONSE_Type()
         ' The explicit root name lets the PRIA_RESPONSE fragment deserialize as PRIA_RESPONSE_Type
         ' on its own.
         Dim ser1 As System.Xml.Serialization.XmlSerializer = New System.Xml.Serialization.XmlSerializer(response1.GetType(), New System.Xml.Serialization.XmlRootAttribute("PRIA_RESPONSE"))
-        Dim byteArray1() As Byte = Encoding.ASCII.GetBytes(packageXML)
+        Dim byteArray1() As Byte = Encoding.UTF8.GetBytes(packageXML)
         Using stream As New IO.MemoryStream(byteArray1)
             Using sr As New IO.StreamReader(stream)
                 Try
@@ -512,7 +518,9 @@ Public Class OnCore_PRIA_2_4_2
                 End Try
             End Using
         End Using
-        response.RESPONSE.RESPONSE_DATA = response1
+        If pf IsNot Nothing Then
+            response.RESPONSE.RESPONSE_DATA = response1
+        End If
         byteArray = Nothing
         byteArray1 = Nothing
         ser = Nothing
@@ -544,7 +552,7 @@ Public Class OnCore_PRIA_2_4_2
                 MyBase.Reference = rti._Value
             End If
         End If
-        ' Reference and Status are not cleared first, so values left from an earlier call count
+        ' Reference and Status are cleared at the start, so only values from this call count
         ' toward success.
         If Not String.IsNullOrEmpty(MyBase.Reference) AndAlso Not String.IsNullOrEmpty(MyBase.Status) Then
             rc = True
