@@ -145,8 +145,9 @@ Namespace Main
         End Sub
         ''' <summary>
         ''' Picks the type from the extension (case-insensitive) and stores the bytes without any
-        ''' compression check. It then tries to delete the source file and the same path with every
-        ''' ".tif" removed, for example "C:\scan\a.tif" and "C:\scan\a". Failed deletes are ignored.
+        ''' compression check. It then tries to delete the source file and, unless the extension is
+        ''' ".tiff", the same path with every ".tif" removed, for example "C:\scan\a.tif" and
+        ''' "C:\scan\a". Failed deletes are ignored.
         ''' </summary>
         Public Sub AddFileFromBM(ByVal fileName As String, ByVal currDate As Date)
             Dim bDidCompress As Boolean = False
@@ -179,7 +180,9 @@ Namespace Main
             If bDidCompress = False Then
                 Try
                     System.IO.File.Delete(fileName)
-                    System.IO.File.Delete(fileName.Replace(".tif", ""))
+                    If fInfo.Extension.ToLower <> ".tiff" Then
+                        System.IO.File.Delete(fileName.Replace(".tif", ""))
+                    End If
 
                 Catch
                 End Try
@@ -212,7 +215,7 @@ Namespace Main
                     Throw New NotSupportedException("File Type Not Supported")
             End Select
             ' FileMode.Open throws if the file is missing. Files of 2 GB or more overflow CInt.
-            Using fs As New IO.FileStream(fileName, IO.FileMode.Open)
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 ReDim fileBytes(CInt(fs.Length) - 1)
                 fs.Read(fileBytes, 0, CInt(fs.Length))
             End Using
