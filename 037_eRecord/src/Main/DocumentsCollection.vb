@@ -39,7 +39,9 @@ Namespace Main
             Return Me.Item(index)
         End Function
 		Public Function Remove(ByVal item As eRecord.Main.Document) As Boolean Implements System.Collections.Generic.ICollection(Of Document).Remove
+            Dim found As Boolean = InnerList.Contains(item)
             InnerList.Remove(item)
+            Return found
         End Function
 		Public Sub Insert(ByVal index As Integer, ByVal item As eRecord.Main.Document) Implements System.Collections.Generic.IList(Of Document).Insert
 			InnerList.Insert(index, item)
