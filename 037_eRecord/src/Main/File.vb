@@ -136,14 +136,17 @@ Namespace Main
             Dim theFrameCount As Integer = 0
             If Not file Is Nothing Then
                 Dim tempFileName As String = System.IO.Path.GetTempFileName
-                IO.File.WriteAllBytes(tempFileName, file)
-                Using tiff As System.Drawing.Image = System.Drawing.Image.FromFile(tempFileName)
-                    theFrameCount = tiff.GetFrameCount(FrameDimension.Page)
-                End Using
+                Try
+                    IO.File.WriteAllBytes(tempFileName, file)
+                    Using tiff As System.Drawing.Image = System.Drawing.Image.FromFile(tempFileName)
+                        theFrameCount = tiff.GetFrameCount(FrameDimension.Page)
+                    End Using
+                Finally
                 Try
                     System.IO.File.Delete(tempFileName)
                 Catch ex As Exception
 
+                End Try
                 End Try
             End If
             ' Callers start pages at 1, so it is always overwritten here.
