@@ -60,7 +60,7 @@ Public Module ByteUtils
 
     Public Function FromFile(ByVal psFilespec As String) As Byte()
 
-        Dim lstm As IO.FileStream
+        Dim lstm As IO.FileStream = Nothing
         Dim larByteData() As Byte
 
         Try
@@ -72,6 +72,8 @@ Public Module ByteUtils
             Return larByteData
         Catch ex As Exception
             Throw New ApplicationException("ByteUtils.FromFile() failed: [" & psFilespec & "] - " & ex.Message, ex)
+        Finally
+            If lstm IsNot Nothing Then lstm.Close()
         End Try
 
     End Function
@@ -81,7 +83,7 @@ Public Module ByteUtils
     ''' <remarks>Calls can simply assume this method will succeed or throw.</remarks>
     Public Function ToFile(ByVal psFilespec As String, ByRef pBytes() As Byte) As Boolean
 
-        Dim lstm As IO.FileStream
+        Dim lstm As IO.FileStream = Nothing
 
         Try
             ' FileMode.Create overwrites any existing file.
@@ -91,6 +93,8 @@ Public Module ByteUtils
             Return True
         Catch ex As Exception
             Throw New ApplicationException("ByteUtils.ToFile() failed: [" & psFilespec & "]  ", ex)
+        Finally
+            If lstm IsNot Nothing Then lstm.Close()
         End Try
 
     End Function
