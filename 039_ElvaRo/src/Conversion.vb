@@ -357,11 +357,17 @@ Public Module Conversion
 
     Public Function StreamToByteArray(tInputStream As IO.Stream) As Byte()
         ' The array is sized from Length, so the stream must support it. Lengths over Int32 range
-        ' fail the CInt conversion. Only one Read call fills the array.
+        ' fail the CInt conversion. Reads from the start until the array is full or the stream ends.
         Dim tOut(CInt(tInputStream.Length) - 1) As Byte
 
         With tInputStream
-            Dim iTotRead As Long = .Read(tOut, 0, tOut.Length)
+            .Position = 0
+            Dim iTotRead As Long = 0
+            Dim iRead As Integer = .Read(tOut, 0, tOut.Length)
+            While iRead > 0
+                iTotRead += iRead
+                iRead = .Read(tOut, CInt(iTotRead), tOut.Length - CInt(iTotRead))
+            End While
         End With
 
         Return tOut
@@ -386,9 +392,9 @@ Public Module Conversion
     Public Function GetDayOfMonth(pDate As Date, Optional piDay As Integer = 1) As Date
         Dim dtReturn As Date
 
-        ' The text is month/day/year but is parsed with the current culture. A day that the month
-        ' lacks throws. ToShortTimeString keeps hours and minutes only, so seconds drop.
-        dtReturn = Date.Parse(pDate.Month & "/" & piDay.ToString & "/" & pDate.Year & " " & pDate.ToShortTimeString)
+        ' The date is built from the year and month of pDate with the given day. A day that the month
+        ' lacks throws. Only hours and minutes are kept, so seconds drop.
+        dtReturn = New Date(pDate.Year, pDate.Month, piDay, pDate.Hour, pDate.Minute, 0)
 
         Return dtReturn
 
