@@ -91,17 +91,20 @@ Public NotInheritable Class Encryption
     ''' -----------------------------------------------------------------------------
     Public Shared Function Decrypt(ByVal value As String) As String
         If value <> "" Then
-            Dim des As New DESCryptoServiceProvider
-            Dim byInput As Byte() = Convert.FromBase64String(value)
-            Dim mStream As _
-              New MemoryStream(byInput)
-            Dim decStream As _
-              New CryptoStream(mStream, des.CreateDecryptor _
-              (KEY_64, IV_64), CryptoStreamMode.Read)
+            Using des As New DESCryptoServiceProvider
+                Dim byInput As Byte() = Convert.FromBase64String(value)
+                Dim mStream As _
+                  New MemoryStream(byInput)
+                Using decStream As _
+                  New CryptoStream(mStream, des.CreateDecryptor _
+                  (KEY_64, IV_64), CryptoStreamMode.Read)
 
-            Dim rd As New StreamReader(decStream)
+                    Using rd As New StreamReader(decStream)
 
-            Decrypt = rd.ReadToEnd
+                        Decrypt = rd.ReadToEnd
+                    End Using
+                End Using
+            End Using
 
         Else
             Decrypt = ""
