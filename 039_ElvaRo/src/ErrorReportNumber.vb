@@ -85,7 +85,7 @@ Public Class ErrorReportNumber
             Try
                 ' The two-digit year expands by the current culture's calendar. Fields that make
                 ' no valid date give Date.MinValue.
-                ReportTime = New Date(Globalization.CultureInfo.CurrentCulture.Calendar.ToFourDigitYear(iYr), iMon + 1, iDay + 1, i + 1, iMin, iSec)
+                ReportTime = New Date(Globalization.CultureInfo.CurrentCulture.Calendar.ToFourDigitYear(iYr), iMon + 1, iDay + 1, i, iMin, iSec)
             Catch ex As Exception
                 ReportTime = Date.MinValue
             End Try
