@@ -490,7 +490,7 @@ Public Class FENRIZARight
         Me.RightName = StringUtils.GetString(pDR("RightName"), "")
         If IsDBNull(pDR("RightPermission")) AndAlso StringUtils.GetString(pDR("RightType"), "").ToLower = "table" Then
             Me.RightPermission = FENRIZARight.PermissionEnum.View_Update_Add_Delete
-        Else
+        ElseIf Not IsDBNull(pDR("RightPermission")) Then
             Me.RightPermission = pDR("RightPermission")
         End If
         Me.RoleActive = CBoolFromObj(pDR("RoleActive"))
