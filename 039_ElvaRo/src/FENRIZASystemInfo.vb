@@ -111,6 +111,7 @@ End Module
                mdLongestRunTime = mdLastLength
                msLongestStatement = sStatement
            End If
+           Return mdLastLength
        End Function
        Public Function AvgTime() As Double
            ' With no runs this returns 0 instead of dividing by zero; e.g. 4.5 s over 3 runs
