@@ -160,7 +160,7 @@ Imports System.Text
                 If String.Compare(fenrizaRt.RightCategory, "CaseManagement.CourtTypes.CopyTo", True) = 0 Then
                     If fenrizaRt.CanAccess = True Then
                         ' we're just going to make a real simple string for us, then take that string and split it into an array.
-                        If Not sRet.Contains(lcsDelim & Replace(fenrizaRt.RightName, "CanCopyToCourtType_", "") & lcsDelim) Then
+                        If Not ("~" & sRet & "~").Contains("~" & lcsDelim & Replace(fenrizaRt.RightName, "CanCopyToCourtType_", "") & lcsDelim & "~") Then
                             sRet = sRet & String.Format("{0}{1}{2}{1}", IIf(sRet.Length = 0, "", "~"), lcsDelim, Replace(fenrizaRt.RightName, "CanCopyToCourtType_", ""))
                         End If
                     End If
@@ -227,7 +227,7 @@ Imports System.Text
                 If String.Compare(fenrizaRt.RightCategory, "CaseManagement.CaseTypes.CopyTo", True) = 0 Then
                     If fenrizaRt.CanAccess = True Then
                         ' we're just going to make a real simple string for us, then take that string and split it into an array.
-                        If Not sRet.Contains(lcsDelim & Replace(fenrizaRt.RightName, "CanCopyToCaseType_", "") & lcsDelim) Then
+                        If Not ("~" & sRet & "~").Contains("~" & lcsDelim & Replace(fenrizaRt.RightName, "CanCopyToCaseType_", "") & lcsDelim & "~") Then
                             sRet = sRet & String.Format("{0}{1}{2}{1}", IIf(sRet.Length = 0, "", "~"), lcsDelim, Replace(fenrizaRt.RightName, "CanCopyToCaseType_", ""))
 
                         End If
@@ -274,9 +274,10 @@ Imports System.Text
                 Password = StringUtils.GetString(drUser("UserPassword"), "")
                 RoleID = Conversion.CIntFromObj(drUser("UserRoleID"))
                 UserLogin = StringUtils.GetString(drUser("UserLogin"), "")
-                ' The result variable is never assigned, so callers always get False and learn of
-                ' failure only through the exception.
+                ' The result is True once a row is loaded; failure is reported through the
+                ' exception.
                 PartyID = Conversion.CIntFromObj(drUser("PartyID"))
+                SetUserInfoFromDataset = True
 
             Catch ex As Exception
                 Throw New Exception("FENRIZAUser Class could not be initialized, make sure table exists, and fields needed exist! " & ex.Message, ex)
@@ -312,6 +313,7 @@ Imports System.Text
                         IsSubUser = True
                     End If
                 End If
+                SetUserInfoFromDatasetExcise = True
 
             Catch ex As Exception
                 Throw New Exception("FENRIZAUser Class could not be initialized, make sure table exists, and fields needed exist! " & ex.Message, ex)
@@ -340,6 +342,7 @@ Imports System.Text
                 UserID = CInt(StringUtils.GetString(drUser("UserID"), ""))
                 UserStatus = StringUtils.GetString(drUser("UserStatus"), "")
                 UserType = StringUtils.GetString(drUser("UserType"), "")
+                SetUserInfoFromDatasetDratarel = True
 
             Catch ex As Exception
                 Throw New ApplicationException("FENRIZAUser Class could not be initialized, make sure table exists, and fields needed exist! " & ex.Message, ex)
