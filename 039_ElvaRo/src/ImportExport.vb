@@ -4,10 +4,10 @@ Public Module ImportExport
         Dim sr As IO.FileStream = Nothing
         Dim dt As DataTable = Nothing
         Try
-            ' FileMode.Open throws when the file does not exist, and this constructor also
-            ' requests read and write access. Any failure is rethrown with the file name,
+            ' FileMode.Open throws when the file does not exist, and the file is opened for
+            ' read access only. Any failure is rethrown with the file name,
             ' delimiter and quote in the message and the original exception as InnerException.
-            sr = New IO.FileStream(psFileName, IO.FileMode.Open)
+            sr = New IO.FileStream(psFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
             dt = CSV2DataTable(sr, sepChar, pQuoteChar, pbFirstLineContainsColumnNames)
         Catch ex As Exception
             Throw New Exception("Error Opening Or Converting File " & psFileName & " using delimiter '" & sepChar & "' and Quote '" & pQuoteChar & "'", ex)
@@ -60,6 +60,7 @@ Public Module ImportExport
                         LastItem = StrGetToken(l, pSepChar, pQuoteChar, True).Trim
                     End While
                     FirstLine = True
+                    If pbFirstLineContainsColumnNames Then Continue While
                     l = LastLine
                 End If
 
