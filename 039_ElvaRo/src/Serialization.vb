@@ -12,8 +12,8 @@ Public Class Serialization
 
 
         Dim strm As New MemoryStream()
-        ' Data is written without its schema.
-        input.WriteXml(strm)
+        ' Data is written with its schema inline.
+        input.WriteXml(strm, XmlWriteMode.WriteSchema)
         Dim enc As New System.Text.UTF8Encoding()
         Return enc.GetString(strm.ToArray())
 
@@ -26,9 +26,9 @@ Public Class Serialization
         strm = New MemoryStream(enc.GetBytes(input))
         Dim ds As New DataSet()
 
-        ' InferSchema rebuilds columns from the XML alone, so typed columns come back as strings,
-        ' and tables that had no rows are lost.
-        ds.ReadXml(strm, System.Data.XmlReadMode.InferSchema)
+        ' Auto reads the inline schema when present, keeping column types and empty tables,
+        ' and otherwise infers the columns from the XML alone.
+        ds.ReadXml(strm, System.Data.XmlReadMode.Auto)
         Return ds
 
 
@@ -42,9 +42,8 @@ Public Class Serialization
         Using ms As New MemoryStream()
             bf.Serialize(ms, input)
             ms.Position = 0
-            Dim strmReader As New StreamReader(ms)
 
-            Return strmReader.ReadToEnd()
+            Return Convert.ToBase64String(ms.ToArray())
 
         End Using
 
@@ -83,7 +82,7 @@ Public Class Serialization
         Dim serializer As New XmlSerializer(OutputType)
         ' Input with the declaration stripped by SerializeObjectToText gets it restored before
         ' parsing.
-        If Not input.Contains("<?xml version=""1.0"" encoding=""utf-16""?>") Then
+        If Not input.TrimStart().StartsWith("<?xml", StringComparison.Ordinal) Then
             input = "<?xml version=""1.0"" encoding=""utf-16""?>" + vbCrLf + input
         End If
         Dim reader As StringReader = New StringReader(input)
