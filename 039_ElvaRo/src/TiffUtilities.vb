@@ -295,7 +295,7 @@ Public Module TiffUtilities
                         Dim test As Integer = 0
                         Dim startIndex As Integer = 0
                         If settings.DataList Is Nothing OrElse settings.DataList.Count = 0 Then
-                            If size.Width < maxWidth Then
+                            If size.Width < maxWidth OrElse maxWidth <= 0 Then
                                 sList.Add(settings.Data)
 
                             Else
@@ -441,7 +441,9 @@ Public Module TiffUtilities
             Finally
                 ' Also deletes the temporary file that GetBitmapFromImageStream placed behind
                 ' orgImg.
-                DisposeBitmap(orgImg)
+                If orgImg IsNot Nothing Then
+                    DisposeBitmap(orgImg)
+                End If
                 orgImg = Nothing
             End Try
         Catch exp As Exception
@@ -736,27 +738,28 @@ Public Module TiffUtilities
 
                 Dim stampText2 As String = stampText
 
-                Dim myFont As New Font(myFontName, fontSize, FontStyle.Bold, GraphicsUnit.Point)
+                Using myFont As New Font(myFontName, fontSize, FontStyle.Bold, GraphicsUnit.Point)
 
-                Using g As Graphics = Graphics.FromImage(img)
+                    Using g As Graphics = Graphics.FromImage(img)
 
-                    'Write Text on Bitmap
-                    Dim a = New Rectangle(New Point(0, 0), New Size(img.Width, img.Height))
-                    g.FillRectangle(Brushes.White, a)
-                    ' Drawing into a rectangle of the pixel size copies the page 1:1 whatever its
-                    ' dpi.
-                    g.DrawImage(orig, a)
+                        'Write Text on Bitmap
+                        Dim a = New Rectangle(New Point(0, 0), New Size(img.Width, img.Height))
+                        g.FillRectangle(Brushes.White, a)
+                        ' Drawing into a rectangle of the pixel size copies the page 1:1 whatever its
+                        ' dpi.
+                        g.DrawImage(orig, a)
 
-                    'Diagonals
-                    'Rotate Diagonal Left Top to Right Bottom RotateTransform(-45.0F)
-                    Dim sizeF As SizeF = g.VisibleClipBounds.Size
-                    ' The origin moves to the page centre before rotating, and the text is offset
-                    ' by half its measured size, so it stays centred.
-                    g.TranslateTransform(sizeF.Width / 2, sizeF.Height / 2)
-                    g.RotateTransform(-45.0F)
-                    sizeF = g.MeasureString(stampText2, myFont)
-                    g.DrawString(stampText2, myFont, Brushes.Black, -sizeF.Width / 2, -sizeF.Height / 2)
+                        'Diagonals
+                        'Rotate Diagonal Left Top to Right Bottom RotateTransform(-45.0F)
+                        Dim sizeF As SizeF = g.VisibleClipBounds.Size
+                        ' The origin moves to the page centre before rotating, and the text is offset
+                        ' by half its measured size, so it stays centred.
+                        g.TranslateTransform(sizeF.Width / 2, sizeF.Height / 2)
+                        g.RotateTransform(-45.0F)
+                        sizeF = g.MeasureString(stampText2, myFont)
+                        g.DrawString(stampText2, myFont, Brushes.Black, -sizeF.Width / 2, -sizeF.Height / 2)
 
+                    End Using
                 End Using
 
                 ' The clone converts back to the original pixel format.
@@ -828,10 +831,11 @@ Public Module TiffUtilities
                     drawFormatHorizontal.Alignment = StringAlignment.Near
 
                     Using g As Graphics = Graphics.FromImage(img)
-                        Dim myFont As New Font(fontName, fontSize, FontStyle.Bold, GraphicsUnit.Point)
-                        Dim sizeF As SizeF = g.MeasureString(stampText2, myFont)
-                        'Add stamp text 10 pixels from the right margin and above the given y location
-                        g.DrawString(stampText2, myFont, Brushes.Black, img.Width - sizeF.Width - 10, pageNumYLocation - sizeF.Height - 10, drawFormatHorizontal)
+                        Using myFont As New Font(fontName, fontSize, FontStyle.Bold, GraphicsUnit.Point)
+                            Dim sizeF As SizeF = g.MeasureString(stampText2, myFont)
+                            'Add stamp text 10 pixels from the right margin and above the given y location
+                            g.DrawString(stampText2, myFont, Brushes.Black, img.Width - sizeF.Width - 10, pageNumYLocation - sizeF.Height - 10, drawFormatHorizontal)
+                        End Using
                     End Using
 
                 End Using
@@ -1097,7 +1101,17 @@ Public Module TiffUtilities
         End If
         ' Add throws on a duplicate key. A fresh Guid string is used for each call.
         StreamList.Add(stampKey, file & ".tif")
-        Dim result = CType(Bitmap.FromFile(file & ".tif"), Bitmap)
+        Dim result As Bitmap = Nothing
+        Try
+            result = CType(Bitmap.FromFile(file & ".tif"), Bitmap)
+        Catch
+            StreamList.Remove(stampKey)
+            Try
+                System.IO.File.Delete(file & ".tif")
+            Catch
+            End Try
+            Throw
+        End Try
         result.Tag = stampKey
 
         Try
