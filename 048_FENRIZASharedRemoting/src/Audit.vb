@@ -103,8 +103,9 @@ End Class
         ' SourceTableName is empty, not rows where it is NULL.
         vCommand.Parameters.Add(_db.Param("@SourceTableName", If(TableName, String.Empty)))
         vCommand.Parameters.Add(_db.Param("@SourceTableID", TableID))
-        Load(vCommand)
+        Dim vreturn As Integer = Load(vCommand)
         vCommand.Dispose()
+        Return vreturn
     End Function
 End Class
 
@@ -167,7 +168,7 @@ Public Class cAudit
             If _NewXML IsNot Value Then
                 ' The old value is passed before it is overwritten. Swapping these two lines
                 ' would record the new value instead.
-                SetItemChanged("AuditXML", _NewXML)
+                SetItemChanged("NewXML", _NewXML)
                 _NewXML = Value
             End If
         End Set
