@@ -161,9 +161,9 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
                     ' The Database getter is built from the global class's runtime type on first
                     ' use and reused afterwards.
                     _DataBaseGetter = ElvaRo.Shared.GetPropertyGetterByTypeAndName(lObject.GetType, "Database")
-                    Return DirectCast(_DataBaseGetter(_GlobalClassGetter(Me)), FENRIZADataBase)
+                    Return DirectCast(_DataBaseGetter(lObject), FENRIZADataBase)
                 Else
-                    Return DirectCast(_DataBaseGetter(_GlobalClassGetter(Me)), FENRIZADataBase)
+                    Return DirectCast(_DataBaseGetter(GetGlobalClass()), FENRIZADataBase)
                 End If
             Else
                 Return _DB_
@@ -1439,6 +1439,7 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
 
                     Catch ex As Exception
                         _DB.ClearLoadStack()
+                        If _PendingTableReader Is Nothing Then _DB.CloseDataReader(dr, pCmd)
 
                         Throw New ApplicationException("Error During Read of " & GetTableName & " : " & ex.Message, ex)
                     End Try
@@ -1539,10 +1540,11 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
                                             lChildValue = CType(lFKTValue, IPTGBaseClassCollection).GetFENRIZABaseItemByID(lChildItemID)
                                             If lChildValue Is Nothing Then
                                                 ' A child that is not yet held is created through
-                                                ' CreateNewSingleItem(True), which adds it. Only
-                                                ' after that does it take the database ID.
-                                                lChildValue = CType(lFKTValue, IPTGBaseClassCollection).CreateNewSingleItem(True)
+                                                ' CreateNewSingleItem(False), takes the database ID,
+                                                ' and is then added under that ID.
+                                                lChildValue = CType(lFKTValue, IPTGBaseClassCollection).CreateNewSingleItem(False)
                                                 CType(lChildValue, IPTGBaseClassItem).ID = lChildItemID
+                                                CType(lFKTValue, IPTGBaseClassCollection).Add(lChildValue)
                                             End If
 
                                             ' Only DBColumn properties are copied, and only when
@@ -1853,7 +1855,7 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
 
                 With DistinctPlusInfo
 
-                    lNameValue = lItem.FieldByName(pFieldname).ToString
+                    lNameValue = StringUtils.GetString(lItem.FieldByName(pFieldname), "")
 
                     .Length = 0
                     .Append(lNameValue)
@@ -2652,12 +2654,12 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
                     lItem.RemoveChildEventHandlers(Me)
                     lItem.Dispose()
                 End If
-
-                If _validationParser IsNot Nothing Then
-                    _validationParser.Dispose()
-                    _validationParser = Nothing
-                End If
             Next
+
+            If _validationParser IsNot Nothing Then
+                _validationParser.Dispose()
+                _validationParser = Nothing
+            End If
 
             MyBase.Clear()
 
@@ -2954,7 +2956,7 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
         ' Using a data view finding and filtering for the purpose of creating an array of
         ' data
         Dim values As ArrayList = Me.GetFilteredSortedArray(psSortField, psFilter)
-        Dim _Array(values.Count) As T
+        Dim _Array(values.Count - 1) As T
         For i As Integer = 0 To values.Count - 1
             _Array(i) = CType(values.Item(i), T)
         Next
