@@ -1714,11 +1714,14 @@ Public MustInherit Class FENRIZABaseClassItem
   Public Overridable Function Load(ByVal psSQL As String) As Integer
 
     Dim lcmd As DbCommand = Me._DB.GetCommand
-    lcmd.CommandType = CommandType.Text
-    lcmd.CommandText = psSQL
-    Dim liRetVal As Integer = Me.Load(lcmd)
-    lcmd.Dispose()
-    Return liRetVal
+    Try
+      lcmd.CommandType = CommandType.Text
+      lcmd.CommandText = psSQL
+      Dim liRetVal As Integer = Me.Load(lcmd)
+      Return liRetVal
+    Finally
+      lcmd.Dispose()
+    End Try
 
   End Function
 
@@ -1776,7 +1779,9 @@ Public MustInherit Class FENRIZABaseClassItem
 
         Catch ex As Exception
           Me._DB.ClearLoadStack()
-          Throw New ApplicationException("Field " & pd.Name & " missing (or wrong type " & pd.PropertyType.FullName & " vs " & oValue.GetType.FullName & ") in the database in gathering data for " & Me.GetTableName & " SQL: " & Me.GetType.Name & " - SQL: " & pCmd.CommandText & "INNER EXCEPTION: " & ex.Message, ex)
+          Me._DB.CloseDataReader(dr, pCmd)
+          Me.SuppressDirty = False
+          Throw New ApplicationException("Field " & pd.Name & " missing (or wrong type " & pd.PropertyType.FullName & " vs " & If(oValue Is Nothing, "Nothing", oValue.GetType.FullName) & ") in the database in gathering data for " & Me.GetTableName & " SQL: " & Me.GetType.Name & " - SQL: " & pCmd.CommandText & "INNER EXCEPTION: " & ex.Message, ex)
         End Try
       Next
       iRowCount += 1
@@ -1797,7 +1802,7 @@ Public MustInherit Class FENRIZABaseClassItem
 
   Public Function LoadChildren() As Integer Implements IPTGBaseClassItem.LoadChildren
     Dim oProperties As ArrayList = Me.GetChildCollectionProperties
-    Me.LoadChildren(oProperties)
+    Return Me.LoadChildren(oProperties)
   End Function
 
   Public Function LoadChildren(ByVal pProperties As ArrayList) As Integer Implements IPTGBaseClassItem.LoadChildren
@@ -2006,6 +2011,7 @@ Public MustInherit Class FENRIZABaseClassItem
 
       'If any event handling object has flipped the cancel flag then we do not save
       If oSaveArgs.Cancel Then
+        Me._DB.PopTrans()
         Save = 0
         Exit Function
       End If
@@ -2207,8 +2213,8 @@ Public MustInherit Class FENRIZABaseClassItem
         Throw New Exception("Test PTBBaseClassItem Error")
       End If
 
-      ' Pairs with PushTrans at the top of the Try. The early Cancel exit leaves without reaching
-      ' it.
+      ' Pairs with PushTrans at the top of the Try. The early Cancel exit pops it before
+      ' leaving.
       Me._DB.PopTrans()
 
       Save = lRowCount
@@ -2221,7 +2227,7 @@ Public MustInherit Class FENRIZABaseClassItem
       Else
         'Here we are in the client
         Dim olbj As Object = Me.GetGlobalClass
-        Dim lbjType As System.Type = olbj.GetType
+        Dim lbjType As System.Type = If(olbj IsNot Nothing, olbj.GetType, Nothing)
         If olbj Is Nothing OrElse _
            (Not lbjType.GetFields.Any(Function(x) x.Name = "DontShowError") AndAlso _
             Not lbjType.GetProperties.Any(Function(x) x.Name = "DontShowError")) Then
@@ -2542,9 +2548,8 @@ Public MustInherit Class FENRIZABaseClassItem
     For Each pd As PropertyDescriptor In pProperties
       Dim cthAttrib As ChildTable = CType(pd.Attributes(GetType(ChildTable)), ChildTable)
       Dim oItemType As Type = pd.PropertyType
-      RevertChildren = CType(Me.FieldByName(pd.Name), IPTGBaseClassCollection).Revert()
-      ' Only the first descriptor in the list is reverted; the loop exits after one pass.
-      Exit For
+      RevertChildren += CType(Me.FieldByName(pd.Name), IPTGBaseClassCollection).Revert()
+      ' Every descriptor in the list is reverted and the counts are summed.
     Next
 
   End Function
@@ -2823,7 +2828,9 @@ Public MustInherit Class FENRIZABaseClassItem
 
               newAudit.SourceTableName = Me.GetTableName
               newAudit.SourceTableID = Me.ID
-              newAudit.LoginHistoryID = Me._DB.CurrentUser.LoginHistoryID
+              If Me._DB.CurrentUser IsNot Nothing Then
+                newAudit.LoginHistoryID = Me._DB.CurrentUser.LoginHistoryID
+              End If
               'Determine OBTS Status
               newAudit.OBTS = (Me.HasObtsField AndAlso Not Me.SuppressObtsInAudit)
 
@@ -2929,7 +2936,7 @@ Public MustInherit Class FENRIZABaseClassItem
               Dim encoder As New System.Text.ASCIIEncoding
               s.Append(StringUtils.XmlEncode(Convert.ToBase64String(encoder.GetBytes(strChanged))))
             ElseIf TypeOf value Is String Then
-              s.Append(StringUtils.XmlEncode(strChanged))
+              s.Append(StringUtils.XmlEncode(value.ToString))
             Else
               s.Append(strChanged)
             End If
@@ -3727,6 +3734,10 @@ Public MustInherit Class FENRIZABaseClassItem
   ''' Clearing the flag makes the next save look up and attach the handler again.
   ''' </summary>
   Public Sub RemovedFromParentCollection()
+    If _BaseClassSaveBeginDelegate IsNot Nothing Then
+      RemoveHandler BaseClassSaveBegin, CType(_BaseClassSaveBeginDelegate, BaseClassSaveBeginEventHandler)
+      _BaseClassSaveBeginDelegate = Nothing
+    End If
     _AutoDocketHandlerAdded = False
   End Sub
 
