@@ -34,7 +34,7 @@ Imports FENRIZA.ElvaRo
             ' the same value notifies no listener.
             If value <> _FilterField Then
                 _FilterField = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("FilterField"))
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("Field"))
             End If
         End Set
     End Property
