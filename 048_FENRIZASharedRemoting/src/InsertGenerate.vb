@@ -164,7 +164,7 @@ Public Class InsertGenerate
         End If
 
         Select Case DataTypeName.ToLower
-            Case "int", "int32", "int16", "int64", "decimal", "real", "bigint", "smallint", "tinyint", "float", "money", "numeric", "smallmoney", "varbinary", "binary"
+            Case "int", "int32", "int16", "int64", "decimal", "real", "bigint", "smallint", "tinyint", "float", "money", "numeric", "smallmoney", "varbinary", "binary", "double", "single", "byte", "sbyte", "uint16", "uint32", "uint64"
                 Return Value
             Case "nvarchar", "varchar", "char", "nchar", "uniqueidentifier", "string", "guid"
                 Return Value
@@ -197,8 +197,8 @@ Public Class InsertGenerate
         End If
 
         Select Case DataTypeName.ToLower
-            Case "int", "int32", "int16", "int64", "decimal", "real", "bigint", "smallint", "tinyint", "float", "money", "numeric", "smallmoney", "varbinary", "binary"
-                Return Value.ToString
+            Case "int", "int32", "int16", "int64", "decimal", "real", "bigint", "smallint", "tinyint", "float", "money", "numeric", "smallmoney", "varbinary", "binary", "double", "single", "byte", "sbyte", "uint16", "uint32", "uint64"
+                Return Convert.ToString(Value, System.Globalization.CultureInfo.InvariantCulture)
             Case "nvarchar", "varchar", "char", "nchar", "uniqueidentifier", "string", "guid"
                 Return "'" & ElvaRo.StringUtils.EscapeSQL(Value.ToString) & "'"
             Case "ntext"
