@@ -76,49 +76,52 @@ Public Class PTGDBStack
         End If
         ' Inner pops leave the transaction open; only the outermost pop ends it.
         If Count = 0 Then
-            If Not (_Transaction Is Nothing) Then
-                ' PopTime also defaults to construction time. Unless a caller set it, the span
-                ' is close to zero.
-                _TotalSpan = poppedItem.PopTime - poppedItem.PushTime
-                Try
+            Try
+                If Not (_Transaction Is Nothing) Then
+                    ' PopTime also defaults to construction time. Unless a caller set it, the span
+                    ' is close to zero.
+                    If poppedItem IsNot Nothing Then _TotalSpan = poppedItem.PopTime - poppedItem.PushTime
+                    Try
 
-                    ' A pending rollback wins over commit. The rollback itself only runs if
-                    ' the connection is still open.
-                    If Rollback AndAlso Not (_Transaction Is Nothing) AndAlso (_Transaction.Connection IsNot Nothing) Then
-                        ' rollback; undo the SQL statement(s) executed within
-                        ' the connection for this transaction
-                        If _Transaction.Connection.State = ConnectionState.Open Then
-                            _Transaction.Rollback()
+                        ' A pending rollback wins over commit. The rollback itself only runs if
+                        ' the connection is still open.
+                        If Rollback AndAlso Not (_Transaction Is Nothing) AndAlso (_Transaction.Connection IsNot Nothing) Then
+                            ' rollback; undo the SQL statement(s) executed within
+                            ' the connection for this transaction
+                            If _Transaction.Connection.State = ConnectionState.Open Then
+                                _Transaction.Rollback()
+                            End If
+                            ' The flag resets even when no rollback ran, so the next transaction
+                            ' commits by default.
+                            Rollback = False
+                        ElseIf Not (_Transaction Is Nothing) AndAlso (_Transaction.Connection IsNot Nothing) AndAlso _Transaction.Connection.State = ConnectionState.Open Then
+                            ' commit; seal and save the executed SQL statments
+                            _Transaction.Commit()
+                        ElseIf Not _Transaction Is Nothing Then
+                            Dim conx = _Transaction.Connection
+
                         End If
-                        ' The flag resets even when no rollback ran, so the next transaction
-                        ' commits by default.
-                        Rollback = False
-                    ElseIf Not (_Transaction Is Nothing) AndAlso (_Transaction.Connection IsNot Nothing) AndAlso _Transaction.Connection.State = ConnectionState.Open Then
-                        ' commit; seal and save the executed SQL statments
-                        _Transaction.Commit()
-                    ElseIf Not _Transaction Is Nothing Then
-                        Dim conx = _Transaction.Connection
-
-                    End If
-                Catch vex As InvalidOperationException
-                    ' ignore error; this may occur if the transaction was
-                    ' ended by the user or if the connection was closed
-                    ' before the transaction
-                End Try
-            End If
-            ' Only InvalidOperationException is caught above. Any other exception skips this
-            ' cleanup and leaves the connection open.
-            If Not _Connection Is Nothing Then
-                _Connection.Close()
-                _Connection.Dispose()
-                _Connection = Nothing
-            End If
-            ' After this, the next outermost push needs a new Connection and Transaction
-            ' assigned.
-            If Not (_Transaction Is Nothing) Then
-                _Transaction.Dispose()
-                _Transaction = Nothing
-            End If
+                    Catch vex As InvalidOperationException
+                        ' ignore error; this may occur if the transaction was
+                        ' ended by the user or if the connection was closed
+                        ' before the transaction
+                    End Try
+                End If
+            Finally
+                ' Only InvalidOperationException is caught above. Any other exception still reaches
+                ' this cleanup before it propagates.
+                If Not _Connection Is Nothing Then
+                    _Connection.Close()
+                    _Connection.Dispose()
+                    _Connection = Nothing
+                End If
+                ' After this, the next outermost push needs a new Connection and Transaction
+                ' assigned.
+                If Not (_Transaction Is Nothing) Then
+                    _Transaction.Dispose()
+                    _Transaction = Nothing
+                End If
+            End Try
         End If
         Return poppedItem
     End Function
