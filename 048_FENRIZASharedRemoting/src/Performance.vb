@@ -10,11 +10,15 @@ Friend NotInheritable Class Performance
         _fields = New Dictionary(Of String, String)
     End Sub
     Public Function Contains(ByVal key As String) As Boolean
-        Return Me._fields.ContainsKey(key)
+        SyncLock _instance
+            Return Me._fields.ContainsKey(key)
+        End SyncLock
     End Function
     Public Function GetFields(ByVal key As String) As String
         ' An unknown key throws KeyNotFoundException, so call Contains first.
-        Return Me._fields(key)
+        SyncLock _instance
+            Return Me._fields(key)
+        End SyncLock
     End Function
     Public Sub AddField(ByVal key As String, ByVal val As String)
 
