@@ -294,7 +294,7 @@ Public Class UserSecurity
         lsSQL.Append(" tblPartyName ON tblParty.PartyID = tblPartyName.PartyID ")
         lsSQL.Append(" WHERE     (tblParty.UserLogin = @userlogin ) AND (tblPartyName.PartyNameType = 0) ")
         If Not pbUseLDAP Then
-            lsSQL.Append(" AND Password = @password")
+            lsSQL.Append(" AND tblParty.UserPassword = @password")
         End If
         Dim lds As New System.Data.DataSet
         Dim lasNull() As String
