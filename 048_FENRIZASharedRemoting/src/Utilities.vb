@@ -17,7 +17,7 @@ Public Module Utilities
 	''' <returns></returns>
 	''' <remarks></remarks>
 	Public Function ReaderToCoreObject(Of T As New)(ByVal reader As DbDataReader) As T
-		' Created up front, so a null reader, an empty result or a caught exception returns a
+		' Created up front, so a null reader or an empty result returns a
 		' default-constructed T rather than Nothing.
 		Dim theObject As New T
 		Try
@@ -32,6 +32,7 @@ Public Module Utilities
 				reader.Close()
 			End If
 		Catch ex As Exception
+			Throw
 		End Try
 		Return theObject
 	End Function
@@ -46,8 +47,8 @@ Public Module Utilities
 	''' <returns></returns>
 	''' <remarks></remarks>
 	Public Function ReaderToCoreObjectCollection(Of R As {New, IList(Of T)}, T)(ByVal reader As DbDataReader) As R
-		' A null reader yields an empty R. If building a row throws, the rows added before it
-		' stay and the partial list is returned.
+		' A null reader yields an empty R. If building a row throws, the error goes to the
+		' caller and no partial list is returned.
 		Dim theObject As New R
 		Try
 			If reader IsNot Nothing Then
@@ -60,7 +61,7 @@ Public Module Utilities
 				reader.Close()
 			End If
 		Catch ex As Exception
-
+			Throw
 		End Try
 		Return theObject
 	End Function
@@ -87,7 +88,7 @@ Public Module Utilities
 		Try
 			If reader IsNot Nothing Then
 				' Works like the core collection builder, except that this builder also
-				' receives addhandlers and parent.
+				' receives addhandlers and parent, and errors go to the caller.
 				Dim Builder = FENRIZA.Shared.DynamicBuilder(Of T).CreateFENRIZABuilder(reader, addhandlers, parent)
 				While reader.Read()
 					theObject.Add(Builder.Build(reader))
@@ -95,6 +96,7 @@ Public Module Utilities
 				reader.Close()
 			End If
 		Catch ex As Exception
+			Throw
 
 		End Try
 		Return theObject
