@@ -35,7 +35,7 @@ Public Class cValidation
 
         ' A blank or whitespace-only type selects every message. Each selected message ends with a
         ' line break.
-        For Each vItem In Validations.Where(Function(x) x.Type = type OrElse type.Trim.Length = 0).ToList
+        For Each vItem In Validations.Where(Function(x) String.Compare(x.Type, type, True) = 0 OrElse type.Trim.Length = 0).ToList
             If type.Trim.Length = 0 OrElse String.Compare(vItem.Type, type, True) = 0 Then
                 sbAllMessages.AppendLine(vItem.Message)
             End If
