@@ -43,9 +43,10 @@ Public Class SpeedPayProviderNext
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
 
         Dim returnstatus As New ReturnPaymentAndCalcFeeStatus
+        Dim client As SpeedpayNext.SpeedpayExtendedServiceSoapClient = Nothing
 
         Try
-            Dim client = CreateSpeedpayClient()
+            client = CreateSpeedpayClient()
 
             Dim authInfo As New SpeedpayNext.AuthenticationInformation
 
@@ -113,6 +114,14 @@ Public Class SpeedPayProviderNext
             returnstatus.Err = True
             returnstatus.ErrMsg = ex.ToString
             Return returnstatus
+        Finally
+            If client IsNot Nothing Then
+                Try
+                    client.Close()
+                Catch
+                    client.Abort()
+                End Try
+            End If
         End Try
     End Function
 
