@@ -473,9 +473,9 @@ Partial Public Class cCase
             Dim sql As New Text.StringBuilder
 
             If setDate = Nothing Then
-                ' ToShortDateString drops the time, so any event on the first allowed day
+                ' The date goes in as yyyyMMdd with no time, so any event on the first allowed day
                 ' qualifies. An EventCountMax of 0 means no limit.
-                sql.Append("SELECT TOP 1 * FROM tblEvent WITH (NOLOCK) WHERE active=1 and EventTypeID=" & CourtTypeEventType.EventTypeID.ToString & " AND (EventCountMax=0 OR EventCountScheduled<EventCountMax) AND StartDateTime>='" & dt.AddDays(CourtTypeEventType.DaysOffset).ToShortDateString & "'")
+                sql.Append("SELECT TOP 1 * FROM tblEvent WITH (NOLOCK) WHERE active=1 and EventTypeID=" & CourtTypeEventType.EventTypeID.ToString & " AND (EventCountMax=0 OR EventCountScheduled<EventCountMax) AND StartDateTime>='" & dt.AddDays(CourtTypeEventType.DaysOffset).ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'")
                 Select Case CourtTypeEventType.AutoSchedule
                     Case CourtConstants.AutoScheduleCaseEventType.NoAutoSchedule
                     Case CourtConstants.AutoScheduleCaseEventType.AutoScheduleFirstAvailable
@@ -502,7 +502,7 @@ Partial Public Class cCase
 
                 ' With a given date, any active event of this type on that day is taken, and its
                 ' capacity is not checked. DaysOffset and the arrest date play no part.
-                sql.Append("SELECT TOP 1 * FROM tblEvent WITH (NOLOCK) WHERE active=1 and EventTypeID=" & CourtTypeEventType.EventTypeID.ToString & " AND StartDateTime>='" & setDate.ToShortDateString & " 00:00:00' and StartDateTime <='" & setDate.ToShortDateString & " 23:59:59'")
+                sql.Append("SELECT TOP 1 * FROM tblEvent WITH (NOLOCK) WHERE active=1 and EventTypeID=" & CourtTypeEventType.EventTypeID.ToString & " AND StartDateTime>='" & setDate.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00' and StartDateTime <='" & setDate.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59'")
                 sql.Append(" ORDER BY StartDateTime, EventCountScheduled")
             End If
 
