@@ -2592,7 +2592,7 @@ Public Class cCaseFee
       waived = CaseFeeWaives.TotalAmountWaivedOnDisbursementsByDateForCaseFee(CaseFeeID, currentDate.Date)
       transactionPaid = 0
       details.Clear()
-      details.Load(String.Format("SELECT {0} FROM {1} WITH (NOLOCK) WHERE CaseFeeID = {2} AND CreateDate <= CONVERT(DATETIME, '{3}') ORDER BY CreateDate ASC", details.GetCSVListofDBFields(), details.GetTableName, CaseFeeID, currentDate.AddDays(1).ToShortDateString()))
+      details.Load(String.Format("SELECT {0} FROM {1} WITH (NOLOCK) WHERE CaseFeeID = {2} AND CreateDate <= CONVERT(DATETIME, '{3}') ORDER BY CreateDate ASC", details.GetCSVListofDBFields(), details.GetTableName, CaseFeeID, currentDate.AddDays(1).ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture)))
       If details.Count() > 0 AndAlso paid < AmountPaid Then
         For i = 0 To details.Count() - 1
           If details.Items(i).CreateDate.Date <= currentDate.Date Then transactionPaid = transactionPaid + details.Items(i).AmountPaid
