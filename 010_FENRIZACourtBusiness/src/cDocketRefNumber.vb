@@ -76,9 +76,9 @@ Public Class cDocketRefNumber
         Return rtn
     End Function
     Public Shared Function GetRefNum(caseID As Integer, docketDate As DateTime, docketSeqNum As Integer) As Decimal
-        ' The date goes into the query text in the current culture's short date and time, so
-        ' seconds are dropped; in en-US, 14:05:37 is sent as "2:05 PM".
-        Dim query As String = String.Format("SELECT [dbo].[fnGetRefNum_2.5] ({0}, '{1}' , {2}) As RefNum", caseID.ToString, docketDate.ToShortDateString & " " & docketDate.ToShortTimeString, docketSeqNum)
+        ' The date goes into the query text as yyyyMMdd HH:mm, so seconds are dropped;
+        ' 14:05:37 is sent as "14:05".
+        Dim query As String = String.Format("SELECT [dbo].[fnGetRefNum_2.5] ({0}, '{1}' , {2}) As RefNum", caseID.ToString, docketDate.ToString("yyyyMMdd HH:mm", System.Globalization.CultureInfo.InvariantCulture), docketSeqNum)
         Dim refnum As Decimal = CDecFromObj(DataBaseShared.ExecuteScalar(query))
         Return refnum
     End Function
