@@ -481,9 +481,8 @@ Public Class AsposeWordsProcessor
     End Function
     Private Shared Function ResizeIfNeededImage(Signature As Byte()) As Image
         Dim sig As Byte() = ResizeIfNeeded(Signature)
-        Using ms = New MemoryStream(sig)
-            Return Image.FromStream(ms)
-        End Using
+        ' The stream is not disposed: the image reads from it for its whole lifetime.
+        Return Image.FromStream(New MemoryStream(sig))
     End Function
 
     Public Shared Function GetCurrentUserSignaturePNGBitmap(Optional partyId As Integer = 0, Optional sizeLoc As SignatureBlockSizeAndLocation = Nothing, Optional casenumber As String = Nothing) As Image
