@@ -190,7 +190,7 @@ namespace Benchmark.Core
             string result = null;
 
             retVal = Math.Round(numerator / divisor, 3, MidpointRounding.AwayFromZero);
-            result = retVal.ToString();
+            result = retVal.ToString(System.Globalization.CultureInfo.InvariantCulture);
 
             // 5.32 -->  5.320
             if (!result.Contains(".")) result += ".000";
@@ -204,7 +204,7 @@ namespace Benchmark.Core
             }
 
             // Removing the last character truncates from 3 decimals to 2.
-            retVal = Convert.ToDecimal(result.Substring(0, (result.Length - 1)));
+            retVal = Convert.ToDecimal(result.Substring(0, (result.Length - 1)), System.Globalization.CultureInfo.InvariantCulture);
 
             return retVal;
         }
