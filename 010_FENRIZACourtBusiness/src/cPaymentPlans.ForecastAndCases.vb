@@ -349,6 +349,8 @@ Public Class cPaymentPlanCases
 
                 If Not casThisCase Is Nothing Then lngTotalAmountOwed += casThisCase.CaseFees.GetTotalAssessedAmountOutstanding
 
+            Catch ex As Exception
+                ' A case that fails to open or read adds nothing to the total.
             Finally
                 ' Runs even if reading the fees throws, so the case opened above is closed.
                 If Not casThisCase Is Nothing Then GlobalClass.CloseGlobalCase(casThisCase, False)
