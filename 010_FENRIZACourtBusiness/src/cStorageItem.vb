@@ -364,7 +364,7 @@ Public Class cStorageItem
             Not Me.ParentStorageItems.ParentStorageContainer Is Nothing Then
             ' Stores the container's HomePath plus its Description joined by "~~", so HomeLoc
             ' yields the container's own description.
-            Me.Location = String.Format("{0}~~{1}", Me.ParentStorageItems.ParentStorageContainer.HomePath,
+            Me.Location = String.Format("{0}~~{1}", Me.ParentStorageItems.ParentStorageContainer.HomePath.Replace(" / ", "~~"),
                                          Me.ParentStorageItems.ParentStorageContainer.Description)
         End If
     End Sub
