@@ -105,6 +105,7 @@ Namespace Business
                     ' 5 * 60 * 1000 = 300000 ms, or five minutes.
                     recorder.Timeout = (5 * 60 * 1000)
                     recorder.Get_County_Certificate(MyBase.Username, MyBase.Password, certificate, MyBase.Errors)
+                    result = certificate IsNot Nothing
 
 				End Using
 
@@ -283,7 +284,7 @@ Namespace Business
 				End Using
 
 				If _status = Proxies.OnCore.enTransactionStatus.Recorded Then
-					CreateEndorsement(rootNode, rootNode.OuterXml)
+					MyBase.Transaction.Endorsement = CreateEndorsement(rootNode, rootNode.OuterXml)
 					success = True
 				End If
 			Catch we As WebException
@@ -330,7 +331,7 @@ Namespace Business
 
 				If _status = Proxies.OnCore.enTransactionStatus.Recorded Then
 
-                    CreateEndorsement(rootNode, rootNode.OuterXml)
+                    MyBase.Transaction.Endorsement = CreateEndorsement(rootNode, rootNode.OuterXml)
 
                     success = True
                 End If
