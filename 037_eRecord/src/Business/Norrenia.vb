@@ -961,9 +961,9 @@ Public Class Norrenia
         Dim ser As New XmlSerializer(retVal.GetType(), "HartIC_eRecording_PRIA_in-schema")
 
         Dim byteArray() As Byte
-        ' The text is re-encoded as ASCII, and the StreamReader's default UTF-8 decoding reads
-        ' ASCII bytes unchanged.
-        byteArray = System.Text.Encoding.ASCII.GetBytes(xml)
+        ' The text is re-encoded as UTF-8, which the StreamReader's default decoding reads back
+        ' unchanged.
+        byteArray = System.Text.Encoding.UTF8.GetBytes(xml)
 
         Using memoryStream As New IO.MemoryStream(byteArray)
             Using reader As IO.StreamReader = New IO.StreamReader(memoryStream)
