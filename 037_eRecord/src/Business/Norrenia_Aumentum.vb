@@ -737,9 +737,9 @@ Namespace Business
             ' The default namespace lets elements without a prefix be read as part of the
             ' HartIC_eRecording_PRIA_in-schema namespace.
             Dim xmlSer As New XmlSerializer(bEntries.GetType(), "HartIC_eRecording_PRIA_in-schema")
-            ' ASCII bytes are read back through StreamReader without loss, because ASCII is a
-            ' subset of its default UTF-8. Characters above 127 have already become '?' here.
-            Dim byteArray As Byte() = Encoding.ASCII.GetBytes(xml)
+            ' UTF-8 bytes are read back through StreamReader without loss, because UTF-8 is its
+            ' default encoding.
+            Dim byteArray As Byte() = Encoding.UTF8.GetBytes(xml)
             Using stream As New MemoryStream(byteArray)
                 Using reader As New StreamReader(stream)
                     bEntries = CType(xmlSer.Deserialize(reader), PriaNorrenia.BatchEntries)
