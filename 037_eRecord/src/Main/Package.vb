@@ -118,7 +118,7 @@ Namespace Main
         ''' <summary>Reads a PRIA 1.2 DOCUMENT_RECORDATION returned by a recorder.</summary>
         Public Function ToClass_Version_1_2(ByVal xml As String) As Pria.DOCUMENT_RECORDATION
             Dim serializer As New XmlSerializer(GetType(Pria.DOCUMENT_RECORDATION), PriaNamespace)
-            Using stream As New MemoryStream(Encoding.ASCII.GetBytes(xml))
+            Using stream As New MemoryStream(Encoding.UTF8.GetBytes(xml))
                 Using reader As New StreamReader(stream)
                     Return CType(serializer.Deserialize(reader), Pria.DOCUMENT_RECORDATION)
                 End Using
