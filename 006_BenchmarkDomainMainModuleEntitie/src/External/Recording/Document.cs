@@ -114,7 +114,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
 
             byte[] bytes = null;
 
-            using (System.IO.FileStream fs = new System.IO.FileStream(fileName, System.IO.FileMode.Open))
+            using (System.IO.FileStream fs = new System.IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read))
             {
                 bytes = new byte[fs.Length];
                 // The whole file is read in one call, so a file over int.MaxValue bytes makes
