@@ -117,16 +117,18 @@ Namespace Business
                 ' Image.FromFile keeps the file locked until disposed, so the delete has to come
                 ' after the Using block.
                 Dim psTempPath As String = IO.Path.GetTempFileName()
-                IO.File.WriteAllBytes(psTempPath, MultiPageTIF)
-
-                Using psImage As System.Drawing.Image = System.Drawing.Image.FromFile(psTempPath)
-                    piCount = psImage.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)
-                End Using
-
                 Try
-                    File.Delete(psTempPath)
-                Catch
-                    'If the delete fails, leave it; it is only a temp file
+                    IO.File.WriteAllBytes(psTempPath, MultiPageTIF)
+
+                    Using psImage As System.Drawing.Image = System.Drawing.Image.FromFile(psTempPath)
+                        piCount = psImage.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)
+                    End Using
+                Finally
+                    Try
+                        File.Delete(psTempPath)
+                    Catch
+                        'If the delete fails, leave it; it is only a temp file
+                    End Try
                 End Try
 
                 Return piCount
@@ -145,23 +147,25 @@ Namespace Business
                 Dim colByteArrayOfCroppedTifs As New List(Of Byte())
 
                 Dim psTempPath As String = IO.Path.GetTempFileName()
-                IO.File.WriteAllBytes(psTempPath, MultiPageTIF)
-
-                Using psImage As Bitmap = DirectCast(System.Drawing.Image.FromFile(psTempPath), Bitmap)
-                    Dim piTotalFrames As Integer = psImage.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)
-
-                    ' SelectActiveFrame chooses the page that Save writes. Each page becomes its
-                    ' own single-page TIFF, and a zero page count gives an empty list.
-                    For piIndex As Integer = 0 To piTotalFrames - 1
-                        psImage.SelectActiveFrame(System.Drawing.Imaging.FrameDimension.Page, piIndex)
-                        colByteArrayOfCroppedTifs.Add(BitMapToTIFByteArray(psImage))
-                    Next
-                End Using
-
                 Try
-                    File.Delete(psTempPath)
-                Catch
-                    'If the delete fails, leave it; it is only a temp file
+                    IO.File.WriteAllBytes(psTempPath, MultiPageTIF)
+
+                    Using psImage As Bitmap = DirectCast(System.Drawing.Image.FromFile(psTempPath), Bitmap)
+                        Dim piTotalFrames As Integer = psImage.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)
+
+                        ' SelectActiveFrame chooses the page that Save writes. Each page becomes its
+                        ' own single-page TIFF, and a zero page count gives an empty list.
+                        For piIndex As Integer = 0 To piTotalFrames - 1
+                            psImage.SelectActiveFrame(System.Drawing.Imaging.FrameDimension.Page, piIndex)
+                            colByteArrayOfCroppedTifs.Add(BitMapToTIFByteArray(psImage))
+                        Next
+                    End Using
+                Finally
+                    Try
+                        File.Delete(psTempPath)
+                    Catch
+                        'If the delete fails, leave it; it is only a temp file
+                    End Try
                 End Try
 
                 Return colByteArrayOfCroppedTifs
