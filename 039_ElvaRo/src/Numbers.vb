@@ -141,11 +141,11 @@ Fail:
                                      ByVal tmpVal As Long, ByRef cnt As Long, ByVal intValue As Long) As Long
 
     If nNextChar > nChar Then
-      ' A rising pair is accepted only if the ranks differ by one with neither V nor D first, or
+      ' A rising pair is accepted only if the ranks differ by one with none of V, L or D first, or
       ' by two with the higher one not L or D. Any other rising pair replaces the running total
       ' with -1.
-      If ((nNextChar - nChar) = 1 And (nChar <> 2 And nChar <> 6)) Or _
-          ((nNextChar - nChar) = 2 And (nNextChar <> 4 And nNextChar <> 6)) And
+      If (((nNextChar - nChar) = 1 And (nChar <> 2 And nChar <> 4 And nChar <> 6)) Or _
+          ((nNextChar - nChar) = 2 And (nNextChar <> 4 And nNextChar <> 6))) And
               nNextChar1 < nNextChar And nNextChar1 <> nChar Then
         tmpVal += (ConvertValue(nNextChar) - intValue)
         cnt += 1
@@ -360,7 +360,7 @@ Fail:
         Case 3
           lit = "THIRTY " + ConvertSingleDigitsToLiterals(two, ext)
         Case 4
-          lit = "FOURTY " + ConvertSingleDigitsToLiterals(two, ext)
+          lit = "FORTY " + ConvertSingleDigitsToLiterals(two, ext)
         Case 5
           lit = "FIFTY " + ConvertSingleDigitsToLiterals(two, ext)
         Case 6
@@ -378,13 +378,13 @@ Fail:
       Case 11
         lit = "ELEVENTH"
       Case 12
-        lit = "TWELTH"
+        lit = "TWELFTH"
       Case 13
         lit = "THIRTEENTH"
       Case 14
         lit = "FOURTEENTH"
       Case 15
-        lit = "FIFTHTEENTH"
+        lit = "FIFTEENTH"
       Case 16
         lit = "SIXTEENTH"
       Case 17
@@ -444,7 +444,7 @@ Fail:
       Case 30
         Return "THIRTY"
       Case 40
-        Return "FOURTY"
+        Return "FORTY"
       Case 50
         Return "FIFTY"
       Case 60
