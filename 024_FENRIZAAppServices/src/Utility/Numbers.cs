@@ -219,7 +219,7 @@ namespace FENRIZA.AppServices.Utility
         /// Applies the subtractive rule to one numeral. nChar and nNextChar are ranks, and intValue
         /// is the face value of nChar. When the next numeral is not larger, intValue is added.
         /// Otherwise the pair is allowed only in two cases. The first is when the next rank is one
-        /// higher and the current numeral is not V or D (ranks 2 and 6), as in IV, XL and CD. The
+        /// higher and the current numeral is not V, L or D (ranks 2, 4 and 6), as in IV, XL and CD. The
         /// second is when the next rank is two higher and the next numeral is not L or D (ranks 4
         /// and 6), as in IX, XC and CM. In both cases the numeral after the pair must be lower than
         /// the larger one and must differ from the smaller one. For "IX" (ranks 1 and 3) this adds
@@ -229,9 +229,7 @@ namespace FENRIZA.AppServices.Utility
         {
             if (nNextChar > nChar)
             {
-                // & binds tighter than |. The two conditions on nNextChar1 therefore apply only to
-                // the two-rank case, not to the one-rank case.
-                if (((nNextChar - nChar == 1) & !(nChar == 2 | nChar == 6)) | ((nNextChar - nChar == 2) & !(nNextChar == 4 | nNextChar == 6)) & (nNextChar1 < nNextChar) & (nNextChar1 != nChar))
+                if ((((nNextChar - nChar == 1) & !(nChar == 2 | nChar == 4 | nChar == 6)) | ((nNextChar - nChar == 2) & !(nNextChar == 4 | nNextChar == 6))) & (nNextChar1 < nNextChar) & (nNextChar1 != nChar))
                 {
                     tmpVal = tmpVal + ConvertValue(nNextChar) - intValue;
                     // cnt is a by-value copy, so this increment has no effect outside this method.
@@ -420,7 +418,7 @@ namespace FENRIZA.AppServices.Utility
                             result = "THIRTY " + ConvertSingleDigitsToLiterals(l, ext);
                             break;
                         case 4:
-                            result = "FOURTY " + ConvertSingleDigitsToLiterals(l, ext);
+                            result = "FORTY " + ConvertSingleDigitsToLiterals(l, ext);
                             break;
                         case 5:
                             result = "FIFTY " + ConvertSingleDigitsToLiterals(l, ext);
@@ -447,7 +445,7 @@ namespace FENRIZA.AppServices.Utility
                             result = "ELEVENTH";
                             break;
                         case 12:
-                            result = "TWELTH";
+                            result = "TWELFTH";
                             break;
                         case 13:
                             result = "THIRTEENTH";
@@ -456,7 +454,7 @@ namespace FENRIZA.AppServices.Utility
                             result = "FOURTEENTH";
                             break;
                         case 15:
-                            result = "FIFTHTEENTH";
+                            result = "FIFTEENTH";
                             break;
                         case 16:
                             result = "SIXTEENTH";
@@ -536,7 +534,7 @@ namespace FENRIZA.AppServices.Utility
                 case 30:
                     return "THIRTY";
                 case 40:
-                    return "FOURTY";
+                    return "FORTY";
                 case 50:
                     return "FIFTY";
                 case 60:
@@ -961,7 +959,7 @@ namespace FENRIZA.AppServices.Utility
 
         /// <summary>
         /// Spells out a digit string according to its length. For example, "1234" gives "ONE
-        /// THOUSAND TWO HUNDRED THIRTY FOUR", and "40" gives "FOURTY". Lengths above 5 give an
+        /// THOUSAND TWO HUNDRED THIRTY FOUR", and "40" gives "FORTY". Lengths above 5 give an
         /// empty string. Convert.ToInt32 throws
         /// FormatException for text that is not a number.
         /// </summary>
