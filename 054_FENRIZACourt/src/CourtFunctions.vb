@@ -654,11 +654,10 @@ Public NotInheritable Class CourtFunctions
         ''' </summary>
         Private Shared Function GetTmpVal2(ByVal nChar As Long, ByVal nNextChar As Long, _
                 ByVal nNextChar1 As Long, ByVal tmpVal As Long, ByRef cnt As Long, ByVal intValue As Long) As Long
-            ' And binds tighter than Or, so the condition is two alternatives. The first is a
-            ' one-rank step whose smaller letter is not V or D. The second is a two-rank step
-            ' whose larger letter is not L or D, where the letter after the pair is smaller and is
-            ' not the current letter. For IX the ranks are 1 and 3, so the total grows by 10 - 1 =
-            ' 9.
+            ' A rising pair is accepted as a one-rank step whose smaller letter is not V, L or D, or
+            ' as a two-rank step whose larger letter is not L or D. In both, the letter after the
+            ' pair must be smaller than the larger letter and not the current letter. For IX the
+            ' ranks are 1 and 3, so the total grows by 10 - 1 = 9.
             If nNextChar > nChar Then
                 ' check for odd situations such as IIC and IXL
                 ' The short story, if the next next number is less than the
@@ -667,13 +666,13 @@ Public NotInheritable Class CourtFunctions
                 ' if the next character equals the current character then we
                 '   can just add, but only up to 3 times, e.g., III
                 '   if up to 4 then an error
-                If nNextChar - nChar = 1 And _
-                        (Not nChar = 2 And Not nChar = 6) Or _
+                If (nNextChar - nChar = 1 And _
+                        (Not nChar = 2 And Not nChar = 4 And Not nChar = 6) Or _
                         (nNextChar - nChar = 2 And _
                         Not nNextChar = 4 And _
-                        Not nNextChar = 6 And _
+                        Not nNextChar = 6)) And _
                         nNextChar1 < nNextChar And _
-                        Not nNextChar1 = nChar) Then
+                        Not nNextChar1 = nChar Then
 
                     ' then convert and add the value to the existing total
                     tmpVal += ConvertValue(nNextChar) - intValue
@@ -822,7 +821,7 @@ Public NotInheritable Class CourtFunctions
                     Select Case tens
                         Case 2 : result = "TWENTY " + ConvertSingleDigitsToLiterals(ones, ext)
                         Case 3 : result = "THIRTY " + ConvertSingleDigitsToLiterals(ones, ext)
-                        Case 4 : result = "FOURTY " + ConvertSingleDigitsToLiterals(ones, ext)
+                        Case 4 : result = "FORTY " + ConvertSingleDigitsToLiterals(ones, ext)
                         Case 5 : result = "FIFTY " + ConvertSingleDigitsToLiterals(ones, ext)
                         Case 6 : result = "SIXTY " + ConvertSingleDigitsToLiterals(ones, ext)
                         Case 7 : result = "SEVENTY " + ConvertSingleDigitsToLiterals(ones, ext)
@@ -832,10 +831,10 @@ Public NotInheritable Class CourtFunctions
                 Else
                     Select Case number
                         Case 11 : result = "ELEVENTH"
-                        Case 12 : result = "TWELTH"
+                        Case 12 : result = "TWELFTH"
                         Case 13 : result = "THIRTEENTH"
                         Case 14 : result = "FOURTEENTH"
-                        Case 15 : result = "FIFTHTEENTH"
+                        Case 15 : result = "FIFTEENTH"
                         Case 16 : result = "SIXTEENTH"
                         Case 17 : result = "SEVENTEENTH"
                         Case 18 : result = "EIGHTEENTH"
@@ -887,7 +886,7 @@ Public NotInheritable Class CourtFunctions
             Select Case number
                 Case 20 : Return "TWENTY"
                 Case 30 : Return "THIRTY"
-                Case 40 : Return "FOURTY"
+                Case 40 : Return "FORTY"
                 Case 50 : Return "FIFTY"
                 Case 60 : Return "SIXTY"
                 Case 70 : Return "SEVENTY"
