@@ -29,10 +29,16 @@ Partial Public Class cGlobal
         Get
             If _Settings Is Nothing Then
                 PreGlobalLoad()
-                _Settings = New cSettings(Me.Database)
-                ' Only settings in the group held by _sSettingGroup are loaded.
-                _Settings.Load(_sSettingGroup)
-                PostGlobalLoad()
+                Try
+                    _Settings = New cSettings(Me.Database)
+                    ' Only settings in the group held by _sSettingGroup are loaded.
+                    _Settings.Load(_sSettingGroup)
+                Catch
+                    _Settings = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Settings
         End Get
@@ -46,9 +52,15 @@ Partial Public Class cGlobal
         Get
             If _CaseListPartyTracker Is Nothing Then
                 PreGlobalLoad()
-                _CaseListPartyTracker = New cCaseListPartyTrackers(Me.Database, Me)
-                _CaseListPartyTracker.Load()
-                PostGlobalLoad()
+                Try
+                    _CaseListPartyTracker = New cCaseListPartyTrackers(Me.Database, Me)
+                    _CaseListPartyTracker.Load()
+                Catch
+                    _CaseListPartyTracker = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CaseListPartyTracker
         End Get
@@ -62,9 +74,15 @@ Partial Public Class cGlobal
         Get
             If _RecordingDocumentTypes Is Nothing Then
                 PreGlobalLoad()
-                _RecordingDocumentTypes = New cRecordingDocumentTypes(Me.Database, Me)
-                _RecordingDocumentTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _RecordingDocumentTypes = New cRecordingDocumentTypes(Me.Database, Me)
+                    _RecordingDocumentTypes.Load()
+                Catch
+                    _RecordingDocumentTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _RecordingDocumentTypes
         End Get
@@ -78,9 +96,15 @@ Partial Public Class cGlobal
         Get
             If _ServiceSettings Is Nothing Then
                 PreGlobalLoad()
-                _ServiceSettings = New cServiceSettings(Me.Database, Me)
-                _ServiceSettings.Load()
-                PostGlobalLoad()
+                Try
+                    _ServiceSettings = New cServiceSettings(Me.Database, Me)
+                    _ServiceSettings.Load()
+                Catch
+                    _ServiceSettings = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _ServiceSettings
         End Get
@@ -94,9 +118,15 @@ Partial Public Class cGlobal
         Get
             If _Services Is Nothing Then
                 PreGlobalLoad()
-                _Services = New cServices(Me.Database, Me)
-                _Services.Load()
-                PostGlobalLoad()
+                Try
+                    _Services = New cServices(Me.Database, Me)
+                    _Services.Load()
+                Catch
+                    _Services = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Services
         End Get
@@ -110,9 +140,15 @@ Partial Public Class cGlobal
         Get
             If _Statutes Is Nothing Then
                 PreGlobalLoad()
-                _Statutes = New cStatutes(Me.Database, Me)
-                _Statutes.Load()
-                PostGlobalLoad()
+                Try
+                    _Statutes = New cStatutes(Me.Database, Me)
+                    _Statutes.Load()
+                Catch
+                    _Statutes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Statutes
         End Get
@@ -126,9 +162,15 @@ Partial Public Class cGlobal
         Get
             If _StorageLocations Is Nothing Then
                 PreGlobalLoad()
-                _StorageLocations = New cStorageLocations(Me.Database, Me)
-                _StorageLocations.Load()
-                PostGlobalLoad()
+                Try
+                    _StorageLocations = New cStorageLocations(Me.Database, Me)
+                    _StorageLocations.Load()
+                Catch
+                    _StorageLocations = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _StorageLocations
         End Get
@@ -139,9 +181,15 @@ Partial Public Class cGlobal
         Get
             If _StorageItemTypes Is Nothing Then
                 PreGlobalLoad()
-                _StorageItemTypes = New cStorageItemTypes(Me.Database, Me)
-                _StorageItemTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _StorageItemTypes = New cStorageItemTypes(Me.Database, Me)
+                    _StorageItemTypes.Load()
+                Catch
+                    _StorageItemTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _StorageItemTypes
         End Get
@@ -152,9 +200,15 @@ Partial Public Class cGlobal
         Get
             If _TaskTypes Is Nothing Then
                 PreGlobalLoad()
-                _TaskTypes = New cTaskTypes(Me.Database, Me)
-                _TaskTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _TaskTypes = New cTaskTypes(Me.Database, Me)
+                    _TaskTypes.Load()
+                Catch
+                    _TaskTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _TaskTypes
         End Get
@@ -165,9 +219,15 @@ Partial Public Class cGlobal
         Get
             If _TaskTypeDocketCodes Is Nothing Then
                 PreGlobalLoad()
-                _TaskTypeDocketCodes = New cTaskTypeDocketCodes(Me.Database, Me)
-                _TaskTypeDocketCodes.Load()
-                PostGlobalLoad()
+                Try
+                    _TaskTypeDocketCodes = New cTaskTypeDocketCodes(Me.Database, Me)
+                    _TaskTypeDocketCodes.Load()
+                Catch
+                    _TaskTypeDocketCodes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _TaskTypeDocketCodes
         End Get
@@ -178,9 +238,15 @@ Partial Public Class cGlobal
         Get
             If _ValidationRules Is Nothing Then
                 PreGlobalLoad()
-                _ValidationRules = New cValidationRules(Me.Database, Me)
-                _ValidationRules.Load()
-                PostGlobalLoad()
+                Try
+                    _ValidationRules = New cValidationRules(Me.Database, Me)
+                    _ValidationRules.Load()
+                Catch
+                    _ValidationRules = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _ValidationRules
         End Get
@@ -191,9 +257,15 @@ Partial Public Class cGlobal
         Get
             If _ComplianceTypes Is Nothing Then
                 PreGlobalLoad()
-                _ComplianceTypes = New cComplianceTypes(Me.Database, Me)
-                _ComplianceTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _ComplianceTypes = New cComplianceTypes(Me.Database, Me)
+                    _ComplianceTypes.Load()
+                Catch
+                    _ComplianceTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _ComplianceTypes
         End Get
@@ -204,9 +276,15 @@ Partial Public Class cGlobal
         Get
             If _ComplianceTypeDocketCodes Is Nothing Then
                 PreGlobalLoad()
-                _ComplianceTypeDocketCodes = New cComplianceTypeDocketCodes(Me.Database, Me)
-                _ComplianceTypeDocketCodes.Load()
-                PostGlobalLoad()
+                Try
+                    _ComplianceTypeDocketCodes = New cComplianceTypeDocketCodes(Me.Database, Me)
+                    _ComplianceTypeDocketCodes.Load()
+                Catch
+                    _ComplianceTypeDocketCodes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _ComplianceTypeDocketCodes
         End Get
@@ -217,9 +295,15 @@ Partial Public Class cGlobal
         Get
             If _TemplateObjects Is Nothing Then
                 PreGlobalLoad()
-                _TemplateObjects = New cTemplateObjects(Me.Database, Me)
-                _TemplateObjects.Load()
-                PostGlobalLoad()
+                Try
+                    _TemplateObjects = New cTemplateObjects(Me.Database, Me)
+                    _TemplateObjects.Load()
+                Catch
+                    _TemplateObjects = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _TemplateObjects
         End Get
@@ -230,9 +314,15 @@ Partial Public Class cGlobal
         Get
             If _Templates Is Nothing Then
                 PreGlobalLoad()
-                _Templates = New cTemplates(Me.Database, Me)
-                _Templates.Load()
-                PostGlobalLoad()
+                Try
+                    _Templates = New cTemplates(Me.Database, Me)
+                    _Templates.Load()
+                Catch
+                    _Templates = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Templates
         End Get
@@ -251,11 +341,17 @@ Partial Public Class cGlobal
             ' cached.
             If _UserPreferences Is Nothing AndAlso Not Disposing Then
                 PreGlobalLoad()
-                _UserPreferences = New cUserPreferences(Me.Database, Me)
-                ' Preferences are loaded only for the PartyID of the current user at first access.
-                ' If the current user changes later, this cached set is not reloaded.
-                _UserPreferences.LoadByUserID(Me.Database.CurrentUser.PartyID)
-                PostGlobalLoad()
+                Try
+                    _UserPreferences = New cUserPreferences(Me.Database, Me)
+                    ' Preferences are loaded only for the PartyID of the current user at first access.
+                    ' If the current user changes later, this cached set is not reloaded.
+                    _UserPreferences.LoadByUserID(Me.Database.CurrentUser.PartyID)
+                Catch
+                    _UserPreferences = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _UserPreferences
         End Get
@@ -266,9 +362,15 @@ Partial Public Class cGlobal
         Get
             If _WaiveReasons Is Nothing Then
                 PreGlobalLoad()
-                _WaiveReasons = New cWaiveReasons(Me.Database, Me)
-                _WaiveReasons.Load()
-                PostGlobalLoad()
+                Try
+                    _WaiveReasons = New cWaiveReasons(Me.Database, Me)
+                    _WaiveReasons.Load()
+                Catch
+                    _WaiveReasons = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _WaiveReasons
         End Get
@@ -279,9 +381,15 @@ Partial Public Class cGlobal
         Get
             If _EssentialFacts Is Nothing Then
                 PreGlobalLoad()
-                _EssentialFacts = New cEssentialFacts(Me.Database, Me)
-                _EssentialFacts.Load()
-                PostGlobalLoad()
+                Try
+                    _EssentialFacts = New cEssentialFacts(Me.Database, Me)
+                    _EssentialFacts.Load()
+                Catch
+                    _EssentialFacts = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _EssentialFacts
         End Get
@@ -293,10 +401,16 @@ Partial Public Class cGlobal
 
             If _PartyTypes Is Nothing Then
                 PreGlobalLoad()
-                _PartyTypes = New cLookups(Me.Database, Me)
-                ' Only rows in the "PartyType" lookup group are loaded.
-                _PartyTypes.LoadByLookupGroup("PartyType")
-                PostGlobalLoad()
+                Try
+                    _PartyTypes = New cLookups(Me.Database, Me)
+                    ' Only rows in the "PartyType" lookup group are loaded.
+                    _PartyTypes.LoadByLookupGroup("PartyType")
+                Catch
+                    _PartyTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
 
             Return _PartyTypes
@@ -308,9 +422,15 @@ Partial Public Class cGlobal
         Get
             If _Attorneys Is Nothing Then
                 PreGlobalLoad()
-                _Attorneys = New FENRIZA.Court.Business.cPartyAttorneys(Me.Database, Me)
-                _Attorneys.Load()
-                PostGlobalLoad()
+                Try
+                    _Attorneys = New FENRIZA.Court.Business.cPartyAttorneys(Me.Database, Me)
+                    _Attorneys.Load()
+                Catch
+                    _Attorneys = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Attorneys
         End Get
@@ -325,11 +445,17 @@ Partial Public Class cGlobal
         Get
             If _PartyCounties Is Nothing Then
                 PreGlobalLoad()
-                _PartyCounties = New cPartyCounties(Me.Database, Me)
-                ' This is the same CTY party type that County loads. The list and the single party
-                ' are cached separately.
-                _PartyCounties.LoadByPrimaryPartyType("CTY")
-                PostGlobalLoad()
+                Try
+                    _PartyCounties = New cPartyCounties(Me.Database, Me)
+                    ' This is the same CTY party type that County loads. The list and the single party
+                    ' are cached separately.
+                    _PartyCounties.LoadByPrimaryPartyType("CTY")
+                Catch
+                    _PartyCounties = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyCounties
         End Get
@@ -341,9 +467,15 @@ Partial Public Class cGlobal
         Get
             If _PartyClerks Is Nothing Then
                 PreGlobalLoad()
-                _PartyClerks = New cParties(Me.Database, Me)
-                _PartyClerks.LoadByPrimaryPartyType("CLK")
-                PostGlobalLoad()
+                Try
+                    _PartyClerks = New cParties(Me.Database, Me)
+                    _PartyClerks.LoadByPrimaryPartyType("CLK")
+                Catch
+                    _PartyClerks = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyClerks
         End Get
@@ -355,9 +487,15 @@ Partial Public Class cGlobal
         Get
             If _PartyMagistrates Is Nothing Then
                 PreGlobalLoad()
-                _PartyMagistrates = New cParties(Me.Database, Me)
-                _PartyMagistrates.LoadByPrimaryPartyType("MAG")
-                PostGlobalLoad()
+                Try
+                    _PartyMagistrates = New cParties(Me.Database, Me)
+                    _PartyMagistrates.LoadByPrimaryPartyType("MAG")
+                Catch
+                    _PartyMagistrates = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyMagistrates
         End Get
@@ -370,10 +508,16 @@ Partial Public Class cGlobal
         Get
             If _County Is Nothing Then
                 PreGlobalLoad()
-                _County = New cParty(Me.Database, Me)
-                ' Loads a single party of type CTY, independently of the PartyCounties list.
-                _County.LoadByPrimaryPartyType("CTY")
-                PostGlobalLoad()
+                Try
+                    _County = New cParty(Me.Database, Me)
+                    ' Loads a single party of type CTY, independently of the PartyCounties list.
+                    _County.LoadByPrimaryPartyType("CTY")
+                Catch
+                    _County = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _County
         End Get
@@ -385,9 +529,15 @@ Partial Public Class cGlobal
         Get
             If _CountyClerk Is Nothing Then
                 PreGlobalLoad()
-                _CountyClerk = New cParty(Me.Database, Me)
-                _CountyClerk.LoadByPrimaryPartyType("CTYCLK")
-                PostGlobalLoad()
+                Try
+                    _CountyClerk = New cParty(Me.Database, Me)
+                    _CountyClerk.LoadByPrimaryPartyType("CTYCLK")
+                Catch
+                    _CountyClerk = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CountyClerk
         End Get
@@ -400,9 +550,15 @@ Partial Public Class cGlobal
         Get
             If _PartyAgencies Is Nothing Then
                 PreGlobalLoad()
-                _PartyAgencies = New cPartyAgencies(Me.Database, Me)
-                _PartyAgencies.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyAgencies = New cPartyAgencies(Me.Database, Me)
+                    _PartyAgencies.Load()
+                Catch
+                    _PartyAgencies = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyAgencies
         End Get
@@ -421,9 +577,15 @@ Partial Public Class cGlobal
         Get
             If _PartyAttorneys Is Nothing Then
                 PreGlobalLoad()
-                _PartyAttorneys = New cPartyAttorneys(Me.Database, Me)
-                _PartyAttorneys.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyAttorneys = New cPartyAttorneys(Me.Database, Me)
+                    _PartyAttorneys.Load()
+                Catch
+                    _PartyAttorneys = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyAttorneys
         End Get
@@ -437,9 +599,15 @@ Partial Public Class cGlobal
         Get
             If _PartyBondDepositors Is Nothing Then
                 PreGlobalLoad()
-                _PartyBondDepositors = New cPartyBondDepositors(Me.Database, Me)
-                _PartyBondDepositors.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyBondDepositors = New cPartyBondDepositors(Me.Database, Me)
+                    _PartyBondDepositors.Load()
+                Catch
+                    _PartyBondDepositors = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyBondDepositors
         End Get
@@ -453,9 +621,15 @@ Partial Public Class cGlobal
         Get
             If _PartyBondInsurances Is Nothing Then
                 PreGlobalLoad()
-                _PartyBondInsurances = New cPartyBondInsurances(Me.Database, Me)
-                _PartyBondInsurances.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyBondInsurances = New cPartyBondInsurances(Me.Database, Me)
+                    _PartyBondInsurances.Load()
+                Catch
+                    _PartyBondInsurances = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyBondInsurances
         End Get
@@ -469,9 +643,15 @@ Partial Public Class cGlobal
         Get
             If _PartyJudges Is Nothing Then
                 PreGlobalLoad()
-                _PartyJudges = New cPartyJudges(Me.Database, Me)
-                _PartyJudges.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyJudges = New cPartyJudges(Me.Database, Me)
+                    _PartyJudges.Load()
+                Catch
+                    _PartyJudges = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyJudges
         End Get
@@ -486,12 +666,15 @@ Partial Public Class cGlobal
         Get
             If _PartyJudges_Active Is Nothing Then
                 PreGlobalLoad()
-                ' Reading PartyJudges_Active first loads the full PartyJudges list, if it is not
-                ' already cached, and then derives the active subset from it. The
-                ' PreGlobalLoad/PostGlobalLoad pair therefore nests around the inner load. Setting
-                ' PartyJudges afterwards does not reset this cached subset.
-                _PartyJudges_Active = Me.PartyJudges.LoadActive()
-                PostGlobalLoad()
+                Try
+                    ' Reading PartyJudges_Active first loads the full PartyJudges list, if it is not
+                    ' already cached, and then derives the active subset from it. The
+                    ' PreGlobalLoad/PostGlobalLoad pair therefore nests around the inner load. Setting
+                    ' PartyJudges afterwards does not reset this cached subset.
+                    _PartyJudges_Active = Me.PartyJudges.LoadActive()
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyJudges_Active
         End Get
@@ -503,9 +686,15 @@ Partial Public Class cGlobal
         Get
             If _PartyLawFirms Is Nothing Then
                 PreGlobalLoad()
-                _PartyLawFirms = New cPartyLawFirms(Me.Database, Me)
-                _PartyLawFirms.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyLawFirms = New cPartyLawFirms(Me.Database, Me)
+                    _PartyLawFirms.Load()
+                Catch
+                    _PartyLawFirms = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyLawFirms
         End Get
@@ -520,9 +709,15 @@ Partial Public Class cGlobal
         Get
             If _PartyOfficers Is Nothing Then
                 PreGlobalLoad()
-                _PartyOfficers = New cPartyOfficers(Me.Database, Me)
-                _PartyOfficers.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyOfficers = New cPartyOfficers(Me.Database, Me)
+                    _PartyOfficers.Load()
+                Catch
+                    _PartyOfficers = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyOfficers
         End Get
@@ -537,10 +732,13 @@ Partial Public Class cGlobal
         Get
             If _PartyOfficers_Active Is Nothing Then
                 PreGlobalLoad()
-                ' Derived from PartyOfficers in the same way. It loads the full officer list first
-                ' and is not reset when PartyOfficers is replaced.
-                _PartyOfficers_Active = Me.PartyOfficers.LoadActive()
-                PostGlobalLoad()
+                Try
+                    ' Derived from PartyOfficers in the same way. It loads the full officer list first
+                    ' and is not reset when PartyOfficers is replaced.
+                    _PartyOfficers_Active = Me.PartyOfficers.LoadActive()
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyOfficers_Active
         End Get
@@ -551,10 +749,13 @@ Partial Public Class cGlobal
         Get
             If _PartyOfficers_ActiveCombo Is Nothing Then
                 PreGlobalLoad()
-                ' Combo items come from the full PartyOfficers list. Unlike the other collections,
-                ' this property carries no GlobalItem attribute.
-                _PartyOfficers_ActiveCombo = Me.PartyOfficers.LoadActiveCombo()
-                PostGlobalLoad()
+                Try
+                    ' Combo items come from the full PartyOfficers list. Unlike the other collections,
+                    ' this property carries no GlobalItem attribute.
+                    _PartyOfficers_ActiveCombo = Me.PartyOfficers.LoadActiveCombo()
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyOfficers_ActiveCombo
         End Get
@@ -566,9 +767,15 @@ Partial Public Class cGlobal
         Get
             If _PartyUsers Is Nothing Then
                 PreGlobalLoad()
-                _PartyUsers = New cPartyUsers(Me.Database, Me)
-                _PartyUsers.Load()
-                PostGlobalLoad()
+                Try
+                    _PartyUsers = New cPartyUsers(Me.Database, Me)
+                    _PartyUsers.Load()
+                Catch
+                    _PartyUsers = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyUsers
         End Get
@@ -583,9 +790,15 @@ Partial Public Class cGlobal
         Get
             If _PartyPublishers Is Nothing Then
                 PreGlobalLoad()
-                _PartyPublishers = New cParties(Me.Database, Me)
-                _PartyPublishers.LoadByPrimaryPartyType("PUB")
-                PostGlobalLoad()
+                Try
+                    _PartyPublishers = New cParties(Me.Database, Me)
+                    _PartyPublishers.LoadByPrimaryPartyType("PUB")
+                Catch
+                    _PartyPublishers = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _PartyPublishers
         End Get
