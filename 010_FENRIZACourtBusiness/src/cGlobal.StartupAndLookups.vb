@@ -596,14 +596,20 @@ Partial Public Class cGlobal
         Get
             If _CashierPaymentLocations Is Nothing Then
                 PreGlobalLoad()
-                _CashierPaymentLocations = New cLookups(Database, Me)
-                ' Starts from an empty cLookups and copies matching items across, so the
-                ' filter never removes items from the Lookups collection itself.
-                For Each lkp As cLookup In Lookups.GetLookups("CashierPaymentLocations", "", "")
-                    If Database.CurrentUser.Rights.CanAccess("PaymentLocation_" & lkp.Code) AndAlso lkp.Active Then _CashierPaymentLocations.Add(lkp)
-                Next
-                _CashierPaymentLocations.Sort("Description")
-                PostGlobalLoad()
+                Try
+                    _CashierPaymentLocations = New cLookups(Database, Me)
+                    ' Starts from an empty cLookups and copies matching items across, so the
+                    ' filter never removes items from the Lookups collection itself.
+                    For Each lkp As cLookup In Lookups.GetLookups("CashierPaymentLocations", "", "")
+                        If Database.CurrentUser.Rights.CanAccess("PaymentLocation_" & lkp.Code) AndAlso lkp.Active Then _CashierPaymentLocations.Add(lkp)
+                    Next
+                    _CashierPaymentLocations.Sort("Description")
+                Catch
+                    _CashierPaymentLocations = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CashierPaymentLocations
         End Get
@@ -617,9 +623,15 @@ Partial Public Class cGlobal
         Get
             If _RefundReasons Is Nothing Then
                 PreGlobalLoad()
-                _RefundReasons = Lookups.GetLookups("RefundReasons", "", "")
-                _RefundReasons.Sort("Description")
-                PostGlobalLoad()
+                Try
+                    _RefundReasons = Lookups.GetLookups("RefundReasons", "", "")
+                    _RefundReasons.Sort("Description")
+                Catch
+                    _RefundReasons = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _RefundReasons
         End Get
@@ -635,9 +647,15 @@ Partial Public Class cGlobal
         Get
             If _Actions Is Nothing Then
                 PreGlobalLoad()
-                _Actions = New cActions(Database, Me)
-                _Actions.Load()
-                PostGlobalLoad()
+                Try
+                    _Actions = New cActions(Database, Me)
+                    _Actions.Load()
+                Catch
+                    _Actions = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Actions
         End Get
@@ -648,9 +666,15 @@ Partial Public Class cGlobal
         Get
             If _AgencyJurisdictions Is Nothing Then
                 PreGlobalLoad()
-                _AgencyJurisdictions = New cAgencyJurisdictions(Database, Me)
-                _AgencyJurisdictions.Load()
-                PostGlobalLoad()
+                Try
+                    _AgencyJurisdictions = New cAgencyJurisdictions(Database, Me)
+                    _AgencyJurisdictions.Load()
+                Catch
+                    _AgencyJurisdictions = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AgencyJurisdictions
         End Get
@@ -661,9 +685,15 @@ Partial Public Class cGlobal
         Get
             If _AgencyStatutes Is Nothing Then
                 PreGlobalLoad()
-                _AgencyStatutes = New cAgencyStatutes(Database, Me)
-                _AgencyStatutes.Load()
-                PostGlobalLoad()
+                Try
+                    _AgencyStatutes = New cAgencyStatutes(Database, Me)
+                    _AgencyStatutes.Load()
+                Catch
+                    _AgencyStatutes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AgencyStatutes
         End Get
@@ -674,9 +704,15 @@ Partial Public Class cGlobal
         Get
             If _AlertTypeDocketCodes Is Nothing Then
                 PreGlobalLoad()
-                _AlertTypeDocketCodes = New cAlertTypeDocketCodes(Database, Me)
-                _AlertTypeDocketCodes.Load()
-                PostGlobalLoad()
+                Try
+                    _AlertTypeDocketCodes = New cAlertTypeDocketCodes(Database, Me)
+                    _AlertTypeDocketCodes.Load()
+                Catch
+                    _AlertTypeDocketCodes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AlertTypeDocketCodes
         End Get
@@ -687,9 +723,15 @@ Partial Public Class cGlobal
         Get
             If _AutoAssignAttorneyGroups Is Nothing Then
                 PreGlobalLoad()
-                _AutoAssignAttorneyGroups = New cAutoAssignAttorneyGroups(Database, Me)
-                _AutoAssignAttorneyGroups.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoAssignAttorneyGroups = New cAutoAssignAttorneyGroups(Database, Me)
+                    _AutoAssignAttorneyGroups.Load()
+                Catch
+                    _AutoAssignAttorneyGroups = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoAssignAttorneyGroups
         End Get
@@ -700,9 +742,15 @@ Partial Public Class cGlobal
         Get
             If _AutoAssignJudgeGroups Is Nothing Then
                 PreGlobalLoad()
-                _AutoAssignJudgeGroups = New cAutoAssignJudgeGroups(Database, Me)
-                _AutoAssignJudgeGroups.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoAssignJudgeGroups = New cAutoAssignJudgeGroups(Database, Me)
+                    _AutoAssignJudgeGroups.Load()
+                Catch
+                    _AutoAssignJudgeGroups = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoAssignJudgeGroups
         End Get
@@ -713,9 +761,15 @@ Partial Public Class cGlobal
         Get
             If _AutoAlertFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoAlertFields = New cAutoAlertFields(Database, Me)
-                _AutoAlertFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoAlertFields = New cAutoAlertFields(Database, Me)
+                    _AutoAlertFields.Load()
+                Catch
+                    _AutoAlertFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoAlertFields
         End Get
@@ -726,9 +780,15 @@ Partial Public Class cGlobal
         Get
             If _AutoDocketFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoDocketFields = New cAutoDocketFields(Database, Me)
-                _AutoDocketFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoDocketFields = New cAutoDocketFields(Database, Me)
+                    _AutoDocketFields.Load()
+                Catch
+                    _AutoDocketFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoDocketFields
         End Get
@@ -739,9 +799,15 @@ Partial Public Class cGlobal
         Get
             If _AutoTaskFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoTaskFields = New cAutoTaskFields(Database, Me)
-                _AutoTaskFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoTaskFields = New cAutoTaskFields(Database, Me)
+                    _AutoTaskFields.Load()
+                Catch
+                    _AutoTaskFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoTaskFields
         End Get
@@ -752,9 +818,15 @@ Partial Public Class cGlobal
         Get
             If _AutoComplianceFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoComplianceFields = New cAutoComplianceFields(Database, Me)
-                _AutoComplianceFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoComplianceFields = New cAutoComplianceFields(Database, Me)
+                    _AutoComplianceFields.Load()
+                Catch
+                    _AutoComplianceFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoComplianceFields
         End Get
@@ -765,9 +837,15 @@ Partial Public Class cGlobal
         Get
             If _AutoFeeFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoFeeFields = New cAutoFeeFields(Database, Me)
-                _AutoFeeFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoFeeFields = New cAutoFeeFields(Database, Me)
+                    _AutoFeeFields.Load()
+                Catch
+                    _AutoFeeFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoFeeFields
         End Get
@@ -778,9 +856,15 @@ Partial Public Class cGlobal
         Get
             If _AutoEmailFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoEmailFields = New cAutoEmailFields(Database, Me)
-                _AutoEmailFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoEmailFields = New cAutoEmailFields(Database, Me)
+                    _AutoEmailFields.Load()
+                Catch
+                    _AutoEmailFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoEmailFields
         End Get
@@ -791,9 +875,15 @@ Partial Public Class cGlobal
         Get
             If _AutoActionFields Is Nothing Then
                 PreGlobalLoad()
-                _AutoActionFields = New cAutoActionFields(Database, Me)
-                _AutoActionFields.Load()
-                PostGlobalLoad()
+                Try
+                    _AutoActionFields = New cAutoActionFields(Database, Me)
+                    _AutoActionFields.Load()
+                Catch
+                    _AutoActionFields = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _AutoActionFields
         End Get
@@ -804,9 +894,15 @@ Partial Public Class cGlobal
         Get
             If _Banks Is Nothing Then
                 PreGlobalLoad()
-                _Banks = New cBanks(Database, Me)
-                _Banks.Load()
-                PostGlobalLoad()
+                Try
+                    _Banks = New cBanks(Database, Me)
+                    _Banks.Load()
+                Catch
+                    _Banks = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Banks
         End Get
@@ -817,9 +913,15 @@ Partial Public Class cGlobal
         Get
             If _BondActions Is Nothing Then
                 PreGlobalLoad()
-                _BondActions = New cBondActions(Database, Me)
-                _BondActions.Load()
-                PostGlobalLoad()
+                Try
+                    _BondActions = New cBondActions(Database, Me)
+                    _BondActions.Load()
+                Catch
+                    _BondActions = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _BondActions
         End Get
@@ -830,9 +932,15 @@ Partial Public Class cGlobal
         Get
             If _BondStatuses Is Nothing Then
                 PreGlobalLoad()
-                _BondStatuses = New cBondStatuses(Database, Me)
-                _BondStatuses.Load()
-                PostGlobalLoad()
+                Try
+                    _BondStatuses = New cBondStatuses(Database, Me)
+                    _BondStatuses.Load()
+                Catch
+                    _BondStatuses = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _BondStatuses
         End Get
@@ -843,9 +951,15 @@ Partial Public Class cGlobal
         Get
             If _BondTypes Is Nothing Then
                 PreGlobalLoad()
-                _BondTypes = New cBondTypes(Database, Me)
-                _BondTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _BondTypes = New cBondTypes(Database, Me)
+                    _BondTypes.Load()
+                Catch
+                    _BondTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _BondTypes
         End Get
@@ -856,9 +970,15 @@ Partial Public Class cGlobal
         Get
             If _BondStatusBondActions Is Nothing Then
                 PreGlobalLoad()
-                _BondStatusBondActions = New cBondStatusBondActions(Database, Me)
-                _BondStatusBondActions.Load()
-                PostGlobalLoad()
+                Try
+                    _BondStatusBondActions = New cBondStatusBondActions(Database, Me)
+                    _BondStatusBondActions.Load()
+                Catch
+                    _BondStatusBondActions = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _BondStatusBondActions
         End Get
@@ -869,9 +989,15 @@ Partial Public Class cGlobal
         Get
             If _BondTypeBondStatuses Is Nothing Then
                 PreGlobalLoad()
-                _BondTypeBondStatuses = New cBondTypeBondStatuses(Database, Me)
-                _BondTypeBondStatuses.Load()
-                PostGlobalLoad()
+                Try
+                    _BondTypeBondStatuses = New cBondTypeBondStatuses(Database, Me)
+                    _BondTypeBondStatuses.Load()
+                Catch
+                    _BondTypeBondStatuses = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _BondTypeBondStatuses
         End Get
@@ -882,9 +1008,15 @@ Partial Public Class cGlobal
         Get
             If _Breaches Is Nothing Then
                 PreGlobalLoad()
-                _Breaches = New cBreaches(Database, Me)
-                _Breaches.Load()
-                PostGlobalLoad()
+                Try
+                    _Breaches = New cBreaches(Database, Me)
+                    _Breaches.Load()
+                Catch
+                    _Breaches = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _Breaches
         End Get
@@ -895,9 +1027,15 @@ Partial Public Class cGlobal
         Get
             If _CaseFileLocations Is Nothing Then
                 PreGlobalLoad()
-                _CaseFileLocations = New cCaseFileLocations(Database, Me)
-                _CaseFileLocations.Load()
-                PostGlobalLoad()
+                Try
+                    _CaseFileLocations = New cCaseFileLocations(Database, Me)
+                    _CaseFileLocations.Load()
+                Catch
+                    _CaseFileLocations = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CaseFileLocations
         End Get
@@ -908,9 +1046,15 @@ Partial Public Class cGlobal
         Get
             If _CaseTypes Is Nothing Then
                 PreGlobalLoad()
-                _CaseTypes = New cCaseTypes(Database, Me)
-                _CaseTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _CaseTypes = New cCaseTypes(Database, Me)
+                    _CaseTypes.Load()
+                Catch
+                    _CaseTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CaseTypes
         End Get
@@ -921,9 +1065,15 @@ Partial Public Class cGlobal
         Get
             If _CasePartyTypes Is Nothing Then
                 PreGlobalLoad()
-                _CasePartyTypes = New cCasePartyTypes(Database, Me)
-                _CasePartyTypes.Load()
-                PostGlobalLoad()
+                Try
+                    _CasePartyTypes = New cCasePartyTypes(Database, Me)
+                    _CasePartyTypes.Load()
+                Catch
+                    _CasePartyTypes = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CasePartyTypes
         End Get
@@ -934,9 +1084,15 @@ Partial Public Class cGlobal
         Get
             If _CheckAccounts Is Nothing Then
                 PreGlobalLoad()
-                _CheckAccounts = New cCheckAccounts(Database, Me)
-                _CheckAccounts.Load()
-                PostGlobalLoad()
+                Try
+                    _CheckAccounts = New cCheckAccounts(Database, Me)
+                    _CheckAccounts.Load()
+                Catch
+                    _CheckAccounts = Nothing
+                    Throw
+                Finally
+                    PostGlobalLoad()
+                End Try
             End If
             Return _CheckAccounts
         End Get
