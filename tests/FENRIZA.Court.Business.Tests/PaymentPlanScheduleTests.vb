@@ -3,8 +3,8 @@ Imports FENRIZA.Court.Business
 
 ''' <summary>
 ''' cPaymentPlanSchedules.AddAmount on a plan's schedule, saved through the FakeSqlServer on
-''' 127.0.0.1: the rows it adds are stored with the plan's interest rate and per diem and the
-''' monthly term type.
+''' 127.0.0.1, with the globals' own data layer there: the rows it adds are stored with the plan's
+''' interest rate and per diem and the monthly term type.
 ''' </summary>
 Public Class PaymentPlanScheduleTests
   Implements IDisposable
@@ -15,12 +15,12 @@ Public Class PaymentPlanScheduleTests
   Public Sub New()
     _db = New FENRIZADataBase(_srv.ConnectionString, FENRIZADataBase.PTGDBPlatform.dbPlatformMSSQL)
     _db.CurrentUser.PartyID = 9
-    RowTables.AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable))
   End Sub
 
   <Fact>
   Public Sub AddedRowsAreStoredWithThePlansInterestRatePerDiemAndMonthlyTerm()
-    Dim g As New cGlobal()
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    RowTables.AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable))
     Dim plan As New cPaymentPlan(_db, g)
     plan.InterestRate = 5.5D
     plan.PerDiem = 0.25D
