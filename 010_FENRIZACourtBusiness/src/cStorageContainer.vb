@@ -100,7 +100,7 @@ Public Class cStorageContainer
             .StorageContainerID = StorageContainerID
             'Update the location [string field on the storagecontainer form] so that we can use it in other areas.
             'Without this they would need to manually change it to be correct
-            .Location = String.Format("{0}{1}{2}", HomePath.Replace(" / ", "~~"), IIf(HomePath.Trim.Length > 0, "~~", String.Empty), Me.Description)
+            .Location = String.Format("{0}{1}{2}", HomeLocationPath, IIf(HomeLocationPath.Trim.Length > 0, "~~", String.Empty), Me.Description)
             .Save()
         End With
 
@@ -287,6 +287,15 @@ Public Class cStorageContainer
     ''' </summary>
     Public ReadOnly Property HomePath As String Implements IStorage.HomePath
         Get
+            Return HomeLocationPath.Replace("~~", " / ")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The same path as HomePath, with its segments joined by "~~" as a Location stores them.
+    ''' </summary>
+    Friend ReadOnly Property HomeLocationPath As String
+        Get
 
             Dim lpath As New System.Text.StringBuilder
             Dim lparent As FENRIZABaseClassItem = Nothing
@@ -309,7 +318,7 @@ Public Class cStorageContainer
                 lpath.Insert(0, String.Format("{0}{1}", DirectCast(lparent, cStorageLocation).Description, IIf(lpath.Length > 0, "~~", "")))
             End If
 
-            Return lpath.ToString.Replace("~~", " / ")
+            Return lpath.ToString
         End Get
 
     End Property

@@ -362,9 +362,9 @@ Public Class cStorageItem
     Public Sub SetHomeLocation()
         If Not Me.ParentStorageItems Is Nothing AndAlso
             Not Me.ParentStorageItems.ParentStorageContainer Is Nothing Then
-            ' Stores the container's HomePath plus its Description joined by "~~", so HomeLoc
+            ' Stores the container's HomeLocationPath plus its Description joined by "~~", so HomeLoc
             ' yields the container's own description.
-            Me.Location = String.Format("{0}~~{1}", Me.ParentStorageItems.ParentStorageContainer.HomePath.Replace(" / ", "~~"),
+            Me.Location = String.Format("{0}~~{1}", Me.ParentStorageItems.ParentStorageContainer.HomeLocationPath,
                                          Me.ParentStorageItems.ParentStorageContainer.Description)
         End If
     End Sub
