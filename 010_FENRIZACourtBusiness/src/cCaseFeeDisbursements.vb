@@ -261,17 +261,17 @@ Public Class cCaseFeeDisbursements
     ''' </summary>
     Private Function GetDisburseAmountPercentages() As SortedList(Of Int32, Decimal)
         Dim retval As New SortedList(Of Int32, Decimal)
-        Dim ftemp As New SortedList(Of Int32, Decimal)
+        Dim fivePlaceShares As New SortedList(Of Int32, Decimal)
 
         'Sum up this current amount outstanding...thats what we calculate percentages on
-        Dim xtemp As Decimal = 0D
+        Dim totalDisburseAmount As Decimal = 0D
         Dim tempCount As Int32 = Me.Count
-        Dim xtemp2 As New List(Of cCaseFeeDisbursement)
+        Dim positiveDisbursements As New List(Of cCaseFeeDisbursement)
         For Each cfd As cCaseFeeDisbursement In Me
             If cfd.FeeDisbursementType <> CourtConstants.FeeDisbursementTypes.Interest Then
-                xtemp += cfd.DisburseAmount
+                totalDisburseAmount += cfd.DisburseAmount
                 If cfd.DisburseAmount > 0D Then
-                    xtemp2.Add(cfd)
+                    positiveDisbursements.Add(cfd)
                 Else
                     retval.Add(cfd.ID, 0D)
                 End If
@@ -287,28 +287,28 @@ Public Class cCaseFeeDisbursements
         s.SortString = "DisburseAmount DESC"
 
         'sort the list 
-        xtemp2.Sort(s)
-        For Each kvp As cCaseFeeDisbursement In xtemp2
+        positiveDisbursements.Sort(s)
+        For Each kvp As cCaseFeeDisbursement In positiveDisbursements
             i += 1
-            If i < xtemp2.Count Then
-                percent = Divide(kvp.DisburseAmount, xtemp, 5)
-                ftemp.Add(kvp.ID, percent)
-                percent = Divide(kvp.DisburseAmount, xtemp, 4)
+            If i < positiveDisbursements.Count Then
+                percent = Divide(kvp.DisburseAmount, totalDisburseAmount, 5)
+                fivePlaceShares.Add(kvp.ID, percent)
+                percent = Divide(kvp.DisburseAmount, totalDisburseAmount, 4)
                 retval.Add(kvp.ID, percent)
             Else
                 Dim enums As IEnumerator = retval.GetEnumerator
 
-                percent = Divide(kvp.DisburseAmount, xtemp, 4)
+                percent = Divide(kvp.DisburseAmount, totalDisburseAmount, 4)
                 enums.Reset()
                 While enums.MoveNext
                     p += (CType(enums.Current, KeyValuePair(Of Int32, Decimal))).Value
                 End While
                 If percent < (1 - p) Then
-                    Dim xx As Decimal = 0D
+                    Dim fivePlaceShare As Decimal = 0D
                     Dim txt As String = String.Empty
-                    For Each ky As Int32 In ftemp.Keys
-                        xx = ftemp(ky)
-                        txt = xx.ToString("###.00000")
+                    For Each ky As Int32 In fivePlaceShares.Keys
+                        fivePlaceShare = fivePlaceShares(ky)
+                        txt = fivePlaceShare.ToString("###.00000")
                         If Convert.ToInt32(txt.Substring(txt.Length - 1)) >= 5 Then
                             retval(ky) += 0.0001D
                             p += 0.0001D
