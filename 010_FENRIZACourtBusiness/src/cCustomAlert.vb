@@ -129,9 +129,9 @@ Public Shared Function Compare(ByVal pCompareString As String, ByVal pItem As FE
 			' compare string and returns False. FieldType and CompareType are not trimmed, so
 			' spaces around the bars stop them matching.
 			Dim SplitStrings As String() = pCompareString.Split("|".ToCharArray)
-			Dim Expresssion1 As String = SplitStrings(0)
+			Dim Expression1 As String = SplitStrings(0)
 			Dim CompareType As String = SplitStrings(2)
-			Dim Expresssion2 As String = SplitStrings(3)
+			Dim Expression2 As String = SplitStrings(3)
 			Dim FieldType As String = SplitStrings(1)
 			Dim parsed2 As String = String.Empty
 			Dim parsed1 As String = String.Empty
@@ -140,9 +140,9 @@ Public Shared Function Compare(ByVal pCompareString As String, ByVal pItem As FE
 				' Each side is parsed in its own Try so the log says which side failed. An error
 				' reported by the parser through bError is logged together with the partial
 				' result.
-				parsed1 = Parse(Expresssion1, pCase, pItem, bError, pParser)
+				parsed1 = Parse(Expression1, pCase, pItem, bError, pParser)
 				If bError Then
-					pGlobalClass.LogMessage(String.Format("Could not parse the expression {0} for {1} ID {2} {3}", Expresssion1, pParentItem.GetTableName, pParentItem.ID.ToString, parsed1), Nothing, TraceEventType.Warning, False)
+					pGlobalClass.LogMessage(String.Format("Could not parse the expression {0} for {1} ID {2} {3}", Expression1, pParentItem.GetTableName, pParentItem.ID.ToString, parsed1), Nothing, TraceEventType.Warning, False)
 					Return False
 				End If
 			Catch
@@ -151,9 +151,9 @@ Public Shared Function Compare(ByVal pCompareString As String, ByVal pItem As FE
 			End Try
 
 			Try
-				parsed2 = Parse(Expresssion2, pCase, pItem, bError, pParser)
+				parsed2 = Parse(Expression2, pCase, pItem, bError, pParser)
 				If bError Then
-					pGlobalClass.LogMessage(String.Format("Could not parse the expression {0} for {1} {2} {3}", Expresssion2, pParentItem.GetTableName, pParentItem.ID.ToString, parsed2), Nothing, TraceEventType.Warning, False)
+					pGlobalClass.LogMessage(String.Format("Could not parse the expression {0} for {1} {2} {3}", Expression2, pParentItem.GetTableName, pParentItem.ID.ToString, parsed2), Nothing, TraceEventType.Warning, False)
 					Return False
 				End If
 			Catch
