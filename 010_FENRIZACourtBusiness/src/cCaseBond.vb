@@ -4060,18 +4060,18 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                     End If
 
                     Dim checkids As List(Of Integer) = cCheck.CheckIDFromOriginatingTransactionID(batcheck.TransactionID, _GlobalClass.Database)
-                    Dim tempckek As cCheck = Nothing
+                    Dim issuedCheck As cCheck = Nothing
                     For Each checkid As Integer In checkids
 
-                        tempckek = New cCheck(_DB_, _GlobalClass)
-                        tempckek.Load(checkid)
+                        issuedCheck = New cCheck(_DB_, _GlobalClass)
+                        issuedCheck.Load(checkid)
 
-                        If tempckek.CheckNumber > 0 AndAlso tempckek.VoidDate = Nothing Then
-                            lSB.AppendFormat("Check #{0} to {1} has already been printed." & Chr(10), tempckek.CheckNumber, tempckek.CheckName)
+                        If issuedCheck.CheckNumber > 0 AndAlso issuedCheck.VoidDate = Nothing Then
+                            lSB.AppendFormat("Check #{0} to {1} has already been printed." & Chr(10), issuedCheck.CheckNumber, issuedCheck.CheckName)
 
                         End If
-                        tempckek.Dispose()
-                        tempckek = Nothing
+                        issuedCheck.Dispose()
+                        issuedCheck = Nothing
                     Next
                 End If
             Next
@@ -4402,11 +4402,11 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                             .SaveImage(report_file, True, 0, True, "", True, True)
                             .Save()
 
-                            Dim temCase As cCase = Nothing
+                            Dim otherCase As cCase = Nothing
                             For Each cfid As Integer In tempcasefeeids
                                 If cfid = Me.CaseID Then Continue For
-                                temCase = _GlobalClass.OpenGlobalCase(cfid)
-                                Dim newPostcasedocket1 As cCaseDocket = temCase.CaseDockets.CreateNew
+                                otherCase = _GlobalClass.OpenGlobalCase(cfid)
+                                Dim newPostcasedocket1 As cCaseDocket = otherCase.CaseDockets.CreateNew
                                 Dim docDocument1 As cDocument = _TempTrans.Documents.CreateNew
                                 With newPostcasedocket1
                                     .DocketCodeID = newPostcasedocket.DocketCodeID
@@ -4428,7 +4428,7 @@ Public Class cCaseBond : Inherits cBaseCaseBond
                                 End With
                                 newPostcasedocket1 = Nothing
                                 docDocument1 = Nothing
-                                _GlobalClass.CloseGlobalCase(temCase, False)
+                                _GlobalClass.CloseGlobalCase(otherCase, False)
                             Next
                         End If
 
