@@ -1333,12 +1333,12 @@ Public Class cCaseProcessAction
 
         listOfCases.Clear()
         listOfCases = Nothing
-        Dim saveReslut As Integer = 0
+        Dim saveResult As Integer = 0
         'total result of process action save
         For Each i As Integer In processActionsSaved
-            saveReslut += i
+            saveResult += i
         Next
-        Return saveReslut
+        Return saveResult
     End Function
 
     Private Sub CheckToConvertPDFWarrantDocumentToTiff()
