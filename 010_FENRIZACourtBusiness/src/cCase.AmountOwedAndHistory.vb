@@ -94,7 +94,7 @@ Partial Public Class cCase
             Dim intladjust As Decimal = GlobalClass.Settings.PaymentPlanInterestRate
             ' The daily rate is rounded to four places before use. For example, an annual setting
             ' of 0.0365 gives 0.0001 per day.
-            Dim dblDaylyRate As Decimal = Math.Round(intladjust / 365, 4)
+            Dim dblDailyRate As Decimal = Math.Round(intladjust / 365, 4)
 
             Dim dblPrincipal As Decimal = 0
             Dim dblRes As Decimal = 0
@@ -119,7 +119,7 @@ Partial Public Class cCase
 
             ' This is interest for the days between now and the oldest due date, charged on the
             ' full principal.
-            OldInterest += (DateDiff(DateInterval.Day, mindate, startDate) * dblDaylyRate) * dblPrincipal
+            OldInterest += (DateDiff(DateInterval.Day, mindate, startDate) * dblDailyRate) * dblPrincipal
 
             For intCtr As Integer = 1 To pNumberMonths
 
@@ -151,11 +151,11 @@ Partial Public Class cCase
                     ' stays on month ends. The later date comes first in DateDiff, which is why
                     ' Math.Abs is needed. With 31 days at 0.0001 on 66.67, the month adds about
                     ' 0.21.
-                    OldInterest += (Math.Abs((DateDiff(DateInterval.Day, DateAdd(DateInterval.Month, intCtr, startDate), DateAdd(DateInterval.Month, intCtr - 1, startDate)))) * dblDaylyRate) * (dblPrincipal - ((intCtr - 1) * dblPrincipalPerMonth))
+                    OldInterest += (Math.Abs((DateDiff(DateInterval.Day, DateAdd(DateInterval.Month, intCtr, startDate), DateAdd(DateInterval.Month, intCtr - 1, startDate)))) * dblDailyRate) * (dblPrincipal - ((intCtr - 1) * dblPrincipalPerMonth))
                 Else
                     ' The final month is charged on the last installment, which is the remaining
                     ' balance including the rounding remainder.
-                    OldInterest += (Math.Abs((DateDiff(DateInterval.Day, DateAdd(DateInterval.Month, intCtr, startDate), DateAdd(DateInterval.Month, intCtr - 1, startDate)))) * dblDaylyRate) * dblLastMonthPrincipal
+                    OldInterest += (Math.Abs((DateDiff(DateInterval.Day, DateAdd(DateInterval.Month, intCtr, startDate), DateAdd(DateInterval.Month, intCtr - 1, startDate)))) * dblDailyRate) * dblLastMonthPrincipal
                 End If
 
             Next
@@ -539,7 +539,7 @@ Partial Public Class cCase
             Dim intCaseID As Integer = 0
             Dim intCaseSecurity As Integer = 0
             Dim bCanAccess As Boolean = True
-            Dim strCaseSecurtyType As String = String.Empty
+            Dim strCaseSecurityType As String = String.Empty
             Dim strMatrix As String = String.Empty
             Dim strViewSealedCaseRightWithMatrixCode As String = "AllowViewSealedCase"
             Dim strViewExpungedCaseRightWithMatrixCode As String = "AllowViewExpungedCase"
@@ -566,7 +566,7 @@ Partial Public Class cCase
                 intCaseID = CIntFromObj(DataRow("CaseID"))
                 drNewHistory("CaseID") = intCaseID
                 bCanAccess = True
-                strCaseSecurtyType = ""
+                strCaseSecurityType = ""
 
                 'If the report is a customized report and does not include the Case Security field.
                 'then get the case security of the current case.
@@ -600,17 +600,17 @@ Partial Public Class cCase
                         If Not g.Database.CurrentUser.Rights.CanAccess(strViewSealedCaseRightWithMatrixCode) Then
                             bCanAccess = False
                         End If
-                        strCaseSecurtyType = "SEALED"
+                        strCaseSecurityType = "SEALED"
                     Case CourtConstants.CaseSecurity.Expunged
                         If Not g.Database.CurrentUser.Rights.CanAccess(strViewExpungedCaseRightWithMatrixCode) Then
                             bCanAccess = False
                         End If
-                        strCaseSecurtyType = "EXPUNGED"
+                        strCaseSecurityType = "EXPUNGED"
                     Case CourtConstants.CaseSecurity.Confidential
                         If Not g.Database.CurrentUser.Rights.CanAccess(strViewConfidentialCaseRightWithMatrixCode) Then
                             bCanAccess = False
                         End If
-                        strCaseSecurtyType = "CONFIDENTIAL"
+                        strCaseSecurityType = "CONFIDENTIAL"
                 End Select
 
                 If bCanAccess Then
@@ -629,7 +629,7 @@ Partial Public Class cCase
                     End If
                     ' The security label is appended to the case number, for example "123
                     ' (EXPUNGED) ".
-                    drNewHistory("Case Number") = StringUtils.GetString(DataRow("CaseNumber"), "") & If(strCaseSecurtyType.Length > 0, String.Format(" ({0}) ", strCaseSecurtyType), "")
+                    drNewHistory("Case Number") = StringUtils.GetString(DataRow("CaseNumber"), "") & If(strCaseSecurityType.Length > 0, String.Format(" ({0}) ", strCaseSecurityType), "")
                     drNewHistory("Party Type") = StringUtils.GetString(DataRow("CasePartyType"), "")
                     drNewHistory("Charge") = String.Format(strCharge, StringUtils.GetString(DataRow("UserDefinedCode"), ""), StringUtils.GetString(DataRow("StatuteLongDescription"), ""))
                     drNewHistory("Case Status") = StringUtils.GetString(DataRow("CaseStatus"), "")
