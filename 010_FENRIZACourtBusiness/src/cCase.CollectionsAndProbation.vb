@@ -239,17 +239,17 @@ Partial Public Class cCase
                         Select New With {.CaseCharge = cc, .Disposition = cd}
                 '***NOTE:  Then we take the loaded data above and compare it, so we dont create 2 instances of the case charge object
                 Dim compareCaseCharge As Business.cCaseCharge = Nothing
-                For Each xx In ccd
-                    If xx.Disposition IsNot Nothing Then
+                For Each chargeDisposition In ccd
+                    If chargeDisposition.Disposition IsNot Nothing Then
                         ' Only charges whose disposition key matches "requiresentence", ignoring
                         ' case, are kept. Charges with no matching lookup in "CourtActionTaken"
                         ' plus the parent's court type code are skipped.
-                        If String.Compare(xx.Disposition.LookupKey, "requiresentence", True) = 0 Then
+                        If String.Compare(chargeDisposition.Disposition.LookupKey, "requiresentence", True) = 0 Then
                             compareCaseCharge = New cCaseCharge(Me.GlobalClass.Database, Me.GlobalClass)
                             ' Each match is reloaded by ID into a new object, so the returned
                             ' collection does not share instances with
                             ' ParentProbationCase.CaseCharges.
-                            compareCaseCharge.Load(xx.CaseCharge.ID)
+                            compareCaseCharge.Load(chargeDisposition.CaseCharge.ID)
                             _parentProbationCaseGuiltyCharges.Add(compareCaseCharge)
                         End If
                     End If
@@ -457,12 +457,12 @@ Partial Public Class cCase
     Public ReadOnly Property RorGAccountMoneyEnabled As Boolean
         Get
             ' Each read runs the stored procedure again on a new connection.
-            Dim regsitryAndGarnishmentBalances As List(Of Registry_GarnishmentAccountBalance) = Me.RegistryAndGarnishmentAccountBalances()
+            Dim registryAndGarnishmentBalances As List(Of Registry_GarnishmentAccountBalance) = Me.RegistryAndGarnishmentAccountBalances()
             'Check the registry account balances
-            Dim totalRegistryAmount As Decimal = regsitryAndGarnishmentBalances.Where(Function(x) x.SpecialUseCode = eSpecialFeeUseType.RegistryOfActions).Sum(Function(x) (x.Amount - x.PendingCheckAmount))
-            Dim totalGarnishmentAmount As Decimal = regsitryAndGarnishmentBalances.Where(Function(x) x.SpecialUseCode = eSpecialFeeUseType.Garnishment).Sum(Function(x) (x.Amount - x.PendingCheckAmount))
-            regsitryAndGarnishmentBalances.Clear()
-            regsitryAndGarnishmentBalances = Nothing
+            Dim totalRegistryAmount As Decimal = registryAndGarnishmentBalances.Where(Function(x) x.SpecialUseCode = eSpecialFeeUseType.RegistryOfActions).Sum(Function(x) (x.Amount - x.PendingCheckAmount))
+            Dim totalGarnishmentAmount As Decimal = registryAndGarnishmentBalances.Where(Function(x) x.SpecialUseCode = eSpecialFeeUseType.Garnishment).Sum(Function(x) (x.Amount - x.PendingCheckAmount))
+            registryAndGarnishmentBalances.Clear()
+            registryAndGarnishmentBalances = Nothing
             Return (totalRegistryAmount > 0 OrElse totalGarnishmentAmount > 0)
         End Get
     End Property
