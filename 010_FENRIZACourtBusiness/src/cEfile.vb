@@ -285,7 +285,7 @@ Public Class cEfile
             Dim casePartyType As cCasePartyType
             Dim casePartyTypeCode As String = String.Empty
             Dim partyAddressID As Integer = 0
-            Dim partyWasPreviousyAdded As Boolean = False
+            Dim partyWasPreviouslyAdded As Boolean = False
 
             Dim tParty2Process As cEfileParty
 
@@ -459,15 +459,15 @@ Public Class cEfile
                 End If
 
 
-                partyWasPreviousyAdded = False
+                partyWasPreviouslyAdded = False
                 For Each casePartyTemp In tCase.CaseParties
                     If (casePartyTemp.PartyID = tParty2Process.PartyID) Then
-                        partyWasPreviousyAdded = True
+                        partyWasPreviouslyAdded = True
                         Exit For
                     End If
                 Next
 
-                If (partyWasPreviousyAdded = True) Then
+                If (partyWasPreviouslyAdded = True) Then
                     'Do nothing, we have already added this party
                 Else
                     If (Not tParty2Process.PlaintiffsAttorney And Not tParty2Process.DefendantsAttorney And Not suppressParty) Then
@@ -725,17 +725,17 @@ Public Class cEfile
                     tEFileDocument.Save()
 
                     'Assign Reference Number
-                    Dim assignReferrenceNumber As Boolean = False
+                    Dim assignReferenceNumber As Boolean = False
                     If (tDocketCode IsNot Nothing) Then
                         If (tDocketCode.AssignReferenceNumbers) Then
                             If (tCase.CourtType IsNot Nothing) Then
                                 If (tCase.CourtType.AssignReferenceNumbers) Then
-                                    assignReferrenceNumber = True
+                                    assignReferenceNumber = True
                                 End If
                             End If
                         End If
                     End If
-                    If (assignReferrenceNumber) Then
+                    If (assignReferenceNumber) Then
                         .ReferenceNumber = cDocketRefNumber.UpdateCaseDocketRefNum(tCase.CaseID, .CaseDocketID, .DocketDate, .DocketSequenceNumber)
                     End If
                 End With
