@@ -1105,7 +1105,7 @@ Public Class cDocument
 
     Public Function ImportFileDelimeter() As String
 
-        Dim delimeter As String = String.Empty
+        Dim delimiter As String = String.Empty
         If Me.eDocumentExtension = eImageType.IMPORTFILE Then
             'extract the setting key from the DocumentExtension
             Dim sParts() As String = Split(DocumentExtension, ".")
@@ -1124,9 +1124,9 @@ Public Class cDocument
                         Dim delimParts() As String = settingPart.Split("=".ToCharArray)
                         Dim delimValue As String = delimParts(1).Trim
                         If String.Compare(delimValue, "tab", StringComparison.OrdinalIgnoreCase) = 0 Then
-                            delimeter = vbTab
+                            delimiter = vbTab
                         Else
-                            delimeter = delimValue
+                            delimiter = delimValue
                         End If
                         Array.Clear(delimParts, 0, delimParts.Length)
                         Array.Resize(delimParts, 0)
@@ -1142,7 +1142,7 @@ Public Class cDocument
                 importFileSetting = Nothing
             End If
         End If
-        Return delimeter
+        Return delimiter
     End Function
 
     Public Function ImportFilePartyID() As Integer
@@ -1184,9 +1184,9 @@ Public Class cDocument
 
     Private Sub GetImageFromWebService()
         Dim nTimes As Integer = 0
-        Dim bSucces As Boolean = False
+        Dim bSuccess As Boolean = False
         ' At most ten attempts, 500 ms apart. The tenth failure is rethrown.
-        While nTimes <= 10 AndAlso Not bSucces
+        While nTimes <= 10 AndAlso Not bSuccess
             nTimes += 1
             Try
                 Using ws = New wsImage(MyBase._GlobalClass.Settings.ImageWebServiceEndPoint)
@@ -1204,7 +1204,7 @@ Public Class cDocument
                 Else
                     Me.ImageStream = Nothing
                 End If
-                bSucces = True
+                bSuccess = True
             Catch ex As Exception
                 If nTimes = 10 Then
                     Throw
@@ -1221,8 +1221,8 @@ Public Class cDocument
     ''' </summary>
     Private Sub GetImageFromWebService(ByVal endpoint As String)
         Dim nTimes As Integer = 0
-        Dim bSucces As Boolean = False
-        While nTimes <= 10 AndAlso Not bSucces
+        Dim bSuccess As Boolean = False
+        While nTimes <= 10 AndAlso Not bSuccess
             nTimes += 1
             Try
                 Using ws = New wsImage(endpoint)
@@ -1239,7 +1239,7 @@ Public Class cDocument
                 Else
                     Me.ImageStream = Nothing
                 End If
-                bSucces = True
+                bSuccess = True
             Catch ex As Exception
                 If nTimes = 10 Then
                     Throw
