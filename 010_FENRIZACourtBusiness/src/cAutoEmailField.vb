@@ -147,7 +147,7 @@ Public Class cAutoEmailField
                     ' throws and is caught below as a false rule. Parts after the fourth are
                     ' ignored, and a "|" inside a value shifts the parts.
                     Dim aryCompareParts() As String = pCompareString.Split("|".ToCharArray)
-                    Dim pFieldInTextDelemited As String = aryCompareParts(0)
+                    Dim pFieldInTextDelimited As String = aryCompareParts(0)
                     Dim pCompareFieldType As String = aryCompareParts(1)
                     Dim pCompareType As String = aryCompareParts(2)
                     Dim pCompareField As String = aryCompareParts(3)
@@ -159,9 +159,9 @@ Public Class cAutoEmailField
                     Try
                         ' Parse resets blnItemError on entry, so each side's error is checked on
                         ' its own.
-                        sField = Parse(pFieldInTextDelemited, pCase, pItem, blnItemError, pParser)
+                        sField = Parse(pFieldInTextDelimited, pCase, pItem, blnItemError, pParser)
                         If blnItemError = True Then
-                            pGlobalClass.LogMessage($"Could not parse the expression {pFieldInTextDelemited} for {pParentItem.GetTableName} ID {pParentItem.ID.ToString} {sField}", Nothing, TraceEventType.Warning, False)
+                            pGlobalClass.LogMessage($"Could not parse the expression {pFieldInTextDelimited} for {pParentItem.GetTableName} ID {pParentItem.ID.ToString} {sField}", Nothing, TraceEventType.Warning, False)
                             Return False
                         End If
                     Catch ex As Exception
