@@ -130,7 +130,7 @@ Public Class cCaseEmail
                 ' message per resolved recipient.
                 If Not String.IsNullOrEmpty(GlobalClass.Settings.OverrideEmailToAddress) Then vTOAddress = GlobalClass.Settings.OverrideEmailToAddress
                 Dim vTo As New System.Net.Mail.MailAddress(vTOAddress)
-                Dim vAttachementCopyList As New List(Of System.Net.Mail.Attachment)
+                Dim vAttachmentCopyList As New List(Of System.Net.Mail.Attachment)
                 For Each vAtt In vAttachmentList
                     ' Each message gets its own stream. The source is rewound because the previous
                     ' copy left it at the end, and the copy is rewound so it is read from the
@@ -139,10 +139,10 @@ Public Class cCaseEmail
                     vAtt.ContentStream.Position = 0
                     vAtt.ContentStream.CopyTo(vCopy)
                     vCopy.Position = 0
-                    vAttachementCopyList.Add(New System.Net.Mail.Attachment(vCopy, vAtt.ContentType))
+                    vAttachmentCopyList.Add(New System.Net.Mail.Attachment(vCopy, vAtt.ContentType))
                 Next
                 ' This is the HTML body: the footer follows "<br /><br />", unlike BodyNonHTML.
-                cGlobal.SendEmailUsingSMTP(vSmtpConfig.SmtpHost, vSmtpConfig.SmtpPort, vSmtpConfig.SmtpUser, vSmtpConfig.SmtpPassword, vSmtpConfig.SmtpDomain, vFrom, vTo, vReplyTo, Subject, Body & "<br /><br />" & Footer, vAttachementCopyList, vSmtpConfig.SmtpEnableSsl)
+                cGlobal.SendEmailUsingSMTP(vSmtpConfig.SmtpHost, vSmtpConfig.SmtpPort, vSmtpConfig.SmtpUser, vSmtpConfig.SmtpPassword, vSmtpConfig.SmtpDomain, vFrom, vTo, vReplyTo, Subject, Body & "<br /><br />" & Footer, vAttachmentCopyList, vSmtpConfig.SmtpEnableSsl)
             Next
             ' Stamping and saving happen only after every send returns. An exception from a send
             ' leaves the row unstamped and no service dates set.
@@ -201,9 +201,9 @@ Public Class cCaseEmail
                                         End With
                                     Next
                                 End If
-                                Dim vAttachement As New System.Net.Mail.Attachment(GlobalClass.PDFStreamFromReport(ParentCaseEmails.ParentCase, rptQuery, vSQLBaseobjects, vSQLBaseobjectNames), New System.Net.Mime.ContentType("application/pdf"))
-                                vAttachement.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
-                                vRtn.Add(vAttachement)
+                                Dim vAttachment As New System.Net.Mail.Attachment(GlobalClass.PDFStreamFromReport(ParentCaseEmails.ParentCase, rptQuery, vSQLBaseobjects, vSQLBaseobjectNames), New System.Net.Mime.ContentType("application/pdf"))
+                                vAttachment.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
+                                vRtn.Add(vAttachment)
                             End Using
 
                             ' The stored copy of the report is excluded because the rendered
@@ -214,9 +214,9 @@ Public Class cCaseEmail
                                     For Each orec As cDocument In oDocList
                                         colDocs.AddItemNoEvents(orec)
                                     Next
-                                    Dim vAttachement As New System.Net.Mail.Attachment(New System.IO.MemoryStream(colDocs.GetPDF), New System.Net.Mime.ContentType("application/pdf"))
-                                    vAttachement.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
-                                    vRtn.Add(vAttachement)
+                                    Dim vAttachment As New System.Net.Mail.Attachment(New System.IO.MemoryStream(colDocs.GetPDF), New System.Net.Mime.ContentType("application/pdf"))
+                                    vAttachment.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
+                                    vRtn.Add(vAttachment)
                                     For ict As Integer = colDocs.Count - 1 To 0 Step -1
                                         Dim orec As cDocument = colDocs.ByIndex(ict)
                                         colDocs.RemoveNoEvent(orec.DocumentID)
@@ -225,9 +225,9 @@ Public Class cCaseEmail
                             End If
 
                         Else
-                            Dim vAttachement As New System.Net.Mail.Attachment(New System.IO.MemoryStream(oCaseDocket.Documents(0).GetPDF), New System.Net.Mime.ContentType("application/pdf"))
-                            vAttachement.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
-                            vRtn.Add(vAttachement)
+                            Dim vAttachment As New System.Net.Mail.Attachment(New System.IO.MemoryStream(oCaseDocket.Documents(0).GetPDF), New System.Net.Mime.ContentType("application/pdf"))
+                            vAttachment.Name = String.Format("{0}_{1}.pdf", vAttachmentName, vRtn.Count + 1)
+                            vRtn.Add(vAttachment)
                         End If
 
                     End If
