@@ -240,8 +240,6 @@ Public Class cCaseEmail
 
         Dim Digest As String = String.Empty
 
-        Dim x_pogo As String = System.DateTime.Now.ToShortDateString().Replace("/", "") + System.DateTime.Now.ToShortTimeString().Replace(":", "")
-
         Dim rdigest As String = SecretSalt & tamperProofParams & SecretSalt
 
         Dim result As Byte() = Nothing
