@@ -1845,8 +1845,8 @@ Public Class cCaseFee
   ''' </summary>
   Public Sub SetWaivedAmount()
     For Each cfd As cCaseFeeDisbursement In CaseFeeDisbursements
-      cfd.WaivedAmount = CaseFeeWaives.AmountWaivedPerCaseFeeDisb(DirectCast(cfd, cBaseCaseFeeDisbursement).ID)
-      cfd.WaiveAmount_Article5 = CaseFeeWaives.AmountWaived_Article5PerCaseFeeDisb(DirectCast(cfd, cBaseCaseFeeDisbursement).ID)
+      cfd.WaivedAmount = CaseFeeWaives.AmountWaivedPerCaseFeeDisb(cfd.ID)
+      cfd.WaiveAmount_Article5 = CaseFeeWaives.AmountWaived_Article5PerCaseFeeDisb(cfd.ID)
       cfd.SetAmountOutstanding()
     Next
     CheckToUpdatePaymentPlanForWaives()
@@ -2059,7 +2059,7 @@ Public Class cCaseFee
     If Not e.Item.IsDisposed Then
       If TypeOf e.Item Is cCaseFeeWaive Then
         Dim waive As cCaseFeeWaive = CType(e.Item, cCaseFeeWaive)
-        If DirectCast(waive, cBaseCaseFeeWaive).ID > 0 Then
+        If waive.ID > 0 Then
           Select Case e.PropertyName
             Case "WaiveAmount"
               Dim originalAmount As Decimal = ElvaRo.Conversion.CDecFromObj(waive.GetFieldOriginalValue("WaiveAmount"))
@@ -2672,12 +2672,12 @@ Public Class cCaseFee
     For Each cfd As cCaseFeeDisbursement In CaseFeeDisbursements
       If cfd.FeeDisbursementType = 9 Then
         If cfd.DisburseAmount < cfd.AmountPaid Then
-          overpaid.Add(DirectCast(cfd, cBaseCaseFeeDisbursement).ID, cfd.AmountPaid - cfd.DisburseAmount)
+          overpaid.Add(cfd.ID, cfd.AmountPaid - cfd.DisburseAmount)
         Else
-          overpaid.Add(DirectCast(cfd, cBaseCaseFeeDisbursement).ID, 0D)
+          overpaid.Add(cfd.ID, 0D)
         End If
       Else
-        overpaid.Add(DirectCast(cfd, cBaseCaseFeeDisbursement).ID, 0D)
+        overpaid.Add(cfd.ID, 0D)
       End If
     Next
     Return overpaid
@@ -2906,7 +2906,7 @@ Public Class cCaseFee
         ' source starting at changeDate, at the rate in force then. All other sources are simply
         ' resumed.
         For Each suspendedInterest As cCaseFeeInterest In suspendedInterests
-          interestID = DirectCast(suspendedInterest, cBaseCaseFeeInterest).ID
+          interestID = suspendedInterest.ID
           matchingInterest = CaseFeeInterests.Where(Function(x) x.CaseFeeInterestID = interestID).FirstOrDefault()
           If matchingInterest IsNot Nothing Then
             If matchingInterest.InterestType.eInterestDisbursementType = eInterestDisbursementType.ExistingDisbursement Then
@@ -2919,7 +2919,7 @@ Public Class cCaseFee
       Catch ex As Exception
         ' Failures are logged, not rethrown. If the failure comes before the restore loop, the
         ' interest sources suspended above are not resumed.
-        GlobalClass.DataLayer.LogExceptionToDatabase(ex, "Error during changing disbursmeents for statute change for casefee " & DirectCast(Me, cBaseCaseFee).ID.ToString(), TraceEventType.Error, "", "", "", "", False)
+        GlobalClass.DataLayer.LogExceptionToDatabase(ex, "Error during changing disbursmeents for statute change for casefee " & Me.ID.ToString(), TraceEventType.Error, "", "", "", "", False)
       End Try
     Finally
       GlobalClass.EnableAutoDocketing = True
