@@ -225,7 +225,7 @@ Public Class cCaseProcessAction
     Public ReadOnly Property CaseString() As String
         Get
             If Not ParentCase Is Nothing Then
-                Return String.Concat(ParentCase.ToString(), " (Case ID# ", CType(ParentCase, cBaseCase).ID, ")")
+                Return String.Concat(ParentCase.ToString(), " (Case ID# ", ParentCase.ID, ")")
             Else
                 Return "(Unknown Case ID#" & CaseID.ToString & ")"
             End If
@@ -245,7 +245,7 @@ Public Class cCaseProcessAction
 
                     ' An ID that does not resolve is logged as a warning, and its ID is shown
                     ' instead of a description.
-                    GlobalClass.LogMessage("Invalid Process Action Type (ID#" & ProcessActionTypeID.ToString & ") Associated With Case Process Action #" & CType(Me, cBaseCaseProcessAction).ID & " - " & ToString() & " on Case " & CaseString & ")", , TraceEventType.Warning)
+                    GlobalClass.LogMessage("Invalid Process Action Type (ID#" & ProcessActionTypeID.ToString & ") Associated With Case Process Action #" & Me.ID & " - " & ToString() & " on Case " & CaseString & ")", , TraceEventType.Warning)
                     Return "(Unknown ID# " & ProcessActionTypeID.ToString & ")"
 
                 End If
@@ -1962,7 +1962,7 @@ Public Class cCaseProcessAction
         If (makerelation) Then
 
             ' check to see if we have a case rearrest row associated with this cpa already
-            cr = ParentCase.CaseRearrests.GetByCaseProcessActionID(CType(Me, cBaseCaseProcessAction).ID)
+            cr = ParentCase.CaseRearrests.GetByCaseProcessActionID(Me.ID)
             If cr Is Nothing Then
                 ' if not then create one
                 cr = ParentCase.CaseRearrests.CreateNew()
@@ -1970,7 +1970,7 @@ Public Class cCaseProcessAction
             ' Synchronize the rearrest information with the cpa
             With cr
                 .CaseID = ParentCase.CaseID
-                .CaseProcessActionID = CType(Me, cBaseCaseProcessAction).ID
+                .CaseProcessActionID = Me.ID
                 .RearrestDate = ArrestDate
                 .RearrestAgencyID = ArrestPartyAgencyID
                 .RearrestCaseNumber = ArrestCaseNumber
@@ -1983,7 +1983,7 @@ Public Class cCaseProcessAction
         Else
 
             ' check to see if we have a case rearrest row associated with this cpa
-            cr = ParentCase.CaseRearrests.GetByCaseProcessActionID(CType(Me, cBaseCaseProcessAction).ID)
+            cr = ParentCase.CaseRearrests.GetByCaseProcessActionID(Me.ID)
             If Not cr Is Nothing Then
                 ' if so then delete it
                 cr.Delete(True)
