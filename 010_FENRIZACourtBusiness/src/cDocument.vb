@@ -2693,7 +2693,7 @@ Public Class cDocument
         Dim newStream As New MemoryStream(CType(stream.Length, Integer))
         ElvaRo.[Shared].CopyStream(stream, newStream)
         ' Saved with force so the existing current image is replaced.
-        If Not Me.SaveImage(CType(newStream, MemoryStream), True,,, "") Then
+        If Not Me.SaveImage(newStream, True,,, "") Then
             newStream.Close()
             newStream.Dispose()
             Return False
