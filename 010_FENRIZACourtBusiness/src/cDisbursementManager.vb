@@ -107,7 +107,7 @@ Public Class cDisbursementManager
         Dim mCaseFee = CType(Nothing, cCaseFee)
 
         For i As Integer = 0 To Me.CaseFees.Count - 1
-            mCaseFee = CType(Me.CaseFees.Item(i), cCaseFee)
+            mCaseFee = Me.CaseFees.Item(i)
             If (mCaseFee.CaseFeeID = pcaseFeeID) Then
                 Me.FeeSelected.Item(i) = pselect
                 Exit For
