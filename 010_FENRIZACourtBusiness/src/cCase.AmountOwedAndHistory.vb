@@ -164,11 +164,9 @@ Partial Public Class cCase
             ' assigned when interest applies, and otherwise keeps the caller's value.
             If pApplyInterest Then
                 pTotalInterest = OldInterest
-                Dim pTotalAmount As Decimal = (dblPrincipal + OldInterest + intSrvFee)
-                Return pTotalAmount
+                Return (dblPrincipal + OldInterest + intSrvFee)
             Else
-                Dim pTotalAmount As Decimal = (dblPrincipal + intSrvFee)
-                Return pTotalAmount
+                Return (dblPrincipal + intSrvFee)
             End If
 
         Catch ex As Exception
