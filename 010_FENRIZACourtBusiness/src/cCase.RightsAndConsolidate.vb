@@ -176,8 +176,7 @@ Partial Public Class cCase
 
     Public Function GetRightName() As String Implements ElvaRo.IRightsSupport.GetRightName
         ' One right per court type. Court type code "ABC" gives "AccessCourtType_ABC".
-        Dim lName As String = "AccessCourtType_" & Me.CourtTypeCode
-        Return lName
+        Return "AccessCourtType_" & Me.CourtTypeCode
 
     End Function
 
