@@ -131,8 +131,7 @@ Partial Public Class cCase
         bldr.AppendLine(vbTab & "C.CaseID = {0}")
         bldr.AppendLine("")
         ' pcaseId is an Integer, so the formatted SQL holds only its digits.
-        Dim code As String = CStrFromObj(pDatabase.ExecuteScalar(String.Format(bldr.ToString, pcaseId)))
-        Return code
+        Return CStrFromObj(pDatabase.ExecuteScalar(String.Format(bldr.ToString, pcaseId)))
     End Function
 
     Public ReadOnly Property Agency() As cParty
@@ -781,8 +780,7 @@ Partial Public Class cCase
     ''' </summary>
     Public ReadOnly Property CourtType() As cCourtType
         Get
-            Dim court As cCourtType = GlobalClass.CourtTypes.GetByCourtTypeID(_CourtTypeID)
-            Return court
+            Return GlobalClass.CourtTypes.GetByCourtTypeID(_CourtTypeID)
         End Get
     End Property
 
