@@ -1339,8 +1339,7 @@ Public Class cCaseFee
     sb.AppendLine("WHERE ")
     sb.AppendLine("  ma.AccountType in ('L','E','R') AND")
     sb.AppendFormat("  cf.CaseFeeID = {0}", CaseFeeID.ToString())
-    Dim amount As Decimal = ElvaRo.Conversion.CDecFromObj(_DB.ExecuteScalar(sb.ToString()))
-    Return amount
+    Return ElvaRo.Conversion.CDecFromObj(_DB.ExecuteScalar(sb.ToString()))
   End Function
 
   ''' <summary>
@@ -2322,8 +2321,7 @@ Public Class cCaseFee
     sb.AppendLine("    gl.CashierDate <= '{0}'")
     sb.AppendLine("  AND")
     sb.AppendLine("    cf.CaseFeeID = '{1}'")
-    Dim amount As Decimal = ElvaRo.Conversion.CDecFromObj(_DB.ExecuteScalar(String.Format(sb.ToString(), pDate.ToString(), CaseFeeID)))
-    Return amount
+    Return ElvaRo.Conversion.CDecFromObj(_DB.ExecuteScalar(String.Format(sb.ToString(), pDate.ToString(), CaseFeeID)))
   End Function
 
   Public Function AmountWaivedByDate(ByVal pDate As DateTime) As Decimal
