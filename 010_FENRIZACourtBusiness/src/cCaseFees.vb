@@ -72,8 +72,7 @@ Public Class cCaseFees
         Dim cmd As Common.DbCommand = _DB.GetCommand(strSQL)
         Try
             cmd.Parameters.Add(_DB.Param("@ParentCaseFeeID", pCaseFeeID))
-            Dim iCnt As Integer = Me.Load(cmd)
-            Return iCnt
+            Return Me.Load(cmd)
         Finally
             cmd.Dispose()
         End Try
@@ -1500,13 +1499,11 @@ Public Class cCaseFees
     ' 2718
     Public Overloads Shared Function CaseFeeHasLien(caseFeeId As Integer) As Integer
         ' Both helpers run stored procedures and convert the scalar result.
-        Dim retval As Integer = ElvaRo.Conversion.CIntFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_CaseFeeHasLien_2_4", "@CaseFeeID", caseFeeId))
-        Return retval
+        Return ElvaRo.Conversion.CIntFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_CaseFeeHasLien_2_4", "@CaseFeeID", caseFeeId))
     End Function
 
     Public Overloads Shared Function UpdateCaseLienPercentage(caseLienID As Integer) As Decimal
-        Dim retval As Decimal = ElvaRo.Conversion.CDecFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_UpdateCaseLienPercentage_2_4", "@CaseLienID", caseLienID))
-        Return retval
+        Return ElvaRo.Conversion.CDecFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_UpdateCaseLienPercentage_2_4", "@CaseLienID", caseLienID))
     End Function
 
 #End Region
