@@ -635,8 +635,7 @@ Public Class cCaseParties
         Return True
       ElseIf ParentCase IsNot Nothing Then
         Dim sSQLstatement As String = "SELECT [dbo].fnCaseHasEmails({0})"
-        Dim bHasEmails As Boolean = CBoolFromObj(GlobalClass.Database.ExecuteScalar(String.Format(sSQLstatement, ParentCase.CaseID.ToString())))
-        Return bHasEmails
+        Return CBoolFromObj(GlobalClass.Database.ExecuteScalar(String.Format(sSQLstatement, ParentCase.CaseID.ToString())))
       End If
     Next loParty
     Return False
