@@ -1497,8 +1497,7 @@ Public Class cCaseParty
 
     Public Function GetAddressesByType(ByVal type As String, Optional ByVal active As Boolean = True) As List(Of cPartyAddress)
         If Party IsNot Nothing AndAlso Party.PartyAddresses.Count > 0 Then
-            Dim addresses As List(Of cPartyAddress) = Party.PartyAddresses.Where(Function(x) (x.AddressType = type AndAlso ((x.Active AndAlso active) OrElse Not active))).ToList
-            Return addresses
+            Return Party.PartyAddresses.Where(Function(x) (x.AddressType = type AndAlso ((x.Active AndAlso active) OrElse Not active))).ToList
         End If
         Return New List(Of cPartyAddress)
     End Function
