@@ -27,8 +27,7 @@ Public ReadOnly Property Item() As String
 		' Placeholders are out of order: {0} count, {1} code, {2} description, {3} phase.
 		' Count 7, phase C, code ABC, description X gives "Count   7 : Phase C (ABC) X".
 		' Counts above 999 are not padded.
-		Dim i As String = String.Format("Count {0} : Phase {3} ({1}) {2}", _chargeCount.ToString.PadLeft(3, Convert.ToChar(" ")), _chargeCode, _description, _chargePhase)
-		Return i
+		Return String.Format("Count {0} : Phase {3} ({1}) {2}", _chargeCount.ToString.PadLeft(3, Convert.ToChar(" ")), _chargeCode, _description, _chargePhase)
 	End Get
 End Property
 #End Region
