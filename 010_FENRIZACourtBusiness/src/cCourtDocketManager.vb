@@ -58,8 +58,7 @@ Public Class cCourtDocketManager
 
     Public ReadOnly Property CheckInFunction As String
         Get
-            Dim f As String = MappedFieldName("CheckinFunction")
-            Return f
+            Return MappedFieldName("CheckinFunction")
 
         End Get
     End Property
