@@ -79,8 +79,7 @@ Public Class cDocketRefNumber
         ' The date goes into the query text as yyyyMMdd HH:mm, so seconds are dropped;
         ' 14:05:37 is sent as "14:05".
         Dim query As String = String.Format("SELECT [dbo].[fnGetRefNum_2.5] ({0}, '{1}' , {2}) As RefNum", caseID.ToString, docketDate.ToString("yyyyMMdd HH:mm", System.Globalization.CultureInfo.InvariantCulture), docketSeqNum)
-        Dim refnum As Decimal = CDecFromObj(DataBaseShared.ExecuteScalar(query))
-        Return refnum
+        Return CDecFromObj(DataBaseShared.ExecuteScalar(query))
     End Function
     Public Shared Function UpdateCaseDocketRefNum(ByVal caseID As Integer, casedocketID As Integer, docketDate As DateTime, docketseqnum As Integer) As Decimal
         Dim pms As New List(Of KeyValuePair(Of String, Object))
