@@ -1069,8 +1069,7 @@ Public Class cDocument
     Public Function GetMediaFileName() As String
         ' GetDocumentExtension strips 'MEDIA.' and '*' from the extension, and the result is
         ' appended to the random name as it stands.
-        Dim sMediaFileName As String = IO.Path.Combine(System.IO.Path.GetTempPath, System.IO.Path.GetRandomFileName) & Me.GetDocumentExtension
-        Return sMediaFileName
+        Return IO.Path.Combine(System.IO.Path.GetTempPath, System.IO.Path.GetRandomFileName) & Me.GetDocumentExtension
     End Function
 
     Public Function GetDocumentExtension() As String
