@@ -73,8 +73,7 @@ Public MustInherit Class cBaseDocumentTemplateOrders
             thisCommand.Parameters.Add(_DB.Param("@DocumentTemplateOrderID", pDocumentTemplateOrderID))
             ' Load returns the number of rows read. On a primary key this is 0 or 1, for example 0
             ' when no row has that ID.
-            Dim Count As Int32 = Load(thisCommand)
-            Return Count
+            Return Load(thisCommand)
         Finally
             thisCommand.Dispose()
         End Try
