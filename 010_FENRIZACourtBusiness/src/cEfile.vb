@@ -142,8 +142,7 @@ Public Class cEfile
         Using cmd As DbCommand = CourtDataLayer.DataBaseShared.GetCommand(sql)
             cmd.Parameters.Add(CourtDataLayer.DataBaseShared.Param("@CrossRefNumber", crossRefNumber))
             Dim cResult As Object = cmd.ExecuteScalar
-            Dim rResult As Integer = ElvaRo.Conversion.CIntFromObj(cResult)
-            Return rResult
+            Return ElvaRo.Conversion.CIntFromObj(cResult)
         End Using
     End Function
 
