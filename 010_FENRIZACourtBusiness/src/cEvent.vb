@@ -616,8 +616,7 @@ Public Class cRoomEventAndTime : Implements IDisposable
             Dim pcEvent As cEventType = Me.GlobalClass.EventTypes.Item(Me.iEvenTypeID)
             ' Both the room and the event type must resolve; if either lookup gives Nothing, this
             ' line throws a NullReferenceException.
-            Dim psAns As String = pcEvent.EventTypeDescription & " IN " & pcRoom.Code & "-" & pcRoom.Description & ",  " & Me.StartTime & " TO " & Me.EndTime
-            Return psAns
+            Return pcEvent.EventTypeDescription & " IN " & pcRoom.Code & "-" & pcRoom.Description & ",  " & Me.StartTime & " TO " & Me.EndTime
         End Get
     End Property
     Private miEventCountMax As Integer = 0
