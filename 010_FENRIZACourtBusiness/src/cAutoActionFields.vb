@@ -32,7 +32,7 @@ Public Class cAutoActionFields
                 ' Table names compare without case. A field already in the result is not added
                 ' twice.
                 If String.Compare(.FieldTableName, psFieldTableName, True) = 0 AndAlso laList.Contains(loField) = False Then
-                    '10606 if field name contains a "," then there
+                    'if field name contains a "," then there
                     'are more than one field names that involved
                     'more than 1 tblAutoFieldName record.
                     If .FieldName.Contains(",") = True Then
