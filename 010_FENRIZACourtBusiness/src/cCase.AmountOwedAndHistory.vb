@@ -375,9 +375,7 @@ Partial Public Class cCase
 
     Public Shared Function GetCaseHistory(pcCase As cCase, g As cGlobal, Optional GetWebCaseHistory As Boolean = False) As DataTable
         Dim dtHistory As New DataTable
-        '24340
         Dim qryBCCaseHistory As cQuery = Nothing
-        '22993
         Dim HasPayments As Boolean = False
         Dim hasPaymentPlan As Boolean = False
 
@@ -424,7 +422,6 @@ Partial Public Class cCase
             " AND c.CaseID<>@CaseID" & _
             " AND ((c.CourtTypeID IN (@CourtTypeIDs)"
 
-            ' 4845
             If Not bCanViewSecuredCases Then
                 'ViewCaseMarkedHideFromWeb
                 If g.Database.CurrentUser.Rights.CanAccess("ViewCaseMarkedHideFromWeb") Then
@@ -509,7 +506,6 @@ Partial Public Class cCase
             dtHistory.Columns.Add("LastPaymentDate", GetType(System.String))
             HasPayments = True
         End If
-        '22993
         If strSql.Contains("PaymentPlanID") Then
             dtHistory.Columns.Add("PaymentPlanID", GetType(System.String))
             hasPaymentPlan = True
@@ -524,7 +520,6 @@ Partial Public Class cCase
             Dim ds As DataSet = Nothing
             Using cmd As DbCommand = pcCase._DB.GetCommand(strSql)
                 cmd.Parameters.Add(pcCase._DB.Param("@CaseID", pcCase.CaseID))
-                ' 4730 - add extra parameter
                 cmd.Parameters.Add(pcCase._DB.Param("@PartyID", pcCase.FirstDefendantID))
                 cmd.Parameters.Add(pcCase._DB.Param("@date", g.Database.GetCurrentDateTime))
                 ds = pcCase._DB.ExecuteDataSet(cmd)
@@ -575,7 +570,6 @@ Partial Public Class cCase
                     intCaseSecurity = CIntFromObj(DataRow("CaseSecurity"))
                 End If
 
-                ' 5105 flip the rights
                 strMatrix = GetSecurityMatrixCodeFromDB(g.Database, intCaseID)
 
                 ' The names are reset for every row so that a previous row's matrix code is not
@@ -670,7 +664,6 @@ Partial Public Class cCase
                             drNewHistory("LastPaymentDate") = String.Empty
                         End If
                     End If
-                    '22993
                     If hasPaymentPlan Then
                         ' Zero or missing plan IDs show as blank.
                         If CIntFromObj(DataRow("PaymentPlanID")) > 0 Then
