@@ -265,7 +265,7 @@ Partial Public Class cCase
                 Try
                     intRetrieveReportThreadCount += 1
 
-                    'bug fix 200307912*************************************************************
+                    '*************************************************************
                     'load the report differently so file cannot be written to by multiple requestors
                     '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
                     oCitationReport.Load(reportLocation, OpenReportMethod.OpenReportByTempCopy)
