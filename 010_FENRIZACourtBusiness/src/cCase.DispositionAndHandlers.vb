@@ -59,7 +59,7 @@ Partial Public Class cCase
                   Me.FieldByName(autoDisposition.FieldName) = Me.GlobalClass.Database.GetCurrentDateTime
                 End If
               Case Else
-                ' Field value must have changed since date has to be converted for compare. - Bug fix 21830.
+                ' Field value must have changed since date has to be converted for compare.
                 Dim strFieldValue As String = Convert.ToString(Me.FieldByName(autoDisposition.FieldName))
                 ' Only blank, "0" or CaseStatus values are replaced, so a non-status field that
                 ' already holds a value is never overwritten here. CaseStatus is always forced to
