@@ -214,7 +214,7 @@ Partial Public Class cCase
                 If dBaseFineAmount > 0D Then
                     'Calculate reduced fine amount due to school election (before adding the fees)
                     If Me.CourtType.SchoolElectionFeeID > 0 Then
-                        'PRB0040092 - Generate School Election Fee based upon %
+                        'Generate School Election Fee based upon %
                         If GlobalClass.Settings.SchoolElectionFeePercent = 0 Then
 
                             dFineAmount = dBaseFineAmount
@@ -370,7 +370,7 @@ Partial Public Class cCase
                                 ' Add School Election Affidavit Fee
                                 tCaseFee = Me.CaseFees.CreateNew()
                                 tCaseFee.FeeID = iAffidavitFeeIDExD
-                                'PRB0040092 - Generate School Election Fee based upon %
+                                'Generate School Election Fee based upon %
                                 Dim dSchoolFeeTotal As Decimal = 0D
                                 ' With no percent setting, the school fee equals the amount
                                 ' taken off the fine, so the total owed stays the same. For
@@ -639,7 +639,7 @@ Partial Public Class cCase
                     ' percent setting and a school fee are both configured, to the statute
                     ' fine less that percent. For example, 200.00 with 0.1 gives 180.00.
                     If .GetStatuteFineAmount > 0D Then
-                        'PRB0040092 - Added School Election fee as part of calculation
+                        'Added School Election fee as part of calculation
                         If GlobalClass.Settings.SchoolElectionFeePercent = 0 OrElse
                                 Me.CourtType.SchoolElectionFeeID = 0 Then
                             If dBaseFineAmount < .GetStatuteFineAmount Then
@@ -655,7 +655,7 @@ Partial Public Class cCase
 
                         End If
                     Else
-                        'PRB0040092 - Added School Election fee as part of calculation
+                        'Added School Election fee as part of calculation
                         .FineAmount = Math.Round(.FineAmount / (1 -
                             If(GlobalClass.Settings.SchoolElectionFeePercent = 0,
                             .CurrentPhaseStatute.SchoolFineDiscount,
@@ -695,7 +695,7 @@ Partial Public Class cCase
         If Me._PreviousSchoolElection <> String.Empty Then
             If Me.CanElectDrivingSchool(False) = True Then
                 'reset to normal fine values without percentage reduction
-                'PRB0040092 - Should disburse School election fee if the Fee Reduction is zero
+                'Should disburse School election fee if the Fee Reduction is zero
                 If (GlobalClass.Settings.SchoolElectionFeePercent > 0 AndAlso
                         GlobalClass.Settings.FCSReverseBaseFineReduction) _
                     OrElse Not Me.ShouldAddSchoolElectionFee Then
@@ -728,7 +728,7 @@ Partial Public Class cCase
             End If
         End If
 
-        'PRB0039003, Do not assess a driving school tickler if the account has been paid in full.
+        'Do not assess a driving school tickler if the account has been paid in full.
         If Not (Me.CaseFees.GetTotalAmountOutstanding <= 0D AndAlso Not AddFCSAndLateFee) OrElse
             GlobalClass.Settings.FCSAddFailedSchoolFee Then
             Dim complianceType As String = "FS"
@@ -754,7 +754,7 @@ Partial Public Class cCase
             ' Only open compliances that are not on hold and have no action yet are changed,
             ' so an existing action is never overwritten.
             If tCaseCompl.Complete = False AndAlso tCaseCompl.Hold = False AndAlso tCaseCompl.ComplianceAction = String.Empty Then
-                'set this to true to send the D6 to any compliance when sent from the dsp pages #RID895
+                'set this to true to send the D6 to any compliance when sent from the dsp pages
                 Dim bSetD6Notice As Boolean = False
                 'if no Compliance Type is specified then set all D6 otherwise set only D6 for the specified compliance type
                 If psComplianceType = String.Empty Then
