@@ -121,7 +121,7 @@ Partial Public Class cCase
   ''' </summary>
   Public ReadOnly Property FutureEventScheduled() As Boolean
     Get
-      '6/29/2010 -DE27121- Changed BeginDate to CaseStartDateTime
+      '6/29/2010 - Changed BeginDate to CaseStartDateTime
       'so case list screen comparison was evaluating calendared events with no date.
       Dim rv As Boolean = False
 
