@@ -221,7 +221,6 @@ Public Class cCaseFees
     End Function
 
     ''' <summary>
-    ''' '2530
     ''' Note: This total does not include waived.
     ''' </summary>
     ''' <returns></returns>
@@ -707,7 +706,6 @@ Public Class cCaseFees
     End Function
 
     Public Function GetTotalAssessedAmountOutstandingForSendToCollections() As Decimal
-        '2966
         Dim total As Decimal = Decimal.Zero
         Dim listFeeIDExcludedFromCollections As List(Of Integer) = Nothing
         ' Fees the court type marks ExcludeFromCollections are left out. Without a court type
@@ -763,7 +761,6 @@ Public Class cCaseFees
         Return total
     End Function
 #Region " Crossfeeding for Serving Over 240 Days"
-    '2540
     Public Function GetTotalAssessedAmountOutstandingWithServiceFeesIncludedAssumingFeeGetsPaid() As Decimal
         Dim total As Decimal = Decimal.Zero
         For Each cfee As cCaseFee In Me
@@ -893,9 +890,6 @@ Public Class cCaseFees
     End Function
 
     ''' <summary>
-    ''' <CR Number="2273">
-    ''' 1078
-    ''' </CR>
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
@@ -1496,7 +1490,6 @@ Public Class cCaseFees
     End Sub
 #End Region
 #Region " Lien "
-    ' 2718
     Public Overloads Shared Function CaseFeeHasLien(caseFeeId As Integer) As Integer
         ' Both helpers run stored procedures and convert the scalar result.
         Return ElvaRo.Conversion.CIntFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_CaseFeeHasLien_2_4", "@CaseFeeID", caseFeeId))
