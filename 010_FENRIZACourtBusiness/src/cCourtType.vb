@@ -389,8 +389,8 @@ Public Class cCourtType
       ' Each of these ...FeeID properties returns the FeeID of the active court type fee row
       ' with the given special use code, or 0 when none is active. The lookup runs twice per
       ' read: once to test and once to fetch.
-      If CourtTypeFees.GetByActiveSpecialUseCode(True, 17) IsNot Nothing Then
-        Return CourtTypeFees.GetByActiveSpecialUseCode(True, 17).FeeID
+      If CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NSFCHECKFEE) IsNot Nothing Then
+        Return CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NSFCHECKFEE).FeeID
       End If
       Return 0
     End Get
@@ -403,8 +403,8 @@ Public Class cCourtType
   ''' <remarks>used directly and required by the restituion party code.</remarks>
   Public ReadOnly Property RestitutionFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 3) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 3).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.RESTITUTION) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.RESTITUTION).FeeID
       End If
       Return 0
     End Get
@@ -417,8 +417,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property FineFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 1) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 1).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.FINE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.FINE).FeeID
       End If
       Return 0
     End Get
@@ -431,8 +431,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property SecondFineFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 2) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 2).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.ADDITIONALFINE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.ADDITIONALFINE).FeeID
       End If
       Return 0
     End Get
@@ -445,8 +445,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property PartialPaymentFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 4) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 4).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.PARTIALPAYMENT) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.PARTIALPAYMENT).FeeID
       End If
       Return 0
     End Get
@@ -459,8 +459,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property AffidavitFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 5) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 5).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.AFFIDAVIT) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.AFFIDAVIT).FeeID
       End If
       Return 0
     End Get
@@ -474,9 +474,9 @@ Public Class cCourtType
   ''' <remarks>Coding no longer used anywhere.</remarks>
   Public ReadOnly Property AffidavitFee() As cFee
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 5) IsNot Nothing Then
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.AFFIDAVIT) IsNot Nothing Then
         ' Returns the fee object rather than its ID; Nothing when no active row has code 5.
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 5).Fee
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.AFFIDAVIT).Fee
       End If
       Return Nothing
     End Get
@@ -489,8 +489,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property D6LateFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 7) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 7).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.D6LATEFEE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.D6LATEFEE).FeeID
       End If
       Return 0
     End Get
@@ -503,8 +503,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property SchoolElectionFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 9) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 9).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.SCHOOLELECTIONFEE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.SCHOOLELECTIONFEE).FeeID
       End If
       Return 0
     End Get
@@ -518,9 +518,9 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property SchoolElectionFee() As cFee
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 9) IsNot Nothing Then
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.SCHOOLELECTIONFEE) IsNot Nothing Then
         ' Returns Nothing when no active row has code 9.
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 9).Fee
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.SCHOOLELECTIONFEE).Fee
       End If
       Return Nothing
     End Get
@@ -533,8 +533,8 @@ Public Class cCourtType
   ''' <remarks>is required by the party code.</remarks>
   Public ReadOnly Property NumberDefendantsFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 10) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 10).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NumberDefendants) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NumberDefendants).FeeID
       End If
       Return 0
     End Get
@@ -547,8 +547,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property NumberSummonsFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 11) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 11).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NumberSummons) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NumberSummons).FeeID
       End If
       Return 0
     End Get
@@ -561,8 +561,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property NumberPagesLisPendensFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 12) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 12).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NumberPagesLisPendens) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.NumberPagesLisPendens).FeeID
       End If
       Return 0
     End Get
@@ -575,8 +575,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property CollectionFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 13) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 13).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.COLLECTIONFEE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.COLLECTIONFEE).FeeID
       End If
       Return 0
     End Get
@@ -589,8 +589,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property PaymentPlanCollectionFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 16) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 16).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.PAYMENTPLANCOLLECTIONFEE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.PAYMENTPLANCOLLECTIONFEE).FeeID
       End If
       Return 0
     End Get
@@ -603,8 +603,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property IssueBondsFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 14) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 14).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.ISSUEBONDSFEEID) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.ISSUEBONDSFEEID).FeeID
       End If
       Return 0
     End Get
@@ -617,8 +617,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property ExtensionFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 18) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 18).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.EXTENSION) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.EXTENSION).FeeID
       End If
       Return 0
     End Get
@@ -631,8 +631,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property GarnishmentFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 19) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 19).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.GARNISHMENT) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.GARNISHMENT).FeeID
       End If
       Return 0
     End Get
@@ -645,8 +645,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property FilingFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 20) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 20).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.FILINGFEE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.FILINGFEE).FeeID
       End If
       Return 0
     End Get
@@ -659,8 +659,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property InterestFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 21) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 21).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.INTERESTFEE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.INTERESTFEE).FeeID
       End If
       Return 0
     End Get
@@ -673,8 +673,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property RefundFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 22) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 22).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.REFUND) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.REFUND).FeeID
       End If
       Return 0
     End Get
@@ -687,7 +687,7 @@ Public Class cCourtType
   Public Function AllRefundFeeIDs() As List(Of Integer)
     ' Unlike RefundFeeID, Active is not checked here. Every row with code 22 is returned, the
     ' list may be empty, and an ID linked twice appears twice.
-    Return (From x In Me.CourtTypeFees Where x.SpecialUseCode = 22 Select x.FeeID).ToList
+    Return (From x In Me.CourtTypeFees Where x.SpecialUseCode = FeeSpecialUse.REFUND Select x.FeeID).ToList
   End Function
 
   ''' <summary>
@@ -698,8 +698,8 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public ReadOnly Property OverageFeeID() As Integer
     Get
-      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 23) IsNot Nothing Then
-        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, 23).FeeID
+      If Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.OVERAGE) IsNot Nothing Then
+        Return Me.CourtTypeFees.GetByActiveSpecialUseCode(True, FeeSpecialUse.OVERAGE).FeeID
       End If
       Return 0
     End Get
@@ -711,7 +711,7 @@ Public Class cCourtType
   ''' <remarks></remarks>
   Public Function AllOverageFeeIDs() As List(Of Integer)
     ' As with AllRefundFeeIDs, Active is ignored and the list may be empty or hold repeats.
-    Return (From x In Me.CourtTypeFees Where x.SpecialUseCode = 23 Select x.FeeID).ToList
+    Return (From x In Me.CourtTypeFees Where x.SpecialUseCode = FeeSpecialUse.OVERAGE Select x.FeeID).ToList
   End Function
 
 #End Region
