@@ -139,7 +139,7 @@ Public Class cAction
         For Each tsk As cActionTask In MyBase.ActionTasks
             ' Once all entries have run, AddPartyId is reset to 0 on every task of type 6. It
             ' is not reset between entries.
-            If tsk.TaskType = 6 Then tsk.AddPartyId = 0
+            If tsk.TaskType = cActionTask.enumTaskType.AddParty Then tsk.AddPartyId = 0
         Next
 
 
