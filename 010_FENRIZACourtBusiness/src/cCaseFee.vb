@@ -2659,7 +2659,7 @@ Public Class cCaseFee
   Public ReadOnly Property InterestIsOverpaid() As Boolean
     Get
       For Each cfd As cCaseFeeDisbursement In CaseFeeDisbursements
-        If cfd.FeeDisbursementType = 9 AndAlso cfd.DisburseAmount < cfd.AmountPaid Then Return True
+        If cfd.FeeDisbursementType = CourtConstants.FeeDisbursementTypes.Interest AndAlso cfd.DisburseAmount < cfd.AmountPaid Then Return True
       Next
       Return False
     End Get
@@ -2668,7 +2668,7 @@ Public Class cCaseFee
   Public Function ListOfInterestDisbursementsOverpaid() As SortedList(Of Integer, Decimal)
     Dim overpaid As New SortedList(Of Integer, Decimal)
     For Each cfd As cCaseFeeDisbursement In CaseFeeDisbursements
-      If cfd.FeeDisbursementType = 9 Then
+      If cfd.FeeDisbursementType = CourtConstants.FeeDisbursementTypes.Interest Then
         If cfd.DisburseAmount < cfd.AmountPaid Then
           overpaid.Add(cfd.ID, cfd.AmountPaid - cfd.DisburseAmount)
         Else
@@ -2784,7 +2784,7 @@ Public Class cCaseFee
       ' Interest disbursements (type 9) are left alone. For the others, DisburseAmount becomes
       ' paid plus waived, which leaves nothing outstanding. For example, a 75.00 disbursement with
       ' 40.00 paid and 10.00 waived becomes 50.00 with 0 outstanding.
-      If cfd.FeeDisbursementType <> 9 Then
+      If cfd.FeeDisbursementType <> CourtConstants.FeeDisbursementTypes.Interest Then
         cfd.DisburseAmount = cfd.AmountPaid + cfd.WaivedAmount
         cfd.AmountOutstanding = 0
         cfd.InactivePerStatuteFeeChange = changeDate
@@ -2958,7 +2958,7 @@ Public Class cCaseFee
     Dim difference As Decimal
     For i As Integer = 0 To CaseFeeDisbursements.Count() - 1
       cfd = CaseFeeDisbursements.ElementAt(i)
-      If cfd.InactivePerStatuteFeeChange <= DateTime.MinValue AndAlso cfd.FeeDisbursementType <> 9 Then
+      If cfd.InactivePerStatuteFeeChange <= DateTime.MinValue AndAlso cfd.FeeDisbursementType <> CourtConstants.FeeDisbursementTypes.Interest Then
         ratio = cfd.DisburseAmount / TotalFee
         amounts.Add(cfd.CaseFeeDisbursementID, ProRataDisbPriorityCollection.DivideWithCommonSense(ratio, 1 / amount))
       End If
