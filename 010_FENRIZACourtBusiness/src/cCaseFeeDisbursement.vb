@@ -157,7 +157,7 @@ Public Class cCaseFeeDisbursement
 
     Public ReadOnly Property GLDescription() As String
         Get
-            If FeeDisbursementType <> 9 Then ' Interest
+            If FeeDisbursementType <> CourtConstants.FeeDisbursementTypes.Interest Then ' Interest
                 If MasterGLID > 0 AndAlso GlobalClass.MasterGLs.Contains(MasterGLID) Then
                     Return GlobalClass.MasterGLs.Item(MasterGLID).GLDescription
                 Else
