@@ -743,7 +743,7 @@ Public Class cCourtType
       ' type is required and meets the flags below. Otherwise it returns the literal "PLTF",
       ' even when the argument names some other type.
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If CaseParty = lObject.CasePartyType AndAlso lObject.Required AndAlso (lObject.FilingParty OrElse lObject.SpecialUseCode = 2) Then
+        If CaseParty = lObject.CasePartyType AndAlso lObject.Required AndAlso (lObject.FilingParty OrElse lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Plaintiff) Then
           Return lObject.CasePartyType
         End If
       Next
@@ -761,7 +761,7 @@ Public Class cCourtType
         ' Returns the argument only for a required type meeting the flags. Any other argument
         ' yields the literal "DEF".
         If CaseParty = lObject.CasePartyType Then
-          If lObject.Required AndAlso (lObject.RespondingParty OrElse lObject.SpecialUseCode = 1) Then
+          If lObject.Required AndAlso (lObject.RespondingParty OrElse lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Defendant) Then
             Return lObject.CasePartyType
           End If
         End If
@@ -779,7 +779,7 @@ Public Class cCourtType
       ' When several types qualify, the one with the lowest PresentationOrder wins. Types that
       ' are not required never count.
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso (lObject.RespondingParty OrElse lObject.SpecialUseCode = 1) Then
+        If lObject.Required AndAlso (lObject.RespondingParty OrElse lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Defendant) Then
           Return lObject.CasePartyType
         End If
       Next
@@ -795,7 +795,7 @@ Public Class cCourtType
     Get
       ' Same rule as CasePartyTypeDEF, but checks FilingParty or special use code 2.
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso (lObject.FilingParty OrElse lObject.SpecialUseCode = 2) Then
+        If lObject.Required AndAlso (lObject.FilingParty OrElse lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Plaintiff) Then
           Return lObject.CasePartyType
         End If
       Next
@@ -812,7 +812,7 @@ Public Class cCourtType
       ' The first required type by PresentationOrder with special use code 10 wins; otherwise
       ' the fixed code. The properties below follow the same pattern with codes 9, 7, 8 and 3.
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso lObject.SpecialUseCode = 10 Then
+        If lObject.Required AndAlso lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Witness Then
           Return lObject.CasePartyType
         End If
       Next
@@ -827,7 +827,7 @@ Public Class cCourtType
   Public ReadOnly Property CasePartyTypeVICT() As String
     Get
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso lObject.SpecialUseCode = 9 Then
+        If lObject.Required AndAlso lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Victim Then
           Return lObject.CasePartyType
         End If
       Next
@@ -842,7 +842,7 @@ Public Class cCourtType
   Public ReadOnly Property CasePartyTypeBD() As String
     Get
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso lObject.SpecialUseCode = 7 Then
+        If lObject.Required AndAlso lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.BondDepositor Then
           Return lObject.CasePartyType
         End If
       Next
@@ -857,7 +857,7 @@ Public Class cCourtType
   Public ReadOnly Property CasePartyTypeBI() As String
     Get
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso lObject.SpecialUseCode = 8 Then
+        If lObject.Required AndAlso lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.BondInsurance Then
           Return lObject.CasePartyType
         End If
       Next
@@ -873,7 +873,7 @@ Public Class cCourtType
   Public ReadOnly Property CasePartyTypeJDG() As String
     Get
       For Each lObject As cCasePartyType In From x As cCasePartyType In Me.CasePartyTypes Order By x.PresentationOrder
-        If lObject.Required AndAlso lObject.SpecialUseCode = 3 Then
+        If lObject.Required AndAlso lObject.SpecialUseCode = CasePartyTypeSpecialUseCode.Judge Then
           Return lObject.CasePartyType
         End If
       Next
