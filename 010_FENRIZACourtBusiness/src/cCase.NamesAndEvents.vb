@@ -823,7 +823,7 @@ Partial Public Class cCase
                 Dim oCaseParty As cCaseParty = Nothing
                 If CaseType IsNot Nothing AndAlso CaseType.CasePartyTypes.Count > 0 Then
                     For Each oCasePartyType As cCasePartyType In CaseType.CasePartyTypes
-                        If oCasePartyType.FilingParty OrElse oCasePartyType.SpecialUseCode = 2 Then
+                        If oCasePartyType.FilingParty OrElse oCasePartyType.SpecialUseCode = CasePartyTypeSpecialUseCode.Plaintiff Then
                             If CaseParties.GetByPartyIDCasePartyType(Me.FirstPlaintiffID, oCasePartyType.CasePartyType) IsNot Nothing Then
                                 oCaseParty = CaseParties.GetByPartyIDCasePartyType(Me.FirstPlaintiffID, oCasePartyType.CasePartyType)
                                 If oCaseParty IsNot Nothing AndAlso oCaseParty.Party IsNot Nothing Then
@@ -839,7 +839,7 @@ Partial Public Class cCase
 
                 If CourtType IsNot Nothing AndAlso CourtType.CasePartyTypes.Count > 0 Then
                     For Each oCasePartyType As cCasePartyType In CourtType.CasePartyTypes
-                        If oCasePartyType.FilingParty OrElse oCasePartyType.SpecialUseCode = 2 Then
+                        If oCasePartyType.FilingParty OrElse oCasePartyType.SpecialUseCode = CasePartyTypeSpecialUseCode.Plaintiff Then
                             If CaseParties.GetByPartyIDCasePartyType(Me.FirstPlaintiffID, oCasePartyType.CasePartyType) IsNot Nothing Then
                                 oCaseParty = CaseParties.GetByPartyIDCasePartyType(Me.FirstPlaintiffID, oCasePartyType.CasePartyType)
                                 If oCaseParty IsNot Nothing AndAlso oCaseParty.Party IsNot Nothing Then
