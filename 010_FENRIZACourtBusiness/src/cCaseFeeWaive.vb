@@ -339,10 +339,10 @@ Public Class cCaseFeeWaive
 
         'this is a data change on a child, reflect it at the parent
         Dim totClearingAmount As Decimal = 0D
-        For Each _casefeewaivemisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
-            _casefeewaivemisbursement.SuppressDirty = True
-            totClearingAmount += _casefeewaivemisbursement.AmountWaived
-            _casefeewaivemisbursement.SuppressDirty = False
+        For Each _casefeewaivedisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
+            _casefeewaivedisbursement.SuppressDirty = True
+            totClearingAmount += _casefeewaivedisbursement.AmountWaived
+            _casefeewaivedisbursement.SuppressDirty = False
         Next
         WaiveAmount = totClearingAmount
         ' A saved waive inside a case fee makes the case fee recalculate its waived amount
@@ -362,8 +362,8 @@ Public Class cCaseFeeWaive
     Private Sub CalculateTotalAmountWaived_Article5()
         'this is a data change on a child, reflect it at the parent
         Dim totClearingAmount As Decimal = 0D
-        For Each _casefeewaivemisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
-            totClearingAmount += _casefeewaivemisbursement.AmountWaived_Article5
+        For Each _casefeewaivedisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
+            totClearingAmount += _casefeewaivedisbursement.AmountWaived_Article5
         Next
         WaiveAmount_Article5 = totClearingAmount
         ' This event is always raised. A saved waive inside a case fee also triggers the case
@@ -388,9 +388,9 @@ Public Class cCaseFeeWaive
         Try
             If suppress = True Then SuppressAmountWaivedChanges = True
 
-            For Each _casefeewaivemisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
-                _casefeewaivemisbursement.AmountWaived = 0
-                _casefeewaivemisbursement.AmountWaived_Article5 = 0
+            For Each _casefeewaivedisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
+                _casefeewaivedisbursement.AmountWaived = 0
+                _casefeewaivedisbursement.AmountWaived_Article5 = 0
             Next
 
             SuppressAmountWaivedChanges = False
@@ -507,8 +507,8 @@ Public Class cCaseFeeWaive
     Public Function TotalWaiveAmount() As Decimal
 
         TotalWaiveAmount = 0D
-        For Each _casefeewaivemisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
-            TotalWaiveAmount += _casefeewaivemisbursement.AmountWaived
+        For Each _casefeewaivedisbursement As cCaseFeeWaiveDisbursement In CaseFeeWaiveDisbursements
+            TotalWaiveAmount += _casefeewaivedisbursement.AmountWaived
         Next
 
         WaiveAmount = TotalWaiveAmount
