@@ -67,7 +67,7 @@ Public Class cCaseFee
   Private WithEvents _Restitution As cRestitution = Nothing
   Private WithEvents _RestitutionDetail As cRestitutionDetail = Nothing
   Private _Disbursements As System.Collections.ObjectModel.Collection(Of IDisbursement) = Nothing
-  Private _TempAmountOustanding As Decimal = Nothing
+  Private _TempAmountOutstanding As Decimal = Nothing
   Private _TempAmountPaid As Decimal = Nothing
   Private _CalcMode As CalculationMode = CalculationMode.Normal
 
@@ -323,7 +323,7 @@ Public Class cCaseFee
 
   Public ReadOnly Property TempAmountOutstanding() As Decimal
     Get
-      Return _TempAmountOustanding
+      Return _TempAmountOutstanding
     End Get
   End Property
   Public Property TempAmountPaid() As Decimal
@@ -332,7 +332,7 @@ Public Class cCaseFee
     End Get
     Set(ByVal value As Decimal)
       _TempAmountPaid = value
-      _TempAmountOustanding = Me.AmountOutstanding - _TempAmountPaid
+      _TempAmountOutstanding = Me.AmountOutstanding - _TempAmountPaid
     End Set
   End Property
 
@@ -1413,7 +1413,7 @@ Public Class cCaseFee
 
   Public Sub InitializeTempAmounts()
     _TempAmountPaid = 0
-    _TempAmountOustanding = AmountOutstanding
+    _TempAmountOutstanding = AmountOutstanding
   End Sub
 
   Private Sub LoadFee()
