@@ -21,7 +21,7 @@ Public Class cCaseProgram
     ''' that key no longer matches the current value.
     ''' </summary>
     Private _programTypeDescription As String
-    Private _prevProgramnType As String
+    Private _prevProgramType As String
     Private _completedByDisplayName As String
     Private _compByPartyID As Integer
     Private _assignedToPartyDisplayName As String
@@ -47,10 +47,10 @@ Public Class cCaseProgram
         Get
             ' An empty cache or a changed ProgramType triggers a lookup. If no lookup matches, the
             ' description stays Nothing and the lookup repeats on every read.
-            If String.IsNullOrEmpty(_programTypeDescription) OrElse _prevProgramnType <> ProgramType Then
+            If String.IsNullOrEmpty(_programTypeDescription) OrElse _prevProgramType <> ProgramType Then
 
                 ' An empty ProgramType skips the lookup and returns Nothing.
-                _prevProgramnType = ProgramType
+                _prevProgramType = ProgramType
                 _programTypeDescription = Nothing
                 If String.IsNullOrEmpty(ProgramType) = False Then
                     ' The group specific to the court type is tried first, then the plain
