@@ -259,7 +259,7 @@ Partial Public Class cCase
         End Get
     End Property
 
-    Private Sub HandleProbationLengthCodeCahnged(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs) Handles _parentProbationCaseCharge.PropertyChanged
+    Private Sub HandleProbationLengthCodeChanged(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs) Handles _parentProbationCaseCharge.PropertyChanged
         If ParentProbationCase Is Nothing Then Return
         Select Case e.PropertyName
             Case "ProbationTypeCode"
@@ -287,7 +287,7 @@ Partial Public Class cCase
                         ' A parent without charges leaves the field Nothing, so the lookup is
                         ' retried on the next read.
                         If ParentProbationCase.CaseCharges.Count > 0 Then
-                            ' Stored in the WithEvents field so HandleProbationLengthCodeCahnged
+                            ' Stored in the WithEvents field so HandleProbationLengthCodeChanged
                             ' receives its PropertyChanged events. The charge with the lowest
                             ' ProsecutorSequenceNumber stands for the parent.
                             _parentProbationCaseCharge = ParentProbationCase.CaseCharges.OrderBy(Function(x) x.ProsecutorSequenceNumber).FirstOrDefault
