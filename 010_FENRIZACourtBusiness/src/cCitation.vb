@@ -608,7 +608,7 @@ Partial Public Class cCitation
     ''' Setting CaseID raises CaseIDChanged, whose handler may already save and create the auto
     ''' docket before the Save below.
     ''' </summary>
-    Public Sub AssignCitationToCase(ByVal pnewCase As cCase, ByRef pexisitingCitationOnNewCase As cCitation, ByVal parentcharge As cCaseCharge)
+    Public Sub AssignCitationToCase(ByVal pnewCase As cCase, ByRef pexistingCitationOnNewCase As cCitation, ByVal parentcharge As cCaseCharge)
 
         'associate citation with case
         Me.CaseID = pnewCase.CaseID
@@ -621,20 +621,20 @@ Partial Public Class cCitation
 
         ' Any citation already on the case is detached and saved with CaseID 0, and its docket is
         ' removed from the case. The caller's reference is set to Nothing through ByRef.
-        Dim hasexistingcitation As Boolean = pexisitingCitationOnNewCase IsNot Nothing
+        Dim hasexistingcitation As Boolean = pexistingCitationOnNewCase IsNot Nothing
         Dim hasexistingcitationdocket As Boolean = False
         If hasexistingcitation Then
-            pnewCase.Citations.Remove(pexisitingCitationOnNewCase)
-            pexisitingCitationOnNewCase.CaseID = 0
-            pexisitingCitationOnNewCase.Save()
+            pnewCase.Citations.Remove(pexistingCitationOnNewCase)
+            pexistingCitationOnNewCase.CaseID = 0
+            pexistingCitationOnNewCase.Save()
 
-            hasexistingcitationdocket = pexisitingCitationOnNewCase.CitationAutoDocket IsNot Nothing
+            hasexistingcitationdocket = pexistingCitationOnNewCase.CitationAutoDocket IsNot Nothing
             If hasexistingcitationdocket Then
-                pnewCase.CaseDockets.Remove(pexisitingCitationOnNewCase.CitationAutoDocket.CaseDocketID)
+                pnewCase.CaseDockets.Remove(pexistingCitationOnNewCase.CitationAutoDocket.CaseDocketID)
             End If
 
-            pexisitingCitationOnNewCase.Dispose()
-            pexisitingCitationOnNewCase = Nothing
+            pexistingCitationOnNewCase.Dispose()
+            pexistingCitationOnNewCase = Nothing
         End If
 
         Dim citationdocket As cCaseDocket = CitationAutoDocket()
@@ -1335,7 +1335,7 @@ Partial Public Class cCitation
 
                                 temp = "City"
                                 If addr.City.Length > 0 Then
-                                    If Not IsAplhabeticUpperCaseWithSpace(addr.City) Then
+                                    If Not IsAlphabeticUpperCaseWithSpace(addr.City) Then
                                         errormessage = "must be upper case alphabetic (spaces are permitted)" & String.Format(partyLink, primaryDefendant.PartyID)
                                         sb.AppendLine(String.Format("{0}: {1}", temp, errormessage))
                                     End If
@@ -1346,7 +1346,7 @@ Partial Public Class cCitation
 
                                 temp = "State"
                                 If addr.State.Length > 0 Then
-                                    If Not IsAplhabeticUpperCaseWithSpace(addr.State) Then
+                                    If Not IsAlphabeticUpperCaseWithSpace(addr.State) Then
                                         errormessage = "must be upper case alphabetic (spaces are permitted)" & String.Format(partyLink, primaryDefendant.PartyID)
                                         sb.AppendLine(String.Format("{0}: {1}", temp, errormessage))
                                     End If
@@ -1791,7 +1791,7 @@ Partial Public Class cCitation
         End If
 
         ' pDLNum must not be empty, because Substring(0, 1) throws on an empty string.
-        If Not IsAplhabeticUpperCaseWithSpace(pDLNum.Trim.Substring(0, 1)) Then
+        If Not IsAlphabeticUpperCaseWithSpace(pDLNum.Trim.Substring(0, 1)) Then
             errormessage = "1st character must be alphabetic upper case" & pLocationCode
             psb.AppendLine(String.Format("{0}: {1}", fieldName, errormessage))
         End If
@@ -1941,7 +1941,7 @@ Partial Public Class cCitation
 
     End Function
 
-    Private Shared Function IsAplhabeticUpperCaseWithSpace(ByVal pString As String) As Boolean
+    Private Shared Function IsAlphabeticUpperCaseWithSpace(ByVal pString As String) As Boolean
         Dim dec As Integer = 0
         For i As Integer = 0 To pString.Length - 1
             dec = Char.ConvertToUtf32(pString, i)
