@@ -605,11 +605,11 @@ Public Class cCheck
         pCheck.Save()
         Me.SetCheckAmount()
         Me.CheckDetails.Save()
-        Me.CombinCheckApprovalsIntoThisCheck(pCheck)
+        Me.CombineCheckApprovalsIntoThisCheck(pCheck)
         Me.Save()
     End Sub
 
-    Private Sub CombinCheckApprovalsIntoThisCheck(pCheck As cCheck)
+    Private Sub CombineCheckApprovalsIntoThisCheck(pCheck As cCheck)
         Dim ca As cCheckApproval = Nothing
         For i As Integer = pCheck.CheckApprovals.Count - 1 To 0 Step -1
             Dim commentBuilder As New System.Text.StringBuilder
@@ -1482,9 +1482,9 @@ Public Class cCheck
     Public Shared Sub CheckInfoByTransactionID(pTransactionID As Integer, ByRef pCheckNumber As Integer, ByRef pCheckAmount As Decimal, ByRef pCheckIssuedDate As Date, ByRef pCaseBondID As Integer, ByRef pCheckID As Integer)
         If pTransactionID > 0 Then
             Dim psProc As String = "win_CheckInfoByTransactionID_2_4"
-            Dim loPerams As New List(Of KeyValuePair(Of String, Object))
-            loPerams.Add(New KeyValuePair(Of String, Object)("@TransactionID", pTransactionID))
-            Using dt As DataTable = DataBaseShared.GetDataSetFromProcedure(psProc, loPerams).Tables(0)
+            Dim loParams As New List(Of KeyValuePair(Of String, Object))
+            loParams.Add(New KeyValuePair(Of String, Object)("@TransactionID", pTransactionID))
+            Using dt As DataTable = DataBaseShared.GetDataSetFromProcedure(psProc, loParams).Tables(0)
                 If dt.Rows.Count > 0 Then
                     pCheckNumber = CIntFromString(dt.Rows(0).Item("CheckNumber").ToString)
                     pCheckAmount = CDecFromString(dt.Rows(0).Item("NetAmount").ToString)
