@@ -297,10 +297,10 @@ Partial Public Class cCase
       Select Case lu.LookupKey
         Case "schoolcomplete"
           ' Falls back to "FS" when no "fineschool" ComplianceType lookup exists.
-          Dim lFSStategy As String = "FS"
+          Dim lFSStrategy As String = "FS"
 
           If Me.GlobalClass.Lookups.GetByLookupGroupLookupKey("ComplianceType", "fineschool") IsNot Nothing Then
-            lFSStategy = Me.GlobalClass.Lookups.GetByLookupGroupLookupKey("ComplianceType", "fineschool").Code.Trim
+            lFSStrategy = Me.GlobalClass.Lookups.GetByLookupGroupLookupKey("ComplianceType", "fineschool").Code.Trim
           End If
 
           ' Looping over a copied ID list avoids enumerating the live collection while items are
@@ -309,7 +309,7 @@ Partial Public Class cCase
             Dim cc As cCaseCompliance = Me.CaseCompliances.Item(Id)
             ' The compliance type is upper-cased before comparing, so the lookup code must be
             ' stored in upper case to match.
-            If cc.ComplianceType.Trim.ToUpper = lFSStategy Then
+            If cc.ComplianceType.Trim.ToUpper = lFSStrategy Then
               cc.Complete = True
               cc.CompleteDate = Me._DB.GetCurrentDateTime
               cc.Save()
