@@ -48,8 +48,8 @@ Public Class cAbbreviations
     ''' </summary>
     Public Function ContainsKey(ByVal key As String) As Boolean
         Dim _Return As Boolean = False
-        For Each oAbbrevation As cAbbreviation In Me
-            If String.Compare(key, oAbbrevation.Abbreviation, True) = 0 Then
+        For Each oAbbreviation As cAbbreviation In Me
+            If String.Compare(key, oAbbreviation.Abbreviation, True) = 0 Then
                 _Return = True
                 Exit For
             End If
