@@ -1239,13 +1239,13 @@ Public Class cCaseFees
     ''' This should only be used on the save of the payment plan for a new paymentplan.
     ''' This basically sets what fee belongs to this fee.
     ''' </summary>
-    ''' <param name="plistCaseeFeeID"></param>
+    ''' <param name="plistCaseFeeID"></param>
     ''' <param name="pPaymentPlanID"></param>
     ''' <remarks></remarks>
-    Public Sub SetPaymentPlanIDOnCaseFees(ByVal plistCaseeFeeID As List(Of Integer), pPaymentPlanID As Integer)
+    Public Sub SetPaymentPlanIDOnCaseFees(ByVal plistCaseFeeID As List(Of Integer), pPaymentPlanID As Integer)
         For Each cfee As cCaseFee In Me
             ' The list holds CaseFeeIDs. Fees not in it keep their current PaymentPlanID.
-            If plistCaseeFeeID.Contains(cfee.CaseFeeID) Then
+            If plistCaseFeeID.Contains(cfee.CaseFeeID) Then
                 cfee.PaymentPlanID = pPaymentPlanID
             End If
         Next
