@@ -532,7 +532,7 @@ Public Class cAction
 #Region " Private Functions "
 
     Private Function PerformTasks(ByVal pBaseItem As FENRIZABaseClassItem, ByVal previousUpdateObject As FENRIZABaseClassItem, _
-                                  ByVal previousValueObjject As FENRIZABaseClassItem, _
+                                  ByVal previousValueObject As FENRIZABaseClassItem, _
                                   ByVal previousUpdatePrompt As Object, ByVal previousAddPrompt As Object, _
                                   ByVal lastInList As Boolean) As Boolean
 
@@ -567,7 +567,7 @@ Public Class cAction
                 ' previous task left and may replace it.
                 aTask.ImageStream = UpdatePerformancePromptInfo
 
-                bResult = aTask.PerformTask(pBaseItem, previousUpdateObject, previousValueObjject, UpdatePrompt, ValuePrompt, lastInList)
+                bResult = aTask.PerformTask(pBaseItem, previousUpdateObject, previousValueObject, UpdatePrompt, ValuePrompt, lastInList)
 
                 UpdatePerformancePromptInfo = aTask.ImageStream
 
@@ -611,7 +611,7 @@ Public Class cAction
 
     End Function
 
-    Private Function PerformTasks(ByVal pListInfoItem As cActionListInfo, ByVal previousUpdateObject As FENRIZABaseClassItem, ByVal previousValueObjject As FENRIZABaseClassItem, ByVal lastInList As Boolean) As Boolean
+    Private Function PerformTasks(ByVal pListInfoItem As cActionListInfo, ByVal previousUpdateObject As FENRIZABaseClassItem, ByVal previousValueObject As FENRIZABaseClassItem, ByVal lastInList As Boolean) As Boolean
         Dim bResult As Boolean = True
         If ConditionalCompare.Trim.Length > 0 Then
             If Not cAutoDocketField.Compare(ConditionalCompare.Trim(), pListInfoItem.BaseItem, _case, Me.GlobalClass, Me, Parser) Then
@@ -644,7 +644,7 @@ Public Class cAction
             If aTask.eTaskType <> cActionTask.enumTaskType.Action Then
 
                 aTask.ImageStream = UpdatePerformancePromptInfo
-                bResult = aTask.PerformTask(pListInfoItem, previousUpdateObject, previousValueObjject, UpdatePrompt, ValuePrompt, lastInList)
+                bResult = aTask.PerformTask(pListInfoItem, previousUpdateObject, previousValueObject, UpdatePrompt, ValuePrompt, lastInList)
                 UpdatePerformancePromptInfo = aTask.ImageStream
 
             Else 'Perform imbedded Action
