@@ -29,8 +29,8 @@ Public Class cCaseChargeRecommendations
     ''' ParentCaseCharge, CaseChargeID keeps its default.
     ''' </summary>
     Public Function GetCurrentRecommendation() As cCaseChargeRecommendation
-        For Each reccomendation As cCaseChargeRecommendation In Me
-            If reccomendation.Active Then Return reccomendation
+        For Each recommendation As cCaseChargeRecommendation In Me
+            If recommendation.Active Then Return recommendation
         Next
         Dim newRecc As cCaseChargeRecommendation = CreateNew()
         With newRecc
