@@ -148,8 +148,8 @@ Partial Public Class cCase
         End Get
     End Property
 
-    Public Function GetCountOfAlertType(ByVal alerType As String, Optional ByVal requieActive As Boolean = True) As Integer
-        Return Me.CaseAlerts.GetCountOfCaseAlertType(alerType, requieActive)
+    Public Function GetCountOfAlertType(ByVal alerType As String, Optional ByVal requireActive As Boolean = True) As Integer
+        Return Me.CaseAlerts.GetCountOfCaseAlertType(alerType, requireActive)
     End Function
 
 #End Region
