@@ -1302,11 +1302,11 @@ Public Class cCaseProcessAction
 
         If CloneCaseIDsList IsNot Nothing Then
             For Each clonedcaseid As Integer In CloneCaseIDsList
-                Dim cpyproccc As cCase = GlobalClass.OpenGlobalCase(clonedcaseid)
+                Dim clonedCase As cCase = GlobalClass.OpenGlobalCase(clonedcaseid)
 
                 ' Save Parent Case In Creating Process Actions And Fee To Preserve Referential Integrity
-                cpyproccc.Save()
-                GlobalClass.CloseGlobalCase(cpyproccc)
+                clonedCase.Save()
+                GlobalClass.CloseGlobalCase(clonedCase)
             Next
         End If
         ' Both clone lists are cleared so a later save does not replay the same clones.
