@@ -1393,10 +1393,10 @@ Public Class cParty
     End Function
     Public Sub LoadByPrimaryPartyTypePartyCode(ByVal psPrimaryPartyType As String, ByVal psPartyCode As String)
         Try
-            Dim foo As New List(Of KeyValuePair(Of String, Object))
-            foo.Add(New KeyValuePair(Of String, Object)("@PrimaryPartyType", psPrimaryPartyType))
-            foo.Add(New KeyValuePair(Of String, Object)("@PartyCode", psPartyCode))
-            MyBase.LoadProcedure("win_PartyByPrimaryPartyTypePartyCode_2_4", foo)
+            Dim args As New List(Of KeyValuePair(Of String, Object))
+            args.Add(New KeyValuePair(Of String, Object)("@PrimaryPartyType", psPrimaryPartyType))
+            args.Add(New KeyValuePair(Of String, Object)("@PartyCode", psPartyCode))
+            MyBase.LoadProcedure("win_PartyByPrimaryPartyTypePartyCode_2_4", args)
         Catch ex As Exception
             Throw
         End Try
