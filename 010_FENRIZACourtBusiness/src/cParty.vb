@@ -2702,8 +2702,7 @@ Public Class cParty
         Dim args As New List(Of KeyValuePair(Of String, Object))
         args.Add(New KeyValuePair(Of String, Object)("@PartyID", pPartyID))
         args.Add(New KeyValuePair(Of String, Object)("@CaseID", piCaseID))
-        Dim foo As Date = ElvaRo.Conversion.CDateFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_DateLastElectedDrivingSchool_2_4", args))
-        Return foo
+        Return ElvaRo.Conversion.CDateFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_DateLastElectedDrivingSchool_2_4", args))
     End Function
     Public Shared Function DrivingSchoolEventCount(ByVal PartyID As Integer) As Integer
         Return ElvaRo.Conversion.CIntFromObj(CourtDataLayer.DataBaseShared.ExecuteScalarProcedure("win_DrivingSchoolEventCount_2_2", "@PartyID", PartyID))
