@@ -636,8 +636,7 @@ Public Class CourtDataLayer
 #End Region
 
     Public Function GetCurrentUserClass() As cPartyUser
-        Dim userClass As cPartyUser = CType(Globals.PartyUsers.Item(CurrentUserID), cPartyUser)
-        Return userClass
+        Return CType(Globals.PartyUsers.Item(CurrentUserID), cPartyUser)
     End Function
 
 #Region "Shared Utilities"
@@ -850,8 +849,7 @@ Public Class CourtDataLayer
         If psUsername.Trim.Length = 0 Or psPassword.Trim.Length = 0 Then
             Return False
         End If
-        Dim bMatch As Boolean = Regex.IsMatch(psPassword, Settings.PasswordRegEx)
-        Return bMatch
+        Return Regex.IsMatch(psPassword, Settings.PasswordRegEx)
     End Function
 #End Region
 
