@@ -338,8 +338,7 @@ Public Class cFeeThumbnail
     End Property
     Public ReadOnly Property TotalPaymentsRightNow As Decimal
         Get
-            Dim ActualAmountPaidFromDisbursements As Decimal = Me.Disbursements.Sum(Function(x) (x.Payments.Sum(Function(y) y.Amount)))
-            Return ActualAmountPaidFromDisbursements
+            Return Me.Disbursements.Sum(Function(x) (x.Payments.Sum(Function(y) y.Amount)))
         End Get
     End Property
 
