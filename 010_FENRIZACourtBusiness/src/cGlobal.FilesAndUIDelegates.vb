@@ -376,15 +376,13 @@ Partial Public Class cGlobal
     Public Shared Function GetTypeByFullName(ByVal pcFullName As String) As Type
         ' Throws when the type is not found. Without an assembly-qualified name, only the calling
         ' assembly and mscorlib are searched.
-        Dim lType As Type = Type.GetType(pcFullName, True)
-        Return lType
+        Return Type.GetType(pcFullName, True)
     End Function
     Public Shared Function CreateInstance(ByVal pType As Type, ByVal pItems As Object()) As Object
         ' Looks up the type by full name, ignoring case, only in the application's own assembly,
         ' using public instance constructors that match pItems. A type from another assembly
         ' yields Nothing rather than an exception.
-        Dim lObject As Object = My.Application.GetType().Assembly.CreateInstance(pType.FullName, True, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, pItems, System.Globalization.CultureInfo.CurrentCulture, Nothing)
-        Return lObject
+        Return My.Application.GetType().Assembly.CreateInstance(pType.FullName, True, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, pItems, System.Globalization.CultureInfo.CurrentCulture, Nothing)
     End Function
 
 
