@@ -218,8 +218,7 @@ Public Class cLookups
         Dim lCmd As DbCommand = _DB.GetStoredProcCommand("LookupCodeDescriptionTable")
         lCmd.Parameters.Add(New SqlClient.SqlParameter("@LookupGroup", psLookupGroup))
         Dim dbResult As DataSet = _DB.GetDataSet(lCmd, False)
-        Dim dt As DataTable = dbResult.Tables(0)
-        Return dt
+        Return dbResult.Tables(0)
     End Function
 
 
@@ -228,8 +227,7 @@ Public Class cLookups
         Dim lCmd As DbCommand = _DB.GetStoredProcCommand("ActiveLookupCodeDescriptionTable")
         lCmd.Parameters.Add(New SqlClient.SqlParameter("@LookupGroup", psLookupGroup))
         Dim dbResult As DataSet = _DB.GetDataSet(lCmd, False)
-        Dim dt As DataTable = dbResult.Tables(0)
-        Return dt
+        Return dbResult.Tables(0)
     End Function
 
     Public Function GetComboList(ByVal psLookupGroup As String, ByVal psFieldName As String) As String 'Pipe Delimited
