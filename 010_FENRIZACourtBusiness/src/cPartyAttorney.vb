@@ -32,8 +32,7 @@ Public Class cPartyAttorneys
     ''' party collections do. It returns the count from the base loader.
     ''' </summary>
     Public Overrides Overloads Function Load() As Integer Implements ISubPartyCollectionClass.Load
-        Dim iCount As Integer = MyBase.Load("SELECT * FROM view_PartyAttorney WITH (NOLOCK)")
-        Return iCount
+        Return MyBase.Load("SELECT * FROM view_PartyAttorney WITH (NOLOCK)")
     End Function
     ''' <summary>
     ''' Each party goes to CloseGlobalParty before Clear. Clearing first would leave the loop
