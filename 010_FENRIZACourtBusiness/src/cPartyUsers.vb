@@ -78,11 +78,9 @@ Public Class cPartyUser
     ''' different results.
     ''' </summary>
     Public Shared Function EncryptPassword(ByVal psPassword As String, ByRef priSaltValue As Integer) As String
-        Dim sGlue As String = psPassword
         priSaltValue = Password.CreateRandomSalt()
-        Dim oPassword As New Password(sGlue, priSaltValue)
-        Dim sSaltedPassword As String = oPassword.ComputeSaltedHash()
-        Return sSaltedPassword
+        Dim oPassword As New Password(psPassword, priSaltValue)
+        Return oPassword.ComputeSaltedHash()
     End Function
 
     Public ReadOnly Property UserName() As String
