@@ -496,8 +496,7 @@ storeLP:
         Return _DB.CurrentUser.Rights.Permission(Me.GetRightName)
     End Function
     Public Function GetRightName() As String Implements ElvaRo.IRightsSupport.GetRightName
-        Dim name As String = Me.AccessRightName
-        Return name
+        Return Me.AccessRightName
     End Function
 #End Region
 
