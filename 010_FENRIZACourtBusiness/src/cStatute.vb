@@ -37,16 +37,14 @@ Public Class cStatute
 
     Public ReadOnly Property ChargeDegreeDescription() As String
         Get
-            Dim retVal As String = GlobalClass.Lookups.GetDescriptionForCode(ChargeDegree, "ChargeDegree")
-            Return retVal
+            Return GlobalClass.Lookups.GetDescriptionForCode(ChargeDegree, "ChargeDegree")
         End Get
     End Property
 
 
     Public ReadOnly Property ChargeLevelDescription() As String
         Get
-            Dim retVal As String = GlobalClass.Lookups.GetDescriptionForCode(ChargeLevel, "ChargeLevel")
-            Return retVal
+            Return GlobalClass.Lookups.GetDescriptionForCode(ChargeLevel, "ChargeLevel")
         End Get
     End Property
 
