@@ -698,8 +698,7 @@ Public Class cStorageItem
         sb.AppendLine("WHERE")
         sb.AppendLine("    c.CaseNumber = '{0}'")
         ' Single quotes are doubled for the SQL literal, and Nothing is treated as empty text.
-        Dim ssql As String = String.Format(sb.ToString, If(ptext, String.Empty).Replace("'", "''"))
-        Return ssql
+        Return String.Format(sb.ToString, If(ptext, String.Empty).Replace("'", "''"))
     End Function
 
     Public Shared Function CaseIDFromStorageItemID(pstorageItemID As Integer) As Integer
