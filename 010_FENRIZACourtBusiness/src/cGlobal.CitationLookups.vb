@@ -164,7 +164,6 @@ Partial Public Class cGlobal
         End If
 
         If Settings.BCCSExcludePaymentPlan Then
-            'Axon Case #2019-1065
             If CaseObject.PaymentPlans.Count > 0 Then
                 Message = $"Case Number: {CaseObject.CaseNumber} contains a payment plan."
                 Return True
@@ -276,14 +275,12 @@ Partial Public Class cGlobal
         End If
 
         If Settings.BCCSExcludeCasesSentToCollections Then
-            'Axon Case #2018-3031
             If CaseObject.SentToCollectionDate > Nothing OrElse CaseObject.SentToCollectionAmount > 0 OrElse
                CaseObject.SentToCollectionAgencyID > 0 Then
                 Message = $"Case Number: {CaseObject.CaseNumber} was sent to collections."
                 Return True
             End If
 
-            'Axon Case #2019-1065
             For Each plan As cPaymentPlan In CaseObject.PaymentPlans
                 If plan.SentToCollectionsDate > Nothing OrElse plan.SentToCollectionsAmount > 0 OrElse
                 CaseObject.SentToCollectionAgencyID > 0 Then
@@ -295,7 +292,6 @@ Partial Public Class cGlobal
         End If
 
         If CaseObject.ActiveProcess Then
-            'Axon Case #2018-3086 (checks for active process)
             For Each A In CaseObject.CaseProcessActions
                 If A.ProcessActionType IsNot Nothing AndAlso A.ProcessActionType.ExcludeFromBCCS AndAlso A.ActiveProcess Then
                     Message = $"Case Number: {CaseObject.CaseNumber} has an outstanding active process or warrant."
@@ -306,14 +302,12 @@ Partial Public Class cGlobal
         End If
 
         If Settings.BCCSExcludeCasesWithPIA Then
-            'Axon Case #2018-3486
             If CaseObject.PIACallDate > Nothing Then
                 Message = $"Case Number: {CaseObject.CaseNumber} has a Plea in Absentia."
                 Return True
             End If
         End If
 
-        'Axon Case #2018-4130
         If CaseObject.CourtType IsNot Nothing AndAlso Not CaseObject.CourtType.AllowPaymentsPriorToDisposition Then
             If Not CaseObject.CaseCharges.AllChargesDisposed Then
                 Message = $"Case Number: {CaseObject.CaseNumber} has undisposed charges."
