@@ -745,7 +745,7 @@ Public Class cQuerySaveHeader
 
     ''' <summary>
     ''' Function used in the autodocket when we need to grab the query save header to pass
-    ''' to the filter engine - SEE AutoDocketAccesor.vb line # 1776
+    ''' to the filter engine
     ''' </summary>
     ''' <param name="pCD">case docket</param>
     ''' <param name="pQuery">query</param>
