@@ -183,7 +183,7 @@ Public Class ImprintImageBackgroundWorker
                         ' own. The temp file is deleted even if the write or the read fails.
                         Dim fileName As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
                         Try
-                            File.WriteAllBytes(fileName, CType(CObj(Document.ImageToImprint), System.IO.MemoryStream).ToArray())
+                            File.WriteAllBytes(fileName, CType(Document.ImageToImprint, System.IO.MemoryStream).ToArray())
                             memStream = New IO.MemoryStream(File.ReadAllBytes(fileName))
                         Finally
                             File.Delete(fileName)
