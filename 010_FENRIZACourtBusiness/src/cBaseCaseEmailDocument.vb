@@ -316,7 +316,7 @@ Public MustInherit Class cBaseCaseEmailDocument
                 _FKT_CaseDocumentServices.ParentItem = Me
                 ' This cast throws InvalidCastException unless the instance is a
                 ' cCaseEmailDocument.
-                _FKT_CaseDocumentServices.ParentCaseEmailDocument = CType(CObj(Me), cCaseEmailDocument)
+                _FKT_CaseDocumentServices.ParentCaseEmailDocument = CType(Me, cCaseEmailDocument)
                 InitChildClass(_FKT_CaseDocumentServices)
             End If
             Return _FKT_CaseDocumentServices
