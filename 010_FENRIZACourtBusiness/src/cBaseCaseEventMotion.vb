@@ -101,7 +101,7 @@ Public MustInherit Class cBaseCaseEventMotion
         Get
             ' This is Nothing when the row has no parent collection. It fails the cast when
             ' the parent collection is of any type other than cCaseEventMotions.
-            Return CType(CObj(ParentCollection), cCaseEventMotions)
+            Return CType(ParentCollection, cCaseEventMotions)
         End Get
     End Property
 
