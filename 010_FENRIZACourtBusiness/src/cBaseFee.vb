@@ -1103,7 +1103,7 @@ Public MustInherit Class cBaseFee
                 _FKT_CourtTypeFees.ParentItem = Me
                 ' The cast goes through Object because cBaseFee is not statically a cFee. An
                 ' instance of any other subclass throws InvalidCastException here.
-                _FKT_CourtTypeFees.ParentFee = CType(CObj(Me), cFee)
+                _FKT_CourtTypeFees.ParentFee = CType(Me, cFee)
                 ' ParentItem and ParentFee are assigned first, so both are already in place
                 ' when InitChildClass runs.
                 InitChildClass(_FKT_CourtTypeFees)
@@ -1151,7 +1151,7 @@ Public MustInherit Class cBaseFee
                 ' Every Collection, once created, must call initChildClass()
                 _FKT_FeeAmountPossibles.ParentItem = Me
                 ' The cast throws for any subclass other than cFee.
-                _FKT_FeeAmountPossibles.ParentFee = CType(CObj(Me), cFee)
+                _FKT_FeeAmountPossibles.ParentFee = CType(Me, cFee)
                 InitChildClass(_FKT_FeeAmountPossibles)
             End If
 
@@ -1196,7 +1196,7 @@ Public MustInherit Class cBaseFee
                 ' Every Collection, once created, must call initChildClass()
                 _FKT_FeeDisbursements.ParentItem = Me
                 ' The cast throws for any subclass other than cFee.
-                _FKT_FeeDisbursements.ParentFee = CType(CObj(Me), cFee)
+                _FKT_FeeDisbursements.ParentFee = CType(Me, cFee)
                 InitChildClass(_FKT_FeeDisbursements)
             End If
 
