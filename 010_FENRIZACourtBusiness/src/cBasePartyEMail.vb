@@ -126,7 +126,7 @@ Public MustInherit Class cBasePartyEMail
                 Me._FKT_CasePartyEmailAddresss = Nothing
                 ' ValueChanged runs before the field is assigned, so it receives the old value and
                 ' the new one.
-                ValueChanged("PartyEMailID", CObj(_PartyEMailID), CObj(Value))
+                ValueChanged("PartyEMailID", _PartyEMailID, Value)
                 _PartyEMailID = Value
                 ' The event is skipped while _bSuppressDirty is set, but ValueChanged and the
                 ' assignment above still run. Every field setter follows this order.
@@ -147,7 +147,7 @@ Public MustInherit Class cBasePartyEMail
             ' The setters act only on a real change. Assigning the current value records nothing
             ' and raises no event.
             If _PartyID <> Value Then
-                ValueChanged("PartyID", CObj(_PartyID), CObj(Value))
+                ValueChanged("PartyID", _PartyID, Value)
                 _PartyID = Value
                 If Not _bSuppressDirty Then RaiseEvent PartyIDChanged(Me, System.EventArgs.Empty)
             End If
@@ -170,7 +170,7 @@ Public MustInherit Class cBasePartyEMail
                 ' empty field does nothing, while assigning it to a non-empty field reaches
                 ' Value.Length.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
-                ValueChanged("EMailType", CObj(_EMailType), CObj(Value))
+                ValueChanged("EMailType", _EMailType, Value)
                 ' The stored value is trimmed, but the comparison, the length check and
                 ' ValueChanged all use the untrimmed value. Example: with "Home" stored, setting
                 ' "Home " passes the inequality test, logs "Home" to "Home ", stores "Home" again
@@ -192,7 +192,7 @@ Public MustInherit Class cBasePartyEMail
         Set(ByVal Value As String)
             If _EMailAddress <> Value Then
                 If Value.Length > 100 Then Throw New MaxLengthExceededException(Value, 100, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
-                ValueChanged("EMailAddress", CObj(_EMailAddress), CObj(Value))
+                ValueChanged("EMailAddress", _EMailAddress, Value)
                 ' As with EMailType, the 100-character limit applies to the untrimmed value, while
                 ' the trimmed value is what gets stored.
                 _EMailAddress = Value.Trim
@@ -211,7 +211,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As Boolean)
             If _Active <> Value Then
-                ValueChanged("Active", CObj(_Active), CObj(Value))
+                ValueChanged("Active", _Active, Value)
                 _Active = Value
                 If Not _bSuppressDirty Then RaiseEvent ActiveChanged(Me, System.EventArgs.Empty)
             End If
@@ -228,7 +228,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As Int32)
             If _CreatedWithinCaseID <> Value Then
-                ValueChanged("CreatedWithinCaseID", CObj(_CreatedWithinCaseID), CObj(Value))
+                ValueChanged("CreatedWithinCaseID", _CreatedWithinCaseID, Value)
                 _CreatedWithinCaseID = Value
                 If Not _bSuppressDirty Then RaiseEvent CreatedWithinCaseIDChanged(Me, System.EventArgs.Empty)
             End If
@@ -245,7 +245,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As Int32)
             If _CreateByUserID <> Value Then
-                ValueChanged("CreateByUserID", CObj(_CreateByUserID), CObj(Value))
+                ValueChanged("CreateByUserID", _CreateByUserID, Value)
                 _CreateByUserID = Value
                 If Not _bSuppressDirty Then RaiseEvent CreateByUserIDChanged(Me, System.EventArgs.Empty)
             End If
@@ -262,7 +262,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As DateTime)
             If _CreateDate <> Value Then
-                ValueChanged("CreateDate", CObj(_CreateDate), CObj(Value))
+                ValueChanged("CreateDate", _CreateDate, Value)
                 _CreateDate = Value
                 If Not _bSuppressDirty Then RaiseEvent CreateDateChanged(Me, System.EventArgs.Empty)
             End If
@@ -279,7 +279,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As Int32)
             If _ModifyByUserID <> Value Then
-                ValueChanged("ModifyByUserID", CObj(_ModifyByUserID), CObj(Value))
+                ValueChanged("ModifyByUserID", _ModifyByUserID, Value)
                 _ModifyByUserID = Value
                 If Not _bSuppressDirty Then RaiseEvent ModifyByUserIDChanged(Me, System.EventArgs.Empty)
             End If
@@ -296,7 +296,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As DateTime)
             If _ModifyDate <> Value Then
-                ValueChanged("ModifyDate", CObj(_ModifyDate), CObj(Value))
+                ValueChanged("ModifyDate", _ModifyDate, Value)
                 _ModifyDate = Value
                 If Not _bSuppressDirty Then RaiseEvent ModifyDateChanged(Me, System.EventArgs.Empty)
             End If
@@ -313,7 +313,7 @@ Public MustInherit Class cBasePartyEMail
         End Get
         Set(ByVal Value As DateTime)
             If _UnsubscribeDate <> Value Then
-                ValueChanged("UnsubscribeDate", CObj(_UnsubscribeDate), CObj(Value))
+                ValueChanged("UnsubscribeDate", _UnsubscribeDate, Value)
                 _UnsubscribeDate = Value
                 If Not _bSuppressDirty Then RaiseEvent UnsubscribeDateChanged(Me, System.EventArgs.Empty)
             End If
