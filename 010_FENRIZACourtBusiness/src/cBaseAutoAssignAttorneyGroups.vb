@@ -26,7 +26,7 @@ Public MustInherit Class cBaseAutoAssignAttorneyGroups : Inherits FENRIZABaseCla
   End Property
 
   Public Sub New(ByVal pDB As FENRIZADataBase, ByVal pGlobal As cGlobal)
-    MyBase.New(CType(pDB, FENRIZADataBase))
+    MyBase.New(pDB)
     'there are cases where this gets passed as a Nothing reference because it is a Global already
     'just assigning the PasedIn to the global could cause a race condition....
     If Not pGlobal Is Nothing AndAlso Not pGlobal Is CourtDataLayer.GlobalsShared Then _GlobalClass = pGlobal
