@@ -67,7 +67,7 @@ Public MustInherit Class cBaseStorageLocation
         End If
         ' As with the globals, _DB_ is replaced only for a non-shared, non-null database.
         ' Otherwise the base class's choice stands.
-        If pDB IsNot DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = DirectCast(pDB, FENRIZADataBase)
+        If pDB IsNot DataBaseShared AndAlso pDB IsNot Nothing Then _DB_ = pDB
         Init()
     End Sub
 
