@@ -48,7 +48,7 @@ Imports System.Linq
         ' and table name are joined into the text.
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCodeID = @DocketCodeID")
         Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@DocketCodeID", CObj(pDocketCodeID)))
+            dbc01.Parameters.Add(_DB.Param("@DocketCodeID", pDocketCodeID))
             ' The result of Load is passed straight back to the caller unchanged.
             LoadByDocketCodeID = Load(dbc01)
         End Using
@@ -60,7 +60,7 @@ Imports System.Linq
     <IndexInfoItem("IX_tblDocketCode_DocketCode", "", False, False, False, "tblDocketCode", "DocketCode"), System.ComponentModel.Description("Load a collection based on the IX_tblDocketCode_DocketCode index on the DocketCode column"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByDocketCode(pDocketCode As String) As Integer
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode")
         Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@DocketCode", CObj(pDocketCode)))
+            dbc01.Parameters.Add(_DB.Param("@DocketCode", pDocketCode))
             LoadByDocketCode = Load(dbc01)
         End Using
     End Function
@@ -72,8 +72,8 @@ Imports System.Linq
         ' A row must match both the code and the group.
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode AND DocketCodeGroup = @DocketCodeGroup")
         Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@DocketCode", CObj(pDocketCode)))
-            dbc01.Parameters.Add(_DB.Param("@DocketCodeGroup", CObj(pDocketCodeGroup)))
+            dbc01.Parameters.Add(_DB.Param("@DocketCode", pDocketCode))
+            dbc01.Parameters.Add(_DB.Param("@DocketCodeGroup", pDocketCodeGroup))
             LoadByDocketCodeDocketCodeGroup = Load(dbc01)
         End Using
     End Function
@@ -84,7 +84,7 @@ Imports System.Linq
     <IndexInfoItem("IX_CourtID_1", "", False, False, False, "tblDocketCode", "CourtID"), System.ComponentModel.Description("Load a collection based on the IX_CourtID_1 index on the CourtID column"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByCourtID(pCourtID As Integer) As Integer
         Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE CourtID = @CourtID")
         Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@CourtID", CObj(pCourtID)))
+            dbc01.Parameters.Add(_DB.Param("@CourtID", pCourtID))
             LoadByCourtID = Load(dbc01)
         End Using
     End Function
