@@ -46,11 +46,11 @@ Imports System.Linq
         ' NOLOCK lets SQL Server return rows from uncommitted transactions, so a load can see
         ' changes that are later rolled back. Only the id goes in as a parameter; the field list
         ' and table name are joined into the text.
-        Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCodeID = @DocketCodeID")
-        Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@DocketCodeID", pDocketCodeID))
+        Dim sSQL As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCodeID = @DocketCodeID")
+        Using cmd As DbCommand = _DB.GetCommand(sSQL)
+            cmd.Parameters.Add(_DB.Param("@DocketCodeID", pDocketCodeID))
             ' The result of Load is passed straight back to the caller unchanged.
-            LoadByDocketCodeID = Load(dbc01)
+            LoadByDocketCodeID = Load(cmd)
         End Using
     End Function
     ''' <summary>
@@ -58,10 +58,10 @@ Imports System.Linq
     ''' </summary>
     ''' 
     <IndexInfoItem("IX_tblDocketCode_DocketCode", "", False, False, False, "tblDocketCode", "DocketCode"), System.ComponentModel.Description("Load a collection based on the IX_tblDocketCode_DocketCode index on the DocketCode column"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByDocketCode(pDocketCode As String) As Integer
-        Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode")
-        Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@DocketCode", pDocketCode))
-            LoadByDocketCode = Load(dbc01)
+        Dim sSQL As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode")
+        Using cmd As DbCommand = _DB.GetCommand(sSQL)
+            cmd.Parameters.Add(_DB.Param("@DocketCode", pDocketCode))
+            LoadByDocketCode = Load(cmd)
         End Using
     End Function
     ''' <summary>
@@ -70,11 +70,11 @@ Imports System.Linq
     ''' 
     <IndexInfoItem("IX_tblDocketCode_DocketCode_DocketCodeGroup", "", False, False, False, "tblDocketCode", "DocketCode,DocketCodeGroup"), System.ComponentModel.Description("Load a collection based on the IX_tblDocketCode_DocketCode_DocketCodeGroup index on the DocketCode,DocketCodeGroup columns"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByDocketCodeDocketCodeGroup(pDocketCode As String, pDocketCodeGroup As String) As Integer
         ' A row must match both the code and the group.
-        Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode AND DocketCodeGroup = @DocketCodeGroup")
-        Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@DocketCode", pDocketCode))
-            dbc01.Parameters.Add(_DB.Param("@DocketCodeGroup", pDocketCodeGroup))
-            LoadByDocketCodeDocketCodeGroup = Load(dbc01)
+        Dim sSQL As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE DocketCode = @DocketCode AND DocketCodeGroup = @DocketCodeGroup")
+        Using cmd As DbCommand = _DB.GetCommand(sSQL)
+            cmd.Parameters.Add(_DB.Param("@DocketCode", pDocketCode))
+            cmd.Parameters.Add(_DB.Param("@DocketCodeGroup", pDocketCodeGroup))
+            LoadByDocketCodeDocketCodeGroup = Load(cmd)
         End Using
     End Function
     ''' <summary>
@@ -82,10 +82,10 @@ Imports System.Linq
     ''' </summary>
     ''' 
     <IndexInfoItem("IX_CourtID_1", "", False, False, False, "tblDocketCode", "CourtID"), System.ComponentModel.Description("Load a collection based on the IX_CourtID_1 index on the CourtID column"), System.ComponentModel.Category("IndexBasedLoadBy")> Public Overridable Function LoadByCourtID(pCourtID As Integer) As Integer
-        Dim str02 As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE CourtID = @CourtID")
-        Using dbc01 As DbCommand = _DB.GetCommand(str02)
-            dbc01.Parameters.Add(_DB.Param("@CourtID", pCourtID))
-            LoadByCourtID = Load(dbc01)
+        Dim sSQL As String = ("SELECT " + GetCSVListofDBFields() + " FROM " + GetTableName() + " WITH (NOLOCK) WHERE CourtID = @CourtID")
+        Using cmd As DbCommand = _DB.GetCommand(sSQL)
+            cmd.Parameters.Add(_DB.Param("@CourtID", pCourtID))
+            LoadByCourtID = Load(cmd)
         End Using
     End Function
     ''' <summary>
