@@ -446,14 +446,14 @@ Partial Public MustInherit Class cBaseSettings
     ''' </summary>
     <IndexInfoItem("IX_tblSetting_SettingKey", "", False, False, False, "tblSetting", "SettingKey"), Description("Load a collection based on the IX_tblSetting_SettingKey index on the SettingKey column"), Category("IndexBasedLoadBy")> _
     Public Overridable Function LoadBySettingKey(ByVal pSettingKey As String) As Integer
-        Dim b As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SettingKey = @SettingKey"
-        Dim c As System.Data.Common.DbCommand = Me._DB.GetCommand(b)
-        c.Parameters.Add(Me._DB.Param("@SettingKey", pSettingKey))
-        Dim d As Integer = MyBase.Load(c)
+        Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SettingKey = @SettingKey"
+        Dim cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
+        cmd.Parameters.Add(Me._DB.Param("@SettingKey", pSettingKey))
+        Dim iCount As Integer = MyBase.Load(cmd)
         ' Disposed only after Load has run the command; moving this earlier would hand Load a
         ' disposed command.
-        c.Dispose()
-        Return d
+        cmd.Dispose()
+        Return iCount
     End Function
 
     ''' <summary>
@@ -462,12 +462,12 @@ Partial Public MustInherit Class cBaseSettings
     ''' </summary>
     <IndexInfoItem("PK_tblSetting", "", True, True, True, "tblSetting", "SettingID"), Description("Load a collection based on the PK_tblSetting index on the SettingID column (PRIMARY KEY)"), Category("IndexBasedLoadBy")> _
     Public Overridable Function LoadBySettingID(ByVal pSettingID As Integer) As Integer
-        Dim b As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SettingID = @SettingID"
-        Dim c As System.Data.Common.DbCommand = Me._DB.GetCommand(b)
-        c.Parameters.Add(Me._DB.Param("@SettingID", pSettingID))
-        Dim d As Integer = MyBase.Load(c)
-        c.Dispose()
-        Return d
+        Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE SettingID = @SettingID"
+        Dim cmd As System.Data.Common.DbCommand = Me._DB.GetCommand(sSQL)
+        cmd.Parameters.Add(Me._DB.Param("@SettingID", pSettingID))
+        Dim iCount As Integer = MyBase.Load(cmd)
+        cmd.Dispose()
+        Return iCount
     End Function
 
 #End Region
