@@ -58,11 +58,11 @@ Imports System.ComponentModel
         ' loaded.
         Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseID = @CaseID"
 
-        Dim q As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
-        q.Parameters.Add(_DB.Param("@CaseID", pCaseID))
+        Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+        cmd.Parameters.Add(_DB.Param("@CaseID", pCaseID))
 
-        Dim iRecCount As Integer = Load(q)
-        q.Dispose()
+        Dim iRecCount As Integer = Load(cmd)
+        cmd.Dispose()
         Return iRecCount
     End Function
     <IndexInfoItem("PK_tblCaseAlert", "", True, True, True, "tblCaseAlert", "CaseAlertID")> <Description("Load a collection based on the PK_tblCaseAlert index on the CaseAlertID column (PRIMARY KEY)")> <Category("IndexBasedLoadBy")> Public Overridable Function LoadByCaseAlertID(ByVal pCaseAlertID As Integer) As Integer
@@ -70,11 +70,11 @@ Imports System.ComponentModel
         ' Filters on the primary key, so at most one row loads.
         Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CaseAlertID = @CaseAlertID"
 
-        Dim q As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
-        q.Parameters.Add(_DB.Param("@CaseAlertID", pCaseAlertID))
+        Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+        cmd.Parameters.Add(_DB.Param("@CaseAlertID", pCaseAlertID))
 
-        Dim iRecCount As Integer = Load(q)
-        q.Dispose()
+        Dim iRecCount As Integer = Load(cmd)
+        cmd.Dispose()
         Return iRecCount
     End Function
 #End Region
