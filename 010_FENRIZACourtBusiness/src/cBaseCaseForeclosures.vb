@@ -61,12 +61,12 @@ Public MustInherit Class cBaseCaseForeclosures
     Public Overridable Function LoadByCaseForeclosureID(ByVal pCaseForeclosureID As Integer) As Integer
         ' The key is bound as a parameter. WITH (NOLOCK) lets this read see rows that other
         ' transactions have not committed.
-        Dim s As String = "SELECT " & GetCSVListofDBFields() & " FROM " & Me.GetTableName & " WITH (NOLOCK) WHERE CaseForeclosureID = @CaseForeclosureID"
-        Dim c As System.Data.Common.DbCommand = _DB.GetCommand(s)
-        c.Parameters.Add(_DB.Param("@CaseForeclosureID", pCaseForeclosureID))
+        Dim sSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & Me.GetTableName & " WITH (NOLOCK) WHERE CaseForeclosureID = @CaseForeclosureID"
+        Dim cmd As System.Data.Common.DbCommand = _DB.GetCommand(sSQL)
+        cmd.Parameters.Add(_DB.Param("@CaseForeclosureID", pCaseForeclosureID))
         ' Primary key lookup, so at most one row can match. Returns whatever Load returns.
-        LoadByCaseForeclosureID = Me.Load(c)
-        c.Dispose()
+        LoadByCaseForeclosureID = Me.Load(cmd)
+        cmd.Dispose()
     End Function
 
     ''' <summary>
