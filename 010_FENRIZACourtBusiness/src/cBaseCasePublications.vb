@@ -59,16 +59,16 @@ Public MustInherit Class cBaseCasePublications
   <Description("Load a collection based on the PK_tblCasePublication index on the CasePublicationID column (PRIMARY KEY)"),
    Category("IndexBasedLoadBy")>
   Public Overridable Function LoadByCasePublicationID(ByVal pCasePublicationID As Integer) As Integer
-    Dim T As String
+    Dim sSQL As String
     ' The key is passed as a parameter rather than concatenated into the text. NOLOCK reads
     ' without taking shared locks, so rows from uncommitted transactions can be returned.
-    T = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CasePublicationID = @CasePublicationID"
-    Dim C As DbCommand
-    C = _DB.GetCommand(T)
-    C.Parameters.Add(_DB.Param("@CasePublicationID", pCasePublicationID))
+    sSQL = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CasePublicationID = @CasePublicationID"
+    Dim cmd As DbCommand
+    cmd = _DB.GetCommand(sSQL)
+    cmd.Parameters.Add(_DB.Param("@CasePublicationID", pCasePublicationID))
     ' The result is whatever Load returns; the command is disposed only after loading finishes.
-    LoadByCasePublicationID = Load(C)
-    C.Dispose()
+    LoadByCasePublicationID = Load(cmd)
+    cmd.Dispose()
   End Function
 
 #End Region
