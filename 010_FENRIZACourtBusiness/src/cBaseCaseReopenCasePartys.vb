@@ -93,12 +93,12 @@ Public MustInherit Class cBaseCaseReopenCasePartys
 		lCmd.Parameters.Add(_DB.Param("@CaseReopenCasePartyID", pCaseReopenCasePartyID))
 
 		' The value from Load is returned unchanged.
-		Dim X As Integer = Load(lCmd)
+		Dim lCount As Integer = Load(lCmd)
 
 		'Clean up the command object
 		lCmd.Dispose()
 
-		Return X
+		Return lCount
 
 	End Function
 
