@@ -182,9 +182,9 @@ Public MustInherit Class cBaseTransactions
     <ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByAgentID(ByVal pAgentID As Integer) As cTransaction
         ' Localized Delegate to capture AgentID
-        Dim y = (Function(x As cTransaction) x.AgentID = pAgentID)
+        Dim predicate = (Function(x As cTransaction) x.AgentID = pAgentID)
          ' Pass our function as Argument to Where(..) clause defining the Capture Delegate Function() x.AgentID = pAgentID
-        Return Me.Where(y).FirstOrDefault
+        Return Me.Where(predicate).FirstOrDefault
     End Function
 
     ''' <summary>
@@ -194,9 +194,9 @@ Public MustInherit Class cBaseTransactions
     <ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByCashierByUserID(ByVal pCashierByUserID As Integer) As cTransaction
         ' Localized Delegate to capture CashierByUserID
-        Dim y = (Function(x As cTransaction) x.CashierByUserID = pCashierByUserID)
+        Dim predicate = (Function(x As cTransaction) x.CashierByUserID = pCashierByUserID)
          ' Pass our function as Argument to Where(..) clause defining the Capture Delegate Function() x.CashierByUserID = pCashierByUserID
-        Return Me.Where(y).FirstOrDefault
+        Return Me.Where(predicate).FirstOrDefault
     End Function
 
     ''' <summary>
@@ -206,9 +206,9 @@ Public MustInherit Class cBaseTransactions
     <ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByPaymentPlanID(ByVal pPaymentPlanID As Integer) As cTransaction
         ' Localized Delegate to capture PaymentPlanID
-        Dim y = (Function(x As cTransaction) x.PaymentPlanID = pPaymentPlanID)
+        Dim predicate = (Function(x As cTransaction) x.PaymentPlanID = pPaymentPlanID)
          ' Pass our function as Argument to Where(..) clause defining the Capture Delegate Function() x.PaymentPlanID = pPaymentPlanID
-        Return Me.Where(y).FirstOrDefault
+        Return Me.Where(predicate).FirstOrDefault
     End Function
 
     ''' <summary>
@@ -218,9 +218,9 @@ Public MustInherit Class cBaseTransactions
     <ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByVoidByUserID(ByVal pVoidByUserID As Integer) As cTransaction
         ' Localized Delegate to capture VoidByUserID
-        Dim y = (Function(x As cTransaction) x.VoidByUserID = pVoidByUserID)
+        Dim predicate = (Function(x As cTransaction) x.VoidByUserID = pVoidByUserID)
          ' Pass our function as Argument to Where(..) clause defining the Capture Delegate Function() x.VoidByUserID = pVoidByUserID
-        Return Me.Where(y).FirstOrDefault
+        Return Me.Where(predicate).FirstOrDefault
     End Function
 
     ''' <summary>
@@ -230,9 +230,9 @@ Public MustInherit Class cBaseTransactions
     <ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByTransactionID(ByVal pTransactionID As Integer) As cTransaction
         ' Localized Delegate to capture TransactionID
-        Dim y = (Function(x As cTransaction) x.TransactionID = pTransactionID)
+        Dim predicate = (Function(x As cTransaction) x.TransactionID = pTransactionID)
          ' Pass our function as Argument to Where(..) clause defining the Capture Delegate Function() x.TransactionID = pTransactionID
-        Return Me.Where(y).FirstOrDefault
+        Return Me.Where(predicate).FirstOrDefault
     End Function
 
 #End Region
