@@ -329,7 +329,7 @@ Public Class cFeeCalc
         ' fine first. Pass 2 runs only PercentOfRemainingFineAmountWithExceptions, so it sees what
         ' pass 1 left in calcbasefine_remaining. Pass 3 runs every other type. Moving a type
         ' between passes changes which amounts it sees.
-        For byppass = 1 To 3
+        For pass = 1 To 3
             For d = 0 To DisbursementPriorities.Count - 1
                 lastdisbursementpriority = DisbursementPriorities(d)
 
@@ -338,7 +338,7 @@ Public Class cFeeCalc
                     If MasterGLID = 0 Then
 
                         If disb.FeeDisb.DisbursementPriority = lastdisbursementpriority Then
-                            Select Case byppass
+                            Select Case pass
                                 Case 1
                                     Select Case disb.FeeDisb.FeeCalculationType
                                         Case eFeeDisbursementCalcType.BaseFineAmount, eFeeDisbursementCalcType.PercentOnBaseFineMultipleCounts, eFeeDisbursementCalcType.PercentOnStatuteFineMultipleCounts
