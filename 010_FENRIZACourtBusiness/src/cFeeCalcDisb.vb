@@ -114,11 +114,11 @@ Public Class cFeeCalcMinMax
     Private Sub Parse(pstr As String)
         Dim prs() As String = pstr.Split("~".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
         For ips As Integer = 0 To prs.Length - 1
-            Dim boundry() As String = prs(ips).Split("|".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-            If boundry.Length = 2 Then
+            Dim boundary() As String = prs(ips).Split("|".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+            If boundary.Length = 2 Then
                 Dim val As Decimal = 0
-                Decimal.TryParse(boundry(1), val)
-                Select Case boundry(0).ToLower
+                Decimal.TryParse(boundary(1), val)
+                Select Case boundary(0).ToLower
                     Case "min"
                         Me.Min = val
                     Case "max"
