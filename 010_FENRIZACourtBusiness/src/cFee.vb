@@ -399,13 +399,13 @@ Public Overrides Function Validate(Optional ByVal parser As ElvaRo.FENRIZAParser
 
     Dim lJurisdictionID As Integer = 0
     Dim lAgencyID As Integer = 0
-    Dim jurisdications = FeeDisbursements.Select(Function(x) x.JurisdictionID).Distinct.ToList
+    Dim jurisdictionIDs = FeeDisbursements.Select(Function(x) x.JurisdictionID).Distinct.ToList
 
     Dim agencies = FeeDisbursements.Select(Function(x) x.AgencyID).Distinct.ToList
 
     ' Every jurisdiction and agency pair found among the disbursements is checked, including
     ' zero IDs. Codes are added to the message only for positive IDs.
-    For Each jurisdictionID In jurisdications
+    For Each jurisdictionID In jurisdictionIDs
         lJurisdictionID = jurisdictionID
         For Each agencyID In agencies
             lAgencyID = agencyID
