@@ -337,8 +337,8 @@ Partial Public Class cGlobal
             If FieldDefaultManager IsNot Nothing Then
                 ' Each field default entry is disposed before the dictionary is cleared and
                 ' InstantiateFieldDefaults builds them again.
-                For Each tableaname In FieldDefaultManager.Keys
-                    FieldDefaultManager(tableaname).Dispose()
+                For Each tableName In FieldDefaultManager.Keys
+                    FieldDefaultManager(tableName).Dispose()
                 Next
                 FieldDefaultManager.Clear()
             End If
