@@ -936,15 +936,15 @@ Partial Public Class cGlobal
             ' The value -1 means "not yet computed". When no fee has any disbursement the field
             ' stays at -1, so every later read runs the query again.
             If _interestpaymentpriority = -1 Then
-                Dim feedibersements As List(Of Int16) = Me.Fees.SelectMany(Function(x) x.FeeDisbursements).Select(Function(x) CShort(x.PaymentPriority)).Distinct().OrderByDescending(Function(x) x).ToList()
-                If feedibersements.Count > 0 Then
+                Dim disbursementPriorities As List(Of Int16) = Me.Fees.SelectMany(Function(x) x.FeeDisbursements).Select(Function(x) CShort(x.PaymentPriority)).Distinct().OrderByDescending(Function(x) x).ToList()
+                If disbursementPriorities.Count > 0 Then
                     ' The result is one above the highest disbursement priority across all fees.
                     ' For example, priorities 1, 3 and 5 give 6. The sum is computed as Integer,
                     ' so a highest priority of 32767 makes CShort throw an OverflowException.
-                    _interestpaymentpriority = CShort(feedibersements(0) + 1)
+                    _interestpaymentpriority = CShort(disbursementPriorities(0) + 1)
                 End If
-                feedibersements.Clear()
-                feedibersements = Nothing
+                disbursementPriorities.Clear()
+                disbursementPriorities = Nothing
             End If
             Return _interestpaymentpriority
         End Get
