@@ -491,35 +491,35 @@ Partial Public Class cGlobal
             Dim ret As String = String.Empty
             ' This conversion sits outside the Try, so a DBNull CreateByUserID throws. The
             ' lookup order matches CreatedStamp.
-            Dim createddbyID As Integer = Convert.ToInt32(baseItem.FieldByName("CreateByUserID"))
+            Dim createdbyID As Integer = Convert.ToInt32(baseItem.FieldByName("CreateByUserID"))
 
 
             Try
-                If PartyClerks.Contains(createddbyID) Then
-                    If Not PartyClerks(createddbyID).UserLogin = String.Empty Then
-                        ret = PartyClerks(createddbyID).UserLogin
-                    ElseIf Not PartyClerks(createddbyID).PartyCode = String.Empty Then
-                        ret = PartyClerks(createddbyID).PartyCode
+                If PartyClerks.Contains(createdbyID) Then
+                    If Not PartyClerks(createdbyID).UserLogin = String.Empty Then
+                        ret = PartyClerks(createdbyID).UserLogin
+                    ElseIf Not PartyClerks(createdbyID).PartyCode = String.Empty Then
+                        ret = PartyClerks(createdbyID).PartyCode
                     Else
-                        ret = PartyClerks(createddbyID).DisplayName
+                        ret = PartyClerks(createdbyID).DisplayName
                     End If
 
-                ElseIf PartyUsers.Contains(createddbyID) Then
-                    If Not PartyUsers(createddbyID).UserLogin = String.Empty Then
-                        ret = PartyUsers(createddbyID).UserLogin
-                    ElseIf Not PartyUsers(createddbyID).PartyCode = String.Empty Then
-                        ret = PartyUsers(createddbyID).PartyCode
+                ElseIf PartyUsers.Contains(createdbyID) Then
+                    If Not PartyUsers(createdbyID).UserLogin = String.Empty Then
+                        ret = PartyUsers(createdbyID).UserLogin
+                    ElseIf Not PartyUsers(createdbyID).PartyCode = String.Empty Then
+                        ret = PartyUsers(createdbyID).PartyCode
                     Else
-                        ret = PartyUsers(createddbyID).DisplayName
+                        ret = PartyUsers(createdbyID).DisplayName
                     End If
                 Else
-                    ret = createddbyID.ToString
+                    ret = createdbyID.ToString
                 End If
 
             Catch ex As Exception
                 ' Some CreateByID records in the CY_Transaction table should have no associated Person record but they do.
                 ' example: TransactionID = 1748147
-                ret = createddbyID.ToString
+                ret = createdbyID.ToString
             End Try
             Return ret
         End Get
