@@ -494,7 +494,7 @@ Partial Public Class cGlobal
             _connstring = Database.GetConnectionStringFull()
             Dim bgw As New BackgroundWorker
             AddHandler bgw.DoWork, AddressOf StartAsyncLoadSortedLookups
-            AddHandler bgw.RunWorkerCompleted, AddressOf EndAsynLoadSortedLookups
+            AddHandler bgw.RunWorkerCompleted, AddressOf EndAsyncLoadSortedLookups
             bgw.RunWorkerAsync()
         End If
     End Sub
@@ -507,11 +507,11 @@ Partial Public Class cGlobal
     ''' Detaches both handlers and disposes the worker once the fill finishes.
     ''' SortedLookups_Fill catches its own errors, so e.Error is not expected to carry one.
     ''' </summary>
-    Private Sub EndAsynLoadSortedLookups(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub EndAsyncLoadSortedLookups(sender As Object, e As RunWorkerCompletedEventArgs)
         Dim bgw As BackgroundWorker = TryCast(sender, BackgroundWorker)
         If bgw IsNot Nothing Then
             RemoveHandler bgw.DoWork, AddressOf StartAsyncLoadSortedLookups
-            RemoveHandler bgw.RunWorkerCompleted, AddressOf EndAsynLoadSortedLookups
+            RemoveHandler bgw.RunWorkerCompleted, AddressOf EndAsyncLoadSortedLookups
             bgw.Dispose()
         End If
         bgw = Nothing
