@@ -1188,7 +1188,7 @@ Public Class cMasterFinancial
     Private Function RemoveRelatedFeesPerCaseFee(ByVal pGlobals As cGlobal, ByVal pbAddRelatedFees As Boolean) As Boolean
         Dim lbRemoved As Boolean = False
         If Not pbAddRelatedFees OrElse GlobalPayments.Count = 0 Then Return False
-        Dim feessfromconundrumnULL As New List(Of cFeeThumbnail)
+        Dim relatedFeesToRemove As New List(Of cFeeThumbnail)
         Dim ServiceFeeIDs As List(Of Int32) = Nothing
         Dim processedFeeThumbs As New List(Of cFeeThumbnail)
         For Each cCase As cCaseMasterFinancial In Me
@@ -1199,7 +1199,7 @@ Public Class cMasterFinancial
                         If ServiceFeeIDs.Count > 0 Then
                             For Each ffee As cFeeThumbnail In Me(-1).Fees
                                 If ffee.RelatedParentObjectID = Fee.CaseFeeID AndAlso ffee.RelatedParentObjectCaseID = Fee.CaseID AndAlso ffee.RelatedParentObjectType Is GetType(cFeeThumbnail) Then
-                                    feessfromconundrumnULL.Add(ffee)
+                                    relatedFeesToRemove.Add(ffee)
                                 End If
                             Next
                         End If
@@ -1207,7 +1207,7 @@ Public Class cMasterFinancial
                 Next
             End If
         Next
-        For Each ffee As cFeeThumbnail In feessfromconundrumnULL
+        For Each ffee As cFeeThumbnail In relatedFeesToRemove
             ffee.RaiseTheRemoveMeEvent(True)
             Me(-1).Fees.Remove(ffee.CaseFeeID)
             ' Only parents with a real case have a cap to give back.
@@ -1218,7 +1218,7 @@ Public Class cMasterFinancial
             ffee.Dispose()
             lbRemoved = True
         Next
-        feessfromconundrumnULL.Clear()
+        relatedFeesToRemove.Clear()
         If ServiceFeeIDs IsNot Nothing Then ServiceFeeIDs.Clear()
         Return lbRemoved
     End Function
