@@ -1055,7 +1055,7 @@ Public Class cPaymentPlan
          ' this means that this is not a resplit and we are using default split. If the last schedule was paid in full
          ' we just look at the next schedule record not paid in full yet.
          Dim pps As cPaymentPlanSchedule = Nothing
-         Dim amtSsplitFromUi As Decimal = 0.00
+         Dim amtSplitFromUi As Decimal = 0.00
          Me.PaymentPlanSchedules.Sort("PaymentDueDate")
 
          ' The next schedule is the first one with nothing paid; failing that, the first one
@@ -1078,10 +1078,10 @@ Public Class cPaymentPlan
          ' check if the paymentamount given is a changed amount compared to the same pps as the same precessing session.
 
          If paymentamount > 0.00 Then
-            amtSsplitFromUi = paymentamount
+            amtSplitFromUi = paymentamount
          End If
 
-         amountToPayResult = Me.GetAmountToPayForSetPaymentMethod(pCaseID, pps, amtSsplitFromUi)
+         amountToPayResult = Me.GetAmountToPayForSetPaymentMethod(pCaseID, pps, amtSplitFromUi)
 
       End If
       Return amountToPayResult
