@@ -346,9 +346,9 @@ Partial Public Class cTransaction
 		Dim GLCredit As cGLDetail = Nothing
 		Dim dThisPayment As Decimal
 
-		For iDispbursIndex As Integer = 0 To pcDetail.Disbursements.Count - 1
+		For iDisbursIndex As Integer = 0 To pcDetail.Disbursements.Count - 1
 
-			oDisburs = pcDetail.Disbursements(iDispbursIndex)
+			oDisburs = pcDetail.Disbursements(iDisbursIndex)
 
 			' Case fee disbursements that are already settled are skipped; other disbursement
 			' types fall through to the While test.
