@@ -303,11 +303,11 @@ Public Class cQuery
                                 'Start looking for the Left Part after the Field Name Location
                                 Dim llLP As Integer = lFLocation
                                 For llLP = llLP - 1 To 0 Step -1
-                                    Dim lLettert As String = QueryText.Substring((llLP), 1)
-                                    If lLettert = "=" Then
+                                    Dim lLetter As String = QueryText.Substring((llLP), 1)
+                                    If lLetter = "=" Then
                                         lbequalSignFound = True
                                     ElseIf lbequalSignFound Then ' After the = sign looking for stuff...
-                                        If lLettert = " " Then ' starting to look for 1 space.
+                                        If lLetter = " " Then ' starting to look for 1 space.
                                             If lbSpaceFound = False Then
                                                 lbSpaceFound = True
                                                 If lbbeginningSpaceFound Then
