@@ -44,13 +44,13 @@ Public Class cCasePartyTypes
     Public Function LoadByCourtTypeID(ByVal pCourtTypeID As Integer) As cCasePartyTypes
         ' The result collection is built with no cGlobal. WITH (NOLOCK) lets the read see
         ' uncommitted rows.
-        Dim collRestult As New cCasePartyTypes(_DB, Nothing)
+        Dim collResult As New cCasePartyTypes(_DB, Nothing)
         Dim strSQL As String = "SELECT " & GetCSVListofDBFields() & " FROM " & GetTableName & " WITH (NOLOCK) WHERE CourtTypeID = @CourtTypeID"
         Using dbcomm As Common.DbCommand = _DB.GetCommand(strSQL)
             dbcomm.Parameters.Add(_DB.Param("@CourtTypeID", pCourtTypeID))
-            collRestult.Load(dbcomm)
+            collResult.Load(dbcomm)
         End Using
-        Return collRestult
+        Return collResult
     End Function
 
     ''' <summary>Extension property for PublicWeb site. Returns the CasePartyTypes allowed for a search on tblCases as a SQL Where Clause.</summary>
