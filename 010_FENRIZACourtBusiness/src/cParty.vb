@@ -2539,9 +2539,9 @@ Public Class cParty
     ''' CaseManagement.CourtTypes. For example, right "X_TRAFFIC" gives "'TRAFFIC'", or
     ''' "TRAFFIC" without quotes.
     ''' </summary>
-    Public Function UserCourtTypes(Optional ByVal pbIncluseSingleQuotes As Boolean = True) As String()
+    Public Function UserCourtTypes(Optional ByVal pbIncludeSingleQuotes As Boolean = True) As String()
         Dim sq As String = "'"
-        If pbIncluseSingleQuotes = False Then
+        If pbIncludeSingleQuotes = False Then
             sq = String.Empty
         End If
         Dim sFilter As String = String.Empty
@@ -3234,14 +3234,14 @@ Public Class cParty
             If _dateRangeNodes Is Nothing Then
                 _dateRangeNodes = New List(Of System.Windows.Forms.TreeNode)
                 Dim datesOff As cPartyAvailability = New cPartyAvailability(Me.PartyID, GlobalClass.Database.GetConnectionStringFull())
-                Dim listOdBlockedOffTimes As List(Of FENRIZAPartyAvailability) = Nothing
-                Dim blocklingeNode As System.Windows.Forms.TreeNode = Nothing
+                Dim listOfBlockedOffTimes As List(Of FENRIZAPartyAvailability) = Nothing
+                Dim blockedOffNode As System.Windows.Forms.TreeNode = Nothing
                 For Each dt As DateTime In datesOff.DateCol.Keys
-                    listOdBlockedOffTimes = datesOff.DateCol(dt)
-                    For Each blockedOffTime As FENRIZAPartyAvailability In listOdBlockedOffTimes
-                        blocklingeNode = New System.Windows.Forms.TreeNode(blockedOffTime.ToString)
-                        blocklingeNode.Tag = blockedOffTime
-                        _dateRangeNodes.Add(blocklingeNode)
+                    listOfBlockedOffTimes = datesOff.DateCol(dt)
+                    For Each blockedOffTime As FENRIZAPartyAvailability In listOfBlockedOffTimes
+                        blockedOffNode = New System.Windows.Forms.TreeNode(blockedOffTime.ToString)
+                        blockedOffNode.Tag = blockedOffTime
+                        _dateRangeNodes.Add(blockedOffNode)
                     Next
                 Next
             End If
