@@ -62,7 +62,7 @@ Public Class cParty
                                 ' Copied names become type 1 (alias). SortPartyNames orders by
                                 ' PartyNameType, so this party's own type 0 name stays first
                                 ' and keeps driving DisplayName.
-                                pn2.PartyNameType = 1
+                                pn2.PartyNameType = ePartyNameType.Alias
                                 pn2.PartyID = Me.ID
                                 Me.PartyNames.Add(pn2)
                             End If
@@ -472,7 +472,7 @@ Public Class cParty
                     If pn2 Is Nothing Then
                         pn2 = Me.PartyNames.CreateNewNoAdd()
                         pn1.CopyTo(pn2)
-                        pn2.PartyNameType = 1
+                        pn2.PartyNameType = ePartyNameType.Alias
                         pn2.PartyID = Me.ID
                         pn2.Save()
                         ' The undo for a copied row is its deletion by the new ID. The row
@@ -2648,7 +2648,7 @@ Public Class cParty
                     Dim DisplayName As cPartyName = Nothing
                     'find primary name
                     For Each PartyName As cPartyName In lParty.PartyNames
-                        If PartyName.PartyNameType = 0 Then  'Primary
+                        If PartyName.PartyNameType = ePartyNameType.Primary Then  'Primary
                             DisplayName = PartyName
                             Exit For
                         End If
@@ -2667,7 +2667,7 @@ Public Class cParty
                     If DisplayName Is Nothing = False Then
                         For Each PartyName As cPartyName In lParty.PartyNames
                             'type 1 = DBA/AKA
-                            If PartyName.PartyNameType = 1 AndAlso PartyName.PartyNameID <> DisplayName.ID Then
+                            If PartyName.PartyNameType = ePartyNameType.Alias AndAlso PartyName.PartyNameID <> DisplayName.ID Then
                                 ' An alias with the same last name as the primary, ignoring
                                 ' case, contributes only its first and middle name.
                                 If String.Compare(PartyName.LastOrBusinessName, DisplayName.LastOrBusinessName, True) <> 0 Then
