@@ -630,7 +630,7 @@ Partial Public Class cTransaction
 
 	Private Sub RevertTransaction()
 
-		If eStatus <> 0 Then Exit Sub
+		If eStatus <> eTransactionStatus.NOTSET Then Exit Sub
 
 		' Case fee, disbursement, bond and restitution state is reverted only when a CaseFee
 		' was bound during Post; temp GL entries are deleted before their details.
