@@ -87,7 +87,7 @@ Partial Public Class cTransaction
 				' here. For example, outstanding amounts of 50 and 25 against non-void tenders
 				' of 80 give True. With no entries and no payments, both totals are 0 and the
 				' result is True.
-				If td.eEntryType = 0 AndAlso td.RemovedFromReceiptDate = Date.MinValue Then
+				If td.eEntryType = eEntryType.NORMAL AndAlso td.RemovedFromReceiptDate = Date.MinValue Then
 					TotalOfTradAndDOHFeeEntries += td.AmountOutstanding
 				End If
 			Next
