@@ -340,7 +340,6 @@ Partial Public Class cGlobal
 
 	Public Function GetCitationImportRecordsReadyToProcess() As cCitationImports
 		Dim CitationImports As New cCitationImports(Database, Me)
-        'CF-71
 		CitationImports.Load("select * from tblCitationImport WITH(NOLOCK) where readytoprocess=1")
 		Return CitationImports
 	End Function
