@@ -1160,7 +1160,7 @@ Public Class cMasterFinancial
         Return lbAdded
     End Function
 
-    'CSCI-1006: Edited to test the amount left after current fee's fees disbursements are added.
+    'Tests the amount left after current fee's fees disbursements are added.
     Private Function TotalAppliedToThisFeeAndTheOnesAfter(ByVal amountToValidate As Decimal, ByVal pfeeThumb As cFeeThumbnail) As Decimal
         Dim fthumbFound As Boolean = False
         Dim amountAppliedAfterTHisFee As Decimal = 0
@@ -1833,7 +1833,6 @@ Public Class cMasterFinancial
                     End If
                     newFees = New cFeeThumbnail(tDetail, lCase, True, tDefID)
                     If lCase IsNot Nothing Then
-                        'added case null condition CSCI-1960
                         Me.Item(lCase.CaseID).Fees.AddItem(newFees)
                         'add amountapplied to interestfees list if interest is being accrued on this fee
                         If lCase.CaseFees.Contains(newFees.CaseFeeID) Then
