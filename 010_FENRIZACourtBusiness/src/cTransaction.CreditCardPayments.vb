@@ -345,7 +345,6 @@ Partial Public Class cTransaction
         End Try
     End Sub
 
-    'Added for BMCS-3431
     Public Sub RaiseCancelPaymentConfirmationWait()
         ' Reaches the provider only while ProcessCreditCardPayment has its handler attached.
         RaiseEvent CancelPaymentConfirmationWait()
@@ -642,7 +641,6 @@ Partial Public Class cTransaction
         RaiseEvent GoToPaymentWebsite(url)
     End Sub
 
-    'BMCS-3431
     Private Sub RaisePaymentConfirmedEvent()
         RaiseEvent PaymentConfirmed()
     End Sub
