@@ -486,7 +486,7 @@ Partial Public Class cTransaction
 			.PaymentAmountTendered = pAmount
 			.PaymentAmount = pAmount
 			.eStatus = eTransactionStatus.OK
-			' UMT-14 : added the following to make sure the CaseBndID (used for A/R) isn't set to -1
+			' Makes sure the CaseBndID (used for A/R) isn't set to -1
 			If pcObject IsNot Nothing Then
 				' The first matching type wins. Any other object type leaves CaseBondID and
 				' RestitutionID untouched, and unlike the other overload this one does not set
