@@ -115,10 +115,10 @@ Partial Public Class cGlobal
     ''' then we will get the matching CaseNumbers that meets the criteria and return the first value. 
     ''' 
     ''' 1. If the generated value returns a single casenumber from the database, then an actual casenumber is returned.
-    ''' 2. If the generated value does not return a single match, then GetCaseNumberFormatted will return a value using LIKE to collect all casenumbers 
+    ''' 2. If the generated value does not return a single match, then FormatCaseNumber will return a value using LIKE to collect all casenumbers 
     '''		that meets the criteria. That value after generated, will be used for further processing to retrieve the Case ID for the Case. 
     ''' 
-    ''' GetCaseID(data) if called, will do the reverse essentially and will use the value returned from GetCaseNumberFormatted to see if it generates
+    ''' GetCaseID(data) if called, will do the reverse essentially and will use the value returned from FormatCaseNumber to see if it generates
     ''' an exact match for a record in our system.
     ''' </remarks>
     Public Function FormatCaseNumber(ByVal data As String, Optional ByVal restrictStatus As Boolean = False _
@@ -613,7 +613,7 @@ Partial Public Class cGlobal
     ''' The data being formatted.
     ''' </param>
     ''' <param name="extra">
-    ''' The ByRef variable that will be used in the GetCaseNumberFormatted to assign any named extra characters. 
+    ''' The ByRef variable that will be used in FormatCaseNumber to assign any named extra characters. 
     ''' </param>
     ''' <returns>
     '''   The CourtType as the return value along with any extra parsed data.
@@ -811,7 +811,7 @@ Partial Public Class cGlobal
     End Function
 
     ''' <summary>
-    ''' This pseudo-method is used to call the _delShpwEditParty Delegate thus
+    ''' This pseudo-method is used to call the _delShowEditParty Delegate thus
     ''' initializing the edit party form for a specific PartyID
     ''' </summary>
     ''' <param name="party"></param>
@@ -851,7 +851,7 @@ Partial Public Class cGlobal
     ''' form while in the global or bus object.  Since 
     ''' the forms are part of the UI and such a class 
     ''' can not call a function located in the UI level,
-    ''' the SetShowNextEvent Delegate must be defined 
+    ''' the SetShowNextEventDelegate Delegate must be defined 
     ''' somewhere.
     ''' </summary>
     Private _delShowNextEvent As ShowNextEvent
