@@ -244,7 +244,7 @@ Public Class cSentencingInfo
       SentenceProvisions.Clear()
       Dim svalue As String = String.Empty
       For Each item As cComboItem In plist
-         svalue = CStr(StringFromObject(item.Value))
+         svalue = StringFromObject(item.Value)
          If svalue.Length > 0 Then
             SentenceProvisions.Add(svalue)
          End If
@@ -304,7 +304,7 @@ Public Class cSentencingInfo
       SpecialSentenceProvisions.Clear()
       Dim svalue As String = String.Empty
       For Each item As cComboItem In plist
-         svalue = CStr(StringFromObject(item.Value))
+         svalue = StringFromObject(item.Value)
          If svalue.Length > 0 Then
             SpecialSentenceProvisions.Add(svalue)
          End If
@@ -385,7 +385,7 @@ Public Class cSentencingInfo
       ProbationConditions.Clear()
       Dim svalue As String = String.Empty
       For Each item As cComboItem In plist
-         svalue = CStr(StringFromObject(item.Value))
+         svalue = StringFromObject(item.Value)
          If svalue.Length > 0 Then
             ProbationConditions.Add(svalue)
          End If
@@ -1278,15 +1278,15 @@ Public Class cSentencingInfo
    Public Sub SetFieldByName(ByVal PropertyName As String, ByVal pvalue As Object)
       Select Case PropertyName
          Case "CourtActionTaken"
-            CourtActionTaken = CStr(StringFromObject(pvalue))
+            CourtActionTaken = StringFromObject(pvalue)
          Case "CourtDecisionDate"
             CourtDecisionDate = CDateFromObj(pvalue)
          Case "CourtFinalPlea"
-            CourtFinalPlea = CStr(StringFromObject(pvalue))
+            CourtFinalPlea = StringFromObject(pvalue)
          Case "CourtFinalPleaEnteredDate"
             CourtFinalPleaEnteredDate = CDateFromObj(pvalue)
          Case "CourtChargeStatus"
-            CourtChargeStatus = CStr(StringFromObject(pvalue))
+            CourtChargeStatus = StringFromObject(pvalue)
          Case "DispositionPartyNameID"
             DispositionPartyNameID = CIntFromObj(pvalue)
          Case "SentenceImposedDate"
@@ -1302,17 +1302,17 @@ Public Class cSentencingInfo
          Case "SentenceStatus"
             SentenceStatus = CIntFromObj(pvalue)
          Case "SentenceStatusCaseNumber"
-            SentenceStatusCaseNumber = CStr(StringFromObject(pvalue))
+            SentenceStatusCaseNumber = StringFromObject(pvalue)
          Case "SentenceStatusChargeCount"
             SentenceStatusChargeCount = CIntFromObj(pvalue)
          Case "SentenceNotes"
-            SentenceNotes = CStr(StringFromObject(pvalue))
+            SentenceNotes = StringFromObject(pvalue)
          Case "CourtDocketNumber"
-            CourtDocketNumber = CStr(StringFromObject(pvalue))
+            CourtDocketNumber = StringFromObject(pvalue)
          Case "MinConfinementCode"
-            MinConfinementCode = CStr(StringFromObject(pvalue))
+            MinConfinementCode = StringFromObject(pvalue)
          Case "MaxConfinementCode"
-            MaxConfinementCode = CStr(StringFromObject(pvalue))
+            MaxConfinementCode = StringFromObject(pvalue)
          Case "MinConfinementYears"
             MinConfinementYears = CDecFromObj(pvalue)
          Case "MinConfinementMonths"
@@ -1326,7 +1326,7 @@ Public Class cSentencingInfo
          Case "MaxConfinementDays"
             MaxConfinementDays = CDecFromObj(pvalue)
          Case "ConfinementTypeCode"
-            ConfinementTypeCode = CStr(StringFromObject(pvalue))
+            ConfinementTypeCode = StringFromObject(pvalue)
          Case "SuspendConfinementYears"
             SuspendConfinementYears = CDecFromObj(pvalue)
          Case "SuspendConfinementMonths"
@@ -1334,7 +1334,7 @@ Public Class cSentencingInfo
          Case "SuspendConfinementDays"
             SuspendConfinementDays = CDecFromObj(pvalue)
          Case "CreditTimeServedCode"
-            CreditTimeServedCode = CStr(StringFromObject(pvalue))
+            CreditTimeServedCode = StringFromObject(pvalue)
          Case "CreditTimeServedYears"
             CreditTimeServedYears = CDecFromObj(pvalue)
          Case "CreditTimeServedMonths"
@@ -1344,9 +1344,9 @@ Public Class cSentencingInfo
          Case "OBTSCreditTimeServedHours"
             OBTSCreditTimeServedHours = CIntFromObj(pvalue)
          Case "ProbationTypeCode"
-            ProbationTypeCode = CStr(StringFromObject(pvalue))
+            ProbationTypeCode = StringFromObject(pvalue)
          Case "ProbationLengthCode"
-            ProbationLengthCode = CStr(StringFromObject(pvalue))
+            ProbationLengthCode = StringFromObject(pvalue)
          Case "ProbationLengthYears"
             ProbationLengthYears = CDecFromObj(pvalue)
          Case "ProbationLengthMonths"
@@ -1360,9 +1360,9 @@ Public Class cSentencingInfo
          Case "CommunityControlDays"
             CommunityControlDays = CDecFromObj(pvalue)
          Case "DLActionCode"
-            DLActionCode = CStr(StringFromObject(pvalue))
+            DLActionCode = StringFromObject(pvalue)
          Case "LicenseSuspendedCode"
-            LicenseSuspendedCode = CStr(StringFromObject(pvalue))
+            LicenseSuspendedCode = StringFromObject(pvalue)
          Case "LicenseSuspendedYears"
             LicenseSuspendedYears = CDecFromObj(pvalue)
          Case "LicenseSuspendedMonths"
@@ -1378,29 +1378,29 @@ Public Class cSentencingInfo
          Case "RestitutionAmount"
             RestitutionAmount = CDecFromObj(pvalue)
          Case "SentenceProvision1"
-            SentenceProvision1 = CStr(StringFromObject(pvalue))
+            SentenceProvision1 = StringFromObject(pvalue)
          Case "SentenceProvision2"
-            SentenceProvision2 = CStr(StringFromObject(pvalue))
+            SentenceProvision2 = StringFromObject(pvalue)
          Case "SentenceProvision3"
-            SentenceProvision3 = CStr(StringFromObject(pvalue))
+            SentenceProvision3 = StringFromObject(pvalue)
          Case "SentenceProvision4"
-            SentenceProvision4 = CStr(StringFromObject(pvalue))
+            SentenceProvision4 = StringFromObject(pvalue)
          Case "SentenceProvision5"
-            SentenceProvision5 = CStr(StringFromObject(pvalue))
+            SentenceProvision5 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision1"
-            SpecialSentenceProvision1 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision1 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision2"
-            SpecialSentenceProvision2 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision2 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision3"
-            SpecialSentenceProvision3 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision3 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision4"
-            SpecialSentenceProvision4 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision4 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision5"
-            SpecialSentenceProvision5 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision5 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision6"
-            SpecialSentenceProvision6 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision6 = StringFromObject(pvalue)
          Case "SpecialSentenceProvision7"
-            SpecialSentenceProvision7 = CStr(StringFromObject(pvalue))
+            SpecialSentenceProvision7 = StringFromObject(pvalue)
          Case "DrugTraffickingTermYears"
             DrugTraffickingTermYears = CDecFromObj(pvalue)
          Case "DrugTraffickingTermMonths"
@@ -1420,13 +1420,13 @@ Public Class cSentencingInfo
          Case "DefendantAttorneyID"
             DefendantAttorneyID = CIntFromObj(pvalue)
          Case "TrialType"
-            TrialType = CStr(StringFromObject(pvalue))
+            TrialType = StringFromObject(pvalue)
          Case "VerdictTypeCode"
-            VerdictTypeCode = CStr(StringFromObject(pvalue))
+            VerdictTypeCode = StringFromObject(pvalue)
          Case "AppearanceTypeCode"
-            AppearanceTypeCode = CStr(StringFromObject(pvalue))
+            AppearanceTypeCode = StringFromObject(pvalue)
          Case "LicenseRestrictedCode"
-            LicenseRestrictedCode = CStr(StringFromObject(pvalue))
+            LicenseRestrictedCode = StringFromObject(pvalue)
          Case "LicenseRestrictedYears"
             LicenseRestrictedYears = CDecFromObj(pvalue)
          Case "LicenseRestrictedMonths"
@@ -1450,9 +1450,9 @@ Public Class cSentencingInfo
          Case "SentencingJudgeID"
             SentencingJudgeID = CIntFromObj(pvalue)
          Case "Commitment"
-            Commitment = CStr(StringFromObject(pvalue))
+            Commitment = StringFromObject(pvalue)
          Case "FollowedBy"
-            FollowedBy = CStr(StringFromObject(pvalue))
+            FollowedBy = StringFromObject(pvalue)
          Case "JudicialWarning"
             JudicialWarning = CBoolFromObj(pvalue)
          Case "AlternativeCourtSanction"
