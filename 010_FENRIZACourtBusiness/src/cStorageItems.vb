@@ -125,12 +125,12 @@ Public Class cStorageItems
                 ' Exhibit columns are read only when the procedure returns more than three
                 ' columns, and they fill only blank values, never overwriting existing ones.
                 If dt.Columns.Count > 3 Then
-                    If Not String.IsNullOrWhiteSpace(CStr(StringFromObject(oRow(3)))) Then
+                    If Not String.IsNullOrWhiteSpace(StringFromObject(oRow(3))) Then
                         If Not Item(itemId) Is Nothing AndAlso String.IsNullOrWhiteSpace(Item(itemId).Exhibit) Then
                             Item(itemId).Exhibit = StringFromObject(oRow(3))
                         End If
                     End If
-                    If Not String.IsNullOrWhiteSpace(CStr(StringFromObject(oRow(4)))) Then
+                    If Not String.IsNullOrWhiteSpace(StringFromObject(oRow(4))) Then
                         If Not Item(itemId) Is Nothing AndAlso String.IsNullOrWhiteSpace(Item(itemId).ExhibitID) Then
                             Item(itemId).ExhibitID = StringFromObject(oRow(4))
                         End If
