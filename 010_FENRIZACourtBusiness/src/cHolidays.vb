@@ -19,7 +19,7 @@ Public Class cHolidays
     ''' </summary>
     Public Overrides Function GetByHolidayDate(pHolidayDate As Date) As cHoliday
         For Each fo As cHoliday In Me
-            If CStr(fo.HolidayDate.ToString("MM/dd/yyyy")) = CStr(pHolidayDate.ToString("MM/dd/yyyy")) Then
+            If fo.HolidayDate.ToString("MM/dd/yyyy") = pHolidayDate.ToString("MM/dd/yyyy") Then
                 Return fo
             End If
         Next
