@@ -189,8 +189,8 @@ Public MustInherit Class cBaseStorageItems
     Public Overridable Function GetByStorageItemID(pStorageItemID As Integer) As cStorageItem
 
         ' The field name string must match the StorageItemID column name used in
-        ' LoadByStorageItemID. The result is cast to cStorageItem and may be Nothing.
-        Return CType(GetItemByFieldValue("StorageItemID", pStorageItemID), cStorageItem)
+        ' LoadByStorageItemID. The result may be Nothing.
+        Return GetItemByFieldValue("StorageItemID", pStorageItemID)
 
     End Function
     <Description("Get an object in this collection based on the IX_tblStorageItem_StorageItemType index on the StorageItemTypeID column")> _
@@ -198,7 +198,7 @@ Public MustInherit Class cBaseStorageItems
     Public Overridable Function GetByStorageItemTypeID(pStorageItemTypeID As Integer) As cStorageItem
 
         ' Returns one object even where several rows could share this StorageItemTypeID.
-        Return CType(GetItemByFieldValue("StorageItemTypeID", pStorageItemTypeID), cStorageItem)
+        Return GetItemByFieldValue("StorageItemTypeID", pStorageItemTypeID)
 
     End Function
     <Description("Get an object in this collection based on the IX_tblStorageItem_CaseID index on the CaseID column")> _
@@ -206,7 +206,7 @@ Public MustInherit Class cBaseStorageItems
     Public Overridable Function GetByCaseID(pCaseID As Integer) As cStorageItem
 
         ' Returns one object even where several rows could share this CaseID.
-        Return CType(GetItemByFieldValue("CaseID", pCaseID), cStorageItem)
+        Return GetItemByFieldValue("CaseID", pCaseID)
 
     End Function
     <Description("Get an object in this collection based on the IX_tblStorageItem_EvidenceID index on the EvidenceID column")> _
@@ -214,7 +214,7 @@ Public MustInherit Class cBaseStorageItems
     Public Overridable Function GetByEvidenceID(pEvidenceID As Integer) As cStorageItem
 
         ' Returns one object even where several rows could share this EvidenceID.
-        Return CType(GetItemByFieldValue("EvidenceID", pEvidenceID), cStorageItem)
+        Return GetItemByFieldValue("EvidenceID", pEvidenceID)
 
     End Function
     '------------------------------------------------------------------------------------------------
