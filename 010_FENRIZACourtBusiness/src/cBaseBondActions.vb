@@ -80,7 +80,7 @@ Public MustInherit Class cBaseBondActions
 	<Category("IndexBasedGetBy")> _
 	Public Overridable Function GetByBondActionID(ByVal pBondActionID As Integer) As cBondAction
 		' This searches only the items already loaded and does not query the database.
-		GetByBondActionID = CType(GetItemByFieldValue("BondActionID", pBondActionID), cBondAction)
+		GetByBondActionID = GetItemByFieldValue("BondActionID", pBondActionID)
 	End Function
 
 	' </region>
