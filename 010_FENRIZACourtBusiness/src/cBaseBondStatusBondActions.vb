@@ -196,7 +196,7 @@ Public MustInherit Class cBaseBondStatusBondActions
     <ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByBondStatusBondActionID(ByVal pBondStatusBondActionID As Integer) As cBondStatusBondAction
         ' The field name must match the column name exactly, because the lookup is by name.
-        Return CType(GetItemByFieldValue("BondStatusBondActionID", pBondStatusBondActionID), cBondStatusBondAction)
+        Return GetItemByFieldValue("BondStatusBondActionID", pBondStatusBondActionID)
     End Function
 
     <ComponentModel.Description("Get an object in this collection based on the IX_tblBondStatusBondAction_BondActionID index on the BondActionID column")> _
@@ -204,7 +204,7 @@ Public MustInherit Class cBaseBondStatusBondActions
     Public Overridable Function GetByBondActionID(ByVal pBondActionID As Integer) As cBondStatusBondAction
         ' Several loaded records can share a BondActionID, yet only one object is returned. Use
         ' the collection itself when every match is needed.
-        Return CType(GetItemByFieldValue("BondActionID", pBondActionID), cBondStatusBondAction)
+        Return GetItemByFieldValue("BondActionID", pBondActionID)
     End Function
 #End Region ' ***** IndexBasedGetBy *****
 #End Region ' FIX THESE to be FENRIZA SharedRemoting 'AutoGen'
