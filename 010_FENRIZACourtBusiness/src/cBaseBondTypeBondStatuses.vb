@@ -108,7 +108,7 @@ Public MustInherit Class cBaseBondTypeBondStatuses
     <Description("Get an object in this collection based on the PK_tblBondTypeBondStatus index on the BondTypeBondStatusID column (PRIMARY KEY)"), _
     Category("IndexBasedGetBy")> _
     Public Overridable Function GetByBondTypeBondStatusID(ByVal pBondTypeBondStatusID As Integer) As cBondTypeBondStatus
-        Return CType(Me.GetItemByFieldValue("BondTypeBondStatusID", pBondTypeBondStatusID), cBondTypeBondStatus)
+        Return Me.GetItemByFieldValue("BondTypeBondStatusID", pBondTypeBondStatusID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblBondTypeBondStatus_BondTypeID index on the BondTypeID column"), _
@@ -116,7 +116,7 @@ Public MustInherit Class cBaseBondTypeBondStatuses
     Public Overridable Function GetByBondTypeID(ByVal pBondTypeID As Integer) As cBondTypeBondStatus
         ' Several loaded items can share a BondTypeID, but only one of them is returned. Use the
         ' collection itself to see every match.
-        Return CType(Me.GetItemByFieldValue("BondTypeID", pBondTypeID), cBondTypeBondStatus)
+        Return Me.GetItemByFieldValue("BondTypeID", pBondTypeID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblBondTypeBondStatus_CourtTypeID index on the CourtTypeID column"), _
@@ -124,13 +124,13 @@ Public MustInherit Class cBaseBondTypeBondStatuses
     Public Overridable Function GetByCourtTypeID(ByVal pCourtTypeID As Integer) As cBondTypeBondStatus
         ' Like GetByBondTypeID, only one item comes back even when many loaded rows share the
         ' court type.
-        Return CType(Me.GetItemByFieldValue("CourtTypeID", pCourtTypeID), cBondTypeBondStatus)
+        Return Me.GetItemByFieldValue("CourtTypeID", pCourtTypeID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblBondTypeBondStatus_BondStatusID index on the BondStatusID column"), _
     Category("IndexBasedGetBy")> _
     Public Overridable Function GetByBondStatusID(ByVal pBondStatusID As Integer) As cBondTypeBondStatus
-        Return CType(Me.GetItemByFieldValue("BondStatusID", pBondStatusID), cBondTypeBondStatus)
+        Return Me.GetItemByFieldValue("BondStatusID", pBondStatusID)
     End Function
 
 #End Region
