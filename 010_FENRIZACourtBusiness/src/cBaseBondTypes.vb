@@ -119,7 +119,7 @@ Public MustInherit Class cBaseBondTypes
     Public Overridable Function GetByBondTypeID(ByVal pBondTypeID As Integer) As cBondType
         ' This searches only items already loaded into this collection and does not query the
         ' database. Load them first.
-        Return CType(Me.GetItemByFieldValue("BondTypeID", pBondTypeID), cBondType)
+        Return Me.GetItemByFieldValue("BondTypeID", pBondTypeID)
     End Function
     ''' <summary>
     ''' Get By IX_BondTypeCode Index
@@ -129,7 +129,7 @@ Public MustInherit Class cBaseBondTypes
     <System.ComponentModel.Description("Get an object in this collection based on the IX_BondTypeCode index on the BondTypeCode column")> _
     <System.ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetByBondTypeCode(ByVal pBondTypeCode As String) As cBondType
-        Return CType(Me.GetItemByFieldValue("BondTypeCode", pBondTypeCode), cBondType)
+        Return Me.GetItemByFieldValue("BondTypeCode", pBondTypeCode)
     End Function
 #End Region
 #Region " Standard Functions "
