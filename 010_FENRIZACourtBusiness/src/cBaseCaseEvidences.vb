@@ -126,7 +126,7 @@ Public MustInherit Class cBaseCaseEvidences
 
         ' This searches only items already in the collection. A link that exists in the table but
         ' was not loaded returns Nothing.
-        Return CType(GetItemByFieldValue("CaseEvidenceID", pCaseEvidenceID), cCaseEvidence)
+        Return GetItemByFieldValue("CaseEvidenceID", pCaseEvidenceID)
     End Function
 
     ' try to get current item without accessing database
@@ -140,7 +140,7 @@ Public MustInherit Class cBaseCaseEvidences
 
         ' Several loaded links can share an EvidenceID, yet only one item or Nothing comes back.
         ' Use LoadByEvidenceID and iterate when all of them are needed.
-        Return CType(GetItemByFieldValue("EvidenceID", pEvidenceID), cCaseEvidence)
+        Return GetItemByFieldValue("EvidenceID", pEvidenceID)
     End Function
 
     ' try to get current item without accessing database
@@ -153,7 +153,7 @@ Public MustInherit Class cBaseCaseEvidences
     Public Overridable Function GetByCaseID(ByVal pCaseID As Integer) As cCaseEvidence
 
         ' Several loaded links can share a CaseID, yet only one item or Nothing comes back.
-        Return CType(GetItemByFieldValue("CaseID", pCaseID), cCaseEvidence)
+        Return GetItemByFieldValue("CaseID", pCaseID)
     End Function
 
 #End Region
