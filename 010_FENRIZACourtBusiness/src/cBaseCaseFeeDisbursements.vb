@@ -152,7 +152,7 @@ Public Overridable Overloads Function GetByCaseFeeID(ByVal pCaseFeeID As Integer
         ' This searches only the items already in this collection, not the database. CaseFeeID
         ' is not the key, so several loaded items can share a value and only one item is
         ' returned.
-        Return CType(GetItemByFieldValue("CaseFeeID", (pCaseFeeID)), cCaseFeeDisbursement)
+        Return GetItemByFieldValue("CaseFeeID", (pCaseFeeID))
 End Function
 
 ''' <summary>
@@ -165,7 +165,7 @@ End Function
 Public Overridable Overloads Function GetByCaseFeeDisbursementID(ByVal pCaseFeeDisbursementID As Integer) As cCaseFeeDisbursement
         ' This searches in memory only. An item that was never loaded is not found, even if
         ' the row exists.
-        Return CType(GetItemByFieldValue("CaseFeeDisbursementID", (pCaseFeeDisbursementID)), cCaseFeeDisbursement)
+        Return GetItemByFieldValue("CaseFeeDisbursementID", (pCaseFeeDisbursementID))
 End Function
 
 #End Region
