@@ -138,7 +138,7 @@ Public MustInherit Class cBaseCaseFeeInterestAccrualDisbursements
 
 		' This searches only items already in this collection and reads nothing from the
 		' database. A LoadBy method has to run first.
-		GetByCaseFeeInterestAccrualDisbursementID = CType(Me.GetItemByFieldValue("CaseFeeInterestAccrualDisbursementID", pCaseFeeInterestAccrualDisbursementID), cCaseFeeInterestAccrualDisbursement)
+		GetByCaseFeeInterestAccrualDisbursementID = Me.GetItemByFieldValue("CaseFeeInterestAccrualDisbursementID", pCaseFeeInterestAccrualDisbursementID)
 
 	End Function
 
@@ -152,7 +152,7 @@ Public MustInherit Class cBaseCaseFeeInterestAccrualDisbursements
 	Public Overridable Function GetByCaseFeeInterestAccrualID(ByVal pCaseFeeInterestAccrualID As Int32) As cCaseFeeInterestAccrualDisbursement
 
 		' Returns a single item even when several loaded rows share this accrual ID.
-		GetByCaseFeeInterestAccrualID = CType(Me.GetItemByFieldValue("CaseFeeInterestAccrualID", pCaseFeeInterestAccrualID), cCaseFeeInterestAccrualDisbursement)
+		GetByCaseFeeInterestAccrualID = Me.GetItemByFieldValue("CaseFeeInterestAccrualID", pCaseFeeInterestAccrualID)
 
 	End Function
 
