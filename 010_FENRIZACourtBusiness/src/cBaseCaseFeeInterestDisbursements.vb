@@ -120,14 +120,14 @@ Partial Public MustInherit Class cBaseCaseFeeInterestDisbursements
     Public Overridable Function GetByCaseFeeInterestDisbursementID(ByVal pCaseFeeInterestDisbursementID As Integer) As cCaseFeeInterestDisbursement
         ' Looks only among items already in this collection, so a matching row must have been
         ' loaded first.
-        Return CType(GetItemByFieldValue("CaseFeeInterestDisbursementID", pCaseFeeInterestDisbursementID), cCaseFeeInterestDisbursement)
+        Return GetItemByFieldValue("CaseFeeInterestDisbursementID", pCaseFeeInterestDisbursementID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblCaseFeeInterestDisbursement_CaseFeeInterestID index on the CaseFeeInterestID column")>
     <Category("IndexBasedGetBy")>
     Public Overridable Function GetByCaseFeeInterestID(ByVal pCaseFeeInterestID As Integer) As cCaseFeeInterestDisbursement
         ' Several loaded items can share a CaseFeeInterestID, but only one item is returned.
-        Return CType(GetItemByFieldValue("CaseFeeInterestID", pCaseFeeInterestID), cCaseFeeInterestDisbursement)
+        Return GetItemByFieldValue("CaseFeeInterestID", pCaseFeeInterestID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblCaseFeeInterestDisbursement_InterestTypeDisbursementID index on the InterestTypeDisbursementID column")>
@@ -135,7 +135,7 @@ Partial Public MustInherit Class cBaseCaseFeeInterestDisbursements
     Public Overridable Function GetByInterestTypeDisbursementID(ByVal pInterestTypeDisbursementID As Integer) As cCaseFeeInterestDisbursement
         ' Several loaded items can share an InterestTypeDisbursementID, but only one item is
         ' returned.
-        Return CType(GetItemByFieldValue("InterestTypeDisbursementID", pInterestTypeDisbursementID), cCaseFeeInterestDisbursement)
+        Return GetItemByFieldValue("InterestTypeDisbursementID", pInterestTypeDisbursementID)
     End Function
 
 #End Region
