@@ -136,7 +136,7 @@ Public MustInherit Class cBaseCloseouts
     <System.ComponentModel.Category("IndexBasedGetBy")> _
          Public Overridable Function GetByCloseoutID(ByVal pCloseoutID As Integer) As cCloseout
         ' CloseoutID is the primary key, so at most one loaded item should carry a given value.
-        Return CType(GetItemByFieldValue("CloseoutID", pCloseoutID), cCloseout)
+        Return GetItemByFieldValue("CloseoutID", pCloseoutID)
     End Function
 
 
@@ -159,7 +159,7 @@ Public MustInherit Class cBaseCloseouts
         Else
             Dim rFields As String() = New String() {"CashierByUserID", "CloseoutDate"}
             Dim rValues As Object() = New Object() {pCashierByUserID, pCloseoutDate}
-            Return CType(MyBase.GetItemByFieldsValues(rFields, rValues), cCloseout)
+            Return MyBase.GetItemByFieldsValues(rFields, rValues)
         End If
         Return Nothing
     End Function
@@ -174,7 +174,7 @@ Public MustInherit Class cBaseCloseouts
     Public Overridable Function GetByCloseoutDate(ByVal pCloseoutDate As Date) As cCloseout
         ' The CloseoutDate index is not unique, and a day holds one closeout per cashier, so
         ' several items can match while only one is returned.
-        Return CType(GetItemByFieldValue("CloseoutDate", pCloseoutDate), cCloseout)
+        Return GetItemByFieldValue("CloseoutDate", pCloseoutDate)
     End Function
 
 
@@ -186,7 +186,7 @@ Public MustInherit Class cBaseCloseouts
     <System.ComponentModel.Category("IndexBasedGetBy")> _
     Public Overridable Function GetBySupervisorUserID(ByVal pSupervisorUserID As Integer) As cCloseout
         ' One supervisor can have many closeouts; this returns a single match only.
-        Return CType(GetItemByFieldValue("SupervisorUserID", pSupervisorUserID), cCloseout)
+        Return GetItemByFieldValue("SupervisorUserID", pSupervisorUserID)
     End Function
 
 
