@@ -424,7 +424,7 @@ Public MustInherit Class cBaseCourtTypeDocketCodes
     Public Overridable Function GetByCourtTypeDocketCodeID(ByVal pCourtTypeDocketCodeID As Integer) As cCourtTypeDocketCode
         ' The lookup goes through the field name "CourtTypeDocketCodeID" as a string, so
         ' renaming the column or property needs this literal changed too.
-        Return CType(GetItemByFieldValue("CourtTypeDocketCodeID", pCourtTypeDocketCodeID), cCourtTypeDocketCode)
+        Return GetItemByFieldValue("CourtTypeDocketCodeID", pCourtTypeDocketCodeID)
     End Function
 
 
