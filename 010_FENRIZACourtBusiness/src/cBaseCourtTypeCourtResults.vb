@@ -114,25 +114,25 @@ Public MustInherit Class cBaseCourtTypeCourtResults
     Public Overridable Function GetByCourtTypeCourtResultID(ByVal pCourtTypeCourtResultID As Integer) As cCourtTypeCourtResult
         ' The Get functions search only items already in this collection and send no query, so
         ' call a LoadBy first.
-        Return CType(GetItemByFieldValue("CourtTypeCourtResultID", pCourtTypeCourtResultID), cCourtTypeCourtResult)
+        Return GetItemByFieldValue("CourtTypeCourtResultID", pCourtTypeCourtResultID)
     End Function
     <DescriptionAttribute("Get an object in this collection based on the IX_tblCourtTypeCourtResult_CourtTypeID index on the CourtTypeID column"), _
      CategoryAttribute("IndexBasedGetBy")> _
     Public Overridable Function GetByCourtTypeID(ByVal pCourtTypeID As Integer) As cCourtTypeCourtResult
         ' Several loaded items can share a CourtTypeID, but only one item is returned.
-        Return CType(GetItemByFieldValue("CourtTypeID", pCourtTypeID), cCourtTypeCourtResult)
+        Return GetItemByFieldValue("CourtTypeID", pCourtTypeID)
     End Function
     <DescriptionAttribute("Get an object in this collection based on the IX_tblCourtTypeCourtResult_ProcessActionTypeID index on the ProcessActionTypeID column"), _
      CategoryAttribute("IndexBasedGetBy")> _
     Public Overridable Function GetByProcessActionTypeID(ByVal pProcessActionTypeID As Integer) As cCourtTypeCourtResult
         ' Several loaded items can share a ProcessActionTypeID, but only one item is returned.
-        Return CType(GetItemByFieldValue("ProcessActionTypeID", pProcessActionTypeID), cCourtTypeCourtResult)
+        Return GetItemByFieldValue("ProcessActionTypeID", pProcessActionTypeID)
     End Function
     <DescriptionAttribute("Get an object in this collection based on the IX_tblCourtTypeCourtResult_CourtResult index on the CourtResult column"), _
      CategoryAttribute("IndexBasedGetBy")> _
     Public Overridable Function GetByCourtResult(ByVal pCourtResult As String) As cCourtTypeCourtResult
         ' Several loaded items can share a CourtResult, but only one item is returned.
-        Return CType(GetItemByFieldValue("CourtResult", pCourtResult), cCourtTypeCourtResult)
+        Return GetItemByFieldValue("CourtResult", pCourtResult)
     End Function
 
     <DescriptionAttribute("Returns a Single cCourtType Item from tblCourtType (Stores court type information including case number format and case number sequence.  Ie, Felony, Misdemeanor, Traffic, etc.) based on the parent loaded from this Collection, Will be nothing if not loaded as a child!"), _
