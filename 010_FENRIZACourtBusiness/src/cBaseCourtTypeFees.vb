@@ -242,7 +242,7 @@ Public MustInherit Class cBaseCourtTypeFees
     Public Overridable Function GetByCourtTypeFeeID(ByVal pCourtTypeFeeID As Integer) As cCourtTypeFee
         ' CourtTypeFeeID is the primary key, so at most one loaded item can match. Returns Nothing
         ' if that row has not been loaded into this collection.
-        Return CType(GetItemByFieldValue("CourtTypeFeeID", pCourtTypeFeeID), cCourtTypeFee)
+        Return GetItemByFieldValue("CourtTypeFeeID", pCourtTypeFeeID)
     End Function
 
     ''' ----------------------------------------------------------------------------------------------------------------------
@@ -256,7 +256,7 @@ Public MustInherit Class cBaseCourtTypeFees
     Public Overridable Function GetByCourtTypeID(ByVal pCourtTypeID As Integer) As cCourtTypeFee
         ' Searches only items already in the collection, not the table. Several links can share a
         ' CourtTypeID, yet only one reference is returned.
-        Return CType(GetItemByFieldValue("CourtTypeID", pCourtTypeID), cCourtTypeFee)
+        Return GetItemByFieldValue("CourtTypeID", pCourtTypeID)
     End Function
 
     ''' ----------------------------------------------------------------------------------------------------------------------
@@ -269,7 +269,7 @@ Public MustInherit Class cBaseCourtTypeFees
      CategoryAttribute("IndexBasedGetBy")> _
     Public Overridable Function GetByFeeID(ByVal pFeeID As Integer) As cCourtTypeFee
         ' Several loaded links can share a FeeID, and only one reference is returned.
-        Return CType(GetItemByFieldValue("FeeID", pFeeID), cCourtTypeFee)
+        Return GetItemByFieldValue("FeeID", pFeeID)
     End Function
 
     ''' ----------------------------------------------------------------------------------------------------------------------
@@ -297,7 +297,7 @@ Public MustInherit Class cBaseCourtTypeFees
             ' order and length. CourtTypeID goes with pCourtTypeID, and FeeID goes with pFeeID.
             Dim FieldNames() As String = {"CourtTypeID", "FeeID"}
             Dim FieldValues() As Object = {pCourtTypeID, pFeeID}
-            Return CType(GetItemByFieldsValues(FieldNames, FieldValues), cCourtTypeFee)
+            Return GetItemByFieldsValues(FieldNames, FieldValues)
         End If
         ' Reached only when the small-collection scan finds no match. The caller gets Nothing,
         ' which is the same result the larger path gives for no match.
@@ -329,7 +329,7 @@ Public MustInherit Class cBaseCourtTypeFees
             ' Names and values must stay paired by position.
             Dim FieldNames() As String = {"CourtTypeID", "SpecialUseCode"}
             Dim FieldValues() As Object = {pCourtTypeID, pSpecialUseCode}
-            Return CType(GetItemByFieldsValues(FieldNames, FieldValues), cCourtTypeFee)
+            Return GetItemByFieldsValues(FieldNames, FieldValues)
         End If
         GetByCourtTypeIDSpecialUseCode = Nothing
     End Function
@@ -345,7 +345,7 @@ Public MustInherit Class cBaseCourtTypeFees
     Public Overridable Function GetBySpecialUseCode(ByVal pSpecialUseCode As Short) As cCourtTypeFee
         ' Searches loaded items only. Several can share a SpecialUseCode, and only one reference
         ' is returned.
-        Return CType(GetItemByFieldValue("SpecialUseCode", pSpecialUseCode), cCourtTypeFee)
+        Return GetItemByFieldValue("SpecialUseCode", pSpecialUseCode)
     End Function
 
     ''' ----------------------------------------------------------------------------------------------------------------------
@@ -373,7 +373,7 @@ Public MustInherit Class cBaseCourtTypeFees
             ' boxed into the Object array.
             Dim FieldNames() As String = {"Active", "SpecialUseCode"}
             Dim FieldValues() As Object = {pActive, pSpecialUseCode}
-            Return CType(GetItemByFieldsValues(FieldNames, FieldValues), cCourtTypeFee)
+            Return GetItemByFieldsValues(FieldNames, FieldValues)
         End If
         GetByActiveSpecialUseCode = Nothing
     End Function
