@@ -78,7 +78,7 @@ Public MustInherit Class cBaseGLs
 	ByRef pGLID As Integer _
 	) As cGL
 		' Builds no query and searches only the items already in this collection.
-		Return CType(GetItemByFieldValue("GLID", pGLID), cGL)
+		Return GetItemByFieldValue("GLID", pGLID)
 	End Function
 	
 	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
