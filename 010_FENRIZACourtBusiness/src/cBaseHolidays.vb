@@ -103,7 +103,7 @@ Public MustInherit Class cBaseHolidays
 	ByVal pHolidayID As Integer _
 	) As cHoliday
 		' Builds no query and searches only the items already in this collection.
-		Return CType(GetItemByFieldValue("HolidayID", pHolidayID), cHoliday)
+		Return GetItemByFieldValue("HolidayID", pHolidayID)
 	End Function
 	
 	<Description("Get an object in this collection based on the IX_tblHoliday_HolidayDate index on the HolidayDate column"), _
@@ -113,7 +113,7 @@ Public MustInherit Class cBaseHolidays
 	) As cHoliday
 		' Returns a single cHoliday even when several loaded rows share this date. It builds
 		' no query of its own.
-		Return CType(GetItemByFieldValue("HolidayDate", pHolidayDate), cHoliday)
+		Return GetItemByFieldValue("HolidayDate", pHolidayDate)
 	End Function
 	
 	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
