@@ -97,7 +97,7 @@ Public MustInherit Class cBaseICPEvents
     Public Overridable Function GetByICPEventID(ByVal pICPEventID As Integer) As cICPEvent
         ' Searches the records already loaded into this collection, not the database. Call a
         ' LoadBy method first.
-        Return CType(GetItemByFieldValue("ICPEventID", pICPEventID), cICPEvent)
+        Return GetItemByFieldValue("ICPEventID", pICPEventID)
     End Function                                                'Get object by Primary Key
 
     ''' <summary>
@@ -106,7 +106,7 @@ Public MustInherit Class cBaseICPEvents
     <System.ComponentModel.Description("Get an object in this collection based on the IX_tblICPEvent_EventID index on the EventID column"), _
     Category("IndexBasedGetBy")> _
     Public Overridable Function GetByEventID(ByVal pEventID As Integer) As cICPEvent
-        Return CType(GetItemByFieldValue("EventID", pEventID), cICPEvent)
+        Return GetItemByFieldValue("EventID", pEventID)
     End Function
 
 
