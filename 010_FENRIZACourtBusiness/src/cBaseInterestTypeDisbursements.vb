@@ -108,7 +108,7 @@ Public MustInherit Class cBaseInterestTypeDisbursements
     <Description("Get an object in this collection based on the PK_tblInterestTypeDisbursement index on the InterestTypeDisbursementID column (PRIMARY KEY)")> _
     <Category("IndexBasedGetBy")> _
     Public Overridable Function GetByInterestTypeDisbursementID(pInterestTypeDisbursementID As Integer) As cInterestTypeDisbursement
-        Return CType(GetItemByFieldValue("InterestTypeDisbursementID", pInterestTypeDisbursementID), cInterestTypeDisbursement)
+        Return GetItemByFieldValue("InterestTypeDisbursementID", pInterestTypeDisbursementID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblInterestTypeDisbursement_InterestTypeID index on the InterestTypeID column")> _
@@ -116,7 +116,7 @@ Public MustInherit Class cBaseInterestTypeDisbursements
     Public Overridable Function GetByInterestTypeID(pInterestTypeID As Integer) As cInterestTypeDisbursement
         ' The InterestTypeID index is not unique, so several items can share this value while only
         ' one item is returned.
-        Return CType(GetItemByFieldValue("InterestTypeID", pInterestTypeID), cInterestTypeDisbursement)
+        Return GetItemByFieldValue("InterestTypeID", pInterestTypeID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblInterestTypeDisbursement_MasterGLID index on the MasterGLID column")> _
@@ -124,7 +124,7 @@ Public MustInherit Class cBaseInterestTypeDisbursements
     Public Overridable Function GetByMasterGLID(pMasterGLID As Integer) As cInterestTypeDisbursement
         ' The MasterGLID index is not unique either, so only one of the matching items is
         ' returned.
-        Return CType(GetItemByFieldValue("MasterGLID", pMasterGLID), cInterestTypeDisbursement)
+        Return GetItemByFieldValue("MasterGLID", pMasterGLID)
     End Function
 
 
