@@ -107,7 +107,7 @@ Imports System.ComponentModel
 	<Description("Get an object in this collection based on the PK_tblJailBookingCharge index on the JailBookingChargeID column (PRIMARY KEY)"), Category("IndexBasedGetBy")> Public Overridable Function GetByJailBookingChargeID(ByVal pJailBookingChargeID As Int32) As cJailBookingCharge
 		' Searches only the items already loaded into this collection and does not query the
 		' database.
-		Return CType(GetItemByFieldValue("JailBookingChargeID", pJailBookingChargeID), cJailBookingCharge)
+		Return GetItemByFieldValue("JailBookingChargeID", pJailBookingChargeID)
 	End Function
 
 
