@@ -97,7 +97,7 @@ Imports System.ComponentModel
     <Description("Get an object in this collection based on the PK_tblJailBookingParty index on the JailBookingPartyID column (PRIMARY KEY)"), Category("IndexBasedGetBy")> Public Overridable Function GetByJailBookingPartyID(ByVal pJailBookingPartyID As Integer) As cJailBookingParty
         ' The column name is matched as a string, so it must stay in step with the
         ' JailBookingPartyID field name.
-        GetByJailBookingPartyID = CType(GetItemByFieldValue("JailBookingPartyID", pJailBookingPartyID), cJailBookingParty)
+        GetByJailBookingPartyID = GetItemByFieldValue("JailBookingPartyID", pJailBookingPartyID)
     End Function
 #End Region
 
