@@ -111,7 +111,7 @@ Public MustInherit Class cBaseMotionTypes
 
     <DescriptionAttribute("Get an object in this collection based on the PK_tblMotionType index on the MotionTypeID column (PRIMARY KEY)"), CategoryAttribute("IndexBasedGetBy")> _
     Public Overridable Function GetByMotionTypeID(ByVal pMotionTypeID As Integer) As cMotionType
-        Return CType(GetItemByFieldValue("MotionTypeID", pMotionTypeID), cMotionType)
+        Return GetItemByFieldValue("MotionTypeID", pMotionTypeID)
     End Function
 
     <DescriptionAttribute("Get an object in this collection based on the IX_tblMotionType_CourtTypeID_CaseTypeID index on the CourtTypeID,CaseTypeID columns"), CategoryAttribute("IndexBasedGetBy")> _
@@ -130,7 +130,7 @@ Public MustInherit Class cBaseMotionTypes
             Dim vFieldVals() As Object = {pCourtTypeID, pCaseTypeID}
             ' When the scan above finds nothing, the function ends without a Return and yields
             ' Nothing.
-            Return CType(MyBase.GetItemByFieldsValues(vFields, vFieldVals), cMotionType)
+            Return MyBase.GetItemByFieldsValues(vFields, vFieldVals)
         End If
     End Function
 
