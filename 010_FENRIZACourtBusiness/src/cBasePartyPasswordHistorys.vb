@@ -31,7 +31,7 @@ Public MustInherit Class cBasePartyPasswordHistorys
 	Public Overridable Function GetByPartyPasswordHistoryID(ByVal pPartyPasswordHistoryID As Int32) As cPartyPasswordHistory
 		' Looks through items already in this collection via GetItemByFieldValue, so a Load
 		' method has to run first.
-		Return DirectCast(GetItemByFieldValue("PartyPasswordHistoryID", pPartyPasswordHistoryID), cPartyPasswordHistory)
+		Return GetItemByFieldValue("PartyPasswordHistoryID", pPartyPasswordHistoryID)
 	End Function
 
 	''' <summary>
