@@ -120,13 +120,13 @@ Public MustInherit Class cBasePaymentPlanActions
 	<Description("Get an object in this collection based on the PK_tblPaymentPlanAction index on the PaymentPlanActionID column (PRIMARY KEY)"), _
 	Category("IndexBasedGetBy")> _
 	Public Overridable Function GetByPaymentPlanActionID(ByVal pPaymentPlanActionID As Integer) As cPaymentPlanAction
-		Return CType(Me.GetItemByFieldValue("PaymentPlanActionID", pPaymentPlanActionID), cPaymentPlanAction)
+		Return Me.GetItemByFieldValue("PaymentPlanActionID", pPaymentPlanActionID)
 	End Function
 
 	<Description("Get an object in this collection based on the IX_tblPaymentPlanAction_Action index on the Action column"), _
 	Category("IndexBasedGetBy")> _
 	Public Overridable Function GetByAction(ByVal pAction As String) As cPaymentPlanAction
-		Return CType(Me.GetItemByFieldValue("Action", pAction), cPaymentPlanAction)
+		Return Me.GetItemByFieldValue("Action", pAction)
 	End Function
 
 	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
