@@ -113,21 +113,21 @@ Public MustInherit Class cBasePaymentPlanStatuses
     Public Overridable Function GetByEnumStatus(ByVal pEnumStatus As Integer) As cPaymentPlanStatus
         ' This searches the items already loaded, not the table, so one of the Load methods
         ' must run first.
-        Return CType(GetItemByFieldValue("EnumStatus", pEnumStatus), cPaymentPlanStatus)
+        Return GetItemByFieldValue("EnumStatus", pEnumStatus)
     End Function
 
     ''' <param name="pStatus">System.String</param>
     <Description("Get an object in this collection based on the IX_tblPaymentPlanStatus_Status index on the Status column"), _
      Category("IndexBasedGetBy")> _
     Public Overridable Function GetByStatus(ByVal pStatus As String) As cPaymentPlanStatus
-        Return CType(GetItemByFieldValue("Status", pStatus), cPaymentPlanStatus)
+        Return GetItemByFieldValue("Status", pStatus)
     End Function
 
     ''' <param name="pPaymentPlanStatusID">System.Int32</param>
     <Description("Get an object in this collection based on the PK_tblPaymentPlanStatus index on the PaymentPlanStatusID column (PRIMARY KEY)"), _
      Category("IndexBasedGetBy")> _
     Public Overridable Function GetByPaymentPlanStatusID(ByVal pPaymentPlanStatusID As Integer) As cPaymentPlanStatus
-        Return CType(GetItemByFieldValue("PaymentPlanStatusID", pPaymentPlanStatusID), cPaymentPlanStatus)
+        Return GetItemByFieldValue("PaymentPlanStatusID", pPaymentPlanStatusID)
     End Function
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
