@@ -129,7 +129,7 @@ Public MustInherit Class cBasePaymentTypeFeeTypes
 	Public Overridable Function GetByPaymentTypeFeeTypeID(ByVal pPaymentTypeFeeTypeID As Integer) As cPaymentTypeFeeType
 		' Searches only the items already in this collection and sends no query to the
 		' database.
-		Return CType(GetItemByFieldValue("PaymentTypeFeeTypeID", pPaymentTypeFeeTypeID), cPaymentTypeFeeType)
+		Return GetItemByFieldValue("PaymentTypeFeeTypeID", pPaymentTypeFeeTypeID)
 	End Function
 
 	''' <summary>
@@ -142,7 +142,7 @@ Public MustInherit Class cBasePaymentTypeFeeTypes
 	Public Overridable Function GetByPaymentTypeID(ByVal pPaymentTypeID As Integer) As cPaymentTypeFeeType
 		' More than one row can share a PaymentTypeID, but only a single item is returned; use
 		' LoadByPaymentTypeID to get every match.
-		Return CType(GetItemByFieldValue("PaymentTypeID", pPaymentTypeID), cPaymentTypeFeeType)
+		Return GetItemByFieldValue("PaymentTypeID", pPaymentTypeID)
 	End Function
 
 	''' <summary>
@@ -155,7 +155,7 @@ Public MustInherit Class cBasePaymentTypeFeeTypes
 	Public Overridable Function GetByFeeType(ByVal pFeeType As System.Int16) As cPaymentTypeFeeType
 		' More than one row can share a FeeType, but only a single item is returned; use
 		' LoadByFeeType to get every match.
-		Return CType(GetItemByFieldValue("FeeType", pFeeType), cPaymentTypeFeeType)
+		Return GetItemByFieldValue("FeeType", pFeeType)
 	End Function
 
 	' Collection Class level Foreign Key Parent Properties
