@@ -92,7 +92,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 	''' <summary>Get an object in this collection based on the PK_tblRoleRight index on the RoleRightID column (PRIMARY KEY)</summary>
 	<Description("Get an object in this collection based on the PK_tblRoleRight index on the RoleRightID column (PRIMARY KEY)")> _
 	Public Overridable Function GetByRoleRightID(ByRef pRoleRightID As Integer) As cRoleRight
-		Return CType(GetItemByFieldValue("RoleRightID", pRoleRightID), cRoleRight)
+		Return GetItemByFieldValue("RoleRightID", pRoleRightID)
 	End Function
 
 	<Description("Get an object in this collection based on the IX_tblRoleRight_RoleID_RightID index on the RoleID,RightID columns")> _
@@ -104,7 +104,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 			For Each cChild As cRoleRight In (CType(Me, System.Collections.ObjectModel.Collection(Of cRoleRight)))
 				If cChild.RoleID = pRoleID AndAlso cChild.RightID = pRightID Then Return cChild
 			Next
-		Else : Return CType(MyBase.GetItemByFieldsValues(New String() {"RoleID", "RightID"}, New Object() {pRoleID, pRightID}), cRoleRight)
+		Else : Return MyBase.GetItemByFieldsValues(New String() {"RoleID", "RightID"}, New Object() {pRoleID, pRightID})
 		End If
 		' Reached only when the loop branch finds no item matching both RoleID and RightID.
 		Return Nothing
@@ -114,7 +114,7 @@ Imports FENRIZA.SharedRemoting.Attributes
 	Public Overridable Function GetByRoleID(ByRef pRoleID As Integer) As cRoleRight
 		' The return type is a single cRoleRight, so this yields at most one item even when
 		' several rows in the collection share the RoleID.
-		Return CType(GetItemByFieldValue("RoleID", pRoleID), cRoleRight)
+		Return GetItemByFieldValue("RoleID", pRoleID)
 	End Function
 
 	'NOTE: Navigation Functions
