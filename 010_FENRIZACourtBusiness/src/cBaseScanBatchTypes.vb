@@ -87,14 +87,14 @@ Public Overridable Overloads Function LoadByScanBatchTypeID(ByVal pScanBatchType
 <System.ComponentModel.Category("IndexBasedGetBy")> _
 Public Overridable Overloads Function GetByScanBatchTypeCode(ByVal pScanBatchTypeCode As String) As cScanBatchType
         ' Looks only at records already in this collection, so call LoadByScanBatchTypeCode first.
-        GetByScanBatchTypeCode = DirectCast(GetItemByFieldValue("ScanBatchTypeCode", pScanBatchTypeCode), cScanBatchType)
+        GetByScanBatchTypeCode = GetItemByFieldValue("ScanBatchTypeCode", pScanBatchTypeCode)
     End Function
 
     <System.ComponentModel.Description("Get an object in this collection based on the PK_tblScanBatchType index on the ScanBatchTypeID column (PRIMARY KEY)")> _
 <System.ComponentModel.Category("IndexBasedGetBy")> _
 Public Overridable Overloads Function GetByScanBatchTypeID(ByVal pScanBatchTypeID As Integer) As cScanBatchType
         ' Looks only at records already in this collection, so call LoadByScanBatchTypeID first.
-        GetByScanBatchTypeID = DirectCast(GetItemByFieldValue("ScanBatchTypeID", pScanBatchTypeID), cScanBatchType)
+        GetByScanBatchTypeID = GetItemByFieldValue("ScanBatchTypeID", pScanBatchTypeID)
     End Function
 
 
