@@ -90,7 +90,7 @@ Public MustInherit Class cBaseSentencingTemplates
     Public Overridable Function GetBySentencingTemplateID(ByVal pSentencingTemplateID As Integer) As cSentencingTemplate
         ' This searches only items already loaded into the collection, never the database;
         ' call a LoadBy method first.
-        Return CType(GetItemByFieldValue("SentencingTemplateID", pSentencingTemplateID), cSentencingTemplate)
+        Return GetItemByFieldValue("SentencingTemplateID", pSentencingTemplateID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblSentencingTemplate_JudgeID index on the JudgeID column"), _
@@ -98,13 +98,13 @@ Public MustInherit Class cBaseSentencingTemplates
     Public Overridable Function GetByJudgeID(ByVal pJudgeID As Integer) As cSentencingTemplate
         ' JudgeID is a non-unique index, so this returns one object even when several loaded
         ' templates share the judge. Use LoadByJudgeID to get them all.
-        Return CType(GetItemByFieldValue("JudgeID", pJudgeID), cSentencingTemplate)
+        Return GetItemByFieldValue("JudgeID", pJudgeID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblSentencingTemplate_StatuteID index on the StatuteID column"), _
      Category("IndexBasedGetBy")> _
     Public Overridable Function GetByStatuteID(ByVal pStatuteID As Integer) As cSentencingTemplate
-        Return CType(GetItemByFieldValue("StatuteID", pStatuteID), cSentencingTemplate)
+        Return GetItemByFieldValue("StatuteID", pStatuteID)
     End Function
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
