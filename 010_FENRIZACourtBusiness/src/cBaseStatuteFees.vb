@@ -138,7 +138,7 @@ Public MustInherit Class cBaseStatuteFees
        Public Overridable Function GetByStatuteFeeID (ByVal pStatuteFeeID As Integer) As cStatuteFee
            ' This searches only the items already loaded in this collection; it does not query
            ' the database.
-           Return CType(GetItemByFieldValue("StatuteFeeID", pStatuteFeeID), cStatuteFee)
+           Return GetItemByFieldValue("StatuteFeeID", pStatuteFeeID)
        End Function
 
        ''' <summary>
@@ -149,7 +149,7 @@ Public MustInherit Class cBaseStatuteFees
        Public Overridable Function GetByStatuteID (ByVal pStatuteID As Integer) As cStatuteFee
            ' Several loaded items can share a StatuteID, but only a single cStatuteFee is
            ' returned.
-           Return CType(GetItemByFieldValue("StatuteID", pStatuteID), cStatuteFee)
+           Return GetItemByFieldValue("StatuteID", pStatuteID)
        End Function
 
        ''' <summary>
@@ -159,7 +159,7 @@ Public MustInherit Class cBaseStatuteFees
        <Description("Get an object in this collection based on the IX_tblStatuteFee_FeeID index on the FeeID column")>
        Public Overridable Function GetByFeeID (ByVal pFeeID As Integer) As cStatuteFee
            ' As with StatuteID, several items can share a FeeID and only one is returned.
-           Return CType(GetItemByFieldValue("FeeID", pFeeID), cStatuteFee)
+           Return GetItemByFieldValue("FeeID", pFeeID)
        End Function
 
 'FK Child Collection Properties
