@@ -108,7 +108,7 @@ Public MustInherit Class cBaseStorageSpecialCheckoutRights
   <Description("Get an object in this collection based on the PK_tblStorageSpecialCheckoutRight index on the StorageSpecialCheckoutRightID column (PRIMARY KEY)")> _
   <Category("IndexBasedGetBy")> _
   Public Overridable Function GetByStorageSpecialCheckoutRightID(ByVal pStorageSpecialCheckoutRightID As Integer) As cStorageSpecialCheckoutRight
-    Return CType(GetItemByFieldValue("StorageSpecialCheckoutRightID", pStorageSpecialCheckoutRightID), cStorageSpecialCheckoutRight)
+    Return GetItemByFieldValue("StorageSpecialCheckoutRightID", pStorageSpecialCheckoutRightID)
   End Function
   ''' <summary>
   ''' Get an object in this collection based on the IX_tblStorageSpecialCheckoutRight_StorageType_StorageID index on the StorageType,StorageID columns
@@ -130,7 +130,7 @@ Public MustInherit Class cBaseStorageSpecialCheckoutRights
     Else
       ' The field names and values are matched by position, so both arrays must stay in the same
       ' order. pStorageType is boxed as Int16.
-      Return CType(MyBase.GetItemByFieldsValues(New String() {"StorageType", "StorageID"}, New Object() {pStorageType, pStorageID}), cStorageSpecialCheckoutRight)
+      Return MyBase.GetItemByFieldsValues(New String() {"StorageType", "StorageID"}, New Object() {pStorageType, pStorageID})
     End If
     ' This is reached only from the scan path, when no item matches, including when the collection
     ' is empty.
@@ -153,7 +153,7 @@ Public MustInherit Class cBaseStorageSpecialCheckoutRights
       Next
     Else
       ' ParentStorageType and ParentStorageID are paired by position with their values.
-      Return CType(MyBase.GetItemByFieldsValues(New String() {"ParentStorageType", "ParentStorageID"}, New Object() {pParentStorageType, pParentStorageID}), cStorageSpecialCheckoutRight)
+      Return MyBase.GetItemByFieldsValues(New String() {"ParentStorageType", "ParentStorageID"}, New Object() {pParentStorageType, pParentStorageID})
     End If
     Return Nothing
   End Function
@@ -164,7 +164,7 @@ Public MustInherit Class cBaseStorageSpecialCheckoutRights
   <Category("IndexBasedGetBy")> _
   Public Overridable Function GetByRightID(ByVal pRightID As Integer) As cStorageSpecialCheckoutRight
     ' A single object is returned even though LoadByRightID can load several rows for one RightID.
-    Return CType(GetItemByFieldValue("RightID", pRightID), cStorageSpecialCheckoutRight)
+    Return GetItemByFieldValue("RightID", pRightID)
   End Function
 #End Region
   Protected Overrides Sub Dispose(ByVal disposing As Boolean)
