@@ -393,7 +393,7 @@ Public MustInherit Class cBasePaymentProviders
     Public Overridable Function GetByPaymentProviderID(ByVal pPaymentProviderID As Integer) As cPaymentProvider
         ' This searches only items already loaded into this collection and does not query the
         ' database.
-        Return CType(GetItemByFieldValue("PaymentProviderID", pPaymentProviderID), cPaymentProvider)
+        Return GetItemByFieldValue("PaymentProviderID", pPaymentProviderID)
     End Function
 
     <Description("Get an object in this collection based on the IX_tblPaymentProvider_Name index on the Name column")>
@@ -401,7 +401,7 @@ Public MustInherit Class cBasePaymentProviders
     Public Overridable Function GetByName(ByVal pName As String) As cPaymentProvider
         ' This also searches only loaded items. If several share a name, which one is returned
         ' depends on GetItemByFieldValue.
-        Return CType(GetItemByFieldValue("Name", pName), cPaymentProvider)
+        Return GetItemByFieldValue("Name", pName)
     End Function
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
