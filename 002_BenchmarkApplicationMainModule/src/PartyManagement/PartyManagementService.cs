@@ -836,9 +836,9 @@ namespace Benchmark.Application.MainModule.PartyManagement
                 {
                     // The lookup's LookupKey must be a cParty property name, because it is used
                     // both for the indexer here and for GetProperty below.
-                    var currrentValue = objAccess[partyAttrFieldLookup.LookupKey];
+                    var currentValue = objAccess[partyAttrFieldLookup.LookupKey];
 
-                    if (currrentValue == null)
+                    if (currentValue == null)
                     { flgUpdatePartyValue = true; }
                     else
                     {
@@ -854,13 +854,13 @@ namespace Benchmark.Application.MainModule.PartyManagement
                             // lives only in the attribute record. Property types not listed here
                             // leave the flag false.
                             if (prptyType.Equals(typeof(string)))
-                            { flgUpdatePartyValue = string.IsNullOrWhiteSpace((string)currrentValue); }
+                            { flgUpdatePartyValue = string.IsNullOrWhiteSpace((string)currentValue); }
                             else if (prptyType.Equals(typeof(int)) || prptyType.Equals(typeof(int?)))
-                            { flgUpdatePartyValue = ((int)currrentValue) == 0; }
+                            { flgUpdatePartyValue = ((int)currentValue) == 0; }
                             else if (prptyType.Equals(typeof(bool)) || prptyType.Equals(typeof(bool?)))
-                            { flgUpdatePartyValue = ((bool)currrentValue) == false; }
+                            { flgUpdatePartyValue = ((bool)currentValue) == false; }
                             else if (prptyType.Equals(typeof(DateTime)) || prptyType.Equals(typeof(DateTime?)))
-                            { flgUpdatePartyValue = (DateTime)currrentValue == default(DateTime); }
+                            { flgUpdatePartyValue = (DateTime)currentValue == default(DateTime); }
                         }
                     }
                 }
