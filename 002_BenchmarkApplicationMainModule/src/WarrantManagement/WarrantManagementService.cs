@@ -539,7 +539,7 @@ namespace Benchmark.Application.MainModule.WarrantManagement
             {
                 WarrantType wType = new WarrantType();
 
-                List<ActivityIdentification> listActivitID = new List<ActivityIdentification>()
+                List<ActivityIdentification> listActivityID = new List<ActivityIdentification>()
                 {
                     // Warrant
                     new ActivityIdentification
@@ -584,10 +584,10 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                         IdentificationCategoryText = "BOND",
                         IdentificationID = bondNumbers.Select(x => new ActivityIdentificationIdentificationID() { Value = x }).ToArray()
                     };
-                    listActivitID.Add(act);
+                    listActivityID.Add(act);
                 }
 
-                wType.ActivityIdentification = listActivitID.ToArray();
+                wType.ActivityIdentification = listActivityID.ToArray();
 
                 wType.ActivityStatus = new ActivityStatus
                 {
