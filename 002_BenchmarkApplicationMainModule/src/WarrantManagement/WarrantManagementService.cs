@@ -865,8 +865,8 @@ namespace Benchmark.Application.MainModule.WarrantManagement
                 }
             }
 
-            byte[] warrantbouXmlBytes = null;
-            var claimSerializer = new XmlSerializer(typeof(Benchmark.Domain.MainModule.Entities.WarrantSet));
+            byte[] warrantSetXmlBytes = null;
+            var warrantSetSerializer = new XmlSerializer(typeof(Benchmark.Domain.MainModule.Entities.WarrantSet));
 
             // The set is serialized to bytes and then loaded into an XmlDocument, which is what
             // the callers return to the jail.
@@ -874,12 +874,12 @@ namespace Benchmark.Application.MainModule.WarrantManagement
             {
                 using (var xmlWriter = XmlWriter.Create(memoryStream))
                 {
-                    claimSerializer.Serialize(xmlWriter, wSet);
-                    warrantbouXmlBytes = memoryStream.ToArray();
+                    warrantSetSerializer.Serialize(xmlWriter, wSet);
+                    warrantSetXmlBytes = memoryStream.ToArray();
                 }
             }
             XmlDocument wbXmlDoc = new XmlDocument();
-            using (MemoryStream memoryStream = new MemoryStream(warrantbouXmlBytes))
+            using (MemoryStream memoryStream = new MemoryStream(warrantSetXmlBytes))
             {
                 wbXmlDoc.Load(memoryStream);
             }
