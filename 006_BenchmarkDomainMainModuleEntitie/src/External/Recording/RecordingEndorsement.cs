@@ -11,7 +11,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
         private DateTime _recordedDate;
 
         private string _recordedCounty = string.Empty;
-        private string _recoredState = string.Empty;
+        private string _recordedState = string.Empty;
         private string _clerkNumber = string.Empty;
         private string _bookType = string.Empty;
         private string _bookNumber = string.Empty;
@@ -43,7 +43,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
             this._numberOfPages = pageCount;
             this._recordedDate = recordDate;
             this._recordedCounty = recordedCounty;
-            this._recoredState = recordedState;
+            this._recordedState = recordedState;
             this._clerkNumber = clerkNum;
             this._bookType = recordedBookType;
             this._bookNumber = book;
@@ -79,7 +79,7 @@ namespace Benchmark.Domain.MainModule.Entities.External.Recording
         {
             get
             {
-                return this._recoredState;
+                return this._recordedState;
             }
         }
         public string ClerkNumber
