@@ -185,17 +185,17 @@ namespace SydeRen
             {
                 // The order is significant. The comma is split off first, then the dash, then the
                 // space, so each step works on what is left of the previous one.
-                string delimeters = @",|-| ";
-                string[] delimeterArray = delimeters.Split('|');
+                string delimiters = @",|-| ";
+                string[] delimiterArray = delimiters.Split('|');
                 // For "FI Last-496,Agency": after the comma, split is "FI Last-496" and AgencyName
                 // is "Agency". After the dash, split is "FI Last" and BadgeNumber is "496". The
                 // space step then gives FirstName "FI" and LastName "Last".
                 string split = ArrestingOfficer;   //split = temporary string that is the input data, not modified until final else 
 
-                foreach (string delimeter in delimeterArray)
+                foreach (string delimiter in delimiterArray)
                 {
-                    string[] wordArray = split.Split(delimeter.ToCharArray()[0]);
-                    switch (delimeter)
+                    string[] wordArray = split.Split(delimiter.ToCharArray()[0]);
+                    switch (delimiter)
                     {
                         case ",":
                             // Only the text before the first comma goes on to be parsed. The
