@@ -190,7 +190,7 @@ namespace SydeRen
                 // For "FI Last-496,Agency": after the comma, split is "FI Last-496" and AgencyName
                 // is "Agency". After the dash, split is "FI Last" and BadgeNumber is "496". The
                 // space step then gives FirstName "FI" and LastName "Last".
-                string split = ArrestingOfficer;   //split = temporary string that is the input data, not modified until final else 
+                string split = ArrestingOfficer;   //split = the input still to be parsed; the comma and dash steps cut it down 
 
                 foreach (string delimiter in delimiterArray)
                 {
