@@ -31,8 +31,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             var context = this.UnitOfWork as IMainModuleUnitOfWork;
             if (context != null)
             {
-                var itm = context.CaseProcessActions.Where(p => p.CaseProcessActionID == id).SingleOrDefault();
-                return itm;
+                return context.CaseProcessActions.Where(p => p.CaseProcessActionID == id).SingleOrDefault();
             }
             else
                 throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture,
