@@ -45,8 +45,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             if (context != null)
             {
  
-                var itm = context.CaseTypes.Where(ct => ct.CaseTypeID == id).SingleOrDefault();
-                return itm;
+                return context.CaseTypes.Where(ct => ct.CaseTypeID == id).SingleOrDefault();
             }
             else
                 throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture,
