@@ -76,9 +76,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
 
             if (iUow != null)
             {
-                var party = iUow.Parties.Include(p => p.Addresses).Include(p => p.Phones).Include(p => p.Names).Where(p => p.PartyID == id).SingleOrDefault();
-
-                return party;
+                return iUow.Parties.Include(p => p.Addresses).Include(p => p.Phones).Include(p => p.Names).Where(p => p.PartyID == id).SingleOrDefault();
             }
 
             throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture,
@@ -316,9 +314,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             var uow = UnitOfWork as IMainModuleUnitOfWork;
             if (uow != null)
             {
-                var cParty = uow.Parties.Where(p => p.UserLogin == userLogin).FirstOrDefault();
-
-                return cParty;
+                return uow.Parties.Where(p => p.UserLogin == userLogin).FirstOrDefault();
             }
             throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture,
                                                               Messages.exception_InvalidStoreContext, GetType().Name));
@@ -339,9 +335,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             var uow = UnitOfWork as IMainModuleUnitOfWork;
             if (uow != null)
             {
-                var cParty = uow.Parties.Where(p => p.UserLogin == userLogin).FirstOrDefault();
-
-                return cParty;
+                return uow.Parties.Where(p => p.UserLogin == userLogin).FirstOrDefault();
             }
             throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture,
                                                               Messages.exception_InvalidStoreContext, GetType().Name));
@@ -362,8 +356,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             var uow = UnitOfWork as IMainModuleUnitOfWork;
             if (uow != null)
             {
-                var cParty = uow.Parties.Where(p => p.UserAutoLoginCode == userCode && p.UserActive == true).FirstOrDefault();
-                return cParty;
+                return uow.Parties.Where(p => p.UserAutoLoginCode == userCode && p.UserActive == true).FirstOrDefault();
             }
             throw new InvalidOperationException(string.Format(CultureInfo.InvariantCulture,
                                                               Messages.exception_InvalidStoreContext, GetType().Name));
