@@ -55,8 +55,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
         }
         // The setting name match trims spaces but keeps case, unlike the service name match above;
         // the first match wins if names repeat.
-        var settings = service.ServiceSettings.Where(x => x.SettingName.Trim() == settingName.Trim()).FirstOrDefault();
-        return settings;
+        return service.ServiceSettings.Where(x => x.SettingName.Trim() == settingName.Trim()).FirstOrDefault();
       }
       else
       {
