@@ -202,8 +202,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
       {
         // The category compare ignores case. The query stays deferred, so it runs against the
         // store only when the caller enumerates it.
-        var retValue = queryContext.Settings.Where(s => s.SettingCategory.ToUpper() == settingCategory.ToUpper()).Select(s => s);
-        return retValue;
+        return queryContext.Settings.Where(s => s.SettingCategory.ToUpper() == settingCategory.ToUpper()).Select(s => s);
       }
       else
       {
