@@ -419,7 +419,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
 
         private void DeleteNewDocketEntry(Int32 eRecordId, Int32 caseDocketId)
         {
-            _eRecordRepository.DeleteNewDocketEntryForRecordging(eRecordId, caseDocketId);
+            _eRecordRepository.DeleteNewDocketEntryForRecording(eRecordId, caseDocketId);
         }
 
         

@@ -32,6 +32,6 @@ namespace Benchmark.Domain.MainModule.Recording
         /// <summary>
         /// Takes both the recording and the docket entry identifiers.
         /// </summary>
-        void DeleteNewDocketEntryForRecordging(int eRecordId, int caseDocketId);
+        void DeleteNewDocketEntryForRecording(int eRecordId, int caseDocketId);
     }
 }

@@ -97,7 +97,7 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
         /// Both ids must be positive before the store's delete call runs; nothing is returned, so
         /// the caller learns nothing about rows removed.
         /// </summary>
-        public void DeleteNewDocketEntryForRecordging (int eRecordId, int caseDocketId)
+        public void DeleteNewDocketEntryForRecording (int eRecordId, int caseDocketId)
         {
             if (eRecordId <= 0)
             {
