@@ -1022,42 +1022,42 @@ namespace Benchmark.Application.MainModule.DocketManagement
         /// All CompareFields overloads return false for any operator they do not list. The bool
         /// overload supports only = and &lt;&gt;.
         /// </summary>
-        private bool CompareFields(decimal int1, decimal int2, string CompareType)
+        private bool CompareFields(decimal dec1, decimal dec2, string CompareType)
         {
             switch (CompareType)
             {
                 case "<":
-                    if (int1 < int2)
+                    if (dec1 < dec2)
                     {
                         return true;
                     }
                     break;
                 case "<=":
-                    if (int1 <= int2)
+                    if (dec1 <= dec2)
                     {
                         return true;
                     }
                     break;
                 case ">":
-                    if (int1 > int2)
+                    if (dec1 > dec2)
                     {
                         return true;
                     }
                     break;
                 case ">=":
-                    if (int1 >= int2)
+                    if (dec1 >= dec2)
                     {
                         return true;
                     }
                     break;
                 case "=":
-                    if (int1 == int2)
+                    if (dec1 == dec2)
                     {
                         return true;
                     }
                     break;
                 case "<>":
-                    if (int1 != int2)
+                    if (dec1 != dec2)
                     {
                         return true;
                     }
@@ -1112,42 +1112,42 @@ namespace Benchmark.Application.MainModule.DocketManagement
             }
             return false;
         }
-        private bool CompareFields(DateTime int1, DateTime int2, string CompareType)
+        private bool CompareFields(DateTime date1, DateTime date2, string CompareType)
         {
             switch (CompareType)
             {
                 case "<":
-                    if (int1 < int2)
+                    if (date1 < date2)
                     {
                         return true;
                     }
                     break;
                 case "<=":
-                    if (int1 <= int2)
+                    if (date1 <= date2)
                     {
                         return true;
                     }
                     break;
                 case ">":
-                    if (int1 > int2)
+                    if (date1 > date2)
                     {
                         return true;
                     }
                     break;
                 case ">=":
-                    if (int1 >= int2)
+                    if (date1 >= date2)
                     {
                         return true;
                     }
                     break;
                 case "=":
-                    if (int1 == int2)
+                    if (date1 == date2)
                     {
                         return true;
                     }
                     break;
                 case "<>":
-                    if (int1 != int2)
+                    if (date1 != date2)
                     {
                         return true;
                     }
