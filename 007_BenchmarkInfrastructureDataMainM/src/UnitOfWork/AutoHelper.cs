@@ -1030,32 +1030,32 @@ static bool CompareFields(int int1, int int2, string CompareType)
     }
     return false;
 }
-static bool CompareFields(DateTime int1, DateTime int2, string CompareType)
+static bool CompareFields(DateTime date1, DateTime date2, string CompareType)
 {
     switch (CompareType)
     {
         case "<":
-            if (int1 < int2)
+            if (date1 < date2)
                 return true;
             break;
         case "<=":
-            if (int1 <= int2)
+            if (date1 <= date2)
                 return true;
             break;
         case ">":
-            if (int1 > int2)
+            if (date1 > date2)
                 return true;
             break;
         case ">=":
-            if (int1 >= int2)
+            if (date1 >= date2)
                 return true;
             break;
         case "=":
-            if (int1 == int2)
+            if (date1 == date2)
                 return true;
             break;
         case "<>":
-            if (int1 != int2)
+            if (date1 != date2)
                 return true;
             break;
         default:
