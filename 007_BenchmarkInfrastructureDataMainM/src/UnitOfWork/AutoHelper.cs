@@ -634,8 +634,8 @@ static bool Compare(string pCompareString, Publisher pItem, cCase pCase, FENRIZA
         {
             // Nested try blocks swallow errors after parsing, and Compare then returns true.
             string[] ary;
-            string temp, lft, datatype, op, rgt;
-            string rghtType;
+            string leftValue, lft, datatype, op, rgt;
+            string rightValue;
             // A clause must have the form left|datatype|operator|right. Fewer than four parts
             // throws, the exception is swallowed below, and the clause then counts as true.
             ary = pCompareString.Split(@"|".ToArray());
@@ -647,9 +647,9 @@ static bool Compare(string pCompareString, Publisher pItem, cCase pCase, FENRIZA
             /*data types include int32, integer, int, int16, decimal, boolean, string and datetime*/
             try
             {
-                rghtType = string.Empty;
-                temp = string.Empty;
-                temp = Parse(lft, pCase, pItem, ref hasError,  pParser);
+                rightValue = string.Empty;
+                leftValue = string.Empty;
+                leftValue = Parse(lft, pCase, pItem, ref hasError,  pParser);
                 if (hasError)
                     return false;
             }
@@ -660,7 +660,7 @@ static bool Compare(string pCompareString, Publisher pItem, cCase pCase, FENRIZA
 
             try
             {
-                rghtType = Parse(rgt, pCase, pItem, ref hasError,  pParser);
+                rightValue = Parse(rgt, pCase, pItem, ref hasError,  pParser);
                 if (hasError)
                     return false;
             }
@@ -681,35 +681,35 @@ static bool Compare(string pCompareString, Publisher pItem, cCase pCase, FENRIZA
                     int int1, int2;
                     // Any side that does not parse as the declared type makes the clause false
                     // rather than throwing.
-                    if (Int32.TryParse(temp, out int1) == false
-                        || Int32.TryParse(rghtType, out int2) == false)
+                    if (Int32.TryParse(leftValue, out int1) == false
+                        || Int32.TryParse(rightValue, out int2) == false)
                         return false;
                     return CompareFields(int1, int2, op);
                 case "decimal":
                 case "dec":
                     decimal dec1, dec2;
-                    if (Decimal.TryParse(temp, out dec1) == false
-                        || Decimal.TryParse(rghtType, out dec2) == false)
+                    if (Decimal.TryParse(leftValue, out dec1) == false
+                        || Decimal.TryParse(rightValue, out dec2) == false)
                         return false;
                     return CompareFields(dec1, dec2, op);
                 case "date":
                 case "datetime":
                     DateTime date1, date2;
-                    if (DateTime.TryParse(temp, out date1) == false
-                        || DateTime.TryParse(rghtType, out date2) == false)
+                    if (DateTime.TryParse(leftValue, out date1) == false
+                        || DateTime.TryParse(rightValue, out date2) == false)
                         return false;
                     return CompareFields(date1, date2, op);
                 case "boolean":
                     bool bool1, bool2;
-                    if (bool.TryParse(temp, out bool1) == false
-                        || bool.TryParse(rghtType, out bool2) == false)
+                    if (bool.TryParse(leftValue, out bool1) == false
+                        || bool.TryParse(rightValue, out bool2) == false)
                         return false;
                     return CompareFields(bool1, bool2, op);
                 case "string":
                     {
                         // Both sides are lowercased and then also compared case-insensitively, so
                         // string comparisons never depend on case.
-                        return CompareFields(temp.ToLower(), rghtType.ToLower(), op);
+                        return CompareFields(leftValue.ToLower(), rightValue.ToLower(), op);
                     }
             }
         }
