@@ -80,67 +80,67 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
     {
       var setting = this.ByKey(spec);
       var retVal = false;
-      string temp = string.Empty;
+      string sVal = string.Empty;
       if (string.IsNullOrEmpty(setting.SettingValue) || string.IsNullOrWhiteSpace(setting.SettingValue))
       {
-        temp = setting.DefaultValue;
+        sVal = setting.DefaultValue;
       }
       else
       {
-        temp = setting.SettingValue;
+        sVal = setting.SettingValue;
         // This mapping only runs for a non-blank SettingValue; a DefaultValue goes straight to
         // bool.TryParse, so it must read "true" or "false" in any case. For example, a default of
         // "yes" throws.
-        switch (temp.ToUpper())
+        switch (sVal.ToUpper())
         {
           case "FALSE":
-            temp = "false";
+            sVal = "false";
             break;
 
           case "":
-            temp = "false";
+            sVal = "false";
             break;
 
           case "NO":
-            temp = "false";
+            sVal = "false";
             break;
 
           case "F":
-            temp = "false";
+            sVal = "false";
             break;
 
           // "-1" counts as false here, so only "1" among the numbers means true.
           case "-1":
-            temp = "false";
+            sVal = "false";
             break;
 
           case "0":
-            temp = "false";
+            sVal = "false";
             break;
 
           case "TRUE":
-            temp = "true";
+            sVal = "true";
             break;
 
           case "YES":
-            temp = "true";
+            sVal = "true";
             break;
 
           case "T":
-            temp = "true";
+            sVal = "true";
             break;
 
           case "1":
-            temp = "true";
+            sVal = "true";
             break;
 
           // Any text not listed, such as "2" or "on", reads as false rather than throwing.
           default:
-            temp = "false";
+            sVal = "false";
             break;
         }
       }
-      if(!bool.TryParse(temp, out retVal))
+      if(!bool.TryParse(sVal, out retVal))
       {
         throw new InvalidCastException("Setting Value not true/false");
       }
