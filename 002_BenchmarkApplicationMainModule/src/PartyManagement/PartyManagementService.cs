@@ -1127,13 +1127,13 @@ namespace Benchmark.Application.MainModule.PartyManagement
         {
             MROCases m = new MROCases();
 
-            string x = _partyRepository.GetUserRecentCases(partyId);
+            string recentCasesXml = _partyRepository.GetUserRecentCases(partyId);
 
-            if (!string.IsNullOrEmpty(x) && !string.IsNullOrWhiteSpace(x))
+            if (!string.IsNullOrEmpty(recentCasesXml) && !string.IsNullOrWhiteSpace(recentCasesXml))
             {
                 try
                 {
-                    m = (MROCases)DeserializeXMLToObject(x, typeof(MROCases)) ?? new MROCases();
+                    m = (MROCases)DeserializeXMLToObject(recentCasesXml, typeof(MROCases)) ?? new MROCases();
                 }
                 catch (Exception)
                 {
