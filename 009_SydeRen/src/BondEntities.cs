@@ -27,7 +27,7 @@ namespace SydeRen
         /// </summary>
         public void SaveToXML(string file)
         {
-            string dta = this.ToXML();
+            string xml = this.ToXML();
 
             string tempFile = System.IO.Path.Combine(
                        System.IO.Path.GetTempPath(),
@@ -35,7 +35,7 @@ namespace SydeRen
 
             try
             {
-                System.IO.File.WriteAllText(tempFile, dta);
+                System.IO.File.WriteAllText(tempFile, xml);
             }
             catch (Exception ex)
             {
