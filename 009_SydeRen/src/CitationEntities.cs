@@ -24,14 +24,14 @@ namespace SydeRen
         /// </summary>
         public void SaveToXML(string file)
         {
-            string dta = this.ToXML();
+            string xml = this.ToXML();
 
             string tempFile = System.IO.Path.Combine(
                        System.IO.Path.GetTempPath(),
                            System.IO.Path.GetRandomFileName());
             // Unlike the bond save, a write failure here is not wrapped, so the exception does not
             // name the temp path.
-            System.IO.File.WriteAllText(tempFile, dta);
+            System.IO.File.WriteAllText(tempFile, xml);
 
             if (System.IO.File.Exists(file))
             {
