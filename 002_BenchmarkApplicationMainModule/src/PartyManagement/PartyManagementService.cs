@@ -162,7 +162,7 @@ namespace Benchmark.Application.MainModule.PartyManagement
 
         public cParty FindPartyMatch(string lastName, string firstName, string businessName, string fdleNumber, string docNumber,string fbiNumber, string inmateID, string ssn, string driverLicenseNumber, string race, Nullable<DateTime> dateOfBirth, string gender, string middleName)
         {
-            // A missing or non-positive setting falls back to a minimum score of 12 below.
+            // A non-positive setting falls back to a minimum score of 12 below; a missing row throws.
             int minMatchScore = _settingsRepository.AsInt(new SettingsSpecification("API.PartyMatch", "MinimumPartyMatchScore"));
 
             log(string.Format("Matching Score Setting [API.PartyMatch].[MinimumPartyMatchScore] SET TO: {0}" , minMatchScore.ToString()));
