@@ -123,8 +123,8 @@ namespace Benchmark.Business
                         byte[] arr_envelopes = null;
                         bool found_envelopes = false;
 
-                        var qqq = BaseBussinessHelper.Execute<IQuery, Core.Query>(_queryRep, x => x.GetQueryByKey("WebNoticeEnvelope"));
-                        found_envelopes = qqq != null && qqq.QueryId > 0;
+                        var noticeEnvelopeQuery = BaseBussinessHelper.Execute<IQuery, Core.Query>(_queryRep, x => x.GetQueryByKey("WebNoticeEnvelope"));
+                        found_envelopes = noticeEnvelopeQuery != null && noticeEnvelopeQuery.QueryId > 0;
                         if (found_envelopes)
                         {
                             arr_envelopes = _reportService.RunReport("WebNoticeEnvelope", rcs_list.ToArray());
