@@ -623,8 +623,7 @@ namespace Benchmark.Business
 			}
 
 			var serializer = new DDay.iCal.Serialization.iCalendar.iCalendarSerializer();
-			var output = serializer.SerializeToString(iCalendar);
-			return output;
+			return serializer.SerializeToString(iCalendar);
 		}
 
 		public CourtEvents GetCalendarCourtEvents(DateTime fromDate, DateTime toDate, string judgeIds, bool withCases, bool includePublic)
