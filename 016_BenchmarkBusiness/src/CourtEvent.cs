@@ -1640,25 +1640,25 @@ namespace Benchmark.Business
             return firstday;
         }
 
-        public int FindDay(int Year, int Month, DayOfWeek Day, int Occurance)
+        public int FindDay(int Year, int Month, DayOfWeek Day, int Occurrence)
         {
             //Check that we aren't being silly
-            if ((Occurance == 0) || (Occurance > 5))
+            if ((Occurrence == 0) || (Occurrence > 5))
                 throw (new Exception("Occurance is invalid"));
 
             //Get the first occurance of the required day in the month
             DateTime FirstDay = new DateTime(Year, Month, 1);
-            int FirstOccurance = (((int)Day) - ((int)FirstDay.DayOfWeek));
-            if (FirstOccurance < 0)
-                FirstOccurance += 7;
+            int FirstOccurrence = (((int)Day) - ((int)FirstDay.DayOfWeek));
+            if (FirstOccurrence < 0)
+                FirstOccurrence += 7;
 
-            FirstOccurance++;
+            FirstOccurrence++;
             // Calculate the relevent occurance
-            int DayNumber = FirstOccurance + 7 * (Occurance - 1);
+            int DayNumber = FirstOccurrence + 7 * (Occurrence - 1);
 
             //Check that we haven't tried too hard and portrayed into the next month
             if (DayNumber > ((FirstDay.AddMonths(1) - FirstDay).Days))
-                throw (new Exception(string.Format("No {0} occurance of {1} in the required month", Occurance, Day.ToString())));
+                throw (new Exception(string.Format("No {0} occurance of {1} in the required month", Occurrence, Day.ToString())));
 
             //return the day number for the relevent day
             return DayNumber;
