@@ -221,8 +221,8 @@ namespace Benchmark.Business
                     if (string.IsNullOrWhiteSpace(party.PrimaryPartyType))
                     {
                         var caseSelect = GetCases(id, party.SPN).Select(x => new CaseSearchResult { CaseNumber = x.CaseNumber, CaseId = x.CaseId });
-                        var xases = caseSelect.Distinct();
-                        party.CaseCharges = GetCharges(xases);
+                        var distinctCases = caseSelect.Distinct();
+                        party.CaseCharges = GetCharges(distinctCases);
                     }
 
                     break;
@@ -230,16 +230,16 @@ namespace Benchmark.Business
                     if (string.IsNullOrWhiteSpace(party.PrimaryPartyType))
                     {
                         var caseSelect = GetCases(id, party.SPN).Select(x => new CaseSearchResult { CaseNumber = x.CaseNumber, CaseId = x.CaseId });
-                        var xases = caseSelect.Distinct();
-                        party.CaseEvents = GetCourtEvents(xases);
+                        var distinctCases = caseSelect.Distinct();
+                        party.CaseEvents = GetCourtEvents(distinctCases);
                     }
                     break;
                 case PartySection.Fees:
                     if (string.IsNullOrWhiteSpace(party.PrimaryPartyType))
                     {
                         var caseSelect = GetCases(id, party.SPN).Select(x => new CaseSearchResult { CaseNumber = x.CaseNumber, CaseId = x.CaseId });
-                        var xases = caseSelect.Distinct();
-                        party.CaseFees = GetPartyCaseFees(xases);
+                        var distinctCases = caseSelect.Distinct();
+                        party.CaseFees = GetPartyCaseFees(distinctCases);
                     }
                     break;
                 case PartySection.AdditionalInformation:
@@ -374,14 +374,14 @@ namespace Benchmark.Business
                 if (string.IsNullOrWhiteSpace(party.PrimaryPartyType))
                 {
                     party.Cases = GetCases(id, party.SPN);
-                    var xases = party.Cases.Select(x => new CaseSearchResult { CaseNumber = x.CaseNumber, CaseId = x.CaseId }).Distinct();
+                    var distinctCases = party.Cases.Select(x => new CaseSearchResult { CaseNumber = x.CaseNumber, CaseId = x.CaseId }).Distinct();
                     // Only the detail for the requested tab is loaded. Any other tab value loads
                     // the case list alone.
                     switch (tab)
                     {
-                        case "charge": party.CaseCharges = GetCharges(xases); break;
-                        case "fee": party.CaseFees = GetPartyCaseFees(xases); break;
-                        case "event": party.CaseEvents = GetCourtEvents(xases); break;
+                        case "charge": party.CaseCharges = GetCharges(distinctCases); break;
+                        case "fee": party.CaseFees = GetPartyCaseFees(distinctCases); break;
+                        case "event": party.CaseEvents = GetCourtEvents(distinctCases); break;
                     }
                 }
 
