@@ -451,9 +451,9 @@ namespace Benchmark.Business {
                 
                 // We got a user back
                 if(givenUser.PartyId > 0) {
-                    var newComputedPassord = new Password(password, givenUser.UserGuid);
+                    var newComputedPassword = new Password(password, givenUser.UserGuid);
 
-                    if (newComputedPassord.ComputeSaltedHash() == givenUser.UserPassword) {
+                    if (newComputedPassword.ComputeSaltedHash() == givenUser.UserPassword) {
                         success = true;
                     }
                 }             
