@@ -2460,7 +2460,7 @@ namespace Benchmark.Business
 				                        END
 			                        )", User.PartyId));
                                 var escrowAccountId = escrowAccountIdObj == DBNull.Value ? 0 : Convert.ToInt32(escrowAccountIdObj);
-                                filingParty.EscrowAccountID = Convert.ToInt32(escrowAccountId);
+                                filingParty.EscrowAccountID = escrowAccountId;
                                 if (filingParty.EscrowAccountID != 0 && ((g.EscrowAccounts)[(filingParty).EscrowAccountID]).EscrowBalance - tFile.AmountDue >= ((g.EscrowAccounts)[(filingParty).EscrowAccountID]).MinEscrowBalance)
                                 {
                                     transPayment.EscrowAccountID = filingParty.EscrowAccountID;
