@@ -112,7 +112,7 @@ namespace Benchmark.Business
 
         public bool CanAccessCase(Benchmark.Core.CourtCase cc)
         {
-            bool accessable = false;
+            bool accessible = false;
             LogEntry log = CreateLogEntry("CAN ACCESS CASE");
             log.AddParam("CaseId", cc.CaseId);
 
@@ -121,11 +121,11 @@ namespace Benchmark.Business
             try
             {
                 bool attorneyAccess;
-                accessable = CanAccessCase(cc.CaseId, cc.CourtTypeID, cc.CaseTypeID, cc.CaseSecurity, out attorneyAccess);
+                accessible = CanAccessCase(cc.CaseId, cc.CourtTypeID, cc.CaseTypeID, cc.CaseSecurity, out attorneyAccess);
                 cc.AttorneyOfRecord = attorneyAccess;
 
                 log.ActionResult = "SUCCESS";
-                log.Result = accessable.ToString();
+                log.Result = accessible.ToString();
 
                 UpdateLogEntry(log, false);
             }
@@ -136,7 +136,7 @@ namespace Benchmark.Business
                 UpdateLogEntry(log, false);
             }
 
-            return accessable;
+            return accessible;
         }
 
         public bool CanAccessCase(int caseId, int courtTypeID, int caseTypeID, int caseSecurity, out bool attorneyOfRecord)
