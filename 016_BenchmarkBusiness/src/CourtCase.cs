@@ -150,11 +150,11 @@ namespace Benchmark.Business
 
             //check case security
             bool securityCheck = (caseType?.HideOnWeb != true || User.CanAccess("ViewCaseTypeMarkedHideFromWeb"))
-                && ((caseSecurity == 3 && User.CanAccess("ViewCaseMarkedHideFromWeb"))
-                || (caseSecurity == 1 && User.CanAccess("WebSealedCaseAccess"))
-                || (caseSecurity == 2 && User.CanAccess("WebExpungedCaseAccess"))
-                || (caseSecurity == 4 && User.CanAccess("WebConfidentialCaseAccess"))
-                || (caseSecurity == 0 || caseSecurity == 5));
+                && ((caseSecurity == (int)global::CourtConstants.CaseSecurity.HideFromWeb && User.CanAccess("ViewCaseMarkedHideFromWeb"))
+                || (caseSecurity == (int)global::CourtConstants.CaseSecurity.Sealed && User.CanAccess("WebSealedCaseAccess"))
+                || (caseSecurity == (int)global::CourtConstants.CaseSecurity.Expunged && User.CanAccess("WebExpungedCaseAccess"))
+                || (caseSecurity == (int)global::CourtConstants.CaseSecurity.Confidential && User.CanAccess("WebConfidentialCaseAccess"))
+                || (caseSecurity == (int)global::CourtConstants.CaseSecurity.Normal || caseSecurity == (int)global::CourtConstants.CaseSecurity.VORRequired));
 
             return (caseTypeRightPermission && courtTypeRightPermission && securityCheck) || attorneyOfRecord;
         }
