@@ -428,18 +428,18 @@ namespace Benchmark.Business
                             {
                                 Aspose.Words.Document d = new Aspose.Words.Document(dstream);
 
-                                using (var newSream = new MemoryStream())
+                                using (var newStream = new MemoryStream())
                                 {
                                     // DOCX attachments are rendered to PDF/A-1a first, because
                                     // ABCpdf can only append PDF documents.
-                                    d.Save(newSream, new Aspose.Words.Saving.PdfSaveOptions()
+                                    d.Save(newStream, new Aspose.Words.Saving.PdfSaveOptions()
                                     {
                                         Compliance = Aspose.Words.Saving.PdfCompliance.PdfA1a,
                                     });
 
                                     using (ABCpdf11.Doc docAttachment = new ABCpdf11.Doc())
                                     {
-                                        docAttachment.Read(newSream.ToArray());
+                                        docAttachment.Read(newStream.ToArray());
                                         doc.Append(docAttachment);
                                     }
                                 }
