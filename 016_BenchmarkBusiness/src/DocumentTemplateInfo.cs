@@ -680,7 +680,7 @@ namespace Benchmark.Business
             // ids in the input would be inserted twice.
             var courtTypes = courtTypeIds.Split(new[] { "," }, StringSplitOptions.RemoveEmptyEntries).Select(x => Convert.ToInt32(x));
             var parties = partyIds.Split(new[] { "," }, StringSplitOptions.RemoveEmptyEntries).Select(x => Convert.ToInt32(x));
-            var promptstList = prompts.Split(new[] { "," }, StringSplitOptions.RemoveEmptyEntries).Select(x => Convert.ToInt32(x));
+            var promptIds = prompts.Split(new[] { "," }, StringSplitOptions.RemoveEmptyEntries).Select(x => Convert.ToInt32(x));
 
             foreach (var courtType in docCourtTypes.Where(x => !courtTypes.Contains(x.CourtTypeId)))
             {
@@ -700,12 +700,12 @@ namespace Benchmark.Business
                 BaseBussinessHelper.Execute(_documentTemplateRep, x => x.InsertDocumentTemplateParty(id, documentTemplateId));
             }
 
-            foreach (var prompt in docPrompts.Where(x => !promptstList.Contains(x.DocumentTemplatePromptID)))
+            foreach (var prompt in docPrompts.Where(x => !promptIds.Contains(x.DocumentTemplatePromptID)))
             {
                 BaseBussinessHelper.Execute(_documentTemplateRep, x => x.DeleteDocumentTemplatePromptFromTemplate((prompt.DocumentTemplatePromptID), documentTemplateId));
             }
 
-            foreach (var id in promptstList.Where(x => !docPrompts.Any(y => x == y.DocumentTemplatePromptID)))
+            foreach (var id in promptIds.Where(x => !docPrompts.Any(y => x == y.DocumentTemplatePromptID)))
             {
                 BaseBussinessHelper.Execute(_documentTemplateRep, x => x.InsertDocumentTemplatePromptToTemplate(id, documentTemplateId));
             }
