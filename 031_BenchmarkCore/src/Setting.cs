@@ -149,11 +149,11 @@ namespace Benchmark.Core
                 // it is, unlike the typed As methods.
                 if (this.SettingValue != null)
                 {
-                    result = Convert.ToString(this.SettingValue);
+                    result = this.SettingValue;
                 }
                 else if (this.DefaultValue != null)
                 {
-                    result = Convert.ToString(this.DefaultValue);
+                    result = this.DefaultValue;
                 }
             }
             return result;
