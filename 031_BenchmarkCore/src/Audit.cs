@@ -135,9 +135,7 @@ namespace Benchmark.Core
 
                 // ToDictionary throws if the same element name appears twice; namespaces are
                 // dropped from keys.
-                var keyValues = xRoot.Elements().ToDictionary(x => x.Name.LocalName, x => x.Value);
-
-                return keyValues;
+                return xRoot.Elements().ToDictionary(x => x.Name.LocalName, x => x.Value);
             }
             else
             {
