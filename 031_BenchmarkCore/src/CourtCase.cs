@@ -366,16 +366,16 @@ namespace Benchmark.Core
 
                 switch (CaseSecurity)
                 {
-                    case 0:
+                    case (int)global::CourtConstants.CaseSecurity.Normal:
                         retVal = false;
                         break;
-                    case 1:
+                    case (int)global::CourtConstants.CaseSecurity.Sealed:
                         retVal = true;
                         break;
-                    case 2:
+                    case (int)global::CourtConstants.CaseSecurity.Expunged:
                         retVal = true;
                         break;
-                    case 3:
+                    case (int)global::CourtConstants.CaseSecurity.HideFromWeb:
                         retVal = false;
                         break;
                 }
