@@ -21,10 +21,10 @@ namespace Benchmark.Data
 		const string spGetUserById = "Web_GetUserByID";
 		const string spGetUserByUserCode = "Web_GetUserByUserCode";
 		const string spGetUserByUserLogin = "Web_GetUserByUserName";
-		const string spGetWebPrefrenceForParty = "Web_GetWebPreferenceForParty";
+		const string spGetWebPreferenceForParty = "Web_GetWebPreferenceForParty";
 		const string spHasRightAccess = "Web_HasRightAccess";
 		const string spOnlyHasRightAccess = "Web_OnlyHasRightAccess";
-		const string spPrefences = "Web_GetWebPreferences";
+		const string spPreferences = "Web_GetWebPreferences";
 		const string spRecentCases = "Web_RecentCases";
 		const string spSaveUpdateWebPreferenceForParty = "Web_SaveUpdateWebPreferenceForParty";
 		const string spUserCaseTypes = "Web_UserCaseTypes";
@@ -472,7 +472,7 @@ namespace Benchmark.Data
 		public string GetWebPreferenceForParty(int userId, string elementName)
 		{
 			var ret = string.Empty;
-			using (var cmd = base.NewCommand(spGetWebPrefrenceForParty))
+			using (var cmd = base.NewCommand(spGetWebPreferenceForParty))
 			{
 				cmd.NewParameter.Int32Parameter("@PartyID", userId);
 				cmd.NewParameter.StringParameter("@ElementName", elementName);
@@ -485,7 +485,7 @@ namespace Benchmark.Data
 		public string GetWebPrefs(int partyId)
 		{
 			var ret = string.Empty;
-			using (var cmd = base.NewCommand(spPrefences))
+			using (var cmd = base.NewCommand(spPreferences))
 			{
 				cmd.NewParameter.Int32Parameter("@PartyId", partyId);
 				ret = Convert.ToString(cmd.ExecuteScalar());
