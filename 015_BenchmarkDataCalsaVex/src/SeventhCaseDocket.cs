@@ -134,13 +134,13 @@ namespace Benchmark.Data.CalsaVex
             if (doc == null)
                 return cdd;
 
-            var docs2 = InteralService.Case._docketDocs;
-            if (docs2.Keys.Count > 0)
+            var docketDocs = InteralService.Case._docketDocs;
+            if (docketDocs.Keys.Count > 0)
             {
                 // lets clear it out first
-                if (!docs2.ContainsKey(id))
+                if (!docketDocs.ContainsKey(id))
                 {
-                    docs2.Clear();
+                    docketDocs.Clear();
                 }
             }
 
@@ -149,29 +149,29 @@ namespace Benchmark.Data.CalsaVex
             for (int i = 0; i <= doc.docket.Documents.Count; i++)
             {
                 int idx = id;
-                if (!docs2.ContainsKey(idx))
+                if (!docketDocs.ContainsKey(idx))
                 {
-                    docs2.Add(idx, doc);
+                    docketDocs.Add(idx, doc);
                 }
-                else if(docs2[idx].docket.Data == null)
+                else if(docketDocs[idx].docket.Data == null)
                 {
-                    docs2[idx] = doc;
+                    docketDocs[idx] = doc;
                 }
 
                 // PDF is used unless the first document or data item names an extension.
                 string ext = "PDF";
-                if (docs2[idx].docket.Documents.Count > 0 && docs2[idx].docket.Documents?.FirstOrDefault().DocumentExtension != null)
+                if (docketDocs[idx].docket.Documents.Count > 0 && docketDocs[idx].docket.Documents?.FirstOrDefault().DocumentExtension != null)
                 {
-                    ext = docs2[idx].docket.Documents.FirstOrDefault().DocumentExtension;
+                    ext = docketDocs[idx].docket.Documents.FirstOrDefault().DocumentExtension;
                 }
-                else if (docs2[idx].docket.Data != null && docs2[idx].docket.Data?.FirstOrDefault().Extension != null)
+                else if (docketDocs[idx].docket.Data != null && docketDocs[idx].docket.Data?.FirstOrDefault().Extension != null)
                 {
-                    ext = docs2[idx].docket.Data.FirstOrDefault().Extension;
+                    ext = docketDocs[idx].docket.Data.FirstOrDefault().Extension;
                 }
                 cdd.Add(new CaseDocketDocument() { DocumentId = idx, DocumentExtension = ext, PageSequence = i });
             }
 
-            InteralService.Case._docketDocs = docs2;
+            InteralService.Case._docketDocs = docketDocs;
 
 
             return cdd;
