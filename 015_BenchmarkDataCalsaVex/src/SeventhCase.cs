@@ -1245,12 +1245,12 @@ namespace Benchmark.Data.CalsaVex
 
         public CaseDocumentList GetSelectableDocuments(int CaseId)
         {
-            var dox = GetCaseDockets(CaseId);
+            var dockets = GetCaseDockets(CaseId);
             CaseDocumentList list = new CaseDocumentList();
 
             // Only dockets with pages are selectable. DocumentId reuses the docket id, and the
             // "External" path marks them.
-            list.AddRange(dox.Where(x => x.DocumentCount > 0)
+            list.AddRange(dockets.Where(x => x.DocumentCount > 0)
                 .Select(x => new CaseDocument()
                 {
                     CaseDocketId = x.CaseDocketId,
