@@ -123,7 +123,7 @@ namespace Benchmark.Data.CalsaVex
             result.GlobalClass = GetGlobalClass(mapper);
 
             var master = cMaster as CcisCaseMaster;
-            var result1 = cMaster as CcisCaseResultItem;
+            var resultItem = cMaster as CcisCaseResultItem;
             if (master != null)
             {
                 result.Judge = new DocParty()
@@ -134,12 +134,12 @@ namespace Benchmark.Data.CalsaVex
 
             // A search result item overrides any judge set from a master, since this check runs
             // second.
-            if (result1 != null)
+            if (resultItem != null)
             {
                 // instead of trying to do an extra query
                 result.Judge = new DocParty()
                 {
-                    LastOrBusinessName = result1.JudgeName
+                    LastOrBusinessName = resultItem.JudgeName
                 };
             }
 
