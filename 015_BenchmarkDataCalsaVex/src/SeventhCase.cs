@@ -464,7 +464,7 @@ namespace Benchmark.Data.CalsaVex
                 // One internal calendar call per local event. The join keeps only events whose
                 // calendar entry has a matching EventId, so local rows with no calendar match are
                 // dropped.
-                var casedata = s.Select(x => InteralService.Event.GetCalendarCourtEvent(x.EventId));
+                var casedata = s.Select(x => InternalService.Event.GetCalendarCourtEvent(x.EventId));
                 events.AddRange(casedata.Join(s, x => x.EventId, y => y.EventId, (x, y) =>
                 {
                     return new Benchmark.Core.CourtCaseEvent()
@@ -1165,7 +1165,7 @@ namespace Benchmark.Data.CalsaVex
                 return result;
             }
 
-            Benchmark.Core.Party party = InteralService.Party.GetParty(partyId, attorney);
+            Benchmark.Core.Party party = InternalService.Party.GetParty(partyId, attorney);
             CcisCaseSearchCriteria criteria = new CcisCaseSearchCriteria()
             {
                 IncludeAkaNames = true,
@@ -1372,7 +1372,7 @@ namespace Benchmark.Data.CalsaVex
                     ReturnCount = 0
                 };
 
-                var res = InteralService.Search.PerformSearch(filter);
+                var res = InternalService.Search.PerformSearch(filter);
                 // The lock and second check guard the add. The first check only skips the fee,
                 // event and charge calls for a case that is already present.
                 res.ForEach(s =>
@@ -1443,7 +1443,7 @@ namespace Benchmark.Data.CalsaVex
 
         public CourtCaseEmail GetNotifyClerkEmail(int caseId, string subject, string body)
         {
-            DocCourtCase acase = InteralService.TemplateHelper.GetCase(caseId, false, null, false);
+            DocCourtCase acase = InternalService.TemplateHelper.GetCase(caseId, false, null, false);
             var email = new CourtCaseEmail() { CaseId = caseId };
             var p = new FENRIZAParser(false, false) { OwnerObject = acase, Text = subject };
             bool testrun = false;
@@ -1455,7 +1455,7 @@ namespace Benchmark.Data.CalsaVex
 
         public CourtCaseEmail GetCourtCaseEmail(int caseId, int templateId)
         {
-            DocCourtCase acase = InteralService.TemplateHelper.GetCase(caseId, false, null, false);
+            DocCourtCase acase = InternalService.TemplateHelper.GetCase(caseId, false, null, false);
             var email = ExternalService.Case.GetCourtCaseEmail(caseId, acase.UniformCaseNumber, templateId);
             email.CaseId = caseId;
             if (email.Parties == null)

@@ -21,7 +21,7 @@ namespace Benchmark.Data.CalsaVex
             // gives null.
             if (caseId == 0)
             {
-                var docs = InteralService.Case._dockets;
+                var docs = InternalService.Case._dockets;
                 doc = docs.ContainsKey(id) ? docs[id] : null;
             }
             else
@@ -30,7 +30,7 @@ namespace Benchmark.Data.CalsaVex
                 // Only the first filing result is used to build the entry and its document ids.
                 if (f != null && f.Result != null && f.Result.Count > 0)
                 {
-                    doc = new SeventhCaseEntry() { caseid = caseId, casedocketid = id, docId = f.Result.FirstOrDefault()?.DocumentIds, docket = InteralService.Case.GetCaseDocket(caseId, new Dictionary<int, SeventhCaseEntry>(), new Dictionary<int, CourtCaseDocket>(), new Dictionary<int, CourtCaseDocket>(), f.Result.FirstOrDefault(), 0) };
+                    doc = new SeventhCaseEntry() { caseid = caseId, casedocketid = id, docId = f.Result.FirstOrDefault()?.DocumentIds, docket = InternalService.Case.GetCaseDocket(caseId, new Dictionary<int, SeventhCaseEntry>(), new Dictionary<int, CourtCaseDocket>(), new Dictionary<int, CourtCaseDocket>(), f.Result.FirstOrDefault(), 0) };
                 }
             }
 
@@ -70,7 +70,7 @@ namespace Benchmark.Data.CalsaVex
         private void AddDocketData(bool original, SeventhCaseEntry doc, string docId)
         {
             // lets look it up first
-            var docs = InteralService.Case._docketDocs;
+            var docs = InternalService.Case._docketDocs;
             ElectronicDocumentReply data = new ElectronicDocumentReply();
             // For the entry's first document, a cached entry with data for the same docket supplies
             // its first document's bytes as a PDF with page 0, so no service call is made.
@@ -121,7 +121,7 @@ namespace Benchmark.Data.CalsaVex
                 }
             }
 
-            InteralService.Case._docketDocs = docs;
+            InternalService.Case._docketDocs = docs;
         }
  
         public CaseDocketDocuments GetDocuments(int id)
@@ -129,12 +129,12 @@ namespace Benchmark.Data.CalsaVex
             CaseDocketDocuments cdd = new CaseDocketDocuments();
 
             // Returns an empty list when the docket is not cached.
-            var docs = InteralService.Case._dockets;
+            var docs = InternalService.Case._dockets;
             SeventhCaseEntry doc = docs.ContainsKey(id) ? docs[id] : null;
             if (doc == null)
                 return cdd;
 
-            var docketDocs = InteralService.Case._docketDocs;
+            var docketDocs = InternalService.Case._docketDocs;
             if (docketDocs.Keys.Count > 0)
             {
                 // lets clear it out first
@@ -171,7 +171,7 @@ namespace Benchmark.Data.CalsaVex
                 cdd.Add(new CaseDocketDocument() { DocumentId = idx, DocumentExtension = ext, PageSequence = i });
             }
 
-            InteralService.Case._docketDocs = docketDocs;
+            InternalService.Case._docketDocs = docketDocs;
 
 
             return cdd;

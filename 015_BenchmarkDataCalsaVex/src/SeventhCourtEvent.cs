@@ -79,7 +79,7 @@ namespace Benchmark.Data.CalsaVex
             {
                 foreach (var item in caseIds.Split(','))
                 {
-                    result.Add(InteralService.Case.GetCase(IntConvert(item), 0));
+                    result.Add(InternalService.Case.GetCase(IntConvert(item), 0));
                 }
             }
             return result;
@@ -240,9 +240,9 @@ namespace Benchmark.Data.CalsaVex
         /// </summary>
         private void SetEventCaseFromEventCase(bool calendar, EventCase e)
         {
-            var casePartiesInternal = InteralService.Case.CasePartiesInternal(e.CaseId);
-            Booking booking = calendar == false ? InteralService.Case.GetBookingNumberAndLocationForCase(e.CaseId) : null;
-            CourtCaseChargesInfo info = calendar == false ? InteralService.Case.GetCaseChargesInfo(e.CaseId, true) : null;
+            var casePartiesInternal = InternalService.Case.CasePartiesInternal(e.CaseId);
+            Booking booking = calendar == false ? InternalService.Case.GetBookingNumberAndLocationForCase(e.CaseId) : null;
+            CourtCaseChargesInfo info = calendar == false ? InternalService.Case.GetCaseChargesInfo(e.CaseId, true) : null;
             DocCourtCaseParty defenant = calendar == false ? casePartiesInternal.FirstOrDefault(x => x.Defendant == true) : null;
             DocCourtCaseParty plaintiff = calendar == false ? casePartiesInternal.FirstOrDefault(x => x.Plaintiff == true) : null;
             var custodyLocation = calendar == false && booking != null ? booking.CustodyLocation : null;
@@ -252,7 +252,7 @@ namespace Benchmark.Data.CalsaVex
             Clerk.CaseManagement.CCIS.Contracts.Model.Reply.CaseWritOfArrestReply process = calendar == false ? Service.GetWritOfArrest(this.Role, Clerk.CaseManagement.CCIS.Contracts.CaseIdentifierType.Auto, e.CaseId.ToString()) : null;
 
 
-            CourtCase courtCase = InteralService.Case.GetCase(e.CaseId, 0);
+            CourtCase courtCase = InternalService.Case.GetCase(e.CaseId, 0);
             courtCase.CaseParties.AddRange(casePartiesInternal);
             courtCase.IsJuvenile = SeventhCase.IsJuvenile(courtCase);
             e.CaseNumber = courtCase.CaseNumber;
@@ -293,9 +293,9 @@ namespace Benchmark.Data.CalsaVex
         /// </summary>
         private EventCase GetEventCase(bool calendar, int eventid, int caseEventId, string comments, Clerk.CaseManagement.CCIS.Contracts.Model.IBaseCcisCaseMaster c, Clerk.CaseManagement.CCIS.Contracts.Model.CcisCodeRecord status, Clerk.CaseManagement.CCIS.Contracts.Model.CcisCourtEvent ev, EventCase ec, bool custodySet, bool statuteSet, bool processSet, CourtCaseCourtTypes courtTypes, CourtCaseTypes caseTypes)
         {
-            var casePartiesInternal = InteralService.Case.CasePartiesInternal(IntConvert(c.CaseTrackingID));
-            Booking booking = custodySet && !calendar ? InteralService.Case.GetBookingNumberAndLocationForCase(IntConvert(c.CaseTrackingID)) : null;
-            CourtCaseChargesInfo info = statuteSet && !calendar ? InteralService.Case.GetCaseChargesInfo(IntConvert(c.CaseTrackingID), false) : null;
+            var casePartiesInternal = InternalService.Case.CasePartiesInternal(IntConvert(c.CaseTrackingID));
+            Booking booking = custodySet && !calendar ? InternalService.Case.GetBookingNumberAndLocationForCase(IntConvert(c.CaseTrackingID)) : null;
+            CourtCaseChargesInfo info = statuteSet && !calendar ? InternalService.Case.GetCaseChargesInfo(IntConvert(c.CaseTrackingID), false) : null;
             Clerk.CaseManagement.CCIS.Contracts.Model.Reply.CaseWritOfArrestReply process = processSet && !calendar ? Service.GetWritOfArrest(this.Role, Clerk.CaseManagement.CCIS.Contracts.CaseIdentifierType.Auto, c.CaseTrackingID) : null;
             DocCourtCaseParty defenant = !calendar ? casePartiesInternal.FirstOrDefault(x => x.Defendant == true) : null;
             DocCourtCaseParty plaintiff = !calendar ? casePartiesInternal.FirstOrDefault(x => x.Plaintiff == true) : null;
@@ -306,7 +306,7 @@ namespace Benchmark.Data.CalsaVex
             var caseStatus = c.CaseStatus.CodeDescription;
             var filingDate = DateTimeConvert(c.CaseFilingDate);
             DateTime statusDate = DateTime.MinValue;
-            CourtCase courtCase = InteralService.Case.GetCase(IntConvert(c.CaseTrackingID), 0);
+            CourtCase courtCase = InternalService.Case.GetCase(IntConvert(c.CaseTrackingID), 0);
             courtCase.CaseParties.AddRange(casePartiesInternal);
             courtCase.IsJuvenile = SeventhCase.IsJuvenile(courtCase);
             if (courtCase.IsJuvenile && !User.WebViewAllJuvenileDetail)

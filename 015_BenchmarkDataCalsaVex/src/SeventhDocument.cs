@@ -50,11 +50,11 @@ namespace Benchmark.Data.CalsaVex
         public DocumentExtension GetPageExtension(int id, bool original)
         {
             // get the case entry
-            if (!InteralService.Case._docketDocs.ContainsKey(id))
+            if (!InternalService.Case._docketDocs.ContainsKey(id))
                 return new DocumentExtension();
             // The entry comes from the shared docket document map; ids missing from it return an
             // empty extension and no error.
-            var result = InteralService.Case._docketDocs[id];            
+            var result = InternalService.Case._docketDocs[id];            
 
             var documentId = "0";
             String docId = null;

@@ -114,7 +114,7 @@ namespace Benchmark.Data.CalsaVex
             IBaseCcisCaseMaster cMaster = null;
             // The callback captures the raw case record the service used, which can be a full
             // master or a search result item.
-            var cc = InteralService.Case.GetCaseInternal(caseId, x =>
+            var cc = InternalService.Case.GetCaseInternal(caseId, x =>
             {
                 cMaster = x;
             }, bcase, true, false, true);
@@ -143,12 +143,12 @@ namespace Benchmark.Data.CalsaVex
                 };
             }
 
-            result.CaseEvents = query ? null : InteralService.Case.GetCaseEvents(caseId);
-            result.CaseFees = query ? null : InteralService.Case.GetCaseFees(caseId);
-            result.CaseTransactions = query ? null : InteralService.Case.GetCaseTransactions(caseId);
-            result.CaseCharges = !query || (query && charges) ? InteralService.Case.GetCaseChargesInfo(caseId, true) : null;
-            result.Citations = query ? null : InteralService.Case.GetCitations(caseId);
-            result.CaseParties = InteralService.Case.CasePartiesInternal(caseId);
+            result.CaseEvents = query ? null : InternalService.Case.GetCaseEvents(caseId);
+            result.CaseFees = query ? null : InternalService.Case.GetCaseFees(caseId);
+            result.CaseTransactions = query ? null : InternalService.Case.GetCaseTransactions(caseId);
+            result.CaseCharges = !query || (query && charges) ? InternalService.Case.GetCaseChargesInfo(caseId, true) : null;
+            result.Citations = query ? null : InternalService.Case.GetCitations(caseId);
+            result.CaseParties = InternalService.Case.CasePartiesInternal(caseId);
             // Only the first defendant and the first plaintiff are used; either can be null when
             // the case has no such party.
             result.FirstDefendant = result.CaseParties.FirstOrDefault(x => x.Defendant);

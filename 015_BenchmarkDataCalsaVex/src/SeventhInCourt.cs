@@ -88,7 +88,7 @@ namespace Benchmark.Data.CalsaVex
                     {
                         // The fifth flag is true here, unlike the other case lookups in this
                         // layer, which would mean the defendant party data is loaded.
-                        CourtCase c = InteralService.Case.GetCaseInternal(x.CaseID, null, null, false, true, false);
+                        CourtCase c = InternalService.Case.GetCaseInternal(x.CaseID, null, null, false, true, false);
                         x.CaseNumber = c.CaseNumber;
                         // With no first defendant both names stay as the repository left them, and
                         // that result is cached as well.

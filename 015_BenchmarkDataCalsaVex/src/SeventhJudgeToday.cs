@@ -33,7 +33,7 @@ namespace Benchmark.Data.CalsaVex
             {
                 // Only the case number is copied, so the three trailing false flags keep the case
                 // lookup to the basic record.
-                CourtCase c = InteralService.Case.GetCaseInternal(item.CaseID, null, null, false, false, false);
+                CourtCase c = InternalService.Case.GetCaseInternal(item.CaseID, null, null, false, false, false);
                 item.CaseNumber = c.CaseNumber;
             }
 
@@ -58,7 +58,7 @@ namespace Benchmark.Data.CalsaVex
             var documents = _judgeTodayRep.GetFollowUpDocumentsInCourt(partyId);
             foreach (var item in documents)
             {
-                CourtCase c = InteralService.Case.GetCaseInternal(item.CaseID, null, null, false, false, false);
+                CourtCase c = InternalService.Case.GetCaseInternal(item.CaseID, null, null, false, false, false);
                 item.CaseNumber = c.CaseNumber;
             }
 

@@ -42,7 +42,7 @@ namespace Benchmark.Data.CalsaVex
             {
                 // Each charge is stamped with the number of the case it came from, so charges from
                 // several cases stay distinguishable in the single returned list.
-                var cmp = mapper.Map<CourtCaseCharges, List<PartyCaseCharge>>(this.InteralService.Case.Charges(c.CaseId));
+                var cmp = mapper.Map<CourtCaseCharges, List<PartyCaseCharge>>(this.InternalService.Case.Charges(c.CaseId));
                 cmp.ForEach(x => x.CaseNumber = c.CaseNumber);
                 retVal.AddRange(cmp);
             }
@@ -66,7 +66,7 @@ namespace Benchmark.Data.CalsaVex
             {
                 // Events from every case are merged into one list in case order, and each event
                 // carries its case number.
-                var cmp = mapper.Map<CourtCaseEvents, List<PartyCaseEvent>>(this.InteralService.Case.CaseEvents(c.CaseId));
+                var cmp = mapper.Map<CourtCaseEvents, List<PartyCaseEvent>>(this.InternalService.Case.CaseEvents(c.CaseId));
                 cmp.ForEach(x => x.CaseNumber = c.CaseNumber);
 
                 retVal.AddRange(cmp);
@@ -114,7 +114,7 @@ namespace Benchmark.Data.CalsaVex
                 {
                     // Select is lazy, so ElementAt(0) and Skip(1) each run it again and call
                     // GetParty more than once for the first element.
-                    var party = res.Result.Select(p => InteralService.Case.GetParty(p.Type.CodeDescription, 0, id, p.Person, p.Organization));
+                    var party = res.Result.Select(p => InternalService.Case.GetParty(p.Type.CodeDescription, 0, id, p.Person, p.Organization));
                     Party retVal = new Party();
                     // The first result becomes the returned party. The names and addresses of the
                     // rest are appended to it, so one id that matches several party records gives
@@ -143,7 +143,7 @@ namespace Benchmark.Data.CalsaVex
                     var reply = (RepresentationReply)res;
                     // An empty type description is passed because a representation reply is not
                     // given a party type here.
-                    return InteralService.Case.GetParty("", 0, id, reply.Person, reply.Organization);
+                    return InternalService.Case.GetParty("", 0, id, reply.Person, reply.Organization);
                 }
             }
             return new Party();
@@ -165,7 +165,7 @@ namespace Benchmark.Data.CalsaVex
             var mapper = new MapperConfiguration(x => x.CreateMap<CourtCaseFee, PartyCaseFee>()).CreateMapper();
             foreach (var c in cases)
             {
-                var cmp = mapper.Map<CourtCaseFees, List<PartyCaseFee>>(this.InteralService.Case.CaseFees(c.CaseId));
+                var cmp = mapper.Map<CourtCaseFees, List<PartyCaseFee>>(this.InternalService.Case.CaseFees(c.CaseId));
                 cmp.ForEach(x => x.CaseNumber = c.CaseNumber);
 
                 retVal.AddRange(cmp);

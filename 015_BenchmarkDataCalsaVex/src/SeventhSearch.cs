@@ -286,7 +286,7 @@ namespace Benchmark.Data.CalsaVex
         Benchmark.Data.CalsaVex.Model.DocumentTemplate.DocCourtCaseParty pt = null;
         if (x.index >= 0)
         {
-          pt = InteralService.Case.GetCaseParty(x.p, IntConvert(x.c.CaseTrackingID));
+          pt = InternalService.Case.GetCaseParty(x.p, IntConvert(x.c.CaseTrackingID));
         }
         else
         {

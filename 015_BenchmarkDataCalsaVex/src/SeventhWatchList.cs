@@ -40,7 +40,7 @@ namespace Benchmark.Data.CalsaVex
                 {
                     // One lookup per watched case; any case the service cannot resolve fails the
                     // whole list.
-                    CourtCase c = InteralService.Case.GetCaseInternal(item.CaseId, null, null, false, false, false);
+                    CourtCase c = InternalService.Case.GetCaseInternal(item.CaseId, null, null, false, false, false);
                     item.CaseNumber = c.CaseNumber;
                     item.CaseOpenDate = c.ClerkFileDate;
                     item.CaseStyle = c.CaseStyle;

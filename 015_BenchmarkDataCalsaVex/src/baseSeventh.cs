@@ -29,7 +29,7 @@ namespace Benchmark.Data.CalsaVex
             // Connection must already be set by the base constructor, since its ServiceURL picks
             // the endpoint here.
             Service = new ServiceWrapper(user, connection, cache, ServiceHelper.GetService(Connection.ServiceURL));
-            InteralService = new SeventhService(user, connection, cache, session, settings);
+            InternalService = new SeventhService(user, connection, cache, session, settings);
             ExternalService = new dalService(user, connection, cache);
             Settings = settings;
         }
@@ -180,7 +180,7 @@ namespace Benchmark.Data.CalsaVex
                 return !string.IsNullOrWhiteSpace(ConfigurationManager.AppSettings["ExternalServiceUsername"]);
             }
         }
-        internal SeventhService InteralService { get; private set; }
+        internal SeventhService InternalService { get; private set; }
         internal dalService ExternalService { get; private set; }
         #endregion
 
