@@ -1640,25 +1640,25 @@ namespace BMCMS
                                 Niem.NiemCore.v20.AddressType addrMeans = obj as Niem.NiemCore.v20.AddressType;
                                 if (addrMeans != null && addrMeans.AddressRepresentations != null && addrMeans.AddressRepresentations.Count() > 0)
                                 {
-                                    foreach (object obj1 in addrMeans.AddressRepresentations)
+                                    foreach (object addressRepresentation in addrMeans.AddressRepresentations)
                                     {
-                                        if (obj1.GetType() == typeof(Niem.NiemCore.v20.StructuredAddressType))
+                                        if (addressRepresentation.GetType() == typeof(Niem.NiemCore.v20.StructuredAddressType))
                                         {
-                                            Niem.NiemCore.v20.StructuredAddressType sa = obj1 as Niem.NiemCore.v20.StructuredAddressType;
+                                            Niem.NiemCore.v20.StructuredAddressType sa = addressRepresentation as Niem.NiemCore.v20.StructuredAddressType;
                                             if (sa != null && sa.LocationCountry != null && sa.LocationCountry.Count() > 0)
                                             {
-                                                foreach (object obj3 in sa.LocationCountry)
+                                                foreach (object country in sa.LocationCountry)
                                                 {
                                                     // A FIPS country code fills countryCode. Any other
                                                     // country entry fills countryName as its string
                                                     // form.
-                                                    if (obj3.GetType() == typeof(Niem.Fips104.v20.CountryCodeType))
+                                                    if (country.GetType() == typeof(Niem.Fips104.v20.CountryCodeType))
                                                     {
-                                                        countryCode = ((Niem.Fips104.v20.CountryCodeType)obj3).Value.ToString();
+                                                        countryCode = ((Niem.Fips104.v20.CountryCodeType)country).Value.ToString();
                                                     }
                                                     else
                                                     {
-                                                        countryName = obj3.ToString();
+                                                        countryName = country.ToString();
                                                     }
                                                 }
                                             }
