@@ -723,7 +723,7 @@ namespace BMCMS
                                     try
                                     {
                                         bool useExistingCase = false;
-                                        bool useExighngCase = false;
+                                        bool lookUpDocketingCaseNumber = false;
                                         int caseID = 0;
                                         string cNum = "";
                                         string uniformCaseNumber = "";
@@ -752,7 +752,7 @@ namespace BMCMS
                                                 // and a lookup of the docketing case number.
                                                 if (cNum == "NOT FOUND" || recordFilingRequest.RecordFilingRequestMessage.RecordDocketingMessage.CaseTrackingID != null)
                                                 {
-                                                    useExighngCase = true;
+                                                    lookUpDocketingCaseNumber = true;
                                                     { Benchmark.Business.CourtCase cv = DependencyInjection.BenchmarkServices.Get<Benchmark.Business.CourtCase>(connection, appUser);
                                                     {
                                                         // This line reads the second tracking ID, or an empty
@@ -780,7 +780,7 @@ namespace BMCMS
                                                                         // with case ID 0. That still counts as non-empty
                                                                         // below, so the filing is handled as an existing
                                                                         // case.
-                                                                        if(useExighngCase  && cNum == "")
+                                                                        if(lookUpDocketingCaseNumber  && cNum == "")
                                                                         {
                                                                             cNum = "PENDING";
                                                                             caseID = 0;
