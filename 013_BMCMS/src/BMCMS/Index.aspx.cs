@@ -307,9 +307,9 @@ namespace BMCMS
                                 // Casting the nullable confidentiality indicator throws when the
                                 // message has no value. The outer catch then logs the error, and
                                 // the filing is not submitted.
-                                bool emergancyFiling = (bool)recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConfidentialityIndicator.Value;
+                                bool emergencyFiling = (bool)recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingConfidentialityIndicator.Value;
 
-                                efile.EmergencyFiling = emergancyFiling;
+                                efile.EmergencyFiling = emergencyFiling;
                                 var filingPartyId = GetFilingPartyIdFromFilingLeadDocument(recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.FilingLeadDocument[0]);
                                 if (string.IsNullOrEmpty(filingPartyId))
                                 {
@@ -351,18 +351,18 @@ namespace BMCMS
                                     {
                                         foreach (var party in Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType).CaseParticipant)
                                         {
-                                            string entityRepresentiveID = GetPartyIdForEntityRepresentationType(party);
+                                            string entityRepresentativeID = GetPartyIdForEntityRepresentationType(party);
                                             isFilingParty = false;
                                             // The comparison is ordinal and case-sensitive. A
                                             // missing filing party ID ("") also matches a
                                             // participant whose ID is empty.
-                                            if (string.Equals(filingPartyId, entityRepresentiveID))
+                                            if (string.Equals(filingPartyId, entityRepresentativeID))
                                             {
                                                 isFilingParty = true;
                                             }
                                             casePartyType = GetCasePartyType(party, niemCaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage);
                                             List<Oasis.LegalXml.CourtFiling.v40.Ecf.AliasType> aliasElement = Oasis.LegalXml.CourtFiling.v40.Ecf.EcfHelper.GetEcfCaseAugmentation(niemCaseType).Alias;
-                                            string alias = ProcessAliasData(aliasElement, entityRepresentiveID);
+                                            string alias = ProcessAliasData(aliasElement, entityRepresentativeID);
 
                                             bool processPartyAsDecedent = false;
                                             // The death date is attached only to a participant
