@@ -417,10 +417,10 @@ namespace BMCMS
                                                 // flags false, so the fallback below runs.
                                                 switch (efile.Parties[casePartyIndex].CasePartyType.SpecialUseCode)
                                                 {
-                                                    case 2: //Plaintiff
+                                                    case (int)PartySpecialUseCode.Plaintiff:
                                                         filingPartyIsPlaintiff = true;
                                                         break;
-                                                    case 1:  //Defendant
+                                                    case (int)PartySpecialUseCode.Defendant:
                                                        filingPartyIsDefendant = true;
                                                        break;
                                                 }
@@ -485,10 +485,10 @@ namespace BMCMS
                                                                                     {
                                                                                         switch (cpt.SpecialUseCode)
                                                                                         {
-                                                                                            case 1:
+                                                                                            case (int)PartySpecialUseCode.Defendant:
                                                                                                 filingPartyIsDefendant = true;
                                                                                                 break;
-                                                                                            case 2:
+                                                                                            case (int)PartySpecialUseCode.Plaintiff:
                                                                                                 filingPartyIsPlaintiff = true;
                                                                                                 break;
                                                                                             default:
