@@ -55,16 +55,16 @@ namespace BMCMS.DependencyInjection
             Type ty = assembly.GetType(typename);
 
             // Prefers a constructor taking only the connection string.
-            ConstructorInfo constuctor = ty.GetConstructor(new Type[] { typeof(string) });
+            ConstructorInfo constructor = ty.GetConstructor(new Type[] { typeof(string) });
 
-            if (constuctor != (ConstructorInfo)null)
+            if (constructor != (ConstructorInfo)null)
             {
-                return constuctor.Invoke(new string[] { AppSetting.AsString("ConnectionString") } );
+                return constructor.Invoke(new string[] { AppSetting.AsString("ConnectionString") } );
             }
             else
             {
-                constuctor = ty.GetConstructor(new Type[] { typeof(string), typeof(int) });
-                if (constuctor == null)
+                constructor = ty.GetConstructor(new Type[] { typeof(string), typeof(int) });
+                if (constructor == null)
                 {
                     // Benchmark.Data's classes are built for the connection, the service's user and the cache.
                     return Activator.CreateInstance(ty, BusinessActions.GetConnection(), new CurrentUser(), BenchmarkServices.Cache);
@@ -72,14 +72,14 @@ namespace BMCMS.DependencyInjection
 
                 // Otherwise uses (connection string, timeout), with 300 unless "CommandTimeout" is
                 // configured.
-                var commandTme = 300;
+                var commandTimeout = 300;
 
                 if (AppSetting.Exists("CommandTimeout"))
                 {
-                    commandTme = AppSetting.AsInt("CommandTimeout");
+                    commandTimeout = AppSetting.AsInt("CommandTimeout");
                 }
 
-                return constuctor.Invoke(new object[] { AppSetting.AsString("ConnectionString"), commandTme });
+                return constructor.Invoke(new object[] { AppSetting.AsString("ConnectionString"), commandTimeout });
             }
 
         }
