@@ -57,7 +57,7 @@ namespace BMCMS.DependencyInjection
             // Prefers a constructor taking only the connection string.
             ConstructorInfo constructor = ty.GetConstructor(new Type[] { typeof(string) });
 
-            if (constructor != (ConstructorInfo)null)
+            if (constructor != null)
             {
                 return constructor.Invoke(new string[] { AppSetting.AsString("ConnectionString") } );
             }
