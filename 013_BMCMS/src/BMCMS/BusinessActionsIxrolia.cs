@@ -769,17 +769,17 @@ namespace BMCMS
                 }
 
                 //Response from search 
-                string rawResponse2 = string.Empty;
+                string rawResponse = string.Empty;
                 using (MemoryStream stream = new MemoryStream())
                 {
                     XmlSerializer serializer = new XmlSerializer(typeof(GetCaseResponse));
                     serializer.Serialize(stream, getCaseResponse);
                     // The XML is decoded as ASCII, so any non-ASCII character appears as '?' in
                     // the logged copy only.
-                    rawResponse2 = Encoding.ASCII.GetString(stream.ToArray());
+                    rawResponse = Encoding.ASCII.GetString(stream.ToArray());
 
                 }
-                logEntry = new EFileLogEntry() { Action = "Search Response", RawUrl = rawResponse2.ToString() };
+                logEntry = new EFileLogEntry() { Action = "Search Response", RawUrl = rawResponse.ToString() };
                 EFileLog.WriteEntry(connection, user, logEntry);
             }
             catch (Exception e)
