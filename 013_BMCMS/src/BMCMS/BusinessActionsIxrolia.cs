@@ -1390,8 +1390,8 @@ namespace BMCMS
                                 if (efile.Documents != null && efile.Documents.Count > (docID + 1))
                                 {
                                     docID++;
-                                    string bm2 = efile.Documents[docID].EfileDocumentID.ToString();
-                                    document.DocumentDocketID = new IdentificationType(bm2);
+                                    string efileDocumentId = efile.Documents[docID].EfileDocumentID.ToString();
+                                    document.DocumentDocketID = new IdentificationType(efileDocumentId);
                                     documentContents = null;
                                 }
                             }
