@@ -1034,8 +1034,7 @@ namespace BMCMS
             person.PersonName.Add(personName);
 
 
-            EntityType entity = new EntityType(person);
-            return entity;
+            return new EntityType(person);
         }
 
         /// <summary>
