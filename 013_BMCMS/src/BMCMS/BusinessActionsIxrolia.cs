@@ -1134,9 +1134,7 @@ namespace BMCMS
             PersonNameType personName = new PersonNameType { PersonFullName = new List<PersonNameTextType> { partyName } };
 
             Niem.NiemCore.v20.PersonType personData = new Niem.NiemCore.v20.PersonType { PersonName = new List<PersonNameType> { personName } };
-            EntityType result = new EntityType(personData);
-
-            return result;
+            return new EntityType(personData);
         }
         public static Oasis.LegalXml.CourtFiling.v40.Ecf.PersonType ConvertPartyAugmented(Benchmark.Core.CourtCaseParty bmParty, string id)
         {
