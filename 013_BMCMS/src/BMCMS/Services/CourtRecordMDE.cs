@@ -51,7 +51,7 @@ namespace BMCMS.Services
         /// <returns></returns>
         public RecordFilingResponse RecordFiling(RecordFilingRequest recordFilingRequest)
         {
-            RecordFilingResponse svcRecordFilingReponse = null;
+            RecordFilingResponse svcRecordFilingResponse = null;
 
             // A default receipt is built first so that a failure still returns the sending
             // location, profile and court.
@@ -67,7 +67,7 @@ namespace BMCMS.Services
                                                     }
                         };
 
-            svcRecordFilingReponse = recordFilingResponse;
+            svcRecordFilingResponse = recordFilingResponse;
 
             try
             {
@@ -76,15 +76,15 @@ namespace BMCMS.Services
                 // An empty identifier from the business layer is treated as a failed save.
                 if (!string.IsNullOrEmpty(retVal))
                 {
-                    svcRecordFilingReponse.MessageReceiptMessage.DocumentIdentification = new System.Collections.Generic.List<IdentificationType>
+                    svcRecordFilingResponse.MessageReceiptMessage.DocumentIdentification = new System.Collections.Generic.List<IdentificationType>
                     {
                         new IdentificationType(retVal)
                     };
-                    svcRecordFilingReponse.MessageReceiptMessage.Error = EcfHelper.QuerySuccessfull();
+                    svcRecordFilingResponse.MessageReceiptMessage.Error = EcfHelper.QuerySuccessfull();
                 }
                 else
                 {
-                    svcRecordFilingReponse.MessageReceiptMessage.Error = EcfHelper.ErrorList("-9999", "Error Saving Record Filing Operation");
+                    svcRecordFilingResponse.MessageReceiptMessage.Error = EcfHelper.ErrorList("-9999", "Error Saving Record Filing Operation");
                 }
 
             }
@@ -92,10 +92,10 @@ namespace BMCMS.Services
             {
                 // Exceptions are returned to the caller as error code -9999 with the exception
                 // message instead of a fault.
-                svcRecordFilingReponse.MessageReceiptMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
+                svcRecordFilingResponse.MessageReceiptMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
             }
 
-            return svcRecordFilingReponse;
+            return svcRecordFilingResponse;
         }
 
         /// <summary>
@@ -184,24 +184,24 @@ namespace BMCMS.Services
         /// <returns></returns>
         public GetServiceInformationResponse GetServiceInformation(GetServiceInformationRequest getServiceInformationRequest)
         {
-            GetServiceInformationResponse svcGetServiceInformationReponse = null;
+            GetServiceInformationResponse svcGetServiceInformationResponse = null;
 
             // Always answers success with an empty message; no business call is made.
-            svcGetServiceInformationReponse = new GetServiceInformationResponse
+            svcGetServiceInformationResponse = new GetServiceInformationResponse
             {
                 ServiceInformationResponseMessage = new Oasis.LegalXml.CourtFiling.v40.ServiceResponse.ServiceInformationResponseMessageType()
             };
 
             try
             {
-                svcGetServiceInformationReponse.ServiceInformationResponseMessage.Error = EcfHelper.QuerySuccessfull();
+                svcGetServiceInformationResponse.ServiceInformationResponseMessage.Error = EcfHelper.QuerySuccessfull();
             }
             catch (Exception ex)
             {
-                svcGetServiceInformationReponse.ServiceInformationResponseMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
+                svcGetServiceInformationResponse.ServiceInformationResponseMessage.Error = EcfHelper.ErrorList("-9999", ex.Message);
             }
 
-            return svcGetServiceInformationReponse;
+            return svcGetServiceInformationResponse;
         }
 
         /// <summary>
