@@ -758,16 +758,16 @@ namespace BMCMS
         }
         private bool ExistingCaseCheck(CaseType niemCaseType, ConnectionInfo connection, eFile efile)
         {
-            bool newCaseFilling = false;
+            bool newCaseFiling = false;
             if (niemCaseType.CaseTrackingID.Count() > 0)
             {
                 string caseNumber = niemCaseType.CaseTrackingID[0].Value;
                 string uniformCaseNumber = "";
                 if (!string.IsNullOrEmpty(caseNumber) && string.Compare(caseNumber, "NEW CASE", true) == 0)
                 {
-                    newCaseFilling = true;
+                    newCaseFiling = true;
                 }
-                if (!newCaseFilling && niemCaseType.CaseTrackingID.Count() > 1)
+                if (!newCaseFiling && niemCaseType.CaseTrackingID.Count() > 1)
                 {
                     uniformCaseNumber = niemCaseType.CaseTrackingID[1].Value;
                 }
@@ -811,7 +811,7 @@ namespace BMCMS
                     }
                 }
             }
-            return newCaseFilling;
+            return newCaseFiling;
         }
         private void ProcessFilingFees(eFile efile, PaymentMessageType pmt)
         {
