@@ -475,10 +475,10 @@ namespace BMCMS
                                 CourtCaseCourtType courtType = null;
                                 // The court type is looked up by the case's CourtTypeID. It stays
                                 // null when the table is empty or has no match.
-                                CourtCaseCourtTypes typesii = DALFactory.GetEFileDAL().GetCourtTypes();
-                                if (typesii != null && typesii.Count > 0)
+                                CourtCaseCourtTypes courtTypes = DALFactory.GetEFileDAL().GetCourtTypes();
+                                if (courtTypes != null && courtTypes.Count > 0)
                                 {
-                                    courtType = typesii.Where(x => x.CourtTypeId == courtCase.CourtTypeID).FirstOrDefault();
+                                    courtType = courtTypes.Where(x => x.CourtTypeId == courtCase.CourtTypeID).FirstOrDefault();
                                 }
                                 CaseTypeSelectionType caseTypeSelectionType = CaseTypeSelectionType.Unknown;
                                 Niem.Domains.Jxdm.v40.CaseAugmentationType caseAugmentationType = new Niem.Domains.Jxdm.v40.CaseAugmentationType();
