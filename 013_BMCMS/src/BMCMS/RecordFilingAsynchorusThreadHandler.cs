@@ -289,15 +289,15 @@ namespace BMCMS
                                     {
                                         foreach (CaseParticipantType caseParticipantType in EcfHelper.GetEcfCaseAugmentation(niemCaseType).CaseParticipant)
                                         {
-                                            EntityType equipmentDispenser = caseParticipantType;
-                                            string partyID = GetPartyIdForEntityRepresentationType(equipmentDispenser);
+                                            EntityType participant = caseParticipantType;
+                                            string partyID = GetPartyIdForEntityRepresentationType(participant);
                                             foundFilerCode = false;
                                             if (string.Equals(fPartyID, partyID))
                                                 foundFilerCode = true;
 
-                                            partyType = GetCasePartyType(equipmentDispenser, niemCaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage);
+                                            partyType = GetCasePartyType(participant, niemCaseType, recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage);
 
-                                            string OLDpartyType = GetCasePartyTypeOLD(equipmentDispenser);
+                                            string OLDpartyType = GetCasePartyTypeOLD(participant);
                                             // A role code without an id attribute gives no party type; its value is the role then.
                                             if (string.IsNullOrEmpty(partyType))
                                                 partyType = OLDpartyType;
@@ -333,11 +333,11 @@ namespace BMCMS
 
                                             if (isDeceased)
                                             {
-                                                ProcessPartyInfo(eFileSVC, efile, niemCaseType, equipmentDispenser, partyTypeID, plaintiffsAttorney, defensesAttorney, deceasedDate, alias);
+                                                ProcessPartyInfo(eFileSVC, efile, niemCaseType, participant, partyTypeID, plaintiffsAttorney, defensesAttorney, deceasedDate, alias);
                                             }
                                             else
                                             {
-                                                ProcessPartyInfo(eFileSVC, efile, niemCaseType, equipmentDispenser, partyTypeID, plaintiffsAttorney, defensesAttorney, null, alias);
+                                                ProcessPartyInfo(eFileSVC, efile, niemCaseType, participant, partyTypeID, plaintiffsAttorney, defensesAttorney, null, alias);
                                             }
                                             if (foundFilerCode && efile.Parties.Count() > partyIndex && efile.Parties[partyIndex].CasePartyType != null)
                                             {
