@@ -1419,8 +1419,8 @@ namespace BMCMS
                 case Niem.NiemCore.v20.EntityRepresentationTpes.AttorneyRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.MinorRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.OrganizationRepresentation:
-                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType twoOrganization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
-                    contactInfoTypes = twoOrganization.OrganizationPrimaryContactInformation;
+                    Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType organization = entity.EntityRepresentation as Oasis.LegalXml.CourtFiling.v40.Ecf.OrganizationType;
+                    contactInfoTypes = organization.OrganizationPrimaryContactInformation;
                     break;
                 case Niem.NiemCore.v20.EntityRepresentationTpes.DemographicRepresentation:
                 case Niem.NiemCore.v20.EntityRepresentationTpes.PersonRepresentation:
