@@ -1362,8 +1362,8 @@ namespace BMCMS
                     // CompleteEFile still runs, with an empty result.
                     efile.SentBackResponseError = exc.ToString();
 
-                    EFileLogEntry sendError1 = new EFileLogEntry { Action = "SendEFileBack", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
-                    EFileLog.WriteEntry(connection, user, sendError1);
+                    EFileLogEntry sendErrorEntry = new EFileLogEntry { Action = "SendEFileBack", PartyId = user.PartyId, ApplicationPath = UtiltyMethods.GetApplicationPath() };
+                    EFileLog.WriteEntry(connection, user, sendErrorEntry);
                     sendError = true;
                 }
 
