@@ -243,7 +243,7 @@ namespace Benchmark.Data.CalsaVex
             var casePartiesInternal = InternalService.Case.CasePartiesInternal(e.CaseId);
             Booking booking = calendar == false ? InternalService.Case.GetBookingNumberAndLocationForCase(e.CaseId) : null;
             CourtCaseChargesInfo info = calendar == false ? InternalService.Case.GetCaseChargesInfo(e.CaseId, true) : null;
-            DocCourtCaseParty defenant = calendar == false ? casePartiesInternal.FirstOrDefault(x => x.Defendant == true) : null;
+            DocCourtCaseParty defendant = calendar == false ? casePartiesInternal.FirstOrDefault(x => x.Defendant == true) : null;
             DocCourtCaseParty plaintiff = calendar == false ? casePartiesInternal.FirstOrDefault(x => x.Plaintiff == true) : null;
             var custodyLocation = calendar == false && booking != null ? booking.CustodyLocation : null;
             // Outside calendar mode, GetCaseChargesInfo must return a collection, because
@@ -256,8 +256,8 @@ namespace Benchmark.Data.CalsaVex
             courtCase.CaseParties.AddRange(casePartiesInternal);
             courtCase.IsJuvenile = SeventhCase.IsJuvenile(courtCase);
             e.CaseNumber = courtCase.CaseNumber;
-            e.PartyName = defenant?.PartyName;
-            e.PartyId = defenant?.PartyId ?? 0;
+            e.PartyName = defendant?.PartyName;
+            e.PartyId = defendant?.PartyId ?? 0;
             // Days pending is zero for closed cases or an unset status date. Otherwise it is whole
             // days since StatusDate, for example 10.7 days gives 10.
             e.DaysPending = courtCase.CaseStatus == "Closed" || courtCase.StatusDate == DateTime.MinValue ? 0 : (int)(DateTime.Now - courtCase.StatusDate).TotalDays;
@@ -279,7 +279,7 @@ namespace Benchmark.Data.CalsaVex
             e.CourtTypeAccess = User.CourtTypes.FirstOrDefault(x => x.CourtTypeId == courtCase.CourtTypeID).RightPermission;
             e.CaseTypeAccess = User.CaseTypes.FirstOrDefault(x => x.CaseTypeId == courtCase.CaseTypeID).RightPermission;
             e.ActiveProcess = process != null ? SeventhCase.IsActiveProcess(process) : false;
-            e.DefenseAttorney = defenant?.AttorneyDisplayName;
+            e.DefenseAttorney = defendant?.AttorneyDisplayName;
             e.CourtTypeID = courtCase.CourtTypeID;
             e.CaseTypeID = courtCase.CaseTypeID;
             e.CaseSecurity = courtCase.CaseSecurity;
@@ -297,7 +297,7 @@ namespace Benchmark.Data.CalsaVex
             Booking booking = custodySet && !calendar ? InternalService.Case.GetBookingNumberAndLocationForCase(IntConvert(c.CaseTrackingID)) : null;
             CourtCaseChargesInfo info = statuteSet && !calendar ? InternalService.Case.GetCaseChargesInfo(IntConvert(c.CaseTrackingID), false) : null;
             Clerk.CaseManagement.CCIS.Contracts.Model.Reply.CaseWritOfArrestReply process = processSet && !calendar ? Service.GetWritOfArrest(this.Role, Clerk.CaseManagement.CCIS.Contracts.CaseIdentifierType.Auto, c.CaseTrackingID) : null;
-            DocCourtCaseParty defenant = !calendar ? casePartiesInternal.FirstOrDefault(x => x.Defendant == true) : null;
+            DocCourtCaseParty defendant = !calendar ? casePartiesInternal.FirstOrDefault(x => x.Defendant == true) : null;
             DocCourtCaseParty plaintiff = !calendar ? casePartiesInternal.FirstOrDefault(x => x.Plaintiff == true) : null;
             var custodyLocation = custodySet && !calendar && booking != null ? booking.CustodyLocation : null;
             // When the statute column is on, info must be non-null for FirstOrDefault to succeed.
@@ -350,9 +350,9 @@ namespace Benchmark.Data.CalsaVex
                                   EventId = eventid,
                                   ActiveProcess = process != null ? SeventhCase.IsActiveProcess(process) : false,
                                   StartDateTime = DateTimeConvert(ev.DateTime),
-                                  PartyName = defenant?.PartyName,
-                                  DefenseAttorney = defenant?.AttorneyDisplayName,
-                                  PartyId = defenant?.PartyId ?? 0,
+                                  PartyName = defendant?.PartyName,
+                                  DefenseAttorney = defendant?.AttorneyDisplayName,
+                                  PartyId = defendant?.PartyId ?? 0,
                                   DaysPending = caseStatus?.ToUpper().Contains("CLOSED") == true || statusDate == DateTime.MinValue ? 0 : (int)(DateTime.Now - statusDate).TotalDays,
                                   FileDate = DateTimeConvert(c.CaseFilingDate),
                                   CustodyLocation = custodyLocation,
