@@ -1348,7 +1348,7 @@ namespace Benchmark.Business
             return BaseBussinessHelper.Execute<ICourtEvent, CalendarQueue>(_repository, x => x.GetCalendarQueueItem(queueId));
         }
 
-        public CaseEventNoticeResult AddCasesToNewSpecialEvent(string caseIds, SpecialEvent specialEvent, bool ignoreDoubleBooking, string oldEvent, SmtpConfig stmpServer, bool email)
+        public CaseEventNoticeResult AddCasesToNewSpecialEvent(string caseIds, SpecialEvent specialEvent, bool ignoreDoubleBooking, string oldEvent, SmtpConfig smtpServer, bool email)
         {
             if (!ignoreDoubleBooking)
             {
@@ -1364,7 +1364,7 @@ namespace Benchmark.Business
                 }
             }
             var eventId = BaseBussinessHelper.Execute<ICourtEvent, int>(_repository, x => x.AddNewSpecialEvent(specialEvent, User.PartyId));
-            var caseEvents = AddCaseToCourtEvent(caseIds, eventId, null, null, null, oldEvent, stmpServer, email);
+            var caseEvents = AddCaseToCourtEvent(caseIds, eventId, null, null, null, oldEvent, smtpServer, email);
             return new CaseEventNoticeResult { CaseEventId = caseEvents, EventId = eventId };
         }
 
