@@ -155,6 +155,6 @@ namespace Benchmark.Core
 		/// <summary>
 		/// Returns only ids, unlike GetAttachmentsFromTemplate, which returns template objects.
 		/// </summary>
-		List<int> GetAttachmentsForTemplate(int tepmlateId);
+		List<int> GetAttachmentsForTemplate(int templateId);
 	}
 }
