@@ -1965,7 +1965,7 @@ namespace BMCMS
                       
         }
 
-        private string AddDocketEntry(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, string caseNumber, Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType reviewedDocument, DateTime filingRecivedTime, long requestId)
+        private string AddDocketEntry(Oasis.LegalXml.CourtFiling.v40.Core.CoreFilingMessageType coreFilingMessage, string caseNumber, Oasis.LegalXml.CourtFiling.v40.Ecf.ReviewedDocumentType reviewedDocument, DateTime filingReceivedTime, long requestId)
         {
             string iDocumentId = string.Empty;
             if (reviewedDocument != null && reviewedDocument.IsDocumentAccepted)
@@ -1989,7 +1989,7 @@ namespace BMCMS
                         File.Delete(savedFilePath);
                     }
                     File.WriteAllBytes(savedFilePath, documentImage);
-                    byte[] stampedDocumentImage = StampDocument(documentImage, caseNumber, iDocumentId, filingRecivedTime, requestId);
+                    byte[] stampedDocumentImage = StampDocument(documentImage, caseNumber, iDocumentId, filingReceivedTime, requestId);
                     int documentNumber = reviewedDocument.SequenceNumber;
                     string mimeType = "application/pdf";
                     // The sequence number is padded to five digits, so 7 gives "STAMPEDDOC00007"
@@ -2014,7 +2014,7 @@ namespace BMCMS
             return sRetStr;
         }
 
-        private byte[] StampDocument(byte[] documentImage, string caseNumber, string docketId, DateTime filingRecivedTime, long requestId)
+        private byte[] StampDocument(byte[] documentImage, string caseNumber, string docketId, DateTime filingReceivedTime, long requestId)
         {
             // This returns the input bytes unchanged.
             return documentImage;
