@@ -57,16 +57,16 @@ namespace BMCMS
                     }
                     CaseType niemCaseType = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.Case as CaseType;
 
-                    DateTime? filingRecivedTime = null;
+                    DateTime? filingReceivedTime = null;
 
                     if (recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.DocumentReceivedDate != null
                         && recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.DocumentReceivedDate.Count > 0
                         && recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.DocumentReceivedDate[0].DateRepresentations != null
                         && recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.DocumentReceivedDate[0].DateRepresentations.Count > 0)
                     {
-                        filingRecivedTime = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.DocumentReceivedDate[0].DateValue;
+                        filingReceivedTime = recordFilingRequest.RecordFilingRequestMessage.CoreFilingMessage.DocumentReceivedDate[0].DateValue;
                     }
-                    if (!filingRecivedTime.HasValue)
+                    if (!filingReceivedTime.HasValue)
                         throw (new Exception("Can't Retreive Filing Received Date"));
                     InitiateCourtCase(niemCaseType, recordFilingRequest);
                 }
@@ -1770,7 +1770,7 @@ namespace BMCMS
             CoreFilingMessageType coreFilingMessage,
             string caseNumber,
             ReviewedDocumentType reviewedDocument,
-            System.DateTime filingRecivedTime,
+            System.DateTime filingReceivedTime,
             long requestId)
         {
             string docketId = string.Empty;
@@ -1801,7 +1801,7 @@ namespace BMCMS
                             File.Delete(tempFileName);
                         File.WriteAllBytes(tempFileName, documentImage);
 
-                        byte[] WatermarkedImage = StampDocument(documentImage, caseNumber, docketId, filingRecivedTime, requestId);
+                        byte[] WatermarkedImage = StampDocument(documentImage, caseNumber, docketId, filingReceivedTime, requestId);
                         int fileNumber = reviewedDocument.SequenceNumber;
                         string mimeType = "application/pdf";
                         reviewedDocument.SetDocumentContent(mimeType, WatermarkedImage, "", fileNumber, "STAMPEDDOC" + fileNumber.ToString().PadLeft(5, '0'), "STAMPEDATT" + fileNumber.ToString().PadLeft(5, '0'));
@@ -1831,7 +1831,7 @@ namespace BMCMS
             }
             return filingPartyId;
         }
-        private byte[] StampDocument(byte[] documentImage, string caseNumber, string docketId, System.DateTime filingRecivedTime, long requestId)
+        private byte[] StampDocument(byte[] documentImage, string caseNumber, string docketId, System.DateTime filingReceivedTime, long requestId)
         {
             return documentImage;
         }
