@@ -68,7 +68,7 @@ namespace Benchmark.Data
 			cEfileDocuments efileDocuments;
 			cEfilePartys efileParties;
 			cEFileParcel efileParcel;
-			cEFileReRecordings reReccordings;
+			cEFileReRecordings reRecordings;
 
 			using (var cmd = NewCommand("Web_GeteFileByeFileId"))
 			{
@@ -93,7 +93,7 @@ namespace Benchmark.Data
 					reader.NextResult();
 					efileParcel = reader.ReaderToCoreObject<cEFileParcel>(false);
 					reader.NextResult();
-					reReccordings = reader.ReaderToCoreObjectCollection<cEFileReRecordings, cEFileReRecording>(false);
+					reRecordings = reader.ReaderToCoreObjectCollection<cEFileReRecordings, cEFileReRecording>(false);
 				}
 			}
 
@@ -139,7 +139,7 @@ namespace Benchmark.Data
 				{
 					efileT.Parcel = Mapper.Map<eFileParcel>(efileParcel);
 					efileT.Foreclosure = Mapper.Map<eFileForeclosure>(efileParcel);
-					efileT.Foreclosure.ReRecordings = Mapper.Map<List<eFileReRecording>>(reReccordings);
+					efileT.Foreclosure.ReRecordings = Mapper.Map<List<eFileReRecording>>(reRecordings);
 				}
 				if (efileParties != null && efileParties.Count() > 0)
 				{
