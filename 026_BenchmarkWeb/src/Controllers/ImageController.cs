@@ -589,11 +589,11 @@ namespace BenchmarkWeb.Controllers
                     }
                 }
             }
-            Benchmark.Core.CaseDocketDocumentResult<byte[]> blah = SilverlightService.GetCaseDocketDocument(documentId, 0, searchWordId, searchPhrase, redacted, annotation, caseDocketID);
+            Benchmark.Core.CaseDocketDocumentResult<byte[]> documentResult = SilverlightService.GetCaseDocketDocument(documentId, 0, searchWordId, searchPhrase, redacted, annotation, caseDocketID);
             return new Extensions.ImageResult()
             {
-                Bytes = blah.Document,
-                PDF = blah.Extension.ToUpper().Contains("PDF"),
+                Bytes = documentResult.Document,
+                PDF = documentResult.Extension.ToUpper().Contains("PDF"),
                 ImageFormat = System.Drawing.Imaging.ImageFormat.Png
             };
         }
