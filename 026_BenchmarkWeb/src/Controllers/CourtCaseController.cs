@@ -1544,12 +1544,12 @@ namespace BenchmarkWeb.Controllers
                 var fees = _service.LoadCase(Convert.ToInt32(caseId), CaseDetailsTab.CaseSummary).CaseFees.Where(x => x.Assessed && x.Outstanding > 0m);
                 if (fees.Count() > 0 && (webPaymentOnlineB || webPioneerPaymentsB))
                 {
-                    double convinienceFee = 0.0;
+                    double convenienceFee = 0.0;
                     decimal amountToPay = Math.Round(fees.Sum(x => x.Outstanding), 2, MidpointRounding.AwayFromZero);
 
                     if (!webPioneerPaymentsB)
-                        convinienceFee = DataAccess.GetEfileService().GetCreditConvenienceFee(partyId, amountToPay);
-                    return convinienceFee.ToString("C") + "|||" + ((Convert.ToDouble(amountToPay) + convinienceFee).ToString("C"));
+                        convenienceFee = DataAccess.GetEfileService().GetCreditConvenienceFee(partyId, amountToPay);
+                    return convenienceFee.ToString("C") + "|||" + ((Convert.ToDouble(amountToPay) + convenienceFee).ToString("C"));
                 }
             }
             return null;
@@ -1568,11 +1568,11 @@ namespace BenchmarkWeb.Controllers
 
                 if (webPaymentOnlineB || webPioneerPaymentsB)
                 {
-                    double convinienceFee = 0.0;
+                    double convenienceFee = 0.0;
 
                     if (!webPioneerPaymentsB)
-                        convinienceFee = DataAccess.GetEfileService().GetCreditConvenienceFee(partyId, amountToPay);
-                    return convinienceFee.ToString("C") + "|||" + ((Convert.ToDouble(amountToPay) + convinienceFee).ToString("C"));
+                        convenienceFee = DataAccess.GetEfileService().GetCreditConvenienceFee(partyId, amountToPay);
+                    return convenienceFee.ToString("C") + "|||" + ((Convert.ToDouble(amountToPay) + convenienceFee).ToString("C"));
                 }
             }
             return null;
@@ -1595,10 +1595,10 @@ namespace BenchmarkWeb.Controllers
                 {
                     decimal amountToPay = Math.Round(fees.Sum(x => x.Outstanding), 2, MidpointRounding.AwayFromZero) + 7.00m;
 
-                    var convinienceFee = 0.0;
+                    var convenienceFee = 0.0;
                     if (!webPioneerPaymentsB)
-                        convinienceFee = DataAccess.GetEfileService().GetCreditConvenienceFee(partyId, amountToPay);
-                    return amountToPay.ToString("C") + "|||" + convinienceFee.ToString("C") + "|||" + ((Convert.ToDouble(amountToPay) + convinienceFee).ToString("C"));
+                        convenienceFee = DataAccess.GetEfileService().GetCreditConvenienceFee(partyId, amountToPay);
+                    return amountToPay.ToString("C") + "|||" + convenienceFee.ToString("C") + "|||" + ((Convert.ToDouble(amountToPay) + convenienceFee).ToString("C"));
                 }
             }
             return null;
