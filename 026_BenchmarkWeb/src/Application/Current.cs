@@ -593,8 +593,7 @@ namespace BenchmarkWeb.Application
             {
                 return WebSessionState.GetSetting<string>("Current.SearchDefaultCaseStatus", (x) =>
                 {
-                    var defaultValue = x.AsString("WebSearchDefaultCaseStatus");
-                    return defaultValue;
+                    return x.AsString("WebSearchDefaultCaseStatus");
                 });
             }
         }
