@@ -484,15 +484,13 @@ namespace BenchmarkWeb.Controllers
         public string GetOCRForSection(int documentId, int x, int y, int width, int height, int itemHeight, int itemWidth)
         {
             var service = Application.DataAccess.GetCaseDocketService();
-            var result = service.GetOCRForDocumentId(documentId, x, y, width, height, itemHeight, itemWidth);
-            return result;
+            return service.GetOCRForDocumentId(documentId, x, y, width, height, itemHeight, itemWidth);
         }
 
         public string GetOCRForSectionCaseDocket(int caseDocketId, int page, int x, int y, int width, int height, int itemHeight, int itemWidth)
         {
             var service = Application.DataAccess.GetCaseDocketService();
-            var result = service.GetOCRForSection(caseDocketId, page, x, y, width, height, itemHeight, itemWidth);
-            return result;
+            return service.GetOCRForSection(caseDocketId, page, x, y, width, height, itemHeight, itemWidth);
         }
 
         [DocumentSearchAuthorize]
