@@ -407,8 +407,7 @@ namespace BenchmarkWeb.Controllers
         {
             var purchases = WebUser.WebPurchases;
             var totalpages = purchases.Sum(x => x.Pages);
-            decimal total = _webpurchaseservice.GetAmountToPay(Current.WebPurchaseFeeId, totalpages);
-            return total;
+            return _webpurchaseservice.GetAmountToPay(Current.WebPurchaseFeeId, totalpages);
         }
 
         private double CalculateWebPaymentFeeForAmount()
@@ -424,8 +423,7 @@ namespace BenchmarkWeb.Controllers
 
         private double GetConvFee(decimal pay)
         {
-            var x = _eFileService.GetCreditConvenienceFee(Current.User.PartyId, pay, true);
-            return x;
+            return _eFileService.GetCreditConvenienceFee(Current.User.PartyId, pay, true);
         }
 
         protected override JsonResult Json(object data, string contentType, System.Text.Encoding contentEncoding, JsonRequestBehavior behavior)
