@@ -25,8 +25,7 @@ namespace BenchmarkWeb.Helpers.Adapter
 
     private Benchmark.Business.CourtCase getBusinessCourtCase()
     {
-      Benchmark.Business.CourtCase courtCaseService = Application.DataAccess.GetCourtCaseService();
-      return courtCaseService;
+      return Application.DataAccess.GetCourtCaseService();
     }
 	}
 
