@@ -1541,7 +1541,7 @@ namespace BenchmarkWeb.Controllers
                 bool.TryParse(Application.Settings.Setting("WebPioneerPayments", "Web.Payment")?.SettingValue, out bool webPioneerPaymentsB);
                 bool.TryParse(Application.Settings.Setting("WebPaymentOnline", "Web.Payment")?.SettingValue, out bool webPaymentOnlineB);
 
-                var fees = _service.LoadCase(Convert.ToInt32(caseId), CaseDetailsTab.CaseSummary).CaseFees.Where(x => x.Assessed && x.Outstanding > 0m);
+                var fees = _service.LoadCase(caseId, CaseDetailsTab.CaseSummary).CaseFees.Where(x => x.Assessed && x.Outstanding > 0m);
                 if (fees.Count() > 0 && (webPaymentOnlineB || webPioneerPaymentsB))
                 {
                     double convenienceFee = 0.0;
@@ -1586,7 +1586,7 @@ namespace BenchmarkWeb.Controllers
 
             if (partyId > 0 && caseId > 0)
             {
-                var fees = _service.LoadCase(Convert.ToInt32(caseId), CaseDetailsTab.CaseSummary).CaseFees.Where(x => x.Assessed && x.Outstanding > 0m);
+                var fees = _service.LoadCase(caseId, CaseDetailsTab.CaseSummary).CaseFees.Where(x => x.Assessed && x.Outstanding > 0m);
 
                 bool.TryParse(Application.Settings.Setting("WebPioneerPayments", "Web.Payment")?.SettingValue, out bool webPioneerPaymentsB);
                 bool.TryParse(Application.Settings.Setting("WebPaymentOnline", "Web.Payment")?.SettingValue, out bool webPaymentOnlineB);
