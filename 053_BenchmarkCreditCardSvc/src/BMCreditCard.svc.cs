@@ -55,7 +55,7 @@ namespace BenchmarkCreditCardSvc
             _dataLayer.LoginUser(_dataLayer.CurrentUser.UserName, "", false, false, true);
 
             //set temporary user values for service that are valid in the database
-            Globals.Database.CurrentUser = new FENRIZAUser() { PartyID = vPartyIDint, RoleID = (int)Globals.LoggedInParty.UserRoleID};
+            Globals.Database.CurrentUser = new FENRIZAUser() { PartyID = vPartyIDint, RoleID = Globals.LoggedInParty.UserRoleID};
             Globals.Database.CurrentUser.Rights = new UserSecurity().LoadRoleRights(Globals.LoggedInParty.UserRoleID, 0, 0);
 
             _bccsServiceSettings = GetServiceSettings(ServiceName);
