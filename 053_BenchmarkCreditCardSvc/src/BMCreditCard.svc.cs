@@ -1030,14 +1030,14 @@ namespace BenchmarkCreditCardSvc
 
             if (paymentPlanId > 0)
             {
-                using (var pCaseEvent = new cPaymentPlan(Globals.Database, Globals))
+                using (var paymentPlan = new cPaymentPlan(Globals.Database, Globals))
                 {
-                    pCaseEvent.Load(paymentPlanId);
-                    if (pCaseEvent != null && pCaseEvent.CurrentStatus != null && pCaseEvent.CurrentStatus.AllowPayment
-                        && pCaseEvent.PaymentPlanSchedules != null
-                        && pCaseEvent.PaymentPlanSchedules.Count() > 0)
+                    paymentPlan.Load(paymentPlanId);
+                    if (paymentPlan != null && paymentPlan.CurrentStatus != null && paymentPlan.CurrentStatus.AllowPayment
+                        && paymentPlan.PaymentPlanSchedules != null
+                        && paymentPlan.PaymentPlanSchedules.Count() > 0)
                     {
-                        retval = new PaymentPlanScheduleCollectionEntity(pCaseEvent.PaymentPlanSchedules
+                        retval = new PaymentPlanScheduleCollectionEntity(paymentPlan.PaymentPlanSchedules
                             .OrderBy(x => x.PaymentDueDate)
                             .Select(y => new PaymentPlanScheduleEntity()
                             {
