@@ -488,33 +488,33 @@ namespace BenchmarkCreditCardSvc
                             var chargeFees = tcase.CaseFees.Where(x => x.CaseChargeID == charge.CaseChargeID && x.Assessed).ToList();
                             if (chargeFees != null && chargeFees.Count() > 0)
                             {
-                                foreach (var chargeFee0 in chargeFees)
+                                foreach (var caseFee in chargeFees)
                                 {
-                                    if (chargeFee0.Assessed)
+                                    if (caseFee.Assessed)
                                     {
-                                        foreach (var fd in chargeFee0.CaseFeeDisbursements.Where(x => x.FeeDisbursementType != 0))
+                                        foreach (var fd in caseFee.CaseFeeDisbursements.Where(x => x.FeeDisbursementType != 0))
                                         {
                                             chargeFee += fd.AmountOutstanding;
                                         }
-                                        foreach (var fd in chargeFee0.CaseFeeDisbursements.Where(x => x.FeeDisbursementType == 0))
+                                        foreach (var fd in caseFee.CaseFeeDisbursements.Where(x => x.FeeDisbursementType == 0))
                                         {
                                             chargeCost += fd.AmountOutstanding;
                                         }
-                                        if (chargeFee0.AmountOutstanding > 0)
+                                        if (caseFee.AmountOutstanding > 0)
                                         {
                                             //handle service fee chain
-                                            var feeType = chargeFee0.Fee == null ? null : (int?)chargeFee0.Fee.FeeType;
+                                            var feeType = caseFee.Fee == null ? null : (int?)caseFee.Fee.FeeType;
                                             if (feeType == 3)
                                             {
                                                 //get children and add their amounts
-                                                var relatedFees = tcase.GlobalClass.RelatedFees.GetRelatedFeesByFeeID(chargeFee0.FeeID, chargeFee0.ParentCase.CourtTypeID);
+                                                var relatedFees = tcase.GlobalClass.RelatedFees.GetRelatedFeesByFeeID(caseFee.FeeID, caseFee.ParentCase.CourtTypeID);
 
                                                 foreach (var relatedFee in relatedFees)
                                                 {
                                                     var serviceFee = tcase.GlobalClass.Fees.GetByFeeID(relatedFee.ServiceFeeID);
                                                     if (serviceFee != null)
                                                     {
-                                                        serviceFee.TempFeeBaseAmount = chargeFee0.TotalFee;
+                                                        serviceFee.TempFeeBaseAmount = caseFee.TotalFee;
                                                         serviceFee.ReCalculateTemps(0);
 
                                                         chargeFee += serviceFee.TempAmountOutstanding;
@@ -571,29 +571,29 @@ namespace BenchmarkCreditCardSvc
                     {
                         decimal assessedCosts = 0;
 
-                        foreach (cCaseFee chargeFee0 in tcase.CaseFees)
+                        foreach (cCaseFee caseFee in tcase.CaseFees)
                         {
-                            if (chargeFee0.Assessed)
+                            if (caseFee.Assessed)
                             {
-                                foreach (var fd in chargeFee0.CaseFeeDisbursements.Where(x => x.FeeDisbursementType != 0))
+                                foreach (var fd in caseFee.CaseFeeDisbursements.Where(x => x.FeeDisbursementType != 0))
                                 {
                                     assessedCosts += fd.AmountOutstanding;
                                 }
-                                if (chargeFee0.AmountOutstanding > 0)
+                                if (caseFee.AmountOutstanding > 0)
                                 {
                                     //handle service fee chain
-                                    var feeType = chargeFee0.Fee == null ? null : (int?)chargeFee0.Fee.FeeType;
+                                    var feeType = caseFee.Fee == null ? null : (int?)caseFee.Fee.FeeType;
                                     if (feeType == 3)
                                     {
                                         //get children and add their amounts
-                                        var relatedFees = Globals.RelatedFees.GetRelatedFeesByFeeID(chargeFee0.FeeID, chargeFee0.ParentCase.CourtTypeID);
+                                        var relatedFees = Globals.RelatedFees.GetRelatedFeesByFeeID(caseFee.FeeID, caseFee.ParentCase.CourtTypeID);
 
                                         foreach (var relatedFee in relatedFees)
                                         {
                                             var serviceFee = Globals.Fees.GetByFeeID(relatedFee.ServiceFeeID);
                                             if (serviceFee != null)
                                             {
-                                                serviceFee.TempFeeBaseAmount = chargeFee0.TotalFee;
+                                                serviceFee.TempFeeBaseAmount = caseFee.TotalFee;
                                                 serviceFee.ReCalculateTemps(0);
 
                                                 assessedCosts += serviceFee.TempAmountOutstanding;
@@ -616,11 +616,11 @@ namespace BenchmarkCreditCardSvc
                     else
                     {
                         decimal assessedCosts = 0;
-                        foreach (cCaseFee chargeFee0 in tcase.CaseFees)
+                        foreach (cCaseFee caseFee in tcase.CaseFees)
                         {
-                            if (chargeFee0.Assessed)
+                            if (caseFee.Assessed)
                             {
-                                foreach (var fd in chargeFee0.CaseFeeDisbursements.Where(x => x.FeeDisbursementType == 0))
+                                foreach (var fd in caseFee.CaseFeeDisbursements.Where(x => x.FeeDisbursementType == 0))
                                 {
                                     assessedCosts += fd.AmountOutstanding;
                                 }
