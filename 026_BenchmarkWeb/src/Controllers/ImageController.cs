@@ -284,7 +284,7 @@ namespace BenchmarkWeb.Controllers
 
             string imageViewerStatus = "";
 
-            Dictionary<int, int> imageViewerdIDs = Application.Current.ImageViewerIds;
+            Dictionary<int, int> imageViewerIds = Application.Current.ImageViewerIds;
 
             if (removeAll)
             {
@@ -292,7 +292,7 @@ namespace BenchmarkWeb.Controllers
 
 
                 List<int> documentClearList = new List<int>();
-                foreach (var item in imageViewerdIDs)
+                foreach (var item in imageViewerIds)
                 {
                     documentClearList.Add(item.Key);
 
@@ -300,7 +300,7 @@ namespace BenchmarkWeb.Controllers
 
                 foreach (var item in documentClearList)
                 {
-                    imageViewerdIDs.Remove(item);
+                    imageViewerIds.Remove(item);
                 }
 
 
@@ -308,10 +308,10 @@ namespace BenchmarkWeb.Controllers
 
             }
 
-            if (imageViewerdIDs.Any(x => x.Value == caseDocketId))
+            if (imageViewerIds.Any(x => x.Value == caseDocketId))
             {
                 List<int> documentRemovalList = new List<int>();
-                foreach (var item in imageViewerdIDs)
+                foreach (var item in imageViewerIds)
                 {
                     if (item.Value == caseDocketId)
                         documentRemovalList.Add(item.Key);
@@ -320,7 +320,7 @@ namespace BenchmarkWeb.Controllers
 
                 foreach (var item in documentRemovalList)
                 {
-                    imageViewerdIDs.Remove(item);
+                    imageViewerIds.Remove(item);
                 }
 
 
@@ -331,20 +331,20 @@ namespace BenchmarkWeb.Controllers
             {
                 int documentId = _caseService.LoadCaseDocket(caseDocketId, true).
                     Documents.OrderBy(x => x.PageSequence).FirstOrDefault().DocumentId;
-                imageViewerdIDs.Add(documentId, caseDocketId);
+                imageViewerIds.Add(documentId, caseDocketId);
 
                 imageViewerStatus = "added";
             }
 
             if (retrieveAll)
             {
-                imageViewerdIDs = Application.Current.ImageViewerIdsSave;
+                imageViewerIds = Application.Current.ImageViewerIdsSave;
 
             }
 
 
 
-            Application.Current.ImageViewerIds = imageViewerdIDs;
+            Application.Current.ImageViewerIds = imageViewerIds;
 
 
             return imageViewerStatus;
