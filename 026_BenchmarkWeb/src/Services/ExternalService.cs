@@ -29,11 +29,11 @@ namespace BenchmarkWeb.Services
             caseId = caseId == "0" ? caseId : Encryption.Decrypt(caseId);
             CaseDocumentService csv = service.GetCaseDocumentService(int.Parse(id));
             CaseEmailDocument doc = service.GetCaseEmailDocument(csv.CaseEmailDocumentID);
-            CaseDocket docketSerivce = Application.DataAccess.GetCaseDocketService();
+            CaseDocket docketService = Application.DataAccess.GetCaseDocketService();
             if (csv.ServiceCompletedDate == null)
             {
                 csv.ServiceCompletedDate = DateTime.Now;
-                docketSerivce.UpdateCaseDocumentService(csv);
+                docketService.UpdateCaseDocumentService(csv);
             }
             return "Received";
         }
@@ -48,7 +48,7 @@ namespace BenchmarkWeb.Services
                 caseId = caseId == "0" ? caseId : Encryption.Decrypt(caseId);
                 CaseDocumentService csv = service.GetCaseDocumentService(int.Parse(id));
                 CaseEmailDocument doc = service.GetCaseEmailDocument(csv.CaseEmailDocumentID);
-                CaseDocket docketSerivce = Application.DataAccess.GetCaseDocketService();
+                CaseDocket docketService = Application.DataAccess.GetCaseDocketService();
                 System.Collections.Generic.IEnumerable<IUserRepository> userservice = Application.DataAccess.GetDAL<IUserRepository>();
                 // set user id
                 User s = BaseBussinessHelper.Execute<IUserRepository, User>(userservice, x => x.GetUserByPartyId(doc.CreateByUserID));
@@ -57,14 +57,14 @@ namespace BenchmarkWeb.Services
                 if (csv.ServiceCompletedDate == null)
                 {
                     csv.ServiceCompletedDate = DateTime.Now;
-                    docketSerivce.UpdateCaseDocumentService(csv);
+                    docketService.UpdateCaseDocumentService(csv);
                 }
                 if (doc.CaseDocketID > 0)
                 {
                     WebOperationContext.Current.OutgoingResponse.ContentType = "application/txt";
                     WebOperationContext.Current.OutgoingResponse.Headers.Add
                         ("Content-Disposition", "attachment; filename=" + doc.DocumentName + ".pdf;");
-                    return new System.IO.MemoryStream(docketSerivce.GetPdf(doc.CaseDocketID, false, null, false, int.Parse(caseId), false));
+                    return new System.IO.MemoryStream(docketService.GetPdf(doc.CaseDocketID, false, null, false, int.Parse(caseId), false));
                 }
                 else
                 {
