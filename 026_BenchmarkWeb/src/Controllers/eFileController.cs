@@ -750,7 +750,7 @@ namespace BenchmarkWeb.Controllers
         public ActionResult AddDOTReRecording(eFileParcelModel model)
         {
             var eFile = WebUser.eFiling;
-            ParcelPostReRercodings(eFile, model.dotReRecordings);
+            ParcelPostReRecordings(eFile, model.dotReRecordings);
             // The new row's index equals the current count, so it matches its position in the
             // list.
             var re = new eFileReRecording() { Index = eFile.Foreclosure.ReRecordings.Count };
@@ -762,7 +762,7 @@ namespace BenchmarkWeb.Controllers
         public ActionResult DeleteDOTReRecording(eFileParcelModel model)
         {
             var eFile = WebUser.eFiling;
-            ParcelPostReRercodings(eFile, model.dotReRecordings);
+            ParcelPostReRecordings(eFile, model.dotReRecordings);
             eFile.Foreclosure.ReRecordings.RemoveAt(model.deleteIndex);
             WebUser.eFiling = eFile;
             return View("ReRecording", eFile.Foreclosure.ReRecordings);
@@ -927,12 +927,12 @@ namespace BenchmarkWeb.Controllers
             efile.Foreclosure.ReceptionNumber = model.ReceptionNumber;
             efile.Foreclosure.RecordingDate = model.RecordingDate;
             efile.Foreclosure.DateOfDeedOfTrust = model.DateOfDeedOfTrust;
-            ParcelPostReRercodings(efile, model.dotReRecordings);
+            ParcelPostReRecordings(efile, model.dotReRecordings);
 
             WebUser.eFiling = efile;
         }
 
-        private void ParcelPostReRercodings(eFile efile, List<eFileReRecordingModel> dotReRecordings)
+        private void ParcelPostReRecordings(eFile efile, List<eFileReRecordingModel> dotReRecordings)
         {
             if (dotReRecordings != null)
             {
