@@ -126,9 +126,9 @@ namespace BenchmarkWeb.Controllers
             {
                 ViewData["JudgeFlag"] = 0;
                 if (WebUser.ReviewCases.Contains(id))
-                    ViewData["JudgeFlag"] = 1;
+                    ViewData["JudgeFlag"] = Models.ReviewCaseState.CheckedOut;
                 if (WebUser.CompleteCases.Contains(id))
-                    ViewData["JudgeFlag"] = 2;
+                    ViewData["JudgeFlag"] = Models.ReviewCaseState.Complete;
             }
 
             if (_service.CanAccessCase(currentCase))
@@ -176,9 +176,9 @@ namespace BenchmarkWeb.Controllers
             {
                 ViewData["JudgeFlag"] = 0;
                 if (WebUser.ReviewCases.Contains(id))
-                    ViewData["JudgeFlag"] = 1;
+                    ViewData["JudgeFlag"] = Models.ReviewCaseState.CheckedOut;
                 if (WebUser.CompleteCases.Contains(id))
-                    ViewData["JudgeFlag"] = 2;
+                    ViewData["JudgeFlag"] = Models.ReviewCaseState.Complete;
             }
 
             if (WebUser.SearchResults != null && WebUser.SearchResults.Count > 0)
@@ -470,9 +470,9 @@ namespace BenchmarkWeb.Controllers
             {
                 ViewData["JudgeFlag"] = 0;
                 if (WebUser.ReviewCases.Contains(id))
-                    ViewData["JudgeFlag"] = 1;
+                    ViewData["JudgeFlag"] = Models.ReviewCaseState.CheckedOut;
                 if (WebUser.CompleteCases.Contains(id))
-                    ViewData["JudgeFlag"] = 2;
+                    ViewData["JudgeFlag"] = Models.ReviewCaseState.Complete;
             }
 
             if (_service.CanAccessCase(currentCase))
