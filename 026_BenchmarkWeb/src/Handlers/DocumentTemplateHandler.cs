@@ -291,7 +291,7 @@ namespace BenchmarkWeb.Handlers
         byte[] bytes = null;
         DocumentTemplate documentTemplate = this._documentTemplateHelperService.GetTemplate(item.IsVersion, item.TemplateId, true);
 
-        //OMNI-48144 - The case number is needed for templates that don't have the case number in the document for signatures
+        //The case number is needed for templates that don't have the case number in the document for signatures
         if (documentTemplate != null && documentTemplate.CaseId == 0 && item.CaseId > 0)
         {
           documentTemplate.CaseId = item.CaseId;
@@ -304,7 +304,7 @@ namespace BenchmarkWeb.Handlers
           return;
         }
 
-        //OMNI-43557 - This is used to add 'efile' when viewing the document only when prompted to efile a case.
+        //This is used to add 'efile' when viewing the document only when prompted to efile a case.
         if (item.Efile)
         {
           documentTemplate.EFile = true;
