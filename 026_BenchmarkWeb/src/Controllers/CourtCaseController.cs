@@ -80,9 +80,9 @@ namespace BenchmarkWeb.Controllers
                 return RedirectToAction("InvalidCase");
 
             var v = _service.CaseDockets(id, Application.Current.ImageViewerIds.ToList());
-            bool temp;
-            Boolean.TryParse(_settingsService.AsString("CaseDocketShowDocketCode"), out temp);
-            v.ShowDocketCodeColumn = temp;
+            bool showDocketCode;
+            Boolean.TryParse(_settingsService.AsString("CaseDocketShowDocketCode"), out showDocketCode);
+            v.ShowDocketCodeColumn = showDocketCode;
             return PartialView(v);
         }
 
@@ -1049,11 +1049,11 @@ namespace BenchmarkWeb.Controllers
                     var sl = _service.GetSelectableDocuments(newCaseEmail.CaseId);
                     foreach (var obj in newCaseEmail.Documents)
                     {
-                        var temp = obj.Split(':');
+                        var documentParts = obj.Split(':');
                         foreach (var c in sl)
-                            if (c.CaseDocketId == Convert.ToInt32(temp[1]))
+                            if (c.CaseDocketId == Convert.ToInt32(documentParts[1]))
                             {
-                                c.Servicable = Convert.ToBoolean(temp[0]);
+                                c.Servicable = Convert.ToBoolean(documentParts[0]);
                                 newCaseEmail.CaseDocuments.Add(c);
                             }
                     }
