@@ -262,13 +262,13 @@ namespace BenchmarkWeb.Controllers
             string script = String.Empty;
             if (pageIndex > 0)
             {
-                string temp = "(" + pdfModel[0].CaseDocketId.ToString() + "," + pdfModel[0].CaseId.ToString() + ",'" + pdfModel[0].DocketDigest + "'," + pdfModel[0].DocumentId.ToString() + ", true, false) ";
+                string promiseArgs = "(" + pdfModel[0].CaseDocketId.ToString() + "," + pdfModel[0].CaseId.ToString() + ",'" + pdfModel[0].DocketDigest + "'," + pdfModel[0].DocumentId.ToString() + ", true, false) ";
                 script = "<script type='text/javascript'>";
-                script += "Promises[0]" + temp;
+                script += "Promises[0]" + promiseArgs;
                 for (int i = 1; i < pageIndex; i++)
                 {
-                    temp = "(" + pdfModel[i].CaseDocketId.ToString() + "," + pdfModel[i].CaseId.ToString() + ",'" + pdfModel[i].DocketDigest + "'," + pdfModel[i].DocumentId.ToString() + ", true, false) ";
-                    script += ".then( val => Promises[" + i + "]" + temp;
+                    promiseArgs = "(" + pdfModel[i].CaseDocketId.ToString() + "," + pdfModel[i].CaseId.ToString() + ",'" + pdfModel[i].DocketDigest + "'," + pdfModel[i].DocumentId.ToString() + ", true, false) ";
+                    script += ".then( val => Promises[" + i + "]" + promiseArgs;
                 }
 
                 script += new string(')', pageIndex - 1);
