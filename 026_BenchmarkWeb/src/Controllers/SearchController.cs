@@ -385,7 +385,7 @@ namespace BenchmarkWeb.Controllers
 
             // Only the requested page is rendered; start and length come straight from the grid
             // request, and a missing value converts to 0, so a missing length gives an empty page.
-            var temp = newList.Skip(startIndex).Take(length).ToList();
+            var pageRows = newList.Skip(startIndex).Take(length).ToList();
 
 
             // One render cache is shared by every row of this response so each partial view is
@@ -396,7 +396,7 @@ namespace BenchmarkWeb.Controllers
                 draw = request["draw"],
                 recordsTotal = result.Count,
                 recordsFiltered = displayRecords,
-                data = temp.Select(y =>
+                data = pageRows.Select(y =>
                 {
                     return GetResultData(y.data, cols, controlCache);
                 }).ToList(),
