@@ -156,20 +156,20 @@ namespace BenchmarkWeb.Controllers
             if (WebUser.eFiling.ApplicationTemplates != null)
                 return;
 
-            var temp = Application.Current.CourtTypeApplicationsTemplates.Find(template => template.CourtTypeID == group.CourtTypeID);
+            var applicationTemplate = Application.Current.CourtTypeApplicationsTemplates.Find(template => template.CourtTypeID == group.CourtTypeID);
 
-            if (temp == null)
+            if (applicationTemplate == null)
             {
-                temp = _service.LoadApplicationTemplate(group);
+                applicationTemplate = _service.LoadApplicationTemplate(group);
                 // The list is assigned back through the property setter so the added entry is
                 // stored in the application-wide state.
-                var temps = Application.Current.CourtTypeApplicationsTemplates;
-                temps.Add(temp);
-                Application.Current.CourtTypeApplicationsTemplates = temps;
+                var applicationTemplates = Application.Current.CourtTypeApplicationsTemplates;
+                applicationTemplates.Add(applicationTemplate);
+                Application.Current.CourtTypeApplicationsTemplates = applicationTemplates;
             }
 
-            WebUser.eFiling.ApplicationTemplates = temp.Templates;
-            FillDocumentTemplateInformation(temp);
+            WebUser.eFiling.ApplicationTemplates = applicationTemplate.Templates;
+            FillDocumentTemplateInformation(applicationTemplate);
             _service.FillApplicationFields(WebUser.eFiling, group.Templates);
         }
 
