@@ -144,8 +144,8 @@ namespace IoC
         }
 
       }
-      foreach (var dict in types)
-        container.RegisterCollection(dict.Key, dict.Value);
+      foreach (var entry in types)
+        container.RegisterCollection(entry.Key, entry.Value);
     }
 
     private static void RegisterBusiness(Container container)
