@@ -108,8 +108,8 @@ namespace EvmeRel
 			CitationDataReader.PaymentDataService paymentDataService = null;
 
 			// read config setting
-			string configBondWithPrefix = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_dao");
-			CitationDataReader.IPaymentDAO paymentDataDAO = GetPaymentDataDAO(configBondWithPrefix);
+			string configPaymentWithPrefix = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_dao");
+			CitationDataReader.IPaymentDAO paymentDataDAO = GetPaymentDataDAO(configPaymentWithPrefix);
 			paymentDataDAO.DAOPrefix = DAOPrefix;
 			paymentDataService = new CitationDataReader.PaymentDataService(paymentDataDAO);
 
@@ -124,8 +124,8 @@ namespace EvmeRel
 			CitationDataReader.PaymentDataServiceWithLoggingDelegate paymentDataService = null;
 
 			// read config setting
-			string configBondWithPrefix = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_dao");
-			var paymentDataDAO = GetPaymentDataDAOWithLoggingDelegate(configBondWithPrefix);
+			string configPaymentWithPrefix = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_dao");
+			var paymentDataDAO = GetPaymentDataDAOWithLoggingDelegate(configPaymentWithPrefix);
 			((CitationDataReader.IPaymentDAO)paymentDataDAO).DAOPrefix = DAOPrefix;
 			// The DAO writes through the caller's logger, so its entries land in the same log as
 			// the payments processor.
