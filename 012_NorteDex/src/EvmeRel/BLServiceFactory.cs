@@ -28,7 +28,7 @@ namespace EvmeRel
 			
 			// read config setting
 			string configCitationWithPrefix  = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_dao");
-			// An empty or missing setting makes the creator return null, and the next line then
+			// An empty or missing setting makes the creator return null, and setting its DAOPrefix then
 			// throws. The caller's catch ends the whole citation pass, so later prefixes are
 			// skipped too.
 			ICitationDataDAO citationDataDAO = GetCitationDataDAO(configCitationWithPrefix);
