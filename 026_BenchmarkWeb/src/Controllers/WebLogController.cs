@@ -51,7 +51,7 @@ namespace BenchmarkWeb.Controllers
 			// Page 1 with size 1 and only the log id set, so at most one entry comes back; an
 			// unknown id yields an empty WebLogSearchResult.
 			var results = Application.DataAccess.GetWebLogService()
-				.GetLogEntriesForSearch(Application.Current.ConnectionInfo, (IUser)Application.Current.User, 1, 1, 1,
+				.GetLogEntriesForSearch(Application.Current.ConnectionInfo, Application.Current.User, 1, 1, 1,
 				  null, null, null, id, null, null, null, null, null, null, null, null, null, null, null, null, null, null, null
 				 );
 
@@ -176,7 +176,7 @@ namespace BenchmarkWeb.Controllers
 			// The 10000 passed after the page size is fixed whatever the paging, the same figure
 			// used as the all-data page size.
 			var searchResult = Application.DataAccess.GetWebLogService()
-				.GetLogEntriesForSearch(Application.Current.ConnectionInfo, (IUser)Application.Current.User, currentPage, pageSize, 10000,
+				.GetLogEntriesForSearch(Application.Current.ConnectionInfo, Application.Current.User, currentPage, pageSize, 10000,
 				  createdFrom, createdTo, partyId, webLogId, actionName, actionParms, actionResult, results, errorInfo, userAgent, userHostAddress,
 				  userHostName, rawUrl, actionUrl, urlReferrer, appPath, webSessionId, userName, userLogin
 				 );
