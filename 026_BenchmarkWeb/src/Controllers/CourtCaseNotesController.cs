@@ -88,9 +88,9 @@ namespace BenchmarkWeb.Controllers
                 noteForm["documents"] != "null")
             {
                 var docs = _ccService.GetSelectableDocuments(caseId);
-                foreach (var docIds in noteForm["documents"].Split(new[] {','}, StringSplitOptions.RemoveEmptyEntries))
+                foreach (var docIdText in noteForm["documents"].Split(new[] {','}, StringSplitOptions.RemoveEmptyEntries))
                 {
-                    int docId = Convert.ToInt32(docIds);
+                    int docId = Convert.ToInt32(docIdText);
                     var sd = docs.Where(d => d.DocumentId == docId).FirstOrDefault();
                     if (sd != null)
                     {
