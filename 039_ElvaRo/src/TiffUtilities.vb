@@ -292,7 +292,7 @@ Public Module TiffUtilities
                             maxWidth = (pImage.Height - settings.xLoc)
                         End If
 
-                        Dim test As Integer = 0
+                        Dim spaceIndex As Integer = 0
                         Dim startIndex As Integer = 0
                         If settings.DataList Is Nothing OrElse settings.DataList.Count = 0 Then
                             If size.Width < maxWidth OrElse maxWidth <= 0 Then
@@ -306,21 +306,21 @@ Public Module TiffUtilities
                                 ' returns the default height.
                                 While size.Width > maxWidth
                                     startIndex = Math.Floor((widthPerLetter * maxWidth))
-                                    test = startIndex
-                                    While test >= 0
-                                        If settings.Data(test) = " "c Then
-                                            sList.Add(settings.Data.Substring(0, test))
+                                    spaceIndex = startIndex
+                                    While spaceIndex >= 0
+                                        If settings.Data(spaceIndex) = " "c Then
+                                            sList.Add(settings.Data.Substring(0, spaceIndex))
                                             ' Skips the space itself so the next line does not
                                             ' start with it.
-                                            test += 1
-                                            settings.Data = settings.Data.Substring(test, settings.Data.Length - test)
+                                            spaceIndex += 1
+                                            settings.Data = settings.Data.Substring(spaceIndex, settings.Data.Length - spaceIndex)
                                             Exit While
                                         End If
-                                        test -= 1
+                                        spaceIndex -= 1
                                     End While
-                                    ' test ends at -1 only when no space was found. A space at
-                                    ' index 0 leaves test at 1.
-                                    If test <= 0 Then
+                                    ' spaceIndex ends at -1 only when no space was found. A space at
+                                    ' index 0 leaves spaceIndex at 1.
+                                    If spaceIndex <= 0 Then
                                         sList.Add(settings.Data.Substring(0, startIndex))
                                         settings.Data = settings.Data.Substring(startIndex, settings.Data.Length - startIndex)
                                     End If
