@@ -673,7 +673,7 @@ Public Module TiffUtilities
                     angle = 90
             End Select
             If angle > 0 Then
-                bm.RotateFlip(GetRoatateFlipEnum(angle))
+                bm.RotateFlip(GetRotateFlipEnum(angle))
             End If
             If logIt Then
                 loglist.Add("Adding stamp to image")
@@ -690,9 +690,9 @@ Public Module TiffUtilities
     ''' <summary>
     ''' Any angle other than 90, 180 or 270 means no rotation.
     ''' </summary>
-    Private Function GetRoatateFlipEnum(roatate As Integer) As Drawing.RotateFlipType
+    Private Function GetRotateFlipEnum(angle As Integer) As Drawing.RotateFlipType
         Dim result As Drawing.RotateFlipType = Drawing.RotateFlipType.RotateNoneFlipNone
-        Select Case roatate
+        Select Case angle
             Case 90
                 result = Drawing.RotateFlipType.Rotate90FlipNone
             Case 180
