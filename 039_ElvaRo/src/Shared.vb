@@ -81,8 +81,7 @@ Public Class [Shared]
     ''' from different places gives different codes.
     ''' </summary>
     Public Shared Function GetExceptionErrorCode(pEx As Exception) As String
-        Dim sErrCode As String = [Shared].GetB36Code(pEx.ToString)
-        Return sErrCode
+        Return [Shared].GetB36Code(pEx.ToString)
     End Function
 
     Public Shared Function GetB36Code(pString As String) As String
