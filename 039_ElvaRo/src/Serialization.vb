@@ -67,13 +67,11 @@ Public Class Serialization
     Public Shared Function UTF8ByteArrayToString(characters As Byte()) As String
 
         Dim encoding As New UTF8Encoding()
-        Dim constructedString As String = encoding.GetString(characters)
-        Return (constructedString)
+        Return encoding.GetString(characters)
     End Function
     Public Shared Function StringToUTF8ByteArray(ByVal psXmlString As String) As Byte()
         Dim encoding As New UTF8Encoding()
-        Dim byteArray As Byte() = encoding.GetBytes(psXmlString)
-        Return byteArray
+        Return encoding.GetBytes(psXmlString)
     End Function
 
     Public Shared Function DeserializeObject(input As String, OutputType As Type) As [Object]
