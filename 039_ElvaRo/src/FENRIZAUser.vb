@@ -81,9 +81,9 @@ Imports System.Text
     Public Property Rights As FENRIZARights
 
 
-    Public Function UserCourtTypes(Optional ByVal pbIncluseSingleQuotes As Boolean = True) As String()
+    Public Function UserCourtTypes(Optional ByVal pbIncludeSingleQuotes As Boolean = True) As String()
         Dim lcsDelim As String = "'"
-        If pbIncluseSingleQuotes = False Then
+        If pbIncludeSingleQuotes = False Then
             lcsDelim = String.Empty
         End If
         Dim sRet As String = String.Empty
@@ -108,9 +108,9 @@ Imports System.Text
 
     End Function
 
-    Public Function UserCourtTypesCanCreate(Optional ByVal pbIncluseSingleQuotes As Boolean = True) As String()
+    Public Function UserCourtTypesCanCreate(Optional ByVal pbIncludeSingleQuotes As Boolean = True) As String()
         Dim lcsDelim As String = "'"
-        If pbIncluseSingleQuotes = False Then
+        If pbIncludeSingleQuotes = False Then
             lcsDelim = String.Empty
         End If
         Dim sRet As String = String.Empty
@@ -133,9 +133,9 @@ Imports System.Text
     End Function
 
 
-    Public Function UserCourtTypesCanCreateOrCopyTo(Optional ByVal pbIncluseSingleQuotes As Boolean = True) As String()
+    Public Function UserCourtTypesCanCreateOrCopyTo(Optional ByVal pbIncludeSingleQuotes As Boolean = True) As String()
         Dim lcsDelim As String = "'"
-        If pbIncluseSingleQuotes = False Then
+        If pbIncludeSingleQuotes = False Then
             lcsDelim = String.Empty
         End If
         Dim sRet As String = String.Empty
@@ -173,9 +173,9 @@ Imports System.Text
 
     End Function
 
-    Public Function UserCaseTypesCanCreate(Optional ByVal pbIncluseSingleQuotes As Boolean = True) As String()
+    Public Function UserCaseTypesCanCreate(Optional ByVal pbIncludeSingleQuotes As Boolean = True) As String()
         Dim lcsDelim As String = "'"
-        If pbIncluseSingleQuotes = False Then
+        If pbIncludeSingleQuotes = False Then
             lcsDelim = String.Empty
         End If
         Dim sRet As String = String.Empty
@@ -198,9 +198,9 @@ Imports System.Text
 
     End Function
 
-    Public Function UserCaseTypesCanCreateOrCopyTo(Optional ByVal pbIncluseSingleQuotes As Boolean = True) As String()
+    Public Function UserCaseTypesCanCreateOrCopyTo(Optional ByVal pbIncludeSingleQuotes As Boolean = True) As String()
         Dim lcsDelim As String = "'"
-        If pbIncluseSingleQuotes = False Then
+        If pbIncludeSingleQuotes = False Then
             lcsDelim = String.Empty
         End If
         Dim sRet As String = String.Empty
