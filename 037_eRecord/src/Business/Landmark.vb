@@ -465,12 +465,12 @@ Namespace Business
                 ' are matched to embedded_file without regard to case.
                 Dim embeddedFileParentNode As XmlNode = packageDoc.ChildNodes(0).ChildNodes(0)
                 Dim TheFileType As String = String.Empty
-                Dim extention As String = String.Empty
+                Dim extension As String = String.Empty
                 For index As Integer = 0 To embeddedFileParentNode.ChildNodes.Count - 1
                     If String.Compare(embeddedFileParentNode.ChildNodes(index).Name, "embedded_file", True) = 0 Then
                         Dim fileNode As XmlNode = embeddedFileParentNode.ChildNodes(index)
                         Dim imageType As Main.RecordEnums.eFileType = Main.eRecordPackage.MIMEStringToFileType(fileNode.Attributes("_MIMEType").InnerText)
-                        extention = Main.eRecordPackage.eFileTypeToFileExtension(imageType)
+                        extension = Main.eRecordPackage.eFileTypeToFileExtension(imageType)
                         TheFileType = fileNode.Attributes("_Name").InnerText
                         ' The file node's first child must hold Base64 text. Invalid text throws
                         ' FormatException.
@@ -539,12 +539,12 @@ Namespace Business
 
                 Dim embeddedFileParentNode As XmlNode = packageDoc.ChildNodes(0).ChildNodes(0)
                 Dim TheFileType As String = String.Empty
-                Dim extention As String = String.Empty
+                Dim extension As String = String.Empty
                 For index As Integer = 0 To embeddedFileParentNode.ChildNodes.Count - 1
                     If String.Compare(embeddedFileParentNode.ChildNodes(index).Name, "embedded_file", True) = 0 Then
                         Dim fileNode As XmlNode = embeddedFileParentNode.ChildNodes(index)
                         Dim imageType As Main.RecordEnums.eFileType = Main.eRecordPackage.MIMEStringToFileType(fileNode.Attributes("_MIMEType").InnerText)
-                        extention = Main.eRecordPackage.eFileTypeToFileExtension(imageType)
+                        extension = Main.eRecordPackage.eFileTypeToFileExtension(imageType)
                         TheFileType = fileNode.Attributes("_Name").InnerText
                         Dim data() As Byte = System.Convert.FromBase64String(fileNode.ChildNodes(0).InnerText)
                         Dim pkgImage As Main.File = New Main.File(data, imageType, TheFileType)
