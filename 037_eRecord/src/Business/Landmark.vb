@@ -190,25 +190,25 @@ Namespace Business
 
         Public Overrides Function Retrieve(ByVal referenceNumber As Object) As Boolean
             Dim returnFlag As Boolean = False
-            Dim setatus As String = ""
-            Dim erecStatus As String = ""
+            Dim recordingStatus As String = ""
+            Dim packageXml As String = ""
             ' A Nothing reference converts to 0. Non-numeric input throws before the service is
             ' called.
             Dim transactionNumber As Integer = Convert.ToInt32(referenceNumber)
             Try
                 Using _wcfService As New ERecordWCFServiceClient
-                    setatus = _wcfService.GetRecordingStatus(transactionNumber)
+                    recordingStatus = _wcfService.GetRecordingStatus(transactionNumber)
                     ' The package is fetched only on an exact, case-sensitive "POSTED".
-                    If setatus = "POSTED" Then
-                        erecStatus = _wcfService.Retrieve_PRIA_Package(transactionNumber)
-                        If Trim(erecStatus) = "" Or erecStatus = "Error" Then
+                    If recordingStatus = "POSTED" Then
+                        packageXml = _wcfService.Retrieve_PRIA_Package(transactionNumber)
+                        If Trim(packageXml) = "" Or packageXml = "Error" Then
                             Me.Status = "Error"
                             Me.Errors = "Empty package received or error on wcf, ID: " & transactionNumber.ToString
-                        ElseIf String.Equals(setatus, "pending", System.StringComparison.CurrentCultureIgnoreCase) Then
+                        ElseIf String.Equals(recordingStatus, "pending", System.StringComparison.CurrentCultureIgnoreCase) Then
                             Me.Status = "PENDING"
                         Else
                             Dim tempPackage As New XmlDocument
-                            tempPackage.LoadXml(erecStatus)
+                            tempPackage.LoadXml(packageXml)
                             ' The whole parsed document is stored here, whereas Submit stores only
                             ' the first child of the PRIA document.
                             _packageNode = tempPackage
@@ -218,29 +218,29 @@ Namespace Business
                         ' characters, so "SUSPENDEDMissing legal" sets Errors to "Missing legal"
                         ' and returns True. Other statuses of nine or more characters leave Status
                         ' and Errors unchanged.
-                        If setatus.Length >= 9 Then
-                            If setatus.Substring(0, 9) = "SUSPENDED" Then
+                        If recordingStatus.Length >= 9 Then
+                            If recordingStatus.Substring(0, 9) = "SUSPENDED" Then
                                 Me.Status = "Suspended"
-                                Me.Errors = setatus.Substring(9, setatus.Length - 9)
+                                Me.Errors = recordingStatus.Substring(9, recordingStatus.Length - 9)
                                 returnFlag = True
                             End If
                         Else
                             ' Statuses shorter than nine characters are copied into Status as they
                             ' are.
-                            Me.Status = setatus
+                            Me.Status = recordingStatus
                         End If
                     End If
                 End Using
             Catch ex As Net.WebException
                 Throw
             End Try
-            If setatus = "POSTED" Then
+            If recordingStatus = "POSTED" Then
 
-                If erecStatus IsNot Nothing AndAlso Trim(erecStatus) <> "" AndAlso erecStatus <> "Error" Then
+                If packageXml IsNot Nothing AndAlso Trim(packageXml) <> "" AndAlso packageXml <> "Error" Then
                     returnFlag = True
                     ' The raw string overload is used, so the retrieved package must follow the
                     ' payment / transaction info / document layout counted from the end.
-                    Me.Transaction.Endorsement = CreateEndorsement(erecStatus)
+                    Me.Transaction.Endorsement = CreateEndorsement(packageXml)
                 End If
             End If
             Return returnFlag
