@@ -14,7 +14,7 @@ Namespace Main
         ''' field. A Nothing argument leaves the matching property Nothing.
         ''' </summary>
         Private _recordedCounty As String = String.Empty
-        Private _recoredState As String = String.Empty
+        Private _recordedState As String = String.Empty
         Private _clerkNumber As String = String.Empty
         Private _bookType As String = String.Empty
         Private _bookNumber As String = String.Empty
@@ -50,7 +50,7 @@ Namespace Main
 
         Public ReadOnly Property State As String
             Get
-                Return _recoredState
+                Return _recordedState
             End Get
         End Property
 
@@ -139,7 +139,7 @@ Namespace Main
             _numberOfPages = pageCount
             _recordedDate = recordDate
             _recordedCounty = recordedCounty
-            _recoredState = recordedState
+            _recordedState = recordedState
             _clerkNumber = clerkNum
             _bookType = recordedBookType
             _bookNumber = book
