@@ -381,11 +381,11 @@ Public Class OnCore_PRIA_2_4_2
         Dim which As String = String.Empty
         Dim certContent As String = String.Empty
         Dim sig As String = String.Empty
-        Const defaultPNG As Main.RecordEnums.eFileType = Main.RecordEnums.eFileType.PDF
+        Const defaultFileType As Main.RecordEnums.eFileType = Main.RecordEnums.eFileType.PDF
         Dim name As String = Nothing
         Dim content As Byte() = Nothing
         Dim file As Main.File = Nothing
-        Dim fileType As Main.RecordEnums.eFileType = defaultPNG
+        Dim fileType As Main.RecordEnums.eFileType = defaultFileType
         With endorsement
             Dim pageCounter As Int32 = 0
 
@@ -418,7 +418,7 @@ Public Class OnCore_PRIA_2_4_2
                         files.Add(file)
                     End If
                     file = Nothing
-                    fileType = defaultPNG
+                    fileType = defaultFileType
                     name = Nothing
                     content = Nothing
                 Next
