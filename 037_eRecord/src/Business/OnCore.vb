@@ -383,8 +383,7 @@ Namespace Business
                     transporter.Timeout = (5 * 60 * 1000)
                     ' Returning inside Using still disposes the proxy after the DataSet is handed
                     ' back.
-                    Dim ds As DataSet = transporter.Get_RequiredRecordableFields(MyBase.Username, MyBase.Password, documentType, MyBase.Errors)
-                    Return ds
+                    Return transporter.Get_RequiredRecordableFields(MyBase.Username, MyBase.Password, documentType, MyBase.Errors)
                 End Using
             Catch ex As Exception
                 Throw
