@@ -649,7 +649,7 @@ Public Class Norrenia
             norreniaDoc._DocumentTitle = .RecordableDocumentTypeOtherDescription
 
             ' Legal descriptions.
-            norreniaDoc._LEGAL_DESCRIPTION = ConvertPria241ToNorrenia_LegalDecription(Me.CaseNumber, _prefixLegalDescription)
+            norreniaDoc._LEGAL_DESCRIPTION = ConvertPria241ToNorrenia_LegalDescription(Me.CaseNumber, _prefixLegalDescription)
 
             norreniaDoc._GRANTEE = ConvertPria241ToNorrenia_Grantee(.GRANTEE)
             norreniaDoc._GRANTOR = ConvertPria241ToNorrenia_Grantor(.GRANTOR)
@@ -706,7 +706,7 @@ Public Class Norrenia
         Return norreniaDoc
     End Function
 
-    Private Shared Function ConvertPria241ToNorrenia_LegalDecription(ByVal caseNumber As String, ByVal prefixLegalDescription As Boolean) As PriaNorrenia._LEGAL_DESCRIPTION()
+    Private Shared Function ConvertPria241ToNorrenia_LegalDescription(ByVal caseNumber As String, ByVal prefixLegalDescription As Boolean) As PriaNorrenia._LEGAL_DESCRIPTION()
         ' Always returns exactly one legal description, built from the case number rather than
         ' from the source document.
         Dim positions As New List(Of PriaNorrenia._LEGAL_DESCRIPTION)

@@ -468,7 +468,7 @@ Namespace Business
             doc._DocumentCode = pria._Code
             doc._DocumentTitle = pria.RecordableDocumentTypeOtherDescription
 
-            doc._LEGAL_DESCRIPTION = ConvertPria241ToNorrenia_LegalDecription(Me.CaseNumber, Me._prefixLegalDescription)
+            doc._LEGAL_DESCRIPTION = ConvertPria241ToNorrenia_LegalDescription(Me.CaseNumber, Me._prefixLegalDescription)
             doc._GRANTEE = ConvertPria241ToNorrenia_Grantee(pria.GRANTEE)
             doc._GRANTOR = ConvertPria241ToNorrenia_Grantor(pria.GRANTOR)
             doc._PARTIES = ConvertPria241ToNorrenia_Parties(pria.PARTIES)
@@ -517,8 +517,8 @@ Namespace Business
             Return doc
         End Function
 
-        Private Shared Function ConvertPria241ToNorrenia_LegalDecription(ByVal caseNumber As String, ByVal prefixLegalDescription As Boolean) As PriaNorrenia._LEGAL_DESCRIPTION()
-            Dim legalDesctiptions As New List(Of PriaNorrenia._LEGAL_DESCRIPTION)()
+        Private Shared Function ConvertPria241ToNorrenia_LegalDescription(ByVal caseNumber As String, ByVal prefixLegalDescription As Boolean) As PriaNorrenia._LEGAL_DESCRIPTION()
+            Dim legalDescriptions As New List(Of PriaNorrenia._LEGAL_DESCRIPTION)()
             Dim legalDesc As New PriaNorrenia._LEGAL_DESCRIPTION()
             With legalDesc
                 ' LEGAL_DESCRIPTION - PARCEL IDENTIFICATION NUMBER
@@ -599,11 +599,11 @@ Namespace Business
                 ' LEGAL_DESCRIPTION - PLATTED LAND - SUBDIVISION
                 ._PLATTED_LAND._SubdivisionName = ""
                 ' Add LEGAL_DESCRIPTION to LEGAL_DESCRIPTIONS
-                legalDesctiptions.Add(legalDesc)
+                legalDescriptions.Add(legalDesc)
             End With
 
             ' Always one legal description: every field is empty except OTHER_LEGAL.
-            Return legalDesctiptions.ToArray()
+            Return legalDescriptions.ToArray()
         End Function
 
         Private Shared Function ConvertPria241ToNorrenia_Grantee(ByVal grantees As Pria24.PRIA_GRANTEE_Type()) As PriaNorrenia._GRANTEE()
