@@ -343,8 +343,7 @@ Namespace Business
             Dim imagedDoc As New Main.File(embeddedDoc, fileType, filename)
             imagedDocs.Add(imagedDoc)
 
-            Dim re As RecordingEndorsement = New RecordingEndorsement(noOfPages, recordingDate, county, state, instrument, documentCode, book, page, recordingFee, imagedDocs.ToArray(), recordingPath, countyName, fipsCode) With {.RawData = rawData}
-            Return re
+            Return New RecordingEndorsement(noOfPages, recordingDate, county, state, instrument, documentCode, book, page, recordingFee, imagedDocs.ToArray(), recordingPath, countyName, fipsCode) With {.RawData = rawData}
 
         End Function
 
