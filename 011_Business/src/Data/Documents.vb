@@ -332,7 +332,7 @@ Public Class Documents
             _commd.NewParameter.Int32Parameter("@RedactStatus", redactStatus)
 
             ' The final SELECT returns the identity, which becomes the method's result.
-            Return CType(_commd.ExecuteScalarInt(), Integer)
+            Return _commd.ExecuteScalarInt()
 
         End Using
 
