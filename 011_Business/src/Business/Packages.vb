@@ -644,10 +644,9 @@ Namespace Business
             e.BookNumber = p.Transaction.Endorsement.BookNumber
             e.PageNumber = p.Transaction.Endorsement.PageNumber
             e.ReceiptNumber = p.Transaction.Endorsement.ReceiptNumber
-            Dim tempticketid As String = p.Transaction.Endorsement.TransactionId
             ' TryParse leaves TransactionID at 0 when the endorsement id is not numeric; for
             ' example, "A123" gives 0.
-            Int32.TryParse(tempticketid, e.TransactionID)
+            Int32.TryParse(p.Transaction.Endorsement.TransactionId, e.TransactionID)
 
             e.RecordingFees = p.Transaction.Endorsement.Fees
 
