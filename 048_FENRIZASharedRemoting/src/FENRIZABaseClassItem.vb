@@ -2226,15 +2226,15 @@ Public MustInherit Class FENRIZABaseClassItem
         Throw New Exception("Transaction has rolled back (commit failed) saving " & Me.GetTableName & " and ID = " & ID & " : " + oex.Message, oex)
       Else
         'Here we are in the client
-        Dim olbj As Object = Me.GetGlobalClass
-        Dim lbjType As System.Type = If(olbj IsNot Nothing, olbj.GetType, Nothing)
-        If olbj Is Nothing OrElse _
-           (Not lbjType.GetFields.Any(Function(x) x.Name = "DontShowError") AndAlso _
-            Not lbjType.GetProperties.Any(Function(x) x.Name = "DontShowError")) Then
+        Dim oGlobal As Object = Me.GetGlobalClass
+        Dim oGlobalType As System.Type = If(oGlobal IsNot Nothing, oGlobal.GetType, Nothing)
+        If oGlobal Is Nothing OrElse _
+           (Not oGlobalType.GetFields.Any(Function(x) x.Name = "DontShowError") AndAlso _
+            Not oGlobalType.GetProperties.Any(Function(x) x.Name = "DontShowError")) Then
           ' In the client, the original exception is rethrown when the global class has no field
           ' or property named DontShowError.
           Throw
-        ElseIf Not CBool(CallByName(olbj, "DontShowError", CallType.Get)) Then
+        ElseIf Not CBool(CallByName(oGlobal, "DontShowError", CallType.Get)) Then
           ' If DontShowError is True, or this branch runs, the exception is not rethrown and Save
           ' returns 0. The rollback message is skipped for messages starting with Error During
           ' Autodocketing.
