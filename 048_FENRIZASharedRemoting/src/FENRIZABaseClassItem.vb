@@ -2875,12 +2875,12 @@ Public MustInherit Class FENRIZABaseClassItem
                 End If
                 newAudit.NewXML = NewXML
 
-                Dim objadeaudit As IDictionaryEnumerator = _FieldChangeCollection.GetEnumerator
+                Dim fieldChangeEnumerator As IDictionaryEnumerator = _FieldChangeCollection.GetEnumerator
 
                 ' The audit is flagged OBTS as soon as any changed field is an OBTS field, unless
                 ' the global class suppresses it.
-                While objadeaudit.MoveNext
-                  Dim d As DictionaryEntry = objadeaudit.Current
+                While fieldChangeEnumerator.MoveNext
+                  Dim d As DictionaryEntry = fieldChangeEnumerator.Current
 
                   If Me.IsObtsField(d.Key.ToString) AndAlso Not Me.SuppressObtsInAudit() Then
                     newAudit.OBTS = True
