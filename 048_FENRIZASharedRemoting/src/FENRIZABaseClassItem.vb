@@ -1717,8 +1717,7 @@ Public MustInherit Class FENRIZABaseClassItem
     Try
       lcmd.CommandType = CommandType.Text
       lcmd.CommandText = psSQL
-      Dim liRetVal As Integer = Me.Load(lcmd)
-      Return liRetVal
+      Return Me.Load(lcmd)
     Finally
       lcmd.Dispose()
     End Try
@@ -3530,8 +3529,7 @@ Public MustInherit Class FENRIZABaseClassItem
     parser.OwnerObject = Me
     parser.Text = stringtoparse
     Dim oEvalStatus As Boolean = False
-    Dim parsedstring As String = parser.Run(oEvalStatus, True)
-    Return parsedstring
+    Return parser.Run(oEvalStatus, True)
 
   End Function
 #End Region
