@@ -99,7 +99,7 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
     ''' <summary>
     ''' Collections below this count are scanned in GetItemByFieldValue instead of being sorted.
     ''' </summary>
-    Protected Const _BinarySearchThreshhold As Integer = 25
+    Protected Const _BinarySearchThreshold As Integer = 25
 
     ''' <summary>
     ''' This is the key for the Performance field list cache.
@@ -930,7 +930,7 @@ Public MustInherit Class FENRIZABaseClassCollection(Of T As {FENRIZABaseClassIte
         ' Sorting and binary search are used only from 25 items up and only when there is no
         ' filter field. Smaller or filtered collections are scanned in order and return the first
         ' match.
-        If liItemCount >= _BinarySearchThreshhold AndAlso (pFilter Is Nothing OrElse pFilter.Field = "") Then
+        If liItemCount >= _BinarySearchThreshold AndAlso (pFilter Is Nothing OrElse pFilter.Field = "") Then
 
             Dim lsPreviousSort As String = psFieldName
             Dim lsSortString As String = psFieldName
