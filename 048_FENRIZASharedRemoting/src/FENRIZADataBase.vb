@@ -1710,10 +1710,10 @@ Imports Dapper
   Public Shared Function DataTableToCSV(pDataTable As DataTable, pbFirstColumnContainsFieldNames As Boolean) As String
     Return DataTableToCSV(pDataTable, pbFirstColumnContainsFieldNames, ",", Chr(34))
   End Function
-  Public Shared Function DataTableToCSV(pDataTable As DataTable, pbFirstColumnContainsFieldNames As Boolean, psSeperatorChar As String) As String
-    Return DataTableToCSV(pDataTable, pbFirstColumnContainsFieldNames, psSeperatorChar, Chr(34))
+  Public Shared Function DataTableToCSV(pDataTable As DataTable, pbFirstColumnContainsFieldNames As Boolean, psSeparatorChar As String) As String
+    Return DataTableToCSV(pDataTable, pbFirstColumnContainsFieldNames, psSeparatorChar, Chr(34))
   End Function
-  Public Shared Function DataTableToCSV(pDataTable As DataTable, pbFirstColumnContainsFieldNames As Boolean, psSeperatorChar As String, psQuoteChar As String) As String
+  Public Shared Function DataTableToCSV(pDataTable As DataTable, pbFirstColumnContainsFieldNames As Boolean, psSeparatorChar As String, psQuoteChar As String) As String
 
     Dim loSB As New System.Text.StringBuilder
     Dim loString As String = ""
@@ -1730,7 +1730,7 @@ Imports Dapper
         If loData.StartsWith(" ") _
           OrElse loData.Contains(psQuoteChar) _
           OrElse loData.EndsWith(" ") _
-          OrElse loData.Contains(psSeperatorChar) _
+          OrElse loData.Contains(psSeparatorChar) _
           OrElse loData.Contains(vbLf) _
           OrElse loData.Contains(vbCr) Then
           lbUseQuotes = True
@@ -1745,7 +1745,7 @@ Imports Dapper
         End If
         ' The separator is written before every field except the first, so no line ends with a
         ' trailing separator.
-        loString = psSeperatorChar
+        loString = psSeparatorChar
       Next
       loSB.Append(System.Environment.NewLine)
     End If
@@ -1759,7 +1759,7 @@ Imports Dapper
         If loData.StartsWith(" ") _
           OrElse loData.Contains(psQuoteChar) _
           OrElse loData.EndsWith(" ") _
-          OrElse loData.Contains(psSeperatorChar) _
+          OrElse loData.Contains(psSeparatorChar) _
           OrElse loData.Contains(vbLf) _
           OrElse loData.Contains(vbCr) Then
           lbUseQuotes = True
@@ -1772,7 +1772,7 @@ Imports Dapper
         Else
           loSB.Append(loData)
         End If
-        loString = psSeperatorChar
+        loString = psSeparatorChar
       Next
       loSB.Append(System.Environment.NewLine)
     Next
@@ -1873,7 +1873,7 @@ Imports Dapper
   ''' This writes one row, plus an optional header line, using the same quoting rules as
   ''' DataTableToCSV.
   ''' </summary>
-  Public Shared Function DataRowToCSV(pDataRow As DataRow, pbFirstColumnContainsFieldNames As Boolean, psSeperatorChar As String, psQuoteChar As String) As String
+  Public Shared Function DataRowToCSV(pDataRow As DataRow, pbFirstColumnContainsFieldNames As Boolean, psSeparatorChar As String, psQuoteChar As String) As String
     Dim loSB As New System.Text.StringBuilder
     Dim loString As String = ""
     Dim loData As String = ""
@@ -1886,7 +1886,7 @@ Imports Dapper
         If loData.StartsWith(" ") _
           OrElse loData.Contains(psQuoteChar) _
           OrElse loData.EndsWith(" ") _
-          OrElse loData.Contains(psSeperatorChar) _
+          OrElse loData.Contains(psSeparatorChar) _
           OrElse loData.Contains(vbLf) _
           OrElse loData.Contains(vbCr) Then
           lbUseQuotes = True
@@ -1899,7 +1899,7 @@ Imports Dapper
         Else
           loSB.Append(loData)
         End If
-        loString = psSeperatorChar
+        loString = psSeparatorChar
       Next
       loSB.Append(System.Environment.NewLine)
     End If
@@ -1911,7 +1911,7 @@ Imports Dapper
       If loData.StartsWith(" ") _
         OrElse loData.Contains(psQuoteChar) _
         OrElse loData.EndsWith(" ") _
-        OrElse loData.Contains(psSeperatorChar) _
+        OrElse loData.Contains(psSeparatorChar) _
         OrElse loData.Contains(vbLf) _
         OrElse loData.Contains(vbCr) Then
         lbUseQuotes = True
@@ -1924,7 +1924,7 @@ Imports Dapper
       Else
         loSB.Append(loData)
       End If
-      loString = psSeperatorChar
+      loString = psSeparatorChar
     Next
     loSB.Append(System.Environment.NewLine)
 
