@@ -1379,24 +1379,24 @@ namespace FENRIZA.Utilities.eFile
                                 WarrantCaseRelated = false,
                             };
 
-                            string warrantkNum = null;
+                            string warrantNum = null;
 
                             // Assumes every court event has an identification list; a null list
                             // throws. Events without an identification stay unrelated to warrants.
                             if (courtEvent.ActivityIdentification.Count() > 0 && courtEvent.ActivityIdentification.ElementAt(0).IdentificationID.Count() > 0 && courtEvent.ActivityIdentification.ElementAt(0).IdentificationID.ElementAt(0).Value != null)
                             {
-                                warrantkNum = courtEvent.ActivityIdentification.ElementAt(0).IdentificationID.ElementAt(0).Value;
+                                warrantNum = courtEvent.ActivityIdentification.ElementAt(0).IdentificationID.ElementAt(0).Value;
 
                                 // The comparison is ordinal and case-sensitive. With no booking
                                 // number, every identified event is treated as warrant related.
-                                if (!string.IsNullOrEmpty(bookingNum) && !string.IsNullOrEmpty(warrantkNum) && string.Compare(warrantkNum, bookingNum) == 0)
+                                if (!string.IsNullOrEmpty(bookingNum) && !string.IsNullOrEmpty(warrantNum) && string.Compare(warrantNum, bookingNum) == 0)
                                 {
                                     eEvent.WarrantCaseRelated = false;
                                 }
                                 else
                                 {
                                     eEvent.WarrantCaseRelated = true;
-                                    eEvent.WarrantNumber = warrantkNum;
+                                    eEvent.WarrantNumber = warrantNum;
                                 }
                             }
 
