@@ -628,7 +628,7 @@ namespace FENRIZA.Utilities.eFile
         /// </summary>
         public static IQueryable<Warrant> GetWarrants(Oasis.LegalXml.CourtFiling.v40.WebServiceMessagingProfile.RecordFilingRequest filingRequest)
         {
-            var wrants = new List<Warrant>();
+            var warrants = new List<Warrant>();
             Warrant warrant = null;
             var warrNums = new List<string>();
             var charges = GetWarrantCharges(filingRequest, ref warrNums);
@@ -641,7 +641,7 @@ namespace FENRIZA.Utilities.eFile
                     var add = true;
                     var existingWarrant = default(Warrant);
 
-                    foreach (var w in wrants)
+                    foreach (var w in warrants)
                     {
                         // Case-insensitive matching merges "w123" and "W123" into one warrant. The
                         // first spelling seen is kept as the number.
@@ -660,13 +660,13 @@ namespace FENRIZA.Utilities.eFile
                         var warrantCharges = new List<Charge>();
                         warrantCharges.Add(charges.ElementAt(i));
                         warrant.WarrantCharges = warrantCharges.AsQueryable<Charge>();
-                        wrants.Add(warrant);
+                        warrants.Add(warrant);
                     }
                     else if (!add && existingWarrant != null && existingWarrant.WarrantCharges != null)
                     {
-                        var currentWarrants = existingWarrant.WarrantCharges.ToList();
-                        currentWarrants.Add(charges.ElementAt(i));
-                        existingWarrant.WarrantCharges = currentWarrants.AsQueryable<Charge>();
+                        var currentCharges = existingWarrant.WarrantCharges.ToList();
+                        currentCharges.Add(charges.ElementAt(i));
+                        existingWarrant.WarrantCharges = currentCharges.AsQueryable<Charge>();
                     }
                 }
             }
@@ -674,13 +674,13 @@ namespace FENRIZA.Utilities.eFile
             var criminalCase = filingRequest.RecordFilingRequestMessage.CoreFilingMessage.CriminalCase;
             if (criminalCase != null)
             {
-                var warrants = criminalCase.CaseArrest?.ArrestWarrant;
-                if (warrants?.Count > 0)
+                var arrestWarrants = criminalCase.CaseArrest?.ArrestWarrant;
+                if (arrestWarrants?.Count > 0)
                 {
-                    foreach (var warranc in warrants)
+                    foreach (var arrestWarrant in arrestWarrants)
                     {
-                        var warrantProperties = GetDictionaryFromIdentificationList(warranc.ActivityIdentification);
-                        var warrantStatutes = GetDictionaryFromStatusList(warranc.ActivityStatus);
+                        var warrantProperties = GetDictionaryFromIdentificationList(arrestWarrant.ActivityIdentification);
+                        var warrantStatuses = GetDictionaryFromStatusList(arrestWarrant.ActivityStatus);
 
                         if (warrantProperties?.Count > 0)
                         {
@@ -696,11 +696,11 @@ namespace FENRIZA.Utilities.eFile
 
                             if (!string.IsNullOrWhiteSpace(warrantNum))
                             {
-                                warrant = wrants.FirstOrDefault(x => string.Equals(x.WarrantNumber, warrantNum, StringComparison.CurrentCultureIgnoreCase));
+                                warrant = warrants.FirstOrDefault(x => string.Equals(x.WarrantNumber, warrantNum, StringComparison.CurrentCultureIgnoreCase));
                                 if (warrant == null)
                                 {
                                     warrant = new Warrant { WarrantNumber = warrantNum };
-                                    wrants.Add(warrant);
+                                    warrants.Add(warrant);
                                 }
 
                                 if (warrant != null)
@@ -710,7 +710,7 @@ namespace FENRIZA.Utilities.eFile
                                         warrant.ReleaseOption = releaseOption;
                                     }
 
-                                    if (warrantStatutes != null && warrantStatutes.TryGetValue("warranttype", out var warrantType))
+                                    if (warrantStatuses != null && warrantStatuses.TryGetValue("warranttype", out var warrantType))
                                     {
                                         warrant.WarrantType = warrantType;
                                     }
@@ -719,7 +719,7 @@ namespace FENRIZA.Utilities.eFile
                                     // supplies the issue date and the judge, the judge taken from
                                     // its text. Each is set only when present, so earlier values
                                     // survive when it is missing.
-                                    var issuedStatus = warranc.CourtOrderStatus?.FirstOrDefault(x => string.Equals("issuedby", x.StatusDescriptionText?.FirstOrDefault()?.Value, StringComparison.CurrentCultureIgnoreCase));
+                                    var issuedStatus = arrestWarrant.CourtOrderStatus?.FirstOrDefault(x => string.Equals("issuedby", x.StatusDescriptionText?.FirstOrDefault()?.Value, StringComparison.CurrentCultureIgnoreCase));
                                     if (issuedStatus != null)
                                     {
                                         var date = issuedStatus.StatusDate?.FirstOrDefault()?.DateValue;
@@ -742,7 +742,7 @@ namespace FENRIZA.Utilities.eFile
                 }
             }
 
-            return wrants.AsQueryable<Warrant>();
+            return warrants.AsQueryable<Warrant>();
         }
 
         /// <summary>
