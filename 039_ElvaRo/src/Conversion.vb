@@ -435,7 +435,7 @@ Public Module Conversion
             ' 10.
             Dim iRoundUp As Integer = CInt(Math.Round((IntToRound / RoundFactor)) * RoundFactor)
             'convert number to increment
-            If CLng(iRoundUp) < CLng(IntToRound) Then
+            If iRoundUp < IntToRound Then
                 iRoundUp += RoundFactor
             End If
 
