@@ -317,9 +317,9 @@ namespace QuadeRex
 
             // The court type is only assigned when the setting parses to a positive integer.
             // Otherwise SecretDefaultCourtTypeID keeps its default.
-            string sDefaulltCourtTypeID = (CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_courttypeid") ?? "").Trim();
+            string sDefaultCourtTypeID = (CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_courttypeid") ?? "").Trim();
             int iDefaultCourtTypeID = 0;
-            int.TryParse(sDefaulltCourtTypeID, out iDefaultCourtTypeID);
+            int.TryParse(sDefaultCourtTypeID, out iDefaultCourtTypeID);
             if (iDefaultCourtTypeID > 0)
             {
                 ce.SecretDefaultCourtTypeID = iDefaultCourtTypeID;
