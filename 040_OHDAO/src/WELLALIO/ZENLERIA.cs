@@ -265,20 +265,20 @@ namespace WELLALIO
                 }
 
                 cit.JurisdictionNumber = string.Empty;
-                var defaultJuridiction = (CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_defaultjurisdiction") ?? "").Trim();
-                var useJuridiction = (CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_usejurisdiction") ?? "").Trim();
+                var defaultJurisdiction = (CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_defaultjurisdiction") ?? "").Trim();
+                var useJurisdiction = (CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_usejurisdiction") ?? "").Trim();
 
 
                 // Same precedence as the agency: a forced value first, then the default only when
                 // the result is empty. JurisdictionNumber starts as empty, so the default always
                 // applies when no forced value is set.
-                if (useJuridiction != string.Empty)
+                if (useJurisdiction != string.Empty)
                 {
-                    cit.JurisdictionNumber = useJuridiction;
+                    cit.JurisdictionNumber = useJurisdiction;
                 }
                 if (cit.JurisdictionNumber == string.Empty)
                 {
-                    cit.JurisdictionNumber = defaultJuridiction;
+                    cit.JurisdictionNumber = defaultJurisdiction;
                 }
                 #region Officer details
 
