@@ -434,9 +434,9 @@ namespace CitationDataReader
                             
                             // When rejectDuplicateCitations is on, ReadyToProcess is cleared, so
                             // the duplicate is rejected by the check below.
-                            bool boolRejetDuplicateCitations = false;
-                            bool.TryParse(CitationServiceSettingSingleton.GetInstance().GetServiceSetting("rejectDuplicateCitations"), out boolRejetDuplicateCitations);
-                            if (boolRejetDuplicateCitations)
+                            bool boolRejectDuplicateCitations = false;
+                            bool.TryParse(CitationServiceSettingSingleton.GetInstance().GetServiceSetting("rejectDuplicateCitations"), out boolRejectDuplicateCitations);
+                            if (boolRejectDuplicateCitations)
                             {
                                 citation.ReadyToProcess = 0;
                             }
