@@ -112,12 +112,12 @@ namespace CitationDataReader
 
 
             //...then get any updateds/deleted bonds from case list for processing...
-            List<BondEntity> proccessRecords = GetRecordsToProcess();
+            List<BondEntity> recordsToProcess = GetRecordsToProcess();
             // GetRecordsToProcess never returns null, so Count is safe to read here.
-            WriteLog("Bond Import - Found " + proccessRecords.Count.ToString() + " Bond" + (proccessRecords.Count != 1 ? "s" : "") + " to Process from Case Lists", "", "", ActionResultType.INFORMATION);
-            retVal &= ProcessRecords(proccessRecords);
+            WriteLog("Bond Import - Found " + recordsToProcess.Count.ToString() + " Bond" + (recordsToProcess.Count != 1 ? "s" : "") + " to Process from Case Lists", "", "", ActionResultType.INFORMATION);
+            retVal &= ProcessRecords(recordsToProcess);
            
-            if (proccessRecords !=null && proccessRecords.Count > 0)
+            if (recordsToProcess !=null && recordsToProcess.Count > 0)
             { 
                 WriteLog("Bond Import - Process Complete", "", "", ActionResultType.INFORMATION); 
             }
