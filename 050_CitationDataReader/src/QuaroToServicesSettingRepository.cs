@@ -140,8 +140,7 @@ namespace CitationDataReader
 			// Settings instance.
 			using (Settings s = new Settings(GetConnectionStringFromRegistry(), this._serviceName))
 			{
-				string value = s.AsString(key, "");
-				return value;
+				return s.AsString(key, "");
 			}
 		}
 
