@@ -277,8 +277,7 @@ namespace CitationDataReader
         /// </summary>
         private string FormatForComparison(string inString)
         {
-            string val = ((inString ?? "").Trim().Replace("(", "").Replace(")", "").Replace(".", "").Replace(" ", "").Trim().ToLower());
-            return val;
+            return (inString ?? "").Trim().Replace("(", "").Replace(")", "").Replace(".", "").Replace(" ", "").Trim().ToLower();
         }
 
         /// <summary>
