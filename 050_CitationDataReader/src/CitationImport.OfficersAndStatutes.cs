@@ -608,11 +608,11 @@ namespace CitationDataReader
             return result;
         }
 
-        private cStatute GetStatuteByActiveStateStatuteCode(string stateSatuteCode)
+        private cStatute GetStatuteByActiveStateStatuteCode(string stateStatuteCode)
         {
             cStatute result = null;
 
-            if ((stateSatuteCode ?? "").Trim() == string.Empty)
+            if ((stateStatuteCode ?? "").Trim() == string.Empty)
             {
                 return null;
             }
@@ -621,7 +621,7 @@ namespace CitationDataReader
 
             foreach (cStatute statute in _dataLayer.Globals.Statutes)
             {
-                if (FormatForComparison(statute.StateCode) == (stateSatuteCode ?? "").Trim().ToLower() && statute.Active)
+                if (FormatForComparison(statute.StateCode) == (stateStatuteCode ?? "").Trim().ToLower() && statute.Active)
                 {
                     if (count > 1)
                     {
