@@ -2324,7 +2324,7 @@ INSERT INTO [tblServiceSetting]
                         jail.ReadyToProcess = 2;
                         SaveJailImportRecord(jail);
 
-                        ClearAnyUnprocessJailImportRecords(jail, charge);
+                        ClearAnyUnprocessedJailImportRecords(jail, charge);
                         }
                     else
                         {
@@ -2350,7 +2350,7 @@ INSERT INTO [tblServiceSetting]
                     jail.UnableToProcessReason = "Delete Not Found BookingNumber: " + jail.BookingNumber;
                     SaveJailImportRecord(jail);
 
-                    ClearAnyUnprocessJailImportRecords(jail, charge);
+                    ClearAnyUnprocessedJailImportRecords(jail, charge);
                     }
                 return true;
                 }
@@ -2429,11 +2429,11 @@ INSERT INTO [tblServiceSetting]
             return Globals.GetCaseFromBookingNumber(jail.BookingNumber);
             }
 
-        private void ClearAnyUnprocessJailImportRecords(BookingDTO jail, ChargeDTO charge)
+        private void ClearAnyUnprocessedJailImportRecords(BookingDTO jail, ChargeDTO charge)
             {
             if (charge == null)
                 {
-                ClearAnyUnprocessJailImportRecords(jail);
+                ClearAnyUnprocessedJailImportRecords(jail);
                 return;
                 }
             string query = string.Empty; 
@@ -2470,7 +2470,7 @@ INSERT INTO [tblServiceSetting]
                 }
             }
 
-        private void ClearAnyUnprocessJailImportRecords(BookingDTO jail)
+        private void ClearAnyUnprocessedJailImportRecords(BookingDTO jail)
             {
             string query = string.Empty;
             // A delete makes any not-yet-processed import rows for this booking (status 0 or 1)
