@@ -3615,7 +3615,7 @@ INSERT INTO [tblServiceSetting]
             //1
             if (state == null)
                 {
-                state = GetStatuteByActiveStateStatueCode(stateCode);
+                state = GetStatuteByActiveStateStatuteCode(stateCode);
                 if (state != null)
                     {
                     _statuteRule = "GetStatuteByActiveStateStatueCode";
@@ -3823,16 +3823,16 @@ INSERT INTO [tblServiceSetting]
             return null;
             }
 
-        private cStatute GetStatuteByActiveStateStatueCode(string stateSatuteCode)
+        private cStatute GetStatuteByActiveStateStatuteCode(string stateStatuteCode)
             {
-            if ((stateSatuteCode ?? "").Trim() == string.Empty)
+            if ((stateStatuteCode ?? "").Trim() == string.Empty)
                 {
                 return null;
                 }
 
             foreach (cStatute state in _dataLayer.Globals.Statutes.OrderByDescending(t => t.StatuteID).ToList())
                 {
-                if ((state.StateCode ?? "").Trim().ToLower().Replace("(", "").Replace(")", "").Replace(".", "").Replace(" ", "") == (stateSatuteCode ?? "").Trim().ToLower()
+                if ((state.StateCode ?? "").Trim().ToLower().Replace("(", "").Replace(")", "").Replace(".", "").Replace(" ", "") == (stateStatuteCode ?? "").Trim().ToLower()
                     && state.Active == true)
                     {
                     return state;
