@@ -27,8 +27,7 @@ namespace selroVioPaymentDAO
 
         public List<SydeRen.PaymentDTO> GetPaymentRecords()
         {
-            var result = GetPaymentData();            
-            return result;
+            return GetPaymentData();
         }
         #endregion
 
