@@ -271,12 +271,12 @@ namespace selroVioPaymentDAO
             string ftpsecureType = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpSecureType");
             string ftpsshKey = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpSshKey");
             bool ftpisSecure = false;
-            var tryingBool = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpSecure");
-            bool.TryParse(tryingBool, out ftpisSecure);
+            var ftpSecureSetting = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpSecure");
+            bool.TryParse(ftpSecureSetting, out ftpisSecure);
             int ftpport = 0;
-            var tryingINT = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpPort");
+            var ftpPortSetting = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpPort");
             // An unparsable or missing port leaves 0, which is passed on to FTPSettings unchanged.
-            int.TryParse(tryingINT, out ftpport);
+            int.TryParse(ftpPortSetting, out ftpport);
 
             var ftpSetting = FENRIZA.AppServices.FTP.FTPSettings.Create(ftpURL, ftpuserName, ftppassword, ftpsshKey, ftpisSecure, usePassive, ftpsecureType, ftpCertificate, ftpport, false, null, "");
             var ftpDownloadList= FTPWrap.Download(ftpSetting, ftpFilePath, "", "", ftpFileFilter);
