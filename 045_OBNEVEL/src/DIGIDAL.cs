@@ -115,11 +115,11 @@ namespace OBNEVEL
             bool ftpUsePassive = true;
             // The passive setting is read from the payments settings store. If it is missing or
             // not a valid bool, passive mode stays on.
-            bool passivFtpFlagEntree = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out ftpUsePassive);
+            bool passiveSettingParsed = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out ftpUsePassive);
             ftp = new FTPclient(ftpURL, ftpUserName, ftpPassword);
             // TryParse sets the out value to false on failure, so the parse result decides whether
             // that value is used.
-            ftp.UsePassive = (passivFtpFlagEntree) ? ftpUsePassive : true;
+            ftp.UsePassive = (passiveSettingParsed) ? ftpUsePassive : true;
 
 
             // FTP paths use "/" as the separator. The trailing slash keeps Path.Combine from
