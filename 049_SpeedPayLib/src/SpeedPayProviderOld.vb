@@ -32,7 +32,7 @@ Public Class SpeedPayProviderOld
 			' and back in Amount.
 			ServFee = SpeedPayProvider.CalcFee(CDec(paysubmit.Pay.PayAmount), _settings).Amount
 
-			Dim webReq As String = CreatwebRequestXML(paysubmit, ServFee)
+			Dim webReq As String = CreateWebRequestXML(paysubmit, ServFee)
 			Dim encoding As New UTF8Encoding()
 			Dim responseString = String.Empty
 			Dim responseStream As HttpWebResponse = Nothing
@@ -104,7 +104,7 @@ Public Class SpeedPayProviderOld
 		End Try
 	End Function
 
-	Private Function CreatwebRequestXML(ByVal paysubmit As PaySubmission, ByVal feeamount As Double) As String
+	Private Function CreateWebRequestXML(ByVal paysubmit As PaySubmission, ByVal feeamount As Double) As String
 		Dim payid As String = String.Empty
 
 		Dim xmlResponse As XmlDocument = New XmlDocument
@@ -202,7 +202,7 @@ Public Class SpeedPayProviderOld
 	Private Sub InsertDataNode(ByVal doc As XmlDocument, ByVal parentElem As XmlElement, ByVal nodeName As String, ByVal nodeValue As String)
 		Dim insertElem As XmlElement
 		insertElem = doc.CreateElement(nodeName)
-		' Values from CreatwebRequestXML were cleaned already. The replacements emit none of
+		' Values from CreateWebRequestXML were cleaned already. The replacements emit none of
 		' the five characters, so this second pass leaves those values unchanged.
 		insertElem.InnerText = CleanXML(nodeValue)
 		parentElem.AppendChild(insertElem)
