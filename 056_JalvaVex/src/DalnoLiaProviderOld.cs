@@ -54,8 +54,7 @@ namespace JalvaVex
             }
 
             var addr = new System.ServiceModel.EndpointAddress(uri);
-            var cli = new DalnoLiaWS.ServiceSoapClient(bind, addr);
-            return cli;
+            return new DalnoLiaWS.ServiceSoapClient(bind, addr);
         }
         /// <summary>
         /// Closes the client, or aborts it when the channel is faulted or Close fails.
