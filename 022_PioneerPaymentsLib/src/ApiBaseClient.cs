@@ -23,8 +23,6 @@ namespace PioneerPaymentsLib
         /// </summary>
         protected T ExecuteRestRequest<T>(IRestRequest request) where T : new()
         {
-            T responseData = default(T);
-
             var response = _restClient.Execute<T>(request);
             if (response.StatusCode != HttpStatusCode.OK)
             {
@@ -38,9 +36,7 @@ namespace PioneerPaymentsLib
                 throw new Exception("No response");
             }
 
-            responseData = data;
-
-            return responseData;
+            return data;
         }
     }
 }
