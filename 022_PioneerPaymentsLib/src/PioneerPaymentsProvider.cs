@@ -250,16 +250,13 @@ namespace PioneerPaymentsLib
         {
             if (pendingPaymentRequest == null) throw new ArgumentNullException(nameof(pendingPaymentRequest));
 
-            HcsPaymentResponse hcsPaymentResponse = null;
             HcsApiClient hcsClient = GetHcsApiClient(pendingPaymentRequest.PaymentLocation);
 
             HcsPaymentRequest hcsPaymentRequest = hcsClient.GetHcsPaymentRequest(pendingPaymentRequest);
 
             // The request is built from the location-specific client, so settings for this
             // payment's location apply to both steps.
-            hcsPaymentResponse = hcsClient.GenerateTID(hcsPaymentRequest);
-
-            return hcsPaymentResponse;
+            return hcsClient.GenerateTID(hcsPaymentRequest);
         }
 
         #endregion Public Methods
