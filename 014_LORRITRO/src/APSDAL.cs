@@ -137,8 +137,6 @@ namespace LORRITRO
 
         private List<string> GetReportNumbersFromWebService(string webServiceBaseUrl, string webServiceAgencyId, string webServiceAuthToken, DateTime startDate, DateTime endDate)
         {
-            List<string> reportNumbers = new List<string>();
-
             var restClient = new RestClient(webServiceBaseUrl);
             var restRequest = new RestRequest() { Resource = "{agencyId}/fieldreports" };
             restRequest.AddHeader("Authorization", string.Format("Bearer {0}", webServiceAuthToken));
@@ -155,9 +153,7 @@ namespace LORRITRO
                 // NullReferenceException instead.
                 throw restResponse.ErrorException;
             }
-            reportNumbers = restResponse.Data;
-
-            return reportNumbers;
+            return restResponse.Data;
         }
         private string GetAuthenticationTokenFromApi(string apiBaseUrl, string apiKey)
         {
