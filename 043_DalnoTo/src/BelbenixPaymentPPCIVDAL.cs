@@ -487,7 +487,7 @@ namespace DalnoTo
             try
             {
                 //if the record doesn't have enough |, add them
-                while (record.Count(f => f == '|') < 7)
+                while (record.Count(f => f == '|') < BelbenixCollectionPPCIVEntity.cNumberOfDataProperties)
                 {
                     record = string.Format("{0}|", record);
                 }
