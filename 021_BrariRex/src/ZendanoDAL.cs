@@ -245,7 +245,7 @@ namespace BrariRex
         }
 
         /// <summary>
-        /// Converts from ZendanoDTO to CitatioEntity
+        /// Converts from ZendanoEntity to CitationEntity
         /// </summary>
         /// <param name="zendano"></param>
         /// <param name="rawData"></param>
