@@ -398,7 +398,7 @@ namespace PioneerPaymentsLib
             // only to the API clients.
             while (cancelToken.IsCancellationRequested == false && !paymentConfirmed)
             {
-                // If not canceled, then check if CancelConfirmationWait has been invoked
+                // If not canceled, then check if CancelPaymentConfirmationWait has been invoked
 
                 if (_confirmationWaitCancel)
                 {
