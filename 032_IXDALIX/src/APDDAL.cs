@@ -92,7 +92,7 @@ namespace IXDALIX
             // Throws on an empty path setting, since Substring starts at index -1.
             if (mainPath.Substring(mainPath.Length - 1, 1) != "\\")
             {
-                //Add a backslash to the end of myPath.
+                //Add a backslash to the end of mainPath.
                 mainPath = mainPath + "\\";
             }
 
