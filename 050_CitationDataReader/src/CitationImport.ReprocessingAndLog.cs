@@ -13,7 +13,7 @@ namespace CitationDataReader
     public partial class CitationImport : IDisposable
     {
         /// <summary>
-        /// These values are cast straight to ServiceLog.ResultType in WriteLog and CloseLog, so
+        /// These values are cast straight to ServiceLog.ActionResultType in WriteLog and CloseLog, so
         /// their order must match that enum's numeric values.
         /// </summary>
         public enum ActionResultType
