@@ -182,7 +182,7 @@ namespace BrariRex
             var rData = new List<string>();
 
             // Get data over ftp
-            var un = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpURL");
+            var ftpUrl = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpURL");
             var uname = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpUserName");
             var pswd = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpPassword");
             var ftpFilePath1 = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpFilePath");
@@ -192,7 +192,7 @@ namespace BrariRex
             // CitationServiceSettingSingleton.
             var bParse = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out usePassive);
 
-            var ftpClient = new FTPclient(un, uname, pswd);
+            var ftpClient = new FTPclient(ftpUrl, uname, pswd);
             // If the setting is missing or unparsable, passive mode stays on.
             ftpClient.UsePassive = bParse ? usePassive : true;
 
