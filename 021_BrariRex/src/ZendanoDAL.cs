@@ -185,7 +185,7 @@ namespace BrariRex
             var ftpUrl = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpURL");
             var uname = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpUserName");
             var pswd = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpPassword");
-            var ftpFilePath1 = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpFilePath");
+            var ftpFilePath = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(this.DAOPrefix + "_ftpFilePath");
 
             var usePassive = true; // default
             // Passive mode is read from ProcessPaymentsSettingSingleton, not
@@ -197,21 +197,21 @@ namespace BrariRex
             ftpClient.UsePassive = bParse ? usePassive : true;
 
             // Names from ListDirectory are appended directly, so the path must end in '/'.
-            if (ftpFilePath1.Substring(ftpFilePath1.Length - 1, 1) != "/")
-                ftpFilePath1 = ftpFilePath1 + "/";
+            if (ftpFilePath.Substring(ftpFilePath.Length - 1, 1) != "/")
+                ftpFilePath = ftpFilePath + "/";
 
-            var fileNames = ftpClient.ListDirectory(ftpFilePath1);
+            var fileNames = ftpClient.ListDirectory(ftpFilePath);
             foreach (var nm in fileNames)
             {
                 receivedata = string.Empty;
                 // FTP has no lock check, so a file the sender is still uploading can be read
                 // part-way.
-                try { receivedata = ftpClient.DownloadToMemory(ftpFilePath1 + nm); } catch { continue; }
+                try { receivedata = ftpClient.DownloadToMemory(ftpFilePath + nm); } catch { continue; }
 
                 rData.Add(receivedata);
                 this.WriteDataToOutBox(receivedata, nm);
                 // Data was read, delete the file from ftp
-                ftpClient.FtpDelete(ftpFilePath1 + nm);
+                ftpClient.FtpDelete(ftpFilePath + nm);
             }
 
             return rData;
