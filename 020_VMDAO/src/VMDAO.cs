@@ -366,7 +366,7 @@ namespace VMDAO
         {
             var destination = string.Empty;
             var data = new Dictionary<string, string>();
-            var unc_sourcePath = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpURL");
+            var ftpUrl = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpURL");
             var ftpUserName = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUserName");
             var ftpPassword = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpPassword");
             var ftpPath = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpFilePath");
@@ -374,7 +374,7 @@ namespace VMDAO
             bool ftpUsePassive = true;
             var ftpUsePassiveOk = bool.TryParse(CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out ftpUsePassive);
 
-            ftp = new FTPclient(unc_sourcePath, ftpUserName, ftpPassword);
+            ftp = new FTPclient(ftpUrl, ftpUserName, ftpPassword);
             // Passive mode is the default whenever the setting is missing or cannot be parsed.
             ftp.UsePassive = ftpUsePassiveOk ? ftpUsePassive : true;
 
