@@ -430,12 +430,12 @@ namespace GADAO
             data.Phone = string.Empty;
             data.CaseID = 0;
             data.CaseNumber = string.Empty;
-            string dSim = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_CreateRealCase");
-            bool bSim = false;
-            bool.TryParse(dSim, out bSim);
+            string createRealCaseStr = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_CreateRealCase");
+            bool createRealCase = false;
+            bool.TryParse(createRealCaseStr, out createRealCase);
             // The flag is inverted. A true _CreateRealCase gives CreatePendingCase false, and a
             // missing or malformed setting yields a pending case.
-            data.CreatePendingCase = !bSim;
+            data.CreatePendingCase = !createRealCase;
             data.ParkingMeterNumber = string.Empty;
             data.PullPartyInfoFromTag = false;
             data.Comments = string.Empty;
