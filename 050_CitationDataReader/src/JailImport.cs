@@ -2027,16 +2027,16 @@ INSERT INTO [tblServiceSetting]
             // now auto schedule if we need to
             try
                 {
-                string yesStr = JailServiceSettingSingleton.GetInstance().GetServiceSetting("skipautoschedule");
+                string skipAutoScheduleStr = JailServiceSettingSingleton.GetInstance().GetServiceSetting("skipautoschedule");
 
-                bool yes = false;
+                bool skipAutoSchedule = false;
 
-                Boolean.TryParse(yesStr, out yes);
+                Boolean.TryParse(skipAutoScheduleStr, out skipAutoSchedule);
 
 
                 // Auto scheduling runs only when skipautoschedule is not "true" and the case has
                 // no events yet, so re-imports do not add duplicate events.
-                if (yes == false)
+                if (skipAutoSchedule == false)
                     {
                     if (oCase.CaseEvents == null || oCase.CaseEvents.Count() == 0)
                         {
