@@ -899,9 +899,9 @@ END";
 
             // Reads the lowercase 'skipcriminal' setting. Empty or unparsable text, such as the ''
             // default, parses to false, so criminal citations are processed.
-            string skipc = CitationServiceSettingSingleton.GetInstance().GetServiceSetting("skipcriminal");
-            bool sc = false;
-            bool.TryParse(skipc, out sc);
+            string skipCriminalStr = CitationServiceSettingSingleton.GetInstance().GetServiceSetting("skipcriminal");
+            bool skipCriminal = false;
+            bool.TryParse(skipCriminalStr, out skipCriminal);
 
 
             if (citations == null)
@@ -919,7 +919,7 @@ END";
 
                 // A skipped criminal citation is saved with ReadyToProcess = 3 instead of being
                 // dropped. It does not count against the returned status.
-                if (sc && c.CriminalIndicator)
+                if (skipCriminal && c.CriminalIndicator)
                 {
                     WriteLog("Skipping Citation # " + _pos.ToString() + " because skipcriminal is on.", "", "", ActionResultType.INFORMATION);
                     c.ReadyToProcess = 3;
