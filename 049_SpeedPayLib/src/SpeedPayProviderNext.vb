@@ -148,7 +148,7 @@ Public Class SpeedPayProviderNext
 
 
         'payee customer info
-        Dim com_name1 = ""
+        Dim DEBIT_ADDRESS2 = ""
         Dim FEE_CHARGE_TYPE As String = If(_settings.ContainsKey("FEE_CHARGE_TYPE"), _settings("FEE_CHARGE_TYPE"), "")
 
         ' Matching is case-insensitive, and empty or unknown values fall back to SEPARATE.
@@ -176,7 +176,7 @@ Public Class SpeedPayProviderNext
             .creditZip = Zip,
             .debitName = CUSTOMER_FIRSTNAME + " " + CUSTOMER_LAST_NAME,
             .debitAddress1 = Street,
-            .debitAddress2 = com_name1,
+            .debitAddress2 = DEBIT_ADDRESS2,
             .debitCity = CITY,
             .debitState = STATE,
             .debitZip = Zip,
