@@ -36,7 +36,7 @@ Namespace FENRIZA.CreditCharge.Business
             Return BuildXml(False).OuterXml
         End Function
 
-        ''' <summary>The transaction element sent to the gateway, with the full card data.</summary>
+        ''' <summary>The transaction element: with forGateway, as sent to the gateway with the full card data; otherwise as ToXML keeps it.</summary>
         Friend Function BuildXml(ByVal forGateway As Boolean) As XmlDocument
             Dim doc As New XmlDocument()
             Dim root As XmlElement = doc.CreateElement("Transaction")
