@@ -301,10 +301,10 @@ namespace EVRELOR
             bool usePassiveOutput = true;
             // TryParse's return value records whether the setting was valid. When it is missing or
             // unparsable, passive mode defaults to true.
-            bool usePassive = bool.TryParse(CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out usePassiveOutput);
+            bool passiveSettingParsed = bool.TryParse(CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out usePassiveOutput);
 
             ftp = new FTPclient(url, ftpUserName, ftpPassword);
-            ftp.UsePassive = usePassive ? usePassiveOutput : true;
+            ftp.UsePassive = passiveSettingParsed ? usePassiveOutput : true;
 
 
             // The trailing "/" keeps Path.Combine from merging the folder and the file name into
