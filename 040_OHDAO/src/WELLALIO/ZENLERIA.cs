@@ -1253,14 +1253,14 @@ namespace WELLALIO
             string ftpUserName = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUserName");
             string ftpPassword = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpPassword");
             string ftpFilePath = CitationServiceSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpFilePath");
-            bool defaultValue = true;
-            // isPassiveMode is true only when the setting parses. defaultValue then holds the
+            bool ftpUsePassive = true;
+            // passiveSettingParsed is true only when the setting parses. ftpUsePassive then holds the
             // parsed flag.
-            bool isPassiveMode = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out defaultValue);
+            bool passiveSettingParsed = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out ftpUsePassive);
 
             ftp = new FTPclient(ftpURL, ftpUserName, ftpPassword);
             // A missing or invalid setting falls back to passive mode.
-            ftp.UsePassive = isPassiveMode ? defaultValue : true;
+            ftp.UsePassive = passiveSettingParsed ? ftpUsePassive : true;
 
 
             // FTP paths use "/". An empty setting throws on Substring.
