@@ -195,13 +195,13 @@ namespace CitationDataReader
                 string ftpFileFilter = ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpFileFilter");
 
                 bool ftpUsePassive = true;
-                // usePassiveb records whether the setting parsed, since a failed TryParse leaves
+                // passiveSettingParsed records whether the setting parsed, since a failed TryParse leaves
                 // ftpUsePassive false.
-                bool usePassiveb = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out ftpUsePassive);
+                bool passiveSettingParsed = bool.TryParse(ProcessPaymentsSettingSingleton.GetInstance().GetServiceSetting(DAOPrefix + "_ftpUsePassive"), out ftpUsePassive);
 
                 FTPclient ftpClient = new FTPclient(ftpUrl, ftpUserName, ftpPassword);
                 // Passive mode is on unless the setting parses to false.
-                ftpClient.UsePassive = (usePassiveb ? ftpUsePassive : true);
+                ftpClient.UsePassive = (passiveSettingParsed ? ftpUsePassive : true);
 
                 // Adds the trailing "/" so that joining the folder path and the file name forms a
                 // full remote path.
