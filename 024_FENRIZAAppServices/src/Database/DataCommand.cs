@@ -10,7 +10,7 @@ namespace FENRIZA.AppServices.Database
     public class DataCommand : IDisposable
     {
         public DataCommand()
-            : this("", (IDbConnection)null, (IDbTransaction)null, CommandType.StoredProcedure)
+            : this("", null, null, CommandType.StoredProcedure)
         {
         }
 
@@ -25,7 +25,7 @@ namespace FENRIZA.AppServices.Database
         }
 
         public DataCommand(IDbConnection connection)
-            : this("", connection, (IDbTransaction)null, CommandType.StoredProcedure)
+            : this("", connection, null, CommandType.StoredProcedure)
         {
         }
 
@@ -35,12 +35,12 @@ namespace FENRIZA.AppServices.Database
         }
 
         public DataCommand(string commandText, IDbConnection connection)
-            : this(commandText, connection, (IDbTransaction)null, CommandType.StoredProcedure)
+            : this(commandText, connection, null, CommandType.StoredProcedure)
         {
         }
 
         public DataCommand(string commandText, IDbConnection connection, CommandType type)
-            : this(commandText, connection, (IDbTransaction)null, type)
+            : this(commandText, connection, null, type)
         {
         }
 
