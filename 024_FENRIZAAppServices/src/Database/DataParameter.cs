@@ -241,8 +241,7 @@ namespace FENRIZA.AppServices.Database
 					(direction == ParameterDirection.InputOutput))
 				{
 					// A null byte array is converted to DBNull, as in the string path.
-					object value = ( parameter != null ) ? (object)parameter : DBNull.Value ;
-					param.Value = value ;
+					param.Value = ( parameter != null ) ? parameter : DBNull.Value ;
 				}
 
 				// Added last, so if setting a property throws, nothing is left in the command's
