@@ -418,7 +418,7 @@ namespace FENRIZA.AppServices.Database
                 }
                 else if (columnType == typeof(int))
                 {
-                    returnValue = (int)0;
+                    returnValue = 0;
                     if (m_reader[columnName] != DBNull.Value)
                     {
                         returnValue = Convert.ToInt32(m_reader[columnName], CultureInfo.CurrentUICulture);
@@ -500,7 +500,7 @@ namespace FENRIZA.AppServices.Database
                 }
                 else if (columnType == typeof(int))
                 {
-                    returnValue = (int)0;
+                    returnValue = 0;
                     if (m_reader[columnIndex] != DBNull.Value)
                     {
                         returnValue = Convert.ToInt32(m_reader[columnIndex], CultureInfo.CurrentUICulture);
