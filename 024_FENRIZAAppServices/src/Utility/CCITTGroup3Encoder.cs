@@ -345,7 +345,7 @@ namespace FENRIZA.AppServices.Utility
 				} 
 				else 
 				{
-					destByteArray[DestByteOffset] = (byte)0; 
+					destByteArray[DestByteOffset] = 0; 
 				}
 			}
 			return;
