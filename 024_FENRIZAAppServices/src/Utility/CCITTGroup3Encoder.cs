@@ -110,7 +110,7 @@ namespace FENRIZA.AppServices.Utility
 		
 		#endregion
 		
-		#region Private mehtods
+		#region Private methods
 		/// <summary>
 		/// Pre-encodes a full white row once, so all-white rows are copied from it instead of being
 		/// encoded again.
