@@ -701,7 +701,7 @@ namespace FENRIZA.AppServices.Utility
                         }
 
                         bb >>= 1;
-                        if (bb == (byte)0)
+                        if (bb == 0)
                         {
                             bb = 0x80;
                             *((byte*)(void*)newBM.Scan0 + n + l) = ss;
