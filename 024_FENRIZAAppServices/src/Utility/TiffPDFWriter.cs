@@ -202,12 +202,11 @@ namespace FENRIZA.AppServices.Utility
         /// </summary>
         public void SetPageSize(Bitmap bitmap)
         {
-            float newWidth = (float)bitmap.Width / bitmap.HorizontalResolution;
-            float newHeight = (float)bitmap.Height / bitmap.VerticalResolution;
+            float newWidth = bitmap.Width / bitmap.HorizontalResolution;
+            float newHeight = bitmap.Height / bitmap.VerticalResolution;
             newWidth = newWidth * 72;
             newHeight = newHeight * 72;
-            Size size = new Size((int)newWidth, (int)newHeight);
-            PageSize = size;
+            PageSize = new Size((int)newWidth, (int)newHeight);
         }
         /// <summary>
         /// Object numbers follow from call order: the catalog takes 1 and the page tree 2, which
