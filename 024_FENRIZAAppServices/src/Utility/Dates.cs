@@ -25,27 +25,27 @@ namespace FENRIZA.AppServices.Utility {
                 // unit returns days.
                 switch (howtocompare.ToLower()) {
                     case "m":
-                        diff = System.Convert.ToDouble(TS.TotalMinutes);
+                        diff = TS.TotalMinutes;
                         break;
                     case "s":
-                        diff = System.Convert.ToDouble(TS.TotalSeconds);
+                        diff = TS.TotalSeconds;
                         break;
                     case "t":
                         diff = System.Convert.ToDouble(TS.Ticks);
                         break;
                     case "mm":
-                        diff = System.Convert.ToDouble(TS.TotalMilliseconds);
+                        diff = TS.TotalMilliseconds;
                         break;
                     case "yyyy":
                         // Uses 365-day years, so 730 days give 2.0 for "yyyy" and 8.0 for "q",
                         // which multiplies that figure by 4.
-                        diff = System.Convert.ToDouble(TS.TotalDays / 365);
+                        diff = TS.TotalDays / 365;
                         break;
                     case "q":
-                        diff = System.Convert.ToDouble((TS.TotalDays / 365) * 4);
+                        diff = (TS.TotalDays / 365) * 4;
                         break;
                     default:
-                        diff = System.Convert.ToDouble(TS.TotalDays);
+                        diff = TS.TotalDays;
                         break;
                 }
             } catch (Exception ex) {
