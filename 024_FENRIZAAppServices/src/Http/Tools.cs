@@ -143,13 +143,13 @@ namespace FENRIZA.AppServices.Http
             char[] invalidChars = "!@#$%^&*()_+=-0987654321~`{}|[]\\:\";'<>?,./ ".ToCharArray();  
 
             string invalidCharsRemoved = string.Empty;
-            string junk = string.Empty;
+            string character = string.Empty;
 
             for (int i = 0; i < s.Length; i++)
             {
-                junk = s.Substring(i, 1);
-                if (junk.IndexOfAny(invalidChars) < 0)
-                { invalidCharsRemoved += junk; }
+                character = s.Substring(i, 1);
+                if (character.IndexOfAny(invalidChars) < 0)
+                { invalidCharsRemoved += character; }
             }
 
             // A header with nothing left becomes "NoTag". Several such headers all share that
