@@ -159,8 +159,8 @@ namespace FENRIZA.AppServices.Utility
         public static string NumberToRoman(Int64 arabic)
         {
             Int64 nM, nD, nC, nL, nX, nV, nI, nArabic;
-            string tmpval = string.Empty;
-            string dummy = string.Empty;
+            string roman = string.Empty;
+            string empty = string.Empty;
             nArabic = arabic;
             nM = nArabic / 1000;
             nArabic = nArabic - (nM * 1000);
@@ -176,43 +176,43 @@ namespace FENRIZA.AppServices.Utility
             nArabic = nArabic - (nV * 5);
             // Thousands are written as a plain run of M. A negative input makes the count
             // negative, and PadRight throws ArgumentOutOfRangeException.
-            tmpval = dummy.PadRight(Convert.ToInt32(nM), Convert.ToChar("M"));
+            roman = empty.PadRight(Convert.ToInt32(nM), Convert.ToChar("M"));
             // A count of 4 at a level means 4 or 9 of that unit. The five-count from the step
             // above picks 9 ("CM") over 4 ("CD"), and the separate D and C runs are skipped.
             if (nC == 4)
             {
                 if (nD == 1)
-                    tmpval = tmpval + "CM";
+                    roman = roman + "CM";
 
                 else
-                    tmpval = tmpval + "CD";
+                    roman = roman + "CD";
             }
             else
-                tmpval = tmpval + dummy.PadRight(Convert.ToInt32(nD), Convert.ToChar("D")) + dummy.PadRight(Convert.ToInt32(nC), Convert.ToChar("C"));
+                roman = roman + empty.PadRight(Convert.ToInt32(nD), Convert.ToChar("D")) + empty.PadRight(Convert.ToInt32(nC), Convert.ToChar("C"));
 
             if (nX == 4)
             {
                 if (nL == 1)
-                    tmpval = tmpval + "XC";
+                    roman = roman + "XC";
                 else
-                    tmpval = tmpval + "XL";
+                    roman = roman + "XL";
 
             }
             else
-                tmpval = tmpval + dummy.PadRight(Convert.ToInt32(nL), Convert.ToChar("L")) + dummy.PadRight(Convert.ToInt32(nX), Convert.ToChar("X"));
+                roman = roman + empty.PadRight(Convert.ToInt32(nL), Convert.ToChar("L")) + empty.PadRight(Convert.ToInt32(nX), Convert.ToChar("X"));
 
             if (nArabic == 4)
             {
                 if (nV == 1)
-                    tmpval = tmpval + "IX";
+                    roman = roman + "IX";
                 else
-                    tmpval = tmpval + "IV";
+                    roman = roman + "IV";
 
             }
             else
-                tmpval = tmpval + dummy.PadRight(Convert.ToInt32(nV), Convert.ToChar("V")) + dummy.PadRight(Convert.ToInt32(nArabic), Convert.ToChar("I"));
+                roman = roman + empty.PadRight(Convert.ToInt32(nV), Convert.ToChar("V")) + empty.PadRight(Convert.ToInt32(nArabic), Convert.ToChar("I"));
 
-            return tmpval;
+            return roman;
         }
 
         /// <summary>
