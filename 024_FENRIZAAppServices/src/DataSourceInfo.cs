@@ -81,10 +81,10 @@ namespace FENRIZA.AppServices
 			if(!m_checkedKeys) 
 			{		
 				// *** See what value we have?
-				string skeep = ConfigurationSettings.AppSettings["appSettings.RemoteType"];							
+				string setting = ConfigurationSettings.AppSettings["appSettings.RemoteType"];							
 				// A missing or empty RemoteType disables remote lookups; the other keys are then
 				// never read.
-				if(skeep == null || skeep.Length == 0) 
+				if(setting == null || setting.Length == 0) 
 				{
 					m_remoteType = DataRemoteType.None;
 					m_checkedKeys = true;
@@ -94,7 +94,7 @@ namespace FENRIZA.AppServices
 				{
 					// Enum.Parse is case-sensitive here, so the value must match the enum name
 					// exactly.
-					m_remoteType = (DataRemoteType) Enum.Parse( typeof(DataRemoteType), skeep ) ;
+					m_remoteType = (DataRemoteType) Enum.Parse( typeof(DataRemoteType), setting ) ;
 				}
 				catch(ArgumentException) 
 				{
@@ -102,12 +102,12 @@ namespace FENRIZA.AppServices
 				}
 
 				// *** Get PreLoadAll
-				skeep = ConfigurationSettings.AppSettings["appSettings.PreloadAll"];
+				setting = ConfigurationSettings.AppSettings["appSettings.PreloadAll"];
 				try 
 				{
 					// Convert.ToBoolean(null) gives false, so a missing PreloadAll key turns
 					// preloading off; unparsable text keeps the default true.
-					m_preloadAll = Convert.ToBoolean(skeep);			
+					m_preloadAll = Convert.ToBoolean(setting);			
 				}
 				catch(System.FormatException) {}
 
