@@ -122,7 +122,7 @@ namespace FENRIZA.AppServices.Utility
                 _dataSettings.WriteXml(_userFile, XmlWriteMode.WriteSchema);
             }
             #endregion
-            #region IDispoable
+            #region IDisposable
             public void Dispose()
             {
                 Save();
@@ -146,7 +146,7 @@ namespace FENRIZA.AppServices.Utility
 
             #region Methods
             #endregion
-            #region IDispoable
+            #region IDisposable
             public void Dispose()
             {
             }
