@@ -3,7 +3,7 @@ using System;
 namespace FENRIZA.AppServices.Enums
 {
     /// <summary>
-    /// A custom attibute used on enum declarations to provide contextual information about the enum values
+    /// A custom attribute used on enum declarations to provide contextual information about the enum values
     /// </summary>
     public class StringValueAttribute : System.Attribute
     {
