@@ -100,7 +100,7 @@ namespace FENRIZA.Shared.ImageConversion
             string dt = "e-Signed " + DateTime.Now.ToShortDateString() + " " + DateTime.Now.ToShortTimeString() + " " + casenumber;
             // The font size is 4% of the image width, rounded to a whole number. A 500-pixel-wide
             // signature gets a 20-point font.
-            Font font = new Font("Arial", (float)Convert.ToInt32(newWidth * 0.04), System.Drawing.FontStyle.Regular);
+            Font font = new Font("Arial", Convert.ToInt32(newWidth * 0.04), System.Drawing.FontStyle.Regular);
             var originalHeight = newHeight;
             var originalWidth = newWidth;
             //Calculate Added Height
@@ -158,7 +158,7 @@ namespace FENRIZA.Shared.ImageConversion
                         // The second stamp leaves out the "e-Signed" prefix and uses a 5%-of-width
                         // font. It is drawn centred in translucent gray over the whole canvas.
                         dt = DateTime.Now.ToShortDateString() + " " + DateTime.Now.ToShortTimeString() + " " + casenumber;
-                        font = new Font("Arial", (float)Convert.ToInt32((newWidth * 0.05)));
+                        font = new Font("Arial", Convert.ToInt32((newWidth * 0.05)));
 
                         if (addSignDate)
                         {
@@ -206,9 +206,9 @@ namespace FENRIZA.Shared.ImageConversion
         {
             // The scale comes from the width alone and is applied to both sides. A 1000x500 image
             // at width 250 gives a scale of 0.25 and a size of 250x125.
-            decimal scaleWidth = (decimal)maxWidth / (decimal)src.Width;
-            Int32 newWidth = (Int32)Math.Round((decimal)src.Width * scaleWidth);
-            Int32 newHeight = (Int32)Math.Round((decimal)src.Height * scaleWidth);
+            decimal scaleWidth = (decimal)maxWidth / src.Width;
+            Int32 newWidth = (Int32)Math.Round(src.Width * scaleWidth);
+            Int32 newHeight = (Int32)Math.Round(src.Height * scaleWidth);
 
             return new Size(newWidth, newHeight);
         }
