@@ -199,7 +199,7 @@ namespace FENRIZA.Shared.ImageManipulation
                 }
             }
 
-            return (Image)regeneratedImage;
+            return regeneratedImage;
         }
         #endregion
 
