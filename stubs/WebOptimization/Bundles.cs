@@ -1,4 +1,4 @@
-// Stand-in for System.Web.Optimization (Microsoft.AspNet.Web.Optimization, not served): only the members that the
+// Stand-in for System.Web.Optimization (Microsoft.AspNet.Web.Optimization, which does not restore here): only the members that the
 // Benchmark web site (026) calls. Bundles keep their files in order; Scripts.Render and Styles.Render write one tag
 // per file of a bundle, or with optimizations on one tag per bundle, which BundleModule serves joined.
 using System;
