@@ -63,6 +63,6 @@ namespace BusinessTestDoubles
         public DocumentTemplates GetLinkedDocuments(int id) => throw new NotImplementedException();
         public void AddAttachmentToTemplate(int templateId, string name, string contentType, byte[] file, int linkType) => throw new NotImplementedException();
         public DocumentTemplates GetAttachmentsFromTemplate(int documentTemplateId) => throw new NotImplementedException();
-        public List<int> GetAttachmentsForTemplate(int tepmlateId) => throw new NotImplementedException();
+        public List<int> GetAttachmentsForTemplate(int templateId) => throw new NotImplementedException();
     }
 }
