@@ -33,14 +33,13 @@ namespace Benchmark.Data.Tests
 
         private CourtCase CheckCase(Dictionary<string, string> settings, params object[] assessedAndOutstanding)
         {
-            var db = _db;
             var fees = new DataTable();
             fees.Columns.Add("Assessed", typeof(bool));
             fees.Columns.Add("Outstanding", typeof(double));
             for (int i = 0; i < assessedAndOutstanding.Length; i += 2)
                 fees.Rows.Add(assessedAndOutstanding[i], assessedAndOutstanding[i + 1]);
-            db.Server.AddResult("Web_GetCaseFees", fees);
-            db.Answer = c =>
+            _db.Server.AddResult("Web_GetCaseFees", fees);
+            _db.Answer = c =>
             {
                 if (c.Text != "EXEC Web_GetSettingByKeyAndCategory") return null;
                 var t = new DataTable();
@@ -50,12 +49,12 @@ namespace Benchmark.Data.Tests
                 t.Rows.Add(key, settings.TryGetValue(key, out value) ? value : "");
                 return t;
             };
-            var conn = new ConnectionInfo { ConnectionString = db.ConnectionString, SettingsGroup = "Court" };
+            var conn = new ConnectionInfo { ConnectionString = _db.ConnectionString, SettingsGroup = "Court" };
             var acase = new CourtCase { CaseId = 7 };
 
             new dalCase(conn, new User { PartyId = 4 }, null).GetCaseStyleAction(ref acase, true);
 
-            Assert.Equal(7, db.Server.Calls.Last(c => c.Text == "EXEC Web_GetCaseFees").Values["@CaseId"]);
+            Assert.Equal(7, _db.Server.Calls.Last(c => c.Text == "EXEC Web_GetCaseFees").Values["@CaseId"]);
             return acase;
         }
 
