@@ -66,8 +66,7 @@ namespace BenchmarkWeb.Tests
         [Fact]
         public void A_case_payment_is_not_taken_while_the_court_has_web_payments_off()
         {
-            var court = Court;
-            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1, server: court.Server))
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1, server: Court.Server))
             {
                 var off = new DataTable();
                 off.Columns.Add("SettingKey", typeof(string));
@@ -80,7 +79,7 @@ namespace BenchmarkWeb.Tests
                 fees.Columns.Add("Paid", typeof(double));
                 fees.Columns.Add("Outstanding", typeof(double));
                 fees.Rows.Add("FILING", true, 300.0, 100.0, 200.0);
-                court.Answer = c => c.Text == "EXEC Web_GetSettingByKeyAndCategory" && (string)c.Values["@SettingKey"] == "WebPaymentOnline" ? off
+                Court.Answer = c => c.Text == "EXEC Web_GetSettingByKeyAndCategory" && (string)c.Values["@SettingKey"] == "WebPaymentOnline" ? off
                     : c.Text == "EXEC Web_GetCaseFees" ? fees : c.Text == "EXEC Web_GetCase" ? Case(19) : null;
                 var controller = db.Controller<CourtCaseController>();
 
@@ -96,10 +95,9 @@ namespace BenchmarkWeb.Tests
         [Fact]
         public void A_case_already_among_the_recent_searches_is_not_added_again()
         {
-            var court = Court;
-            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1, server: court.Server))
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1, server: Court.Server))
             {
-                court.Answer = c => c.Text == "EXEC Web_GetCase" ? Case(9) : null;
+                Court.Answer = c => c.Text == "EXEC Web_GetCase" ? Case(9) : null;
                 var controller = db.Controller<RecentActivityController>();
 
                 controller.AddSearchCase(9, "2020-CV-9");
