@@ -35,7 +35,7 @@ Public Class CitationTcatsTests
       t.Columns.Add(p.Name, p.PropertyType)
       Dim v As Object = Nothing
       If values Is Nothing OrElse Not values.TryGetValue(p.Name, v) Then
-        v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(p.PropertyType)))
+        v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), New Date(2024, 1, 1), Activator.CreateInstance(p.PropertyType)))
       End If
       row.Add(v)
     Next

@@ -41,7 +41,7 @@ Public Class JailImportTests
       t.Columns.Add(col.ColumnName, p.PropertyType)
       Dim v As Object = Nothing
       If values Is Nothing OrElse Not values.TryGetValue(col.ColumnName, v) Then
-        v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(p.PropertyType)))
+        v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), New Date(2024, 1, 1), Activator.CreateInstance(p.PropertyType)))
       End If
       row.Add(v)
     Next

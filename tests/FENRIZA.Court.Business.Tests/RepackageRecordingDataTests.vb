@@ -111,7 +111,7 @@ Public Class RepackageRecordingDataTests
     For Each p As PropertyInfo In rowClass.GetProperties()
       Dim col As DBColumn = CType(Attribute.GetCustomAttribute(p, GetType(DBColumn), True), DBColumn)
       If col IsNot Nothing AndAlso Not t.Columns.Contains(col.ColumnName) Then
-        t.Columns.Add(col.ColumnName, p.PropertyType).DefaultValue = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(p.PropertyType)))
+        t.Columns.Add(col.ColumnName, p.PropertyType).DefaultValue = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), New Date(2024, 1, 1), Activator.CreateInstance(p.PropertyType)))
       End If
     Next
     Return t

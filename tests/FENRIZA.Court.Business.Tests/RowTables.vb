@@ -14,7 +14,7 @@ Friend Module RowTables
       t.Columns.Add(p.Name, p.PropertyType)
       Dim v As Object = Nothing
       If values Is Nothing OrElse Not values.TryGetValue(p.Name, v) Then
-        v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(p.PropertyType)))
+        v = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), New Date(2024, 1, 1), Activator.CreateInstance(p.PropertyType)))
       End If
       row.Add(v)
     Next
@@ -32,7 +32,7 @@ Friend Module RowTables
     Dim courtTypes As New DataTable()
     For Each f In GetType(FENRIZA.Court.Business.cBaseCourtType).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
       If f.IsPrivate AndAlso f.Name.StartsWith("_") AndAlso Not f.Name.StartsWith("_FKT_") AndAlso (f.FieldType.IsValueType OrElse f.FieldType Is GetType(String)) Then
-        courtTypes.Columns.Add(f.Name.Substring(1), f.FieldType).DefaultValue = If(f.FieldType Is GetType(String), "", If(f.FieldType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(f.FieldType)))
+        courtTypes.Columns.Add(f.Name.Substring(1), f.FieldType).DefaultValue = If(f.FieldType Is GetType(String), "", If(f.FieldType Is GetType(Date), New Date(2024, 1, 1), Activator.CreateInstance(f.FieldType)))
       End If
     Next
     For Each ct In idAndCode

@@ -72,7 +72,7 @@ Friend NotInheritable Class SettingRows
     For Each p As PropertyInfo In GetType(cSetting).GetProperties()
       Dim col As DBColumn = CType(p.GetCustomAttributes(GetType(DBColumn), True).FirstOrDefault(), DBColumn)
       If col IsNot Nothing AndAlso Not _table.Columns.Contains(col.ColumnName) Then
-        _table.Columns.Add(col.ColumnName, p.PropertyType).DefaultValue = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), CObj(New Date(2024, 1, 1)), Activator.CreateInstance(p.PropertyType)))
+        _table.Columns.Add(col.ColumnName, p.PropertyType).DefaultValue = If(p.PropertyType Is GetType(String), "", If(p.PropertyType Is GetType(Date), New Date(2024, 1, 1), Activator.CreateInstance(p.PropertyType)))
       End If
     Next
     ' Every setting cSettings knows is stored at its SettingsItem default, except the given
