@@ -34,7 +34,7 @@ namespace WinSCP
             sessionOptions.Validate();
 
             IRemote remote = sessionOptions.Protocol == Protocol.Sftp
-                ? (IRemote)new SftpRemote(sessionOptions)
+                ? new SftpRemote(sessionOptions)
                 : new FtpRemote(sessionOptions);
             try
             {
