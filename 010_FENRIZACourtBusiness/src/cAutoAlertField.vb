@@ -85,7 +85,6 @@ Public Class cAutoAlertFields
     Next
   End Sub
 
-  'REQ-219, REQ-1234
   Public Shared Function PertainsToCourtTypeCaseType(ByVal autoAlertField As cAutoAlertField, ByVal thisCase As cCase) As Boolean
     If autoAlertField Is Nothing OrElse thisCase Is Nothing Then Return False
 

@@ -266,7 +266,7 @@ Partial Public Class cCase
         'CourtTypes object every time in the loop below
         Dim iAffidavitFeeID As Integer = Me.GlobalClass.CourtTypes(Me.CourtTypeID).AffidavitFeeID
 
-        'COURTSQLM-5651 - handle the default to zero (null would be more correct for DB),
+        'Handle the default to zero (null would be more correct for DB),
         'in case there's a DBA panic and the new mandatory code needs to be rolled back
         Dim iSchoolComplianceDaysToAdd As Integer = 0
         Dim iSchoolComplianceDays As Integer = 0
@@ -406,8 +406,7 @@ Partial Public Class cCase
                                                                    "schoolelect")
 
         If tLookup IsNot Nothing Then
-            'BMDS-284 Don't modify SchoolElection if already set.
-            'COURTSQLM-2436 Added .ToLower after chages to OFC.
+            'Don't modify SchoolElection if already set.
             If Me.SchoolElection.ToLower <> tLookup.Code.ToLower Then
                 Me.SchoolElection = tLookup.Code
             End If
@@ -781,7 +780,7 @@ Partial Public Class cCase
 
         'If the compliance type was not specified or the CMS.INI file says to auto-add a late fee...
         'then add the late fee so that it can be displayed in the resulting compliance screeen to serve
-        'as a reminder for the user to enter a late fee if they forgot to do it.  (AUT-559/AUT-552 10/16/2003)
+        'as a reminder for the user to enter a late fee if they forgot to do it.
         If psComplianceType = "" OrElse GlobalClass.Settings.FCSAddLateFee OrElse AddLateFeeForFailureToCompleteSchool Then
             'Add late costs if late costs have been configured
             Dim tFine As cCourtTypeFee = Me.CourtType.CourtTypeFees.GetByCourtTypeIDSpecialUseCode(Me.CourtType.CourtTypeID,

@@ -497,7 +497,7 @@ Partial Public Class cCaseCharge
                     .SentenceStatusCaseNumber = SentenceStatusCaseNumber
                     .SentenceStatusChargeCount = SentenceStatusChargeCount
 
-                    ' CIC-1083 Copy charge details to other charges selected for change charge
+                    ' Copy charge details to other charges selected for change charge
                     Dim newobject As cCaseChargeSpecialSentenceProvision = Nothing
                     Dim seq As Integer = 0
                     ' The target's provisions are cleared first and rebuilt from this
