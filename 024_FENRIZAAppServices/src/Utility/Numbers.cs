@@ -160,7 +160,6 @@ namespace FENRIZA.AppServices.Utility
         {
             Int64 nM, nD, nC, nL, nX, nV, nI, nArabic;
             string roman = string.Empty;
-            string empty = string.Empty;
             nArabic = arabic;
             nM = nArabic / 1000;
             nArabic = nArabic - (nM * 1000);
@@ -176,7 +175,7 @@ namespace FENRIZA.AppServices.Utility
             nArabic = nArabic - (nV * 5);
             // Thousands are written as a plain run of M. A negative input makes the count
             // negative, and PadRight throws ArgumentOutOfRangeException.
-            roman = empty.PadRight(Convert.ToInt32(nM), Convert.ToChar("M"));
+            roman = string.Empty.PadRight(Convert.ToInt32(nM), Convert.ToChar("M"));
             // A count of 4 at a level means 4 or 9 of that unit. The five-count from the step
             // above picks 9 ("CM") over 4 ("CD"), and the separate D and C runs are skipped.
             if (nC == 4)
@@ -188,7 +187,7 @@ namespace FENRIZA.AppServices.Utility
                     roman = roman + "CD";
             }
             else
-                roman = roman + empty.PadRight(Convert.ToInt32(nD), Convert.ToChar("D")) + empty.PadRight(Convert.ToInt32(nC), Convert.ToChar("C"));
+                roman = roman + string.Empty.PadRight(Convert.ToInt32(nD), Convert.ToChar("D")) + string.Empty.PadRight(Convert.ToInt32(nC), Convert.ToChar("C"));
 
             if (nX == 4)
             {
@@ -199,7 +198,7 @@ namespace FENRIZA.AppServices.Utility
 
             }
             else
-                roman = roman + empty.PadRight(Convert.ToInt32(nL), Convert.ToChar("L")) + empty.PadRight(Convert.ToInt32(nX), Convert.ToChar("X"));
+                roman = roman + string.Empty.PadRight(Convert.ToInt32(nL), Convert.ToChar("L")) + string.Empty.PadRight(Convert.ToInt32(nX), Convert.ToChar("X"));
 
             if (nArabic == 4)
             {
@@ -210,7 +209,7 @@ namespace FENRIZA.AppServices.Utility
 
             }
             else
-                roman = roman + empty.PadRight(Convert.ToInt32(nV), Convert.ToChar("V")) + empty.PadRight(Convert.ToInt32(nArabic), Convert.ToChar("I"));
+                roman = roman + string.Empty.PadRight(Convert.ToInt32(nV), Convert.ToChar("V")) + string.Empty.PadRight(Convert.ToInt32(nArabic), Convert.ToChar("I"));
 
             return roman;
         }
