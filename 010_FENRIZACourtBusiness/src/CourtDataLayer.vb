@@ -752,8 +752,8 @@ Public Class CourtDataLayer
                 End If
             End If
         End If
-        If Not userpart Is Nothing And bUseLDAP Then
-
+        If Not userpart Is Nothing AndAlso userpart.ID > 0 AndAlso bUseLDAP Then
+            ' The LDAP flag skips the password check here, but a login name with no user still fails.
             passwordCorrect = True
         End If
         If passwordCorrect AndAlso Not userpart Is Nothing Then

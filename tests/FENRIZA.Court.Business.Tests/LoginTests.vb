@@ -2,7 +2,8 @@ Imports FENRIZA.Court.Business
 
 ''' <summary>
 ''' CourtDataLayer.LoginUser: the password given is hashed with the user's GUID as salt and
-''' compared with the stored hash; only a match reads the user's information and rights.
+''' compared with the stored hash; only a match reads the user's information and rights. With
+''' the LDAP flag the password is not checked here, but a login name with no user never logs in.
 ''' </summary>
 Public Class LoginTests
   Implements IDisposable
@@ -33,6 +34,22 @@ Public Class LoginTests
     Assert.Equal(7, user.PartyID)
     Assert.Equal("DOE, JANE", user.UserName)
     Assert.Equal("", user.Password)
+  End Sub
+
+  <Fact>
+  Public Sub ALoginNameWithNoUserDoesNotLogInWithTheLDAPFlag()
+    Dim dl As CourtDataLayer = SettingRows.DataLayer(_srv)
+    _srv.AddResult("win_PartyByUserLogin_2_4", NoRowsOf(GetType(cPartyUser)))
+    ' The user information procedure has no row for the name either.
+    Dim noInfo As New DataTable()
+    For Each col In {"FirstName", "LastOrBusinessName", "UserPassword", "UserLogin"}
+      noInfo.Columns.Add(col, GetType(String))
+    Next
+    noInfo.Columns.Add("PartyID", GetType(Integer))
+    _srv.AddResult("win_GetUserInfoByLogin_2_4", noInfo)
+
+    Assert.Null(dl.LoginUser("nobody", "Secret1", True, True))
+    Assert.DoesNotContain(_srv.Calls, Function(c) c.Text.Contains("win_GetUserInfoByLogin_2_4"))
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
