@@ -249,6 +249,10 @@ Public Class cCaseChargeSentence
             Dim lcol As New NameValueCollection
             Dim llook As cLookup
             If value Then
+                ' Only the True branch clears the other school, so the ADI and BDI setters
+                ' never call each other in a loop. The clear deletes every provision row, so
+                ' it runs before this school's row is written.
+                BDISchoolSelected() = False
 
                 llook = (From x In GlobalClass.Lookups Where x.LookupGroup.ToLower.Trim = "sentenceprovision" And x.LookupKey.ToLower.Trim.StartsWith("adischool") Select x).FirstOrDefault
                 If llook IsNot Nothing Then
@@ -264,10 +268,6 @@ Public Class cCaseChargeSentence
                     SentenceProvision1 = String.Empty
                     CaseChargeSentenceSentenceProvisions.EditSentenceProvisions(lcol)
                 End If
-
-                ' Only the True branch clears the other school, so the ADI and BDI setters
-                ' never call each other in a loop.
-                BDISchoolSelected() = False
             Else
                 SentenceProvision1 = String.Empty
                 ' An empty collection deletes every provision row of this sentence.
@@ -298,6 +298,9 @@ Public Class cCaseChargeSentence
 
             Dim llook As cLookup
             If value Then
+                ' The ADI setter's False branch does not touch BDISchoolSelected, so this
+                ' cannot recurse. As in the ADI setter, the clear comes before this row.
+                ADISchoolSelected() = False
 
                 llook = (From x In GlobalClass.Lookups Where x.LookupGroup.ToLower.Trim = "sentenceprovision" And x.LookupKey.ToLower.Trim.StartsWith("bdischool") Select x).FirstOrDefault
                 If llook IsNot Nothing Then
@@ -308,9 +311,6 @@ Public Class cCaseChargeSentence
                     SentenceProvision2 = String.Empty
                     CaseChargeSentenceSentenceProvisions.EditSentenceProvisions(lcol)
                 End If
-                ' The ADI setter's False branch does not touch BDISchoolSelected, so this
-                ' cannot recurse.
-                ADISchoolSelected() = False
 
             Else
 
