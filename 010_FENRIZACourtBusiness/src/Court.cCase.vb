@@ -350,9 +350,9 @@ Partial Public Class cCase
 		' Codes are split on commas without trimming, so the list must not contain spaces.
 		' Nothing throws.
 		Dim eventTypeCodes As New HashSet(Of String)(caseEventTypeCode.Split(","c))
-		' In VB, Nothing compares equal to String.Empty. True selects events with no
-		' disposition, and False selects events whose disposition is set.
-		Return (From x In Me.CaseEvents Where (x.CourtResult = String.Empty) = disposed AndAlso eventTypeCodes.Contains(x.CaseEventTypeCode)).FirstOrDefault
+		' In VB, Nothing compares equal to String.Empty. True selects events whose
+		' disposition is set, and False selects events with no disposition.
+		Return (From x In Me.CaseEvents Where (x.CourtResult <> String.Empty) = disposed AndAlso eventTypeCodes.Contains(x.CaseEventTypeCode)).FirstOrDefault
 	End Function
 
 	Public Function CasePartyByPartyType(ByVal partyType As String) As cCaseParty
