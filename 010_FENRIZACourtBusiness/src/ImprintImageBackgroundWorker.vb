@@ -402,6 +402,7 @@ Public Class ImprintImageBackgroundWorker
 
                             Else
                                 loglist.Add("Could not delete existing file")
+                                success = False
                             End If
                         Catch ex As Exception
                             success = False

@@ -1,9 +1,11 @@
 Imports System.Drawing
+Imports System.IO
 Imports FENRIZA.Court.Business
 
 ''' <summary>
-''' Document stamping: a page is shrunk to leave white space on top for the stamp, and the
-''' stamp text is drawn onto the page in the stamp colour.
+''' Document stamping: a page is shrunk to leave white space on top for the stamp, the stamp
+''' text is drawn onto the page in the stamp colour, and a stamp that is not saved is not
+''' reported as done.
 ''' </summary>
 Public Class DocumentStampTests
 
@@ -39,5 +41,46 @@ Public Class DocumentStampTests
       Next
       Assert.True(redPixels > 20, "no red stamp text found")
     End Using
+  End Sub
+
+  <Fact>
+  Public Sub AStampThatFindsItsFileTakenIsNotReportedAsSaved()
+    Dim target As String = Path.GetTempFileName()
+    Try
+      File.WriteAllBytes(target, {1, 2, 3})
+      Dim doc As New cDocument(Nothing, Nothing)
+      doc.DocumentID = 5
+      ' The court's paths use backslashes (MONO_IOMAP maps them).
+      doc.DocumentShare = Path.GetDirectoryName(target).Replace("/", "\") & "\"
+      doc.DocumentPath = Path.GetFileName(target)
+      Dim image As New MemoryStream()
+      Using page As New Bitmap(200, 300)
+        Using g = Graphics.FromImage(page)
+          g.Clear(Color.White)
+        End Using
+        page.Save(image, Imaging.ImageFormat.Png)
+      End Using
+      image.Position = 0
+      doc.ImageToImprint = image
+      ' Stamped before, so the stamp goes onto the page as it stands.
+      doc.PreviouslyStamped = True
+      Dim top As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Top) With {.Data = "FILED", .FontSize = 10}
+      Dim bottom As New ElvaRo.TiffUtilities.StampSettings(ElvaRo.TiffUtilities.StampLocation.Bottom) With {.Enabled = False}
+      ' OverwriteImage off: the file already at the document's path is kept.
+      Using worker As New ImprintImageBackgroundWorker(doc, top, bottom, 1, False)
+        worker.DesktopUseImageWebService = False
+        ' No database: the document keeps the path set above.
+        worker.ConnectionString = ""
+        worker.ImprintImage(Nothing, Nothing)
+      End Using
+
+      Assert.True(doc.ImprintFinished)
+      Assert.False(doc.AsyncImprintSuccessful)
+      Assert.False(doc.ImageStamped)
+      Assert.Same(image, doc.ImageToImprint)
+      Assert.Equal({CByte(1), CByte(2), CByte(3)}, File.ReadAllBytes(target))
+    Finally
+      File.Delete(target)
+    End Try
   End Sub
 End Class
