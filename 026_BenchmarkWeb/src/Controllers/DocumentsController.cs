@@ -72,6 +72,10 @@ namespace BenchmarkWeb.Controllers
 
         public ActionResult EditDocument(int templateId,int caseId,bool isversion,string fields, string digest = null, int queryId = 0)
         {
+            if (Helpers.Helpers.IsQueryStringParamsTampered(null, templateId.ToString(), digest))
+            {
+                return null;
+            }
             var template = GetTemplate(templateId, caseId, isversion, fields);
             return template.DocumentTypeEnum == Benchmark.Core.DocumentType.Word ? PartialView("EditDocument", template) : View("EditDocumentNonWord");
         }
