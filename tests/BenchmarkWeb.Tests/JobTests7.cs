@@ -24,5 +24,17 @@ namespace BenchmarkWeb.Tests
                 Assert.Contains(db.Calls, c => c.Values.Values.Contains(6));
             }
         }
+
+        [Fact]
+        public void An_attachment_is_shown_only_with_the_digest_of_its_own_id()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<DocumentsController>();
+
+                Assert.IsType<System.Web.Mvc.RedirectToRouteResult>(controller.GetAttachmentDocument(5, Digest(5), 6));
+                Assert.Empty(db.Sql);
+            }
+        }
     }
 }

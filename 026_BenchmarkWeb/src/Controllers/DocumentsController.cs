@@ -216,7 +216,7 @@ namespace BenchmarkWeb.Controllers
 
         public ActionResult GetAttachmentDocument(int queryId, string digest,int templateId)
         {
-            if (Helpers.Helpers.IsQueryStringParamsTampered(null, queryId.ToString(), digest))
+            if (Helpers.Helpers.IsQueryStringParamsTampered(null, templateId.ToString(), digest))
             {
                 return RedirectToAction("");
             }
