@@ -36,5 +36,30 @@ namespace BenchmarkWeb.Tests
                 Assert.Empty(db.Sql);
             }
         }
+
+        private class Upload : System.Web.HttpPostedFileBase
+        {
+            public override int ContentLength => 3;
+            public override string FileName => "exhibit.pdf";
+            public override System.IO.Stream InputStream { get; } = new System.IO.MemoryStream(new byte[] { 1, 2, 3 });
+        }
+
+        [Fact]
+        public void An_attachment_is_added_to_or_deleted_from_a_template_only_with_the_digest_of_that_template()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<DocumentsController>();
+
+                var refused = controller.AddAttachment(5, 6, Digest(5), "Exhibit A", 0, "upload", new Upload(), 1);
+                controller.DeleteDocument(5, 6, Digest(5));
+
+                Assert.Equal("Invalid digest", (string)Newtonsoft.Json.Linq.JObject.FromObject(refused.Data)["error"]);
+                Assert.Empty(db.Sql);
+
+                controller.AddAttachment(5, 6, Digest(6), "Exhibit A", 0, "upload", new Upload(), 1);
+                Assert.Contains(db.Calls, c => c.Values.Values.Contains(6) && c.Values.Values.Contains("Exhibit A"));
+            }
+        }
     }
 }

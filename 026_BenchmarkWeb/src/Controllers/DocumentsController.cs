@@ -207,7 +207,7 @@ namespace BenchmarkWeb.Controllers
         [HttpPost]
         public void DeleteDocument(int id,int sourceId, string digest)
         {
-            if (Helpers.Helpers.IsQueryStringParamsTampered(null, id.ToString(), digest))
+            if (Helpers.Helpers.IsQueryStringParamsTampered(null, sourceId.ToString(), digest))
             {
                 return;
             }
@@ -261,7 +261,7 @@ namespace BenchmarkWeb.Controllers
         public JsonResult AddAttachment(int id,       int sourceid ,string digest,
                 string name, int casedocket, string type, HttpPostedFileBase file, int linkType)
         {
-            if (Helpers.Helpers.IsQueryStringParamsTampered(null, id.ToString(), digest))
+            if (Helpers.Helpers.IsQueryStringParamsTampered(null, sourceid.ToString(), digest))
             {
                 return Json(new {error="Invalid digest"});
             }
