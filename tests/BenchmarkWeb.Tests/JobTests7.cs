@@ -61,5 +61,21 @@ namespace BenchmarkWeb.Tests
                 Assert.Contains(db.Calls, c => c.Values.Values.Contains(6) && c.Values.Values.Contains("Exhibit A"));
             }
         }
+
+        [Fact]
+        public void A_mug_shot_page_is_read_only_with_the_digest_of_its_document()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))
+            {
+                var controller = db.Controller<CourtCaseController>();
+
+                Assert.Null(controller.CaseMugShot(7, ".jpg", null));
+                Assert.Null(controller.CaseMugShot(7, ".jpg", Digest(8)));
+                Assert.Empty(db.Sql);
+
+                controller.CaseMugShot(7, ".jpg", Digest(7));
+                Assert.Contains(db.Calls, c => c.Values.Values.Contains(7));
+            }
+        }
     }
 }

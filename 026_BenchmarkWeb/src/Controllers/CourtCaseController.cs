@@ -86,8 +86,11 @@ namespace BenchmarkWeb.Controllers
             return PartialView(v);
         }
 
-        public FileContentResult CaseMugShot(int did, string docExt)
+        public FileContentResult CaseMugShot(int did, string docExt, string digest)
         {
+            if (Helpers.Helpers.IsQueryStringParamsTampered(Helpers.Helpers.GetHtmlHelper(this), did.ToString(), digest))
+                return null;
+
             return new FileContentResult(_caseDocketService.GetPage(did, false, false, new CourtCaseDocket { ShowImage = true }, false, null).Document, ImageResult.GetMimeTypeFromFileExtension(docExt));
         }
 
