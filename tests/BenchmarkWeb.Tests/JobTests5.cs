@@ -95,8 +95,9 @@ namespace BenchmarkWeb.Tests
         [Fact]
         public void A_case_already_among_the_recent_searches_is_not_added_again()
         {
-            using (var db = new SiteDatabase(partyId: 5, userRoleId: 1, server: Court.Server))
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 44, server: Court.Server))
             {
+                Site.Cached("Role.44.User.CourtTypes", new Benchmark.Core.CourtCaseCourtTypes { new Benchmark.Core.CourtCaseCourtType { CourtTypeId = 0, RightPermission = 1 } });
                 Court.Answer = c => c.Text == "EXEC Web_GetCase" ? Case(9) : null;
                 var controller = db.Controller<RecentActivityController>();
 
@@ -108,6 +109,21 @@ namespace BenchmarkWeb.Tests
                 Assert.Equal("2020-CV-9", recent.CaseNumber);
                 Assert.DoesNotContain("Error", recent.CaseStyle ?? "");
                 Assert.Equal(9, db.Calls.Single(c => c.Text == "EXEC Web_GetCase").Values["@id"]);
+            }
+        }
+
+        [Fact]
+        public void A_case_of_a_court_type_the_user_has_no_right_to_is_not_added_to_the_recent_searches()
+        {
+            using (var db = new SiteDatabase(partyId: 5, userRoleId: 45, server: Court.Server))
+            {
+                Site.Cached("Role.45.User.CourtTypes", new Benchmark.Core.CourtCaseCourtTypes());
+                Court.Answer = c => c.Text == "EXEC Web_GetCase" ? Case(10) : null;
+                var controller = db.Controller<RecentActivityController>();
+
+                controller.AddSearchCase(10, "2020-CV-10");
+
+                Assert.Empty(WebUser.SearchCases);
             }
         }
 

@@ -43,6 +43,10 @@ namespace BenchmarkWeb.Controllers
             if (!Application.WebUser.SearchCases.Any(sc => sc.CaseNumber == caseNumber))
             {
                 CourtCase courtCase = Application.DataAccess.GetCourtCaseService().LoadCase(caseId, CaseDetailsTab.Documents);
+                if (courtCase == null || !Application.DataAccess.GetCourtCaseService().CanAccessCase(courtCase))
+                {
+                    return Json(string.Empty);
+                }
                 var searchCase = new SearchCase { CaseId = caseId, CaseNumber = caseNumber, CaseStyle = courtCase.CaseStyle };
                 var searchCases = Application.WebUser.SearchCases;
                 searchCases.Add(searchCase);
