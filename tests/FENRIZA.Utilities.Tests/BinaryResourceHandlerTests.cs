@@ -19,9 +19,10 @@ namespace FENRIZA.Utilities.Tests
             context.Response.Flush();
         }
 
-        private static string TempFile(byte[] content)
+        // A plain Path is served only from inside the application's folder (the test output folder).
+        private static string TempFile(byte[] content, string folder = null)
         {
-            var path = Path.Combine(Path.GetTempPath(), "058-blob-" + Guid.NewGuid().ToString("N") + ".wav");
+            var path = Path.Combine(folder ?? AppDomain.CurrentDomain.BaseDirectory, "058-blob-" + Guid.NewGuid().ToString("N") + ".wav");
             File.WriteAllBytes(path, content);
             return path;
         }
@@ -86,6 +87,19 @@ namespace FENRIZA.Utilities.Tests
         {
             var wr = new FakeWorkerRequest("Path=x");
             Assert.Throws<ArgumentException>(() => new BinaryResourceHandler().ProcessRequest(FakeWorkerRequest.Context(wr)));
+        }
+
+        [Fact]
+        public void ProcessRequest_PlainPathOutsideTheApplicationFolderIsRefused()
+        {
+            var path = TempFile(new byte[] { 1, 2, 3 }, Path.GetTempPath());
+            try
+            {
+                var wr = new FakeWorkerRequest("Path=" + HttpUtility.UrlEncode(path) + "&ContentType=pdf");
+                Assert.Throws<ArgumentException>(() => Run(wr));
+                Assert.Empty(wr.BodyBytes);
+            }
+            finally { File.Delete(path); }
         }
     }
 #pragma warning restore 618

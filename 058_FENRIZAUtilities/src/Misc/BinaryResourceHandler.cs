@@ -267,9 +267,16 @@ namespace FENRIZA.Utilities.Misc
          }
 
          // Resolve the non-secure querystring sturf....
+         // A plain Path is not signed, so it must stay inside the application's folder: a relative
+         // one resolves against that folder, and one that leads outside it is refused.
          if (!string.IsNullOrEmpty(context.Request.QueryString["Path"]))
          {
-            path = context.Request.QueryString["Path"];
+            string appFolder = Path.GetFullPath(context.Request.PhysicalApplicationPath).TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar;
+            path = Path.GetFullPath(Path.Combine(appFolder, context.Request.QueryString["Path"]));
+            if (!path.StartsWith(appFolder, StringComparison.OrdinalIgnoreCase))
+            {
+               throw new ArgumentException("Improper parameter format");
+            }
          }
 
          if (!string.IsNullOrEmpty(context.Request.QueryString["ContentType"]))
