@@ -83,6 +83,31 @@ namespace FENRIZA.Utilities.Tests
         }
 
         [Fact]
+        public void ProcessRequest_MultipleRangesStopAtTheEndOfTheFile()
+        {
+            var content = new byte[100];
+            for (var i = 0; i < content.Length; i++) content[i] = (byte)i;
+            var path = TempFile(content);
+            try
+            {
+                var wr = new FakeWorkerRequest("Path=" + HttpUtility.UrlEncode(path) + "&ContentType=pdf",
+                    new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase) { { "Range", "bytes=0-9,90-199" } });
+                Run(wr);
+
+                var expected = new MemoryStream();
+                Action<string> text = t => { var b = System.Text.Encoding.ASCII.GetBytes(t); expected.Write(b, 0, b.Length); };
+                text("--axiawebboundary\nContent-type: application/pdf\nContent-range: bytes 0-9/100\n\n");
+                expected.Write(content, 0, 10);
+                text("\n--axiawebboundary\nContent-type: application/pdf\nContent-range: bytes 90-99/100\n\n");
+                expected.Write(content, 90, 10);
+                text("\n--axiawebboundary--\n\n");
+                Assert.Equal(206, wr.Status);
+                Assert.Equal(expected.ToArray(), wr.BodyBytes);
+            }
+            finally { File.Delete(path); }
+        }
+
+        [Fact]
         public void ProcessRequest_WithoutSecureOrContentTypeParametersThrows()
         {
             var wr = new FakeWorkerRequest("Path=x");

@@ -445,9 +445,9 @@ namespace FENRIZA.Utilities.Misc
                      start = long.Parse(ranger[0]);
                      end = long.Parse(ranger[1]);
 
-                     if (end > TotalLength)
+                     if (end >= TotalLength)
                      {
-                        end = TotalLength;
+                        end = TotalLength - 1;
                      }
 
                      context.Response.Write("Content-range: bytes " + ranger[0] + "-" + end.ToString() + "/" + TotalLength.ToString() + "\n\n");
@@ -647,9 +647,9 @@ namespace FENRIZA.Utilities.Misc
                            StartByte = long.Parse(ranger[0]);
                            LastPosition = long.Parse(ranger[1]);
 
-                           if (LastPosition > dataLength)
+                           if (LastPosition >= dataLength)
                            {
-                              LastPosition = dataLength;
+                              LastPosition = dataLength - 1;
                            }
 
                            context.Response.Write("Content-range: bytes " + ranger[0] + "-" + LastPosition.ToString() + "/" + dataLength.ToString() + "\n\n");
