@@ -6,6 +6,7 @@ using Benchmark.Application.MainModule.eRecordManagement;
 using Benchmark.Domain.MainModule.Entities;
 using Benchmark.Domain.MainModule.Recording;
 using Benchmark.Domain.MainModule.Settings;
+using FENRIZA.Domain.Core;
 using Moq;
 using RecorderServer;
 using Xunit;
@@ -28,12 +29,16 @@ namespace Benchmark.Application.MainModule.Tests
                 var packages = new Mock<IeRecordRepository>();
                 packages.Setup(r => r.GetUnsubmittedRecordings()).Returns(new[] { item }.AsQueryable());
                 packages.Setup(r => r.GetSubmittedRecordings()).Returns(Enumerable.Empty<cErecord>().AsQueryable());
+                bool committed = false;
+                var unitOfWork = new Mock<IUnitOfWork>();
+                unitOfWork.Setup(u => u.CommitAndRefreshChanges()).Callback(() => committed = packages.Invocations.Any(i => i.Method.Name == "Modify" && i.Arguments[0] == item));
+                packages.Setup(r => r.UnitOfWork).Returns(unitOfWork.Object);
                 var service = Fakes.Create<eRecordServiceManagement>(packages.Object, new Mock<ISettingsRepository>().Object);
 
                 service.ProcessPackages(recordingSystem, endPointUrl);
 
                 bool modified = packages.Invocations.Any(i => i.Method.Name == "Modify" && i.Arguments[0] == item);
-                return new[] { item.TransactionID.ToString(), item.Status, modified.ToString() };
+                return new[] { item.TransactionID.ToString(), item.Status, modified.ToString(), committed.ToString() };
             }
         }
 
@@ -61,6 +66,27 @@ namespace Benchmark.Application.MainModule.Tests
                     Assert.Contains("PACKAGE", recorder.Submissions["oncore/" + result[0]]);
                     Assert.Equal("AwaitingValidation", result[1]);
                     Assert.Equal("True", result[2]);
+                }
+            }
+            finally
+            {
+                AppDomain.Unload(domain);
+            }
+        }
+
+        [Fact]
+        public void A_submit_outcome_is_committed_when_no_package_is_in_submitted_state()
+        {
+            var domain = AppDomain.CreateDomain("eRecordPass", null, AppDomain.CurrentDomain.SetupInformation);
+            try
+            {
+                using (var recorder = new RecorderStandIn(FreePort()))
+                {
+                    var pass = (Pass)domain.CreateInstanceAndUnwrap(typeof(Pass).Assembly.FullName, typeof(Pass).FullName);
+                    string[] result = pass.Run("OnCore", recorder.BaseUrl + "oncore");
+
+                    Assert.Equal("AwaitingValidation", result[1]);
+                    Assert.Equal("True", result[3]);
                 }
             }
             finally

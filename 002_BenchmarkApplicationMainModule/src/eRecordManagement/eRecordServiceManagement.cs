@@ -144,8 +144,7 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                 {
                     // Each package is isolated: a failure is swallowed so the remaining packages
                     // still get processed. Submit results are only marked modified here and are
-                    // committed by the commit at the end of the retrieve phase, which only runs
-                    // when at least one submitted package exists.
+                    // committed by the commit at the end of the pass, after the retrieve phase.
                     try
                     {
                         if (rec != null)
@@ -226,11 +225,11 @@ namespace Benchmark.Application.MainModule.eRecordManagement
                     {
                     }
                 }
-
-                // Commits the Modify calls made without their own commit, including those from the
-                // submit phase and the error-only updates.
-                _eRecordRepository.UnitOfWork.CommitAndRefreshChanges();
             }
+
+            // Commits the Modify calls made without their own commit, including those from the
+            // submit phase and the error-only updates, also when no package is in submitted state.
+            _eRecordRepository.UnitOfWork.CommitAndRefreshChanges();
         }
 
         #endregion
