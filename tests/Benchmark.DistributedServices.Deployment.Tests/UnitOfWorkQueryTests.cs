@@ -116,6 +116,30 @@ namespace Benchmark.DistributedServices.Deployment.Tests
         }
 
         [Fact]
+        public void A_jail_process_action_code_resolves_through_its_own_lookup_row()
+        {
+            var lookups = new[]
+            {
+                new cLookup { LookupGroup = "JailProcessActionTypeCode", Code = "BW", LookupKey = "BENCH" },
+                new cLookup { LookupGroup = "JailProcessActionTypeCode", Code = "FTA", LookupKey = "CAPIAS" }
+            }.AsQueryable();
+            var types = new[] { new cProcessActionType { ProcessActionTypeCode = "BENCH" }, new cProcessActionType { ProcessActionTypeCode = "CAPIAS" } }.AsQueryable();
+            var lookupSet = new Mock<IObjectSet<cLookup>>();
+            lookupSet.Setup(q => q.Provider).Returns(lookups.Provider);
+            lookupSet.Setup(q => q.Expression).Returns(lookups.Expression);
+            var typeSet = new Mock<IObjectSet<cProcessActionType>>();
+            typeSet.Setup(q => q.Provider).Returns(types.Provider);
+            typeSet.Setup(q => q.Expression).Returns(types.Expression);
+            var unitOfWork = new Mock<IMainModuleUnitOfWork>();
+            unitOfWork.Setup(u => u.Lookups).Returns(lookupSet.Object);
+            unitOfWork.Setup(u => u.ProcessActionTypes).Returns(typeSet.Object);
+            var warrants = new WarrantRepository(unitOfWork.Object, new Mock<ITraceManager>().Object);
+
+            Assert.Equal("CAPIAS", warrants.GetProcessActionTypeByCode("FTA").ProcessActionTypeCode);
+            Assert.Equal("BENCH", warrants.GetProcessActionTypeByCode("BENCH").ProcessActionTypeCode);
+        }
+
+        [Fact]
         public void An_auto_field_conditional_weighs_every_clause_left_to_right()
         {
             MethodInfo check = typeof(BenchmarkMainModuleUnitOfWork).Assembly.GetType("Benchmark.Infrastructure.Data.MainModule.UnitOfWork.AutoHelper")

@@ -125,10 +125,10 @@ namespace Benchmark.Infrastructure.Data.MainModule.Repositories
             {
                 //Get cLookup where LookupGroup = 'JailProcessActionTypeCode'
                 var lookupCode = code;
-                // Only the first JailProcessActionTypeCode lookup row is read, and its key
-                // replaces the caller's code, so the code argument is used only when that row is
-                // missing or its key is blank.
-                var lookupKey = vStore.Lookups.FirstOrDefault(x => x.LookupGroup == "JailProcessActionTypeCode")?.LookupKey;
+                // The JailProcessActionTypeCode lookup row whose Code is the caller's code maps it:
+                // its key replaces the code, which is used as given when no row matches or the
+                // key is blank.
+                var lookupKey = vStore.Lookups.FirstOrDefault(x => x.LookupGroup == "JailProcessActionTypeCode" && x.Code == code)?.LookupKey;
                 
                 if (!string.IsNullOrWhiteSpace(lookupKey))
                 {
