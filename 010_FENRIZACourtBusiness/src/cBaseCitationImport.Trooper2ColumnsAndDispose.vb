@@ -26,6 +26,7 @@ Partial Public MustInherit Class cBaseCitationImport
 
       'check to see if anything has changed
       If _Trooper2ID <> Value Then
+        If Value Is Nothing Then Value = String.Empty
         '#If the field has a max length, make sure value does not exceed it.
         If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 
@@ -59,6 +60,7 @@ Partial Public MustInherit Class cBaseCitationImport
 
       'check to see if anything has changed
       If _Trooper2Unit <> Value Then
+        If Value Is Nothing Then Value = String.Empty
         '#If the field has a max length, make sure value does not exceed it.
         If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 
@@ -121,6 +123,7 @@ Partial Public MustInherit Class cBaseCitationImport
 
       'check to see if anything has changed
       If _AdditionalDefendants <> Value Then
+        If Value Is Nothing Then Value = String.Empty
         '#If the field has a max length, make sure value does not exceed it.
         If Value.Length > 1500 Then Throw New MaxLengthExceededException(Value, 1500, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 

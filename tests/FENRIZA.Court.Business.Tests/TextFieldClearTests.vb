@@ -22,6 +22,7 @@ Public Class TextFieldClearTests
 
   <Theory>
   <InlineData(GetType(cCheckApproval), "Comment", "Status")>
+  <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants")>
   <InlineData(GetType(cDocumentTemplateVersion), "Title")>
   <InlineData(GetType(cJailBookingDocument), "DocketCode")>
   <InlineData(GetType(cJALVEVIA), "CitationNumber")>
