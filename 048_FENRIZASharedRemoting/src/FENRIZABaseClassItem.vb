@@ -2976,8 +2976,8 @@ Public MustInherit Class FENRIZABaseClassItem
             Dim strChanged As String = StringUtils.GetString(_FieldChangeCollection.Item(d.Key.ToString), "")
 
             s.Append("<" & CStr(d.Key) & ">")
-            ' Here only the exact key UserPassword is Base64-encoded.
-            If d.Key.ToString = "UserPassword" Then
+            ' As in SerializeNewChanges, any key containing Password is Base64-encoded.
+            If d.Key.ToString.Contains("Password") Then
               Dim encoder As New System.Text.ASCIIEncoding
               s.Append(StringUtils.XmlEncode(Convert.ToBase64String(encoder.GetBytes(strChanged))))
             ElseIf TypeOf oriVal Is String Then

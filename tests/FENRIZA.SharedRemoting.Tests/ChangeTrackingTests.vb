@@ -30,6 +30,18 @@ Public Class ChangeTrackingTests
   End Sub
 
   <Fact>
+  Public Sub AChangedPasswordIsAuditedEncodedOnBothSides()
+    Dim w As New cKeyedWidget()
+    w.SuppressDirty = True
+    w.Password = "secret"
+    w.SuppressDirty = False
+    w.Password = "hidden"
+    ' The old value is written encoded like the new one, not as typed.
+    Assert.Equal("<Password>c2VjcmV0</Password>", w.SerializeOldChanges())
+    Assert.Equal("<Password>aGlkZGVu</Password>", w.SerializeNewChanges())
+  End Sub
+
+  <Fact>
   Public Sub ModifyStampsAreNotTrackedAsChanges()
     Dim w As cWidget = CleanWidget()
     w.ModifyByUserID = 4

@@ -156,6 +156,27 @@ Public Class cWidgets
 
 End Class
 
+''' <summary>A widget with a password field, as the court tables keep one (UserPassword, PartyPassword, Password).</summary>
+Public Class cKeyedWidget
+  Inherits cWidget
+
+  Protected _Password As String = String.Empty
+
+  <DBColumn(True, DbType.AnsiString, PrimaryKey:=False, Description:="Password", MaxLength:=50, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="Password")>
+  Public Property Password As String
+    Get
+      Return _Password
+    End Get
+    Set(value As String)
+      If _Password <> value Then
+        ValueChanged("Password", _Password, value)
+        _Password = value
+      End If
+    End Set
+  End Property
+
+End Class
+
 ''' <summary>Table classes written with the rarer positional attribute forms found in the court business classes.</summary>
 <FENRIZATableInfo("tblOddWidget", "Positional settings", FENRIZATableInfo.eClassType.Normal, FENRIZATableInfo.eCollectionOrItem.Item, True, , , True)>
 Public Class OddWidgetA
