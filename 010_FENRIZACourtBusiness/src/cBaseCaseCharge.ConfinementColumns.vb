@@ -77,9 +77,10 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             ' VB string inequality treats Nothing and an empty string as equal, so assigning
-            ' Nothing over an empty docket number counts as no change. Any other Nothing reaches
-            ' Value.Length below, which needs a real string.
+            ' Nothing over an empty docket number counts as no change. Any other Nothing is stored
+            ' as an empty string.
             If _CourtDocketNumber <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The 50-character limit is checked on the value as passed, before it is trimmed,
                 ' so surrounding spaces count toward it. For example, 48 characters plus 3
                 ' trailing spaces is 51 and throws, even though only 48 would be stored. The throw
@@ -112,6 +113,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _MinConfinementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' As with the other 50-character codes, the length is measured before trimming. A
                 ' rejected value throws before ValueChanged, leaving the old code in place.
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -140,6 +142,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _MaxConfinementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit applies to the untrimmed value. For example, a 50-character code with
                 ' one leading space is 51 characters long and is rejected.
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -477,8 +480,9 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             ' Nothing compares equal to an empty string here, so it is only a change when a code
-            ' is already stored. In that case Value.Length below needs a real string.
+            ' is already stored. In that case it is stored as an empty string.
             If _ConfinementTypeCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Any string up to 50 characters is accepted. It is not checked against the C, P,
                 ' H, J, O, N codes listed in the description, and letter case is kept as given.
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -654,9 +658,10 @@ Partial Public MustInherit Class cBaseCaseCharge
             Return _CreditTimeServedCode
         End Get
         Set(ByVal Value As String)
-            ' Nothing compares equal to an empty string. Otherwise Value.Length below needs a real
+            ' Nothing compares equal to an empty string. Over a stored code it is stored as an empty
             ' string.
             If _CreditTimeServedCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The length is measured before trimming. A rejected value throws before
                 ' ValueChanged, leaving the stored code unchanged.
                 If Value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(Value, 50, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)

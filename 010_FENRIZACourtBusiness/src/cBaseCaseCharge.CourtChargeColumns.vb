@@ -29,12 +29,12 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' the stored value stays "N". In Visual Basic, Nothing and "" compare equal here, so
 			' assigning Nothing to an empty field does nothing.
 			If _CourtChargeRange <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				' The limit applies to the untrimmed input, so surrounding spaces count. For
 				' example, 48 letters plus 3 trailing spaces is 51 and throws, even though only 48
 				' would be stored. When the field already holds text, a Nothing value passes the
-				' comparison above and fails here on .Length with a NullReferenceException instead
-				' of the length exception.
+				' comparison above and is measured here as an empty string.
 				If Value.Length > (50) Then
 					' GetCurrentMethod inside a setter returns the accessor method, so the
 					' exception carries "set_CourtChargeRange" rather than the bare property name.
@@ -94,8 +94,9 @@ Partial Public MustInherit Class cBaseCaseCharge
 		End Get
 		Set(ByVal Value As String)
 			' Same rules as CourtChargeRange apply: the length check covers the untrimmed input,
-			' the stored value is trimmed, and Nothing is accepted only while the field is empty.
+			' the stored value is trimmed, and Nothing over stored text clears it to an empty string.
 			If _CourtChargeUnit <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				' The unit codes listed in the description are not checked; any text of up to 50
 				' characters is accepted.
@@ -151,6 +152,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' The action codes in the description are not validated; any text of up to 50
 			' characters is stored after trimming.
 			If _CourtActionTaken <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -179,6 +181,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' Codes 1 to 5 from the description are not enforced here. Any string of up to 50
 			' characters, including "0", is accepted.
 			If _CourtFinalPlea <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -229,6 +232,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 		End Get
 		Set(ByVal Value As String)
 			If _CourtStatuteDescription <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				' The limit here is 255, not 50, and it matches this column's MaxLength. Each
 				' literal in a throw duplicates the attribute's MaxLength, so change both
@@ -259,6 +263,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 		Set(ByVal Value As String)
 			' The same 50-character rule applies, measured before trimming.
 			If _CourtChargeLevel <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -286,6 +291,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 		Set(ByVal Value As String)
 			' The same 50-character rule applies, measured before trimming.
 			If _CourtChargeDegree <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -313,6 +319,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 		Set(ByVal Value As String)
 			' The same 50-character rule applies, measured before trimming.
 			If _CourtGeneralOffenseCharacter <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -340,6 +347,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 		Set(ByVal Value As String)
 			' The same 50-character rule applies, measured before trimming.
 			If _CourtOffenseActivity <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -392,6 +400,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' The reason codes are not checked here; an empty string is accepted as readily as
 			' "N".
 			If _ReOpenReason <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				If Value.Length > (50) Then
 					Throw New MaxLengthExceededException(Value, 50, Me.GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -645,9 +654,10 @@ Partial Public MustInherit Class cBaseCaseCharge
 			Return _SentenceStatusCaseNumber
 		End Get
 		Set(ByVal Value As String)
-			' The same Nothing rule as the other string setters applies: it is safe only while the
-			' stored value is empty.
+			' The same Nothing rule as the other string setters applies: over stored text it clears
+			' the field to an empty string.
 			If _SentenceStatusCaseNumber <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 
 				' This field allows 500 characters, the largest limit in this class. For example,
 				' 499 characters plus two trailing spaces is 501 and throws.

@@ -30,11 +30,12 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(value As String)
             ' VB's = operator treats Nothing and "" as equal, so assigning Nothing while the
-            ' stored code is empty returns here. With any other stored value, Nothing goes on to
-            ' value.Length below and throws NullReferenceException. The comparison is against the
+            ' stored code is empty returns here. With any other stored value, Nothing goes on as
+            ' an empty string and clears the code. The comparison is against the
             ' trimmed stored text, so "AB " differs from a stored "AB". It still records a change
             ' and raises the event, though the stored value stays "AB".
             If _DLModificationCode = value Then Return
+            If value Is Nothing Then value = String.Empty
             ' Length is measured before trimming. So 48 characters plus 3 trailing spaces (51 in
             ' all) are rejected, even though only 48 would be stored. Inside a property setter,
             ' GetCurrentMethod gives the accessor name set_DLModificationCode, not the column
@@ -221,8 +222,9 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(value As String)
             If _ProsecutorDefermentStatus = value Then Return
-            ' Here too the length is measured before Trim. Nothing throws at .Length unless the
-            ' stored status is empty.
+            If value Is Nothing Then value = String.Empty
+            ' Here too the length is measured before Trim. Nothing over a stored status is measured
+            ' as an empty string.
             If (value.Length > (50)) Then Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("ProsecutorDefermentStatus", _ProsecutorDefermentStatus, value)
             _ProsecutorDefermentStatus = value.Trim
@@ -266,8 +268,9 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' check. ValueChanged and TextField1Changed then fire, though the stored text stays
             ' the same.
             If _TextField1 = Value Then Return
-            ' The incoming value is checked, not the trimmed one. Nothing reaches .Length and
-            ' throws unless the stored text is empty.
+            If Value Is Nothing Then Value = String.Empty
+            ' The incoming value is checked, not the trimmed one. Nothing over stored text reaches
+            ' .Length as an empty string.
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField1", _TextField1, Value)
             ' Only the trimmed text is kept. ValueChanged above was given the untrimmed Value.
@@ -284,6 +287,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField2 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField2", _TextField2, Value)
             _TextField2 = Value.Trim
@@ -299,6 +303,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField3 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField3", _TextField3, Value)
             _TextField3 = Value.Trim
@@ -314,6 +319,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField4 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField4", _TextField4, Value)
             _TextField4 = Value.Trim
@@ -329,6 +335,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField5 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField5", _TextField5, Value)
             _TextField5 = Value.Trim
@@ -344,6 +351,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField6 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField6", _TextField6, Value)
             _TextField6 = Value.Trim
@@ -359,6 +367,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField7 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField7", _TextField7, Value)
             _TextField7 = Value.Trim
@@ -374,6 +383,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField8 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField8", _TextField8, Value)
             _TextField8 = Value.Trim
@@ -389,6 +399,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField9 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField9", _TextField9, Value)
             _TextField9 = Value.Trim
@@ -404,6 +415,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField10 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField10", _TextField10, Value)
             _TextField10 = Value.Trim
@@ -419,6 +431,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField11 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField11", _TextField11, Value)
             _TextField11 = Value.Trim
@@ -434,6 +447,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField12 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField12", _TextField12, Value)
             _TextField12 = Value.Trim
@@ -449,6 +463,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField13 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField13", _TextField13, Value)
             _TextField13 = Value.Trim
@@ -464,6 +479,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField14 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField14", _TextField14, Value)
             _TextField14 = Value.Trim
@@ -479,6 +495,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField15 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField15", _TextField15, Value)
             _TextField15 = Value.Trim
@@ -494,6 +511,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             If _TextField16 = Value Then Return
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > (500) Then Throw New ElvaRo.MaxLengthExceededException(Value, 500, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
             ValueChanged("TextField16", _TextField16, Value)
             _TextField16 = Value.Trim

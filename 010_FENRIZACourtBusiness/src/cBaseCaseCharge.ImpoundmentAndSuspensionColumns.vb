@@ -282,6 +282,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _BookingNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is checked before trimming. For example, 49 characters plus two
                 ' trailing spaces is 51 and throws, even though only 49 would be stored. The
                 ' name passed to the exception is the setter's reflected name,
@@ -311,6 +312,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _RefNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' A rejected value throws MaxLengthExceededException named set_RefNumber and
                 ' leaves the stored RefNumber unchanged.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -337,6 +339,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _CommunityControlLengthCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit here is 50, measured before Trim. A code with surrounding spaces
                 ' can be rejected even though its trimmed form would fit.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -522,6 +525,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ComplaintNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Checked before trimming: 100 characters plus one leading space is 101 and
                 ' throws MaxLengthExceededException, named set_ComplaintNumber.
                 If value.Length > 100 Then Throw New MaxLengthExceededException(value, 100, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)

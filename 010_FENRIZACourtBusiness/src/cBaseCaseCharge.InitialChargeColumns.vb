@@ -16,11 +16,12 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             ' VB string inequality treats Nothing and "" as equal, so assigning Nothing to an
-            ' empty field does nothing. Any other Nothing reaches value.Length below, so
-            ' callers must pass a real string. The test also compares against the untrimmed
+            ' empty field does nothing. Any other Nothing clears the field to an empty
+            ' string. The test also compares against the untrimmed
             ' value: assigning "A1 " over a stored "A1" counts as a change and runs the whole
             ' notification path.
             If _SAOCaseNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked before trimming, so padding counts. 48 characters plus
                 ' 3 trailing spaces is 51 and throws, even though only 48 would be stored.
                 ' Keep this 50 equal to MaxLength in the DBColumn attribute above.
@@ -125,9 +126,10 @@ Partial Public MustInherit Class cBaseCaseCharge
             Return _ArrestingCaseNumber
         End Get
         Set(ByVal value As String)
-            ' The same rules apply as for SAOCaseNumber. Nothing is accepted only over an
-            ' empty value, the length is checked before Trim, and the stored value is trimmed.
+            ' The same rules apply as for SAOCaseNumber. Nothing over a stored value clears it,
+            ' the length is checked before Trim, and the stored value is trimmed.
             If _ArrestingCaseNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -154,6 +156,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         Set(ByVal value As String)
             ' The same 50-character rule applies, counted on the untrimmed value.
             If _OBTSNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -226,6 +229,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' The column allows 50 characters, but the setter does not restrict the value to
             ' I, P or C. Any text up to 50 characters is stored.
             If _ChargePhase <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -321,6 +325,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialChargeStatus <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -343,6 +348,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialDrugType <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -368,6 +374,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialChargeWeapons <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -393,6 +400,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialChargeRange <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -443,6 +451,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialChargeUnit <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -470,6 +479,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialStatuteDescription <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is counted before Trim, as in the other text setters. A
                 ' 250-character description followed by 6 spaces throws.
                 If value.Length > 255 Then
@@ -495,6 +505,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialChargeLevel <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -518,6 +529,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialChargeDegree <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -540,6 +552,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialGeneralOffenseCharacter <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -561,6 +574,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _InitialOffenseActivity <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If

@@ -22,9 +22,10 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             ' VB's string <> treats Nothing and "" as equal, so assigning Nothing to an empty
-            ' field does nothing. Assigning Nothing to a non-empty field reaches value.Length
-            ' below, so callers pass a String here.
+            ' field does nothing. Assigning Nothing to a non-empty field clears it to an empty
+            ' string.
             If _DLRestrictedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is tested before trimming and must match MaxLength:=50 in the DBColumn
                 ' attribute above. A 48-character code followed by 3 spaces (51 characters) is
                 ' rejected, although only 48 characters would be stored.
@@ -58,6 +59,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Same rules as DLRestrictedCode: Nothing equals "", the length is tested before
             ' trimming, and the comparison is on the untrimmed value.
             If _LicenseRestrictedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     ' The reported method name is "set_LicenseRestrictedCode".
                     Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -324,6 +326,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' The length is tested before trimming, and Nothing compares equal to "", as in
             ' DLRestrictedCode.
             If _Commitment <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -345,6 +348,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' The description ties this to the tblLookup group 'JuvenileFollowedBy', but the
             ' setter checks only the length, not whether the code is in that group.
             If _FollowedBy <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is tested before trimming; the limit must match MaxLength:=50 above.
                 If value.Length > 50 Then
                     Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -414,6 +418,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         Set(ByVal value As String)
             ' The limit here is 150 rather than 50, matching MaxLength:=150 in the attribute.
             If _ImpoundmentVIN <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is tested before trimming, so trailing spaces count toward the 150.
                 If value.Length > 150 Then
                     Throw New MaxLengthExceededException(value, 150, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -458,6 +463,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Nothing compares equal to "", and the length is tested before trimming, as in
             ' DLRestrictedCode.
             If _ImpoundmentPlateNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -495,6 +501,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         Set(ByVal value As String)
             ' The length is tested before trimming; the limit must match MaxLength:=50 above.
             If _ImpoundmentVehicleMake <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -515,6 +522,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         Set(ByVal value As String)
             ' The limit here is 100, matching MaxLength:=100 in the attribute.
             If _ImpoundmentVehicleModel <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is tested before trimming, so a 98-character model with 3 trailing
                 ' spaces (101 characters) is rejected.
                 If value.Length > 100 Then
@@ -537,6 +545,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         Set(ByVal value As String)
             ' The length is tested before trimming; the limit must match MaxLength:=50 above.
             If _ImpoundmentVehicleColor <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If

@@ -89,9 +89,9 @@ Partial Public MustInherit Class cBaseCaseCharge
         Set(ByVal value As String)
             ' VB string comparison treats Nothing and an empty string as equal, so assigning
             ' Nothing to an empty field does nothing. Assigning Nothing to a non-empty field
-            ' passes this test and reaches value.Length below, which throws a
-            ' NullReferenceException rather than MaxLengthExceededException.
+            ' passes this test and clears the field to an empty string.
             If _ProbationTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked against the untrimmed text. So 18 characters followed
                 ' by 3 spaces (21 in all) throws, even though only 18 characters would be
                 ' kept. The exception carries the rejected text, the limit of 20, the table
@@ -120,6 +120,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProbationLengthCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The same trim-after-check rule applies as for ProbationTypeCode, but the
                 ' limit here is 50. So 48 characters plus 3 trailing spaces throws.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -377,6 +378,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _DLActionCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is 50 characters, counted before trimming. A code matching the
                 ' lookup list is not checked here; any text within the limit is accepted.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -398,6 +400,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _LicenseSuspendedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is 50 characters, counted before trimming, as for DLActionCode.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 ValueChanged("LicenseSuspendedCode", _LicenseSuspendedCode, value)

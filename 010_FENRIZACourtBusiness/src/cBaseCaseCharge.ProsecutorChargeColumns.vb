@@ -36,10 +36,11 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' against a stored "S" counts as a change: ValueChanged runs and the event is
             ' raised even though the stored value ends up the same.
             If _ProsecutorChargeStatus <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked on the untrimmed text. 48 characters plus 3 trailing
                 ' spaces is 51 and throws, even though only 48 would be stored. A Nothing
-                ' value that gets this far, because the stored value is not empty, throws here
-                ' before anything is recorded. Inside a setter GetCurrentMethod.Name gives
+                ' value that gets this far, because the stored value is not empty, is measured
+                ' here as an empty string. Inside a setter GetCurrentMethod.Name gives
                 ' "set_ProsecutorChargeStatus", not the bare property name.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ' This call has to stay ahead of the assignment, because the field still holds
@@ -67,6 +68,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorDrugType <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorDrugType", _ProsecutorDrugType, value)
                 _ProsecutorDrugType = value.Trim
@@ -91,6 +93,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorChargeWeapons <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorChargeWeapons", _ProsecutorChargeWeapons, value)
                 _ProsecutorChargeWeapons = value.Trim
@@ -115,6 +118,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorChargeRange <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorChargeRange", _ProsecutorChargeRange, value)
                 _ProsecutorChargeRange = value.Trim
@@ -159,6 +163,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorChargeUnit <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorChargeUnit", _ProsecutorChargeUnit, value)
                 _ProsecutorChargeUnit = value.Trim
@@ -225,6 +230,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorFinalAction <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorFinalAction", _ProsecutorFinalAction, value)
                 _ProsecutorFinalAction = value.Trim
@@ -248,6 +254,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorDefermentType <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorDefermentType", _ProsecutorDefermentType, value)
                 _ProsecutorDefermentType = value.Trim
@@ -293,6 +300,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorStatuteDescription <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same untrimmed-length rule as the code fields, with 255 in place of 50. The
                 ' exception reports 255 as the limit.
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -319,6 +327,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorChargeLevel <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorChargeLevel", _ProsecutorChargeLevel, value)
                 _ProsecutorChargeLevel = value.Trim
@@ -338,6 +347,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorChargeDegree <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorChargeDegree", _ProsecutorChargeDegree, value)
                 _ProsecutorChargeDegree = value.Trim
@@ -357,6 +367,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorGeneralOffenseCharacter <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorGeneralOffenseCharacter", _ProsecutorGeneralOffenseCharacter, value)
                 _ProsecutorGeneralOffenseCharacter = value.Trim
@@ -376,6 +387,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _ProsecutorOffenseActivity <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("ProsecutorOffenseActivity", _ProsecutorOffenseActivity, value)
                 _ProsecutorOffenseActivity = value.Trim
@@ -446,6 +458,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _CourtChargeStatus <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("CourtChargeStatus", _CourtChargeStatus, value)
                 _CourtChargeStatus = value.Trim
@@ -469,6 +482,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _CourtDrugType <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("CourtDrugType", _CourtDrugType, value)
                 _CourtDrugType = value.Trim
@@ -492,6 +506,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal value As String)
             If _CourtChargeWeapons <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("CourtChargeWeapons", _CourtChargeWeapons, value)
                 _CourtChargeWeapons = value.Trim

@@ -68,6 +68,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' over a stored "F" passes this test, is recorded and raises the event, though the
             ' stored text stays "F".
             If _SentenceProvision1 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit of 50 must match MaxLength:=50 on the DBColumn attribute. It is
                 ' applied before trimming. A 48-character code with one space at each end (50)
                 ' passes. A 49-character code with two leading spaces and one trailing (52) is
@@ -114,6 +115,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' The comparison uses the untrimmed value, and Nothing equals "" here. Trailing or
             ' leading blanks alone make a value count as changed.
             If _SentenceProvision2 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Measured before trimming; the 50 must stay equal to the attribute's MaxLength. A
                 ' value of exactly 50 passes.
                 If Value.Length > 50 Then
@@ -151,6 +153,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Untrimmed comparison: " X" against a stored "X" counts as a change. Nothing and ""
             ' compare equal.
             If _SentenceProvision3 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The length is checked on the raw text, so surrounding blanks count toward the
                 ' limit of 50. It must match MaxLength on the attribute.
                 If Value.Length > 50 Then
@@ -187,6 +190,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Raw text is compared against the trimmed stored text, so padding alone passes this
             ' test and triggers a record and an event.
             If _SentenceProvision4 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Fifty is inclusive and is applied to the untrimmed length; keep it in step with
                 ' the attribute's MaxLength.
                 If Value.Length > 50 Then
@@ -225,6 +229,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Comparing untrimmed input with the trimmed field means "Z " over "Z" is treated as a
             ' change. Nothing and "" are treated as equal.
             If _SentenceProvision5 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Blanks count toward the 50 because trimming happens afterward. The limit must
                 ' agree with MaxLength:=50.
                 If Value.Length > 50 Then
@@ -263,6 +268,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' the letter codes listed in the summary. The untrimmed comparison makes "F " over a
             ' stored "F" count as a change.
             If _SpecialSentenceProvision1 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The length is taken before trimming, so padding can push an otherwise short code
                 ' past 50. Keep this in step with MaxLength on the attribute.
                 If Value.Length > 50 Then
@@ -299,6 +305,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' No check against the listed letter codes is made here; any text up to 50 characters
             ' is accepted. Padding alone counts as a change.
             If _SpecialSentenceProvision2 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Fifty is inclusive and is measured on the raw text.
                 If Value.Length > 50 Then
                     ' The exception names "set_SpecialSentenceProvision2" and leaves the field as
@@ -334,6 +341,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Any text up to 50 characters is accepted, not only the listed codes. The comparison
             ' uses the untrimmed value, and Nothing equals "".
             If _SpecialSentenceProvision3 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Blanks count toward the limit, which must match the attribute's MaxLength.
                 If Value.Length > 50 Then
                     ' The exception reports "set_SpecialSentenceProvision3"; no record or store
@@ -369,6 +377,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' No restriction to the listed codes applies. Untrimmed input compared with trimmed
             ' storage makes padding alone a change.
             If _SpecialSentenceProvision4 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Fifty is inclusive, counted before trimming, and tied to MaxLength on the
                 ' attribute.
                 If Value.Length > 50 Then
@@ -405,6 +414,7 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' Any text up to 50 characters is accepted, not only the listed letters. "F " over a
             ' stored "F" passes as a change.
             If _SpecialSentenceProvision5 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The untrimmed length is checked against 50, which must equal the attribute's
                 ' MaxLength.
                 If Value.Length > 50 Then

@@ -41,6 +41,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' the trimmed stored one, so assigning "F " over a stored "F" goes on and is reported
 			' as a change, while the stored text stays "F".
 			If _SpecialSentenceProvision6 = value Then Return
+			If value Is Nothing Then value = String.Empty
 			' The length is checked before trimming. A 51-character value that would trim to 10
 			' characters is still rejected. The column holds at most 50 characters.
 			If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
@@ -87,6 +88,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' The checks, trimming and event order are the same as SpecialSentenceProvision6.
 			' Nothing stops the same provision code from being stored in more than one slot.
 			If _SpecialSentenceProvision7 = value Then Return
+			If value Is Nothing Then value = String.Empty
 			If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 			ValueChanged("SpecialSentenceProvision7", _SpecialSentenceProvision7, value)
 			_SpecialSentenceProvision7 = value.Trim
@@ -391,6 +393,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' The trial type codes 1, 2 and 3 are stored as text, and any string up to 50
 			' characters is accepted. It is trimmed the same way as the other string fields.
 			If _TrialType = value Then Exit Property
+			If value Is Nothing Then value = String.Empty
 			If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 			ValueChanged("TrialType", _TrialType, value)
 			_TrialType = value.Trim
@@ -409,6 +412,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' The value is trimmed but its case is not changed, so "g" is stored as "g", not "G".
 			' The setter does not check the value against the lookup list.
 			If _VerdictTypeCode = value Then Exit Property
+			If value Is Nothing Then value = String.Empty
 			If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 			ValueChanged("VerdictTypeCode", _VerdictTypeCode, value)
 			_VerdictTypeCode = value.Trim
@@ -427,6 +431,7 @@ Partial Public MustInherit Class cBaseCaseCharge
 			' Appearance codes are stored as text, so "1" and "01" are different values. The
 			' setter does not check either against the lookup list.
 			If _AppearanceTypeCode = value Then Exit Property
+			If value Is Nothing Then value = String.Empty
 			If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 			ValueChanged("AppearanceTypeCode", _AppearanceTypeCode, value)
 			_AppearanceTypeCode = value.Trim

@@ -60,6 +60,26 @@ Public Class TextFieldClearTests
     Next
   End Sub
 
+  <Fact>
+  Public Sub ChargeTextFieldsHoldingTextClearedWithNothingReadEmpty()
+    ' A charge's changes reach its handlers, which read the court's settings: it needs a loaded cGlobal.
+    ' Its Save runs the charge rules, so only what the fields read is checked here.
+    Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    g.Load("Court")
+    Dim charge As New cCaseCharge(g.Database, g)
+    charge.SAOCaseNumber = "ABC"
+    charge.TextField1 = "ABC"
+    charge.TrialType = "ABC"
+
+    charge.SAOCaseNumber = Nothing
+    charge.TextField1 = Nothing
+    charge.TrialType = Nothing
+    Assert.Equal("", charge.SAOCaseNumber)
+    Assert.Equal("", charge.TextField1)
+    Assert.Equal("", charge.TrialType)
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _db.Dispose()
     _srv.Dispose()
