@@ -26,11 +26,12 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' event is raised, yet the stored text stays "ABC". VB string comparison treats
             ' Nothing as equal to "", so assigning Nothing to an empty field does nothing at all.
             If _CourtOffenseActivity <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit is tested before trimming. A 50-character code with one leading space
                 ' (51 characters) is rejected even though it would store as 50. The method name
                 ' passed to the exception is the setter's name, "set_CourtOffenseActivity". A
-                ' Nothing value that differs from the current text reaches Value.Length and throws
-                ' a NullReferenceException here. When this line throws, the field, the change
+                ' Nothing value that differs from the current text reaches Value.Length as an empty
+                ' string. When this line throws, the field, the change
                 ' record and the event are all left as they were.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ' The record gets the old value and the untrimmed new value. This call runs
@@ -78,6 +79,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _SentenceStatusCaseNumber <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' This is the same untrimmed 50-character check. Spaces around a case number count
                 ' toward the limit before they are removed.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -140,6 +142,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _MinConfinementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Same untrimmed 50-character check as CourtOffenseActivity. Nothing ties this
                 ' code to MaxConfinementCode or to the year, month and day fields.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -160,6 +163,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _MaxConfinementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Same untrimmed 50-character check. Minimum and maximum codes are validated
                 ' separately and never compared with each other.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -295,6 +299,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _ConfinementTypeCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Same untrimmed 50-character check. The value is not tested against the letters
                 ' C, P, H, J, O and N listed in the description, so any text up to 50 characters
                 ' is stored.
@@ -369,6 +374,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _CreditTimeServedCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Same untrimmed 50-character check as the other code fields.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("CreditTimeServedCode", _CreditTimeServedCode, Value)
@@ -441,6 +447,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _ProbationTypeCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' This column allows 20 characters, not the 50 used by the other code fields. A
                 ' 21-character probation type is rejected, and the test again runs before
                 ' trimming, so a 20-character code with a trailing space is refused.
@@ -464,6 +471,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _ProbationLengthCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' This field keeps the 50-character limit even though ProbationTypeCode allows
                 ' only 20. The two limits are independent, and changing one does not change the
                 ' other.

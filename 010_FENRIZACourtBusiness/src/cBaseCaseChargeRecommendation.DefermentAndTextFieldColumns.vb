@@ -99,10 +99,11 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' VB string equality treats Nothing and an empty string as equal, so assigning
             ' Nothing over an empty value exits here. Nothing over non-empty text passes this
-            ' check and fails on the Length call below, so callers must pass a string. The
+            ' check and is stored as an empty string. The
             ' untrimmed value is compared with the stored, trimmed one: "A,B " over a stored
             ' "A,B" counts as a change.
             If _ProbationConditions = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' The limit applies to the untrimmed length and is checked before ValueChanged, so
             ' a rejected value leaves the field as it was and is never passed to ValueChanged.
             ' Example: 495 characters plus 10 trailing spaces is 505 and throws, although the
@@ -142,8 +143,9 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(value As String)
             ' Same Nothing rule as the other string setters: Nothing equals an empty plea and
-            ' exits, while Nothing over a set plea reaches the Length call and throws there.
+            ' exits, while Nothing over a set plea clears it to an empty string.
             If _CourtFinalPlea = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' The 50 mirrors MaxLength in the DBColumn attribute. Spaces count: 48 characters
             ' wrapped in two spaces on each side is 52 and throws.
             If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
@@ -350,9 +352,10 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             Return _ProsecutorDefermentType
         End Get
         Set(value As String)
-            ' Nothing over a set type reaches the Length call and throws; Nothing over an
+            ' Nothing over a set type clears it to an empty string; Nothing over an
             ' empty type exits.
             If _ProsecutorDefermentType = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' Any text up to 50 characters passes; the code is not checked against the
             ' DefermentType lookup group here.
             If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
@@ -386,6 +389,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' The untrimmed value is compared, so re-assigning a status with trailing spaces
             ' is seen as a change even though the stored value stays the same.
             If _ProsecutorDefermentStatus = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 50 characters, counted before trimming, the same as the other status and code
             ' fields.
             If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
@@ -417,8 +421,9 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' TextField1 through TextField16 share one pattern: Nothing equals an empty field,
             ' the untrimmed value is compared with the trimmed field, and Nothing over
-            ' non-empty text reaches the Length call.
+            ' non-empty text clears it to an empty string.
             If _TextField1 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500 counted before trimming: 500 characters with one trailing space is 501 and
             ' throws.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
@@ -452,6 +457,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField2 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500 must match MaxLength in the attribute above.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField2", _TextField2, value)
@@ -481,6 +487,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField3 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' Length is checked before ValueChanged runs, so a rejected value changes nothing.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField3", _TextField3, value)
@@ -510,6 +517,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField4 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' A value of exactly 500 characters is accepted.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField4", _TextField4, value)
@@ -539,6 +547,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField5 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField5", _TextField5, value)
@@ -568,6 +577,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField6 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField6", _TextField6, value)
@@ -597,6 +607,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField7 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField7", _TextField7, value)
@@ -626,6 +637,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField8 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField8", _TextField8, value)
@@ -655,6 +667,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField9 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField9", _TextField9, value)
@@ -684,6 +697,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField10 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' In this setter the exception reports "set_TextField10" as the member name.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField10", _TextField10, value)
@@ -713,6 +727,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField11 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField11", _TextField11, value)
@@ -742,6 +757,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField12 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField12", _TextField12, value)
@@ -771,6 +787,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField13 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField13", _TextField13, value)
@@ -800,6 +817,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField14 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField14", _TextField14, value)
@@ -829,6 +847,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField15 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField15", _TextField15, value)
@@ -858,6 +877,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             ' Same comparison rule as TextField1.
             If _TextField16 = value Then Exit Property
+            If value Is Nothing Then value = String.Empty
             ' 500, counted before trimming.
             If value.Length > 500 Then Throw New MaxLengthExceededException(value, 500, Me.GetTableName, MethodBase.GetCurrentMethod().Name)
             ValueChanged("TextField16", _TextField16, value)

@@ -74,6 +74,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' change. The test uses the untrimmed Value. With "ABC" stored, setting "ABC " passes
             ' this test, records a change, raises the event and stores "ABC" again.
             If _DLActionCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Length is measured before trimming, so surrounding spaces count. For example, 48
                 ' characters plus 3 trailing spaces makes 51 and is rejected, although the trimmed
                 ' text would fit.
@@ -107,6 +108,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' Same order as DLActionCode: compare the untrimmed value, check 50 characters before
             ' trimming, record, store trimmed, then raise the event.
             If _LicenseSuspendedCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -281,6 +283,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' Same string rules as DLActionCode. Nothing and "" compare equal, length is checked
             ' before trimming, and the stored value is trimmed.
             If _SentenceProvision1 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -304,6 +307,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _SentenceProvision2 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -325,6 +329,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _SentenceProvision3 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -346,6 +351,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _SentenceProvision4 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -367,6 +373,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(ByVal Value As String)
             If _SentenceProvision5 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -396,6 +403,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' Same string rules as the other text fields. A rejected value throws before anything
             ' is recorded or assigned.
             If _SpecialSentenceProvision1 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -424,6 +432,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(ByVal Value As String)
             ' Same compare, length check, record, trim and event order as slot 1.
             If _SpecialSentenceProvision2 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then
                     Throw New MaxLengthExceededException(Value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If

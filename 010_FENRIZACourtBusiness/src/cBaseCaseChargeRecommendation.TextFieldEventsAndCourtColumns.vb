@@ -154,10 +154,11 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         End Get
         Set(value As String)
             ' VB string comparison treats Nothing as equal to "", so assigning Nothing while
-            ' the stored value is empty is ignored here. Any other Nothing value goes on to
-            ' the Length read below, so callers pass a String.
+            ' the stored value is empty is ignored here. Any other Nothing value goes on as
+            ' an empty string.
             If (_CourtChargeStatus = value) Then
             Else
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked before Trim, so padding counts. A 48-character code
                 ' with 3 trailing spaces (51) throws here even though the 48 trimmed
                 ' characters would fit. Keep 50 in step with MaxLength in the DBColumn
@@ -207,6 +208,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             If (_CourtActionTaken = value) Then
             Else
+                If value Is Nothing Then value = String.Empty
                 ' Same rule as CourtChargeStatus: the 50-character limit applies to the
                 ' untrimmed value. The codes listed in the column description are single
                 ' letters, but the setter only enforces the length.
@@ -231,6 +233,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             If (_CourtStatuteDescription = value) Then
             Else
+                If value Is Nothing Then value = String.Empty
                 ' This is the only string column here with a 255-character limit. Keep it
                 ' matched to MaxLength in the attribute above, since both describe the same
                 ' varchar column.
@@ -255,6 +258,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             If (_CourtChargeLevel = value) Then
             Else
+                If value Is Nothing Then value = String.Empty
                 ' The limit is tested on the value as given, before trimming, as in the other
                 ' string setters.
                 If value.Length > 50 Then
@@ -278,6 +282,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             If (_CourtChargeDegree = value) Then
             Else
+                If value Is Nothing Then value = String.Empty
                 ' The untrimmed value must not exceed 50 characters, even if it would fit once
                 ' trimmed.
                 If value.Length > 50 Then
@@ -301,6 +306,7 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
         Set(value As String)
             If (_CourtGeneralOffenseCharacter = value) Then
             Else
+                If value Is Nothing Then value = String.Empty
                 ' Same ordering as the other string setters: compare, check length, record,
                 ' then store trimmed.
                 If value.Length > 50 Then

@@ -64,9 +64,10 @@ End Get
 Set(ByVal value As String)
 ' VB string rules apply here, so Nothing and "" count as equal. Assigning either
 ' one to a field that holds Nothing or "" records nothing and raises no event.
-' Nothing assigned over non-empty text passes this test and then throws
-' NullReferenceException at value.Length, leaving the field as it was.
+' Nothing assigned over non-empty text passes this test and clears the field to
+' an empty string.
 If _TrialType <> value Then
+	If value Is Nothing Then value = String.Empty
 	' The limit is checked on the untrimmed value, before Trim. A 52-character
 	' value with 3 trailing spaces throws here, even though the 49 characters it
 	' would store fit the 50-character column.
@@ -106,6 +107,7 @@ Set(ByVal value As String)
 ' Same rules as TrialType: Nothing equals "", the 50-character limit is checked
 ' before trimming, and the raw value is recorded while the trimmed one is stored.
 If _VerdictTypeCode <> value Then
+	If value Is Nothing Then value = String.Empty
 	If value.Length > 50 Then
 		Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 	End If
@@ -130,6 +132,7 @@ Set(ByVal value As String)
 ' Same rules as TrialType. A code padded with spaces past 50 characters throws,
 ' even if its trimmed form is short.
 If _AppearanceTypeCode <> value Then
+	If value Is Nothing Then value = String.Empty
 	If value.Length > 50 Then
 		Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 	End If
@@ -154,6 +157,7 @@ Set(ByVal value As String)
 ' Same rules as TrialType. This value and LicenseRestrictedCode are set
 ' independently, and nothing here keeps the two in step.
 If _DLRestrictedCode <> value Then
+	If value Is Nothing Then value = String.Empty
 	If value.Length > 50 Then
 		Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 	End If
@@ -178,6 +182,7 @@ Set(ByVal value As String)
 ' Same rules as TrialType. Setting this does not touch DLRestrictedCode or the
 ' restriction periods below.
 If _LicenseRestrictedCode <> value Then
+	If value Is Nothing Then value = String.Empty
 	If value.Length > 50 Then
 		Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 	End If
@@ -348,6 +353,7 @@ Set(ByVal value As String)
 ' Same rules as TrialType: the untrimmed value is checked against 50 characters,
 ' recorded as given and stored trimmed.
 If _Commitment <> value Then
+	If value Is Nothing Then value = String.Empty
 	If value.Length > 50 Then
 		Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 	End If
@@ -372,6 +378,7 @@ Set(ByVal value As String)
 ' Same rules as TrialType. The value is not checked against any lookup group here,
 ' so any text of up to 50 characters is stored.
 If _FollowedBy <> value Then
+	If value Is Nothing Then value = String.Empty
 	If value.Length > 50 Then
 		Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 	End If

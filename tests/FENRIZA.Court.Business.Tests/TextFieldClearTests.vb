@@ -21,6 +21,7 @@ Public Class TextFieldClearTests
   End Sub
 
   <Theory>
+  <InlineData(GetType(cCaseChargeRecommendation), "CourtOffenseActivity", "TextField1", "CourtChargeStatus")>
   <InlineData(GetType(cCheckApproval), "Comment", "Status")>
   <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants")>
   <InlineData(GetType(cDocumentTemplateVersion), "Title")>
