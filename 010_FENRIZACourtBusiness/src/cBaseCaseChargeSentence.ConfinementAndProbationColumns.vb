@@ -187,6 +187,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' Raw text is compared, so values differing only by surrounding spaces count as a
             ' change.
             If _ConfinementTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Rejects anything over 50 characters, matching MaxLength:=50 in the DBColumn
                 ' attribute above, so the two must change together. The check runs on the
                 ' untrimmed text: 48 characters plus 3 trailing spaces is 51 and throws, even
@@ -195,7 +196,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
                 ' accessor name, "set_ConfinementTypeCode", not the bare property name. If the
                 ' field is empty and value is Nothing, VB string comparison treats Nothing as
                 ' equal to "", so the guard above skips everything. If the field holds text,
-                ' value.Length throws NullReferenceException before anything is recorded.
+                ' Nothing is measured and stored as an empty string.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 ValueChanged("ConfinementTypeCode", _ConfinementTypeCode, value)
                 ' Only the stored copy is trimmed. The guard and ValueChanged both saw the raw
@@ -345,9 +346,10 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
         Set(ByVal value As String)
             ' Compares the untrimmed value against the trimmed stored one.
             If _CreditTimeServedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same 50-character rule as ConfinementTypeCode, checked before trimming and kept
-                ' in step with MaxLength:=50 in the attribute. A Nothing value throws
-                ' NullReferenceException unless the field is already empty.
+                ' in step with MaxLength:=50 in the attribute. A Nothing value clears the
+                ' field to an empty string.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 ValueChanged("CreditTimeServedCode", _CreditTimeServedCode, value)
                 ' Stored trimmed, while ValueChanged saw the raw text. A change that differs only
@@ -454,6 +456,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' The comparison uses the untrimmed text. Re-assigning a padded code that is already
             ' stored trimmed fires the change path again.
             If _ProbationTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit here is 20, not 50, matching MaxLength:=20 on this column. Both must
                 ' change together. The check is on the untrimmed text, so "R" padded to 21
                 ' characters throws.
@@ -481,8 +484,9 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' Raw-text comparison. Nothing takes the early exit unless the text matches the stored
             ' trimmed value exactly.
             If _ProbationLengthCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same 50-character limit as the attribute, tested before trimming. A Nothing
-                ' value throws unless the field is already empty.
+                ' value clears the field to an empty string.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 ValueChanged("ProbationLengthCode", _ProbationLengthCode, value)
                 ' Stored trimmed. The guard compared the raw text, so a space-only difference

@@ -134,10 +134,11 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		Set(Value As String)
 			' VB string comparison treats Nothing and "" as equal, so assigning Nothing over
 			' an empty value counts as no change. A Nothing that does differ from the stored
-			' value reaches Value.Length below and throws NullReferenceException, so pass ""
-			' to clear the code. The test uses the untrimmed value: with "1" stored, setting
-			' "1 " counts as a change and records "1 ", yet the stored value stays "1".
+			' value clears the code to an empty string. The test uses the untrimmed value:
+			' with "1" stored, setting "1 " counts as a change and records "1 ", yet the
+			' stored value stays "1".
 			If _DLActionCode <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				' The length test runs on the untrimmed value, before Trim. For example, 48
 				' characters plus 3 trailing spaces is 51 and throws, even though the trimmed
 				' 48 would fit. Because the throw comes before ValueChanged, a rejected value
@@ -166,6 +167,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		End Get
 		Set(Value As String)
 			If _LicenseSuspendedCode <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New Global.ElvaRo.MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("LicenseSuspendedCode", _LicenseSuspendedCode, Value)
 				_LicenseSuspendedCode = Value.Trim
@@ -355,8 +357,8 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 
 	''' <summary>
 	''' All five provision slots follow the same rules: at most 50 characters before trimming,
-	''' and Nothing only over an empty value. The slots are independent, and nothing stops the
-	''' same provision from being entered in more than one slot.
+	''' and Nothing over stored text clears the slot. The slots are independent, and nothing
+	''' stops the same provision from being entered in more than one slot.
 	''' </summary>
 	<DBColumn(True, DbType.AnsiString, PrimaryKey:=False, Description:="OBTS Data Element: Sentence Provisions (pg 123) Slot 1 (May be replaced with new table)", MaxLength:=50, DefaultValue:="", NativeType:="varchar", OBTS:=False, ColumnName:="SentenceProvision1"), _
 	 Category("Database Fields"), _
@@ -367,6 +369,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		End Get
 		Set(Value As String)
 			If _SentenceProvision1 <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				' As with DLActionCode, the untrimmed length is tested, so trailing spaces
 				' count toward the limit of 50.
 				If Value.Length > 50 Then Throw New Global.ElvaRo.MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -388,6 +391,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		End Get
 		Set(Value As String)
 			If _SentenceProvision2 <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New Global.ElvaRo.MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("SentenceProvision2", _SentenceProvision2, Value)
 				_SentenceProvision2 = Value.Trim
@@ -405,6 +409,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		End Get
 		Set(Value As String)
 			If _SentenceProvision3 <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New Global.ElvaRo.MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("SentenceProvision3", _SentenceProvision3, Value)
 				_SentenceProvision3 = Value.Trim
@@ -422,6 +427,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		End Get
 		Set(Value As String)
 			If _SentenceProvision4 <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New Global.ElvaRo.MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("SentenceProvision4", _SentenceProvision4, Value)
 				_SentenceProvision4 = Value.Trim
@@ -439,6 +445,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
 		End Get
 		Set(Value As String)
 			If _SentenceProvision5 <> Value Then
+				If Value Is Nothing Then Value = String.Empty
 				If Value.Length > 50 Then Throw New Global.ElvaRo.MaxLengthExceededException(Value, 50, Me.GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
 				ValueChanged("SentenceProvision5", _SentenceProvision5, Value)
 				_SentenceProvision5 = Value.Trim

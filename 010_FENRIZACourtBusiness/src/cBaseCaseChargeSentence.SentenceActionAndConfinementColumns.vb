@@ -102,9 +102,10 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' comparison uses the untrimmed Value, so "REVOKE " over a stored "REVOKE" passes,
             ' fires the event, and stores the same text again.
             If _SentenceAction <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Length is checked before trimming, so 49 characters plus two trailing spaces
-                ' (51) throw, even though only 49 would be stored. Value must not be Nothing
-                ' once the field holds text, because Value.Length is read first. The exception
+                ' (51) throw, even though only 49 would be stored. A Nothing Value over stored
+                ' text has become an empty string by the time Value.Length is read. The exception
                 ' reports the setter's method name, set_SentenceAction, along with the table
                 ' name.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -206,6 +207,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' up to 50 characters is accepted and stored trimmed, under the same Nothing and
             ' length rules as SentenceAction.
             If _CourtActionTaken <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("CourtActionTaken", _CourtActionTaken, Value)
                 _CourtActionTaken = Value.Trim
@@ -367,6 +369,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' is checked before trimming, and the untrimmed value goes to ValueChanged.
             ' Nothing ties it to SentenceStatus, so it can be set whatever the status code is.
             If _SentenceStatusCaseNumber <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("SentenceStatusCaseNumber", _SentenceStatusCaseNumber, Value)
                 _SentenceStatusCaseNumber = Value.Trim
@@ -438,6 +441,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
         End Get
         Set(ByVal Value As String)
             If _CourtDocketNumber <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The length limit of 50 applies to the untrimmed value, as with the other
                 ' text columns. The exception names set_CourtDocketNumber.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -462,6 +466,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
         End Get
         Set(ByVal Value As String)
             If _MinConfinementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Any text of up to 50 characters is accepted. The minimum and maximum
                 ' confinement codes are not checked against each other.
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -486,6 +491,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
         End Get
         Set(ByVal Value As String)
             If _MaxConfinementCode <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, Me.GetTableName(), System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 ValueChanged("MaxConfinementCode", _MaxConfinementCode, Value)
                 _MaxConfinementCode = Value.Trim

@@ -100,6 +100,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' trimmed form, so "F " over a stored "F" counts as a change even though the stored
             ' text ends up the same.
             If _SpecialSentenceProvision1 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit applies to the untrimmed input. Exactly 50 characters are accepted and
                 ' 51 are rejected, even when they are "F" followed by 50 spaces that Trim would
                 ' remove. Keep this 50 equal to MaxLength:=50 in the DBColumn attribute above.
@@ -205,6 +206,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' Nothing and "" compare equal here, and the raw Value, not its trimmed form, decides
             ' whether anything happens at all.
             If _SpecialSentenceProvision2 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The 50-character limit is checked on the untrimmed text. It must match
                 ' MaxLength:=50 on this property's DBColumn attribute.
                 If Value.Length > 50 Then
@@ -298,6 +300,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' "" over Nothing, or Nothing over "", is treated as no change. A value that differs
             ' only by surrounding spaces is treated as a change.
             If _SpecialSentenceProvision3 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The length is measured before trimming, so padding counts toward the
                 ' 50-character limit.
                 If Value.Length > 50 Then
@@ -390,6 +393,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' The equality test uses Visual Basic string rules, so Nothing matches "" and neither
             ' assignment does any work.
             If _SpecialSentenceProvision4 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' A 50-character value passes and a 51-character value throws, whatever whitespace
                 ' it contains.
                 If Value.Length > 50 Then
@@ -483,6 +487,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' Nothing and "" compare equal, so switching between them is ignored. A trailing-space
             ' variant of the stored code is not ignored.
             If _SpecialSentenceProvision5 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The 50 here and MaxLength:=50 in the attribute describe the same limit and must
                 ' change together.
                 If Value.Length > 50 Then
@@ -574,6 +579,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' Visual Basic string inequality treats Nothing and "" as the same value, so moving
             ' between them runs none of the steps below.
             If _SpecialSentenceProvision6 <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Leading and trailing spaces count toward the limit because the check runs before
                 ' Trim.
                 If Value.Length > 50 Then

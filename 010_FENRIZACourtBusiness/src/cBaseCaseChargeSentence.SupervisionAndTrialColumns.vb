@@ -37,6 +37,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' while the field holds "" is not a change: nothing is checked, recorded or
             ' raised.
             If _SpecialSentenceProvision7 <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length check runs on the untrimmed text, before the trim and before
                 ' ValueChanged. Leading and trailing spaces count toward the 50. For example,
                 ' 48 characters plus three trailing spaces is 51, so it throws here even
@@ -288,6 +289,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' The trial type is held as text, not as an integer, so " 2 " is stored as "2"
             ' after the trim. The codes in the description are not enforced by this setter.
             If _TrialType <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("TrialType", _TrialType, value)
                 _TrialType = value.Trim
@@ -305,6 +307,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' The verdict code is not checked against tblLookup. Trim does not change case, so
             ' "g" is stored as "g" and not as "G".
             If _VerdictTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("VerdictTypeCode", _VerdictTypeCode, value)
                 _VerdictTypeCode = value.Trim
@@ -322,6 +325,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' The appearance code is text, so "4" and "04" are stored as different values. The
             ' listed codes are not enforced here.
             If _AppearanceTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("AppearanceTypeCode", _AppearanceTypeCode, value)
                 _AppearanceTypeCode = value.Trim
@@ -339,6 +343,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' This property and LicenseRestrictedCode are separate columns. Setting one never
             ' updates the other.
             If _DLRestrictedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("DLRestrictedCode", _DLRestrictedCode, value)
                 _DLRestrictedCode = value.Trim
@@ -357,6 +362,7 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' This setter is independent of DLRestrictedCode, and each code is stored exactly
             ' as trimmed.
             If _LicenseRestrictedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("LicenseRestrictedCode", _LicenseRestrictedCode, value)
                 _LicenseRestrictedCode = value.Trim

@@ -22,6 +22,7 @@ Public Class TextFieldClearTests
 
   <Theory>
   <InlineData(GetType(cCaseChargeRecommendation), "CourtOffenseActivity", "TextField1", "CourtChargeStatus")>
+  <InlineData(GetType(cCaseChargeSentence), "ConfinementTypeCode", "DLActionCode", "SentenceAction")>
   <InlineData(GetType(cCheckApproval), "Comment", "Status")>
   <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants")>
   <InlineData(GetType(cDocumentTemplateVersion), "Title")>
