@@ -34,6 +34,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' counts as no change. Trailing spaces do count. With "ABC" stored, assigning "ABC
             ' " passes this test, is logged and raises the event, yet Trim stores "ABC" again.
             If _TrooperUnit <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is tested on the untrimmed value. For example, 48 characters plus
                 ' three trailing spaces (51) throws, even though the trimmed text would fit in
                 ' 50.
@@ -93,6 +94,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _DUILicenseNotSurrenderedReason <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The same untrimmed-length rule applies. The exception fires before
                 ' ValueChanged, so a too-long reason leaves the stored one unchanged.
                 If value.Length > 255 Then
@@ -147,6 +149,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _DUITemporaryPermitNotEligibleReason <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -176,6 +179,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Nothing and "" compare equal here, so clearing an office that was never set
             ' raises no event.
             If _DUIBAROffice <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -297,6 +301,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _IssueAgencyType <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' One character fits. A lone space passes this check and is stored as "" after
                 ' Trim, which then compares equal to Nothing on the next assignment.
                 If value.Length > 1 Then
@@ -323,6 +328,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _IssueAgencyCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Two characters at most. The check uses the raw length, so " AB" (three
                 ' characters) throws even though the trimmed "AB" would fit.
                 If value.Length > 2 Then
@@ -353,6 +359,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _DayOfWeek <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Up to four characters are accepted before trimming. Padding counts toward
                 ' the four.
                 If value.Length > 4 Then
@@ -406,6 +413,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _Telephone <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -500,6 +508,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _Filler <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -550,6 +559,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _CourtCity <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -574,6 +584,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _CourtState <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -602,6 +613,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _CourtZip <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -654,6 +666,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' If the old and new text differ only by trailing spaces, the event still fires,
             ' even though the stored value ends up the same.
             If _Status <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -682,6 +695,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _FormVersion <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If
@@ -710,6 +724,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _LaserInfo1 <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' With 99 characters of text plus two spaces (101), this throws even though
                 ' Trim would leave 99.
                 If value.Length > 100 Then
@@ -739,6 +754,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(value As String)
             If _LaserInfo2 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 100 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 100, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 End If

@@ -29,12 +29,13 @@ Partial Public MustInherit Class cBaseCitationImport
             ' both run even though "abc" is stored again. A repeated value exits before the
             ' length check, so it never throws.
             If _Misc = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' The limit is checked on the untrimmed input, so surrounding spaces count. A
             ' 95-character code followed by 10 spaces has length 105 and throws, even though
             ' the trimmed 95 characters would fit. Keep this number in step with MaxLength in
             ' the DBColumn attribute above. Inside a setter GetCurrentMethod reports the
             ' accessor name, "set_Misc", not "Misc". A Nothing value that differs from the
-            ' stored one fails here with NullReferenceException before anything is recorded.
+            ' stored one is measured here as an empty string.
             If Value.Length > 100 Then Throw New MaxLengthExceededException(Value, 100, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ' ValueChanged runs before the assignment so that it still sees the previous
             ' value. It receives the untrimmed input, which can differ from what ends up
@@ -119,6 +120,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _Citation = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' Citation allows 500 characters, measured before trimming.
             If Value.Length > 500 Then Throw New MaxLengthExceededException(Value, 500, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Citation", _Citation, Value)
@@ -161,6 +163,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _GPSLatitude = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > 500 Then Throw New MaxLengthExceededException(Value, 500, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("GPSLatitude", _GPSLatitude, Value)
             _GPSLatitude = Value.Trim
@@ -182,6 +185,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _GPSLongitude = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             If Value.Length > 500 Then Throw New MaxLengthExceededException(Value, 500, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("GPSLongitude", _GPSLongitude, Value)
             _GPSLongitude = Value.Trim
@@ -277,6 +281,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _SpeedMeasuringDevice = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' The 100-character limit applies to the input before trimming.
             If Value.Length > 100 Then Throw New MaxLengthExceededException(Value, 100, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("SpeedMeasuringDevice", _SpeedMeasuringDevice, Value)
@@ -336,6 +341,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _CitationTifImageFilePath = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' A path of exactly 1500 characters passes; 1501 throws.
             If Value.Length > 1500 Then Throw New MaxLengthExceededException(Value, 1500, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("CitationTifImageFilePath", _CitationTifImageFilePath, Value)
@@ -380,6 +386,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _ArrestingCaseNumber = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' 50 characters, counted before trimming.
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("ArrestingCaseNumber", _ArrestingCaseNumber, Value)
@@ -435,6 +442,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _CitationOtherImageFilePath = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' The same 1500 limit as CitationTifImageFilePath; keep the two in step if the
             ' column changes.
             If Value.Length > 1500 Then Throw New MaxLengthExceededException(Value, 1500, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -455,6 +463,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _VehicleModel = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' 50 characters, counted before trimming, the same as ArrestingCaseNumber.
             If Value.Length > 50 Then Throw New MaxLengthExceededException(Value, 50, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("VehicleModel", _VehicleModel, Value)
@@ -474,6 +483,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _ComplaintNumber = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' 100 characters, counted before trimming.
             If Value.Length > 100 Then Throw New MaxLengthExceededException(Value, 100, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("ComplaintNumber", _ComplaintNumber, Value)
@@ -493,6 +503,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _Trooper2Rank = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' All second-officer text fields share the 255-character limit, checked on the
             ' untrimmed input.
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -513,6 +524,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _Officer2FirstName = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' 255 characters, counted before trimming, as for the other second-officer fields.
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Officer2FirstName", _Officer2FirstName, Value)
@@ -532,6 +544,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _Officer2MiddleName = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' An empty middle name is valid. Assigning "" while the field is Nothing exits
             ' early, so the field can stay Nothing.
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -552,6 +565,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _Officer2LastName = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' 255 characters, counted before trimming.
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)
             ValueChanged("Officer2LastName", _Officer2LastName, Value)
@@ -571,6 +585,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _Officer2BadgeNumber = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' Badge numbers are held as text, so leading zeros are kept. Only surrounding
             ' spaces are removed.
             If Value.Length > 255 Then Throw New MaxLengthExceededException(Value, 255, GetTableName(), System.Reflection.MethodBase.GetCurrentMethod.Name)

@@ -27,8 +27,9 @@ Partial Public MustInherit Class cBaseCitationImport
             ' It is recorded with the untrimmed value and raises PhoneChanged even though the
             ' stored text ends up the same. VB string "<>" treats Nothing as equal to "", so
             ' assigning Nothing over an empty value does nothing. Over a non-empty value,
-            ' Nothing goes on to value.Length.
+            ' Nothing goes on as an empty string.
             If _Phone <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked before trimming. A 256-character value made of 250
                 ' characters and six trailing spaces is rejected, although it would store as
                 ' 250 characters. The throw comes before ValueChanged and the assignment, so a
@@ -90,6 +91,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _CaseNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -141,6 +143,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _CheckDigit <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -163,6 +166,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _StateStatuteNum <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -185,6 +189,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _JurisdictionNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -235,6 +240,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' "A" is still recorded as a change because the comparison uses the untrimmed
             ' value.
             If _UpdateType <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -283,6 +289,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _UnableToProcessReason <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -305,6 +312,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _ParkingMeterNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -370,6 +378,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _ViolationCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If (value.Length > 255) Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 End If
@@ -504,6 +513,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If _VehicleTrailerTagNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' This column's limit is 50, not the 255 used by the other text columns. The
                 ' check, the exception argument and the DBColumn MaxLength have to change
                 ' together. The setter only trims and does not remove hyphens, so the "no

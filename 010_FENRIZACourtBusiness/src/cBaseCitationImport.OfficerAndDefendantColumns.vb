@@ -31,6 +31,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' one. Assigning "B12 " over a stored "B12" therefore counts as a change every
             ' time, even though the stored text stays "B12".
             If Me._OfficerBadgeNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The 255 limit matches MaxLength in the DBColumn attribute above, so change
                 ' both together. The check runs before trimming: 250 characters plus 10
                 ' trailing spaces (260) is rejected, although it would have stored as 250.
@@ -65,6 +66,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Same order as OfficerBadgeNumber: compare the raw value, check its length,
             ' record it, store it trimmed, then signal.
             If Me._Officer2IDNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Rejects before ValueChanged runs, so an over-long ID leaves no trace in the
                 ' change record.
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -89,6 +91,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' Nothing and "" compare equal here, so clearing an unset name is not a change.
             If Me._Officer2Name <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Officer2Name", Me._Officer2Name, value)
                 ' Trim removes leading and trailing white space only. Inner spaces between
@@ -112,6 +115,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The third officer's fields follow the same rules as the second officer's. No
             ' check ties them to the second officer's being filled.
             If Me._Officer3IDNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Officer3IDNumber", Me._Officer3IDNumber, value)
                 Me._Officer3IDNumber = value.Trim
@@ -131,6 +135,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal value As String)
             If Me._Officer3Name <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ' The untrimmed value is what ValueChanged sees, even though the field gets
                 ' the trimmed one.
@@ -154,6 +159,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' A trailing space alone makes this test true, because the comparison happens
             ' before trimming.
             If Me._OfficerFirstName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("OfficerFirstName", Me._OfficerFirstName, value)
                 ' The stored first name is trimmed; the value passed to ValueChanged above is
@@ -176,6 +182,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' An empty middle name is allowed; only length above 255 is rejected.
             If Me._OfficerMiddleName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("OfficerMiddleName", Me._OfficerMiddleName, value)
                 Me._OfficerMiddleName = value.Trim
@@ -196,6 +203,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' Length is measured before trimming, so surrounding spaces count toward the 255.
             If Me._OfficerLastName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("OfficerLastName", Me._OfficerLastName, value)
                 Me._OfficerLastName = value.Trim
@@ -218,6 +226,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' OfficerLastName. This setter does not split the text into them, and their
             ' setters do not rebuild it.
             If Me._OfficerName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("OfficerName", Me._OfficerName, value)
                 Me._OfficerName = value.Trim
@@ -240,6 +249,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' Setting the same first name again does nothing: no change record and no event.
             If Me._FirstName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("FirstName", Me._FirstName, value)
                 ' Case is kept as given. Trim changes only surrounding white space, so "ann "
@@ -262,6 +272,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' Same rules as FirstName: raw comparison, raw length check, trimmed storage.
             If Me._MiddleName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("MiddleName", Me._MiddleName, value)
                 Me._MiddleName = value.Trim
@@ -283,6 +294,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The event below is skipped while _bSuppressDirty is set, but ValueChanged still
             ' runs.
             If Me._LastName <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("LastName", Me._LastName, value)
                 Me._LastName = value.Trim
@@ -304,6 +316,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The suffix is free text up to 255 characters. Nothing here limits it to a fixed
             ' set of values.
             If Me._Suffix <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Suffix", Me._Suffix, value)
                 Me._Suffix = value.Trim
@@ -325,6 +338,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' One address line holds the whole street address here; the 255 limit applies to
             ' it before trimming.
             If Me._Address1 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Address1", Me._Address1, value)
                 Me._Address1 = value.Trim
@@ -345,6 +359,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' A city made only of spaces passes the length check and is stored as "".
             If Me._City <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("City", Me._City, value)
                 Me._City = value.Trim
@@ -366,6 +381,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Trimming does not change case: " tx " is stored as "tx", not "TX". Any code is
             ' accepted up to 255 characters.
             If Me._State <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("State", Me._State, value)
                 Me._State = value.Trim
@@ -387,6 +403,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The ZIP is kept as text, so leading zeros survive. For example, " 01234 " is
             ' stored as "01234".
             If Me._Zip <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Zip", Me._Zip, value)
                 Me._Zip = value.Trim
@@ -408,6 +425,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Gender is free text. No code list is enforced here, only the 255-character
             ' limit.
             If Me._Gender <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Gender", Me._Gender, value)
                 Me._Gender = value.Trim
@@ -428,6 +446,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' As with Gender, any text up to 255 characters is accepted and trimmed.
             If Me._Race <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Race", Me._Race, value)
                 Me._Race = value.Trim
@@ -474,6 +493,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Stored as text, so any separators the caller includes are kept. Only surrounding
             ' white space is removed.
             If Me._SSN <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("SSN", Me._SSN, value)
                 ' No format check runs here. Any string up to 255 characters before trimming
@@ -497,6 +517,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Height is text, not a number, so no range check applies. Any form the caller
             ' uses is kept.
             If Me._Height <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Height", Me._Height, value)
                 Me._Height = value.Trim
@@ -518,6 +539,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Weight is text as well. "180" and " 180 " compare as different here, but both
             ' store as "180".
             If Me._Weight <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("Weight", Me._Weight, value)
                 Me._Weight = value.Trim
@@ -538,6 +560,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' Free text up to 255 characters, trimmed on store.
             If Me._EyeColor <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("EyeColor", Me._EyeColor, value)
                 Me._EyeColor = value.Trim
@@ -558,6 +581,7 @@ Partial Public MustInherit Class cBaseCitationImport
         Set(ByVal value As String)
             ' Same rules as EyeColor.
             If Me._HairColor <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("HairColor", Me._HairColor, value)
                 Me._HairColor = value.Trim
@@ -601,6 +625,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The licence state is independent of State above. Setting one never changes the
             ' other.
             If Me._DriversLicenseState <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("DriversLicenseState", Me._DriversLicenseState, value)
                 Me._DriversLicenseState = value.Trim
@@ -622,6 +647,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The licence number is accepted whether or not InPossOfLicense is set. No check
             ' links the two here.
             If Me._DriversLicenseNumber <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 255 Then Throw New MaxLengthExceededException(value, 255, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
                 ValueChanged("DriversLicenseNumber", Me._DriversLicenseNumber, value)
                 ' Inner spaces or dashes in the number are kept. Only leading and trailing

@@ -25,6 +25,7 @@ Partial Public MustInherit Class cBaseCitationImport
 			' "B" passes this test, reaches ValueChanged and raises the event, even though the
 			' stored text stays "B".
 			If _DriversLicenseClass <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The limit is checked before trimming. For example, 250 characters followed
 				' by 6 spaces (256) is rejected even though the trimmed text would fit. The
 				' 255 here repeats MaxLength in the DBColumn attribute, so change both
@@ -60,6 +61,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleType <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -99,6 +101,7 @@ Partial Public MustInherit Class cBaseCitationImport
 			' VehicleYear is plain text. Any string up to 255 characters is accepted, with no
 			' check that it is a year.
 			If _VehicleYear <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -117,6 +120,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleMake <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -135,6 +139,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleStyle <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -153,6 +158,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleColor <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -173,6 +179,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleOwner <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -191,6 +198,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleAddress <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -209,6 +217,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleTagNumber <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -227,6 +236,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _VehicleState <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -246,6 +256,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		Set(value As String)
 			' Like VehicleYear, this is plain text with no check that it is a year.
 			If _VehicleTagExpirationYear <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -264,6 +275,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _ViolationLocation <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -282,6 +294,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _StatuteNumber <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -300,6 +313,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _StatuteDescription <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -320,6 +334,7 @@ Partial Public MustInherit Class cBaseCitationImport
 			' ActualSpeed and PostedSpeed are text. No numeric check is made here, and the two
 			' are never compared with each other.
 			If _ActualSpeed <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -338,6 +353,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _PostedSpeed <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -374,6 +390,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _UCRCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -392,6 +409,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _MileNo <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -410,6 +428,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _RoadCd <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -477,6 +496,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _CourtHouse <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -495,6 +515,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _CourtAddressLine1 <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If
@@ -513,6 +534,7 @@ Partial Public MustInherit Class cBaseCitationImport
 		End Get
 		Set(value As String)
 			If _CourtAddressLine2 <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 255 Then
 					Throw New MaxLengthExceededException(value, 255, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
 				End If

@@ -321,10 +321,10 @@ Partial Public MustInherit Class cBaseCitationImport
             ' text stays "abc". VB string comparison treats Nothing and "" as equal, so
             ' replacing Nothing with "" is not a change.
             If Me._OtherComments <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' The limit is tested on the untrimmed value, so 250 characters plus 10
-                ' trailing spaces throws even though the trimmed text would fit. Length is
-                ' read here, so Value must not be Nothing whenever it differs from the stored
-                ' text.
+                ' trailing spaces throws even though the trimmed text would fit. A Nothing
+                ' Value has become an empty string by the time Length is read here.
                 If Value.Length > 255 Then
                     ' Throwing at this point leaves the field unchanged and skips both
                     ' ValueChanged and the event. Inside a property setter,
@@ -515,6 +515,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If Me._ArrestDeliveredTo <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' This limit must match MaxLength in the attribute above. A longer value
                 ' throws before ValueChanged, so nothing is recorded and the field keeps its
                 ' old text.
@@ -560,6 +561,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If Me._TrooperRank <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Keep this limit equal to the attribute's MaxLength of 50. A value of exactly
                 ' 50 characters passes, and 51 characters throws.
                 If Value.Length > 50 Then
@@ -582,6 +584,7 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If Me._TrooperID <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ' Keep this limit equal to the attribute's MaxLength of 50. The ID is trimmed
                 ' when stored, so " 1234 " is kept as "1234".
                 If Value.Length > 50 Then

@@ -24,7 +24,7 @@ Public Class TextFieldClearTests
   <InlineData(GetType(cCaseChargeRecommendation), "CourtOffenseActivity", "TextField1", "CourtChargeStatus")>
   <InlineData(GetType(cCaseChargeSentence), "ConfinementTypeCode", "DLActionCode", "SentenceAction")>
   <InlineData(GetType(cCheckApproval), "Comment", "Status")>
-  <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants")>
+  <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants", "Phone", "Misc", "Officer2Name")>
   <InlineData(GetType(cDocumentTemplateVersion), "Title")>
   <InlineData(GetType(cJailBookingDocument), "DocketCode")>
   <InlineData(GetType(cJALVEVIA), "CitationNumber")>
