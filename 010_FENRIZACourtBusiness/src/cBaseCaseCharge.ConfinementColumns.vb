@@ -49,9 +49,10 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(ByVal Value As String)
             ' There is no length check here because this column's MaxLength is -1 rather than a
-            ' fixed size. Value.Trim below needs a non-Nothing string whenever the stored notes
-            ' are not empty.
+            ' fixed size. Nothing over stored notes that are not empty is stored as an empty
+            ' string.
             If _SentenceNotes <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ValueChanged("SentenceNotes", _SentenceNotes, Value)
                 ' Notes are stored trimmed, so leading and trailing blank lines or spaces typed
                 ' into the notes are dropped.

@@ -63,8 +63,9 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(value As String)
             ' A Nothing value returns early only when the stored text is empty. Otherwise it
-            ' passes this check, and value.Trim below throws NullReferenceException.
+            ' passes this check and clears the text to an empty string.
             If _CourtStatuteModifiedReason = value Then Return
+            If value Is Nothing Then value = String.Empty
             ValueChanged("CourtStatuteModifiedReason", _CourtStatuteModifiedReason, value)
             ' Trim removes leading and trailing whitespace, so a value that is only spaces is
             ' stored as "".
@@ -85,9 +86,10 @@ Partial Public MustInherit Class cBaseCaseCharge
             Return _InitialEssentialFacts
         End Get
         Set(value As String)
-            ' As with the other unchecked text setters, Nothing is harmless only when the stored
-            ' text is empty. Otherwise value.Trim throws.
+            ' As with the other unchecked text setters, Nothing returns here only when the stored
+            ' text is empty. Otherwise it clears the text to an empty string.
             If _InitialEssentialFacts = value Then Return
+            If value Is Nothing Then value = String.Empty
             ValueChanged("InitialEssentialFacts", _InitialEssentialFacts, value)
             _InitialEssentialFacts = value.Trim
             If Not _bSuppressDirty Then RaiseEvent InitialEssentialFactsChanged(Me, EventArgs.Empty)
@@ -105,6 +107,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(value As String)
             If _ProsecutorEssentialFacts = value Then Return
+            If value Is Nothing Then value = String.Empty
             ValueChanged("ProsecutorEssentialFacts", _ProsecutorEssentialFacts, value)
             _ProsecutorEssentialFacts = value.Trim
             If Not _bSuppressDirty Then RaiseEvent ProsecutorEssentialFactsChanged(Me, EventArgs.Empty)
@@ -122,6 +125,7 @@ Partial Public MustInherit Class cBaseCaseCharge
         End Get
         Set(value As String)
             If _CourtEssentialFacts = value Then Return
+            If value Is Nothing Then value = String.Empty
             ValueChanged("CourtEssentialFacts", _CourtEssentialFacts, value)
             _CourtEssentialFacts = value.Trim
             If Not _bSuppressDirty Then RaiseEvent CourtEssentialFactsChanged(Me, EventArgs.Empty)

@@ -201,9 +201,10 @@ Partial Public MustInherit Class cBaseCaseCharge
             ' spaces counts as a change. With "E1" stored, setting "E1 " passes "E1" and "E1 "
             ' to ValueChanged and raises the event, yet "E1" is stored again.
             If _OBTSErrorMessages <> value Then
+                If value Is Nothing Then value = String.Empty
                 Me.ValueChanged("OBTSErrorMessages", _OBTSErrorMessages, value)
-                ' Pass "" rather than Nothing to clear the text. VB string comparison treats
-                ' Nothing as equal to "", but Trim on Nothing fails.
+                ' Nothing clears the text as "" does. VB string comparison treats Nothing as
+                ' equal to "", and a differing Nothing was turned into "" above.
                 _OBTSErrorMessages = value.Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent OBTSErrorMessagesChanged(Me, EventArgs.Empty)

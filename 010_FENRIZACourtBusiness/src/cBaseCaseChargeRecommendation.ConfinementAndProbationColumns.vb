@@ -122,10 +122,11 @@ Partial Public MustInherit Class cBaseCaseChargeRecommendation
             ' This field has no length check. The column carries MaxLength -1, and the setter
             ' passes notes of any length on to ValueChanged and the field.
             If _SentenceNotes <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ValueChanged("SentenceNotes", _SentenceNotes, Value)
-                ' With no length check ahead of it, a Nothing value over non-empty notes fails
-                ' here at Trim. By then ValueChanged has already recorded the change, but the
-                ' field keeps its old notes and no event is raised.
+                ' A Nothing value over non-empty notes arrives here as an empty string, so
+                ' ValueChanged records the change, the notes are cleared and the event is
+                ' raised.
                 _SentenceNotes = Value.Trim
                 If Not _bSuppressDirty Then RaiseEvent SentenceNotesChanged(Me, System.EventArgs.Empty)
             End If

@@ -417,10 +417,10 @@ Partial Public MustInherit Class cBaseCaseChargeSentence
             ' This is the only text field here with no length check. Its column MaxLength is
             ' -1.
             If _SentenceNotes <> Value Then
+                If Value Is Nothing Then Value = String.Empty
                 ValueChanged("SentenceNotes", _SentenceNotes, Value)
-                ' With no length check, Value.Trim is the first use of Value. Setting Nothing
-                ' over existing notes therefore throws here, after ValueChanged has already
-                ' been called with Nothing.
+                ' Setting Nothing over existing notes arrives here as an empty string, so
+                ' ValueChanged is called with "" and the notes are cleared.
                 _SentenceNotes = Value.Trim
                 If Not _bSuppressDirty Then
                     RaiseEvent SentenceNotesChanged(Me, EventArgs.Empty)

@@ -282,6 +282,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' There is no length test between the equality check and ValueChanged, unlike the
             ' bounded string fields.
             If _ImportErrors <> value Then
+                If value Is Nothing Then value = String.Empty
                 Me.ValueChanged("ImportErrors", _ImportErrors, value)
                 _ImportErrors = value.Trim
 
@@ -785,6 +786,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' The same untrimmed comparison applies. Re-assigning stored comments with
             ' trailing spaces added still raises OfficerCommentsChanged.
             If _OfficerComments <> value Then
+                If value Is Nothing Then value = String.Empty
                 Me.ValueChanged("OfficerComments", _OfficerComments, value)
                 _OfficerComments = value.Trim
 

@@ -60,9 +60,10 @@ Partial Public MustInherit Class cBaseCitationImport
         End Get
         Set(ByVal Value As String)
             If _CaseFacts = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ' MaxLength -1 marks an unlimited column, so this setter has no length check. A
-            ' differing Nothing gets past the comparison and is passed to ValueChanged, and
-            ' then the Trim call below throws NullReferenceException.
+            ' differing Nothing gets past the comparison as an empty string, is passed to
+            ' ValueChanged as such, and clears the text.
             ValueChanged("CaseFacts", _CaseFacts, Value)
             ' Trim removes white space only at the two ends, so line breaks inside the text
             ' are kept.
@@ -84,6 +85,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Same pattern as CaseFacts: unlimited length, trimmed at both ends, no length
             ' check.
             If _OfficerNotes = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ValueChanged("OfficerNotes", _OfficerNotes, Value)
             _OfficerNotes = Value.Trim
             If _bSuppressDirty = False Then RaiseEvent OfficerNotesChanged(Me, EventArgs.Empty)
@@ -103,6 +105,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Unlimited length like CaseFacts; only leading and trailing white space is
             ' removed.
             If _AddCitDetails = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ValueChanged("AddCitDetails", _AddCitDetails, Value)
             _AddCitDetails = Value.Trim
             If _bSuppressDirty = False Then RaiseEvent AddCitDetailsChanged(Me, EventArgs.Empty)
@@ -142,6 +145,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Unlimited length like CaseFacts; only leading and trailing white space is
             ' removed.
             If _CitDetails = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ValueChanged("CitDetails", _CitDetails, Value)
             _CitDetails = Value.Trim
             If _bSuppressDirty = False Then RaiseEvent CitDetailsChanged(Me, EventArgs.Empty)
@@ -367,6 +371,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' There is no length limit here; the same Nothing rules as the other unlimited
             ' text fields apply.
             If _MultipleCharges = value Then Exit Property
+            If Value Is Nothing Then Value = String.Empty
             ValueChanged("MultipleCharges", _MultipleCharges, Value)
             ' Trim acts on the whole string, not on each charge between the "~|~" separators:
             ' " A ~|~ B " is stored as "A ~|~ B". A value made only of spaces is stored as "".

@@ -217,6 +217,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' can differ from what arrived. As with the other text setters, Nothing is only
             ' ignored when the stored text is empty.
             If _RawImportData <> value Then
+                If value Is Nothing Then value = String.Empty
                 ValueChanged("RawImportData", _RawImportData, value)
                 _RawImportData = value.Trim
                 If Not _bSuppressDirty Then
@@ -359,6 +360,7 @@ Partial Public MustInherit Class cBaseCitationImport
             ' Comments is also declared with MaxLength -1, so it skips the length check the
             ' bounded text columns get, and is only trimmed.
             If _Comments <> value Then
+                If value Is Nothing Then value = String.Empty
                 ValueChanged("Comments", _Comments, value)
                 _Comments = value.Trim
                 If Not _bSuppressDirty Then

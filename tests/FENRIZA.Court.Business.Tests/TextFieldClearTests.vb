@@ -21,10 +21,10 @@ Public Class TextFieldClearTests
   End Sub
 
   <Theory>
-  <InlineData(GetType(cCaseChargeRecommendation), "CourtOffenseActivity", "TextField1", "CourtChargeStatus")>
-  <InlineData(GetType(cCaseChargeSentence), "ConfinementTypeCode", "DLActionCode", "SentenceAction")>
+  <InlineData(GetType(cCaseChargeRecommendation), "CourtOffenseActivity", "TextField1", "CourtChargeStatus", "SentenceNotes")>
+  <InlineData(GetType(cCaseChargeSentence), "ConfinementTypeCode", "DLActionCode", "SentenceAction", "SentenceNotes")>
   <InlineData(GetType(cCheckApproval), "Comment", "Status")>
-  <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants", "Phone", "Misc", "Officer2Name")>
+  <InlineData(GetType(cCitationImport), "Trooper2ID", "Trooper2Unit", "AdditionalDefendants", "Phone", "Misc", "Officer2Name", "CaseFacts")>
   <InlineData(GetType(cDocumentTemplateVersion), "Title")>
   <InlineData(GetType(cJailBookingDocument), "DocketCode")>
   <InlineData(GetType(cJALVEVIA), "CitationNumber")>
@@ -73,13 +73,16 @@ Public Class TextFieldClearTests
     charge.SAOCaseNumber = "ABC"
     charge.TextField1 = "ABC"
     charge.TrialType = "ABC"
+    charge.SentenceNotes = "ABC"
 
     charge.SAOCaseNumber = Nothing
     charge.TextField1 = Nothing
     charge.TrialType = Nothing
+    charge.SentenceNotes = Nothing
     Assert.Equal("", charge.SAOCaseNumber)
     Assert.Equal("", charge.TextField1)
     Assert.Equal("", charge.TrialType)
+    Assert.Equal("", charge.SentenceNotes)
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
