@@ -16,7 +16,7 @@ namespace BenchmarkWeb.Tests
     /// </summary>
     public class JobTests
     {
-        private static string Digest(int id) => Helpers.Helpers.GetDigest(null, id.ToString());
+        internal static string Digest(int id) => Helpers.Helpers.GetDigest(null, id.ToString());
 
         [Fact]
         public void A_quick_search_by_a_user_whose_role_lacks_the_right_is_sent_to_access_denied()

@@ -1,14 +1,13 @@
 using System.Linq;
 using BenchmarkWeb.Controllers;
 using Xunit;
+using static BenchmarkWeb.Tests.JobTests;
 
 namespace BenchmarkWeb.Tests
 {
     /// <summary>More of the site's jobs, as in <see cref="JobTests"/>: each id an action acts on comes with its own digest.</summary>
     public class JobTests7
     {
-        private static string Digest(int id) => Helpers.Helpers.GetDigest(null, id.ToString());
-
         [Fact]
         public void A_document_template_is_opened_for_editing_only_with_the_digest_of_its_id()
         {
