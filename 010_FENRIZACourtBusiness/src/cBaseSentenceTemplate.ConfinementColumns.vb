@@ -27,6 +27,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 			' trimmed stored one, so "ABC " against a stored "ABC" counts as a change: the rest of
 			' the setter runs and "ABC" is stored again.
 			If _CourtOffenseActivity <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The limit is checked before trimming, so 48 characters plus 3 trailing spaces
 				' (51 in all) are rejected even though the trimmed text would fit. Because the
 				' check comes first, a value that is too long leaves both the field and the change
@@ -81,6 +82,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _SentenceStatusCaseNumber <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 50 Then
 					Throw New MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If
@@ -120,9 +122,10 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _SentenceNotes <> value Then
+				If value Is Nothing Then value = String.Empty
 				ValueChanged("SentenceNotes", _SentenceNotes, value)
-				' Trim is called on the incoming value, so it must not be Nothing unless the
-				' stored notes are empty, in which case the comparison above returns first.
+				' Trim is called on the incoming value; Nothing was turned into an empty string
+				' above, so it clears the notes.
 				_SentenceNotes = value.Trim
 				If Not _bSuppressDirty Then
 					RaiseEvent SentenceNotesChanged(Me, EventArgs.Empty)
@@ -141,6 +144,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _MinConfinementCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 50 Then
 					Throw New MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If
@@ -160,6 +164,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _MaxConfinementCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 50 Then
 					Throw New MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If
@@ -284,6 +289,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _ConfinementTypeCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 50 Then
 					Throw New MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If
@@ -355,6 +361,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _CreditTimeServedCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 50 Then
 					Throw New MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If
@@ -434,6 +441,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _ProbationTypeCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 20 Then
 					Throw New MaxLengthExceededException(value, 20, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If
@@ -453,6 +461,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		End Get
 		Set(ByVal value As String)
 			If _ProbationLengthCode <> value Then
+				If value Is Nothing Then value = String.Empty
 				If value.Length > 50 Then
 					Throw New MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod.Name)
 				End If

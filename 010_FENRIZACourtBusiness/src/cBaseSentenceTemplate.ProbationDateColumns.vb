@@ -62,8 +62,9 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             ' Nothing compares equal to an empty string here, so setting Nothing on an empty plea
-            ' does nothing. On a non-empty plea, the next line's value.Length throws instead.
+            ' does nothing. On a non-empty plea, the next line stores it as an empty string.
             If _CourtFinalPlea <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit is checked before trimming, so 48 characters plus three trailing
                 ' spaces (51) is rejected even though the trimmed text would fit.
                 If value.Length > 50 Then Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -110,6 +111,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _ProbationConditions <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' As with the plea, the 500-character check applies to the untrimmed value.
                 If value.Length > 500 Then Throw New ElvaRo.MaxLengthExceededException(value, 500, GetTableName, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 ValueChanged("ProbationConditions", _ProbationConditions, value)

@@ -49,6 +49,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
             ' treated as a change: it is recorded and signalled even though the trimmed value
             ' stored is still "2".
             If _DLActionCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The limit applies before trimming. 48 characters plus 3 trailing spaces (51)
                 ' throws even though the trimmed text would fit. On a throw the field, the change
                 ' record and the event are all left as they were.
@@ -81,6 +82,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
             ' Same rules as DLActionCode: raw comparison, a 50-character limit checked before
             ' trimming, the untrimmed value recorded and the trimmed value stored.
             If _LicenseSuspendedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -229,6 +231,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
             ' Same rules as DLActionCode: raw comparison, a 50-character limit checked before
             ' trimming, the untrimmed value recorded and the trimmed value stored.
             If _SentenceProvision1 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -249,6 +252,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         Set(ByVal value As String)
             ' Same rules as SentenceProvision1.
             If _SentenceProvision2 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -269,6 +273,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         Set(ByVal value As String)
             ' Same rules as SentenceProvision1.
             If _SentenceProvision3 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -288,6 +293,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         Set(ByVal value As String)
             ' Same rules as SentenceProvision1.
             If _SentenceProvision4 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -308,6 +314,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         Set(ByVal value As String)
             ' Same rules as SentenceProvision1.
             If _SentenceProvision5 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -333,6 +340,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
             ' Same rules as DLActionCode: raw comparison, a 50-character limit checked before
             ' trimming, the untrimmed value recorded and the trimmed value stored.
             If _SpecialSentenceProvision1 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else
@@ -356,6 +364,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         Set(ByVal value As String)
             ' Same rules as SpecialSentenceProvision1.
             If _SpecialSentenceProvision2 <> value Then
+                If value Is Nothing Then value = String.Empty
                 If value.Length > 50 Then
                     Throw New ElvaRo.MaxLengthExceededException(value, 50, Me.GetTableName, System.Reflection.MethodInfo.GetCurrentMethod.Name)
                 Else

@@ -33,11 +33,11 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 			' comparison is against the stored text, which has been trimmed. If "F " was set
 			' earlier, "F" is stored, so setting "F " again counts as a change every time.
 			If _SpecialSentenceProvision3 <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The limit is tested on the untrimmed value. A 53-character value made of 48
 				' characters plus 5 spaces is rejected, even though the trimmed text would fit.
-				' Keep 50 equal to MaxLength:=50 in the DBColumn attribute above. If value is
-				' Nothing while the stored text is not empty, .Length throws a
-				' NullReferenceException here, before anything is reported or stored.
+				' Keep 50 equal to MaxLength:=50 in the DBColumn attribute above. A Nothing value
+				' arrives here as the empty string set on the line above, so it clears the slot.
 				If value.Length > 50 Then
 					' Inside a property setter the current method name is
 					' "set_SpecialSentenceProvision3". The exception is thrown before
@@ -77,8 +77,9 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 			' The same rules apply as in SpecialSentenceProvision3. Nothing and "" compare equal,
 			' and the comparison is against the trimmed stored text.
 			If _SpecialSentenceProvision4 <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The untrimmed length is checked against 50, which must match the DBColumn
-				' MaxLength. Nothing fails here when the stored text is not empty.
+				' MaxLength. Nothing arrives here as an empty string and clears the slot.
 				If value.Length > 50 Then
 					Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod().Name)
 				End If
@@ -107,6 +108,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 		Set(value As String)
 			' Nothing and "" compare equal here, so clearing an unset slot reports nothing.
 			If _SpecialSentenceProvision5 <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The raw length is limited to 50 to match MaxLength:=50. Surrounding spaces count
 				' toward it.
 				If value.Length > 50 Then
@@ -138,8 +140,9 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 			' Nothing and "" compare equal here, and the comparison is against the trimmed stored
 			' text.
 			If _SpecialSentenceProvision6 <> value Then
-				' The raw length is limited to 50 to match MaxLength:=50. A Nothing value fails
-				' here when the stored text is not empty.
+				If value Is Nothing Then value = String.Empty
+				' The raw length is limited to 50 to match MaxLength:=50. A Nothing value arrives
+				' here as an empty string and clears the slot.
 				If value.Length > 50 Then
 					Throw New ElvaRo.MaxLengthExceededException(value, 50, GetTableName, MethodBase.GetCurrentMethod().Name)
 				End If
@@ -169,6 +172,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
 			' Nothing and "" compare equal here, and the comparison is against the trimmed stored
 			' text.
 			If _SpecialSentenceProvision7 <> value Then
+				If value Is Nothing Then value = String.Empty
 				' The raw length is limited to 50 to match MaxLength:=50. Surrounding spaces count
 				' toward it.
 				If value.Length > 50 Then

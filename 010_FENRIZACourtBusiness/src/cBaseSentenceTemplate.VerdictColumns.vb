@@ -72,9 +72,10 @@ Partial Public MustInherit Class cBaseSentenceTemplate
             ' assigning "G " over a stored "G" still counts as a change: it is recorded,
             ' trimmed back to "G" and raises the event. VB string comparison treats Nothing as
             ' equal to an empty string, so Nothing is ignored while the field is empty.
-            ' Otherwise Nothing passes this test and reaches value.Length. Pass an empty
-            ' string to clear the field.
+            ' Otherwise Nothing passes this test and is stored as an empty string, which
+            ' clears the field.
             If _TrialType <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' The length is checked before trimming, so padding counts. For example, 48
                 ' characters plus 3 trailing spaces is 51, and that throws even though the
                 ' trimmed text would fit. The limit of 50 has to stay in step with
@@ -107,6 +108,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _VerdictTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rules as TrialType. An untrimmed length over 50 throws before anything
                 ' is recorded, and only the trimmed code is stored. Nothing here checks the
                 ' code against the Verdict lookup.
@@ -128,6 +130,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _AppearanceTypeCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rules as TrialType. The code is not checked against the AppearanceType
                 ' lookup, so any text up to 50 characters is accepted.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -148,6 +151,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _DLRestrictedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rules as TrialType. This column is separate from LicenseRestrictedCode,
                 ' and setting one leaves the other unchanged.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -168,6 +172,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _LicenseRestrictedCode <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rules as TrialType. Setting this does not touch DLRestrictedCode; the
                 ' two columns are tracked and raise events independently.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -325,6 +330,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _Commitment <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rules as TrialType. The untrimmed length is checked against 50 before
                 ' the change is recorded.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -345,6 +351,7 @@ Partial Public MustInherit Class cBaseSentenceTemplate
         End Get
         Set(ByVal value As String)
             If _FollowedBy <> value Then
+                If value Is Nothing Then value = String.Empty
                 ' Same rules as TrialType. The value is not checked against the
                 ' 'JuvenileFollowedBy' lookup group here.
                 If value.Length > 50 Then Throw New MaxLengthExceededException(value, 50, GetTableName, System.Reflection.MethodBase.GetCurrentMethod.Name)

@@ -36,7 +36,7 @@ Public Class TextFieldClearTests
   <InlineData(GetType(cRecordingDocumentType), "GrantorCasePartyTypes")>
   <InlineData(GetType(cRenreTia), "CaseNumber")>
   <InlineData(GetType(cRenreTiaDetail), "BidderName")>
-  <InlineData(GetType(cSentenceTemplate), "CourtChargeLevel")>
+  <InlineData(GetType(cSentenceTemplate), "CourtChargeLevel", "CourtOffenseActivity", "SentenceNotes", "CourtFinalPlea", "DLActionCode", "SpecialSentenceProvision3", "TrialType")>
   <InlineData(GetType(cSequenceNumber), "SequenceType")>
   <InlineData(GetType(cService), "ServiceName", "ServiceDescription")>
   <InlineData(GetType(cStatute), "StatuteLongDescription", "Chapter")>
