@@ -229,9 +229,11 @@ Public Overridable Property MergedToPartyID() As Integer
       Return _UnMergeSql
     End Get
     Set(ByVal Value As String)
-      ' The comparison and ValueChanged use the value as given, and the field keeps the trimmed
-      ' text. For example, assigning "x " while "x" is held counts as a change and stores "x".
+      ' The comparison and ValueChanged use the value as given (Nothing as an empty string),
+      ' and the field keeps the trimmed text. For example, assigning "x " while "x" is held
+      ' counts as a change and stores "x".
       If _UnMergeSql <> Value Then
+        If Value Is Nothing Then Value = String.Empty
         ValueChanged("UnMergeSql", _UnMergeSql, Value)
         _UnMergeSql = Value.Trim
         If Not _bSuppressDirty Then RaiseEvent UnMergeSqlChanged(Me, EventArgs.Empty)

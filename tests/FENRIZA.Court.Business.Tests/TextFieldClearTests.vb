@@ -30,6 +30,7 @@ Public Class TextFieldClearTests
   <InlineData(GetType(cJALVEVIA), "CitationNumber")>
   <InlineData(GetType(cMasterGL), "GLCode")>
   <InlineData(GetType(cPackageCaseDocket), "RejectReason")>
+  <InlineData(GetType(cPartyUnMerge), "UnMergeSql")>
   <InlineData(GetType(cPaymentPlanSchedule), "TermType")>
   <InlineData(GetType(cProduct), "ProductName")>
   <InlineData(GetType(cQuerySaveHeader), "SourceTableName")>
