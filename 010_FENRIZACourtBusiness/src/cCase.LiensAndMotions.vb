@@ -33,7 +33,7 @@ Partial Public Class cCase
         colReportObjects.Add("_casejudge", Me.Judge)
         colReportObjects.Add("DEFCasePartyID", Me.CaseParties.GetByPartyIDCasePartyType(Me.FirstDefendantID, Me.CourtType.CasePartyTypeDEF))
         colReportObjects.Add("DEFATTCasePartyID", Me.CaseParties.GetByPartyIDCasePartyType(Me.DefendantAttorneyID, "ATT"))
-        colReportObjects.Add("PLTFCasePartyID", Me.CaseParties.GetByPartyIDCasePartyType(Me.FirstPlaintiffID, Me.CourtType.CasePartyTypeDEF))
+        colReportObjects.Add("PLTFCasePartyID", Me.CaseParties.GetByPartyIDCasePartyType(Me.FirstPlaintiffID, Me.CourtType.CasePartyTypePLTF))
         colReportObjects.Add("PLTFATTCasePartyID", Me.CaseParties.GetByPartyIDCasePartyType(Me.PlaintiffAttorneyID, "ATT"))
         colReportObjects.Add("CLKPartyID", GlobalClass.LoggedInParty)
         Return colReportObjects
