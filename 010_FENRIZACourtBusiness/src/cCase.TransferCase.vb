@@ -132,11 +132,11 @@ Partial Public Class cCase
                     tmpParty.Save()
 
 
-                    tmpPartyID.Add(Me.CaseParties.Item(x).CasePartyID, tmpParty.CasePartyID)
+                    tmpPartyID.Add(Me.CaseParties.Items(x).CasePartyID, tmpParty.CasePartyID)
                     IDList("tblCaseParty").Add(Me.CaseParties.Items(x).CasePartyID, tmpParty.CasePartyID)
                     newCase.CaseParties.Add(tmpParty)
 
-                    Dim cp As cCaseParty = Me.CaseParties.Item(x)
+                    Dim cp As cCaseParty = Me.CaseParties.Items(x)
                     If cp.CasePartyAddresses Is Nothing Then
                         Continue For
                     End If
