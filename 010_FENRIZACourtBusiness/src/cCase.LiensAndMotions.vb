@@ -132,7 +132,7 @@ Partial Public Class cCase
 
         For lienFeeIndex As Integer = 0 To caseLien.CaseLienCaseFees.Count() - 1
             If CaseFees.Contains(caseLien.CaseLienCaseFees.ElementAt(lienFeeIndex).CaseFeeID) Then
-                caseFee = CaseFees(caseLien.CaseLienCaseFees.ElementAt(lienFeeIndex).CaseFeeID)
+                caseFee = CaseFees.Item(caseLien.CaseLienCaseFees.ElementAt(lienFeeIndex).CaseFeeID)
                 ' A plan is collected only once, even when several fees on the lien share it. Fees
                 ' whose ID is not in CaseFees are skipped.
                 If caseFee.PaymentPlanID > 0 AndAlso PaymentPlans.Contains(caseFee.PaymentPlanID) AndAlso Not paymentPlansToVacate.Contains(PaymentPlans(caseFee.PaymentPlanID)) Then
@@ -173,7 +173,7 @@ Partial Public Class cCase
 
         For lienFeeIndex As Integer = 0 To caseLien.CaseLienCaseFees.Count() - 1
             If CaseFees.Contains(caseLien.CaseLienCaseFees.ElementAt(lienFeeIndex).CaseFeeID) Then
-                caseFee = CaseFees(caseLien.CaseLienCaseFees.ElementAt(lienFeeIndex).CaseFeeID)
+                caseFee = CaseFees.Item(caseLien.CaseLienCaseFees.ElementAt(lienFeeIndex).CaseFeeID)
                 vacatedInterest = 0D
 
                 For interestIndex As Integer = 0 To caseFee.CaseFeeInterests.Count() - 1
