@@ -406,7 +406,7 @@ Partial Public Class cCase
     ' ignored.
     Dim oFirstParty As FENRIZA.Court.Business.cCaseParty = NonJudgeCaseParties.FirstOrDefault(
       Function(party)
-        Return party.CasePartyTypeID = partyType
+        Return party.CasePartyType = partyType
       End Function)
     If oFirstParty Is Nothing Then Return New List(Of FENRIZA.Court.Business.cPartyAddress)
     Return oFirstParty.GetAddressesByType(addressType, active)
