@@ -82,7 +82,7 @@ Public Class cCaseHoldingAccount
         'Add fee to pay check payment to MasterGL
         t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.NORMAL)
         'Add Trust Liability fee paired with MasterGL
-        t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.NORMAL)
+        t.AddFeeDetail(Me.GlobalClass.Fees(checkAccount.FeeID), 1, detailAmount, eEntryType.REVERSE)
         t.Save()
         ' Final save in PENDINGCHECK status, done only after every fee detail and the payment are
         ' attached.
