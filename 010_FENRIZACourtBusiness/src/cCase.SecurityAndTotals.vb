@@ -543,7 +543,7 @@ Partial Public Class cCase
 
     Public ReadOnly Property TotalAssessedWaivedAmountForIcpOnly() As Decimal
         Get
-            Return CaseFees.GetTotalAssessedWaivedAmount()
+            Return CaseFees.GetTotalAssessedWaivedAmountForIcpOnly()
         End Get
     End Property
 
