@@ -621,7 +621,7 @@ Public Class cCheck
             End If
 
             ' The amount is written like $1,234.50.
-            commentBuilder.Append(String.Format("COMBINED FROM CheckID={0}, {1}, {2}", ca.CheckID, pCheck.CheckName, pCheck.CheckAmount.ToString("$#,##0.00")))
+            commentBuilder.Append(String.Format("COMBINED FROM CheckID={0}, {1}, {2}", pCheck.CheckID, pCheck.CheckName, pCheck.CheckAmount.ToString("$#,##0.00")))
             ca.Comment = commentBuilder.ToString
 
             ca.Save()
