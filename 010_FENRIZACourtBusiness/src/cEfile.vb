@@ -863,7 +863,7 @@ Public Class cEfile
         tCaseEvidence.Evidence.SubmitDate = Me.FACCSubmissionDate
         tCaseEvidence.Evidence.SubmitByPartyID = Me.FilingPartyId
         Dim evidenceType As cEvidenceType = Nothing
-        If (Not String.IsNullOrEmpty(docketCode.TemplateKey)) Then
+        If (docketCode IsNot Nothing AndAlso Not String.IsNullOrEmpty(docketCode.TemplateKey)) Then
             evidenceType = GlobalClass.EvidenceTypes.GetByCode(docketCode.TemplateKey)
         End If
         If (evidenceType IsNot Nothing) Then

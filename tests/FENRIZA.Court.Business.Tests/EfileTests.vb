@@ -1,0 +1,33 @@
+Imports System.Reflection
+Imports FENRIZA.Court.Business
+
+''' <summary>
+''' Accepting an eFile (cEfile): an evidence document whose description matches no docket code
+''' still becomes case evidence, through the FakeSqlServer on 127.0.0.1.
+''' </summary>
+Public Class EfileTests
+  Implements IDisposable
+
+  Private ReadOnly _srv As New FakeSqlServer()
+
+  <Fact>
+  Public Sub EvidenceWithoutADocketCodeIsStillAddedToTheCase()
+    Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    g.Load("Court")
+    AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable) From {
+      {"FROM tblEvidence ", RowOf(GetType(cEvidence), New Dictionary(Of String, Object) From {{"EvidenceID", 42}})}})
+    Dim c As New cCase(g.Database, g)
+    Dim ef As New cEfile(g.Database, g)
+    Dim evidence As MethodInfo = GetType(cEfile).GetMethod("ProcessEFileDocumentEvidence", BindingFlags.NonPublic Or BindingFlags.Instance)
+
+    evidence.Invoke(ef, New Object() {New cEfileDocument(g.Database, g), c, Nothing})
+
+    Assert.Equal(1, c.CaseEvidences.Count)
+  End Sub
+
+  Public Sub Dispose() Implements IDisposable.Dispose
+    _srv.Dispose()
+  End Sub
+
+End Class
