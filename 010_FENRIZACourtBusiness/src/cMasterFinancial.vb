@@ -1002,7 +1002,8 @@ Public Class cMasterFinancial
     ''' <summary>
     ''' Candidates are collected into a list first so that removal does not run while
     ''' Me(-1).Fees is being enumerated. In batch modes each removed fee's amount goes back from
-    ''' NonCase to the parent case's cap, which reverses AddRelatedFeesPerCaseFee.
+    ''' NonCase to the parent case's cap, which reverses AddRelatedFeesPerCaseFee; a parent case
+    ''' no longer on the receipt has no cap to give back.
     ''' </summary>
     Private Sub RemoveAllRelatedFees()
         Dim tFeeThumbs As New List(Of cFeeThumbnail)
@@ -1012,7 +1013,7 @@ Public Class cMasterFinancial
             End If
         Next
         For Each fthumb As cFeeThumbnail In tFeeThumbs
-            If Mode = ReceiptMode.BatchTransaction OrElse Mode = ReceiptMode.EditBatchTransaction Then
+            If (Mode = ReceiptMode.BatchTransaction OrElse Mode = ReceiptMode.EditBatchTransaction) AndAlso Me.ContainsKey(fthumb.RelatedParentObjectCaseID) Then
                 Me.Item(fthumb.RelatedParentObjectCaseID).MaxAmountCanPayOnCaseSilent += fthumb.EffectiveTotalFee
                 Me.Item(fthumb.RelatedParentObjectCaseID).NonCase -= fthumb.EffectiveTotalFee
             End If
@@ -1033,7 +1034,7 @@ Public Class cMasterFinancial
             End If
         Next
         For Each fthumb As cFeeThumbnail In tFeeThumbs
-            If Mode = ReceiptMode.BatchTransaction OrElse Mode = ReceiptMode.EditBatchTransaction Then
+            If (Mode = ReceiptMode.BatchTransaction OrElse Mode = ReceiptMode.EditBatchTransaction) AndAlso Me.ContainsKey(fthumb.RelatedParentObjectCaseID) Then
                 Me.Item(fthumb.RelatedParentObjectCaseID).MaxAmountCanPayOnCaseSilent += fthumb.EffectiveTotalFee
                 Me.Item(fthumb.RelatedParentObjectCaseID).NonCase -= fthumb.EffectiveTotalFee
             End If
@@ -1064,7 +1065,7 @@ Public Class cMasterFinancial
             End If
         Next
         For Each fthumb As cFeeThumbnail In tFeeThumbs
-            If Mode = ReceiptMode.BatchTransaction OrElse Mode = ReceiptMode.EditBatchTransaction Then
+            If (Mode = ReceiptMode.BatchTransaction OrElse Mode = ReceiptMode.EditBatchTransaction) AndAlso Me.ContainsKey(fthumb.RelatedParentObjectCaseID) Then
                 Me.Item(fthumb.RelatedParentObjectCaseID).MaxAmountCanPayOnCaseSilent += fthumb.EffectiveTotalFee
                 Me.Item(fthumb.RelatedParentObjectCaseID).NonCase -= fthumb.EffectiveTotalFee
             End If
