@@ -2546,8 +2546,8 @@ Public Class cPaymentPlan
                                     If duedater >= serviceFeeDueDater Then
                                        'noop
                                     Else 'due date is before the serviceFeeDueDater
-                                       If CNT > 1 AndAlso duedater <= pforecast(CNT - 1).DueDate Then
-                                          duedater = pforecast(CNT - 1).DueDate
+                                       If CNT > 1 AndAlso duedater <= pforecast(CNT - 2).DueDate Then
+                                          duedater = pforecast(CNT - 2).DueDate
                                        End If
                                     End If
                                     If duedater >= serviceFeeDueDater Then
@@ -2720,8 +2720,8 @@ Public Class cPaymentPlan
                                        'noop
                                     Else 'due date is before the serviceFeeDueDater
 
-                                       If schedulecount > 1 AndAlso duedater <= pforecast(schedulecount - 1).DueDate Then
-                                          duedater = pforecast(schedulecount - 1).DueDate
+                                       If schedulecount > 1 AndAlso duedater <= pforecast(schedulecount - 2).DueDate Then
+                                          duedater = pforecast(schedulecount - 2).DueDate
                                        End If
 
                                     End If
