@@ -16,15 +16,7 @@ Public Class CaseHoldingAccountTests
     Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
     g.Load("Court")
     ' Each row inserted takes the next identity, so the saved details keep apart in their collection.
-    Dim lastID As Integer = 1000
-    Dim settings = _srv.Answer
-    _srv.Answer = Function(c As FakeSqlServer.SqlCall) As DataTable
-                    If Not c.Text.Contains("@@IDENTITY") Then Return settings(c)
-                    Dim id As New DataTable()
-                    id.Columns.Add("", GetType(Integer))
-                    id.Rows.Add(Threading.Interlocked.Increment(lastID))
-                    Return id
-                  End Function
+    AnswerNextIdentity(_srv, 1000)
     AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable) From {
       {"FROM [tblFee] ", RowOf(GetType(cFee), New Dictionary(Of String, Object) From {{"FeeID", 7}})},
       {"FROM [tblPaymentType] ", RowOf(GetType(cPaymentType), New Dictionary(Of String, Object) From {{"PaymentTypeID", 4}, {"PaymentType", "HOLDACCOUNT"}})}})

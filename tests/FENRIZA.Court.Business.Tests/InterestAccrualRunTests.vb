@@ -19,14 +19,7 @@ Public Class InterestAccrualRunTests
     today.Columns.Add("Now", GetType(String))
     today.Rows.Add("2024-02-01 09:00:00")
     ' Each row inserted takes the next identity, so saved accruals keep apart in their collection.
-    Dim lastID As Integer = 100
-    _srv.Answer = Function(c As FakeSqlServer.SqlCall) As DataTable
-                    If Not c.Text.Contains("@@IDENTITY") Then Return Nothing
-                    Dim id As New DataTable()
-                    id.Columns.Add("", GetType(Integer))
-                    id.Rows.Add(Threading.Interlocked.Increment(lastID))
-                    Return id
-                  End Function
+    AnswerNextIdentity(_srv, 100)
     AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable) From {
       {"win_CurrentDateTime_2_4", today},
       {"FROM [tblInterestType]", InterestTypes()},

@@ -67,4 +67,19 @@ Friend Module RowTables
                  End Function
   End Sub
 
+  ''' <summary>
+  ''' Answers SELECT @@IDENTITY with the next ID after lastID, so each row inserted keeps apart in
+  ''' its collection; any other query goes to the server's earlier Answer hook.
+  ''' </summary>
+  Public Sub AnswerNextIdentity(ByVal srv As FakeSqlServer, ByVal lastID As Integer)
+    Dim earlier = srv.Answer
+    srv.Answer = Function(c As FakeSqlServer.SqlCall) As DataTable
+                   If Not c.Text.Contains("@@IDENTITY") Then Return If(earlier Is Nothing, Nothing, earlier(c))
+                   Dim id As New DataTable()
+                   id.Columns.Add("", GetType(Integer))
+                   id.Rows.Add(Threading.Interlocked.Increment(lastID))
+                   Return id
+                 End Function
+  End Sub
+
 End Module
