@@ -56,8 +56,9 @@ Partial Public Class cTransaction
 		Me.City = city
 		Me.State = state
 		Me.Zip = zip
-		' Fields are assigned before saving, so the first save already carries the name and
-		' address.
+		Me.CashierByUserID = cashierBy
+		' Fields are assigned before saving, so the first save already carries the name,
+		' address and cashier.
 		If pbSave Then
 			Me.Save()
 		End If
