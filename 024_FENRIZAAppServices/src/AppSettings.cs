@@ -313,9 +313,9 @@ namespace FENRIZA.AppServices
 
                     // *** Get the machine specific application name
                     string dep = null;
-                    // The "deployments" section is read twice and cast to two types; only one cast
-                    // can succeed for a given section handler, so either cfg or dcfg is null.
-                    DeploymentInformation dcfg = ConfigurationManager.GetSection("deployments") as DeploymentInformation;
+                    // The machine list is read from the same "deployments" section: through cfg when the
+                    // settings handler reads it, else through the deployment handler.
+                    DeploymentInformation dcfg = cfg != null ? cfg.Deployments : ConfigurationManager.GetSection("deployments") as DeploymentInformation;
                     if (dcfg != null)
                     {
                         dep = dcfg.GetDeploymentByMachine(Environment.MachineName);
@@ -495,12 +495,18 @@ namespace FENRIZA.AppServices
 		private System.Collections.Hashtable _deploymentApplications = new System.Collections.Hashtable();
 
 		/// <summary>
+		/// The machine to deployment map of the deployment elements in the same section.
+		/// </summary>
+		public readonly DeploymentInformation Deployments;
+
+		/// <summary>
 		/// Creates the configuration from the configuration section
 		/// </summary>
 		/// <param name="section"></param>
 		public AppSettingsConfiguration(System.Xml.XmlNode section) 
 		{
 			LoadXml(section);
+			Deployments = new DeploymentInformation(section);
 		}
 
 		public string GetApplicationName(string deployment)

@@ -24,6 +24,44 @@ namespace FENRIZA.AppServices.Tests
         }
 
         [Fact]
+        public void The_deployment_of_this_machine_picks_its_setting_sources()
+        {
+            // a config of its own, in a domain of its own, so the sources of App.config stay loaded here
+            string config = Path.Combine(Path.GetTempPath(), "deployments-" + Guid.NewGuid().ToString("N") + ".config");
+            File.WriteAllText(config,
+                "<configuration><configSections>" +
+                "<section name=\"deployments\" type=\"FENRIZA.AppServices.AppSettingsConfigurationSectionHandler, FENRIZA.AppServices\" />" +
+                "</configSections><deployments>" +
+                "<deployment name=\"production\"><machine name=\"" + Environment.MachineName + "\" /></deployment>" +
+                "<deploymentType name=\"development\"><settingSource type=\"FENRIZA.AppServices.Tests.ParameterSettingSource, FENRIZA.AppServices.Tests\">" +
+                "<parameter name=\"Court\" value=\"Test\" /></settingSource></deploymentType>" +
+                "<deploymentType name=\"production\"><settingSource type=\"FENRIZA.AppServices.Tests.ParameterSettingSource, FENRIZA.AppServices.Tests\">" +
+                "<parameter name=\"Court\" value=\"Live\" /></settingSource></deploymentType>" +
+                "</deployments></configuration>");
+            AppDomain domain = AppDomain.CreateDomain("deployments", null, new AppDomainSetup
+            {
+                ApplicationBase = AppDomain.CurrentDomain.BaseDirectory,
+                ConfigurationFile = config
+            });
+            try
+            {
+                domain.DoCallBack(ReadCourtSetting);
+                Assert.Equal("production", domain.GetData("DeploymentType"));
+                Assert.Equal("Live", domain.GetData("Court"));
+            }
+            finally
+            {
+                AppDomain.Unload(domain);
+                File.Delete(config);
+            }
+        }
+
+        private static void ReadCourtSetting()
+        {
+            AppDomain.CurrentDomain.SetData("Court", AppSetting.AsString("Court"));
+        }
+
+        [Fact]
         public void Missing_keys_give_defaults_and_Exists_reads_only_appSettings()
         {
             Assert.Equal("", AppSetting.AsString("NoSuchKey"));
