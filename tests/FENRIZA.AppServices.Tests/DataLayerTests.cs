@@ -54,6 +54,21 @@ namespace FENRIZA.AppServices.Tests
         }
 
         [Fact]
+        public void DataCommand_without_a_connection_builds_a_SqlClient_command()
+        {
+            using (DataCommand cmd = new DataCommand())
+            {
+                cmd.SetCommandText("dbo.[config_AppSettingsData_Select]");
+                cmd.NewParameter.StringParameter("@key", "Theme");
+
+                Assert.IsType<SqlCommand>(cmd.SqlCommand);
+                Assert.Null(cmd.Connection);
+                Assert.Equal(CommandType.StoredProcedure, cmd.CommandType);
+                Assert.Equal("Theme", ((SqlParameter)cmd.Parameters["@key"]).Value);
+            }
+        }
+
+        [Fact]
         public void Service_settings_connect_through_SqlClient_when_constructed()
         {
             // nothing listens on this port: the connection is opened by the constructor and its

@@ -46,7 +46,7 @@ namespace FENRIZA.AppServices.Database
 
         public DataCommand(string commandText, IDbConnection connection, IDbTransaction transaction, CommandType type)
         {
-            m_command = connection.CreateCommand();
+            m_command = connection != null ? connection.CreateCommand() : new System.Data.SqlClient.SqlCommand();
             m_command.CommandText = commandText;
             m_command.Connection = connection;
             m_command.Transaction = transaction;
