@@ -56,6 +56,27 @@ namespace FENRIZA.AppServices.Tests
         }
 
         [Fact]
+        public void Run_keeps_MaxThreads_items_running_at_once()
+        {
+            int running = 0, mostRunning = 0;
+            object gate = new object();
+            using (ThreadQueue queue = new ThreadQueue(2, false, "parallel"))
+            {
+                queue.OnThreadStarting += (s, e) => { lock (gate) mostRunning = Math.Max(mostRunning, ++running); };
+                queue.OnThreadComplete += (s, e) => { lock (gate) running--; };
+                SleepItem[] items = new SleepItem[4];
+                for (int i = 0; i < items.Length; i++)
+                    items[i] = new SleepItem("item" + i, 300, TimeSpan.Zero, queue);
+
+                queue.Run(items);
+
+                Assert.Equal(2, mostRunning);
+                foreach (SleepItem item in items)
+                    Assert.True(item.Finished);
+            }
+        }
+
+        [Fact]
         public void Overdue_item_is_aborted_and_a_full_queue_refuses_more()
         {
             List<string> aborted = new List<string>();

@@ -169,7 +169,8 @@ namespace FENRIZA.AppServices.Threading
                     }
                 }
 
-                checkForTimeout(Threads, maxExecutionTime);
+                if (maxExecutionTime > 0 && _sw.ExecutionTime >= maxExecutionTime)
+                    checkForTimeout(Threads, maxExecutionTime);
             }
             // Waits until the queue is empty or the time limit is reached.
             checkForTimeout(Threads, maxExecutionTime);
