@@ -579,8 +579,8 @@ Imports Dapper
             loSqlParam.Value = CType(poValue, Boolean)
             loSqlParam.SqlDbType = SqlDbType.Bit
           Case DbType.Byte
-            loSqlParam.Value = CType(poValue, Boolean)
-            loSqlParam.SqlDbType = SqlDbType.VarBinary
+            loSqlParam.Value = CType(poValue, Byte)
+            loSqlParam.SqlDbType = SqlDbType.TinyInt
           Case DbType.Currency
             loSqlParam.Value = CType(poValue, Decimal)
             loSqlParam.SqlDbType = SqlDbType.Money

@@ -152,6 +152,14 @@ Public Class TableMappingTests
   End Sub
 
   <Fact>
+  Public Sub AByteParamIsSentAsItsByteValue()
+    Dim cmd = _db.GetCommand("SELECT WidgetID, Name, Amount, Active, CreateByUserID, CreateDate, ModifyByUserID, ModifyDate FROM [tblWidget] WHERE Amount > @Amount")
+    cmd.Parameters.Add(_db.Param("@Amount", CByte(5), DbType.Byte))
+    Assert.Equal(2, _db.GetDataTable(cmd).Rows.Count)
+    Assert.Equal(CByte(5), _srv.Calls.Single().Values("@Amount"))
+  End Sub
+
+  <Fact>
   Public Sub DeleteParentCompleteIsRaisedOnceTheDeleteHasRunAndTheRowIsCleared()
     Dim w As cWidget = LoadedWidget()
     Dim seen As IPTGRow = Nothing
