@@ -65,6 +65,16 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub SqlDataCommand_WithoutConnection_IsAStoredProcedureCommandTakingParameters()
+        Using cmd As New SQL.DataCommand()
+            cmd.NewParameter.Int32Parameter("@CaseID", 12)
+            Assert.Null(cmd.Connection)
+            Assert.Equal(CommandType.StoredProcedure, cmd.CommandType)
+            Assert.Equal(12, CType(cmd.Parameters("@CaseID"), IDataParameter).Value)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GetList_MapsColumnsToProperties()
         Using cmd As New SQL.DataCommand("RenreTia_CaseDockets", New TableConnection(CaseTable()))
             Dim rows As Object() = cmd.GetList(GetType(CaseRow))

@@ -96,14 +96,14 @@ Namespace SQL
         ''' Constructor for DBCommandWrapper
         ''' </summary>
         Public Sub New(ByVal commandText As String, ByVal connection As IDbConnection, ByVal transaction As IDbTransaction, ByVal type As CommandType)
-            ' Opens the supplied connection if needed, so the connection must not be Nothing. This
-            ' command closes it again on Dispose.
-            If (connection.State <> ConnectionState.Open) Then
+            ' Opens the supplied connection if needed; this command closes it again on Dispose.
+            ' With no connection (Nothing) the command is a SqlCommand without one.
+            If (connection IsNot Nothing AndAlso connection.State <> ConnectionState.Open) Then
                 connection.Open()
             End If
 
             'Create command
-            m_command = connection.CreateCommand()
+            m_command = If(connection Is Nothing, New SqlCommand(), connection.CreateCommand())
             ' The reader, the output parameters and the parameter helper below all share this one
             ' command and its parameter collection. Clearing or adding parameters affects all of
             ' them.
@@ -514,7 +514,7 @@ Namespace SQL
                     If (m_command IsNot Nothing) Then
 
                         'Close the connection
-                        If (m_command.Connection.State <> ConnectionState.Closed) Then
+                        If (m_command.Connection IsNot Nothing AndAlso m_command.Connection.State <> ConnectionState.Closed) Then
                             Try
                                 ' Closes the connection even when a DataConnection or the caller
                                 ' supplied it, so that owner finds it closed afterwards. Close
