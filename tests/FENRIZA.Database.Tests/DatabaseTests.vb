@@ -74,6 +74,30 @@ Public Class DatabaseTests
         End Using
     End Sub
 
+    Private Class CourtModule
+        Inherits SQL.DataModuleCore
+        Public Sub New()
+            MyBase.New("Data Source=first;Initial Catalog=Court", False)
+        End Sub
+        Public Property Db As IDbConnection
+            Get
+                Return Connection
+            End Get
+            Set(value As IDbConnection)
+                Connection = value
+            End Set
+        End Property
+    End Class
+
+    <Fact>
+    Public Sub DataModuleCore_ConnectionTakesAProviderConnection()
+        Using m As New CourtModule(), conn As New SqlConnection("Data Source=second;Initial Catalog=Archive")
+            m.Db = conn
+            Assert.Same(conn, m.Db)
+            Assert.Equal(ConnectionState.Closed, m.ConnectionState)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub GetList_MapsColumnsToProperties()
         Using cmd As New SQL.DataCommand("RenreTia_CaseDockets", New TableConnection(CaseTable()))

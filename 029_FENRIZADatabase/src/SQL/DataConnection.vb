@@ -65,6 +65,14 @@ Namespace SQL
             End If
         End Sub
 
+        ''' <summary>
+        ''' Wraps a provider connection the caller already has, as it is (open or not).
+        ''' </summary>
+        Friend Sub New(ByVal connection As IDbConnection)
+            Me.m_connectionString = connection.ConnectionString
+            Me.m_connection = connection
+        End Sub
+
         Protected Overrides Sub Finalize()
             Call Dispose(False)
         End Sub

@@ -29,7 +29,7 @@ Namespace SQL
                 Return (Me.m_connection.Connection)
             End Get
             Set(value As IDbConnection)
-                Me.m_connection = DirectCast(value, DataConnection)
+                Me.m_connection = New DataConnection(value)
             End Set
         End Property
 #End Region
