@@ -12,8 +12,8 @@ Public Module Utilities
     ''' <param name="reader">DataReader from ExecuteDataReader()</param>
     ''' <returns>The core object</returns>
     Public Function ReaderToCoreObject(Of T As {New})(ByVal reader As DataReader) As T
-        ' Returned unchanged when reader is Nothing, the query has no rows, or anything throws, so
-        ' callers cannot tell an empty result from a failure.
+        ' Returned unchanged when reader is Nothing or the query has no rows; an exception while
+        ' building the row is passed on to the caller.
         Dim coreObject As New T
         Try
             If reader IsNot Nothing Then
@@ -24,8 +24,6 @@ Public Module Utilities
                     coreObject = builder.Build(reader.Reader)
                 End If
             End If
-        Catch
-            'no-op
         Finally
             If reader IsNot Nothing Then
                 reader.Close()
