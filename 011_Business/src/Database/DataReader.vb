@@ -589,11 +589,10 @@ Public Class DataReader : Implements IDisposable
 
 #Region "Dispose1 - Not exposed"
     ''' <summary>
-    ''' This is what a Using block calls, and it does nothing, so a Using block leaves the reader
-    ''' open; call Dispose() or Close() explicitly to release it.
+    ''' This is what a Using block calls; it releases the reader as Dispose() does.
     ''' </summary>
     Public Overloads Sub Dispose1() Implements IDisposable.Dispose
-        ' Do Not call Dispose(True); as it seems to break the client
+        Me.Dispose()
     End Sub
 #End Region
 
