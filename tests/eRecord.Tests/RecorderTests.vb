@@ -107,7 +107,7 @@ Public Class RecorderTests
         Dim package = NewPackage(eSystem.Norrenia, "norrenia")
         Assert.Contains("Grantor, Ann B", package.ToString())
 
-        package.Submit()
+        Assert.True(package.Submit())
         Assert.Equal("C - Complete", package.Status)
 
         Assert.True(package.Retrieve(package.Reference))

@@ -401,6 +401,7 @@ Public Class Norrenia
                     ' GetStatus may return the raw reply or an exception message, and that text
                     ' becomes Status.
                     Me.Status = GetStatus(Me.Reference)
+                    Return True
                 Else
                     Me.Errors = returnString
                 End If
