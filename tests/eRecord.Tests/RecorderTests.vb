@@ -120,7 +120,7 @@ Public Class RecorderTests
         Dim package = NewPackage(eSystem.Norrenia_Aumentum, "aumentum")
         Assert.Contains("Grantor, Ann B", package.ToString())
 
-        package.Submit()
+        Assert.True(package.Submit())
         Assert.NotEmpty(package.Reference)
 
         Assert.True(package.Retrieve(package.Reference))

@@ -264,6 +264,7 @@ Namespace Business
                         ' GetStatus also sets Status itself. Assigning its return value here keeps
                         ' the same text, or the exception message if the call failed.
                         Status = GetStatus(Reference)
+                        resultStatus = True
                     Else
                         Errors = fileId
                     End If
