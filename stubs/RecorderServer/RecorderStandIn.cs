@@ -187,14 +187,38 @@ namespace RecorderServer
 
         // ---------- OnCore (svcErecord, http://aptitudesolutions.com) ----------
 
+        /// <summary>
+        /// A submission is queued (AwaitingValidation) and echoed back, or, when the client does not set DoNotWait, recorded
+        /// at once: the ONCORE_ERECORD it sent comes back with its documents endorsed and the clerk's transaction, receipt
+        /// and fees on its TRANSACTION_INFO.
+        /// </summary>
         private string OnCoreSubmit(XmlElement op)
         {
             string id = NewId();
             var package = Param(op, "PriaPackage");
             Submissions["oncore/" + id] = package.InnerXml;
+            bool recorded = Text(op, "DoNotWait") == "false";
             return "<Submit_PRIA_PackageResponse xmlns=\"http://aptitudesolutions.com\"><Submit_PRIA_PackageResult>true</Submit_PRIA_PackageResult>" +
-                   "<PriaPackage>" + package.InnerXml + "</PriaPackage><ClerksTransactionNumber>" + id + "</ClerksTransactionNumber>" +
-                   "<DigitallySigned>false</DigitallySigned><TransactionStatus>AwaitingValidation</TransactionStatus><Errors /></Submit_PRIA_PackageResponse>";
+                   "<PriaPackage>" + (recorded ? OnCoreRecorded(package.InnerXml, id) : package.InnerXml) + "</PriaPackage><ClerksTransactionNumber>" + id + "</ClerksTransactionNumber>" +
+                   "<DigitallySigned>false</DigitallySigned><TransactionStatus>" + (recorded ? "Recorded" : "AwaitingValidation") + "</TransactionStatus><Errors /></Submit_PRIA_PackageResponse>";
+        }
+
+        /// <summary>The submitted ONCORE_ERECORD as recorded: its DOCUMENT_RECORDATION endorsed, the clerk's fields set on its TRANSACTION_INFO.</summary>
+        private static string OnCoreRecorded(string submitted, string id)
+        {
+            var doc = new XmlDocument();
+            doc.LoadXml(submitted);
+            var recordation = doc.GetElementsByTagName("*").OfType<XmlElement>().First(e => e.LocalName == "DOCUMENT_RECORDATION");
+            var endorsed = new XmlDocument();
+            endorsed.LoadXml(RecordedPria12(submitted));
+            recordation.ParentNode.ReplaceChild(doc.ImportNode(endorsed.DocumentElement, true), recordation);
+            foreach (var info in doc.GetElementsByTagName("*").OfType<XmlElement>().Where(e => e.LocalName == "TRANSACTION_INFO").ToList())
+            {
+                info.SetAttribute("_ClerksTransactionID", id);
+                info.SetAttribute("_ClerksReceiptNumber", Receipt);
+                info.SetAttribute("_TotalFees", Fees);
+            }
+            return doc.DocumentElement.OuterXml;
         }
 
         private string OnCoreGet(XmlElement op)

@@ -89,6 +89,16 @@ Public Class RecorderTests
     End Sub
 
     <Fact>
+    Public Sub OnCore_SubmitRecordedAtOnceBuildsTheEndorsementFromThePaymentAndTransactionInfoSent()
+        Dim package = NewPackage(eSystem.OnCore, "oncore")
+
+        Assert.True(package.Submit(False))
+        Assert.Equal("Recorded", package.Status)
+        AssertEndorsement(package)
+        Assert.Equal(RecorderStandIn.Receipt, package.Transaction.Endorsement.ReceiptNumber)
+    End Sub
+
+    <Fact>
     Public Sub OnCorePria242_SubmitsTheRequestGroupAndRetrievesTheStampedDocument()
         Dim package = NewPackage(eSystem.OnCore_PRIA_2_4_2, "oncore242")
         Dim xml As String = package.ToString()

@@ -316,8 +316,11 @@ Namespace Business
 
 			xd.ChildNodes(1).AppendChild(xd.ImportNode(_packageNode, True))
 
-			' This envelope holds only the PRIA package. Unlike ToString, it carries no PAYMENT or
-			' TRANSACTION_INFO.
+			' PAYMENT and TRANSACTION_INFO follow the PRIA package, as in the envelope ToString builds.
+			Dim envelope As New XmlDocument()
+			envelope.LoadXml(ToString())
+			xd.ChildNodes(1).AppendChild(xd.ImportNode(envelope.DocumentElement.ChildNodes(1), True))
+			xd.ChildNodes(1).AppendChild(xd.ImportNode(envelope.DocumentElement.ChildNodes(2), True))
 			Dim rootNode As XmlNode = xd.ChildNodes.Item(1)
 
 			Try
