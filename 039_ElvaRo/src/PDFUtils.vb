@@ -86,16 +86,16 @@ Public NotInheritable Class PDFUtils
 	''' </summary>
        Public Shared ReadOnly Property PdfFieldShortName(ByVal item As clsField) As String
            Get
-               ' Keeps the text after the last dot and drops its last three characters, e.g.
-               ' "a.b.Name_cb" gives "Name". With no dot the whole name loses three characters;
-               ' fewer than three after the dot throws ArgumentOutOfRangeException.
-               Return item.FieldName.Substring(item.FieldName.LastIndexOf(".") + 1, item.FieldName.Length - item.FieldName.LastIndexOf(".") - 4)
+               ' Keeps the text after the last dot and drops a checkbox's "_cb" suffix, e.g.
+               ' "a.b.Name_cb" and "a.b.Name" both give "Name".
+               Return PdfFieldShortName(item.FieldName)
            End Get
        End Property
        Public Shared ReadOnly Property PdfFieldShortName(ByVal item As String) As String
            Get
                ' Same rule on a raw name; Nothing throws.
-               Return item.Substring(item.LastIndexOf(".") + 1, item.Length - item.LastIndexOf(".") - 4)
+               Dim sName As String = item.Substring(item.LastIndexOf(".") + 1)
+               Return If(sName.EndsWith("_cb", StringComparison.OrdinalIgnoreCase), sName.Substring(0, sName.Length - 3), sName)
            End Get
        End Property
 #End Region

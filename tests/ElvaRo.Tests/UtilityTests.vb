@@ -119,4 +119,11 @@ Public Class UtilityTests
         Assert.Contains("50", ex.Message)
     End Sub
 
+    <Fact>
+    Public Sub PdfFieldShortName_DropsOnlyACheckboxSuffix()
+        Assert.Equal("CaseNumber", PDFUtils.PdfFieldShortName("vledoc.CaseNumber"))
+        Assert.Equal("Appeared", PDFUtils.PdfFieldShortName("vdoc.Appeared_cb"))
+        Assert.Equal("Fee", PDFUtils.PdfFieldShortName(New clsField("vledoc.Fee", "")))
+    End Sub
+
 End Class
