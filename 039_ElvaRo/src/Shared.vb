@@ -715,7 +715,7 @@ Public Class [Shared]
                     ' Find ignores case, matching the case-insensitive property lookup above.
                     defaultPropertyDescriptor = ComponentModel.TypeDescriptor.GetProperties(pObject).Find(pFieldName, True)
 
-                    setHandler.Invoke(pObject, defaultPropertyDescriptor.Converter.ConvertTo(value, pPropInfo.PropertyType))
+                    setHandler.Invoke(pObject, If(defaultPropertyDescriptor.Converter.CanConvertFrom(value.GetType()), defaultPropertyDescriptor.Converter.ConvertFrom(value), defaultPropertyDescriptor.Converter.ConvertTo(value, pPropInfo.PropertyType)))
 
                 End If
 

@@ -126,4 +126,23 @@ Public Class UtilityTests
         Assert.Equal("Fee", PDFUtils.PdfFieldShortName(New clsField("vledoc.Fee", "")))
     End Sub
 
+    Public Enum TestCaseStatus
+        Open
+        Closed
+    End Enum
+
+    Public Class TestCaseRow
+        Public Property Status As TestCaseStatus
+        Public Property FiledDate As Date?
+    End Class
+
+    <Fact>
+    Public Sub FieldByName_ConvertsTheValueIntoTheEnumOrNullableProperty()
+        Dim row As New TestCaseRow()
+        [Shared].FieldByName(row, "Status") = "Closed"
+        [Shared].FieldByName(row, "FiledDate") = New Date(2021, 3, 4)
+        Assert.Equal(TestCaseStatus.Closed, row.Status)
+        Assert.Equal(New Date?(New Date(2021, 3, 4)), row.FiledDate)
+    End Sub
+
 End Class
