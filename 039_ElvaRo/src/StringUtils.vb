@@ -175,7 +175,7 @@ Public Class StringUtils
         GetLastName = ""
 
         If psNameWithComma.Trim <> "" Then
-            GetLastName = Left(psNameWithComma, InStrRev(psNameWithComma, ",") - 1).Trim
+            GetLastName = Left(psNameWithComma, If(InStrRev(psNameWithComma, ",") > 0, InStrRev(psNameWithComma, ",") - 1, psNameWithComma.Length)).Trim
         End If
     End Function
 

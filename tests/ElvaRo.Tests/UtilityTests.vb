@@ -145,4 +145,10 @@ Public Class UtilityTests
         Assert.Equal(New Date?(New Date(2021, 3, 4)), row.FiledDate)
     End Sub
 
+    <Fact>
+    Public Sub GetLastName_NameWithoutCommaIsTheLastName()
+        Assert.Equal("Smith", StringUtils.GetLastName(" Smith "))
+        Assert.Equal("Doe", StringUtils.GetLastName("Doe, Jane"))
+    End Sub
+
 End Class
