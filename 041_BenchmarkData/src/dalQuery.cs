@@ -174,8 +174,7 @@ namespace Benchmark.Data
                     paramValue = p.Split("|".ToCharArray())[1];
 
                     // Web_GetCase gets only @CaseId and @PartyId, whatever else is passed; every
-                    // other procedure is filtered by whether "@name" appears in the procedure name
-                    // string.
+                    // other procedure gets every parameter passed.
                     if (string.Equals("Web_GetCase", sql, StringComparison.CurrentCultureIgnoreCase))
                     {
                         if (string.Equals("@CaseId", paramType, StringComparison.CurrentCultureIgnoreCase) ||
@@ -184,7 +183,7 @@ namespace Benchmark.Data
                             command.NewParameter.StringParameter(paramType, paramValue);
                         }
                     }
-                    else if (sql.ToLower().Contains(paramType.ToLower()))
+                    else
                     {
                         command.NewParameter.StringParameter(paramType, paramValue);
                     }

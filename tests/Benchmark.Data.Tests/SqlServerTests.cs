@@ -105,6 +105,20 @@ namespace Benchmark.Data.Tests
             Assert.Equal("", new dalJail(_conn, new User { PartyId = 4 }, null).CaseNumberForBooking("J-77", "B-100"));
         }
 
+        [Fact]
+        public void AStoredProcedureTableGetsThePassedParameters()
+        {
+            var rows = new DataTable();
+            rows.Columns.Add("FeeCode", typeof(string));
+            rows.Rows.Add("FILING");
+            _sql.AddResult("Web_GetCaseFees", rows);
+
+            var dt = new dalQuery(_conn, new User { PartyId = 4 }, null).GetDataTableSP("Web_GetCaseFees", new[] { "CaseId|7" });
+
+            Assert.Equal("FILING", dt.Rows[0]["FeeCode"]);
+            Assert.Equal("7", _sql.Calls.Single(c => c.Text == "EXEC Web_GetCaseFees").Values["@CaseId"]);
+        }
+
         public void Dispose()
         {
             _sql.Dispose();
