@@ -123,7 +123,7 @@ namespace Benchmark.Data.CalsaVex
 
         /// <summary>
         /// Builds every party of the case, including representation. Parties without a person or
-        /// organization come back null from GetCaseParty.
+        /// organization come back null from GetCaseParty and are left out.
         /// </summary>
         public DocCourtCaseParties CasePartiesInternal(int caseid)
         {
@@ -134,6 +134,10 @@ namespace Benchmark.Data.CalsaVex
                 foreach (CcisParty party in reply.Result)
                 {
                     DocCourtCaseParty p = GetCaseParty(party, caseid);
+                    if (p == null)
+                    {
+                        continue;
+                    }
 
                     // The booking lookup depends only on caseid, yet it runs once per party inside
                     // the loop, so a case with N parties makes N identical service calls.

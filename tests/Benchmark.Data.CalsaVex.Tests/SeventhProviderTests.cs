@@ -227,6 +227,16 @@ namespace Benchmark.Data.CalsaVex.Tests
             Assert.Equal("2024-CF-000456", rows[1].CaseNumber);
         }
 
+        [Fact]
+        public void CasePartiesSkipAPartyWithNeitherPersonNorOrganization()
+        {
+            var cases = new SeventhCase(_user, _conn, new dalNotes(_conn, _user, _cache), _cache, _session, null);
+
+            var party = Assert.Single(cases.GetCaseParties(1003));
+
+            Assert.Equal(5003, party.Party.PartyId);
+        }
+
         public void Dispose()
         {
             _ccis.Close();
