@@ -704,7 +704,7 @@ Public Class [Shared]
 
                 Dim setHandler As FENRIZA.[Shared].FastPropertySetHandler = FENRIZA.[Shared].DynamicCalls.GetPropertySetter(pPropInfo)
 
-                If value.GetType() Is pPropInfo.PropertyType Then
+                If value Is Nothing OrElse value.GetType() Is pPropInfo.PropertyType Then
 
                     setHandler.Invoke(pObject, value)
 

@@ -134,6 +134,7 @@ Public Class UtilityTests
     Public Class TestCaseRow
         Public Property Status As TestCaseStatus
         Public Property FiledDate As Date?
+        Public Property FileContent As Byte()
     End Class
 
     <Fact>
@@ -149,6 +150,15 @@ Public Class UtilityTests
     Public Sub GetLastName_NameWithoutCommaIsTheLastName()
         Assert.Equal("Smith", StringUtils.GetLastName(" Smith "))
         Assert.Equal("Doe", StringUtils.GetLastName("Doe, Jane"))
+    End Sub
+
+    <Fact>
+    Public Sub FieldByName_SetsNothingIntoAByteArrayOrNullableProperty()
+        Dim row As New TestCaseRow With {.FiledDate = New Date(2021, 3, 4), .FileContent = New Byte() {1}}
+        [Shared].FieldByName(row, "FileContent") = [Shared].FilterDBNull(GetType(Byte()), Nothing)
+        [Shared].FieldByName(row, "FiledDate") = Nothing
+        Assert.Null(row.FileContent)
+        Assert.Null(row.FiledDate)
     End Sub
 
 End Class
