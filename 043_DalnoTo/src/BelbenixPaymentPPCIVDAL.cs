@@ -209,7 +209,7 @@ namespace DalnoTo
 
                                 lstTemp = GetPaymentsFromData(data, FileandDrive);
                                 // A single bad line empties the list, so a partly invalid file is
-                                // deleted here with only a warning, after its outbox copy is written.
+                                // renamed to .ERROR on the share, after its outbox copy is written.
                                 if (lstTemp.Count > 0)
                                 {
                                     lst = CombineData(lst, lstTemp);
@@ -226,7 +226,7 @@ namespace DalnoTo
                                     try
                                     {
                                         this.WriteDataToOutBox(data, file.Name);
-                                        File.Delete(FileandDrive);
+                                        File.Move(FileandDrive, FileandDrive + cError);
                                     }
                                     catch (Exception ex)
                                     {
@@ -293,7 +293,7 @@ namespace DalnoTo
                                 try
                                 {
                                     this.WriteDataToOutBox(data, file.Name);
-                                    File.Delete(FileandDrive);
+                                    File.Move(FileandDrive, FileandDrive + cError);
                                 }
                                 catch (Exception ex)
                                 {

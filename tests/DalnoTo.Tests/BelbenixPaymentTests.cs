@@ -121,6 +121,18 @@ namespace DalnoTo.Tests
         }
 
         [Fact]
+        public void BelbenixPaymentPPCIVDAL_KeepsAFileWithAMalformedLine_AsError()
+        {
+            var settings = new TestSettings();
+            string root = Setup("88|2021CC000005-314|601|031524|40.00|0.00|PAT PAYER|CHK8\r\n1|2|3|4|5|6|7|8|9|10\r\n", settings);
+
+            Assert.Empty(new DalnoTo.BelbenixPaymentPPCIVDAL { DAOPrefix = "1" }.GetPaymentRecords());
+
+            Assert.True(File.Exists(Path.Combine(root, "in", "recv.txt.ERROR")));
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
         public void BelbenixPaymentPPDAL_ReadsAFileWithLineFeedEndings()
         {
             var settings = new TestSettings();
