@@ -40,6 +40,31 @@ namespace BenchmarkWeb.Tests
         }
 
         [Fact]
+        public void Auto_login_signs_in_the_party_of_the_user_code_while_a_sign_in_without_password_is_still_refused()
+        {
+            using (var db = new SiteDatabase(partyId: 0, userRoleId: 0))
+            {
+                var user = new DataTable();
+                user.Columns.Add("PartyId", typeof(int));
+                user.Columns.Add("UserRoleId", typeof(int));
+                user.Columns.Add("DisplayName", typeof(string));
+                user.Rows.Add(5, 1, "ANNE CLERK");
+                db.Server.Responder = c => c.Text == "EXEC Web_GetUserByUserCode" && (string)c.Values["@usercode"] == "AC-5" ? user : null;
+                Site.Cached("Role.1.WebDocumentRoutingAccess", false);
+                // signing in clears the session and its connection string, so the site's own connection is this database too
+                HttpContext.Current.Application["ConnectionInfo"] = Current.ConnectionInfo;
+                var controller = db.Controller<CurrentUserController>();
+
+                Assert.Equal("False", controller.Login("AC-5", null));
+                Assert.Equal(0, Current.User.PartyId);
+                Assert.DoesNotContain("EXEC Web_GetUserByUserCode", db.Sql);
+
+                Assert.Equal("True", controller.AutoLogin("AC-5"));
+                Assert.Equal(5, Current.User.PartyId);
+            }
+        }
+
+        [Fact]
         public void The_last_case_tab_is_remembered_only_when_it_is_one_of_the_case_tabs()
         {
             using (var db = new SiteDatabase(partyId: 5, userRoleId: 1))

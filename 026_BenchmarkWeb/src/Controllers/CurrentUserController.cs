@@ -42,7 +42,7 @@ namespace BenchmarkWeb.Controllers
         [HttpPost]
         public string AutoLogin(string userCode)
         {
-            return LoginHelper(userCode);
+            return LoginHelper(userCode, byUserCode: true);
         }
 
         [HttpPost]
@@ -528,11 +528,11 @@ namespace BenchmarkWeb.Controllers
         }
 
         [ActionSessionState(SessionStateBehavior.Default)]
-        string LoginHelper(string user, string password = null)
+        string LoginHelper(string user, string password = null, bool byUserCode = false)
         {
             HttpContext.Session.Clear();
             var result = !string.IsNullOrWhiteSpace(user) &&
-                         !string.IsNullOrWhiteSpace(password) &&
+                         (byUserCode || !string.IsNullOrWhiteSpace(password)) &&
                          AutoLoginHelper(user, password);
 
             var resultString = result.ToString();
