@@ -264,9 +264,6 @@ namespace CitationDataReader
             oCitationImport.DLSeized = citation.DLSeized;
             oCitationImport.OfficerDeliveryVerification = citation.OfficerDeliveryVerification;
 
-            // The ID is read back here, before Save is called below.
-            citation.CitationImportID = oCitationImport.CitationImportID;
-
             // When the citation has charges, they are stored as one string in MultipleCharges, and
             // the citation-level zone flags are not used.
             if (citation.Charges.Count > 0)
@@ -315,6 +312,9 @@ namespace CitationDataReader
                 oCitationImport.SchoolZone = citation.SchoolZone;
                 oCitationImport.Save();
             }
+
+            // The ID is read back after Save, so a new citation carries the ID of the row just inserted.
+            citation.CitationImportID = oCitationImport.CitationImportID;
 
             // The signatures are written after Save, so the record they attach to has already been
             // stored. A null file is skipped, and the other signature is still written.
