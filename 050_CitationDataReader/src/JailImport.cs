@@ -906,7 +906,11 @@ INSERT INTO [tblServiceSetting]
 
                     }
 
-                int.TryParse(jurisdictionIDStr, out jurisdictionID);
+                // The configured Jurisdiction setting is the fallback only when no jail map matched.
+                if (jurisdictionID == 0)
+                    {
+                    int.TryParse(jurisdictionIDStr, out jurisdictionID);
+                    }
                 if (jurisdictionID > 0)
                     {
                     if (_dataLayer.Globals.Jurisdictions.GetByID(jurisdictionID) == null)
