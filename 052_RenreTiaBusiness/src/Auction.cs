@@ -2014,7 +2014,7 @@ namespace RenreTia.Business
                                 tPayment.Dispose();
                             }
                             
-                            WriteLog("COMPLETE CREATE TRANSACTION", "TransactionID: " + transaction.ID.ToString() + " TransactionPaymentID: " + transaction.TransactionPayments.Items[0].ID.ToString() + " CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
+                            WriteLog("COMPLETE CREATE TRANSACTION", "TransactionID: " + (transaction != null ? transaction.ID.ToString() : "") + " TransactionPaymentID: " + (transaction != null && transaction.TransactionPayments.Items.Count > 0 ? transaction.TransactionPayments.Items[0].ID.ToString() : "") + " CashierID: " + CashierID.ToString(), "", ServiceLog.ActionResultType.INFORMATION); 
                         }
                     }
                     else

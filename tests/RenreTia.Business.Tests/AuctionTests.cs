@@ -4,7 +4,10 @@ using System.Data;
 using System.IO;
 using System.Linq;
 using System.Reflection;
+using System.Text.RegularExpressions;
 using System.Xml.Linq;
+using FENRIZA.Court.Business;
+using FENRIZA.SharedRemoting.Attributes;
 using RenreTia.Business;
 using RenreTia.Core;
 using Xunit;
@@ -13,7 +16,8 @@ namespace RenreTia.Tests
 {
     /// <summary>
     /// 052's passes against a fake SQL Server on 127.0.0.1: the service settings, the service log and the RenreTia
-    /// procedures are answered; the court library's own SQL is refused, so a pass that reaches it stops there.
+    /// procedures are answered; the court library's own SQL is refused, so a pass that reaches it stops there (unless the
+    /// test answers the court too, AnswerTheCourt).
     /// </summary>
     public class AuctionTests : IDisposable
     {
@@ -174,6 +178,115 @@ namespace RenreTia.Tests
                 ProcessDownloadedFile(auction, "payment_2024000594.xml");
 
             Assert.Equal(new[] { "2024-CA-000594" }, CaseNumbersLookedUp());
+        }
+            /// <summary>
+        /// Answers the court library's own SQL too: the given tables by a piece of their SQL, any other SELECT of plain
+        /// column names with no rows; the court's version, its settings (each at its default) and a user "admin".
+        /// </summary>
+        private Dictionary<string, DataTable> AnswerTheCourt()
+        {
+            var tables = new Dictionary<string, DataTable>();
+            _sql.Refuse = null;
+            _sql.Responder = c =>
+            {
+                DataTable t = Answer(c);
+                if (t != null) return t;
+                foreach (var kv in tables)
+                    if (c.Text.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0) return kv.Value;
+                var m = Regex.Match(c.Text, @"^(SET NOCOUNT ON;)?\s*SELECT\s+(TOP \d+\s+)?(?<cols>[\w\[\], ]+?)\s+FROM\s", RegexOptions.IgnoreCase);
+                if (!m.Success) return null;
+                var empty = new DataTable();
+                foreach (var col in m.Groups["cols"].Value.Split(','))
+                {
+                    var name = col.Trim().Trim('[', ']');
+                    if (name.Length == 0 || name.Contains(" ") || empty.Columns.Contains(name)) return null;
+                    empty.Columns.Add(name, typeof(string));
+                }
+                return empty;
+            };
+            tables["DBVersion FROM tblVersion"] = One("DBVersion", "2.8.0.0");
+            tables["AppName FROM tblVersion"] = One("AppName", "Court");
+            tables["@@IDENTITY"] = One("", 901);
+            var noRights = new DataTable();
+            noRights.Columns.Add("RightID", typeof(int));
+            tables["win_LoadUserRoleRights_2_4"] = noRights;
+            tables["FROM tblParty WITH (NOLOCK) WHERE UserLogin"] = RowOf(typeof(cParty), new Dictionary<string, object> { { "PartyID", 5 }, { "UserLogin", "admin" }, { "UserPassword", "pw" }, { "UserActive", true } });
+            tables["FROM tblSetting WHERE SettingGroup"] = SettingRows("BAY");
+            tables["win_UserPreferencesPartyID_2_4"] = RowOf(typeof(cUserPreference), null);
+            return tables;
+        }
+
+        [Fact]
+        public void PaymentFile_ATransactionThatCannotBeCreated_IsLoggedAndTheTransactionRecordsAreStillUpdated()
+        {
+            Dictionary<string, DataTable> court = AnswerTheCourt();
+            DataTable caseId = Table("CaseId");
+            caseId.Rows.Add(1001);
+            court["FROM tblCase WITH(NOLOCK)"] = caseId;
+            // the case itself is not found (win_CaseByID_2_4 has no row), so it has no court type and the transaction fails
+            File.WriteAllText(Path.Combine(_folder, "payment_2024000594.xml"),
+                "<foreclosurepayment><CaseResult><AuctionDate>20240315</AuctionDate><CaseNumber>2024-CA-000594</CaseNumber>" +
+                "<CaseID>1001</CaseID><BidderNumber>B12</BidderNumber><BidderName>JOHN ROE</BidderName><Payments><Payment>" +
+                "<DateReceived>2024-03-16T14:30:00.000</DateReceived><TotalPayment>148950.00</TotalPayment><ClerkFee>70.00</ClerkFee>" +
+                "</Payment></Payments></CaseResult></foreclosurepayment>");
+
+            using (Auction auction = NewAuction())
+                ProcessDownloadedFile(auction, "payment_2024000594.xml");
+
+            List<string> logged = _sql.Calls.Where(c => c.Text.StartsWith("INSERT INTO tblServiceLog", StringComparison.OrdinalIgnoreCase))
+                                            .Select(c => Convert.ToString(c.Values["@ServiceAction"])).ToList();
+            Assert.Contains("ERROR CREATING TRANSACTION", logged);
+            Assert.Contains("COMPLETE CREATE TRANSACTION", logged);
+            Assert.Contains(_sql.Calls, c => c.Text.StartsWith("UPDATE tblTransactionPayment SET CashierByUserID", StringComparison.Ordinal));
+        }
+
+        // the columns a court row class loads (its DBColumn properties) and one row of plain values but for the given
+        // ones; no row when values is null
+        static DataTable RowOf(Type rowType, Dictionary<string, object> values)
+        {
+            var t = new DataTable();
+            var row = new List<object>();
+            foreach (PropertyInfo p in rowType.GetProperties())
+            {
+                if (Attribute.GetCustomAttribute(p, typeof(DBColumn), true) == null || t.Columns.Contains(p.Name)) continue;
+                t.Columns.Add(p.Name, p.PropertyType);
+                object v;
+                if (values == null || !values.TryGetValue(p.Name, out v))
+                    v = p.PropertyType == typeof(string) ? "" : p.PropertyType == typeof(DateTime) ? new DateTime(2024, 1, 1) : Activator.CreateInstance(p.PropertyType);
+                row.Add(v);
+            }
+            if (values != null) t.Rows.Add(row.ToArray());
+            return t;
+        }
+
+        // tblSetting of a court: every setting cSettings knows, at its default
+        static DataTable SettingRows(string group)
+        {
+            var t = new DataTable();
+            foreach (PropertyInfo p in typeof(cSetting).GetProperties())
+            {
+                var col = (DBColumn)Attribute.GetCustomAttribute(p, typeof(DBColumn), true);
+                if (col != null && !t.Columns.Contains(col.ColumnName))
+                    t.Columns.Add(col.ColumnName, p.PropertyType).DefaultValue = p.PropertyType == typeof(string) ? "" : p.PropertyType == typeof(DateTime) ? new DateTime(2024, 1, 1) : Activator.CreateInstance(p.PropertyType);
+            }
+            int id = 100;
+            foreach (PropertyInfo p in typeof(cSettings).GetProperties())
+            {
+                var item = (SettingsItem)Attribute.GetCustomAttribute(p, typeof(SettingsItem), true);
+                if (item == null) continue;
+                DataRow row = t.NewRow();
+                row["SettingID"] = ++id; row["SettingGroup"] = group; row["SettingKey"] = p.Name; row["SettingValue"] = item.DefaultValue;
+                t.Rows.Add(row);
+            }
+            return t;
+        }
+
+        static DataTable One(string name, object value)
+        {
+            var t = new DataTable();
+            t.Columns.Add(name, value.GetType());
+            t.Rows.Add(value);
+            return t;
         }
     }
 }
