@@ -230,8 +230,8 @@ namespace DalnoTo
 
                                 lstTemp = GetPaymentsFromData(data, FileandDrive);
                                 // A single bad line empties the list (see GetPaymentsFromData), so
-                                // a partly invalid file goes down this branch and is deleted with
-                                // only a warning, after its outbox copy is written.
+                                // a partly invalid file goes down this branch and is renamed to
+                                // .ERROR on the share, after its outbox copy is written.
                                 if (lstTemp.Count > 0)
                                 {
                                     lst = CombineData(lst, lstTemp);
@@ -249,7 +249,7 @@ namespace DalnoTo
                                     try
                                     {
                                         this.WriteDataToOutBox(data, file.Name);
-                                        File.Delete(FileandDrive);
+                                        File.Move(FileandDrive, FileandDrive + cError);
                                     }
                                     catch (Exception ex)
                                     {
@@ -317,7 +317,7 @@ namespace DalnoTo
                                 try
                                 {
                                     this.WriteDataToOutBox(data, file.Name);
-                                    File.Delete(FileandDrive);
+                                    File.Move(FileandDrive, FileandDrive + cError);
                                 }
                                 catch (Exception ex)
                                 {

@@ -133,6 +133,18 @@ namespace DalnoTo.Tests
         }
 
         [Fact]
+        public void BelbenixPaymentPPDAL_KeepsAFileWithAMalformedLine_AsError()
+        {
+            var settings = new TestSettings();
+            string root = Setup("55|2020-SC-12|602|031524|75.00|5.00|PAM PAYER\r\n1|2|3|4|5|6|7|8|9|10\r\n", settings);
+
+            Assert.Empty(new DalnoTo.BelbenixPaymentPPDAL { DAOPrefix = "1" }.GetPaymentRecords());
+
+            Assert.True(File.Exists(Path.Combine(root, "in", "recv.txt.ERROR")));
+            Directory.Delete(root, true);
+        }
+
+        [Fact]
         public void BelbenixPaymentPPDAL_ReadsAFileWithLineFeedEndings()
         {
             var settings = new TestSettings();
