@@ -191,61 +191,61 @@ namespace CitationDataReader
             oCitationImport.LaserInfo1 = citation.LaserInfo1;
             // Free-text fields in this group are capped at 100 characters. A 130-character value
             // keeps its first 100 and drops the last 30.
-            if (oCitationImport.LaserInfo1.Length > 100)
+            if (oCitationImport.LaserInfo1?.Length > 100)
             {
                 oCitationImport.LaserInfo1 = oCitationImport.LaserInfo1.Substring(0,100);
             }
             oCitationImport.LaserInfo2 = citation.LaserInfo2;
-            if (oCitationImport.LaserInfo2.Length > 100)
+            if (oCitationImport.LaserInfo2?.Length > 100)
             {
                 oCitationImport.LaserInfo2 = oCitationImport.LaserInfo2.Substring(0, 100);
             }
             oCitationImport.OfficerComments = citation.OfficerComments;
-            if (oCitationImport.OfficerComments.Length > 100)
+            if (oCitationImport.OfficerComments?.Length > 100)
             {
                 oCitationImport.OfficerComments = oCitationImport.OfficerComments.Substring(0, 100);
             }
             oCitationImport.Misc = citation.Misc;
-            if (oCitationImport.Misc.Length > 100)
+            if (oCitationImport.Misc?.Length > 100)
             {
                 oCitationImport.Misc = oCitationImport.Misc.Substring(0, 100);
             }
             // These fields are turned into an empty string when null before the length check. They
             // are capped at 500 characters, so a 620-character value keeps its first 500.
             oCitationImport.CaseFacts = citation.CaseFacts ?? string.Empty;
-            if (oCitationImport.CaseFacts.Length > 500)
+            if (oCitationImport.CaseFacts?.Length > 500)
             {
                 oCitationImport.CaseFacts = oCitationImport.CaseFacts.Substring(0, 500);
             }
             oCitationImport.OfficerNotes = citation.OfficerNotes ?? string.Empty;
-            if (oCitationImport.OfficerNotes.Length > 500)
+            if (oCitationImport.OfficerNotes?.Length > 500)
             {
                 oCitationImport.OfficerNotes = oCitationImport.OfficerNotes.Substring(0, 500);
             }
             oCitationImport.AddCitDetails = citation.AddCitDetails ?? string.Empty;
-            if (oCitationImport.AddCitDetails.Length > 500)
+            if (oCitationImport.AddCitDetails?.Length > 500)
             {
                 oCitationImport.AddCitDetails = oCitationImport.AddCitDetails.Substring(0, 500);
             }
             oCitationImport.Citation = citation.Citation ?? string.Empty;
-            if (oCitationImport.Citation.Length > 500)
+            if (oCitationImport.Citation?.Length > 500)
             {
                 oCitationImport.Citation = oCitationImport.Citation.Substring(0, 500);
             }
             oCitationImport.CitDetails = citation.CitDetails ?? string.Empty;
-            if (oCitationImport.CitDetails.Length > 500)
+            if (oCitationImport.CitDetails?.Length > 500)
             {
                 oCitationImport.CitDetails = oCitationImport.CitDetails.Substring(0, 500);
             }
             // The coordinates are kept as text and get the same null-to-empty rule and
             // 500-character cap as the notes above.
             oCitationImport.GPSLatitude = citation.GPSLatitude ?? string.Empty;
-            if (oCitationImport.GPSLatitude.Length > 500)
+            if (oCitationImport.GPSLatitude?.Length > 500)
             {
                 oCitationImport.GPSLatitude = oCitationImport.GPSLatitude.Substring(0, 500);
             }
             oCitationImport.GPSLongitude = citation.GPSLongitude ?? string.Empty;
-            if (oCitationImport.GPSLongitude.Length > 500)
+            if (oCitationImport.GPSLongitude?.Length > 500)
             {
                 oCitationImport.GPSLongitude = oCitationImport.GPSLongitude.Substring(0, 500);
             }
@@ -257,7 +257,7 @@ namespace CitationDataReader
             // Null becomes an empty string, and the value is capped at 100 characters like the
             // laser fields.
             oCitationImport.SpeedMeasuringDevice = citation.SpeedMeasuringDevice ?? string.Empty;
-            if (oCitationImport.SpeedMeasuringDevice.Length > 100)
+            if (oCitationImport.SpeedMeasuringDevice?.Length > 100)
             {
                 oCitationImport.SpeedMeasuringDevice = oCitationImport.SpeedMeasuringDevice.Substring(0, 100);
             }

@@ -64,21 +64,10 @@ namespace CitationDataReader.Tests
             catch (TargetInvocationException ex) { ExceptionDispatchInfo.Capture(ex.InnerException).Throw(); throw; }
         }
 
-        // a citation with text in each field the record caps by length
-        static CitationEntity Citation(string number)
-        {
-            return new CitationEntity
-            {
-                CitationNumber = number, LastName = "DOE", LaserInfo1 = "L1", LaserInfo2 = "L2", OfficerComments = "OC", Misc = "M",
-                CaseFacts = "CF", OfficerNotes = "ON", AddCitDetails = "AD", Citation = "CI", CitDetails = "CD",
-                GPSLatitude = "30.4", GPSLongitude = "-87.2", SpeedMeasuringDevice = "RADAR"
-            };
-        }
-
         [Fact]
-        public void SaveCitationImportRecord_ANewCitationKeepsTheIDOfTheRowItsSaveInserted()
+        public void SaveCitationImportRecord_ANewCitationWithoutLaserInfoIsSavedAndKeepsTheIDOfTheRowItsSaveInserted()
         {
-            var citation = Citation("C-70");
+            var citation = new CitationEntity { CitationNumber = "C-70", LastName = "DOE" };
 
             Assert.Equal(true, Call(Importer(), "SaveCitationImportRecord", citation));
 
