@@ -39,7 +39,7 @@ namespace CitationDataReader.Tests
 
         public void Dispose() { sql.Dispose(); }
 
-        static DataTable OneValue(string name, object value)
+        internal static DataTable OneValue(string name, object value)
         {
             var t = new DataTable();
             t.Columns.Add(name, value == null ? typeof(int) : value.GetType());
@@ -90,7 +90,7 @@ namespace CitationDataReader.Tests
             return import;
         }
 
-        static object Call(object target, string method, params object[] args)
+        internal static object Call(object target, string method, params object[] args)
         {
             try { return target.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic, null, args.Select(a => a == null ? typeof(ChargeDTO) : a.GetType()).ToArray(), null).Invoke(target, args); }
             catch (TargetInvocationException ex) { ExceptionDispatchInfo.Capture(ex.InnerException).Throw(); throw; }
