@@ -5,10 +5,8 @@ using System.Linq;
 using System.Reflection;
 using System.Runtime.ExceptionServices;
 using System.Runtime.Serialization;
-using System.Text.RegularExpressions;
 using CitationDataReader;
 using FENRIZA.Court.Business;
-using FENRIZA.SharedRemoting.Attributes;
 using RenreTia.Tests;
 using SydeRen;
 using Xunit;
@@ -51,33 +49,7 @@ namespace CitationDataReader.Tests
         {
             foreach (var kv in tables)
                 if (c.Text.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0) return kv.Value;
-            var m = Regex.Match(c.Text, @"^(SET NOCOUNT ON;)?\s*SELECT\s+(TOP \d+\s+)?(?<cols>[\w\[\], ]+?)\s+FROM\s", RegexOptions.IgnoreCase);
-            if (!m.Success) return null;
-            var empty = new DataTable();
-            foreach (var col in m.Groups["cols"].Value.Split(','))
-            {
-                var name = col.Trim().Trim('[', ']');
-                if (name.Length == 0 || name.Contains(" ") || empty.Columns.Contains(name)) return null;
-                empty.Columns.Add(name, typeof(string));
-            }
-            return empty;
-        }
-
-        static DataTable RowOf(Type rowType, Dictionary<string, object> values)
-        {
-            var t = new DataTable();
-            var row = new List<object>();
-            foreach (PropertyInfo p in rowType.GetProperties())
-            {
-                if (Attribute.GetCustomAttribute(p, typeof(DBColumn), true) == null || t.Columns.Contains(p.Name)) continue;
-                t.Columns.Add(p.Name, p.PropertyType);
-                object v;
-                if (!values.TryGetValue(p.Name, out v))
-                    v = p.PropertyType == typeof(string) ? "" : p.PropertyType == typeof(DateTime) ? new DateTime(2024, 1, 1) : Activator.CreateInstance(p.PropertyType);
-                row.Add(v);
-            }
-            t.Rows.Add(row.ToArray());
-            return t;
+            return CourtRows.NoRowsOf(c.Text);
         }
 
         JailImport Importer()
@@ -99,7 +71,7 @@ namespace CitationDataReader.Tests
         [Fact]
         public void ImportJailData_ABookingWhoseJurisdictionNumberIsAJailMap_FindsThatJurisdiction()
         {
-            tables["FROM [tblJurisdiction]"] = RowOf(typeof(cJurisdiction), new Dictionary<string, object> { { "JurisdictionID", 7 }, { "JailMap", "J7" } });
+            tables["FROM [tblJurisdiction]"] = CourtRows.RowOf(typeof(cJurisdiction), new Dictionary<string, object> { { "JurisdictionID", 7 }, { "JailMap", "J7" } });
             var booking = new BookingDTO { BookingNumber = "BK-71", JurisdictionNumber = "J7" };
             var import = Importer();
 

@@ -4,7 +4,6 @@ using System.Data;
 using System.IO;
 using System.Linq;
 using System.Reflection;
-using System.Text.RegularExpressions;
 using System.Xml.Linq;
 using FENRIZA.Court.Business;
 using FENRIZA.SharedRemoting.Attributes;
@@ -179,7 +178,7 @@ namespace RenreTia.Tests
 
             Assert.Equal(new[] { "2024-CA-000594" }, CaseNumbersLookedUp());
         }
-            /// <summary>
+        /// <summary>
         /// Answers the court library's own SQL too: the given tables by a piece of their SQL, any other SELECT of plain
         /// column names with no rows; the court's version, its settings (each at its default) and a user "admin".
         /// </summary>
@@ -193,16 +192,7 @@ namespace RenreTia.Tests
                 if (t != null) return t;
                 foreach (var kv in tables)
                     if (c.Text.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0) return kv.Value;
-                var m = Regex.Match(c.Text, @"^(SET NOCOUNT ON;)?\s*SELECT\s+(TOP \d+\s+)?(?<cols>[\w\[\], ]+?)\s+FROM\s", RegexOptions.IgnoreCase);
-                if (!m.Success) return null;
-                var empty = new DataTable();
-                foreach (var col in m.Groups["cols"].Value.Split(','))
-                {
-                    var name = col.Trim().Trim('[', ']');
-                    if (name.Length == 0 || name.Contains(" ") || empty.Columns.Contains(name)) return null;
-                    empty.Columns.Add(name, typeof(string));
-                }
-                return empty;
+                return CourtRows.NoRowsOf(c.Text);
             };
             tables["DBVersion FROM tblVersion"] = One("DBVersion", "2.8.0.0");
             tables["AppName FROM tblVersion"] = One("AppName", "Court");
@@ -210,9 +200,9 @@ namespace RenreTia.Tests
             var noRights = new DataTable();
             noRights.Columns.Add("RightID", typeof(int));
             tables["win_LoadUserRoleRights_2_4"] = noRights;
-            tables["FROM tblParty WITH (NOLOCK) WHERE UserLogin"] = RowOf(typeof(cParty), new Dictionary<string, object> { { "PartyID", 5 }, { "UserLogin", "admin" }, { "UserPassword", "pw" }, { "UserActive", true } });
+            tables["FROM tblParty WITH (NOLOCK) WHERE UserLogin"] = CourtRows.RowOf(typeof(cParty), new Dictionary<string, object> { { "PartyID", 5 }, { "UserLogin", "admin" }, { "UserPassword", "pw" }, { "UserActive", true } });
             tables["FROM tblSetting WHERE SettingGroup"] = SettingRows("BAY");
-            tables["win_UserPreferencesPartyID_2_4"] = RowOf(typeof(cUserPreference), null);
+            tables["win_UserPreferencesPartyID_2_4"] = CourtRows.RowOf(typeof(cUserPreference), null);
             return tables;
         }
 
@@ -238,25 +228,6 @@ namespace RenreTia.Tests
             Assert.Contains("ERROR CREATING TRANSACTION", logged);
             Assert.Contains("COMPLETE CREATE TRANSACTION", logged);
             Assert.Contains(_sql.Calls, c => c.Text.StartsWith("UPDATE tblTransactionPayment SET CashierByUserID", StringComparison.Ordinal));
-        }
-
-        // the columns a court row class loads (its DBColumn properties) and one row of plain values but for the given
-        // ones; no row when values is null
-        static DataTable RowOf(Type rowType, Dictionary<string, object> values)
-        {
-            var t = new DataTable();
-            var row = new List<object>();
-            foreach (PropertyInfo p in rowType.GetProperties())
-            {
-                if (Attribute.GetCustomAttribute(p, typeof(DBColumn), true) == null || t.Columns.Contains(p.Name)) continue;
-                t.Columns.Add(p.Name, p.PropertyType);
-                object v;
-                if (values == null || !values.TryGetValue(p.Name, out v))
-                    v = p.PropertyType == typeof(string) ? "" : p.PropertyType == typeof(DateTime) ? new DateTime(2024, 1, 1) : Activator.CreateInstance(p.PropertyType);
-                row.Add(v);
-            }
-            if (values != null) t.Rows.Add(row.ToArray());
-            return t;
         }
 
         // tblSetting of a court: every setting cSettings knows, at its default
