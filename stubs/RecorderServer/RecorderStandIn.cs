@@ -161,6 +161,12 @@ namespace RecorderServer
         {
             var doc = new XmlDocument();
             doc.LoadXml(submitted);
+            return EndorsePria12(doc).OuterXml;
+        }
+
+        /// <summary>Adds a RECORDING_ENDORSEMENT to each PRIA_DOCUMENT of the document's DOCUMENT_RECORDATION, and returns that.</summary>
+        private static XmlElement EndorsePria12(XmlDocument doc)
+        {
             var recordation = doc.GetElementsByTagName("*").OfType<XmlElement>().First(e => e.LocalName == "DOCUMENT_RECORDATION");
             foreach (var priaDocument in recordation.ChildNodes.OfType<XmlElement>().Where(e => e.LocalName == "PRIA_DOCUMENT").ToList())
             {
@@ -182,7 +188,7 @@ namespace RecorderServer
                 endorsement.AppendChild(fees);
                 priaDocument.AppendChild(endorsement);
             }
-            return recordation.OuterXml;
+            return recordation;
         }
 
         // ---------- OnCore (svcErecord, http://aptitudesolutions.com) ----------
@@ -208,10 +214,7 @@ namespace RecorderServer
         {
             var doc = new XmlDocument();
             doc.LoadXml(submitted);
-            var recordation = doc.GetElementsByTagName("*").OfType<XmlElement>().First(e => e.LocalName == "DOCUMENT_RECORDATION");
-            var endorsed = new XmlDocument();
-            endorsed.LoadXml(RecordedPria12(submitted));
-            recordation.ParentNode.ReplaceChild(doc.ImportNode(endorsed.DocumentElement, true), recordation);
+            EndorsePria12(doc);
             foreach (var info in doc.GetElementsByTagName("*").OfType<XmlElement>().Where(e => e.LocalName == "TRANSACTION_INFO").ToList())
             {
                 info.SetAttribute("_ClerksTransactionID", id);
