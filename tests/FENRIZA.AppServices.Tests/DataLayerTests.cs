@@ -91,5 +91,25 @@ namespace FENRIZA.AppServices.Tests
             Assert.Equal(250.75m, reader.ReadColumn("Amount"));
             Assert.Equal(250.75m, reader.ReadColumnByIndex(0));
         }
+
+        public class NameRow { public string Name { get; set; } }
+
+        [Fact]
+        public void GetList_runs_inside_the_transaction_the_connection_began()
+        {
+            using (RenreTia.Tests.FakeSqlServer server = new RenreTia.Tests.FakeSqlServer())
+            {
+                DataTable names = new DataTable();
+                names.Columns.Add("Name", typeof(string));
+                names.Rows.Add("Theme");
+                server.AddResult("FROM AppSettings", names);
+
+                using (DataConnection connection = new DataConnection(server.ConnectionString, true))
+                {
+                    object[] rows = connection.GetList("SELECT Name FROM AppSettings", typeof(NameRow));
+                    Assert.Equal("Theme", ((NameRow)Assert.Single(rows)).Name);
+                }
+            }
+        }
     }
 }

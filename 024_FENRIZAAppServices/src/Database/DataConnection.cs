@@ -130,7 +130,7 @@ namespace FENRIZA.AppServices.Database
 		
 		public object[] GetList(string query, Type type)
 		{
-			DataCommand cmd = new DataCommand(query, this.Connection, CommandType.Text);
+			DataCommand cmd = new DataCommand(query, this.Connection, this.Transaction, CommandType.Text);
 			return cmd.GetList(type);
 		}
 
