@@ -10,4 +10,23 @@ Public Class DataConnectionTests
         End Using
     End Sub
 
+    Public Class NameRow
+        Public Property Name As String
+    End Class
+
+    <Fact>
+    Public Sub GetList_RunsInsideTheTransactionTheConnectionBegan()
+        Using server As New FakeSqlServer()
+            Dim names As New DataTable()
+            names.Columns.Add("Name", GetType(String))
+            names.Rows.Add("Theme")
+            server.AddResult("FROM AppSettings", names)
+
+            Using conn As New SQL.DataConnection(server.ConnectionString, True)
+                Dim rows As Object() = conn.GetList("SELECT Name FROM AppSettings", GetType(NameRow))
+                Assert.Equal("Theme", DirectCast(Assert.Single(rows), NameRow).Name)
+            End Using
+        End Using
+    End Sub
+
 End Class

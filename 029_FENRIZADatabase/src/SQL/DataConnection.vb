@@ -192,9 +192,8 @@ Namespace SQL
         ''' <param name="type"></param>
         Public Function GetList(ByVal query As String, ByVal type As Type) As Object()
 
-            ' Runs as plain SQL text with no transaction attached, so it needs a connection with
-            ' no pending transaction; SqlClient rejects the command otherwise.
-            Dim cmd As DataCommand = New DataCommand(query, Me.Connection, System.Data.CommandType.Text)
+            ' Runs as plain SQL text inside the connection's current transaction, if any.
+            Dim cmd As DataCommand = New DataCommand(query, Me.Connection, Me.Transaction, System.Data.CommandType.Text)
 
             Return cmd.GetList(type)
         End Function
