@@ -1237,8 +1237,10 @@ Public Class cCheck
     End Function
 
     Public Sub ReloadDocuments() Implements IImageClass.ReloadDocuments
-        _Documents.Dispose()
-        _Documents = Nothing
+        If _Documents IsNot Nothing Then
+            _Documents.Dispose()
+            _Documents = Nothing
+        End If
     End Sub
 
     Public Event StoppedImageSave As IImageClass.StoppedImageSaveEventHandler Implements IImageClass.StoppedImageSave

@@ -2,7 +2,7 @@ Imports FENRIZA.Court.Business
 
 ''' <summary>
 ''' Check writing: the mailing block and the amount line printed on a check, and the approvals a
-''' check combined into another takes along (through the FakeSqlServer on 127.0.0.1).
+''' check combined into another takes along, and a reload of documents never read (through the FakeSqlServer on 127.0.0.1).
 ''' </summary>
 Public Class CheckTests
 
@@ -18,6 +18,12 @@ Public Class CheckTests
     Dim ck As New cCheck(Nothing, Nothing, 0, "JANE DOE", "1 MAIN ST", "", "SPRINGFIELD", "FL", "32000")
     ck.CheckAmount = 125.5D
     Assert.StartsWith("ONE HUNDRED TWENTY FIVE DOLLARS & FIFTY C", ck.CheckText)
+  End Sub
+
+  <Fact>
+  Public Sub DocumentsNeverReadCanBeReloaded()
+    Dim ck As New cCheck(Nothing, Nothing, 0, "JANE DOE", "1 MAIN ST", "", "SPRINGFIELD", "FL", "32000")
+    Assert.Null(Record.Exception(Sub() ck.ReloadDocuments()))
   End Sub
 
   <Fact>
