@@ -459,10 +459,10 @@ Public Class cAutoAssignAttorneyGroup
    End Property
 
    Public Sub UpdateCaseCount(CourtTypeID As Integer, AttorneyType As enumAttorneyType, CaseOpenYear As Integer)
-      ' Counts only rows with CaseStatus 'OPEN' where this attorney is PlaintiffAttorneyID, for
-      ' one CaseOpenYear and CourtTypeID. All values joined into the SQL are integers formatted
-      ' with ToString.
-      _CaseCount = CIntFromObj(_DB.ExecuteScalar("SELECT COUNT(*) FROM tblCase WITH (NOLOCK) WHERE PlaintiffAttorneyID=" & Me.AttorneyID.ToString & " AND CaseOpenYear=" & CaseOpenYear.ToString & " AND CourtTypeID=" & CourtTypeID.ToString & " AND CaseStatus='OPEN'"))
+      ' Counts only rows with CaseStatus 'OPEN' where this attorney is the PlaintiffAttorneyID or
+      ' DefendantAttorneyID that AttorneyType names, for one CaseOpenYear and CourtTypeID. All
+      ' values joined into the SQL are integers formatted with ToString.
+      _CaseCount = CIntFromObj(_DB.ExecuteScalar("SELECT COUNT(*) FROM tblCase WITH (NOLOCK) WHERE " & If(AttorneyType = enumAttorneyType.DefendantAttorney, "DefendantAttorneyID", "PlaintiffAttorneyID") & "=" & Me.AttorneyID.ToString & " AND CaseOpenYear=" & CaseOpenYear.ToString & " AND CourtTypeID=" & CourtTypeID.ToString & " AND CaseStatus='OPEN'"))
    End Sub
 End Class 'cAutoAssignAttorneyGroup class
 

@@ -63,6 +63,26 @@ Public Class AssignmentCounterTests
     Assert.Equal(3, ctds.GetDivisionForJudgeAssignmentCounter(False).DivisionID)
   End Sub
 
+  <Fact>
+  Public Sub TheDefendantAttorneyWithTheFewestOpenDefenceCasesIsAutoAssigned()
+    _srv.AddResult("FROM tblAutoAssignAttorneyGroup", Rows(GetType(cAutoAssignAttorneyGroup),
+      New Dictionary(Of String, Object) From {{"AutoAssignAttorneyGroupID", 1}, {"AutoAssignGroupCode", "PD"}, {"AttorneyID", 7}},
+      New Dictionary(Of String, Object) From {{"AutoAssignAttorneyGroupID", 2}, {"AutoAssignGroupCode", "PD"}, {"AttorneyID", 12}}))
+    ' Attorney 7 defends 5 open cases and 12 none; as plaintiff attorneys 12 has 9 and 7 none.
+    For Each kv In New Dictionary(Of String, Integer) From {{"DefendantAttorneyID=7 ", 5}, {"DefendantAttorneyID=12 ", 0}, {"PlaintiffAttorneyID=7 ", 0}, {"PlaintiffAttorneyID=12 ", 9}}
+      Dim count As New DataTable()
+      count.Columns.Add("", GetType(Integer))
+      count.Rows.Add(kv.Value)
+      _srv.AddResult(kv.Key, count)
+    Next
+    Using db As New FENRIZADataBase(_srv.ConnectionString, FENRIZADataBase.PTGDBPlatform.dbPlatformMSSQL)
+      Dim groups As New cAutoAssignAttorneyGroups(db, Nothing)
+      groups.Load("SELECT * FROM tblAutoAssignAttorneyGroup")
+
+      Assert.Equal(12, groups.GetAutoAssignAttorneyID(5, "PD", enumAttorneyType.DefendantAttorney, 2024))
+    End Using
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
     _srv.Dispose()
   End Sub
