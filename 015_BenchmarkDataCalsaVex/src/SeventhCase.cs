@@ -64,14 +64,13 @@ namespace Benchmark.Data.CalsaVex
             {
                 return new MultiValueDictionary<string, DocketCode>();
             }
-            else if (!Cache.Contains("SeventhCase_DocketCodes"))
+            else if (!Cache.Contains("SeventhCase_DocketCodes_" + User.PartyId))
             {
                 DocketCodes dates = new DocketCodes();
                 using (var c = NewCommand("Web_GetAllDocketCodes"))
                 {
-                    // The list is filtered by the current user's party id. The cache key does not
-                    // include that id, so whichever user fills the cache first decides the shared
-                    // contents for the next hour.
+                    // The list is filtered by the current user's party id, so the cache key
+                    // includes that id and each user gets his own list for the next hour.
                     c.NewParameter.Int32Parameter("@JudgeID", User.PartyId);
                     using (var r = c.ExecuteReader())
                     {
@@ -85,12 +84,12 @@ namespace Benchmark.Data.CalsaVex
                 }
                 // The codes are stored as JSON and re-read straight away, so this first call
                 // returns the same deserialized shape that later cache hits return.
-                Cache.Insert("SeventhCase_DocketCodes", ToJson(dockets), DateTime.UtcNow.AddHours(1), TimeSpan.Zero);
-                return FromJson<MultiValueDictionary<string, DocketCode>>(Cache.Get<string>("SeventhCase_DocketCodes"));
+                Cache.Insert("SeventhCase_DocketCodes_" + User.PartyId, ToJson(dockets), DateTime.UtcNow.AddHours(1), TimeSpan.Zero);
+                return FromJson<MultiValueDictionary<string, DocketCode>>(Cache.Get<string>("SeventhCase_DocketCodes_" + User.PartyId));
             }
             else
             {
-                return FromJson<MultiValueDictionary<string, DocketCode>>(Cache.Get<string>("SeventhCase_DocketCodes"));
+                return FromJson<MultiValueDictionary<string, DocketCode>>(Cache.Get<string>("SeventhCase_DocketCodes_" + User.PartyId));
             }
         }
 

@@ -125,6 +125,19 @@ namespace Benchmark.Data.CalsaVex.Tests
         }
 
         [Fact]
+        public void EachUserGetsTheDocketCodesOfHisOwnPartyFromTheSharedCache()
+        {
+            _sql.Responder = c => c.Text == "EXEC Web_GetAllDocketCodes" ? Table(new[] { "Code", "DocketCodeId", "DocketText" }, new object[] { "ORD", 100 + (int)c.Values["@JudgeID"], "ORDER" }) : null;
+            var other = new User { PartyId = 4, RoleTypeID = 1, CourtTypes = new CourtCaseCourtTypes(), CaseTypes = new CourtCaseTypes(), Divisions = new Divisions() };
+
+            var first = Assert.Single(new SeventhCase(_user, _conn, new dalNotes(_conn, _user, _cache), _cache, _session, null).GetCaseDockets(1001, 3));
+            var second = Assert.Single(new SeventhCase(other, _conn, new dalNotes(_conn, other, _cache), _cache, new MemorySession(), null).GetCaseDockets(1001, 4));
+
+            Assert.Equal(103, first.DocketCodeID);
+            Assert.Equal(104, second.DocketCodeID);
+        }
+
+        [Fact]
         public void PageOfADocketAlreadyReadIsServedFromTheSessionWithItsExtension()
         {
             new SeventhCaseDocket(_user, _conn, _cache, _session, null).GetCaseDocket(7001, true, false, 1001);
