@@ -1162,7 +1162,7 @@ namespace Benchmark.Business
                             cc1.CourtResult = ccRes.CourtResult;
                             cc1.Save();
                         }
-                        caseMap.Add(cc1.CaseID, cc1.ParentCase);
+                        caseMap[cc1.CaseID] = cc1.ParentCase;
                         split.Add(cc1.CaseID);
                     }
                     event1.Active = false;

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using Benchmark.Core;
 using BusinessTestDoubles;
 using Xunit;
@@ -8,7 +9,7 @@ namespace Benchmark.Business.Tests
 {
     /// <summary>
     /// The court calendar as iCalendar text (CourtEvent.GetRFCCourtEvents), from the events the calendar data
-    /// provider gives.
+    /// provider gives, and the cancelling of a court event over the court database (fake SQL Server on 127.0.0.1).
     /// </summary>
     public class CalendarTests
     {
@@ -58,6 +59,32 @@ namespace Benchmark.Business.Tests
             string ics = NewService(events).GetRFCCourtEvents(DateTime.Today, DateTime.Today, "1", bypassid: 99);
 
             Assert.Contains("SUMMARY:TRIAL\r\n", ics);
+        }
+
+        [Fact]
+        public void CancelledEventWithTwoHearingsOfOneCaseIsMadeInactive()
+        {
+            using (var db = new CourtDatabase(7, "Court"))
+            {
+                db.Add("FROM tblEvent WITH", typeof(FENRIZA.Court.Business.cEvent), new Dictionary<string, object> { { "EventID", 41 }, { "JudgeID", 12 }, { "Active", true } });
+                db.Add("FROM tblCaseEvent", typeof(FENRIZA.Court.Business.cCaseEvent), new Dictionary<string, object> { { "CaseEventID", 1 }, { "EventID", 41 }, { "CaseID", 9 } },
+                    new Dictionary<string, object> { { "CaseEventID", 2 }, { "EventID", 41 }, { "CaseID", 9 } });
+                db.Add("win_CaseByID_2_4", typeof(FENRIZA.Court.Business.cCase), new Dictionary<string, object> { { "CaseID", 9 }, { "CourtTypeID", 1 } });
+                db.Add("FROM [tblCourtType]", typeof(FENRIZA.Court.Business.cCourtType), new Dictionary<string, object> { { "CourtTypeID", 1 } });
+                db.Add("win_PartyByPrimaryPartyType_2_4", typeof(FENRIZA.Court.Business.cParty), new Dictionary<string, object> { { "PartyID", 12 } });
+                db.Add("win_PartyNamesByPartyID_2_4", typeof(FENRIZA.Court.Business.cPartyName), new Dictionary<string, object> { { "PartyNameID", 1 }, { "PartyID", 12 }, { "LastOrBusinessName", "SMITH" } });
+                // The shared court database, which the site's first global opens from its ConnectionString setting.
+                new FENRIZA.Court.Business.CourtDataLayer(false, db.ConnectionString, false);
+                var events = new FakeProvider<ICourtEvent>().Answer("GetCancelEventEmails", a => new RescheduleCaseEventResults());
+                var service = new CourtEvent(new ConnectionInfo { ConnectionString = db.ConnectionString, SettingsGroup = "Court" }, new User { PartyId = 7 }, new List<ICourtEvent> { events.Provider }, new List<ISettings>(),
+                    new List<ILog>(), new List<IUserRepository>(), new List<IQuery>(), new List<IAudit>(), null, null, null, null);
+
+                service.CancelEvent(41, new SmtpConfig());
+
+                var update = db.Server.Calls.Single(c => c.Text.Contains("UPDATE tblEvent"));
+                Assert.Equal(0, Convert.ToInt32(update.Values["@Active"]));
+                Assert.Equal(41, update.Values["@EventID"]);
+            }
         }
     }
 }
