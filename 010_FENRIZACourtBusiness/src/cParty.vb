@@ -2353,7 +2353,7 @@ Public Class cParty
     Private Sub DOB_OR_Gender_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DOBChanged, MyBase.GenderChanged
         ' A missing licence number is only calculated when none exists. A number already
         ' entered is not overwritten by DOB or gender changes.
-        If DriversLicenseNumber.Length = 0 Then
+        If String.IsNullOrEmpty(DriversLicenseNumber) Then
             If GlobalClass.Settings.AutoCalculateDL Then
                 GetDLNumberFromName()
             End If
@@ -2372,7 +2372,7 @@ Public Class cParty
         ' Fires when names or case parties change, and recalculates only when no licence
         ' number exists yet.
         If TypeOf (sender) Is cCaseParty Or TypeOf (sender) Is cPartyNames Then
-            If DriversLicenseNumber.Length = 0 Then
+            If String.IsNullOrEmpty(DriversLicenseNumber) Then
                 If GlobalClass.Settings.AutoCalculateDL Then
                     GetDLNumberFromName()
                 End If

@@ -3,7 +3,8 @@ Imports FENRIZA.Court.Business
 
 ''' <summary>
 ''' Accepting an eFile (cEfile): an evidence document whose description matches no docket code
-''' still becomes case evidence, through the FakeSqlServer on 127.0.0.1.
+''' still becomes case evidence, and a new party takes its name, through the FakeSqlServer on
+''' 127.0.0.1.
 ''' </summary>
 Public Class EfileTests
   Implements IDisposable
@@ -24,6 +25,19 @@ Public Class EfileTests
     evidence.Invoke(ef, New Object() {New cEfileDocument(g.Database, g), c, Nothing})
 
     Assert.Equal(1, c.CaseEvidences.Count)
+  End Sub
+
+  <Fact>
+  Public Sub ANewPartyWithoutALicenceNumberTakesAName()
+    Dim rows As New SettingRows(_srv, "Court", New Dictionary(Of String, String))
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    g.Load("Court")
+    AnswerOthersEmpty(_srv, New Dictionary(Of String, DataTable))
+    Dim party As New cParty(g.Database, g)
+
+    party.PartyNames.CreateNew().LastOrBusinessName = "DOE"
+
+    Assert.Equal("DOE", party.PartyNames.Items(0).LastOrBusinessName)
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
