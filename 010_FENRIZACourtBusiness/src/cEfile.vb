@@ -290,6 +290,7 @@ Public Class cEfile
 
             Dim partiesEmailAddressToBeAssociated As New List(Of KeyValuePair(Of Integer, List(Of Integer)))
             For Each tParty2Process In Me.EfilePartys
+                partyAddressID = 0
                 Dim casePartyTypeDescription As String = String.Empty
                 casePartyType = GlobalClass.CasePartyTypes(tParty2Process.CasePartyTypeID)
                 If (casePartyType IsNot Nothing) Then

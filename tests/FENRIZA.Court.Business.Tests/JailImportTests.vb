@@ -8,6 +8,7 @@ Imports FENRIZA.Court.Business
 ''' the court): a tblJailBooking row and its charges, read through the court data layer over the
 ''' FakeSqlServer on 127.0.0.1, become a SydeRen BookingDTO with its inmate and charges.
 ''' </summary>
+<Collection("Shared court globals")>
 Public Class JailImportTests
   Implements IDisposable
 
