@@ -219,15 +219,14 @@ Public Class cIndexEntry
         ' must not have gaps. Hidden documents get no number. Only page numbers 1 to
         ' Documents.Count are looked up. Example: a start of 10 with three visible documents
         ' numbers them 10, 11 and 12, and EndPage becomes 12.
-        Dim lastPage As Integer = StartPage
+        Dim firstPage As Integer = pstartPage
         For pageNumber As Integer = 1 To Documents.Count
             If Documents.GetByPageNumber(pageNumber) IsNot Nothing Then
                 If Documents.GetByPageNumber(pageNumber).Hide = False Then
                     Documents.GetByPageNumber(pageNumber).RecordPageNumber = pstartPage
-                    ' StartPage is taken from the first visible document only when it holds
-                    ' the -1 marker that RenumberPages = False leaves. Otherwise the existing
-                    ' StartPage is kept.
-                    If StartPage = -1 Then
+                    ' StartPage is taken from the first visible document, so it follows the
+                    ' new start as EndPage does.
+                    If pstartPage = firstPage Then
                         StartPage = pstartPage
                     End If
                     pstartPage += 1

@@ -3,7 +3,7 @@ Imports FENRIZA.Court.Business
 ''' <summary>
 ''' Placing a document in the record-on-appeal index (cIndexEntries.AddAnItem) when cases are
 ''' kept apart: a document dated after every document of its case goes right after the last of
-''' them, ahead of the next case.
+''' them, ahead of the next case. A manual start page set again moves the whole page range.
 ''' </summary>
 Public Class IndexEntriesTests
 
@@ -29,6 +29,21 @@ Public Class IndexEntriesTests
       Assert.Same(b1, entries(2))
       Assert.Equal(1, a2.Index)
     End Using
+  End Sub
+
+  <Fact>
+  Public Sub AManualStartPageSetAgainMovesTheWholeRange()
+    Dim entry As New cIndexEntry(cIndexEntry.enumRecordEntryType.Document, False)
+    For i As Integer = 1 To 3
+      entry.Documents.Add(New cRecordDocument())
+    Next
+    entry.RenumberPages = False
+    entry.SetManualStartPage(10)
+
+    entry.SetManualStartPage(20)
+
+    Assert.Equal(20, entry.StartPage)
+    Assert.Equal("020 - 022", entry.PageText)
   End Sub
 
 End Class
