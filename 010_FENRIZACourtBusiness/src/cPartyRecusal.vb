@@ -16,7 +16,7 @@ Partial Public Class cPartyRecusal
         ' kept as is, with no period.
         Return Me.RecusalLastOrBusinessName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalFirstName Is Nothing AndAlso Me.RecusalFirstName.Length > 0, ", " & Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, ", " & IIf(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName), ""), "")
       Else
-        Return Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, " " & IIf(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName) & " " & Me.RecusalLastOrBusinessName, Me.RecusalLastOrBusinessName)
+        Return Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, " " & If(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName) & " " & Me.RecusalLastOrBusinessName, ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalFirstName Is Nothing AndAlso Me.RecusalFirstName.Length > 0, " ", "") & Me.RecusalLastOrBusinessName)
       End If
     End Get
   End Property

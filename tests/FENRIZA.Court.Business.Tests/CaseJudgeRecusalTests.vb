@@ -3,6 +3,7 @@ Imports FENRIZA.Court.Business
 ''' <summary>
 ''' Whether the judge of a case is recused from one of its parties (cCase.JudgeIsRecusedFromParty):
 ''' a recusal by name matches a party only when one of the party's names matches the recusal's.
+''' A recusal party's name without a middle name reads first name first with a space.
 ''' </summary>
 Public Class CaseJudgeRecusalTests
   Implements IDisposable
@@ -33,6 +34,16 @@ Public Class CaseJudgeRecusalTests
     party.PartyID = 100
 
     Assert.False(c.JudgeIsRecusedFromParty(party))
+  End Sub
+
+  <Fact>
+  Public Sub ARecusalNameFirstNameFirstWithoutAMiddleNameKeepsASpace()
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    Dim recusal As New cPartyRecusal(g.Database, g)
+    recusal.RecusalFirstName = "JOHN"
+    recusal.RecusalLastOrBusinessName = "SMITH"
+
+    Assert.Equal("JOHN SMITH", recusal.Name(False))
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
