@@ -14,7 +14,7 @@ Partial Public Class cPartyRecusal
       If pLastNameFirst Then
         ' The middle name is added only when a first name is present. A one-letter middle name is
         ' kept as is, with no period.
-        Return Me.RecusalLastOrBusinessName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalFirstName Is Nothing AndAlso Me.RecusalFirstName.Length > 0, ", " & Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, ", " & IIf(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName), ""), "")
+        Return Me.RecusalLastOrBusinessName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalFirstName Is Nothing AndAlso Me.RecusalFirstName.Length > 0, ", " & Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, ", " & If(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName), ""), "")
       Else
         Return Me.RecusalFirstName & ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalMiddleName Is Nothing AndAlso Me.RecusalMiddleName.Length > 0, " " & If(pMiddleInitialOnly AndAlso Me.RecusalMiddleName.Length > 1, Me.RecusalMiddleName.Substring(0, 1) & ".", Me.RecusalMiddleName) & " " & Me.RecusalLastOrBusinessName, ElvaRo.FENRIZAStrings.IIfStr(Not Me.RecusalFirstName Is Nothing AndAlso Me.RecusalFirstName.Length > 0, " ", "") & Me.RecusalLastOrBusinessName)
       End If

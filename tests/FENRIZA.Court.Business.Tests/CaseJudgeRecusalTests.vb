@@ -3,7 +3,7 @@ Imports FENRIZA.Court.Business
 ''' <summary>
 ''' Whether the judge of a case is recused from one of its parties (cCase.JudgeIsRecusedFromParty):
 ''' a recusal by name matches a party only when one of the party's names matches the recusal's.
-''' A recusal party's name without a middle name reads first name first with a space.
+''' A recusal party's name without a middle name reads in either order.
 ''' </summary>
 Public Class CaseJudgeRecusalTests
   Implements IDisposable
@@ -44,6 +44,16 @@ Public Class CaseJudgeRecusalTests
     recusal.RecusalLastOrBusinessName = "SMITH"
 
     Assert.Equal("JOHN SMITH", recusal.Name(False))
+  End Sub
+
+  <Fact>
+  Public Sub ARecusalNameLastNameFirstWithoutAMiddleNameIsGiven()
+    Dim g As cGlobal = SettingRows.DataLayer(_srv).Globals
+    Dim recusal As New cPartyRecusal(g.Database, g)
+    recusal.RecusalFirstName = "JOHN"
+    recusal.RecusalLastOrBusinessName = "SMITH"
+
+    Assert.Equal("SMITH, JOHN", recusal.Name())
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
