@@ -382,8 +382,8 @@ Partial Public Class cTransaction
                     ' the court type creates garnishment checks when a payment is made THEN
                     '  Create a check to the payee party for the amount paid
 
-                    'The courtTypeFee attached to the CaseFee will have a CheckFeeID value configured
-                    'and that CheckFeeID must match the current detail.feeID
+                    'The court type must hold a courtTypeFee whose FeeID matches the current detail.feeID
+                    '(cCourtTypeFee has no CheckFeeID of its own)
 
                     If Detail.AmountPaid > Decimal.Zero AndAlso caseFee IsNot Nothing AndAlso caseFee.CheckPayeePartyID > 0 AndAlso caseFee.IsGarnishmentFee() Then
                         'only create this transaction if the code says it should
